@@ -1,0 +1,9 @@
+namespace BRANODEX.IdentityModel.Storage
+{
+    /// <summary>
+    /// Carries no fields, since clearing covers every authority.
+    /// </summary>
+    public class ClearCookieRequestMessage : RequestMessage
+    {
+    }
+}

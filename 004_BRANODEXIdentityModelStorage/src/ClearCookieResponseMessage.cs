@@ -1,0 +1,9 @@
+namespace BRANODEX.IdentityModel.Storage
+{
+    /// <summary>
+    /// Empty reply that only confirms the clear.
+    /// </summary>
+    public class ClearCookieResponseMessage : ResponseMessage
+    {
+    }
+}

@@ -1,0 +1,96 @@
+using Microsoft.Xaml.Behaviors;
+using System.Windows;
+
+namespace BRANODEX
+{
+    /// <summary>
+    /// Attached property for behavior collection.
+    /// </summary>
+    public class GenericBehaviors
+    {
+        /// <summary>
+        /// Attached property.
+        /// </summary>
+        public static readonly DependencyProperty BehaviorsProperty =
+            DependencyProperty.RegisterAttached("Behaviors", typeof(GenericBehaviorCollection), typeof(GenericBehaviors),
+                new FrameworkPropertyMetadata(null, OnPropertyChanged));
+
+        /// <summary>
+        /// Gets behavior.
+        /// </summary>
+        /// <param name="dep"></param>
+        /// <returns></returns>
+        public static GenericBehaviors GetBehaviors(DependencyObject dep)
+        {
+            return (GenericBehaviors)dep.GetValue(BehaviorsProperty);
+        }
+
+        /// <summary>
+        /// Sets behavior.
+        /// </summary>
+        /// <param name="dep"></param>
+        /// <param name="value"></param>
+        public static void SetBehaviors(DependencyObject dep, GenericBehaviors value)
+        {
+            dep.SetValue(BehaviorsProperty, value);
+        }
+
+        private static void OnPropertyChanged(DependencyObject dpo, DependencyPropertyChangedEventArgs e)
+        {
+            UIElement element = dpo as UIElement;
+            // Targets that are not a UIElement are ignored and receive no behaviors.
+            if (element == null) return;
+
+            BehaviorCollection behaviors = Interaction.GetBehaviors(element);
+
+            GenericBehaviorCollection newBehaviors = e.NewValue as GenericBehaviorCollection;
+            GenericBehaviorCollection oldBehaviors = e.OldValue as GenericBehaviorCollection;
+
+            // Setting the same collection again needs no swap, which avoids detaching behaviors
+            // and then reattaching them.
+            if (newBehaviors == oldBehaviors) return;
+
+            // A collection set from a style or resource may be frozen, which makes its behaviors
+            // read-only. A clone gives this element its own modifiable copies to attach.
+            if (newBehaviors != null && newBehaviors.IsFrozen)
+                newBehaviors = newBehaviors.Clone() as GenericBehaviorCollection;
+
+            // The old set is removed before the new one is added, so a behavior found in both
+            // collections ends up attached once.
+            if (oldBehaviors != null)
+            {
+                foreach (Behavior oldBehavior in oldBehaviors)
+                {
+                    if (behaviors.Contains(oldBehavior))
+                        behaviors.Remove(oldBehavior);
+                }
+            }
+
+            if (newBehaviors != null)
+            {
+                foreach (Behavior newBehavior in newBehaviors)
+                {
+                    // The Contains check stops the same instance from being added twice to the
+                    // element's behavior list.
+                    if (!behaviors.Contains(newBehavior))
+                        behaviors.Add(newBehavior);
+                }
+            }
+        }
+    }
+
+    /// <summary>
+    /// Behavior collection.
+    /// </summary>
+    public class GenericBehaviorCollection : FreezableCollection<Behavior>
+    {
+        /// <summary>
+        /// Creates instance core.
+        /// </summary>
+        /// <returns></returns>
+        protected override Freezable CreateInstanceCore()
+        {
+            return new GenericBehaviorCollection();
+        }
+    }
+}

@@ -1,0 +1,4 @@
+Partial Public Class InvoiceExportWindow
+    Inherits System.Windows.Window
+
+End Class

@@ -1,0 +1,5 @@
+Partial Public Class frmMsgBox
+    Inherits System.Windows.Window
+
+
+End Class

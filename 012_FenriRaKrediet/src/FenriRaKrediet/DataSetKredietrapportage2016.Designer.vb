@@ -1,0 +1,315 @@
+Option Strict Off
+Option Explicit On
+
+Imports System
+
+Namespace FenriRaKrediet
+Partial Public Class DataSetKredietrapportage2016
+    Inherits Global.System.Data.DataSet
+    
+    Partial Public Class virtualPMdtKredietDataTable
+        Inherits Global.System.Data.TypedTableBase(Of virtualPMdtKredietRow)
+        
+        Private columnAlgemeenBuitenlandsAdres As Global.System.Data.DataColumn
+        
+        Private columnAlgemeenPostbusAdres As Global.System.Data.DataColumn
+        
+        Private columnAlgemeenGrondslagType As Global.System.Data.DataColumn
+        
+        Private columnTordeLixJaar As Global.System.Data.DataColumn
+        
+        Private columnTordeLixPeriode As Global.System.Data.DataColumn
+        
+        Private columnTordeLixJaarVorig As Global.System.Data.DataColumn
+        
+        Private columnTordeLixPeriodeVorig As Global.System.Data.DataColumn
+        
+        Private columnTordeLixGrondslagFiscaal As Global.System.Data.DataColumn
+        
+        Private columnKeuzesGewijzigdMaarVorigePeriodeNogNiet As Global.System.Data.DataColumn
+        
+        Private columnFinancialReportingPeriodDifferentThanAnnualStatusVorigePeriode As Global.System.Data.DataColumn
+        
+        Private columnStartDateForFinancialPeriodVorigePeriode As Global.System.Data.DataColumn
+        
+        Private columnEndDateForFinancialPeriodVorigePeriode As Global.System.Data.DataColumn
+        
+        Private columnDocumentCreationDateVorigePeriode As Global.System.Data.DataColumn
+        
+        Private columnDocumentAdoptionStatusVorigePeriode As Global.System.Data.DataColumn
+        
+        Private columnDocumentAdoptionDateVorigePeriode As Global.System.Data.DataColumn
+        
+        Private columnDividendExceptParticipatingInterestDividendVorigePeriode As Global.System.Data.DataColumn
+        
+        Private columnPrivateIntakesNaturalPersonsVorigePeriode As Global.System.Data.DataColumn
+        
+        Private columnPrivateDepositesNaturalPersonsVorigePeriode As Global.System.Data.DataColumn
+        
+        Private columnAverageNumberEmployeesVorigePeriode As Global.System.Data.DataColumn
+        
+        Private columnAverageNumberEmployeesNetherlandsVorigePeriode As Global.System.Data.DataColumn
+        
+        Private columnAverageNumberEmployeesAbroadVorigePeriode As Global.System.Data.DataColumn
+        
+        <Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "16.0.0.0")>  _
+        Public Event virtualPMdtKredietRowChanging As virtualPMdtKredietRowChangeEventHandler
+        
+        <Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "16.0.0.0")>  _
+        Public Event virtualPMdtKredietRowChanged As virtualPMdtKredietRowChangeEventHandler
+        
+        <Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "16.0.0.0")>  _
+        Public Event virtualPMdtKredietRowDeleting As virtualPMdtKredietRowChangeEventHandler
+        
+        <Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "16.0.0.0")>  _
+        Public Event virtualPMdtKredietRowDeleted As virtualPMdtKredietRowChangeEventHandler
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "16.0.0.0")>  _
+        Public Overloads Sub AddvirtualPMdtKredietRow(ByVal row As virtualPMdtKredietRow)
+            Me.Rows.Add(row)
+        End Sub
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "16.0.0.0")>  _
+        Public Overloads Function AddvirtualPMdtKredietRow(ByVal AlgemeenBuitenlandsAdres As Boolean, ByVal AlgemeenPostbusAdres As Boolean, ByVal AlgemeenGrondslagType As String, ByVal TordeLixJaar As String, ByVal TordeLixPeriode As String, ByVal TordeLixJaarVorig As String, ByVal TordeLixPeriodeVorig As String, ByVal TordeLixGrondslagFiscaal As Boolean, ByVal KeuzesGewijzigdMaarVorigePeriodeNogNiet As Boolean, ByVal FinancialReportingPeriodDifferentThanAnnualStatusVorigePeriode As Boolean, ByVal StartDateForFinancialPeriodVorigePeriode As Date, ByVal EndDateForFinancialPeriodVorigePeriode As Date, ByVal DocumentCreationDateVorigePeriode As Date, ByVal DocumentAdoptionStatusVorigePeriode As Boolean, ByVal DocumentAdoptionDateVorigePeriode As Date, ByVal DividendExceptParticipatingInterestDividendVorigePeriode As String, ByVal PrivateIntakesNaturalPersonsVorigePeriode As String, ByVal PrivateDepositesNaturalPersonsVorigePeriode As String, ByVal AverageNumberEmployeesVorigePeriode As String, ByVal AverageNumberEmployeesNetherlandsVorigePeriode As String, ByVal AverageNumberEmployeesAbroadVorigePeriode As String) As virtualPMdtKredietRow
+            Dim rowvirtualPMdtKredietRow As virtualPMdtKredietRow = CType(Me.NewRow,virtualPMdtKredietRow)
+            Dim columnValuesArray() As Object = New Object() {AlgemeenBuitenlandsAdres, AlgemeenPostbusAdres, AlgemeenGrondslagType, TordeLixJaar, TordeLixPeriode, TordeLixJaarVorig, TordeLixPeriodeVorig, TordeLixGrondslagFiscaal, KeuzesGewijzigdMaarVorigePeriodeNogNiet, FinancialReportingPeriodDifferentThanAnnualStatusVorigePeriode, StartDateForFinancialPeriodVorigePeriode, EndDateForFinancialPeriodVorigePeriode, DocumentCreationDateVorigePeriode, DocumentAdoptionStatusVorigePeriode, DocumentAdoptionDateVorigePeriode, DividendExceptParticipatingInterestDividendVorigePeriode, PrivateIntakesNaturalPersonsVorigePeriode, PrivateDepositesNaturalPersonsVorigePeriode, AverageNumberEmployeesVorigePeriode, AverageNumberEmployeesNetherlandsVorigePeriode, AverageNumberEmployeesAbroadVorigePeriode}
+            rowvirtualPMdtKredietRow.ItemArray = columnValuesArray
+            Me.Rows.Add(rowvirtualPMdtKredietRow)
+            Return rowvirtualPMdtKredietRow
+        End Function
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "16.0.0.0")>  _
+        Public Overrides Function Clone() As Global.System.Data.DataTable
+            Dim cln As virtualPMdtKredietDataTable = CType(MyBase.Clone,virtualPMdtKredietDataTable)
+            cln.InitVars
+            Return cln
+        End Function
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "16.0.0.0")>  _
+        Protected Overrides Function CreateInstance() As Global.System.Data.DataTable
+            Return New virtualPMdtKredietDataTable()
+        End Function
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "16.0.0.0")>  _
+        Friend Sub InitVars()
+            Me.columnAlgemeenBuitenlandsAdres = MyBase.Columns("AlgemeenBuitenlandsAdres")
+            Me.columnAlgemeenPostbusAdres = MyBase.Columns("AlgemeenPostbusAdres")
+            Me.columnAlgemeenGrondslagType = MyBase.Columns("AlgemeenGrondslagType")
+            Me.columnTordeLixJaar = MyBase.Columns("TordeLixJaar")
+            Me.columnTordeLixPeriode = MyBase.Columns("TordeLixPeriode")
+            Me.columnTordeLixJaarVorig = MyBase.Columns("TordeLixJaarVorig")
+            Me.columnTordeLixPeriodeVorig = MyBase.Columns("TordeLixPeriodeVorig")
+            Me.columnTordeLixGrondslagFiscaal = MyBase.Columns("TordeLixGrondslagFiscaal")
+            Me.columnKeuzesGewijzigdMaarVorigePeriodeNogNiet = MyBase.Columns("KeuzesGewijzigdMaarVorigePeriodeNogNiet")
+            Me.columnFinancialReportingPeriodDifferentThanAnnualStatusVorigePeriode = MyBase.Columns("FinancialReportingPeriodDifferentThanAnnualStatusVorigePeriode")
+            Me.columnStartDateForFinancialPeriodVorigePeriode = MyBase.Columns("StartDateForFinancialPeriodVorigePeriode")
+            Me.columnEndDateForFinancialPeriodVorigePeriode = MyBase.Columns("EndDateForFinancialPeriodVorigePeriode")
+            Me.columnDocumentCreationDateVorigePeriode = MyBase.Columns("DocumentCreationDateVorigePeriode")
+            Me.columnDocumentAdoptionStatusVorigePeriode = MyBase.Columns("DocumentAdoptionStatusVorigePeriode")
+            Me.columnDocumentAdoptionDateVorigePeriode = MyBase.Columns("DocumentAdoptionDateVorigePeriode")
+            Me.columnDividendExceptParticipatingInterestDividendVorigePeriode = MyBase.Columns("DividendExceptParticipatingInterestDividendVorigePeriode")
+            Me.columnPrivateIntakesNaturalPersonsVorigePeriode = MyBase.Columns("PrivateIntakesNaturalPersonsVorigePeriode")
+            Me.columnPrivateDepositesNaturalPersonsVorigePeriode = MyBase.Columns("PrivateDepositesNaturalPersonsVorigePeriode")
+            Me.columnAverageNumberEmployeesVorigePeriode = MyBase.Columns("AverageNumberEmployeesVorigePeriode")
+            Me.columnAverageNumberEmployeesNetherlandsVorigePeriode = MyBase.Columns("AverageNumberEmployeesNetherlandsVorigePeriode")
+            Me.columnAverageNumberEmployeesAbroadVorigePeriode = MyBase.Columns("AverageNumberEmployeesAbroadVorigePeriode")
+        End Sub
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "16.0.0.0")>  _
+        Private Sub InitClass()
+            Me.columnAlgemeenBuitenlandsAdres = New Global.System.Data.DataColumn("AlgemeenBuitenlandsAdres", GetType(Boolean), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnAlgemeenBuitenlandsAdres)
+            Me.columnAlgemeenPostbusAdres = New Global.System.Data.DataColumn("AlgemeenPostbusAdres", GetType(Boolean), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnAlgemeenPostbusAdres)
+            Me.columnAlgemeenGrondslagType = New Global.System.Data.DataColumn("AlgemeenGrondslagType", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnAlgemeenGrondslagType)
+            Me.columnTordeLixJaar = New Global.System.Data.DataColumn("TordeLixJaar", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnTordeLixJaar)
+            Me.columnTordeLixPeriode = New Global.System.Data.DataColumn("TordeLixPeriode", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnTordeLixPeriode)
+            Me.columnTordeLixJaarVorig = New Global.System.Data.DataColumn("TordeLixJaarVorig", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnTordeLixJaarVorig)
+            Me.columnTordeLixPeriodeVorig = New Global.System.Data.DataColumn("TordeLixPeriodeVorig", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnTordeLixPeriodeVorig)
+            Me.columnTordeLixGrondslagFiscaal = New Global.System.Data.DataColumn("TordeLixGrondslagFiscaal", GetType(Boolean), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnTordeLixGrondslagFiscaal)
+            Me.columnKeuzesGewijzigdMaarVorigePeriodeNogNiet = New Global.System.Data.DataColumn("KeuzesGewijzigdMaarVorigePeriodeNogNiet", GetType(Boolean), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnKeuzesGewijzigdMaarVorigePeriodeNogNiet)
+            Me.columnFinancialReportingPeriodDifferentThanAnnualStatusVorigePeriode = New Global.System.Data.DataColumn("FinancialReportingPeriodDifferentThanAnnualStatusVorigePeriode", GetType(Boolean), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnFinancialReportingPeriodDifferentThanAnnualStatusVorigePeriode)
+            Me.columnStartDateForFinancialPeriodVorigePeriode = New Global.System.Data.DataColumn("StartDateForFinancialPeriodVorigePeriode", GetType(Date), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnStartDateForFinancialPeriodVorigePeriode)
+            Me.columnEndDateForFinancialPeriodVorigePeriode = New Global.System.Data.DataColumn("EndDateForFinancialPeriodVorigePeriode", GetType(Date), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnEndDateForFinancialPeriodVorigePeriode)
+            Me.columnDocumentCreationDateVorigePeriode = New Global.System.Data.DataColumn("DocumentCreationDateVorigePeriode", GetType(Date), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnDocumentCreationDateVorigePeriode)
+            Me.columnDocumentAdoptionStatusVorigePeriode = New Global.System.Data.DataColumn("DocumentAdoptionStatusVorigePeriode", GetType(Boolean), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnDocumentAdoptionStatusVorigePeriode)
+            Me.columnDocumentAdoptionDateVorigePeriode = New Global.System.Data.DataColumn("DocumentAdoptionDateVorigePeriode", GetType(Date), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnDocumentAdoptionDateVorigePeriode)
+            Me.columnDividendExceptParticipatingInterestDividendVorigePeriode = New Global.System.Data.DataColumn("DividendExceptParticipatingInterestDividendVorigePeriode", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnDividendExceptParticipatingInterestDividendVorigePeriode)
+            Me.columnPrivateIntakesNaturalPersonsVorigePeriode = New Global.System.Data.DataColumn("PrivateIntakesNaturalPersonsVorigePeriode", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnPrivateIntakesNaturalPersonsVorigePeriode)
+            Me.columnPrivateDepositesNaturalPersonsVorigePeriode = New Global.System.Data.DataColumn("PrivateDepositesNaturalPersonsVorigePeriode", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnPrivateDepositesNaturalPersonsVorigePeriode)
+            Me.columnAverageNumberEmployeesVorigePeriode = New Global.System.Data.DataColumn("AverageNumberEmployeesVorigePeriode", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnAverageNumberEmployeesVorigePeriode)
+            Me.columnAverageNumberEmployeesNetherlandsVorigePeriode = New Global.System.Data.DataColumn("AverageNumberEmployeesNetherlandsVorigePeriode", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnAverageNumberEmployeesNetherlandsVorigePeriode)
+            Me.columnAverageNumberEmployeesAbroadVorigePeriode = New Global.System.Data.DataColumn("AverageNumberEmployeesAbroadVorigePeriode", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnAverageNumberEmployeesAbroadVorigePeriode)
+            Me.columnAlgemeenBuitenlandsAdres.DefaultValue = CType(false,Boolean)
+            Me.columnAlgemeenPostbusAdres.DefaultValue = CType(false,Boolean)
+            Me.columnTordeLixJaar.DefaultValue = CType("0",String)
+            Me.columnTordeLixPeriode.DefaultValue = CType("0",String)
+            Me.columnTordeLixJaarVorig.DefaultValue = CType("0",String)
+            Me.columnTordeLixPeriodeVorig.DefaultValue = CType("0",String)
+            Me.columnTordeLixGrondslagFiscaal.DefaultValue = CType(false,Boolean)
+            Me.columnKeuzesGewijzigdMaarVorigePeriodeNogNiet.DefaultValue = CType(false,Boolean)
+            Me.columnFinancialReportingPeriodDifferentThanAnnualStatusVorigePeriode.AllowDBNull = false
+            Me.columnFinancialReportingPeriodDifferentThanAnnualStatusVorigePeriode.DefaultValue = CType(false,Boolean)
+            Me.columnDocumentAdoptionStatusVorigePeriode.DefaultValue = CType(false,Boolean)
+            Me.columnDividendExceptParticipatingInterestDividendVorigePeriode.DefaultValue = CType("0",String)
+            Me.columnPrivateIntakesNaturalPersonsVorigePeriode.DefaultValue = CType("0",String)
+            Me.columnPrivateDepositesNaturalPersonsVorigePeriode.DefaultValue = CType("0",String)
+            Me.columnAverageNumberEmployeesVorigePeriode.DefaultValue = CType("0,00",String)
+            Me.columnAverageNumberEmployeesNetherlandsVorigePeriode.DefaultValue = CType("0,00",String)
+            Me.columnAverageNumberEmployeesAbroadVorigePeriode.DefaultValue = CType("0,00",String)
+        End Sub
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "16.0.0.0")>  _
+        Public Function NewvirtualPMdtKredietRow() As virtualPMdtKredietRow
+            Return CType(Me.NewRow,virtualPMdtKredietRow)
+        End Function
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "16.0.0.0")>  _
+        Protected Overrides Function NewRowFromBuilder(ByVal builder As Global.System.Data.DataRowBuilder) As Global.System.Data.DataRow
+            Return New virtualPMdtKredietRow(builder)
+        End Function
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "16.0.0.0")>  _
+        Protected Overrides Function GetRowType() As Global.System.Type
+            Return GetType(virtualPMdtKredietRow)
+        End Function
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "16.0.0.0")>  _
+        Protected Overrides Sub OnRowChanged(ByVal e As Global.System.Data.DataRowChangeEventArgs)
+            MyBase.OnRowChanged(e)
+            If (Not (Me.virtualPMdtKredietRowChangedEvent) Is Nothing) Then
+                RaiseEvent virtualPMdtKredietRowChanged(Me, New virtualPMdtKredietRowChangeEvent(CType(e.Row,virtualPMdtKredietRow), e.Action))
+            End If
+        End Sub
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "16.0.0.0")>  _
+        Protected Overrides Sub OnRowChanging(ByVal e As Global.System.Data.DataRowChangeEventArgs)
+            MyBase.OnRowChanging(e)
+            If (Not (Me.virtualPMdtKredietRowChangingEvent) Is Nothing) Then
+                RaiseEvent virtualPMdtKredietRowChanging(Me, New virtualPMdtKredietRowChangeEvent(CType(e.Row,virtualPMdtKredietRow), e.Action))
+            End If
+        End Sub
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "16.0.0.0")>  _
+        Protected Overrides Sub OnRowDeleted(ByVal e As Global.System.Data.DataRowChangeEventArgs)
+            MyBase.OnRowDeleted(e)
+            If (Not (Me.virtualPMdtKredietRowDeletedEvent) Is Nothing) Then
+                RaiseEvent virtualPMdtKredietRowDeleted(Me, New virtualPMdtKredietRowChangeEvent(CType(e.Row,virtualPMdtKredietRow), e.Action))
+            End If
+        End Sub
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "16.0.0.0")>  _
+        Protected Overrides Sub OnRowDeleting(ByVal e As Global.System.Data.DataRowChangeEventArgs)
+            MyBase.OnRowDeleting(e)
+            If (Not (Me.virtualPMdtKredietRowDeletingEvent) Is Nothing) Then
+                RaiseEvent virtualPMdtKredietRowDeleting(Me, New virtualPMdtKredietRowChangeEvent(CType(e.Row,virtualPMdtKredietRow), e.Action))
+            End If
+        End Sub
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "16.0.0.0")>  _
+        Public Sub RemovevirtualPMdtKredietRow(ByVal row As virtualPMdtKredietRow)
+            Me.Rows.Remove(row)
+        End Sub
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "16.0.0.0")>  _
+        Public Shared Function GetTypedTableSchema(ByVal xs As Global.System.Xml.Schema.XmlSchemaSet) As Global.System.Xml.Schema.XmlSchemaComplexType
+            Dim type As Global.System.Xml.Schema.XmlSchemaComplexType = New Global.System.Xml.Schema.XmlSchemaComplexType()
+            Dim sequence As Global.System.Xml.Schema.XmlSchemaSequence = New Global.System.Xml.Schema.XmlSchemaSequence()
+            Dim ds As DataSetKredietrapportage2016 = New DataSetKredietrapportage2016()
+            Dim any1 As Global.System.Xml.Schema.XmlSchemaAny = New Global.System.Xml.Schema.XmlSchemaAny()
+            any1.Namespace = "http://www.w3.org/2001/XMLSchema"
+            any1.MinOccurs = New Decimal(0)
+            any1.MaxOccurs = Decimal.MaxValue
+            any1.ProcessContents = Global.System.Xml.Schema.XmlSchemaContentProcessing.Lax
+            sequence.Items.Add(any1)
+            Dim any2 As Global.System.Xml.Schema.XmlSchemaAny = New Global.System.Xml.Schema.XmlSchemaAny()
+            any2.Namespace = "urn:schemas-microsoft-com:xml-diffgram-v1"
+            any2.MinOccurs = New Decimal(1)
+            any2.ProcessContents = Global.System.Xml.Schema.XmlSchemaContentProcessing.Lax
+            sequence.Items.Add(any2)
+            Dim attribute1 As Global.System.Xml.Schema.XmlSchemaAttribute = New Global.System.Xml.Schema.XmlSchemaAttribute()
+            attribute1.Name = "namespace"
+            attribute1.FixedValue = ds.Namespace
+            type.Attributes.Add(attribute1)
+            Dim attribute2 As Global.System.Xml.Schema.XmlSchemaAttribute = New Global.System.Xml.Schema.XmlSchemaAttribute()
+            attribute2.Name = "tableTypeName"
+            attribute2.FixedValue = "virtualPMdtKredietDataTable"
+            type.Attributes.Add(attribute2)
+            type.Particle = sequence
+            Dim dsSchema As Global.System.Xml.Schema.XmlSchema = ds.GetSchemaSerializable
+            If xs.Contains(dsSchema.TargetNamespace) Then
+                Dim s1 As Global.System.IO.MemoryStream = New Global.System.IO.MemoryStream()
+                Dim s2 As Global.System.IO.MemoryStream = New Global.System.IO.MemoryStream()
+                Try 
+                    Dim schema As Global.System.Xml.Schema.XmlSchema = Nothing
+                    dsSchema.Write(s1)
+                    Dim schemas As Global.System.Collections.IEnumerator = xs.Schemas(dsSchema.TargetNamespace).GetEnumerator
+                    Do While schemas.MoveNext
+                        schema = CType(schemas.Current,Global.System.Xml.Schema.XmlSchema)
+                        s2.SetLength(0)
+                        schema.Write(s2)
+                        If (s1.Length = s2.Length) Then
+                            s1.Position = 0
+                            s2.Position = 0
+                            
+                            Do While ((s1.Position <> s1.Length)  _
+                                        AndAlso (s1.ReadByte = s2.ReadByte))
+                                
+                                
+                            Loop
+                            If (s1.Position = s1.Length) Then
+                                Return type
+                            End If
+                        End If
+                        
+                    Loop
+                Finally
+                    If (Not (s1) Is Nothing) Then
+                        s1.Close
+                    End If
+                    If (Not (s2) Is Nothing) Then
+                        s2.Close
+                    End If
+                End Try
+            End If
+            xs.Add(dsSchema)
+            Return type
+        End Function
+    End Class
+    
+End Class
+End Namespace

@@ -1,0 +1,501 @@
+Option Strict Off
+Option Explicit On
+
+Namespace FenriRaKrediet
+Partial Public Class DataSetKredietrapportage2013
+    Inherits Global.System.Data.DataSet
+
+    Partial Public Class virtualPMdtToelichtingWenvDataTable
+        Inherits Global.System.Data.TypedTableBase(Of virtualPMdtToelichtingWenvRow)
+
+        Private columnOperatingIncomeDisclosure As Global.System.Data.DataColumn
+
+        Private columnRevenuesConstructionContracts As Global.System.Data.DataColumn
+
+        Private columnRentalRevenues As Global.System.Data.DataColumn
+
+        Private columnRemainingOperatingIncome As Global.System.Data.DataColumn
+
+        Private columnPrivateUseOwnBusinessDisclosure As Global.System.Data.DataColumn
+
+        Private columnOperatingExpensesDisclosure As Global.System.Data.DataColumn
+
+        Private columnOutsourcedWork As Global.System.Data.DataColumn
+
+        Private columnExternalCostOther As Global.System.Data.DataColumn
+
+        Private columnSalariesAndBenefitsManagingSupervisoryDirectors As Global.System.Data.DataColumn
+
+        Private columnWagesAndSalariesEmployees As Global.System.Data.DataColumn
+
+        Private columnWagesSalaries As Global.System.Data.DataColumn
+
+        Private columnSocialSecurityContributions As Global.System.Data.DataColumn
+
+        Private columnPensionCosts As Global.System.Data.DataColumn
+
+        Private columnEmployeeBenefitsExpensesOther As Global.System.Data.DataColumn
+
+        Private columnAmortisationIntangibleAssets As Global.System.Data.DataColumn
+
+        Private columnDepreciationsExpensesImmovableProperty As Global.System.Data.DataColumn
+
+        Private columnDepreciationsExpensesMachineriesAndFixturesAndFittings As Global.System.Data.DataColumn
+
+        Private columnDepreciationsExpensesTransportation As Global.System.Data.DataColumn
+
+        Private columnTangibleAssetsOtherDepreciation As Global.System.Data.DataColumn
+
+        Private columnDepreciationTangibleAssets As Global.System.Data.DataColumn
+
+        Private columnImpairmentIntangibleAssets As Global.System.Data.DataColumn
+
+        Private columnImpairmentTangibleAssets As Global.System.Data.DataColumn
+
+        Private columnImpairmentIntangibleAssetsReversal As Global.System.Data.DataColumn
+
+        Private columnImpairmentTangibleAssetsReversal As Global.System.Data.DataColumn
+
+        Private columnOperationalExpenses As Global.System.Data.DataColumn
+
+        Private columnExpensesResearchAndDevelopment As Global.System.Data.DataColumn
+
+        Private columnCarAndTransportCosts As Global.System.Data.DataColumn
+
+        Private columnOperationalLeaseCosts As Global.System.Data.DataColumn
+
+        Private columnAdministrationCosts As Global.System.Data.DataColumn
+
+        Private columnRentalCosts As Global.System.Data.DataColumn
+
+        Private columnAccommodationCostsOther As Global.System.Data.DataColumn
+
+        Private columnSalesRelatedExpenses As Global.System.Data.DataColumn
+
+        Private columnFranchiseFee As Global.System.Data.DataColumn
+
+        Private columnManagementFee As Global.System.Data.DataColumn
+
+        Private columnCostOther As Global.System.Data.DataColumn
+
+        Private columnResultBeforeTaxOrdinaryActivitiesDisclosure As Global.System.Data.DataColumn
+
+        Private columnResultOrdinaryActivitiesDisclosure As Global.System.Data.DataColumn
+
+        Private columnInterestIncomeRelatedIncomeDisclosure As Global.System.Data.DataColumn
+
+        Private columnInterestExpensesRelatedExpensesDisclosure As Global.System.Data.DataColumn
+
+        Private columnInterestExpensesInterestCapitalisedDuringPeriodDisclosure As Global.System.Data.DataColumn
+
+        Private columnResultAfterTaxOrdinaryActivitiesDisclosure As Global.System.Data.DataColumn
+
+        Private columnResultAfterTaxExtraordinaryItemsDisclosure As Global.System.Data.DataColumn
+
+        Private columnResultAttributableNonControllingInterestDisclosure As Global.System.Data.DataColumn
+
+        Private columnNetResultAfterTaxDisclosure As Global.System.Data.DataColumn
+
+        Private columnTotalResultDisclosure As Global.System.Data.DataColumn
+
+        <Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "16.0.0.0")>
+        Public Event virtualPMdtToelichtingWenvRowChanging As virtualPMdtToelichtingWenvRowChangeEventHandler
+
+        <Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "16.0.0.0")>
+        Public Event virtualPMdtToelichtingWenvRowChanged As virtualPMdtToelichtingWenvRowChangeEventHandler
+
+        <Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "16.0.0.0")>
+        Public Event virtualPMdtToelichtingWenvRowDeleting As virtualPMdtToelichtingWenvRowChangeEventHandler
+
+        <Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "16.0.0.0")>
+        Public Event virtualPMdtToelichtingWenvRowDeleted As virtualPMdtToelichtingWenvRowChangeEventHandler
+
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(), Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "16.0.0.0")>
+        Private Sub InitClass()
+            Me.columnOperatingIncomeDisclosure = New Global.System.Data.DataColumn("OperatingIncomeDisclosure", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnOperatingIncomeDisclosure)
+            Me.columnRevenuesConstructionContracts = New Global.System.Data.DataColumn("RevenuesConstructionContracts", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnRevenuesConstructionContracts)
+            Me.columnRentalRevenues = New Global.System.Data.DataColumn("RentalRevenues", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnRentalRevenues)
+            Me.columnRemainingOperatingIncome = New Global.System.Data.DataColumn("RemainingOperatingIncome", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnRemainingOperatingIncome)
+            Me.columnPrivateUseOwnBusinessDisclosure = New Global.System.Data.DataColumn("PrivateUseOwnBusinessDisclosure", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnPrivateUseOwnBusinessDisclosure)
+            Me.columnOperatingExpensesDisclosure = New Global.System.Data.DataColumn("OperatingExpensesDisclosure", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnOperatingExpensesDisclosure)
+            Me.columnOutsourcedWork = New Global.System.Data.DataColumn("OutsourcedWork", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnOutsourcedWork)
+            Me.columnExternalCostOther = New Global.System.Data.DataColumn("ExternalCostOther", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnExternalCostOther)
+            Me.columnSalariesAndBenefitsManagingSupervisoryDirectors = New Global.System.Data.DataColumn("SalariesAndBenefitsManagingSupervisoryDirectors", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnSalariesAndBenefitsManagingSupervisoryDirectors)
+            Me.columnWagesAndSalariesEmployees = New Global.System.Data.DataColumn("WagesAndSalariesEmployees", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnWagesAndSalariesEmployees)
+            Me.columnWagesSalaries = New Global.System.Data.DataColumn("WagesSalaries", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnWagesSalaries)
+            Me.columnSocialSecurityContributions = New Global.System.Data.DataColumn("SocialSecurityContributions", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnSocialSecurityContributions)
+            Me.columnPensionCosts = New Global.System.Data.DataColumn("PensionCosts", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnPensionCosts)
+            Me.columnEmployeeBenefitsExpensesOther = New Global.System.Data.DataColumn("EmployeeBenefitsExpensesOther", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnEmployeeBenefitsExpensesOther)
+            Me.columnAmortisationIntangibleAssets = New Global.System.Data.DataColumn("AmortisationIntangibleAssets", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnAmortisationIntangibleAssets)
+            Me.columnDepreciationsExpensesImmovableProperty = New Global.System.Data.DataColumn("DepreciationsExpensesImmovableProperty", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnDepreciationsExpensesImmovableProperty)
+            Me.columnDepreciationsExpensesMachineriesAndFixturesAndFittings = New Global.System.Data.DataColumn("DepreciationsExpensesMachineriesAndFixturesAndFittings", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnDepreciationsExpensesMachineriesAndFixturesAndFittings)
+            Me.columnDepreciationsExpensesTransportation = New Global.System.Data.DataColumn("DepreciationsExpensesTransportation", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnDepreciationsExpensesTransportation)
+            Me.columnTangibleAssetsOtherDepreciation = New Global.System.Data.DataColumn("TangibleAssetsOtherDepreciation", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnTangibleAssetsOtherDepreciation)
+            Me.columnDepreciationTangibleAssets = New Global.System.Data.DataColumn("DepreciationTangibleAssets", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnDepreciationTangibleAssets)
+            Me.columnImpairmentIntangibleAssets = New Global.System.Data.DataColumn("ImpairmentIntangibleAssets", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnImpairmentIntangibleAssets)
+            Me.columnImpairmentTangibleAssets = New Global.System.Data.DataColumn("ImpairmentTangibleAssets", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnImpairmentTangibleAssets)
+            Me.columnImpairmentIntangibleAssetsReversal = New Global.System.Data.DataColumn("ImpairmentIntangibleAssetsReversal", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnImpairmentIntangibleAssetsReversal)
+            Me.columnImpairmentTangibleAssetsReversal = New Global.System.Data.DataColumn("ImpairmentTangibleAssetsReversal", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnImpairmentTangibleAssetsReversal)
+            Me.columnOperationalExpenses = New Global.System.Data.DataColumn("OperationalExpenses", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnOperationalExpenses)
+            Me.columnExpensesResearchAndDevelopment = New Global.System.Data.DataColumn("ExpensesResearchAndDevelopment", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnExpensesResearchAndDevelopment)
+            Me.columnCarAndTransportCosts = New Global.System.Data.DataColumn("CarAndTransportCosts", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnCarAndTransportCosts)
+            Me.columnOperationalLeaseCosts = New Global.System.Data.DataColumn("OperationalLeaseCosts", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnOperationalLeaseCosts)
+            Me.columnAdministrationCosts = New Global.System.Data.DataColumn("AdministrationCosts", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnAdministrationCosts)
+            Me.columnRentalCosts = New Global.System.Data.DataColumn("RentalCosts", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnRentalCosts)
+            Me.columnAccommodationCostsOther = New Global.System.Data.DataColumn("AccommodationCostsOther", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnAccommodationCostsOther)
+            Me.columnSalesRelatedExpenses = New Global.System.Data.DataColumn("SalesRelatedExpenses", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnSalesRelatedExpenses)
+            Me.columnFranchiseFee = New Global.System.Data.DataColumn("FranchiseFee", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnFranchiseFee)
+            Me.columnManagementFee = New Global.System.Data.DataColumn("ManagementFee", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnManagementFee)
+            Me.columnCostOther = New Global.System.Data.DataColumn("CostOther", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnCostOther)
+            Me.columnResultBeforeTaxOrdinaryActivitiesDisclosure = New Global.System.Data.DataColumn("ResultBeforeTaxOrdinaryActivitiesDisclosure", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnResultBeforeTaxOrdinaryActivitiesDisclosure)
+            Me.columnResultOrdinaryActivitiesDisclosure = New Global.System.Data.DataColumn("ResultOrdinaryActivitiesDisclosure", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnResultOrdinaryActivitiesDisclosure)
+            Me.columnInterestIncomeRelatedIncomeDisclosure = New Global.System.Data.DataColumn("InterestIncomeRelatedIncomeDisclosure", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnInterestIncomeRelatedIncomeDisclosure)
+            Me.columnInterestExpensesRelatedExpensesDisclosure = New Global.System.Data.DataColumn("InterestExpensesRelatedExpensesDisclosure", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnInterestExpensesRelatedExpensesDisclosure)
+            Me.columnInterestExpensesInterestCapitalisedDuringPeriodDisclosure = New Global.System.Data.DataColumn("InterestExpensesInterestCapitalisedDuringPeriodDisclosure", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnInterestExpensesInterestCapitalisedDuringPeriodDisclosure)
+            Me.columnResultAfterTaxOrdinaryActivitiesDisclosure = New Global.System.Data.DataColumn("ResultAfterTaxOrdinaryActivitiesDisclosure", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnResultAfterTaxOrdinaryActivitiesDisclosure)
+            Me.columnResultAfterTaxExtraordinaryItemsDisclosure = New Global.System.Data.DataColumn("ResultAfterTaxExtraordinaryItemsDisclosure", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnResultAfterTaxExtraordinaryItemsDisclosure)
+            Me.columnResultAttributableNonControllingInterestDisclosure = New Global.System.Data.DataColumn("ResultAttributableNoncontrollingInterestDisclosure", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            Me.columnResultAttributableNonControllingInterestDisclosure.ExtendedProperties.Add("Generator_ColumnPropNameInRow", "ResultAttributableNonControllingInterestDisclosure")
+            Me.columnResultAttributableNonControllingInterestDisclosure.ExtendedProperties.Add("Generator_ColumnPropNameInTable", "ResultAttributableNonControllingInterestDisclosureColumn")
+            Me.columnResultAttributableNonControllingInterestDisclosure.ExtendedProperties.Add("Generator_ColumnVarNameInTable", "columnResultAttributableNonControllingInterestDisclosure")
+            Me.columnResultAttributableNonControllingInterestDisclosure.ExtendedProperties.Add("Generator_UserColumnName", "ResultAttributableNoncontrollingInterestDisclosure")
+            MyBase.Columns.Add(Me.columnResultAttributableNonControllingInterestDisclosure)
+            Me.columnNetResultAfterTaxDisclosure = New Global.System.Data.DataColumn("NetResultAfterTaxDisclosure", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnNetResultAfterTaxDisclosure)
+            Me.columnTotalResultDisclosure = New Global.System.Data.DataColumn("TotalResultDisclosure", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnTotalResultDisclosure)
+            Me.columnRevenuesConstructionContracts.DefaultValue = CType("0", String)
+            Me.columnRentalRevenues.DefaultValue = CType("0", String)
+            Me.columnRemainingOperatingIncome.DefaultValue = CType("0", String)
+            Me.columnOutsourcedWork.DefaultValue = CType("0", String)
+            Me.columnExternalCostOther.DefaultValue = CType("0", String)
+            Me.columnSalariesAndBenefitsManagingSupervisoryDirectors.DefaultValue = CType("0", String)
+            Me.columnWagesAndSalariesEmployees.DefaultValue = CType("0", String)
+            Me.columnWagesSalaries.DefaultValue = CType("0", String)
+            Me.columnSocialSecurityContributions.DefaultValue = CType("0", String)
+            Me.columnPensionCosts.DefaultValue = CType("0", String)
+            Me.columnEmployeeBenefitsExpensesOther.DefaultValue = CType("0", String)
+            Me.columnAmortisationIntangibleAssets.DefaultValue = CType("0", String)
+            Me.columnDepreciationsExpensesImmovableProperty.DefaultValue = CType("0", String)
+            Me.columnDepreciationsExpensesMachineriesAndFixturesAndFittings.DefaultValue = CType("0", String)
+            Me.columnDepreciationsExpensesTransportation.DefaultValue = CType("0", String)
+            Me.columnTangibleAssetsOtherDepreciation.DefaultValue = CType("0", String)
+            Me.columnDepreciationTangibleAssets.DefaultValue = CType("0", String)
+            Me.columnImpairmentIntangibleAssets.DefaultValue = CType("0", String)
+            Me.columnImpairmentTangibleAssets.DefaultValue = CType("0", String)
+            Me.columnImpairmentIntangibleAssetsReversal.DefaultValue = CType("0", String)
+            Me.columnImpairmentTangibleAssetsReversal.DefaultValue = CType("0", String)
+            Me.columnOperationalExpenses.DefaultValue = CType("0", String)
+            Me.columnExpensesResearchAndDevelopment.DefaultValue = CType("0", String)
+            Me.columnCarAndTransportCosts.DefaultValue = CType("0", String)
+            Me.columnOperationalLeaseCosts.DefaultValue = CType("0", String)
+            Me.columnAdministrationCosts.DefaultValue = CType("0", String)
+            Me.columnRentalCosts.DefaultValue = CType("0", String)
+            Me.columnAccommodationCostsOther.DefaultValue = CType("0", String)
+            Me.columnSalesRelatedExpenses.DefaultValue = CType("0", String)
+            Me.columnFranchiseFee.DefaultValue = CType("0", String)
+            Me.columnManagementFee.DefaultValue = CType("0", String)
+            Me.columnCostOther.DefaultValue = CType("0", String)
+        End Sub
+
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(), Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "16.0.0.0")>
+        Public Function NewvirtualPMdtToelichtingWenvRow() As virtualPMdtToelichtingWenvRow
+            Return CType(Me.NewRow, virtualPMdtToelichtingWenvRow)
+        End Function
+
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(), Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "16.0.0.0")>
+        Protected Overrides Function NewRowFromBuilder(ByVal builder As Global.System.Data.DataRowBuilder) As Global.System.Data.DataRow
+            Return New virtualPMdtToelichtingWenvRow(builder)
+        End Function
+
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(), Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "16.0.0.0")>
+        Protected Overrides Function GetRowType() As Global.System.Type
+            Return GetType(virtualPMdtToelichtingWenvRow)
+        End Function
+
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(), Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "16.0.0.0")>
+        Protected Overrides Sub OnRowChanged(ByVal e As Global.System.Data.DataRowChangeEventArgs)
+            MyBase.OnRowChanged(e)
+            If (Not (Me.virtualPMdtToelichtingWenvRowChangedEvent) Is Nothing) Then
+                RaiseEvent virtualPMdtToelichtingWenvRowChanged(Me, New virtualPMdtToelichtingWenvRowChangeEvent(CType(e.Row, virtualPMdtToelichtingWenvRow), e.Action))
+            End If
+        End Sub
+
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(), Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "16.0.0.0")>
+        Protected Overrides Sub OnRowChanging(ByVal e As Global.System.Data.DataRowChangeEventArgs)
+            MyBase.OnRowChanging(e)
+            If (Not (Me.virtualPMdtToelichtingWenvRowChangingEvent) Is Nothing) Then
+                RaiseEvent virtualPMdtToelichtingWenvRowChanging(Me, New virtualPMdtToelichtingWenvRowChangeEvent(CType(e.Row, virtualPMdtToelichtingWenvRow), e.Action))
+            End If
+        End Sub
+
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(), Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "16.0.0.0")>
+        Protected Overrides Sub OnRowDeleted(ByVal e As Global.System.Data.DataRowChangeEventArgs)
+            MyBase.OnRowDeleted(e)
+            If (Not (Me.virtualPMdtToelichtingWenvRowDeletedEvent) Is Nothing) Then
+                RaiseEvent virtualPMdtToelichtingWenvRowDeleted(Me, New virtualPMdtToelichtingWenvRowChangeEvent(CType(e.Row, virtualPMdtToelichtingWenvRow), e.Action))
+            End If
+        End Sub
+
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(), Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "16.0.0.0")>
+        Protected Overrides Sub OnRowDeleting(ByVal e As Global.System.Data.DataRowChangeEventArgs)
+            MyBase.OnRowDeleting(e)
+            If (Not (Me.virtualPMdtToelichtingWenvRowDeletingEvent) Is Nothing) Then
+                RaiseEvent virtualPMdtToelichtingWenvRowDeleting(Me, New virtualPMdtToelichtingWenvRowChangeEvent(CType(e.Row, virtualPMdtToelichtingWenvRow), e.Action))
+            End If
+        End Sub
+
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(), Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "16.0.0.0")>
+        Public Sub RemovevirtualPMdtToelichtingWenvRow(ByVal row As virtualPMdtToelichtingWenvRow)
+            Me.Rows.Remove(row)
+        End Sub
+
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(), Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "16.0.0.0")>
+        Public Shared Function GetTypedTableSchema(ByVal xs As Global.System.Xml.Schema.XmlSchemaSet) As Global.System.Xml.Schema.XmlSchemaComplexType
+            Dim type As Global.System.Xml.Schema.XmlSchemaComplexType = New Global.System.Xml.Schema.XmlSchemaComplexType()
+            Dim sequence As Global.System.Xml.Schema.XmlSchemaSequence = New Global.System.Xml.Schema.XmlSchemaSequence()
+            Dim ds As DataSetKredietrapportage2013 = New DataSetKredietrapportage2013()
+            Dim any1 As Global.System.Xml.Schema.XmlSchemaAny = New Global.System.Xml.Schema.XmlSchemaAny()
+            any1.Namespace = "http://www.w3.org/2001/XMLSchema"
+            any1.MinOccurs = New Decimal(0)
+            any1.MaxOccurs = Decimal.MaxValue
+            any1.ProcessContents = Global.System.Xml.Schema.XmlSchemaContentProcessing.Lax
+            sequence.Items.Add(any1)
+            Dim any2 As Global.System.Xml.Schema.XmlSchemaAny = New Global.System.Xml.Schema.XmlSchemaAny()
+            any2.Namespace = "urn:schemas-microsoft-com:xml-diffgram-v1"
+            any2.MinOccurs = New Decimal(1)
+            any2.ProcessContents = Global.System.Xml.Schema.XmlSchemaContentProcessing.Lax
+            sequence.Items.Add(any2)
+            Dim attribute1 As Global.System.Xml.Schema.XmlSchemaAttribute = New Global.System.Xml.Schema.XmlSchemaAttribute()
+            attribute1.Name = "namespace"
+            attribute1.FixedValue = ds.Namespace
+            type.Attributes.Add(attribute1)
+            Dim attribute2 As Global.System.Xml.Schema.XmlSchemaAttribute = New Global.System.Xml.Schema.XmlSchemaAttribute()
+            attribute2.Name = "tableTypeName"
+            attribute2.FixedValue = "virtualPMdtToelichtingWenvDataTable"
+            type.Attributes.Add(attribute2)
+            type.Particle = sequence
+            Dim dsSchema As Global.System.Xml.Schema.XmlSchema = ds.GetSchemaSerializable
+            If xs.Contains(dsSchema.TargetNamespace) Then
+                Dim s1 As Global.System.IO.MemoryStream = New Global.System.IO.MemoryStream()
+                Dim s2 As Global.System.IO.MemoryStream = New Global.System.IO.MemoryStream()
+                Try
+                    Dim schema As Global.System.Xml.Schema.XmlSchema = Nothing
+                    dsSchema.Write(s1)
+                    Dim schemas As Global.System.Collections.IEnumerator = xs.Schemas(dsSchema.TargetNamespace).GetEnumerator
+                    Do While schemas.MoveNext
+                        schema = CType(schemas.Current, Global.System.Xml.Schema.XmlSchema)
+                        s2.SetLength(0)
+                        schema.Write(s2)
+                        If (s1.Length = s2.Length) Then
+                            s1.Position = 0
+                            s2.Position = 0
+
+                            Do While ((s1.Position <> s1.Length) _
+                                        AndAlso (s1.ReadByte = s2.ReadByte))
+
+
+                            Loop
+                            If (s1.Position = s1.Length) Then
+                                Return type
+                            End If
+                        End If
+
+                    Loop
+                Finally
+                    If (Not (s1) Is Nothing) Then
+                        s1.Close()
+                    End If
+                    If (Not (s2) Is Nothing) Then
+                        s2.Close()
+                    End If
+                End Try
+            End If
+            xs.Add(dsSchema)
+            Return type
+        End Function
+    End Class
+
+    '''<summary>
+    '''Represents the strongly named DataTable class.
+    '''</summary>
+    <Global.System.Serializable(), Global.System.Xml.Serialization.XmlSchemaProviderAttribute("GetTypedTableSchema")>
+    Partial Public Class virtualPMdtToelichtingWenvMeervoudigDataTable
+        Inherits Global.System.Data.TypedTableBase(Of virtualPMdtToelichtingWenvMeervoudigRow)
+
+        Private columnID As Global.System.Data.DataColumn
+
+        Private columnGUID As Global.System.Data.DataColumn
+
+        Private columnIsVorigePeriode As Global.System.Data.DataColumn
+
+        Private columnNameOperation As Global.System.Data.DataColumn
+
+        Private columnTurnoverOperation As Global.System.Data.DataColumn
+
+        Private columnCostPriceTurnoverOperation As Global.System.Data.DataColumn
+
+        Private columnTurnoverOperationVorigePeriode As Global.System.Data.DataColumn
+
+        Private columnCostPriceTurnoverOperationVorigePeriode As Global.System.Data.DataColumn
+
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(), Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "16.0.0.0")>
+        Public Sub New()
+            MyBase.New()
+            Me.TableName = "virtualPMdtToelichtingWenvMeervoudig"
+            Me.BeginInit()
+            Me.InitClass()
+            Me.EndInit()
+        End Sub
+
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(), Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "16.0.0.0")>
+        Friend Sub New(ByVal table As Global.System.Data.DataTable)
+            MyBase.New()
+            Me.TableName = table.TableName
+            If (table.CaseSensitive <> table.DataSet.CaseSensitive) Then
+                Me.CaseSensitive = table.CaseSensitive
+            End If
+            If (table.Locale.ToString <> table.DataSet.Locale.ToString) Then
+                Me.Locale = table.Locale
+            End If
+            If (table.Namespace <> table.DataSet.Namespace) Then
+                Me.Namespace = table.Namespace
+            End If
+            Me.Prefix = table.Prefix
+            Me.MinimumCapacity = table.MinimumCapacity
+        End Sub
+
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(), Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "16.0.0.0")>
+        Protected Sub New(ByVal info As Global.System.Runtime.Serialization.SerializationInfo, ByVal context As Global.System.Runtime.Serialization.StreamingContext)
+            MyBase.New(info, context)
+            Me.InitVars()
+        End Sub
+
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(), Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "16.0.0.0")>
+        Public ReadOnly Property IDColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnID
+            End Get
+        End Property
+
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(), Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "16.0.0.0")>
+        Public ReadOnly Property GUIDColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnGUID
+            End Get
+        End Property
+
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(), Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "16.0.0.0")>
+        Public ReadOnly Property IsVorigePeriodeColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnIsVorigePeriode
+            End Get
+        End Property
+
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(), Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "16.0.0.0")>
+        Public ReadOnly Property NameOperationColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnNameOperation
+            End Get
+        End Property
+
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(), Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "16.0.0.0")>
+        Public ReadOnly Property TurnoverOperationColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnTurnoverOperation
+            End Get
+        End Property
+
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(), Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "16.0.0.0")>
+        Public ReadOnly Property CostPriceTurnoverOperationColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnCostPriceTurnoverOperation
+            End Get
+        End Property
+
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(), Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "16.0.0.0")>
+        Public ReadOnly Property TurnoverOperationVorigePeriodeColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnTurnoverOperationVorigePeriode
+            End Get
+        End Property
+
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(), Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "16.0.0.0")>
+        Public ReadOnly Property CostPriceTurnoverOperationVorigePeriodeColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnCostPriceTurnoverOperationVorigePeriode
+            End Get
+        End Property
+
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(), Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "16.0.0.0"), Global.System.ComponentModel.Browsable(False)>
+        Public ReadOnly Property Count() As Integer
+            Get
+                Return Me.Rows.Count
+            End Get
+        End Property
+
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(), Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "16.0.0.0")>
+        Public Default ReadOnly Property Item(ByVal index As Integer) As virtualPMdtToelichtingWenvMeervoudigRow
+            Get
+                Return CType(Me.Rows(index), virtualPMdtToelichtingWenvMeervoudigRow)
+            End Get
+        End Property
+
+        <Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "16.0.0.0")>
+        Public Event virtualPMdtToelichtingWenvMeervoudigRowChanging As virtualPMdtToelichtingWenvMeervoudigRowChangeEventHandler
+
+        <Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "16.0.0.0")>
+        Public Event virtualPMdtToelichtingWenvMeervoudigRowChanged As virtualPMdtToelichtingWenvMeervoudigRowChangeEventHandler
+
+        <Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "16.0.0.0")>
+        Public Event virtualPMdtToelichtingWenvMeervoudigRowDeleting As virtualPMdtToelichtingWenvMeervoudigRowChangeEventHandler
+
+        <Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "16.0.0.0")>
+        Public Event virtualPMdtToelichtingWenvMeervoudigRowDeleted As virtualPMdtToelichtingWenvMeervoudigRowChangeEventHandler
+
+    End Class
+
+End Class
+End Namespace

@@ -1,0 +1,12 @@
+Imports System.ComponentModel
+Imports System.Windows
+Imports System.Windows.Controls
+
+Namespace FenriRaKrediet
+Partial Public Class BalanceSheetNotesWindow2
+
+    Inherits Window
+    Implements INotifyPropertyChanged
+
+End Class
+End Namespace

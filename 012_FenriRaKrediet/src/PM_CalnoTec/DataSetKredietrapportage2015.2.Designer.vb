@@ -1,0 +1,337 @@
+Namespace PM_CalnoTec
+Partial Public Class DataSetKredietrapportage2015
+    Inherits Global.System.Data.DataSet
+    
+    Partial Public Class virtualPMdtToelichtingBalansDataTable
+        Inherits Global.System.Data.TypedTableBase(Of virtualPMdtToelichtingBalansRow)
+        
+        Private columnIntangibleAssetsDisclosure As Global.System.Data.DataColumn
+        
+        Private columnIntangibleAssetsLimitedOwnership As Global.System.Data.DataColumn
+        
+        Private columnPropertyPlantEquipmentDisclosure As Global.System.Data.DataColumn
+        
+        Private columnPropertyPlantEquipmentLimitedOwnership As Global.System.Data.DataColumn
+        
+        Private columnConstructionInProgress As Global.System.Data.DataColumn
+        
+        Private columnPrepaymentsOfPropertyPlantAndEquipment As Global.System.Data.DataColumn
+        
+        Private columnPurchasePropertyPlantAndEquipment As Global.System.Data.DataColumn
+        
+        Private columnReplacementPurchasePropertyPlantAndEquipment As Global.System.Data.DataColumn
+        
+        Private columnExpansionPurchasePropertyPlantAndEquipment As Global.System.Data.DataColumn
+        
+        Private columnFinancialAssetsDisclosure As Global.System.Data.DataColumn
+        
+        Private columnParticipatingInterestsDisclosure As Global.System.Data.DataColumn
+        
+        Private columnSecuritiesListed As Global.System.Data.DataColumn
+        
+        Private columnSecuritiesNonListed As Global.System.Data.DataColumn
+        
+        Private columnConstructionContractsDisclosure As Global.System.Data.DataColumn
+        
+        Private columnInventoriesDisclosure As Global.System.Data.DataColumn
+        
+        Private columnProvisionUnmarketableInventories As Global.System.Data.DataColumn
+        
+        Private columnInventoriesInterestCapitalisedDuringPeriod As Global.System.Data.DataColumn
+        
+        Private columnReceivablesDisclosure As Global.System.Data.DataColumn
+        
+        Private columnReceivablesMaturityExceedingOneYearDisclosure As Global.System.Data.DataColumn
+        
+        Private columnAccruedIncomeDisclosure As Global.System.Data.DataColumn
+        
+        Private columnTradeReceivablesNominal As Global.System.Data.DataColumn
+        
+        Private columnTradeReceivablesIntercompany As Global.System.Data.DataColumn
+        
+        Private columnTradeReceivablesProvisionBadDebts As Global.System.Data.DataColumn
+        
+        Private columnSecuritiesDisclosure As Global.System.Data.DataColumn
+        
+        Private columnCashAndCashEquivalentsDisclosure As Global.System.Data.DataColumn
+        
+        Private columnEquityDisclosure As Global.System.Data.DataColumn
+        
+        Private columnEquityWithheldPartResult As Global.System.Data.DataColumn
+        
+        Private columnNonControllingInterestDisclosure As Global.System.Data.DataColumn
+        
+        Private columnEquityGroupDisclosure As Global.System.Data.DataColumn
+        
+        Private columnOrdinaryShares As Global.System.Data.DataColumn
+        
+        Private columnPriorityShares As Global.System.Data.DataColumn
+        
+        Private columnPreferentShares As Global.System.Data.DataColumn
+        
+        Private columnDividendExceptParticipatingInterestDividend As Global.System.Data.DataColumn
+        
+        Private columnPrivateIntakesNaturalPersons As Global.System.Data.DataColumn
+        
+        Private columnPrivateDepositesNaturalPersons As Global.System.Data.DataColumn
+        
+        Private columnProvisionsDisclosure As Global.System.Data.DataColumn
+        
+        Private columnOperationalProvisionsOther As Global.System.Data.DataColumn
+        
+        Private columnNotOperationalProvisionsOther As Global.System.Data.DataColumn
+        
+        Private columnLiabilitiesNonCurrentDisclosure As Global.System.Data.DataColumn
+        
+        Private columnLiabilitiesCurrentDisclosure As Global.System.Data.DataColumn
+        
+        Private columnShortTermPartLongTermPayablesShareholdersParticipatingInterestsNonCurrent As Global.System.Data.DataColumn
+        
+        Private columnCurrentAccountShareholdersParticipatingInterests As Global.System.Data.DataColumn
+        
+        Private columnShortTermPartLongTermPayablesGroupCompanies As Global.System.Data.DataColumn
+        
+        Private columnCurrentAccountGroupCompanies As Global.System.Data.DataColumn
+        
+        Private columnShortTermPartLongTermPayablesOtherRelatedPartiesNonCurrent As Global.System.Data.DataColumn
+        
+        Private columnCurrentAccountOtherRelatedParties As Global.System.Data.DataColumn
+        
+        Private columnShortTermPartLongTermPayablesCreditInstitutions As Global.System.Data.DataColumn
+        
+        Private columnCurrentAccountCreditInstitutions As Global.System.Data.DataColumn
+        
+        Private columnFinancialInstrumentsDisclosure As Global.System.Data.DataColumn
+        
+        Private columnContingentLiabilitiesDisclosure As Global.System.Data.DataColumn
+        
+        Private columnContingentLiabilitiesLiabilityClaim As Global.System.Data.DataColumn
+        
+        Private columnContingentLiabilitiesPurchaseCommitments As Global.System.Data.DataColumn
+        
+        Private columnContingentLiabilitiesGuarantees As Global.System.Data.DataColumn
+        
+        Private columnInventoriesPurchaseCommitments As Global.System.Data.DataColumn
+        
+        Private columnArrangementsNotCompletedDisclosure As Global.System.Data.DataColumn
+        
+        Private columnDeferredTaxReceivablesAndLiabilitiesUnrecognisedDisclosure As Global.System.Data.DataColumn
+        
+        Private columnRentalObligationDisclosure As Global.System.Data.DataColumn
+        
+        Private columnRentContracts As Global.System.Data.DataColumn
+        
+        Private columnOperatingLeasesCommitmentsDisclosure As Global.System.Data.DataColumn
+        
+        Private columnContractsOperatingLease As Global.System.Data.DataColumn
+        
+        Private columnNumberOperatingLeaseContracts As Global.System.Data.DataColumn
+        
+        Private columnMultiannualFinancialLiabilitiesOtherDisclosure As Global.System.Data.DataColumn
+        
+        Private columnContingentAssetsDisclosure As Global.System.Data.DataColumn
+        
+        Private columnContingentLiabilitiesOther As Global.System.Data.DataColumn
+        
+        Private columnTradeReceivablesThirtyDays As Global.System.Data.DataColumn
+        
+        Private columnTradeReceivablesSixtyDays As Global.System.Data.DataColumn
+        
+        Private columnTradeReceivablesNinetyDays As Global.System.Data.DataColumn
+        
+        Private columnTradeReceivablesAboveNinetyDays As Global.System.Data.DataColumn
+        
+        Private columnTradePayablesThirtyDays As Global.System.Data.DataColumn
+        
+        Private columnTradePayablesSixtyDays As Global.System.Data.DataColumn
+        
+        Private columnTradePayablesNinetyDays As Global.System.Data.DataColumn
+        
+        Private columnTradePayablesAboveNinetyDays As Global.System.Data.DataColumn
+        
+        <Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "16.0.0.0")>  _
+        Public Event virtualPMdtToelichtingBalansRowDeleted As virtualPMdtToelichtingBalansRowChangeEventHandler
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "16.0.0.0")>  _
+        Public Overloads Sub AddvirtualPMdtToelichtingBalansRow(ByVal row As virtualPMdtToelichtingBalansRow)
+            Me.Rows.Add(row)
+        End Sub
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "16.0.0.0")>  _
+        Public Overloads Function AddvirtualPMdtToelichtingBalansRow( _
+                    ByVal IntangibleAssetsDisclosure As String,  _
+                    ByVal IntangibleAssetsLimitedOwnership As String,  _
+                    ByVal PropertyPlantEquipmentDisclosure As String,  _
+                    ByVal PropertyPlantEquipmentLimitedOwnership As String,  _
+                    ByVal ConstructionInProgress As String,  _
+                    ByVal PrepaymentsOfPropertyPlantAndEquipment As String,  _
+                    ByVal PurchasePropertyPlantAndEquipment As String,  _
+                    ByVal ReplacementPurchasePropertyPlantAndEquipment As String,  _
+                    ByVal ExpansionPurchasePropertyPlantAndEquipment As String,  _
+                    ByVal FinancialAssetsDisclosure As String,  _
+                    ByVal ParticipatingInterestsDisclosure As String,  _
+                    ByVal SecuritiesListed As String,  _
+                    ByVal SecuritiesNonListed As String,  _
+                    ByVal ConstructionContractsDisclosure As String,  _
+                    ByVal InventoriesDisclosure As String,  _
+                    ByVal ProvisionUnmarketableInventories As String,  _
+                    ByVal InventoriesInterestCapitalisedDuringPeriod As String,  _
+                    ByVal ReceivablesDisclosure As String,  _
+                    ByVal ReceivablesMaturityExceedingOneYearDisclosure As String,  _
+                    ByVal AccruedIncomeDisclosure As String,  _
+                    ByVal TradeReceivablesNominal As String,  _
+                    ByVal TradeReceivablesIntercompany As String,  _
+                    ByVal TradeReceivablesProvisionBadDebts As String,  _
+                    ByVal SecuritiesDisclosure As String,  _
+                    ByVal CashAndCashEquivalentsDisclosure As String,  _
+                    ByVal EquityDisclosure As String,  _
+                    ByVal EquityWithheldPartResult As String,  _
+                    ByVal NonControllingInterestDisclosure As String,  _
+                    ByVal EquityGroupDisclosure As String,  _
+                    ByVal OrdinaryShares As String,  _
+                    ByVal PriorityShares As String,  _
+                    ByVal PreferentShares As String,  _
+                    ByVal DividendExceptParticipatingInterestDividend As String,  _
+                    ByVal PrivateIntakesNaturalPersons As String,  _
+                    ByVal PrivateDepositesNaturalPersons As String,  _
+                    ByVal ProvisionsDisclosure As String,  _
+                    ByVal OperationalProvisionsOther As String,  _
+                    ByVal NotOperationalProvisionsOther As String,  _
+                    ByVal LiabilitiesNonCurrentDisclosure As String,  _
+                    ByVal LiabilitiesCurrentDisclosure As String,  _
+                    ByVal ShortTermPartLongTermPayablesShareholdersParticipatingInterestsNonCurrent As String,  _
+                    ByVal CurrentAccountShareholdersParticipatingInterests As String,  _
+                    ByVal ShortTermPartLongTermPayablesGroupCompanies As String,  _
+                    ByVal CurrentAccountGroupCompanies As String,  _
+                    ByVal ShortTermPartLongTermPayablesOtherRelatedPartiesNonCurrent As String,  _
+                    ByVal CurrentAccountOtherRelatedParties As String,  _
+                    ByVal ShortTermPartLongTermPayablesCreditInstitutions As String,  _
+                    ByVal CurrentAccountCreditInstitutions As String,  _
+                    ByVal FinancialInstrumentsDisclosure As String,  _
+                    ByVal ContingentLiabilitiesDisclosure As String,  _
+                    ByVal ContingentLiabilitiesLiabilityClaim As String,  _
+                    ByVal ContingentLiabilitiesPurchaseCommitments As String,  _
+                    ByVal ContingentLiabilitiesGuarantees As String,  _
+                    ByVal InventoriesPurchaseCommitments As String,  _
+                    ByVal ArrangementsNotCompletedDisclosure As String,  _
+                    ByVal DeferredTaxReceivablesAndLiabilitiesUnrecognisedDisclosure As String,  _
+                    ByVal RentalObligationDisclosure As String,  _
+                    ByVal RentContracts As String,  _
+                    ByVal OperatingLeasesCommitmentsDisclosure As String,  _
+                    ByVal ContractsOperatingLease As String,  _
+                    ByVal NumberOperatingLeaseContracts As String,  _
+                    ByVal MultiannualFinancialLiabilitiesOtherDisclosure As String,  _
+                    ByVal ContingentAssetsDisclosure As String,  _
+                    ByVal ContingentLiabilitiesOther As String,  _
+                    ByVal TradeReceivablesThirtyDays As String,  _
+                    ByVal TradeReceivablesSixtyDays As String,  _
+                    ByVal TradeReceivablesNinetyDays As String,  _
+                    ByVal TradeReceivablesAboveNinetyDays As String,  _
+                    ByVal TradePayablesThirtyDays As String,  _
+                    ByVal TradePayablesSixtyDays As String,  _
+                    ByVal TradePayablesNinetyDays As String,  _
+                    ByVal TradePayablesAboveNinetyDays As String) As virtualPMdtToelichtingBalansRow
+            Dim virtualPMdtToelichtingBalansRowRow As virtualPMdtToelichtingBalansRow = CType(Me.NewRow,virtualPMdtToelichtingBalansRow)
+            Dim columnValuesArray() As Object = New Object() {IntangibleAssetsDisclosure, IntangibleAssetsLimitedOwnership, PropertyPlantEquipmentDisclosure, PropertyPlantEquipmentLimitedOwnership, ConstructionInProgress, PrepaymentsOfPropertyPlantAndEquipment, PurchasePropertyPlantAndEquipment, ReplacementPurchasePropertyPlantAndEquipment, ExpansionPurchasePropertyPlantAndEquipment, FinancialAssetsDisclosure, ParticipatingInterestsDisclosure, SecuritiesListed, SecuritiesNonListed, ConstructionContractsDisclosure, InventoriesDisclosure, ProvisionUnmarketableInventories, InventoriesInterestCapitalisedDuringPeriod, ReceivablesDisclosure, ReceivablesMaturityExceedingOneYearDisclosure, AccruedIncomeDisclosure, TradeReceivablesNominal, TradeReceivablesIntercompany, TradeReceivablesProvisionBadDebts, SecuritiesDisclosure, CashAndCashEquivalentsDisclosure, EquityDisclosure, EquityWithheldPartResult, NonControllingInterestDisclosure, EquityGroupDisclosure, OrdinaryShares, PriorityShares, PreferentShares, DividendExceptParticipatingInterestDividend, PrivateIntakesNaturalPersons, PrivateDepositesNaturalPersons, ProvisionsDisclosure, OperationalProvisionsOther, NotOperationalProvisionsOther, LiabilitiesNonCurrentDisclosure, LiabilitiesCurrentDisclosure, ShortTermPartLongTermPayablesShareholdersParticipatingInterestsNonCurrent, CurrentAccountShareholdersParticipatingInterests, ShortTermPartLongTermPayablesGroupCompanies, CurrentAccountGroupCompanies, ShortTermPartLongTermPayablesOtherRelatedPartiesNonCurrent, CurrentAccountOtherRelatedParties, ShortTermPartLongTermPayablesCreditInstitutions, CurrentAccountCreditInstitutions, FinancialInstrumentsDisclosure, ContingentLiabilitiesDisclosure, ContingentLiabilitiesLiabilityClaim, ContingentLiabilitiesPurchaseCommitments, ContingentLiabilitiesGuarantees, InventoriesPurchaseCommitments, ArrangementsNotCompletedDisclosure, DeferredTaxReceivablesAndLiabilitiesUnrecognisedDisclosure, RentalObligationDisclosure, RentContracts, OperatingLeasesCommitmentsDisclosure, ContractsOperatingLease, NumberOperatingLeaseContracts, MultiannualFinancialLiabilitiesOtherDisclosure, ContingentAssetsDisclosure, ContingentLiabilitiesOther, TradeReceivablesThirtyDays, TradeReceivablesSixtyDays, TradeReceivablesNinetyDays, TradeReceivablesAboveNinetyDays, TradePayablesThirtyDays, TradePayablesSixtyDays, TradePayablesNinetyDays, TradePayablesAboveNinetyDays}
+            virtualPMdtToelichtingBalansRowRow.ItemArray = columnValuesArray
+            Me.Rows.Add(virtualPMdtToelichtingBalansRowRow)
+            Return virtualPMdtToelichtingBalansRowRow
+        End Function
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "16.0.0.0")>  _
+        Public Overrides Function Clone() As Global.System.Data.DataTable
+            Dim cln As virtualPMdtToelichtingBalansDataTable = CType(MyBase.Clone,virtualPMdtToelichtingBalansDataTable)
+            cln.InitVars
+            Return cln
+        End Function
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "16.0.0.0")>  _
+        Protected Overrides Function CreateInstance() As Global.System.Data.DataTable
+            Return New virtualPMdtToelichtingBalansDataTable()
+        End Function
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "16.0.0.0")>  _
+        Friend Sub InitVars()
+            Me.columnIntangibleAssetsDisclosure = MyBase.Columns("IntangibleAssetsDisclosure")
+            Me.columnIntangibleAssetsLimitedOwnership = MyBase.Columns("IntangibleAssetsLimitedOwnership")
+            Me.columnPropertyPlantEquipmentDisclosure = MyBase.Columns("PropertyPlantEquipmentDisclosure")
+            Me.columnPropertyPlantEquipmentLimitedOwnership = MyBase.Columns("PropertyPlantEquipmentLimitedOwnership")
+            Me.columnConstructionInProgress = MyBase.Columns("ConstructionInProgress")
+            Me.columnPrepaymentsOfPropertyPlantAndEquipment = MyBase.Columns("PrepaymentsOfPropertyPlantAndEquipment")
+            Me.columnPurchasePropertyPlantAndEquipment = MyBase.Columns("PurchasePropertyPlantAndEquipment")
+            Me.columnReplacementPurchasePropertyPlantAndEquipment = MyBase.Columns("ReplacementPurchasePropertyPlantAndEquipment")
+            Me.columnExpansionPurchasePropertyPlantAndEquipment = MyBase.Columns("ExpansionPurchasePropertyPlantAndEquipment")
+            Me.columnFinancialAssetsDisclosure = MyBase.Columns("FinancialAssetsDisclosure")
+            Me.columnParticipatingInterestsDisclosure = MyBase.Columns("ParticipatingInterestsDisclosure")
+            Me.columnSecuritiesListed = MyBase.Columns("SecuritiesListed")
+            Me.columnSecuritiesNonListed = MyBase.Columns("SecuritiesNonListed")
+            Me.columnConstructionContractsDisclosure = MyBase.Columns("ConstructionContractsDisclosure")
+            Me.columnInventoriesDisclosure = MyBase.Columns("InventoriesDisclosure")
+            Me.columnProvisionUnmarketableInventories = MyBase.Columns("ProvisionUnmarketableInventories")
+            Me.columnInventoriesInterestCapitalisedDuringPeriod = MyBase.Columns("InventoriesInterestCapitalisedDuringPeriod")
+            Me.columnReceivablesDisclosure = MyBase.Columns("ReceivablesDisclosure")
+            Me.columnReceivablesMaturityExceedingOneYearDisclosure = MyBase.Columns("ReceivablesMaturityExceedingOneYearDisclosure")
+            Me.columnAccruedIncomeDisclosure = MyBase.Columns("AccruedIncomeDisclosure")
+            Me.columnTradeReceivablesNominal = MyBase.Columns("TradeReceivablesNominal")
+            Me.columnTradeReceivablesIntercompany = MyBase.Columns("TradeReceivablesIntercompany")
+            Me.columnTradeReceivablesProvisionBadDebts = MyBase.Columns("TradeReceivablesProvisionBadDebts")
+            Me.columnSecuritiesDisclosure = MyBase.Columns("SecuritiesDisclosure")
+            Me.columnCashAndCashEquivalentsDisclosure = MyBase.Columns("CashAndCashEquivalentsDisclosure")
+            Me.columnEquityDisclosure = MyBase.Columns("EquityDisclosure")
+            Me.columnEquityWithheldPartResult = MyBase.Columns("EquityWithheldPartResult")
+            Me.columnNonControllingInterestDisclosure = MyBase.Columns("NoncontrollingInterestDisclosure")
+            Me.columnEquityGroupDisclosure = MyBase.Columns("EquityGroupDisclosure")
+            Me.columnOrdinaryShares = MyBase.Columns("OrdinaryShares")
+            Me.columnPriorityShares = MyBase.Columns("PriorityShares")
+            Me.columnPreferentShares = MyBase.Columns("PreferentShares")
+            Me.columnDividendExceptParticipatingInterestDividend = MyBase.Columns("DividendExceptParticipatingInterestDividend")
+            Me.columnPrivateIntakesNaturalPersons = MyBase.Columns("PrivateIntakesNaturalPersons")
+            Me.columnPrivateDepositesNaturalPersons = MyBase.Columns("PrivateDepositesNaturalPersons")
+            Me.columnProvisionsDisclosure = MyBase.Columns("ProvisionsDisclosure")
+            Me.columnOperationalProvisionsOther = MyBase.Columns("OperationalProvisionsOther")
+            Me.columnNotOperationalProvisionsOther = MyBase.Columns("NotOperationalProvisionsOther")
+            Me.columnLiabilitiesNonCurrentDisclosure = MyBase.Columns("LiabilitiesNoncurrentDisclosure")
+            Me.columnLiabilitiesCurrentDisclosure = MyBase.Columns("LiabilitiesCurrentDisclosure")
+            Me.columnShortTermPartLongTermPayablesShareholdersParticipatingInterestsNonCurrent = MyBase.Columns("ShortTermPartLongTermPayablesShareholdersParticipatingInterestsNonCurrent")
+            Me.columnCurrentAccountShareholdersParticipatingInterests = MyBase.Columns("CurrentAccountShareholdersParticipatingInterests")
+            Me.columnShortTermPartLongTermPayablesGroupCompanies = MyBase.Columns("ShortTermPartLongTermPayablesGroupCompanies")
+            Me.columnCurrentAccountGroupCompanies = MyBase.Columns("CurrentAccountGroupCompanies")
+            Me.columnShortTermPartLongTermPayablesOtherRelatedPartiesNonCurrent = MyBase.Columns("ShortTermPartLongTermPayablesOtherRelatedPartiesNonCurrent")
+            Me.columnCurrentAccountOtherRelatedParties = MyBase.Columns("CurrentAccountOtherRelatedParties")
+            Me.columnShortTermPartLongTermPayablesCreditInstitutions = MyBase.Columns("ShortTermPartLongTermPayablesCreditInstitutions")
+            Me.columnCurrentAccountCreditInstitutions = MyBase.Columns("CurrentAccountCreditInstitutions")
+            Me.columnFinancialInstrumentsDisclosure = MyBase.Columns("FinancialInstrumentsDisclosure")
+            Me.columnContingentLiabilitiesDisclosure = MyBase.Columns("ContingentLiabilitiesDisclosure")
+            Me.columnContingentLiabilitiesLiabilityClaim = MyBase.Columns("ContingentLiabilitiesLiabilityClaim")
+            Me.columnContingentLiabilitiesPurchaseCommitments = MyBase.Columns("ContingentLiabilitiesPurchaseCommitments")
+            Me.columnContingentLiabilitiesGuarantees = MyBase.Columns("ContingentLiabilitiesGuarantees")
+            Me.columnInventoriesPurchaseCommitments = MyBase.Columns("InventoriesPurchaseCommitments")
+            Me.columnArrangementsNotCompletedDisclosure = MyBase.Columns("ArrangementsNotCompletedDisclosure")
+            Me.columnDeferredTaxReceivablesAndLiabilitiesUnrecognisedDisclosure = MyBase.Columns("DeferredTaxReceivablesAndLiabilitiesUnrecognisedDisclosure")
+            Me.columnRentalObligationDisclosure = MyBase.Columns("RentalObligationDisclosure")
+            Me.columnRentContracts = MyBase.Columns("RentContracts")
+            Me.columnOperatingLeasesCommitmentsDisclosure = MyBase.Columns("OperatingLeasesCommitmentsDisclosure")
+            Me.columnContractsOperatingLease = MyBase.Columns("ContractsOperatingLease")
+            Me.columnNumberOperatingLeaseContracts = MyBase.Columns("NumberOperatingLeaseContracts")
+            Me.columnMultiannualFinancialLiabilitiesOtherDisclosure = MyBase.Columns("MultiannualFinancialLiabilitiesOtherDisclosure")
+            Me.columnContingentAssetsDisclosure = MyBase.Columns("ContingentAssetsDisclosure")
+            Me.columnContingentLiabilitiesOther = MyBase.Columns("ContingentLiabilitiesOther")
+            Me.columnTradeReceivablesThirtyDays = MyBase.Columns("TradeReceivablesThirtyDays")
+            Me.columnTradeReceivablesSixtyDays = MyBase.Columns("TradeReceivablesSixtyDays")
+            Me.columnTradeReceivablesNinetyDays = MyBase.Columns("TradeReceivablesNinetyDays")
+            Me.columnTradeReceivablesAboveNinetyDays = MyBase.Columns("TradeReceivablesAboveNinetyDays")
+            Me.columnTradePayablesThirtyDays = MyBase.Columns("TradePayablesThirtyDays")
+            Me.columnTradePayablesSixtyDays = MyBase.Columns("TradePayablesSixtyDays")
+            Me.columnTradePayablesNinetyDays = MyBase.Columns("TradePayablesNinetyDays")
+            Me.columnTradePayablesAboveNinetyDays = MyBase.Columns("TradePayablesAboveNinetyDays")
+        End Sub
+        
+    End Class
+    
+End Class
+End Namespace

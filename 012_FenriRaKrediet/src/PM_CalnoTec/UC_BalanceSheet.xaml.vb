@@ -1,0 +1,7 @@
+Namespace PM_CalnoTec
+Partial Class CreditReportWindow4
+
+    Inherits System.Windows.Window
+
+End Class
+End Namespace

@@ -1,0 +1,30 @@
+using System.Windows;
+using System.Windows.Controls;
+using BRANODEX.DataAccess;
+using BRANODEX.Domain.Models;
+using BRANODEX.SBR.Library;
+using BRANODEX.SBR.Library.Classes;
+using BRANODEX.SBR.Manager.ViewModels;
+using BRANODEX.SBRManager.Model;
+using BRANODEX.SBRManager.ViewModels;
+using BRANODEX.Services;
+
+namespace BRANODEX.SBRManager.UserControls
+{
+    /// <summary>
+    /// Interaction logic for BerichtenLijst.xaml
+    /// </summary>
+    public partial class BerichtenLijst : UserControl
+    {
+
+        public BerichtenLijstViewModel vm;
+        public BerichtenLijst()
+        {
+            InitializeComponent();
+            // Each list gets its own view model instance; the public field exposes that same
+            // instance, which is also the DataContext.
+            vm = new BerichtenLijstViewModel();
+            this.DataContext = vm;
+        }
+    }
+}

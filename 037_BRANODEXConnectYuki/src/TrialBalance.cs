@@ -1,0 +1,15 @@
+using System.Collections.Generic;
+using System.Xml.Serialization;
+
+namespace BRANODEX.Connect.Yuki
+{
+	public class TrialBalance
+	{
+		[XmlElement("LedgerAccountBalance")]
+		public List<LedgerAccountBalance> LedgerAccountBalances
+		{
+			get;
+			set;
+		} = new List<LedgerAccountBalance>();
+	}
+}

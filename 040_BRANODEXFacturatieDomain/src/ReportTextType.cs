@@ -1,0 +1,25 @@
+namespace BRANODEX.Facturatie.Domain
+{
+    /// <summary>
+    /// Only Standaard is 0, the value an unset text type takes.
+    /// </summary>
+    public enum ReportTextType
+    {
+        /// <summary>
+        /// Geen type standaard.
+        /// </summary>
+        Standaard = 0,
+
+        Relatiegroep = 1,
+
+        Factuurgroep = 2,
+
+        FactuurregelKop = 3,
+
+        FactuurregelExpression = 4,
+
+        FactuurtotaalKop = 5,
+
+        FactuurtotaalExpression = 6
+    }
+}

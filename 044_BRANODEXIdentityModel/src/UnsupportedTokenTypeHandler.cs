@@ -1,0 +1,65 @@
+using System;
+using System.Threading;
+using System.Threading.Tasks;
+
+namespace BRANODEX.IdentityModel
+{
+    /// <summary>
+    /// Turns an unsupported-token-type error reply into an UnsupportedTokenTypeException; other
+    /// replies pass through untouched.
+    /// </summary>
+    public class UnsupportedTokenTypeHandler : MessageHandler
+    {
+        public override void Handle(IContext context)
+        {
+            if (context == null)
+            {
+                throw new ArgumentNullException(nameof(context));
+            }
+
+            // Throwing here stops the chain before the next step runs.
+            ThrowOnError(context);
+            base.Handle(context);
+        }
+
+        public override Task HandleAsync(IContext context, CancellationToken cancellationToken = default)
+        {
+            if (context == null)
+            {
+                throw new ArgumentNullException(nameof(context));
+            }
+
+            ThrowOnError(context);
+            return base.HandleAsync(context, cancellationToken);
+        }
+
+        private static void ThrowOnError(IContext context)
+        {
+            if (context == null)
+            {
+                throw new ArgumentNullException(nameof(context));
+            }
+
+            // Without both a request and a reply there is nothing to check yet.
+            if (context.Request == null || context.Response == null)
+            {
+                return;
+            }
+
+            if (context.Response.IsUnsupportedTokenTypeError() == false)
+            {
+                return;
+            }
+
+            var description = context.Response.GetErrorDescription();
+
+            if (string.IsNullOrEmpty(description) == true)
+            {
+                // Fallback used when the reply has no description, so the message is never empty.
+                description = "Unsupported Token Type";
+            }
+
+            throw new UnsupportedTokenTypeException(description) { HelpLink = context.Response.GetErrorUri() };
+        }
+    }
+}

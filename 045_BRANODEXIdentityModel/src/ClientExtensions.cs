@@ -1,0 +1,70 @@
+namespace BRANODEX.IdentityModel
+{
+    using System;
+    using System.Linq;
+
+    /// <summary>
+    /// Writes client_id and client_secret into the query.
+    /// </summary>
+    public static class ClientExtensions
+    {
+        public static bool HasClientId(this IRequestMessage request)
+        {
+            if (request == null)
+            {
+                throw new ArgumentNullException(nameof(request));
+            }
+
+            return request.HasQueryParameter("client_id");
+        }
+
+        public static string GetClientId(this IRequestMessage request)
+        {
+            if (request == null)
+            {
+                throw new ArgumentNullException(nameof(request));
+            }
+
+            // Guards against GetQueryParameter returning null for a missing key.
+            if (!request.HasClientId())
+            {
+                return null;
+            }
+
+            return request.GetQueryParameter("client_id")
+                          .FirstOrDefault();
+        }
+        
+        public static IRequestMessage SetClientId(this IRequestMessage request, string clientId)
+        {
+            if (request == null)
+            {
+                throw new ArgumentNullException(nameof(request));
+            }
+            
+            // Throws for an empty client id as well as for null.
+            if (string.IsNullOrEmpty(clientId))
+            {
+                throw new ArgumentNullException(nameof(clientId));    
+            }
+            
+            return request.SetQueryParameter("client_id", clientId);
+        }
+
+        public static IRequestMessage SetClientSecret(this IRequestMessage request, string clientSecret)
+        {
+            if (request == null)
+            {
+                throw new ArgumentNullException(nameof(request));
+            }
+            
+            if (string.IsNullOrEmpty(clientSecret))
+            {
+                throw new ArgumentNullException(nameof(clientSecret));    
+            }
+            
+            // The secret is placed in the query, so it becomes part of Message.Uri.
+            return request.SetQueryParameter("client_secret", clientSecret);
+        }
+    }
+}

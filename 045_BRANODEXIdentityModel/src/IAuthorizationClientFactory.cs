@@ -1,0 +1,10 @@
+namespace BRANODEX.IdentityModel
+{
+    /// <summary>
+    /// Creates authorization clients.
+    /// </summary>
+    public interface IAuthorizationClientFactory
+    {
+        IAuthorizationClient CreateClient();
+    }
+}

@@ -1,0 +1,10 @@
+namespace BRANODEX.IdentityModel
+{
+    /// <summary>
+    /// Supplies the provider settings.
+    /// </summary>
+    public interface IIdentityModelConfigurationProvider
+    {
+        IIdentityModelConfiguration GetConfiguration();
+    }
+}

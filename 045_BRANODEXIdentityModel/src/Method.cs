@@ -1,0 +1,11 @@
+namespace BRANODEX.IdentityModel
+{
+    /// <summary>
+    /// The HTTP methods that requests can use.
+    /// </summary>
+    public enum Method
+    {
+        Get,
+        Post
+    }
+}

@@ -1,0 +1,28 @@
+namespace BRANODEX.Online.Crm
+{
+    using System;
+
+    /// <summary>
+    /// Lookup entry for titles shown after a name; OrderNo gives the sort position.
+    /// </summary>
+    internal class TitlesAfter : ITitlesAfter
+    {
+        #region Properties
+
+        public Guid Id { get; set; }
+
+        public string Name { get; set; }
+
+        public string Description { get; set; }
+
+        public bool Disabled { get; set; }
+
+        public int OrderNo { get; set; }
+
+        public DateTimeOffset Created { get; set; }
+
+        public DateTimeOffset Modified { get; set; }
+
+        #endregion
+    }
+}

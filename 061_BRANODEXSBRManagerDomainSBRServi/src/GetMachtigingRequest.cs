@@ -1,0 +1,28 @@
+namespace BRANODEX.SBR.Manager.Domain.SBRServices
+{
+    using System.ServiceModel;
+
+    [System.Diagnostics.DebuggerStepThroughAttribute()]
+    [System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0")]
+    [System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)]
+    [MessageContractAttribute(WrapperName = "GetMachtiging", WrapperNamespace = "http://webservices-tp.vendor.example/OTP-WUS-PROD/WebServicesSBR.asmx", IsWrapped = true)]
+    public class GetMachtigingRequest
+    {
+        
+        [MessageHeaderAttribute(Namespace = "http://webservices-tp.vendor.example/OTP-WUS-PROD/WebServicesSBR.asmx")]
+        public Authenticate Authenticate;
+        
+        [MessageBodyMemberAttribute(Namespace = "http://webservices-tp.vendor.example/OTP-WUS-PROD/WebServicesSBR.asmx", Order = 0)]
+        public int Ident;
+        
+        public GetMachtigingRequest()
+        {
+        }
+        
+        public GetMachtigingRequest(Authenticate Authenticate, int Ident)
+        {
+            this.Authenticate = Authenticate;
+            this.Ident = Ident;
+        }
+    }
+}

@@ -1,0 +1,33 @@
+using System;
+
+namespace BRANODEX.SBR.Manager.Domain.SBRServices
+{
+    [System.Diagnostics.DebuggerStepThrough()]
+    [System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0")]
+    [System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)]
+    [System.ServiceModel.MessageContractAttribute(WrapperName = "SetAanleveringDeadline", WrapperNamespace = "http://webservices-tp.vendor.example/OTP-WUS-PROD/WebServicesSBR.asmx", IsWrapped = true)]
+    public class SetAanleveringDeadlineRequest
+    {
+
+        [System.ServiceModel.MessageHeaderAttribute(Namespace = "http://webservices-tp.vendor.example/OTP-WUS-PROD/WebServicesSBR.asmx")]
+        public BRANODEX.SBR.Manager.Domain.SBRServices.Authenticate Authenticate;
+
+        [System.ServiceModel.MessageBodyMemberAttribute(Namespace = "http://webservices-tp.vendor.example/OTP-WUS-PROD/WebServicesSBR.asmx", Order = 0)]
+        public int ident;
+
+        [System.ServiceModel.MessageBodyMemberAttribute(Namespace = "http://webservices-tp.vendor.example/OTP-WUS-PROD/WebServicesSBR.asmx", Order = 1)]
+        [System.Xml.Serialization.XmlElementAttribute(IsNullable = true)]
+        public System.Nullable<System.DateTime> deadline;
+
+        public SetAanleveringDeadlineRequest()
+        {
+        }
+
+        public SetAanleveringDeadlineRequest(BRANODEX.SBR.Manager.Domain.SBRServices.Authenticate Authenticate, int ident, System.Nullable<System.DateTime> deadline)
+        {
+            this.Authenticate = Authenticate;
+            this.ident = ident;
+            this.deadline = deadline;
+        }
+    }
+}

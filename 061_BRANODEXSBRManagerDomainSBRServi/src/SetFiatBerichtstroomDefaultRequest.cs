@@ -1,0 +1,26 @@
+namespace BRANODEX.SBR.Manager.Domain.SBRServices
+{
+    [System.Diagnostics.DebuggerStepThrough()]
+    [System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0")]
+    [System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)]
+    [System.ServiceModel.MessageContractAttribute(WrapperName = "SetFiatBerichtstroomDefault", WrapperNamespace = "http://webservices-tp.vendor.example/OTP-WUS-PROD/WebServicesSBR.asmx", IsWrapped = true)]
+    public class SetFiatBerichtstroomDefaultRequest
+    {
+
+        [System.ServiceModel.MessageHeaderAttribute(Namespace = "http://webservices-tp.vendor.example/OTP-WUS-PROD/WebServicesSBR.asmx")]
+        public BRANODEX.SBR.Manager.Domain.SBRServices.Authenticate Authenticate;
+
+        [System.ServiceModel.MessageBodyMemberAttribute(Namespace = "http://webservices-tp.vendor.example/OTP-WUS-PROD/WebServicesSBR.asmx", Order = 0)]
+        public BRANODEX.SBR.Manager.Domain.SBRServices.ServiceFiatBerichtstroomDefault FiatBerichtstroomDefault;
+
+        public SetFiatBerichtstroomDefaultRequest()
+        {
+        }
+
+        public SetFiatBerichtstroomDefaultRequest(BRANODEX.SBR.Manager.Domain.SBRServices.Authenticate Authenticate, BRANODEX.SBR.Manager.Domain.SBRServices.ServiceFiatBerichtstroomDefault FiatBerichtstroomDefault)
+        {
+            this.Authenticate = Authenticate;
+            this.FiatBerichtstroomDefault = FiatBerichtstroomDefault;
+        }
+    }
+}

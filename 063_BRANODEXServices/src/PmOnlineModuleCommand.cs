@@ -1,0 +1,27 @@
+using BRANODEX.Domain;
+using BRANODEX.Security;
+using System;
+
+namespace BRANODEX.Services
+{
+    /// <summary>
+    /// Opens the public web portal site; the relation is only used for the permission check.
+    /// </summary>
+    public class PmOnlineModuleCommand : WebModuleCommand
+    {
+        public PmOnlineModuleCommand(ModuleApp moduleApp, AutorisatieObjectID? requiredAutorisatieObjectID, Personeelslid gebruiker, Action<string> userMessageFunction)
+            : base(moduleApp, requiredAutorisatieObjectID, gebruiker, userMessageFunction)
+        {
+        }
+
+        public override void Start(Relatie relatie)
+        {
+            if (!CanStart(relatie))
+            {
+                return;
+            }
+
+            NavigateUrl("https://www.webportal.example");
+        }
+    }
+}

@@ -1,0 +1,20 @@
+using BRANODEX.Domain;
+using BRANODEX.Synchronization.Crm;
+
+namespace BRANODEX.Synchronization.PmOnline
+{
+    /// <summary>
+    /// Partial counterpart of the full relatie command. It is created by the partial relatie
+    /// planner.
+    /// </summary>
+    public class PartialUpdateRelatieCommand : RecordCommand<Relatie>
+    {
+        public PartialUpdateRelatieCommand(Entities dbContext, Relatie resource) : base(dbContext, resource)
+        {
+        }
+
+        public override Relatie Relatie => Resource;
+
+        public override string FriendlyNameObjectReference => "Relatie";
+    }
+}

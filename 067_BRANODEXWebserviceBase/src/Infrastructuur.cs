@@ -1,0 +1,12 @@
+namespace BRANODEX.Webservice.Base
+{
+    public enum Infrastructuur
+    {
+        Logius,
+        LogiusTest,
+        LogiusAansluitsuite,
+        Finan,
+        FinanAcceptatie,
+        FinanTest
+    }
+}

@@ -1,0 +1,4 @@
+Partial Class frmKeuze
+    Inherits System.Windows.Forms.Form
+
+End Class

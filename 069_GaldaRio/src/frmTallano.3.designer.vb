@@ -1,0 +1,54 @@
+Partial Class frmTallano
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents cboSubGroep As ComboBox
+    Friend WithEvents Label6 As Label
+    Friend WithEvents cboSelectie As ComboBox
+    Friend WithEvents txtRestwaarde As TextBox
+    Friend WithEvents lblAanschaf As Label
+    Friend WithEvents chkStatus As CheckBox
+    Friend WithEvents lblAfwijk1 As Label
+    Friend WithEvents lblBedrijf As Label
+    Friend WithEvents grpInvestAftrek As GroupBox
+    Friend WithEvents txtInvest As TextBox
+    Friend WithEvents Label33 As Label
+    Friend WithEvents lblJaarInvest As Label
+    Friend WithEvents lblInvestPercent As Label
+    Friend WithEvents txtInvestPercent As TextBox
+    Friend WithEvents txtJaarInvest As TextBox
+    Friend WithEvents Label31 As Label
+    Friend WithEvents Label32 As Label
+    Friend WithEvents Label35 As Label
+    Friend WithEvents Label39 As Label
+    Friend WithEvents txtVerzekerdBedrag As TextBox
+    Friend WithEvents txtPolisNr As TextBox
+    Friend WithEvents txtGeldigTot As TextBox
+    Friend WithEvents chkInvestAftrek As CheckBox
+    Friend WithEvents chkVerzekering As CheckBox
+    Friend WithEvents grpVerzeker As GroupBox
+    Friend WithEvents cboMethode As ComboBox
+    Friend WithEvents MenuItem3 As MenuItem
+    Friend WithEvents mnuBoekwaarde As MenuItem
+    Friend WithEvents mnuDocs As MenuItem
+    Friend WithEvents mnuAfschrijf1 As MenuItem
+    Friend WithEvents mnuMut As MenuItem
+    Friend WithEvents mnuOpmerk As MenuItem
+    Friend WithEvents txtOpmerking As TextBox
+    Friend WithEvents grpAfschrijf As GroupBox
+    Friend WithEvents cntxtTallano As ContextMenu
+    Friend WithEvents popOpmerk As MenuItem
+    Friend WithEvents popBoekwaarde As MenuItem
+    Friend WithEvents grpActive As GroupBox
+    Friend WithEvents popHelp As MenuItem
+    Friend WithEvents MenuItem6 As MenuItem
+    Friend WithEvents mnuSave As MenuItem
+    Friend WithEvents mnuSave2 As MenuItem
+    Friend WithEvents Label16 As Label
+    Friend WithEvents mnuDelete2 As MenuItem
+    Friend WithEvents txtHerinvest As TextBox
+    Friend WithEvents mnuAfschrijf2 As MenuItem
+    Friend WithEvents mnuBoekwaarde2 As MenuItem
+    Friend WithEvents popBoekwaarde2 As MenuItem
+    Friend WithEvents HP1 As HelpProvider
+    Friend WithEvents mnuAfschrijf3 As MenuItem
+End Class

@@ -1,0 +1,6 @@
+Imports System.Windows
+
+Partial Class LeaveBookingWindow
+    Inherits Window
+
+End Class

@@ -1,0 +1,6 @@
+Imports System.Windows
+
+Partial Public Class ChecklistWindow
+    Inherits Window
+
+End Class

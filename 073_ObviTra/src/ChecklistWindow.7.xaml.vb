@@ -1,0 +1,4 @@
+Partial Public Class ChecklistWindow
+    Inherits System.Windows.Window
+
+End Class

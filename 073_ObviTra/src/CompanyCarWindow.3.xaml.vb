@@ -1,0 +1,4 @@
+Partial Public Class CompanyCarWindow
+    Inherits System.Windows.Window
+
+End Class

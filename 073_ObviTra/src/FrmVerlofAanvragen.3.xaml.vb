@@ -1,0 +1,6 @@
+Imports BRANODEX.CompositeControls
+
+Partial Public Class LeaveRequestWindow
+    Inherits System.Windows.Window
+
+End Class

@@ -1,0 +1,4 @@
+Partial Public Class LeaveBookingWindow
+    Inherits System.Windows.Window
+
+End Class

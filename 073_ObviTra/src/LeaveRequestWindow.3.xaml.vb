@@ -1,0 +1,4 @@
+Partial Public Class LeaveRequestWindow
+    Inherits System.Windows.Window
+
+End Class

@@ -1,0 +1,4 @@
+Partial Public Class PersonnelCardWindow
+    Inherits System.Windows.Window
+
+End Class

@@ -1,0 +1,99 @@
+Imports System.Windows
+Imports System.Windows.Controls
+Imports System.Windows.Threading
+Imports BRANODEX.Services.Verlof
+Imports ObviTra.Verlof
+Imports ObviTra.Verlof.VerlofAanvragen
+
+Partial Public Class LeaveRequestWindow
+    Inherits System.Windows.Window
+
+#Region "xaml controls"
+
+    ''' <summary>
+    ''' The day checkboxes run 1219 to 1242 with no gaps, 24 in all. Because these fields are
+    ''' WithEvents, assigning a different control to one moves any Handles-wired handlers from the
+    ''' old control to the new one.
+    ''' </summary>
+    Friend WithEvents LeaveDay1219CheckBox As CheckBox
+    Friend WithEvents LeaveDay1220CheckBox As CheckBox
+    Friend WithEvents LeaveDay1221CheckBox As CheckBox
+    Friend WithEvents LeaveDay1222CheckBox As CheckBox
+    Friend WithEvents LeaveDay1223CheckBox As CheckBox
+    Friend WithEvents LeaveDay1224CheckBox As CheckBox
+    Friend WithEvents LeaveDay1225CheckBox As CheckBox
+    Friend WithEvents LeaveDay1226CheckBox As CheckBox
+    Friend WithEvents LeaveDay1227CheckBox As CheckBox
+    Friend WithEvents LeaveDay1228CheckBox As CheckBox
+    Friend WithEvents LeaveDay1229CheckBox As CheckBox
+    Friend WithEvents LeaveDay1230CheckBox As CheckBox
+    Friend WithEvents LeaveDay1231CheckBox As CheckBox
+    Friend WithEvents LeaveDay1232CheckBox As CheckBox
+    Friend WithEvents LeaveDay1233CheckBox As CheckBox
+    Friend WithEvents LeaveDay1234CheckBox As CheckBox
+    Friend WithEvents LeaveDay1235CheckBox As CheckBox
+    Friend WithEvents LeaveDay1236CheckBox As CheckBox
+    Friend WithEvents LeaveDay1237CheckBox As CheckBox
+    Friend WithEvents LeaveDay1238CheckBox As CheckBox
+    Friend WithEvents LeaveDay1239CheckBox As CheckBox
+    Friend WithEvents LeaveDay1240CheckBox As CheckBox
+    Friend WithEvents LeaveDay1241CheckBox As CheckBox
+    Friend WithEvents LeaveDay1242CheckBox As CheckBox
+    Friend WithEvents LeaveLabel12 As Label
+    Friend WithEvents txtWeekInfo_Copy2 As TextBlock
+    Friend WithEvents txtVerlofInfo As TextBlock
+    ''' <summary>
+    ''' Only one of these RadioButtons can be checked at a time if they share a parent panel or a
+    ''' GroupName. This declaration does not group them.
+    ''' </summary>
+    Friend WithEvents optVV As RadioButton
+    Friend WithEvents optBV As RadioButton
+    Friend WithEvents optATV As RadioButton
+    Friend WithEvents optSV As RadioButton
+    Friend WithEvents cmdAanvragen As Button
+    Friend WithEvents lblVerlofVan As TextBlock
+    Friend WithEvents chkPostPeriodeJN As CheckBox
+    Friend WithEvents tabCtrl As TabControl
+    Friend WithEvents tabJaar1 As TabItem
+    Friend WithEvents lvwVerlofAanvraagJaar1 As ListView
+    Friend WithEvents colSaldo As GridViewColumn
+    Friend WithEvents celAanvragenJaar1 As GridViewColumn
+    Friend WithEvents lblVerlofType As TextBlock
+    Friend WithEvents lblRechtHuidigJaar1 As TextBlock
+    Friend WithEvents lblSaldoHuidigJaar1 As TextBlock
+    Friend WithEvents lblUrenInAanvraagJaar1 As TextBlock
+    Friend WithEvents lblSaldoVirtueelJaar1 As TextBlock
+    Friend WithEvents lblJaar1 As TextBlock
+    Friend WithEvents lblOpgenomenHuidigJaar1 As TextBlock
+    Friend WithEvents lbGeplandHuidigJaar1 As TextBlock
+    Friend WithEvents lblVirtueelSaldoHuidigJaar1 As TextBlock
+    ''' <summary>
+    ''' The Jaar2 fields match the Jaar1 set one to one, except colSaldo, which has no Jaar2
+    ''' counterpart.
+    ''' </summary>
+    Friend WithEvents tabJaar2 As TabItem
+    Friend WithEvents lvwVerlofAanvraagJaar2 As ListView
+    Friend WithEvents celAanvragenJaar2 As GridViewColumn
+    Friend WithEvents lblRechtHuidigJaar2 As TextBlock
+    Friend WithEvents lblSaldoHuidigJaar2 As TextBlock
+    Friend WithEvents lblUrenInAanvraagJaar2 As TextBlock
+    Friend WithEvents lblSaldoVirtueelJaar2 As TextBlock
+    Friend WithEvents lblJaar2 As TextBlock
+    Friend WithEvents lblOpgenomenHuidigJaar2 As TextBlock
+    Friend WithEvents lbGeplandHuidigJaar2 As TextBlock
+    Friend WithEvents lblVirtueelSaldoHuidigJaar2 As TextBlock
+    Friend WithEvents txtOmschrijving As TextBox
+    Friend WithEvents txtInfoTekst_Copy40 As TextBlock
+    Friend WithEvents optVerlofUren As RadioButton
+    Friend WithEvents txtWeekInfo_Copy As TextBlock
+    Friend WithEvents grdContractUren As Grid
+    Friend WithEvents txtFunctie As TextBlock
+    Friend WithEvents txtMaEven As TextBox
+    Friend WithEvents txtZoEven As TextBox
+    Friend WithEvents txtZaEven As TextBox
+    Friend WithEvents txtVrEven As TextBox
+    Friend WithEvents txtDoEven As TextBox
+
+#End Region
+
+End Class

@@ -1,0 +1,3 @@
+Partial Public Class LeaveBookingWindow
+    Inherits System.Windows.Window
+End Class

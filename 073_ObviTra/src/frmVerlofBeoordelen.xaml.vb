@@ -1,0 +1,5 @@
+Partial Public Class ChecklistWindow
+    Inherits System.Windows.Window
+
+
+End Class

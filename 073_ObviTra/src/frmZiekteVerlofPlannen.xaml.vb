@@ -1,0 +1,4 @@
+Partial Public Class SickLeavePlanningWindow
+    Inherits System.Windows.Window
+
+End Class

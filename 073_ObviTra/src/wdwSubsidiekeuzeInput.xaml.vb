@@ -1,0 +1,6 @@
+Partial Public Class LeaveRequestWindow
+
+    Inherits System.Windows.Window
+
+
+End Class

@@ -1,0 +1,7 @@
+Namespace FenriRaUren
+Partial Public Class ProductionOverviewWindow
+
+    Inherits System.Windows.Window
+
+End Class
+End Namespace

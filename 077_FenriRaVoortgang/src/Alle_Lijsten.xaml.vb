@@ -1,0 +1,6 @@
+Imports BRANODEX
+
+Partial Public Class ProgressWindow
+    Inherits System.Windows.Window
+
+End Class

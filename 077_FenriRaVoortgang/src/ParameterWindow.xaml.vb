@@ -1,0 +1,8 @@
+Imports System.Windows.Controls
+
+Partial Public Class ProgressWindow
+    Inherits System.Windows.Window
+
+#Region "UI Controls"
+#End Region
+End Class

@@ -1,0 +1,4 @@
+Partial Public Class ProgressWindow
+    Inherits System.Windows.Window
+
+End Class

@@ -1,0 +1,41 @@
+Imports System.Data.Sql
+Imports System.Data.SqlClient
+Imports PM.BusinessLogicLayer
+Imports PM.BusinessLogicLayer.BusinessEntities
+Imports PM.BusinessLogicLayer.Colors
+Imports PM.BusinessLogicLayer.PM_DB
+Imports PM.BusinessLogicLayer.Utils
+Imports BRANODEX.Services.Utils
+Imports System.Windows
+Imports BRANODEX.Services
+Imports System.Security.Permissions
+Imports System.Windows.Threading
+Imports Microsoft.Win32
+Imports Microsoft.ReportingServices.RdlExpressions.ExpressionHostObjectModel
+Imports System.Drawing.Printing
+Imports PM.AdHoc
+Imports BRANODEX.Controls
+Imports SortableWPFGridView
+Imports Xceed.Wpf.Toolkit.Core
+Imports PM.Utils
+Imports PM.File_Handling
+Imports BRANODEX.Configuration
+Imports PM.BusinessLogicLayer.PM_DB.Utils
+Imports PM.BusinessLogicLayer.Water_Mark
+Imports System.Data.SqlTypes
+Imports PM.BusinessLogicLayer.Deliverables
+Imports PM.BusinessLogicLayer.Splash
+Imports BRANODEX.File.DocMaker
+Imports PM.BusinessLogicLayer.FirmSelection
+Imports PM.BusinessLogicLayer.PM_DB.Models
+Imports BRANODEX.Configuration.AppConfigImp
+Imports PM.Base.SysDefaults
+Imports PM.Base.Utils
+Imports BRANODEX.Services.Implementations
+Imports PM.BusinessLogicLayer.UserConfig
+Imports BRANODEX.File.Registration
+
+Partial Public Class ClientWorkProgramsWindow 'window
+    Inherits System.Windows.Window
+
+End Class
