@@ -81,9 +81,24 @@ namespace BRANODEX.IdentityModel.Storage
             }
 
             IAccessToken accessToken;
+            var others = new List<IAccessToken>();
 
-            // Takes any one item from the bag.
-            return _accessTokens.TryTake(out accessToken);
+            // The bag cannot take a given item, so items are taken until it comes up and the
+            // others are put back.
+            while (_accessTokens.TryTake(out accessToken))
+            {
+                if (Equals(accessToken, item))
+                {
+                    break;
+                }
+
+                others.Add(accessToken);
+                accessToken = null;
+            }
+
+            others.ForEach(_accessTokens.Add);
+
+            return accessToken != null;
         }
 
         public int Count

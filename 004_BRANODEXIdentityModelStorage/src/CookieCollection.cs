@@ -78,9 +78,24 @@ namespace BRANODEX.IdentityModel.Storage
             }
 
             ICookie cookie;
+            var others = new List<ICookie>();
 
-            // Takes any one item from the bag.
-            return _cookies.TryTake(out cookie);
+            // The bag cannot take a given item, so items are taken until it comes up and the
+            // others are put back.
+            while (_cookies.TryTake(out cookie))
+            {
+                if (Equals(cookie, item))
+                {
+                    break;
+                }
+
+                others.Add(cookie);
+                cookie = null;
+            }
+
+            others.ForEach(_cookies.Add);
+
+            return cookie != null;
         }
 
         public int Count

@@ -92,7 +92,8 @@ namespace BRANODEX.IdentityModel.Storage
 
             var cookieRequest = new GetCookieRequestMessage
             {
-                Authority = authority
+                Authority = authority,
+                Name = name
             };
 
             var cookieResponse = NamedPipeClient.Send<GetCookieResponseMessage, GetCookieRequestMessage>(cookieRequest);

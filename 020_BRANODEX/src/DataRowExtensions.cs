@@ -2,7 +2,7 @@ using System;
 using System.Data;
 using System.Diagnostics.CodeAnalysis;
 using System.Globalization;
-using PM.Resources;
+using BRANODEX.Resources;
 
 namespace BRANODEX
 {

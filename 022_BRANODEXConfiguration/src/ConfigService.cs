@@ -1,6 +1,5 @@
-using BRANODEX.Configuration.RegistryKey;
 using BRANODEX.Configuration.XmlConfiguration;
-using BRANODEX.Security.Authentication;
+using BRANODEX.Base;
 using System;
 using System.Collections.Generic;
 using System.Data.SqlClient;

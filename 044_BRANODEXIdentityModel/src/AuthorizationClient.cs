@@ -71,9 +71,9 @@ namespace BRANODEX.IdentityModel {
                                                         .SetNonce()
                                                         .SetRedirectUri(_configuration.RedirectUri);
 
-            // Null or empty scope sends only the openid scope set above; a given scope is applied
-            // after it.
+            // Null or empty scope sends only the openid scope set above; a given scope replaces it.
             if(!String.IsNullOrEmpty(scope)) {
+                request.Query.Parameters.Remove("scope");
                 request.SetScope(scope);
             }
 
@@ -254,7 +254,7 @@ namespace BRANODEX.IdentityModel {
             // credentials.
             if(_configuration.AuthorizationHeaderMethod == AuthorizationHeaderMethod.RevocationOfAccessTokensEndpoint) {
                 RequestMessage request = new RequestMessage(_configuration.RevocationEndpoint);
-                request.SetBearerAuthorizationHeader(accessToken);
+                request.SetBearerTokenAuthorization(accessToken);
 
                 await SendAsync(request, cancellationToken);
             } else {

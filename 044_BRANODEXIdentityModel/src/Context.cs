@@ -1,9 +1,6 @@
 using System;
 using System.Collections.Generic;
 
-using BRANODEX.IdentityModel.Configuration;
-using BRANODEX.IdentityModel.Handlers;
-using BRANODEX.IdentityModel.Messages;
 
 namespace BRANODEX.IdentityModel
 {

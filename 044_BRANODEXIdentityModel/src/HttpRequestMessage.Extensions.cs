@@ -1,9 +1,6 @@
 using System;
 using System.Security.Principal;
 
-using BRANODEX.IdentityModel.Client;
-using BRANODEX.IdentityModel.Exceptions;
-using BRANODEX.IdentityModel.Messages;
 
 namespace BRANODEX.IdentityModel
 {
@@ -39,6 +36,32 @@ namespace BRANODEX.IdentityModel
             request.SetBasicAuthenticationAuthorization(authentication, method);
 
             return request;
+        }
+
+        /// <summary>
+        /// Base64Encoded joins the raw user name and password; Base64UrlEncoded form-encodes both
+        /// first, as RFC 6749 asks for client credentials.
+        /// </summary>
+        public static IRequestMessage SetBasicAuthenticationAuthorization(
+            this IRequestMessage request,
+            BasicAuthentication authentication,
+            BasicAuthenticationMethod method)
+        {
+            if (request == null)
+            {
+                throw new ArgumentNullException(nameof(request));
+            }
+
+            if (authentication == null)
+            {
+                throw new ArgumentNullException(nameof(authentication));
+            }
+
+            var token = method == BasicAuthenticationMethod.Base64UrlEncoded
+                ? authentication.ToBase64UrlEncodedToken()
+                : authentication.ToBase64EncodedToken();
+
+            return request.SetAuthorization($"Basic {token}");
         }
     }
 }

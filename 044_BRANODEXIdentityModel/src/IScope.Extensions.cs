@@ -1,12 +1,10 @@
 using System;
 using System.Linq;
 
-using BRANODEX.IdentityModel.Client;
-using BRANODEX.IdentityModel.Messages;
 
 namespace BRANODEX.IdentityModel
 {
-    public static class ScopeExtensions
+    public static partial class ScopeExtensions
     {
         public static IScope GetScope(this IRequestMessage request)
         {
@@ -32,6 +30,19 @@ namespace BRANODEX.IdentityModel
             var scopeValue = response.GetProperty("scope").FirstOrDefault();
 
             return Scope.Parse(scopeValue);
+        }
+
+        /// <summary>
+        /// Asks for the OpenID Connect scope alone, so the reply carries an id token.
+        /// </summary>
+        public static IRequestMessage SetOpenidIdScope(this IRequestMessage request)
+        {
+            if (request == null)
+            {
+                throw new ArgumentNullException(nameof(request));
+            }
+
+            return request.SetScope("openid");
         }
     }
 }

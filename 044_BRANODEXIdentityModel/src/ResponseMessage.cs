@@ -1,6 +1,5 @@
 using System;
 
-using BRANODEX.IdentityModel.Messages;
 
 namespace BRANODEX.IdentityModel
 {

@@ -7,7 +7,7 @@ namespace BRANODEX.IdentityModel
     /// Reads token fields from a reply. Each getter returns the first value, or null when the field
     /// is absent.
     /// </summary>
-    public static class TokenExtensions
+    public static partial class TokenExtensions
     {
         public static bool HasAccessToken(this IResponseMessage response)
         {

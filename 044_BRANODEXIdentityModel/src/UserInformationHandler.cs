@@ -2,7 +2,6 @@ using System;
 using System.Threading;
 using System.Threading.Tasks;
 
-using BRANODEX.IdentityModel.Handlers;
 
 namespace BRANODEX.IdentityModel
 {

@@ -5,7 +5,7 @@ namespace BRANODEX.IdentityModel
     /// <summary>
     /// Builds the Authorization header of an outgoing request.
     /// </summary>
-    public static class AuthorizationExtensions
+    public static partial class AuthorizationExtensions
     {
         public static IRequestMessage SetAuthorization(this IRequestMessage request, string authorization)
         {

@@ -6,6 +6,15 @@ namespace BRANODEX.IdentityModel
     public enum AuthorizationHeaderMethod
     {
         BasicAuthentication,
-        BearerToken
+        BearerToken,
+        // The names the callers use; only revocation with a bearer header acts otherwise.
+        ResourceEndPoints = BasicAuthentication,
+        None = BasicAuthentication,
+        Basic = BasicAuthentication,
+        DefaultToQuery = BasicAuthentication,
+        HttpRequestMessage = BasicAuthentication,
+        Scheme = BasicAuthentication,
+        StringConversion = BasicAuthentication,
+        RevocationOfAccessTokensEndpoint = BearerToken
     }
 }

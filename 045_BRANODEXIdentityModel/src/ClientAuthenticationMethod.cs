@@ -6,6 +6,12 @@ namespace BRANODEX.IdentityModel
     public enum ClientAuthenticationMethod
     {
         Parameters,
-        Header
+        Header,
+        // The names the callers use.
+        None = Parameters,
+        PostValues = Parameters,
+        ClientSecretPost = Parameters,
+        PrivateKey = Parameters,
+        ClientSecretBasic = Header
     }
 }

@@ -22,5 +22,13 @@ namespace BRANODEX.IdentityModel
 
             return request.SetQueryParameter("nonce", nonce);
         }
+
+        /// <summary>
+        /// Sets a new random nonce.
+        /// </summary>
+        public static IRequestMessage SetNonce(this IRequestMessage request)
+        {
+            return request.SetNonce(CryptographyUtility.GetBase64UrlString(CryptographyUtility.GetRandomBytes(32)));
+        }
     }
 }

@@ -5,7 +5,7 @@ namespace BRANODEX.IdentityModel
     /// <summary>
     /// Scope lives in the query on requests but in Properties on responses.
     /// </summary>
-    public static class ScopeExtensions
+    public static partial class ScopeExtensions
     {
         public static bool HasScope(this IRequestMessage request)
         {

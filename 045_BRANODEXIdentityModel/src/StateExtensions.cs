@@ -54,6 +54,15 @@ namespace BRANODEX.IdentityModel
             return message;
         }
 
+        /// <summary>
+        /// Sets a new random state, which the callback must bring back unchanged.
+        /// </summary>
+        public static TMessage SetState<TMessage>(this TMessage message)
+            where TMessage : class, IMessage
+        {
+            return message.SetState(CryptographyUtility.GetBase64UrlString(CryptographyUtility.GetRandomBytes(32)));
+        }
+
         public static bool HasEqualStateAs(this IResponseMessage response, IRequestMessage request)
         {
             if (response == null)

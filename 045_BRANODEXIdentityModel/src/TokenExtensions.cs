@@ -7,7 +7,7 @@ namespace BRANODEX.IdentityModel
     /// Expiry checks for tokens, plus the token query parameter used by the introspection and
     /// revocation calls.
     /// </summary>
-    public static class TokenExtensions
+    public static partial class TokenExtensions
     {
         public static bool CanExpire(this IToken token)
         {
@@ -70,7 +70,8 @@ namespace BRANODEX.IdentityModel
                           .FirstOrDefault();
         }
 
-        public static IRequestMessage SetToken(this IRequestMessage request, string token)
+        public static TRequest SetToken<TRequest>(this TRequest request, string token)
+            where TRequest : class, IRequestMessage
         {
             if (request == null)
             {

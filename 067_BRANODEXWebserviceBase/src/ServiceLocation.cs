@@ -10,6 +10,7 @@ namespace BRANODEX.Webservice.Base
     test,
     acceptance,
     production,
+    customtest,
   }
 
   public class StatisticsServiceLocation

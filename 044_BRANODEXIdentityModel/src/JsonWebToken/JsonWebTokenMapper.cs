@@ -4,7 +4,6 @@ using System.IdentityModel.Tokens.Jwt;
 using System.Linq;
 using System.Security.Claims;
 
-using BRANODEX.IdentityModel.AccessTokenStorage;
 
 namespace BRANODEX.IdentityModel.JsonWebToken
 {

@@ -21,4 +21,9 @@ namespace PmStatisticsService
         string GetServerTimeToken(string value);
     }
 
+    [GeneratedCode("System.ServiceModel", "4.0.0.0")]
+    public interface IPmStatisticsServiceChannel : IPmStatisticsService, IClientChannel
+    {
+    }
+
 }

@@ -119,19 +119,19 @@ namespace BRANODEX.Services.Statistics
             OtapEnvironments OTAP;
             if (!Enum.TryParse<OtapEnvironments>(((IPropertyAccessor)ConfigService.Current.MachineSettings).ValueOf<string>("BRANODEX.Statistiek.Environment", "Production").ToLower(), out OTAP))
             {
-                OTAP = BRANODEX.Webservice.Base.OtapEnvironments.Production;
+                OTAP = BRANODEX.Webservice.Base.OtapEnvironments.production;
             }
             switch (OTAP)
             {
-                case BRANODEX.Webservice.Base.OtapEnvironments.Development:
+                case BRANODEX.Webservice.Base.OtapEnvironments.development:
                     retValue = StatisticsServiceLocatie.Ontwikkel;
                     break;
-                case BRANODEX.Webservice.Base.OtapEnvironments.Test:
-                case BRANODEX.Webservice.Base.OtapEnvironments.Acceptance:
+                case BRANODEX.Webservice.Base.OtapEnvironments.test:
+                case BRANODEX.Webservice.Base.OtapEnvironments.acceptance:
                     retValue = StatisticsServiceLocatie.Acceptatie;
                     break;
-                case BRANODEX.Webservice.Base.OtapEnvironments.Unknown:
-                case BRANODEX.Webservice.Base.OtapEnvironments.Production:
+                case BRANODEX.Webservice.Base.OtapEnvironments.undefined:
+                case BRANODEX.Webservice.Base.OtapEnvironments.production:
                     retValue = StatisticsServiceLocatie.Productie;
                     break;
                 default:

@@ -67,7 +67,13 @@ namespace BRANODEX.Services.Statistics
         [Description("ImportToAcountCard")]
         ImportToAcountCard = 25,
         [Description("TblDocsRestored")]
-        TblDocsRestored = 26
+        TblDocsRestored = 26,
+        [Description("DocMakerTab1RegistrationjesJA")]
+        DocMakerTab1RegistrationjesJA = 32,
+        [Description("DocMakerTab1RegistrationjesNEE")]
+        DocMakerTab1RegistrationjesNEE = 33,
+        [Description("FactuurPrint")]
+        FactuurPrint = 34
     }
 
     public enum StatisticsServiceLocatie
@@ -99,7 +105,11 @@ namespace BRANODEX.Services.Statistics
         [Description("SENDER_SECRET_PLACEHOLDER_3")]
         PmRecordFacturenExport = 3,
         [Description("SENDER_SECRET_PLACEHOLDER_4")]
-        PmUpdateManager = 4
+        PmUpdateManager = 4,
+        // Senders whose secret is not known here; they identify themselves by name.
+        PmrApplication = 5,
+        Client = 6,
+        Licensekey = 7
     }
 
     #endregion
