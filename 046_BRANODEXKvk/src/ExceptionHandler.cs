@@ -23,6 +23,10 @@ internal static class ExceptionHandler
             throw new ArgumentNullException(nameof(response));
         }
 
+        // On .NET Framework EnsureSuccessStatusCode disposes the content of a failed response, so
+        // the error details are read before it.
+        var errors = response.IsSuccessStatusCode ? Array.Empty<Error>() : response.DeserializeErrors();
+
         try
         {
             // HttpResponseMessage.EnsureSuccessStatusCode() throws an exception if the
@@ -31,7 +35,6 @@ internal static class ExceptionHandler
         }
         catch (HttpRequestException exception)
         {
-            var errors = response.DeserializeErrors();
             // Only 400 and 406 count as request faults and only 403 and 503 as unavailability;
             // every other failing status, including 401 and 404, becomes a ServiceException.
             KvkClientException clientException = response.StatusCode switch

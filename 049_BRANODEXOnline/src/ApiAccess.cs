@@ -6,6 +6,7 @@ using BRANODEX.Online.Crm;
 using BRANODEX.Online.DigiRecord;
 using BRANODEX.IdentityModel;
 using BRANODEX.IdentityModel.Storage;
+using IPortalConfigurationProvider = BRANODEX.Online.Portal.IConfigurationProvider;
 
 namespace BRANODEX.Online
 {
@@ -114,7 +115,7 @@ namespace BRANODEX.Online
             // Goes through CreateAuthorizationClient, so logging out can also start the token
             // helper if it is not running.
             var authorizationClient = CreateAuthorizationClient();
-            authorizationClient.EndSession();
+            authorizationClient.EndSession(null);
         }
 
         private static string GetDigiRecordLicenseeNumber()

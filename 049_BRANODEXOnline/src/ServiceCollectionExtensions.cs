@@ -12,6 +12,8 @@ using BRANODEX.Online.IdentityModel;
 using BRANODEX.Online.Portal;
 using BRANODEX.Online.Crm;
 using BRANODEX.Online.DigiRecord;
+using IMessageHandler = BRANODEX.IdentityModel.IMessageHandler;
+using IPortalConfigurationProvider = BRANODEX.Online.Portal.IConfigurationProvider;
 
 namespace BRANODEX.Online
 {

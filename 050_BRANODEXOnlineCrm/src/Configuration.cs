@@ -2,7 +2,7 @@ using System;
 
 namespace BRANODEX.Online.Crm
 {
-    public class Configuration : IConfiguration
+    public class Configuration : IConfiguration, ICrmConfiguration
     {
 
         public Configuration(Uri uri, string scope)

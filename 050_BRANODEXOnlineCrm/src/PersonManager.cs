@@ -6,8 +6,6 @@ using System.Threading.Tasks;
 using System.Collections.Generic;
 using System.Linq;
 
-using BRANODEX.Online.Crm.Persons;
-using BRANODEX.Online.Crm.Exceptions;
 
 using static System.StringComparison;
 

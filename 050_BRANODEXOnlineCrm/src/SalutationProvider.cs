@@ -7,8 +7,6 @@ using System.Linq;
 
 using System.ComponentModel.DataAnnotations;
 
-using BRANODEX.Online.Crm.Salutations;
-using BRANODEX.Online.Crm.Exceptions;
 
 using static System.StringComparison;
 

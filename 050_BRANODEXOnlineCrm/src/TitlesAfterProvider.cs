@@ -7,7 +7,6 @@ using System.Linq;
 
 using System.ComponentModel.DataAnnotations;
 
-using BRANODEX.Online.Crm.Exceptions;
 
 using static System.StringComparison;
 

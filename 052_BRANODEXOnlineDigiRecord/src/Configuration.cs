@@ -2,7 +2,7 @@ namespace BRANODEX.Online.DigiRecord
 {
     using System;
 
-    public class Configuration : IConfiguration
+    public class Configuration : IConfiguration, IDigiRecordConfiguration
     {
         public Configuration(Uri uri, string scope)
         {

@@ -98,7 +98,7 @@ namespace BRANODEX.LicenseFileService.Base
             // number. Any other status throws.
             if (statusCode == HttpStatusCode.OK)
             {
-                var user = JsonConvert.DeserializeObject<pm.licensefileservice.Base.entities.User>(jsonResponse);
+                var user = JsonConvert.DeserializeObject<Entities.User>(jsonResponse);
                 if (string.IsNullOrEmpty(user.Token))
                 {
                     throw new Exception("No authorization token received from service");

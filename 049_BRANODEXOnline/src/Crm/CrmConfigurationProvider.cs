@@ -1,5 +1,6 @@
 using System;
 using System.Globalization;
+using CrmConfiguration = BRANODEX.Online.Crm.Configuration;
 
 namespace BRANODEX.Online.Crm
 {

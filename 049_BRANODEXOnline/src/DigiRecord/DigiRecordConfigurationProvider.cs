@@ -1,4 +1,5 @@
 using System;
+using DigiRecordConfiguration = BRANODEX.Online.DigiRecord.Configuration;
 
 namespace BRANODEX.Online.DigiRecord
 {

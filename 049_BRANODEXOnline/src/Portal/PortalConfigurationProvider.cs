@@ -1,5 +1,8 @@
 using System;
 using System.Globalization;
+using IPortalConfigurationProvider = BRANODEX.Online.Portal.IConfigurationProvider;
+using IPortalConfiguration = BRANODEX.Online.Portal.IConfiguration;
+using PortalConfiguration = BRANODEX.Online.Portal.Configuration;
 
 namespace BRANODEX.Online.Portal
 {

@@ -33,22 +33,22 @@ namespace BRANODEX.WebServices
         {
             new LicenseFileServiceLocation
             {
-                Name = OtapEnvironments.Development,
+                Name = OtapEnvironments.development,
                 Uri = new Uri("https://localhost:5001")
             },
             new LicenseFileServiceLocation
             {
-                Name = OtapEnvironments.Test,
+                Name = OtapEnvironments.test,
                 Uri = new Uri("https://licensefileservice-tst.example")
             },
             new LicenseFileServiceLocation
             {
-                Name = OtapEnvironments.Acceptance,
+                Name = OtapEnvironments.acceptance,
                 Uri = new Uri("https://licensefileservice-acc.example")
             },
             new LicenseFileServiceLocation
             {
-                Name = OtapEnvironments.Production,
+                Name = OtapEnvironments.production,
                 Uri = new Uri("https://licensefileservice.example")
             }
         };

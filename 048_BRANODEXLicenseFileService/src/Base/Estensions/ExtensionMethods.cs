@@ -1,4 +1,4 @@
-using pm.licensefileservice.Base.entities;
+using BRANODEX.LicenseFileService.Base.Entities;
 using System.Collections.Generic;
 using System.Linq;
 

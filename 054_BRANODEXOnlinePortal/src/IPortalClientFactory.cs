@@ -1,0 +1,7 @@
+namespace BRANODEX.Online.Portal
+{
+    public interface IPortalClientFactory
+    {
+        IPortalClient CreateClient();
+    }
+}

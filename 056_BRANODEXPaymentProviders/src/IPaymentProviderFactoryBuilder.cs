@@ -1,0 +1,9 @@
+namespace BRANODEX.PaymentProviders
+{
+    public interface IPaymentProviderFactoryBuilder
+    {
+        IPaymentProviderFactoryBuilder AddPaymentProvider<TPaymentProviderClientFactory>() where TPaymentProviderClientFactory : class, IPaymentProviderClientFactory, new();
+
+        IPaymentProviderFactory Build();
+    }
+}
