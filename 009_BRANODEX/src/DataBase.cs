@@ -2170,6 +2170,7 @@ namespace BRANODEX
             Insert,
             Update,
             Delete,
+            Edit = Update,
         }
 
         public class BatchStatement
@@ -2182,6 +2183,10 @@ namespace BRANODEX
 
             public Hashtable fields = new Hashtable();
             public Hashtable condition = new Hashtable();
+
+            public BatchStatement(Actions action, string table) : this(action, table, false, false)
+            {
+            }
 
             public BatchStatement(Actions action, string table, bool ignoreDuplicates, bool ignoreForeignKeys)
             {

@@ -10,9 +10,6 @@ using System.IO;
 using System.Diagnostics;
 using Microsoft.Office;
 
-using BRANODEX.Base.BaseClasses;
-using BRANODEX.Base.ClassesPublic.Security;
-using BRANODEX.Email;
 using Microsoft.Office.Interop.Outlook;
 
 namespace BRANODEX

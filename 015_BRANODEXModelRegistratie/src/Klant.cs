@@ -14,6 +14,7 @@ namespace BRANODEX.ModelRegistratie
 
 		private int _ID;
 		private string _KlantNr;
+		private string _Naam;
 		/// <summary>
 		/// DatumOpgericht and Datum_opgericht are two separate stored fields. Setting one never
 		/// updates the other, so both can hold different dates.
@@ -228,6 +229,15 @@ namespace BRANODEX.ModelRegistratie
 				_KlantNr = value;
 				RaisePropertyChanged("KlantNr");
 			}
+		}
+
+		/// <summary>
+		/// The name the Metadata rules below check (required, at most 50 characters).
+		/// </summary>
+		public string Naam
+		{
+			get { return _Naam; }
+			set { _Naam = value; RaisePropertyChanged("Naam"); }
 		}
 		
 		public Nullable<System.DateTime> DatumOpgericht

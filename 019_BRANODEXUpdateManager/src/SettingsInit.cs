@@ -1,4 +1,5 @@
-using BRANODEX.UpdateManager.Configuration;
+using BRANODEX.Configuration;
+using BRANODEX.Webservice.Base;
 using System;
 
 namespace BRANODEX.UpdateManager

@@ -14,6 +14,7 @@ using System.Threading;
 using System.Windows.Forms;
 using System.Xml;
 using Microsoft.Win32;
+using BRANODEX.Webservice.Base;
 
 namespace BRANODEX.UpdateManager
 {
@@ -684,7 +685,8 @@ System.Environment.NewLine +
             try
             {
                 string fullBase = Path.GetFullPath(baseFolder).TrimEnd('\\', '/') + Path.DirectorySeparatorChar;
-                string full = Path.GetFullPath(candidate);
+                // De paden worden met "\\" samengesteld; onder Mono is dat geen mapscheidingsteken.
+                string full = Path.GetFullPath(candidate.Replace('\\', Path.DirectorySeparatorChar));
                 return full.StartsWith(fullBase, StringComparison.OrdinalIgnoreCase);
             }
             catch
@@ -729,6 +731,11 @@ System.Environment.NewLine +
                     into accessRule
                         where accessRule.AccessControlType == AccessControlType.Allow
                         select accessRule).Any();
+            }
+            catch (PlatformNotSupportedException)
+            {
+                // Mono kent geen ACL's: daar zegt het alleen-lezen-kenmerk van de map of de gebruiker mag schrijven.
+                return (new DirectoryInfo(folderPath).Attributes & FileAttributes.ReadOnly) == 0;
             }
             catch
             {

@@ -1,5 +1,6 @@
 using System;
 using System.Collections.Generic;
+using BRANODEX.Webservice.Base;
 
 namespace BRANODEX.UpdateManager
 {

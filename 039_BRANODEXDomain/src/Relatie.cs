@@ -183,6 +183,19 @@ namespace BRANODEX.Domain
             }
         }
 
+        public void AddVestigingAdres(Adres adres) => AddAdres(adres, AdresType.Vestiging);
+        public void AddPostAdres(Adres adres) => AddAdres(adres, AdresType.Post);
+        public void AddFactuurAdres(Adres adres) => AddAdres(adres, AdresType.Factuur);
+        public void AddStatutairAdres(Adres adres) => AddAdres(adres, AdresType.Statutair);
+
+        /// <summary>
+        /// Links the address to this relation as the given kind of address.
+        /// </summary>
+        private void AddAdres(Adres adres, AdresType adresType)
+        {
+            RelatieAdressen.Add(new RelatieAdres { Relatie = this, Adres = adres, AdresType = adresType });
+        }
+
         public KlantRelatie KvkRelatie
         {
             // When several linked relations carry a Kvk role, the first one in collection order is

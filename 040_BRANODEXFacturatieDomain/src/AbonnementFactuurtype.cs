@@ -18,6 +18,13 @@ namespace BRANODEX.Facturatie.Domain
         /// <summary>
         /// Eenmalige en periodieke facturen tegelijk met ontstaan factuur abonnement. Totaal van dit factuurbedrag wordt door het aantal termijnen gedeeld.
         /// </summary>
-        AllIn = 3
+        AllIn = 3,
+
+        // Names the invoicing program uses for these values.
+        EenmaligeAbonnementsfactuur = Eenmalig,
+        Periode = Periodiek,
+        AllInAbonnementsfactuur = AllIn,
+        Enkelvoudig = 4,
+        Opslakend = 5
     }
 }

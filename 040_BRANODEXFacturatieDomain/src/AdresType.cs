@@ -14,5 +14,10 @@ namespace BRANODEX.Facturatie.Domain
         Factuur = 3,
 
         Statutair = 4,
+
+        // Names the invoicing program uses for these values.
+        Fysiek = Vestiging,
+        Postadres = Post,
+        Aflever = 5
     }
 }

@@ -44,6 +44,10 @@ namespace BRANODEX.Facturatie.Domain
         /// Rond de bedragen af naar boven op veelvoud van 25 euro's
         /// </summary>
         [Description("Rond de bedragen af naar boven op veelvoud van 25 euro's")]
-        afrondingOpVeelvoudVan25 = 5
+        afrondingOpVeelvoudVan25 = 5,
+
+        // Names the invoicing program uses for these values.
+        GeenAfronding = geenAfronding,
+        Geen = geenAfronding
     }
 }

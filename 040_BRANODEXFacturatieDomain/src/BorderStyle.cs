@@ -9,6 +9,9 @@ namespace BRANODEX.Facturatie.Domain
     {
         Solid,
         Double,
-        None
+        None,
+
+        // Names the invoicing program uses for these values.
+        BorderNotSet
     }
 }

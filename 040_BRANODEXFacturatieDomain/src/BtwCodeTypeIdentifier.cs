@@ -11,6 +11,22 @@ namespace BRANODEX.Facturatie.Domain
 
         Geen = 2,
 
-        Verlegd = 3
+        Verlegd = 3,
+
+        // Names the invoicing program uses for these values.
+        BtwVerlegd = Verlegd,
+        BtwVrij = Geen,
+        BtwPlichtig = 4,
+        BelastingPlichtig = 5,
+        BtwNietPlichtig = 6,
+        Hoog = 7,
+        Laag = 8,
+        Nultarief = 9,
+        Nihil = 10,
+        Standaard = 11,
+        Altijd = 12,
+        Betalend = 13,
+        BTaarVoorwaarden = 14,
+        VerleggingBinnenlandseOmzet = 15
     }
 }

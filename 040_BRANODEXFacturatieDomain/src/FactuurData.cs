@@ -1,7 +1,6 @@
 using System;
 using System.ComponentModel;
 using System.ComponentModel.DataAnnotations;
-using BRANODEX.Services;
 using BRANODEX.Facturatie.Domain.Resources;
 
 namespace BRANODEX.Facturatie.Domain {

@@ -3,7 +3,6 @@ using System.Collections.ObjectModel;
 using System.Collections.Specialized;
 using System.Linq;
 
-using BRANODEX.Services;
 
 using BRANODEX.Facturatie.Domain;
 using System.IO;

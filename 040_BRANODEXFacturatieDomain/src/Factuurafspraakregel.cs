@@ -1,7 +1,3 @@
-using BRANODEX.Base.Domain.Entity;
-using BRANODEX.Facturatie.Domain.ServiceInterfaces;
-using BRANODEX.Werk.Domain;
-using BRANODEX.Werknemersinfo.Domain;
 using System.ComponentModel;
 using System.ComponentModel.DataAnnotations;
 using System.Text;

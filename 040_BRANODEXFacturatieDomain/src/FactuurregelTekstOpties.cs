@@ -23,6 +23,11 @@ namespace BRANODEX.Facturatie.Domain
         /// Hard coded tekst waarbij het boekjaar vervangen wordt.
         /// </summary>
         [Description("Tekst zoals op de periodefacturen van de bassis factuurafspraak, maar vervang het boekjaar.")]
-        BasisFactuurVervangBoekjaar = 2
+        BasisFactuurVervangBoekjaar = 2,
+
+        // Names the invoicing program uses for these values.
+        OmschrijvingBasisFactuur = ZoalsOpBasisFactuur,
+        BoekjaarEnOmschrijvingBasisFactuur = BasisFactuurVervangBoekjaar,
+        AangepastOnafhankelijkUrenregels = 3
     }
 }

@@ -1,4 +1,3 @@
-using BRANODEX.Base.ObjectModel;
 using System.Collections.ObjectModel;
 using System.ComponentModel;
 using System.Linq;

@@ -8,5 +8,17 @@ namespace BRANODEX.Facturatie.Domain
         Standaard = 0,
         Afspraak = 1,
         Abonnement = 2,
+
+        // Names the invoicing program uses for these values.
+        Factuur = Standaard,
+        Afspraakfactuursjabloon = Afspraak,
+        Abonnementfactuursjabloon = Abonnement,
+        Abonnementsfactuur = Abonnement,
+        Periodiek = 3,
+        Nota = 4,
+        Dagenoverzicht = 5,
+        Email = 6,
+        InvorderingAbonnementEnLosseFacturen = 7,
+        NietGecategoriseerd = 8
     }
 }

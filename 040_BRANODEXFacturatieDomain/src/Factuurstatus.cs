@@ -30,5 +30,15 @@ namespace BRANODEX.Facturatie.Domain
         /// Preconcepten zijn automatisch gegenereerd en moeten worden bijgewerkt.
         /// </summary>
         PreConcept = 5,
+
+        // Names the invoicing program uses for these values.
+        Preconcept = PreConcept,
+        Pre_Concept = PreConcept,
+        Verstuurd = Verzonden,
+        Ongefactureerd = 6,
+        Klaar = 7,
+        Gecontracteerd = 8,
+        Ingetrokken = 9,
+        VerzendenOpHold = 10
     }
 }

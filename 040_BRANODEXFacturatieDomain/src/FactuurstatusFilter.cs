@@ -12,6 +12,17 @@ namespace BRANODEX.Facturatie.Domain
         Definitief = 3,
         Verzonden = 4,
         Betaald = 5,
-        Alles = 6
+        Alles = 6,
+
+        // Names the invoicing program uses for these values.
+        PreConcept = Preconcept,
+        Alle = Alles,
+        ConceptEnDefinitief = 7,
+        Openstaand = 8,
+        NietBetaald = 9,
+        Deelbetaling = 10,
+        Oninbaar = 11,
+        Teruggestort = 12,
+        VerzondenEnBetaald = 13
     }
 }

@@ -1,4 +1,3 @@
-using BRANODEX.Base.ObjectModel;
 using System;
 using System.Collections.Generic;
 using System.Collections.ObjectModel;

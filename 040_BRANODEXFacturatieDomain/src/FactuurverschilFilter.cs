@@ -8,5 +8,10 @@ namespace BRANODEX.Facturatie.Domain
         FactuurMinGrondslag = 0,
         FactuurMinRegistraties = 1,
         GrondslagMinRegistraties = 2,
+
+        // Names the invoicing program uses for these values.
+        FactuurMetGrondslag = FactuurMinGrondslag,
+        FactuurMetRegistraties = FactuurMinRegistraties,
+        GrondslagMetRegistraties = GrondslagMinRegistraties
     }
 }

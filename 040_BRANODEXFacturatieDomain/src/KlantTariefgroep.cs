@@ -2,7 +2,6 @@ using System;
 using System.ComponentModel;
 using System.ComponentModel.DataAnnotations;
 using System.Collections.ObjectModel;
-using BRANODEX.Services;
 using BRANODEX.Facturatie.Domain.Resources;
 
 namespace BRANODEX.Facturatie.Domain {

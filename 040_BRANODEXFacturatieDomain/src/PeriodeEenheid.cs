@@ -19,6 +19,13 @@ namespace BRANODEX.Facturatie.Domain
         [Description("4")]
         Kwartaal = 4,
         [Description("1")]
-        Jaar = 5
+        Jaar = 5,
+
+        // Names the invoicing program uses for these values.
+        Dagen = Dag,
+        Weken = Week,
+        Maanden = Maand,
+        Kwartalen = Kwartaal,
+        Jaren = Jaar
     }
 }

@@ -11,5 +11,13 @@ namespace BRANODEX.Facturatie.Domain
         Afgeboekt = 3,
         MinderGefactureerd = 4,
         MeerGefactureerd = 5,
+
+        // Names the invoicing program uses for these values.
+        None = 6,
+        NietAfgeboekt = 7,
+        Aangeboden = 8,
+        TeVeelAangeboden = 9,
+        MaarGedeeltelijkAfgeboekt = 10,
+        WelAfgeboektEnKanMeerOok = 11
     }
 }

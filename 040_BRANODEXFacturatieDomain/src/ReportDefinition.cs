@@ -1,8 +1,8 @@
 using System;
 using System.ComponentModel.DataAnnotations;
+using System.IO;
 using System.Xml.Serialization;
 using BRANODEX.Facturatie.Domain.Resources;
-using BRANODEX.Services;
 
 namespace BRANODEX.Facturatie.Domain {
 	/// <summary>
@@ -147,4 +147,58 @@ namespace BRANODEX.Facturatie.Domain {
 
 	[Serializable]
 	public class ReportHeader : ReportHeaderFooterBase {}
+
+	/// <summary>
+	/// The layout of an invoice template: the page of the invoice and the page of its
+	/// specification, stored as XML in FactuursjabloonData.Data.
+	/// </summary>
+	[Serializable]
+	[XmlRoot("ReportDefinition")]
+	public class ReportDefinition {
+		public FactuurReportBase FactuurReport { get; set; } = new FactuurReportBase();
+
+		public FactuurReportBase FactuurspecificatieReport { get; set; } = new FactuurReportBase();
+
+		/// <summary>
+		/// True for a template the office made itself, false for one that came with the program.
+		/// </summary>
+		[XmlAttribute]
+		public bool IsEigenFactuursjabloon { get; set; }
+
+		/// <summary>
+		/// Set by the designer when the layout is edited; not stored.
+		/// </summary>
+		[XmlIgnore]
+		public bool HasChanges { get; set; }
+
+		public string ToXml() {
+			var serializer = new XmlSerializer(typeof(ReportDefinition));
+			using(var writer = new StringWriter()) {
+				serializer.Serialize(writer, this);
+				return writer.ToString();
+			}
+		}
+
+		/// <summary>
+		/// Reads a layout from its XML and restores the links the XML does not hold.
+		/// </summary>
+		public static ReportDefinition ReadFromXml(string xml) {
+			var serializer = new XmlSerializer(typeof(ReportDefinition));
+			ReportDefinition reportDefinition;
+			using(var reader = new StringReader(xml))
+				reportDefinition = (ReportDefinition)serializer.Deserialize(reader);
+			reportDefinition.FactuurReport?.OnDeserialized(reportDefinition);
+			reportDefinition.FactuurspecificatieReport?.OnDeserialized(reportDefinition);
+			return reportDefinition;
+		}
+
+		/// <summary>
+		/// A deep copy, made through the XML the layout is stored in.
+		/// </summary>
+		public ReportDefinition Clone() {
+			var clone = ReadFromXml(ToXml());
+			clone.HasChanges = HasChanges;
+			return clone;
+		}
+	}
 }

@@ -20,6 +20,18 @@ namespace BRANODEX.Facturatie.Domain
 
         FactuurtotaalKop = 5,
 
-        FactuurtotaalExpression = 6
+        FactuurtotaalExpression = 6,
+
+        TekstRegel = 7,
+
+        VariabeleFormule = 8,
+
+        FactuurRegel = 9,
+
+        FactuurTotaal = 10,
+
+        Hoofdgroepering = 11,
+
+        Klantgroepering = 12
     }
 }

@@ -1,6 +1,5 @@
 using System;
 
-using BRANODEX.Services;
 
 namespace BRANODEX.Facturatie.Domain {
 	/// <summary>

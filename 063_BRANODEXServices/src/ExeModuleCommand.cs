@@ -1,8 +1,5 @@
-using BRANODEX.Analyse;
-using BRANODEX.Base.Forms.Dialogs;
 using BRANODEX.Configuration;
 using BRANODEX.Domain;
-using BRANODEX.Domain.Services;
 using BRANODEX.Security;
 using System;
 using System.Diagnostics;

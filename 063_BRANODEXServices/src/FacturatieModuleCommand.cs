@@ -1,6 +1,5 @@
 using BRANODEX.Configuration;
 using BRANODEX.Domain;
-using BRANODEX.Domain.Services;
 using BRANODEX.Security;
 using System;
 using System.Diagnostics;

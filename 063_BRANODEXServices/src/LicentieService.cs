@@ -100,12 +100,12 @@ namespace BRANODEX.Services
             if (licentieReader == null)
                 return null;
             bool hasPmVet = licentieReader.HasModule(licentieID.ToString());
-            // DaysLeft returns Int32.MinValue when the module has not started, which must stay out
-            // of AddDays below.
+            // DaysLeft returns Int32.MinValue when the module has not started; such a module gets
+            // no end date (and so is not valid yet) instead of reaching AddDays below.
             int daysLeft = licentieReader.DaysLeft(licentieID.ToString());
             // The end date is today plus the days left, so it is recomputed relative to the day of
             // loading.
-            DateTime? endDate = hasPmVet ? DateTime.Today.AddDays(daysLeft) : (DateTime?)null;
+            DateTime? endDate = hasPmVet && daysLeft != Int32.MinValue ? DateTime.Today.AddDays(daysLeft) : (DateTime?)null;
             int numberOfLicences = hasPmVet ? licentieReader.NumberOfLicences(licentieID.ToString()) : 0;
             int seats = hasPmVet ? licentieReader.Seats(licentieID.ToString()) : 0;
             return new Licentie(licentieID, hasPmVet, endDate, numberOfLicences, seats);

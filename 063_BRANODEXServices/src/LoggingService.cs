@@ -1,5 +1,4 @@
 using Microsoft.Practices.EnterpriseLibrary.Logging;
-using Microsoft.Practices.EnterpriseLibrary.Logging.Configuration;
 using Microsoft.Practices.EnterpriseLibrary.Logging.Formatters;
 using Microsoft.Practices.EnterpriseLibrary.Logging.Filters;
 using Microsoft.Practices.EnterpriseLibrary.Logging.TraceListeners;
@@ -44,7 +43,9 @@ namespace BRANODEX.Services
             if (String.IsNullOrEmpty(logPath))
                 logPath = "Logging";
 
-            string assemblyLocation = Assembly.GetEntryAssembly().Location;
+            // A host without an entry assembly (an Office add-in, a test runner) logs under the
+            // name of its application domain.
+            string assemblyLocation = Assembly.GetEntryAssembly()?.Location ?? AppDomain.CurrentDomain.FriendlyName;
             // For an entry assembly at C:\App\Client.exe the log becomes Logging\Client.log.
             LogPath = String.Format("{0}.log", Path.GetFileNameWithoutExtension(assemblyLocation));
             LogPath = Path.Combine(logPath, LogPath);

@@ -136,7 +136,7 @@ namespace BRANODEX.Services
         }
 
         [PermissionSet(SecurityAction.LinkDemand, Name = "FullTrust")]
-        public ModuleApp(string naam, string filePath, string fileName, LicentieID[] requiredLicentieIDs)
+        public ModuleApp(string naam, string filePath, string fileName, params LicentieID[] requiredLicentieIDs)
             : this(naam, filePath, fileName, true, requiredLicentieIDs)
         {
         }
@@ -160,7 +160,7 @@ namespace BRANODEX.Services
         }
 
         [PermissionSet(SecurityAction.LinkDemand, Name = "FullTrust")]
-        public ModuleApp(string naam, LicentieID[] requiredLicentieIDs)
+        public ModuleApp(string naam, params LicentieID[] requiredLicentieIDs)
             :this(naam, null, null, false ,requiredLicentieIDs)
         {
         }

@@ -1,13 +1,10 @@
 using BRANODEX.Configuration;
 using BRANODEX.Domain;
-using BRANODEX.Domain.Structs;
 using System;
 using System.Collections.Generic;
 using System.Data.Entity;
 using System.Linq;
 using System.Windows;
-using BRANODEX.Domain.Helpers;
-using PM.Security;
 using System.Data;
 
 namespace BRANODEX.Services

@@ -1,7 +1,5 @@
 using BRANODEX.Configuration;
 using BRANODEX.Domain;
-using BRANODEX.Domain.Helpers;
-using BRANODEX.Domain.Structs;
 using System.Data.Entity;
 using System.Net.NetworkInformation;
 using System.Windows;
@@ -24,7 +22,14 @@ namespace BRANODEX.Services
         GebruikerNietAangemeld = 1,
         PersoneelslidNietActief = 2,
         TeVeelActievePersoneelsleden = 3,
-        AangemeldOpAndereComputer = 4
+        AangemeldOpAndereComputer = 4,
+
+        // Names the sign-in screens use.
+        PasswordIncorrect = OngeldigeCredentials,
+        IsNotActive = PersoneelslidNietActief,
+        ConcurrentUsageExceed = TeVeelActievePersoneelsleden,
+        MultiLogin = AangemeldOpAndereComputer,
+        EmployeeNotFound = 5
     }
 
     public enum OfficeComponent

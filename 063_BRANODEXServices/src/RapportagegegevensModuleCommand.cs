@@ -1,4 +1,3 @@
-using BRANODEX.Analyse;
 using BRANODEX.Domain;
 using BRANODEX.Security;
 using System;

@@ -1,6 +1,5 @@
 using BRANODEX.Configuration;
 using BRANODEX.Domain;
-using BRANODEX.Dto.Security;
 using BRANODEX.Security;
 using System;
 using System.Diagnostics;

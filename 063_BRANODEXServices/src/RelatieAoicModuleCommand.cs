@@ -1,7 +1,5 @@
-using BRANODEX.Base.Forms.Dialogs;
 using BRANODEX.Configuration;
 using BRANODEX.Domain;
-using BRANODEX.Domain.Services;
 using BRANODEX.Security;
 using System;
 using System.Linq;

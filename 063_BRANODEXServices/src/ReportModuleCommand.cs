@@ -1,7 +1,6 @@
 using System;
 using System.Diagnostics;
 using BRANODEX.Domain;
-using BRANODEX.Dto.Security;
 
 using BRANODEX.Security;
 using System.Runtime.InteropServices;
@@ -35,6 +34,14 @@ namespace BRANODEX.Services
             }
 
             return base.CanStart(relatie);
+        }
+
+        /// <summary>
+        /// The report module has no program of its own (its ModuleApp names no file); a report is
+        /// opened with OpenRapport.
+        /// </summary>
+        public override void Start(Relatie relatie)
+        {
         }
 
         public void OpenRapport(Relatie relatie, string rapportPath)

@@ -1,5 +1,4 @@
 using BRANODEX.Domain;
-using BRANODEX.Synchronization.Crm;
 
 namespace BRANODEX.Synchronization.PmOnline
 {

@@ -1,8 +1,6 @@
 using BRANODEX.Domain;
 using BRANODEX.Online;
 using BRANODEX.Online.Crm;
-using BRANODEX.Online.Crm.Extensions;
-using BRANODEX.Synchronization.Crm;
 using System;
 using System.Linq;
 using System.Threading;

@@ -1,6 +1,5 @@
 using BRANODEX.Configuration;
 using BRANODEX.Domain;
-using BRANODEX.Synchronization.Crm;
 using System.Collections.Generic;
 using System.Data.Entity;
 using System.Linq;

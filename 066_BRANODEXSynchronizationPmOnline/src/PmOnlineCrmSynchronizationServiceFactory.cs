@@ -1,4 +1,3 @@
-using BRANODEX.Synchronization.Crm;
 using System.Collections.Generic;
 
 namespace BRANODEX.Synchronization.PmOnline

@@ -19,8 +19,8 @@ namespace BRANODEX.Synchronization.PmOnline
     internal static class RelatieAdresExtensions
     {
         /// <summary>
-        /// Translates the local address type id to the CRM enum, and ids outside 1 to 4 become
-        /// AddressType.None.
+        /// Translates the local address type id (AdresType: Vestiging, Post, Factuur, Statutair) to
+        /// the CRM enum, and ids outside 1 to 4 become AddressType.NotSet.
         /// </summary>
         public static AddressType MapToAddressType(this RelatieAdres relatieAdres)
         {
@@ -31,15 +31,15 @@ namespace BRANODEX.Synchronization.PmOnline
             switch (relatieAdres.AdresTypeID)
             {
                 case 1:
-                    return AddressType.Bezoekadres;
+                    return AddressType.Registered;
                 case 2:
-                    return AddressType.Postadres;
+                    return AddressType.Postal;
                 case 3:
-                    return AddressType.Correspondentieadres;
+                    return AddressType.Invoice;
                 case 4:
-                    return AddressType.Factuuradres;
+                    return AddressType.Statutory;
                 default:
-                    return AddressType.None;
+                    return AddressType.NotSet;
             }
         }
 
@@ -66,7 +66,7 @@ namespace BRANODEX.Synchronization.PmOnline
             {
                 throw new ArgumentNullException(nameof(accountAddress));
             }
-            // Two addresses of unknown type both map to None and therefore count as equal.
+            // Two addresses of unknown type both map to NotSet and therefore count as equal.
             return relatieAdres.MapToAddressType() == accountAddress.AddressType;
         }
     }

@@ -1,7 +1,6 @@
 Partial Module TallanoMain
 
 
-    Public Property pPeriode As Integer
 
 #Region "Fill Staat13"
     Public Function FillStaat13(ByVal nJaar As Integer, ByVal InclAkk As Boolean, ByVal Mutatie As Boolean,

@@ -1048,7 +1048,7 @@ Partial Module TallanoMain
         'en restwaarde kolom => 0
         '-------------------------------
 
-        Dim afvoerDatum As Date? = drTallano.NullableValueOf(Of Date?)("AfvoerDatum", Nothing)
+        Dim afvoerDatum As Date? = drTallano.NullableValueOf(Of Date?)("AfvoerDatum", CType(Nothing, Date?))
 
         ' A disposal counts only if it falls on or before the last row's end date.
         If afvoerDatum IsNot Nothing _
@@ -1148,7 +1148,7 @@ Partial Module TallanoMain
             'restwaarde => 0
             AT(teAfschrijvenRegelNum).RestwaardeFisc = 0
 
-            AT(teAfschrijvenRegelNum).Opmerking += String.Format("{0} - {1}", drTallano.ValueOf(Of String)("afvoerReden", Nothing), drTallano.ValueOf(Of Double)("VerkoopBedrag", 0.0).ToString("c"))
+            AT(teAfschrijvenRegelNum).Opmerking += String.Format("{0} - {1}", drTallano.ValueOf(Of String)("afvoerReden", CType(Nothing, String)), drTallano.ValueOf(Of Double)("VerkoopBedrag", 0.0).ToString("c"))
 
             ' After disposal all values are 0, and the cumulative amounts stay at their disposal
             ' level.

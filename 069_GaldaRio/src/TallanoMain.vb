@@ -19,7 +19,7 @@ Partial Module TallanoMain
    ''' without a version number.
    ''' </summary>
    Public Boodschap As Melding = New Melding(("GaldaRio" & TallanoVersie))
-   Public Conn1 As New System.Data.OleDb.OleDbConnection
+   Public Conn1 As System.Data.OleDb.OleDbConnection = NewConnection()
    Private mutatiesDone As Boolean = False
    Private dsMut As New DataSet
    Private mutatieMatrix As New DataMatrix
@@ -72,6 +72,16 @@ Partial Module TallanoMain
    Private afschrijvingFisc As Double
    Private afschrijvingBE As Double
 
+	''' <summary>
+	''' Mono has no OLE DB: its OleDb constructors throw NotImplementedException and the half-made
+	''' object's finalizer throws again, ending the process. There Conn1 stays Nothing, so the
+	''' module (and Main with its licence check) still starts and only the data access fails.
+	''' </summary>
+	Private Function NewConnection() As System.Data.OleDb.OleDbConnection
+		If Type.GetType("Mono.Runtime") IsNot Nothing Then Return Nothing
+		Return New System.Data.OleDb.OleDbConnection
+	End Function
+
 	<STAThread()>
 	Public Sub Main(ByVal args As String())
 		Dim version As Version = System.Reflection.Assembly.Load(System.Reflection.Assembly.GetExecutingAssembly.FullName).GetName.Version
@@ -79,9 +89,14 @@ Partial Module TallanoMain
 		versionBuilder.AppendFormat("{0}.{1}.{2}", version.Major, version.Minor, version.Build)
 		TallanoVersie = versionBuilder.ToString
 		ConfigService.Current.RaiseException = False
-		TallanoLicentie = LicentieService.Current.GetLicentie(LicentieID.Application_GaldaRio)
-		' Without a licence the message is shown and the program ends before any data folder is
-		' touched.
+		' Without a licence (also when the licence file is missing or invalid) the message is shown
+		' and the program ends before any data folder is touched.
+		Try
+			TallanoLicentie = LicentieService.Current.GetLicentie(LicentieID.Application_GaldaRio)
+		Catch ex As LicentieException
+			Boodschap.Show(ex.Message, "Licentie", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+			Exit Sub
+		End Try
 		If Not TallanoLicentie.HasLicentie Then
 			Boodschap.Show(TallanoLicentie.InformationMessage, "Licentie", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
 			Exit Sub

@@ -500,12 +500,13 @@ Public Class frmAfschrijf
         ' The workbook is closed and released before Excel quits. The forced collection then
         ' releases the remaining COM references, such as WorkSheet, so the Excel process can end.
         WorkBook.Close()
-        Marshal.ReleaseComObject(WorkBook)
+        ' The Excel stand-in (no COM here) hands out plain objects, which ReleaseComObject rejects.
+        If Marshal.IsComObject(WorkBook) Then Marshal.ReleaseComObject(WorkBook)
 
         WorkBook = Nothing
         WorkSheet = Nothing
         excel_app.Quit()
-        Marshal.ReleaseComObject(excel_app)
+        If Marshal.IsComObject(excel_app) Then Marshal.ReleaseComObject(excel_app)
         excel_app = Nothing
 
         GC.Collect()

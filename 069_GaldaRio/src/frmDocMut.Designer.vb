@@ -231,7 +231,7 @@ Partial Class frmDocMut
 		'
 		'PictureBox1
 		'
-		Me.PictureBox1.Image = My.Resources.GaldaRio48
+		Me.PictureBox1.Image = My.Resources.Resources.GaldaRio48
 		Me.PictureBox1.Location = New System.Drawing.Point(3, 3)
 		Me.PictureBox1.Name = "PictureBox1"
 		Me.PictureBox1.Size = New System.Drawing.Size(48, 48)
@@ -241,7 +241,7 @@ Partial Class frmDocMut
 		'
 		'Panel21
 		'
-		Me.Panel21.BackgroundImage = My.Resources.WelraLor200x45
+		Me.Panel21.BackgroundImage = My.Resources.Resources.WelraLor200x45
 		Me.Panel21.BackgroundImageLayout = System.Windows.Forms.ImageLayout.None
 		Me.Panel21.Dock = System.Windows.Forms.DockStyle.Right
 		Me.Panel21.Location = New System.Drawing.Point(550, 0)

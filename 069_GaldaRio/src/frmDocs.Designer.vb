@@ -111,7 +111,7 @@ Partial Class frmDocs
     '
     'Panel3
     '
-    Me.Panel3.BackgroundImage = My.Resources.WelraLor200x45
+    Me.Panel3.BackgroundImage = My.Resources.Resources.WelraLor200x45
     Me.Panel3.BackgroundImageLayout = System.Windows.Forms.ImageLayout.None
     Me.Panel3.Dock = System.Windows.Forms.DockStyle.Right
     Me.Panel3.Location = New System.Drawing.Point(461, 0)
@@ -133,7 +133,7 @@ Partial Class frmDocs
     '
     'PictureBox1
     '
-    Me.PictureBox1.Image = My.Resources.GaldaRio48
+    Me.PictureBox1.Image = My.Resources.Resources.GaldaRio48
     Me.PictureBox1.Location = New System.Drawing.Point(4, 2)
     Me.PictureBox1.Name = "PictureBox1"
     Me.PictureBox1.Size = New System.Drawing.Size(48, 48)

@@ -281,7 +281,7 @@ Partial Class frmFiscaal
         '
         'Panel3
         '
-        Me.Panel3.BackgroundImage = My.Resources.WelraLor200x45
+        Me.Panel3.BackgroundImage = My.Resources.Resources.WelraLor200x45
         Me.Panel3.BackgroundImageLayout = System.Windows.Forms.ImageLayout.None
         Me.Panel3.Dock = System.Windows.Forms.DockStyle.Right
         Me.Panel3.Location = New System.Drawing.Point(440, 0)
@@ -332,7 +332,7 @@ Partial Class frmFiscaal
         '
         'PictureBox1
         '
-        Me.PictureBox1.Image = My.Resources.GaldaRio48
+        Me.PictureBox1.Image = My.Resources.Resources.GaldaRio48
         Me.PictureBox1.Location = New System.Drawing.Point(3, 2)
         Me.PictureBox1.Margin = New System.Windows.Forms.Padding(2)
         Me.PictureBox1.Name = "PictureBox1"

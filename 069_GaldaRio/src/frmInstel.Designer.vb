@@ -988,7 +988,7 @@ Partial Class frmInstel
         '
         'Panel8
         '
-        Me.Panel8.BackgroundImage = My.Resources.WelraLor200x45
+        Me.Panel8.BackgroundImage = My.Resources.Resources.WelraLor200x45
         Me.Panel8.BackgroundImageLayout = System.Windows.Forms.ImageLayout.None
         Me.Panel8.Dock = System.Windows.Forms.DockStyle.Right
         Me.Panel8.Location = New System.Drawing.Point(976, 0)
@@ -1011,7 +1011,7 @@ Partial Class frmInstel
         '
         'PictureBox1
         '
-        Me.PictureBox1.Image = My.Resources.GaldaRio48
+        Me.PictureBox1.Image = My.Resources.Resources.GaldaRio48
         Me.PictureBox1.Location = New System.Drawing.Point(4, 2)
         Me.PictureBox1.Name = "PictureBox1"
         Me.PictureBox1.Size = New System.Drawing.Size(48, 48)

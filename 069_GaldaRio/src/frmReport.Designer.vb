@@ -595,7 +595,7 @@ Partial Class frmReport
         '
         'PictureBox1
         '
-        Me.PictureBox1.Image = My.Resources.GaldaRio48
+        Me.PictureBox1.Image = My.Resources.Resources.GaldaRio48
         Me.PictureBox1.Location = New System.Drawing.Point(4, 2)
         Me.PictureBox1.Name = "PictureBox1"
         Me.PictureBox1.Size = New System.Drawing.Size(48, 48)
@@ -605,7 +605,7 @@ Partial Class frmReport
         '
         'Panel7
         '
-        Me.Panel7.BackgroundImage = My.Resources.WelraLor200x45
+        Me.Panel7.BackgroundImage = My.Resources.Resources.WelraLor200x45
         Me.Panel7.BackgroundImageLayout = System.Windows.Forms.ImageLayout.None
         Me.Panel7.Dock = System.Windows.Forms.DockStyle.Right
         Me.Panel7.Location = New System.Drawing.Point(811, 0)

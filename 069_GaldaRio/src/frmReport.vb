@@ -3,6 +3,8 @@ Option Strict Off
 Imports System.Data.OleDb
 Imports System.Data
 Imports Microsoft.Reporting.WinForms
+Imports ReportSort = GaldaRio.frmReport.ReportSortBy
+Imports ReportGroup = GaldaRio.frmReport.ReportGroupBy
 
 ''' <summary>
 ''' Builds the depreciation schedule from the selections on screen. At load it computes a
@@ -10,6 +12,20 @@ Imports Microsoft.Reporting.WinForms
 ''' that work is done.
 ''' </summary>
 Public Class frmReport
+
+    ''' <summary>Order of the assets in the statement (also reached as ReportSort).</summary>
+    Public Enum ReportSortBy
+        DatumAanschaf
+        TallanoCode
+        Omschrijving
+    End Enum
+
+    ''' <summary>Grouping of the standard statement (also reached as ReportGroup).</summary>
+    Public Enum ReportGroupBy
+        Groepen
+        Subgroepen
+        Selectiecodes
+    End Enum
 
 #Region "Variables"
     Dim DS_Calc As New dsAfschrijfStaat

@@ -74,7 +74,7 @@ Partial Class frmReport2
         '
         'PictureBox1
         '
-        Me.PictureBox1.Image = CType(My.Resources.GaldaRio48, System.Drawing.Image)
+        Me.PictureBox1.Image = CType(My.Resources.Resources.GaldaRio48, System.Drawing.Image)
         Me.PictureBox1.Location = New System.Drawing.Point(4, 2)
         Me.PictureBox1.Name = "PictureBox1"
         Me.PictureBox1.Size = New System.Drawing.Size(48, 48)
@@ -84,7 +84,7 @@ Partial Class frmReport2
         '
         'Panel4
         '
-        Me.Panel4.BackgroundImage = CType(My.Resources.WelraLor200x45, System.Drawing.Image)
+        Me.Panel4.BackgroundImage = CType(My.Resources.Resources.WelraLor200x45, System.Drawing.Image)
         Me.Panel4.BackgroundImageLayout = System.Windows.Forms.ImageLayout.None
         Me.Panel4.Dock = System.Windows.Forms.DockStyle.Right
         Me.Panel4.Location = New System.Drawing.Point(746, 0)

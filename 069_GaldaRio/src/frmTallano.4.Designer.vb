@@ -2026,7 +2026,7 @@ Partial Class frmTallano
         'PictureBox1
         '
         Me.PictureBox1.BackgroundImageLayout = System.Windows.Forms.ImageLayout.None
-        Me.PictureBox1.Image = My.Resources.GaldaRio48
+        Me.PictureBox1.Image = My.Resources.Resources.GaldaRio48
         Me.PictureBox1.Location = New System.Drawing.Point(3, 0)
         Me.PictureBox1.Name = "PictureBox1"
         Me.PictureBox1.Size = New System.Drawing.Size(48, 48)
@@ -2068,7 +2068,7 @@ Partial Class frmTallano
         '
         'Panel8
         '
-        Me.Panel8.BackgroundImage = My.Resources.WelraLor200x45
+        Me.Panel8.BackgroundImage = My.Resources.Resources.WelraLor200x45
         Me.Panel8.BackgroundImageLayout = System.Windows.Forms.ImageLayout.None
         Me.Panel8.Dock = System.Windows.Forms.DockStyle.Right
         Me.Panel8.Location = New System.Drawing.Point(811, 0)

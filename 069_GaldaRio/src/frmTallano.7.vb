@@ -6,7 +6,6 @@ Partial Public Class frmTallano
 
 #Region "Variabelen"
 
-    Public Property pTallano As DataTable
 
 #End Region
 

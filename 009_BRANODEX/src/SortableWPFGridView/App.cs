@@ -15,12 +15,10 @@ using System.Web;
 
 
 
-using PMSettings;
 using BRANODEX;
 
 using System.Globalization;
 
-using PM.Select;
 
 
 public class NaturalSort : IComparable {

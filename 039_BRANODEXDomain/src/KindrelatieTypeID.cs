@@ -1,0 +1,10 @@
+namespace BRANODEX.Domain
+{
+    /// <summary>
+    /// The kinds of child relations (KindrelatieType rows).
+    /// </summary>
+    public enum KindrelatieTypeID
+    {
+        WettelijkErkendKind
+    }
+}

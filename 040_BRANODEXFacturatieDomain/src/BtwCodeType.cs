@@ -1,0 +1,34 @@
+using System;
+using System.Collections.ObjectModel;
+using System.ComponentModel;
+using System.ComponentModel.DataAnnotations;
+
+namespace BRANODEX.Facturatie.Domain
+{
+    /// <summary>
+    /// The kind of a VAT code.
+    /// </summary>
+    [DisplayName("BtwCodeType")]
+    [MetadataType(typeof(Metadata))]
+    public class BtwCodeType : EntityBase, IEntity
+    {
+        private int _iD;
+        private string _naam;
+
+        public int ID
+        {
+            get { return _iD; }
+            set { _iD = value; RaisePropertyChanged("ID"); }
+        }
+
+        public string Naam
+        {
+            get { return _naam; }
+            set { _naam = value; RaisePropertyChanged("Naam"); }
+        }
+
+        public class Metadata
+        {
+        }
+    }
+}

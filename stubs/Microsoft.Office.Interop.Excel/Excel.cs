@@ -1,0 +1,291 @@
+// Stand-in for Microsoft.Office.Interop.Excel (Office interop, not served here; there is no Excel and no
+// COM on this machine). Workbooks live in memory; Open reads and SaveAs/Save write .xlsx files through
+// ClosedXML. Application carries the ProgId, so CreateObject("Excel.Application") finds it.
+using System;
+using System.Collections;
+using System.Collections.Generic;
+using System.IO;
+using System.Linq;
+using System.Runtime.InteropServices;
+using ClosedXML.Excel;
+
+namespace Microsoft.Office.Interop.Excel
+{
+    [ProgId("Excel.Application")]
+    public class Application
+    {
+        public Application()
+        {
+            Workbooks = new Workbooks();
+        }
+
+        public Workbooks Workbooks { get; private set; }
+        public bool Visible { get; set; }
+        public bool DisplayAlerts { get; set; }
+        public bool ScreenUpdating { get; set; }
+
+        public void Quit()
+        {
+            Workbooks.Clear();
+        }
+    }
+
+    public class Workbooks : IEnumerable
+    {
+        private readonly List<Workbook> workbooks = new List<Workbook>();
+
+        public int Count { get { return workbooks.Count; } }
+
+        public Workbook Add(object Template = null)
+        {
+            Workbook workbook = Template is string ? Open((string)Template) : new Workbook(null);
+            if (workbook.Sheets.Count == 0) workbook.Sheets.Add();
+            if (!(Template is string)) workbooks.Add(workbook);
+            return workbook;
+        }
+
+        public Workbook Open(string Filename, object UpdateLinks = null, object ReadOnly = null, object Format = null, object Password = null,
+            object WriteResPassword = null, object IgnoreReadOnlyRecommended = null, object Origin = null, object Delimiter = null, object Editable = null,
+            object Notify = null, object Converter = null, object AddToMru = null, object Local = null, object CorruptLoad = null)
+        {
+            if (!System.IO.File.Exists(Filename)) throw new COMException("'" + Filename + "' could not be found.");
+            Workbook workbook = new Workbook(Filename);
+            using (XLWorkbook book = new XLWorkbook(Filename))
+            {
+                foreach (IXLWorksheet sheet in book.Worksheets)
+                {
+                    Worksheet worksheet = workbook.Sheets.Add(sheet.Name);
+                    foreach (IXLCell cell in sheet.CellsUsed())
+                    {
+                        object value = cell.Value;
+                        if (value is DateTime) value = ((DateTime)value).ToOADate();
+                        else if (value is bool || value is string) { }
+                        else if (value != null) value = Convert.ToDouble(value);
+                        if (value is string && ((string)value).Length == 0) continue;
+                        worksheet.SetValue(cell.Address.RowNumber, cell.Address.ColumnNumber, value);
+                    }
+                }
+            }
+            workbooks.Add(workbook);
+            return workbook;
+        }
+
+        internal void Clear()
+        {
+            workbooks.Clear();
+        }
+
+        public IEnumerator GetEnumerator() { return workbooks.GetEnumerator(); }
+    }
+
+    public class Workbook
+    {
+        internal Workbook(string fullName)
+        {
+            FullName = fullName;
+            Sheets = new Sheets();
+        }
+
+        public string FullName { get; private set; }
+        public Sheets Sheets { get; private set; }
+        public Sheets Worksheets { get { return Sheets; } }
+        public bool Saved { get; set; }
+
+        public void Save()
+        {
+            SaveAs(FullName);
+        }
+
+        public void SaveAs(object Filename, object FileFormat = null, object Password = null, object WriteResPassword = null,
+            object ReadOnlyRecommended = null, object CreateBackup = null, object AccessMode = null, object ConflictResolution = null,
+            object AddToMru = null, object TextCodepage = null, object TextVisualLayout = null, object Local = null)
+        {
+            string file = Convert.ToString(Filename);
+            using (XLWorkbook book = new XLWorkbook())
+            {
+                foreach (Worksheet worksheet in Sheets)
+                {
+                    IXLWorksheet sheet = book.Worksheets.Add(worksheet.Name);
+                    foreach (KeyValuePair<Tuple<int, int>, object> cell in worksheet.CellsWithValue)
+                        sheet.Cell(cell.Key.Item1, cell.Key.Item2).Value = cell.Value;
+                }
+                book.SaveAs(file);
+            }
+            FullName = file;
+            Saved = true;
+        }
+
+        public void Close(object SaveChanges = null, object Filename = null, object RouteWorkbook = null)
+        {
+            if (SaveChanges is bool && (bool)SaveChanges) SaveAs(Filename is string ? Filename : FullName);
+        }
+    }
+
+    public class Sheets : IEnumerable
+    {
+        private readonly List<Worksheet> sheets = new List<Worksheet>();
+
+        public int Count { get { return sheets.Count; } }
+
+        /// <summary>Sheet by 1-based number or by name.</summary>
+        public Worksheet this[object Index]
+        {
+            get
+            {
+                if (Index is string) return sheets.First(s => s.Name == (string)Index);
+                return sheets[Convert.ToInt32(Index) - 1];
+            }
+        }
+
+        public Worksheet Add(object Before = null, object After = null, object Count = null, object Type = null)
+        {
+            Worksheet sheet = new Worksheet(Before is string ? (string)Before : "Sheet" + (sheets.Count + 1));
+            sheets.Add(sheet);
+            return sheet;
+        }
+
+        public IEnumerator GetEnumerator() { return sheets.GetEnumerator(); }
+    }
+
+    public class Worksheet
+    {
+        internal readonly Dictionary<Tuple<int, int>, object> values = new Dictionary<Tuple<int, int>, object>();
+
+        internal Worksheet(string name)
+        {
+            Name = name;
+        }
+
+        public string Name { get; set; }
+
+        /// <summary>All cells of the sheet; Cells[row, column] is one cell.</summary>
+        public Range Cells { get { return new Range(this, 1, 1, 1048576, 16384); } }
+
+        /// <summary>Range["A1"], Range["A1:C3"] or Range[cell1, cell2].</summary>
+        public Range Range { get { return Cells; } }
+
+        /// <summary>The block from the first to the last cell that holds a value (A1 when the sheet is empty).</summary>
+        public Range UsedRange
+        {
+            get
+            {
+                if (values.Count == 0) return new Range(this, 1, 1, 1, 1);
+                return new Range(this, values.Keys.Min(k => k.Item1), values.Keys.Min(k => k.Item2), values.Keys.Max(k => k.Item1), values.Keys.Max(k => k.Item2));
+            }
+        }
+
+        internal object GetValue(int row, int column)
+        {
+            object value;
+            return values.TryGetValue(Tuple.Create(row, column), out value) ? value : null;
+        }
+
+        internal void SetValue(int row, int column, object value)
+        {
+            if (value == null || (value is string && ((string)value).Length == 0))
+                values.Remove(Tuple.Create(row, column));
+            else
+                values[Tuple.Create(row, column)] = value is int || value is decimal || value is float || value is long || value is short ? Convert.ToDouble(value) : value is DateTime ? ((DateTime)value).ToOADate() : value;
+        }
+
+        internal Dictionary<Tuple<int, int>, object> CellsWithValue { get { return values; } }
+    }
+
+    public class Range : IEnumerable
+    {
+        private readonly Worksheet sheet;
+        private readonly int firstRow, firstColumn, lastRow, lastColumn;
+
+        internal Range(Worksheet sheet, int firstRow, int firstColumn, int lastRow, int lastColumn)
+        {
+            this.sheet = sheet;
+            this.firstRow = firstRow;
+            this.firstColumn = firstColumn;
+            this.lastRow = lastRow;
+            this.lastColumn = lastColumn;
+        }
+
+        /// <summary>
+        /// [row, column] (1-based, relative to this range), ["A1"] / ["A1:B2"] (addresses on the sheet) or
+        /// [range1, range2] (the block that spans both).
+        /// </summary>
+        public Range this[object Cell1, object Cell2 = null]
+        {
+            get
+            {
+                if (Cell1 is string)
+                {
+                    string[] parts = ((string)Cell1).Split(':');
+                    Range first = Address(parts[0]);
+                    return parts.Length == 1 ? first : Span(first, Address(parts[1]));
+                }
+                if (Cell1 is Range)
+                    return Cell2 == null ? (Range)Cell1 : Span((Range)Cell1, (Range)Cell2);
+                int row = Convert.ToInt32(Cell1);
+                int column = Cell2 == null ? 1 : Convert.ToInt32(Cell2);
+                return new Range(sheet, firstRow + row - 1, firstColumn + column - 1, firstRow + row - 1, firstColumn + column - 1);
+            }
+        }
+
+        private Range Address(string address)
+        {
+            int column = 0, i = 0;
+            address = address.Replace("$", "").ToUpperInvariant();
+            for (; i < address.Length && char.IsLetter(address[i]); i++) column = column * 26 + (address[i] - 'A' + 1);
+            int row = int.Parse(address.Substring(i));
+            return new Range(sheet, row, column, row, column);
+        }
+
+        private Range Span(Range a, Range b)
+        {
+            return new Range(sheet, Math.Min(a.firstRow, b.firstRow), Math.Min(a.firstColumn, b.firstColumn), Math.Max(a.lastRow, b.lastRow), Math.Max(a.lastColumn, b.lastColumn));
+        }
+
+        public Range Cells { get { return this; } }
+        public Range Rows { get { return this; } }
+        public Range Columns { get { return new Range(sheet, firstRow, firstColumn, firstRow, lastColumn) { countColumns = true }; } }
+        private bool countColumns;
+
+        /// <summary>Rows in the range (or columns, for Columns).</summary>
+        public int Count { get { return countColumns ? lastColumn - firstColumn + 1 : lastRow - firstRow + 1; } }
+        public int Row { get { return firstRow; } }
+        public int Column { get { return firstColumn; } }
+        public Worksheet Worksheet { get { return sheet; } }
+
+        /// <summary>One cell: its value; more cells: a 1-based object[rows, columns].</summary>
+        public object Value2
+        {
+            get
+            {
+                if (firstRow == lastRow && firstColumn == lastColumn) return sheet.GetValue(firstRow, firstColumn);
+                object[,] values = (object[,])Array.CreateInstance(typeof(object), new[] { lastRow - firstRow + 1, lastColumn - firstColumn + 1 }, new[] { 1, 1 });
+                foreach (KeyValuePair<Tuple<int, int>, object> cell in sheet.CellsWithValue)
+                {
+                    if (cell.Key.Item1 >= firstRow && cell.Key.Item1 <= lastRow && cell.Key.Item2 >= firstColumn && cell.Key.Item2 <= lastColumn)
+                        values[cell.Key.Item1 - firstRow + 1, cell.Key.Item2 - firstColumn + 1] = cell.Value;
+                }
+                return values;
+            }
+            set
+            {
+                object[,] values = value as object[,];
+                for (int r = firstRow; r <= lastRow; r++)
+                    for (int c = firstColumn; c <= lastColumn; c++)
+                        sheet.SetValue(r, c, values == null ? value : values[values.GetLowerBound(0) + r - firstRow, values.GetLowerBound(1) + c - firstColumn]);
+            }
+        }
+
+        public object Value
+        {
+            get { return Value2; }
+            set { Value2 = value; }
+        }
+
+        public IEnumerator GetEnumerator()
+        {
+            for (int r = firstRow; r <= lastRow; r++)
+                for (int c = firstColumn; c <= lastColumn; c++)
+                    yield return new Range(sheet, r, c, r, c);
+        }
+    }
+}

@@ -1,0 +1,226 @@
+// Stand-in for Microsoft.Reporting.WinForms.LocalReport and ReportPageSettings
+// (Microsoft.ReportViewer.WinForms), which are not served here. It loads the RDLC definition
+// (embedded resource or file), checks parameters and data sources against it and hands the rows
+// of each data set of the definition to the viewer.
+using System;
+using System.Collections;
+using System.Collections.Generic;
+using System.ComponentModel;
+using System.Data;
+using System.Drawing.Printing;
+using System.Globalization;
+using System.IO;
+using System.Linq;
+using System.Reflection;
+using System.Runtime.CompilerServices;
+using System.Windows.Forms;
+using System.Xml.Linq;
+
+namespace Microsoft.Reporting.WinForms
+{
+    public sealed class ReportPageSettings
+    {
+        internal ReportPageSettings(PaperSize paperSize, Margins margins)
+        {
+            PaperSize = paperSize;
+            Margins = margins;
+        }
+
+        public PaperSize PaperSize { get; private set; }
+        public Margins Margins { get; private set; }
+        public bool IsLandscape { get { return PaperSize.Width > PaperSize.Height; } }
+    }
+
+    public sealed class LocalReport
+    {
+        private string embeddedResource;
+        private Assembly resourceAssembly;
+        private string reportPath;
+        private XDocument definition;
+        private readonly Dictionary<string, ReportParameter> parameters = new Dictionary<string, ReportParameter>(StringComparer.OrdinalIgnoreCase);
+
+        public LocalReport()
+        {
+            DataSources = new ReportDataSourceCollection();
+        }
+
+        public ReportDataSourceCollection DataSources { get; private set; }
+
+        public string DisplayName { get; set; }
+
+        /// <summary>The resource is looked up in the assembly that sets this property, as the real viewer does.</summary>
+        public string ReportEmbeddedResource
+        {
+            get { return embeddedResource; }
+            [MethodImpl(MethodImplOptions.NoInlining)]
+            set
+            {
+                embeddedResource = value;
+                resourceAssembly = Assembly.GetCallingAssembly();
+                reportPath = null;
+                definition = null;
+            }
+        }
+
+        public string ReportPath
+        {
+            get { return reportPath; }
+            set
+            {
+                reportPath = value;
+                embeddedResource = null;
+                definition = null;
+            }
+        }
+
+        public void SetParameters(ReportParameter parameter)
+        {
+            SetParameters(new[] { parameter });
+        }
+
+        public void SetParameters(IEnumerable<ReportParameter> parameters)
+        {
+            var declared = Definition().Descendants().Where(e => e.Name.LocalName == "ReportParameter")
+                .Select(e => (string)e.Attribute("Name")).ToList();
+            foreach (ReportParameter p in parameters)
+            {
+                if (!declared.Contains(p.Name, StringComparer.OrdinalIgnoreCase))
+                    throw new LocalProcessingException("An error occurred during local report processing.",
+                        new ArgumentException(string.Format("An attempt was made to set a report parameter '{0}' that is not defined in this report.", p.Name)));
+                this.parameters[p.Name] = p;
+            }
+        }
+
+        public void Refresh()
+        {
+            definition = null;
+        }
+
+        public ReportPageSettings GetDefaultPageSettings()
+        {
+            XDocument def = Definition();
+            int width = ToHundredthsInch(Value(def, "PageWidth"), 827);
+            int height = ToHundredthsInch(Value(def, "PageHeight"), 1169);
+            var margins = new Margins(ToHundredthsInch(Value(def, "LeftMargin"), 0), ToHundredthsInch(Value(def, "RightMargin"), 0),
+                ToHundredthsInch(Value(def, "TopMargin"), 0), ToHundredthsInch(Value(def, "BottomMargin"), 0));
+            return new ReportPageSettings(new PaperSize("Custom", width, height), margins);
+        }
+
+        /// <summary>
+        /// Renders the processed report as text whatever format is asked: the parameters, then each data set as
+        /// lines of tab-separated values.
+        /// </summary>
+        public byte[] Render(string format, string deviceInfo, out string mimeType, out string encoding,
+            out string fileNameExtension, out string[] streams, out Warning[] warnings)
+        {
+            var text = new System.Text.StringBuilder();
+            text.AppendLine(DisplayName);
+            foreach (KeyValuePair<string, string> p in ParameterValues())
+                text.AppendLine(p.Key + ": " + p.Value);
+            foreach (DataTable table in ProcessDataSets())
+            {
+                text.AppendLine().AppendLine(table.TableName);
+                text.AppendLine(string.Join("\t", table.Columns.Cast<DataColumn>().Select(c => c.ColumnName)));
+                foreach (DataRow row in table.Rows)
+                    text.AppendLine(string.Join("\t", row.ItemArray.Select(v => Convert.ToString(v, CultureInfo.CurrentCulture))));
+            }
+            mimeType = "text/plain";
+            encoding = "utf-8";
+            fileNameExtension = "txt";
+            streams = new string[0];
+            warnings = new[] { new Warning("The " + format + " format is rendered as text.") };
+            return System.Text.Encoding.UTF8.GetBytes(text.ToString());
+        }
+
+        /// <summary>Parameter values as set, in the order the definition declares them.</summary>
+        internal IList<KeyValuePair<string, string>> ParameterValues()
+        {
+            var result = new List<KeyValuePair<string, string>>();
+            foreach (XElement p in Definition().Descendants().Where(e => e.Name.LocalName == "ReportParameter"))
+            {
+                string name = (string)p.Attribute("Name");
+                ReportParameter value;
+                bool nullable = string.Equals(Value(p, "Nullable"), "true", StringComparison.OrdinalIgnoreCase)
+                             || string.Equals(Value(p, "AllowBlank"), "true", StringComparison.OrdinalIgnoreCase);
+                if (!parameters.TryGetValue(name, out value) && !nullable && p.Descendants().All(e => e.Name.LocalName != "DefaultValue"))
+                    throw new LocalProcessingException(string.Format("The '{0}' parameter is missing a value", name));
+                result.Add(new KeyValuePair<string, string>(name, value == null ? null : string.Join(", ", value.Values.Cast<string>())));
+            }
+            return result;
+        }
+
+        /// <summary>One table per data set of the definition, with its fields as columns, filled from the matching data source.</summary>
+        internal IList<DataTable> ProcessDataSets()
+        {
+            var tables = new List<DataTable>();
+            foreach (XElement ds in Definition().Descendants().Where(e => e.Name.LocalName == "DataSet"))
+            {
+                string name = (string)ds.Attribute("Name");
+                ReportDataSource source = DataSources[name];
+                if (source == null)
+                    throw new LocalProcessingException(string.Format("A data source instance has not been supplied for the data source '{0}'.", name));
+                var table = new DataTable(name);
+                var fields = ds.Descendants().Where(e => e.Name.LocalName == "Field")
+                    .Select(f => new { Name = (string)f.Attribute("Name"), DataField = Value(f, "DataField") ?? (string)f.Attribute("Name") }).ToList();
+                foreach (var f in fields) table.Columns.Add(f.Name, typeof(object));
+                IEnumerable list = source.Value == null ? null : ListBindingHelper.GetList(source.Value) as IEnumerable;
+                if (list != null)
+                {
+                    foreach (object item in list)
+                    {
+                        PropertyDescriptorCollection props = TypeDescriptor.GetProperties(item);
+                        DataRow row = table.NewRow();
+                        foreach (var f in fields)
+                        {
+                            PropertyDescriptor pd = props.Find(f.DataField, true);
+                            row[f.Name] = pd == null ? DBNull.Value : (pd.GetValue(item) ?? DBNull.Value);
+                        }
+                        table.Rows.Add(row);
+                    }
+                }
+                tables.Add(table);
+            }
+            return tables;
+        }
+
+        private XDocument Definition()
+        {
+            if (definition != null) return definition;
+            Stream stream = null;
+            if (!string.IsNullOrEmpty(reportPath) && File.Exists(reportPath))
+                stream = File.OpenRead(reportPath);
+            else if (!string.IsNullOrEmpty(embeddedResource) && resourceAssembly != null)
+                stream = resourceAssembly.GetManifestResourceStream(embeddedResource);
+            if (stream == null)
+                throw new LocalProcessingException(string.Format("The report definition for report '{0}' has not been specified",
+                    embeddedResource ?? reportPath ?? DisplayName));
+            using (stream)
+            {
+                try { definition = XDocument.Load(stream); }
+                catch (System.Xml.XmlException ex) { throw new LocalProcessingException("The definition of the report is invalid.", ex); }
+            }
+            return definition;
+        }
+
+        private static string Value(XContainer parent, string localName)
+        {
+            XElement e = parent.Descendants().FirstOrDefault(d => d.Name.LocalName == localName);
+            return e == null ? null : e.Value;
+        }
+
+        private static int ToHundredthsInch(string size, int fallback)
+        {
+            if (string.IsNullOrEmpty(size)) return fallback;
+            string unit = size.Length > 2 ? size.Substring(size.Length - 2) : "in";
+            double value;
+            if (!double.TryParse(size.Substring(0, size.Length - 2), NumberStyles.Float, CultureInfo.InvariantCulture, out value)) return fallback;
+            switch (unit)
+            {
+                case "cm": return (int)Math.Round(value / 2.54 * 100);
+                case "mm": return (int)Math.Round(value / 25.4 * 100);
+                case "pt": return (int)Math.Round(value / 72 * 100);
+                default: return (int)Math.Round(value * 100);
+            }
+        }
+    }
+}

@@ -1,0 +1,75 @@
+Imports System.IO
+Imports GaldaRio
+Imports Xunit
+
+Namespace GaldaRioTests
+
+    ''' <summary>
+    ''' The screens whose rules run without the Access database: the administration list, the
+    ''' settings screen and the depreciation table of one asset as a report.
+    ''' </summary>
+    <Collection("GaldaRio")>
+    Public Class SchermTests
+
+        <Fact>
+        Public Sub AdministratiesKomenGesorteerdUitAdminXml()
+            ZorgVoorScherm()
+            Dim map As String = Path.Combine(Path.GetTempPath(), "galdario" & Guid.NewGuid().ToString("N"))
+            Directory.CreateDirectory(map)
+            Dim adm As New Admin
+            adm.Tables(0).Rows.Add("B2", "Beta BV")
+            adm.Tables(0).Rows.Add("A1", "Alfa BV")
+            adm.WriteXml(Path.Combine(map, "admin.xml"))
+            ' The program names it map & "\admin.xml"; without MONO_IOMAP that is one file name.
+            If Not File.Exists(map & "\admin.xml") Then File.Copy(Path.Combine(map, "admin.xml"), map & "\admin.xml")
+            TallanoMain.pSubDir = map
+            Dim f As New frmKeuze
+            f.Show()
+            Assert.Equal({"<Bladeren>", "<Nieuw>", "A1 - Alfa BV", "B2 - Beta BV", "<Nieuw>"}, f.cboKeuze.Items.Cast(Of String)())
+            Assert.False(f.btnDelete.Enabled)
+            f.cboKeuze.SelectedIndex = 1
+            Assert.True(f.grpNieuw.Visible)
+            Assert.False(f.grpSelecteer.Visible)
+            f.Hide()
+        End Sub
+
+        <Fact>
+        Public Sub InstellingenVolgenMethodeEnBoekjaar()
+            ZorgVoorScherm()
+            TallanoMain.pBedrijf = "Test BV" : TallanoMain.pMethode = "2" : TallanoMain.pCalc = "1" : TallanoMain.pPeriode = 4
+            TallanoMain.pAfrond = "2" : TallanoMain.pGroepeer = "1" : TallanoMain.pFormaat = "4" : TallanoMain.pPass = "GEHEIM"
+            TallanoMain.pMaxBedrag = "450" : TallanoMain.pBoekperiode = "2024-03" : TallanoMain.pBoekjaar = False
+            TallanoMain.pBoekBegin = "1-7" : TallanoMain.pBoekEind = "30-6" : TallanoMain.pInitG = True
+            Dim f As New frmInstel
+            f.Show()
+            Assert.True(f.rbAfschrijf3.Checked)
+            Assert.False(f.grpCalc.Enabled)
+            Assert.True(f.rbCalc2.Checked)
+            Assert.True(f.rbPeriode3.Checked)
+            Assert.False(f.grpPeriode.Enabled)
+            Assert.Equal({1D, 7D, 30D, 6D}, {f.nudBeginDag.Value, f.nudBeginMnd.Value, f.nudEindDag.Value, f.nudEindMnd.Value})
+            f.nudEindMnd.Value = 2
+            Assert.Equal(CDec(Date.DaysInMonth(Now.Year, 2)), f.nudEindDag.Value)
+            f.rbAfschrijf1.Checked = True
+            Assert.True(f.grpCalc.Enabled)
+            Assert.True(f.rbCalc1.Checked)
+            f.Hide()
+        End Sub
+
+        <Fact>
+        Public Sub AfschrijfstaatPerJaarVoorHetRapport()
+            Dim r = NieuwActief()
+            TallanoMain.pAfrond = "1"
+            Dim f As New frmTabel With {.pAf1 = r, .pMutatie = False, .pMethode = "Lineair"}
+            f.Show()
+            Dim staat As DataTable = f.ReportViewer1.LocalReport.DataSources("dsTabel_Staat13").Value
+            Assert.Equal("GaldaRio.rvAfschrStaat12Per.rdlc", f.ReportViewer1.LocalReport.ReportEmbeddedResource)
+            Assert.Equal({2020, 2021}, staat.Rows.Cast(Of DataRow).Select(Function(x) CInt(x("Jaar"))))
+            Assert.Equal(500.0, staat.Rows(0)("Col12"))
+            Assert.Equal({6000.0, 6000.0}, {staat.Rows(0)("Totaal"), staat.Rows(0)("Boekwaarde")})
+            Assert.Equal(0.0, staat.Rows(1)("Boekwaarde"))
+            f.Hide()
+        End Sub
+    End Class
+
+End Namespace
