@@ -9,6 +9,6 @@ namespace BRANODEX.CompositeControls
         Version9Database,
         NotPmDatabase,
         NoConnection,
-
+        Version10Database,
     }
 }

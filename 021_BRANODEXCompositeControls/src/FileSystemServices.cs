@@ -4,7 +4,6 @@ using System.Collections.Generic;
 using System.Linq;
 using System.Runtime.InteropServices;
 using BRANODEX.Base;
-using BRANODEX.Base.Services;
 
 namespace BRANODEX.CompositeControls
 {

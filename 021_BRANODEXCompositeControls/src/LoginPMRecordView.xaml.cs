@@ -1,7 +1,6 @@
 using System.Windows;
 using System.Windows.Controls;
 using System.Windows.Input;
-using BRANODEX.Base.Dialogs.ViewModel;
 using System.Windows.Interop;
 
 namespace BRANODEX.CompositeControls

@@ -1,7 +1,6 @@
 using System.Windows;
 using System.Windows.Controls;
 using System.Windows.Interop;
-using BRANODEX.Base.Dialogs.ViewModel;
 
 namespace BRANODEX.CompositeControls
 {

@@ -2,8 +2,6 @@ using System.Windows;
 using System.Windows.Controls;
 using System.Windows.Input;
 using System.Windows.Media.Animation;
-using BRANODEX.Base.Database;
-using BRANODEX.Base.UI;
 
 namespace BRANODEX.CompositeControls
 {

@@ -283,7 +283,7 @@ namespace BRANODEX.CompositeControls
       private void TestConnection()
       {
          if (ValidateConnection())
-            Show.Dialog.Information("De verbinding met de database is gelukt!", this);
+            CompositeControls.Show.Dialog.Information("De verbinding met de database is gelukt!", this);
       }
 
       public ICommand ConfirmCommand { get; private set; }
@@ -387,13 +387,13 @@ namespace BRANODEX.CompositeControls
          Mouse.OverrideCursor = null;
          if (database.DatabaseType == DatabaseType.NotPmDatabase)
          {
-            Show.Dialog.Error(database.ErrorMessage, this);
+            CompositeControls.Show.Dialog.Error(database.ErrorMessage, this);
             return false;
          }
 
          if (database.DatabaseType == DatabaseType.NoConnection)
          {
-            Show.Dialog.Error(database.ErrorMessage, database.Exception.ToString(), this);
+            CompositeControls.Show.Dialog.Error(database.ErrorMessage, database.Exception.ToString(), this);
             return false;
          }
 
@@ -404,7 +404,7 @@ namespace BRANODEX.CompositeControls
          }
          catch (Exception exception)
          {
-            Show.Dialog.Error("Het is niet gelukt een ODBC verbinding te maken", exception.ToString(), false, this);
+            CompositeControls.Show.Dialog.Error("Het is niet gelukt een ODBC verbinding te maken", exception.ToString(), false, this);
             return false;
          }
          finally

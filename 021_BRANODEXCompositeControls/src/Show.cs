@@ -2,13 +2,10 @@ using System;
 using System.Collections.Generic;
 using System.IO;
 using System.Linq;
-using BRANODEX.CompositeControls.ViewModel;
-using BRANODEX.CompositeControls.View;
 using System.Windows;
 using System.Diagnostics;
 using System.Windows.Input;
 using BRANODEX.Configuration;
-using PM.Libs;
 using System.Windows.Interop;
 using WinForms = System.Windows.Forms;
 using Setter = BRANODEX.Configuration.Setter;
@@ -41,7 +38,7 @@ namespace BRANODEX.CompositeControls
 
         #region Dialogs
 
-        public MessageBoxResult Information(string Message, Window Owner)
+        public MessageBoxResult Information(string Message, Window Owner = null)
         {
             return Information(Message, "Mededeling", "", true, Owner);
         }
@@ -60,7 +57,7 @@ namespace BRANODEX.CompositeControls
         {
             DoNotShowAnymore = false;
             AlwaysSameAnswer = false;
-            Information win = new Information(Message, Title, SubTitle, ShowDoNotAskAnymore);
+            var win = new frmMessageBoxInfo(Message, frmMessageBoxInfo.ShowButton.OK) { Titel = Title, SubTitel = SubTitle, bShowDoNotAskAnymore = ShowDoNotAskAnymore };
             Window owner = Owner ?? Application.Current?.MainWindow;
             if (owner != null && win != owner && owner.IsActive)
             {
@@ -78,16 +75,16 @@ namespace BRANODEX.CompositeControls
             {
                 owner.Opacity = 1;
             }
-            DoNotShowAnymore = win.DoNotShowAnymore;
+            DoNotShowAnymore = win.bDoNotAskAnymore;
             Mouse.OverrideCursor = oldCursor; return MessageBoxResult.OK;
         }
 
-        public MessageBoxResult Error(string FaultMessage, Window Owner)
+        public MessageBoxResult Error(string FaultMessage, Window Owner = null)
         {
             return Error(FaultMessage, null, false, Owner);
         }
 
-        public MessageBoxResult Error(string FaultMessage, string FaultReport, Window Owner)
+        public MessageBoxResult Error(string FaultMessage, string FaultReport, Window Owner = null)
         {
             return Error(FaultMessage, FaultReport, true, Owner);
         }
@@ -96,7 +93,7 @@ namespace BRANODEX.CompositeControls
         {
             DoNotShowAnymore = false;
             AlwaysSameAnswer = false;
-            Error win = new Error(FaultMessage, FaultReport, CanSend);
+            var win = new frmMessageBoxError(FaultMessage, FaultReport) { sendReport = CanSend };
             Window owner = Owner ?? Application.Current?.MainWindow;
             if (owner != null && win != owner && owner.IsActive)
             {
@@ -135,7 +132,7 @@ namespace BRANODEX.CompositeControls
             return Question(Message, Properties, MessageBoxButton.YesNoCancel, Owner);
         }
 
-        public MessageBoxResult Question(string Message, QuestionProperties Properties, MessageBoxButton Buttons, Window Owner)
+        public MessageBoxResult Question(string Message, QuestionProperties Properties, MessageBoxButton Buttons, Window Owner = null)
         {
             Question win = new Question(Message, Properties, Buttons);
             Window owner = Owner ?? Application.Current?.MainWindow;
@@ -199,7 +196,7 @@ namespace BRANODEX.CompositeControls
             }
 
             // controleer databaseconfiguratie
-            var db = DatabaseHelper.GetDatabase(ConfigService.Current.DataBaseDetails, useCache: false);
+            var db = DatabaseHelper.GetDatabase(ConfigService.Current.DataBaseDetails);
             if (db?.DatabaseInfo == null || db.DatabaseType != DatabaseType.Version10Database && db.DatabaseType != DatabaseType.Version9Database)
             {
                 var win = new SelectDatabase(owner, db);
@@ -216,7 +213,7 @@ namespace BRANODEX.CompositeControls
             }
 
             // controleer paden
-            db = DatabaseHelper.GetDatabase(ConfigService.Current.DataBaseDetails, useCache: false);
+            db = DatabaseHelper.GetDatabase(ConfigService.Current.DataBaseDetails);
             if (db.DatabaseType == DatabaseType.Version10Database)
             {
                 // eerst controleer  de verplichte paden
@@ -262,7 +259,7 @@ namespace BRANODEX.CompositeControls
             {
                 var win = new PathSettings(owner);
                 var res = win.ShowDialog();
-                db = DatabaseHelper.GetDatabase(ConfigService.Current.DataBaseDetails, useCache: false);
+                db = DatabaseHelper.GetDatabase(ConfigService.Current.DataBaseDetails);
                 if (db?.DatabaseInfo != null && db.DatabaseType == DatabaseType.Version9Database)
                 {
                     db.UpdateServerPath(ConfigService.Current.ServerPath);

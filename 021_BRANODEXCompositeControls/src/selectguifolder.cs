@@ -4,7 +4,8 @@ using BRANODEX.Configuration;
 using BRANODEX.Controls;
 using BRANODEX.Domain;
 using BRANODEX.ModelRegistratie;
-using BRANODEX.ModelRegistratie.ViewAndModel;
+using Documenttype = BRANODEX.Domain.Documenttype;
+using Relatie = BRANODEX.ModelRegistratie.Relatie;
 using BRANODEX.Services;
 
 using System;
@@ -217,7 +218,7 @@ Pad like '{""}%' + tblNAW.ZoekCode + '\%'";
          {
             DataBase odbcDoos = new DataBase(ConfigService.Current.OdbcConnectionString);
             clsDigitaalDossier digiDossier = new clsDigitaalDossier();
-            digiDossier.MaakDossier(odbcDoos, ConfigService.Current.DigitaalDossier, Relatie.ZoekCode, Relatie.DossierSchemaNr, -1);
+            digiDossier.MaakDossier(odbcDoos, ConfigService.Current.DigitaalDossier, Relatie.ZoekCode, (int)Relatie.DossierSchemaNr, -1);
          }
          directoryInfo = new DirectoryInfo(dossierPath);
       }

@@ -8,6 +8,8 @@ namespace BRANODEX.Configuration
         Server,
         Machine,
         User,
-        Unknown
+        Unknown,
+        // Settings of the application as a whole; stored and looked up like Unknown.
+        Application
     }
 }

@@ -1260,8 +1260,8 @@ namespace BRANODEX.Configuration
                 case ConfigLevel.Server: configFile = ServerSettings; break;
                 case ConfigLevel.Machine: configFile = MachineSettings; break;
                 case ConfigLevel.User: configFile = UserSettings; break;
-                // Unknown, the only level besides the three named ones, writes to the user file,
-                // matching the user-first lookup in ValueOf.
+                // Unknown and Application write to the user file, matching the user-first
+                // lookup in ValueOf.
                 default: configFile = UserSettings; break;
             }
             ((IPropertyAccessor)configFile).SetValueOf<T>(key, value);

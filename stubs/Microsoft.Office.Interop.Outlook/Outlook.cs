@@ -42,14 +42,19 @@ namespace Microsoft.Office.Interop.Outlook
     // Without Exchange the current user is an SMTP entry, which has no Exchange user.
     public class AddressEntry
     {
+        internal AddressEntry(string address) { Address = address; }
+        public string Address { get; }
         public string Type { get { return "SMTP"; } }
         public ExchangeUser GetExchangeUser() { return null; }
     }
 
     public class Recipient
     {
-        public AddressEntry AddressEntry { get; } = new AddressEntry();
+        internal Recipient(string address) { AddressEntry = new AddressEntry(address); }
+        public AddressEntry AddressEntry { get; }
     }
+
+    public class Recipients : List<Recipient> { }
 
     public interface MailItem
     {
@@ -62,6 +67,9 @@ namespace Microsoft.Office.Interop.Outlook
         Attachments Attachments { get; }
         bool Sent { get; }
         Account SendUsingAccount { get; set; }
+        NameSpace Session { get; }
+        AddressEntry Sender { get; }
+        Recipients Recipients { get; }
         void SaveAs(string Path, object Type = null);
         void Display(object Modal = null);
         void Send();
@@ -103,7 +111,8 @@ namespace Microsoft.Office.Interop.Outlook
             }
         }
 
-        public Recipient CurrentUser { get; } = new Recipient();
+        // The current user is the session's first account.
+        public Recipient CurrentUser { get { return new Recipient(Accounts.Count > 0 ? Accounts[0].SmtpAddress : ""); } }
     }
 
     [ProgId("Outlook.Application")]
@@ -162,6 +171,20 @@ namespace Microsoft.Office.Interop.Outlook
         public Attachments Attachments { get { return attachments; } }
         public bool Sent { get; private set; }
         public Account SendUsingAccount { get; set; }
+        public NameSpace Session { get { return new NameSpace(); } }
+        public AddressEntry Sender { get { return SendUsingAccount == null ? null : new AddressEntry(SendUsingAccount.SmtpAddress); } }
+
+        // The addresses in To and CC, separated by ";".
+        public Recipients Recipients
+        {
+            get
+            {
+                var recipients = new Recipients();
+                foreach (string address in ((To ?? "") + ";" + (CC ?? "")).Split(';'))
+                    if (address.Trim().Length > 0) recipients.Add(new Recipient(address.Trim()));
+                return recipients;
+            }
+        }
 
         public void SaveAs(string Path, object Type = null)
         {

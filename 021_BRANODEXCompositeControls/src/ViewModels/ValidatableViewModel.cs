@@ -5,7 +5,7 @@ namespace BRANODEX.CompositeControls.ViewModels
     /// <summary>
     /// Caches the result of Validate until a subclass resets IsValidated.
     /// </summary>
-    public abstract class ValidatableViewModel : ViewModel, IDataErrorInfo, IValidatableViewModel
+    public abstract class ValidatableViewModel : ViewModel, IDataErrorInfo, IValidatable
     {
         private bool _isValid;
 

@@ -1,3 +1,6 @@
+using System.ComponentModel;
+using System.Runtime.CompilerServices;
+
 namespace BRANODEX.CompositeControls.ViewModels
 {
     /// <summary>
@@ -25,5 +28,15 @@ namespace BRANODEX.CompositeControls.ViewModels
         /// ignore them.
         /// </summary>
         public bool IsUpdating { get; protected set; }
+
+        public event PropertyChangingEventHandler PropertyChanging;
+
+        /// <summary>
+        /// Raised by subclasses before they change a property.
+        /// </summary>
+        protected virtual void OnPropertyChanging([CallerMemberName] string propertyName = null)
+        {
+            PropertyChanging?.Invoke(this, new PropertyChangingEventArgs(propertyName));
+        }
     }
 }
