@@ -99,9 +99,7 @@ public static class DocMakerSettingExtensions
 		{
 			throw new ArgumentNullException(nameof(settings));
 		}
-		// bool.ToString writes "True" or "False" with a capital letter. The getter compares
-		// case-sensitively against "true", so a value written here reads back as false.
-		settings.SetValueOf("DocMakerAfzenderInformeel", value.ToString());
+		settings.SetValueOf("DocMakerAfzenderInformeel", value ? "true" : "false");
 	}
 
 

@@ -26,7 +26,7 @@ namespace BRANODEX.File.DigiRecord
 		{
 			if (dossier == null) { throw new ArgumentNullException(nameof(dossier)); }
 
-			Guid dossierId = dossier.Id;
+			Guid dossierId = ((BRANODEX.CompositeControls.IEntity<Guid>)dossier).Id;
 
 			// Each template is wrapped with the same client, so later calls on it go through this
 			// connection.

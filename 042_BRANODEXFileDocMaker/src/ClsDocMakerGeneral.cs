@@ -1,4 +1,4 @@
-using BRANODEX.CompositeControls.Show;
+using static BRANODEX.CompositeControls.Show;
 using BRANODEX.Configuration;
 using BRANODEX.File.DigiRecord;
 using System;
@@ -102,7 +102,7 @@ namespace BRANODEX.File.DocMaker
                     var result = PMmisc.msgBoxInfo("U wilt een online DigiRecord-bestand openen, maar bent niet aangemeld! Wilt u zch eerst aanmelden?", MessageBoxButton.YesNo);
                     // After a successful sign-in the document is not opened; the user has to start
                     // the open again.
-                    if (result == Forms.DialogResult.Yes)
+                    if (result == MessageBoxResult.Yes)
                     {
                         try
                         {

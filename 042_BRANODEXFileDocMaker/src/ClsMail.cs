@@ -1,6 +1,5 @@
 using Microsoft.Office.Interop.Outlook;
 using BRANODEX.Configuration;
-using BRANODEX.Controls.Shell;
 using System;
 using System.Collections;
 using System.Data;
@@ -99,12 +98,13 @@ namespace BRANODEX.File.DocMaker
             finally
             {
                 frmInfoBox.Close();
-                if (mailItem != null)
+                // The Office stand-ins (no COM here) hand out plain objects, which ReleaseComObject rejects.
+                if (mailItem != null && Marshal.IsComObject(mailItem))
                 {
                     Marshal.ReleaseComObject(mailItem);
                 }
 
-                if (objOutlook != null)
+                if (objOutlook != null && Marshal.IsComObject(objOutlook))
                 {
                     Marshal.ReleaseComObject(objOutlook);
                 }
@@ -184,7 +184,7 @@ namespace BRANODEX.File.DocMaker
             }
             finally
             {
-                if (objOutlook != null)
+                if (objOutlook != null && Marshal.IsComObject(objOutlook))
                 {
                     Marshal.ReleaseComObject(objOutlook);
                 }

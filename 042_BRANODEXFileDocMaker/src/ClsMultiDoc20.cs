@@ -1,9 +1,7 @@
 using Microsoft.Office.Interop.Word;
 using BRANODEX.Configuration;
 using BRANODEX.Controls;
-using BRANODEX.Controls.Shell;
 using BRANODEX.File.Registration;
-using BRANODEX.File.Registration.Common;
 using System;
 using System.Data;
 using System.IO;
@@ -343,7 +341,8 @@ namespace BRANODEX.File.DocMaker
                         objDoc.SaveAs(sSoeDestFullFP);
                         objDoc.Close(WdSaveOptions.wdDoNotSaveChanges);
                     }
-                    if (objDoc != null)
+                    // The Office stand-ins (no COM here) hand out plain objects, which ReleaseComObject rejects.
+                    if (objDoc != null && Marshal.IsComObject(objDoc))
                     {
                         Marshal.ReleaseComObject(objDoc);
                     }
@@ -365,13 +364,13 @@ namespace BRANODEX.File.DocMaker
             }
             finally
             {
-                if (objDoc != null)
+                if (objDoc != null && Marshal.IsComObject(objDoc))
                 {
                     Marshal.ReleaseComObject(objDoc);
                 }
                 // Word afsluiten
                 objWord.Quit();
-                if (objWord != null)
+                if (objWord != null && Marshal.IsComObject(objWord))
                 {
                     Marshal.ReleaseComObject(objWord);
                 }

@@ -427,8 +427,8 @@ namespace BRANODEX.File.DocMaker
         /// </summary>
         private void GetBatchMetadata(int iBatchID)
         {
-            this.priv_sOnderwerp = this.PMmisc.GetValueFromSelectedRow(this.PMmisc.GetSelectedDataRowFromCombo(this.cmbBatches), "Onderwerp");
-            this.priv_sReferentie = this.PMmisc.GetValueFromSelectedRow(this.PMmisc.GetSelectedDataRowFromCombo(this.cmbBatches), "Referentie");
+            this.priv_sOnderwerp = Convert.ToString(this.PMmisc.GetValueFromSelectedRow(this.PMmisc.GetSelectedDataRowFromCombo(this.cmbBatches), "Onderwerp"));
+            this.priv_sReferentie = Convert.ToString(this.PMmisc.GetValueFromSelectedRow(this.PMmisc.GetSelectedDataRowFromCombo(this.cmbBatches), "Referentie"));
             var sPersoneelsID = this.PMmisc.GetValueFromSelectedRow(this.PMmisc.GetSelectedDataRowFromCombo(this.cmbBatches), "PersoneelsId");
             var sSBatchDatum = this.PMmisc.GetValueFromSelectedRow(this.PMmisc.GetSelectedDataRowFromCombo(this.cmbBatches), "SBatchdatum");
             var sSBatchTime = this.PMmisc.GetValueFromSelectedRow(this.PMmisc.GetSelectedDataRowFromCombo(this.cmbBatches), "SBatchtime");
@@ -573,7 +573,7 @@ namespace BRANODEX.File.DocMaker
         private void VulBatchesList(object sender, RoutedEventArgs e)
         {
             // With nothing selected in the registrant list, the batch list is left as it is.
-            if (string.IsNullOrEmpty(this.PMmisc.GetValueFromSelectedRow(this.PMmisc.GetSelectedDataRowFromCombo(this.cmbPersoneel), "RegistrantID")))
+            if (string.IsNullOrEmpty(Convert.ToString(this.PMmisc.GetValueFromSelectedRow(this.PMmisc.GetSelectedDataRowFromCombo(this.cmbPersoneel), "RegistrantID"))))
             {
                 return;
             }
@@ -674,7 +674,7 @@ namespace BRANODEX.File.DocMaker
 
             try
             {
-                if (string.IsNullOrEmpty(this.PMmisc.GetValueFromSelectedRow(this.PMmisc.GetSelectedDataRowFromCombo(this.cmbBatches), "ID")))
+                if (string.IsNullOrEmpty(Convert.ToString(this.PMmisc.GetValueFromSelectedRow(this.PMmisc.GetSelectedDataRowFromCombo(this.cmbBatches), "ID"))))
                 {
                     this.txtSelectie.Text = "-";
                     // With no batch selected, the grid stays empty and the summary shows "-".
@@ -917,7 +917,7 @@ namespace BRANODEX.File.DocMaker
                 return;
             }
 
-            if (this.PMmisc.msgBoxInfo("Weet u zeker dat u dit document wilt verwijderen?", MessageBoxButton.YesNo, this) == System.Windows.Forms.DialogResult.No)
+            if (this.PMmisc.msgBoxInfo("Weet u zeker dat u dit document wilt verwijderen?", MessageBoxButton.YesNo, this) == MessageBoxResult.No)
             {
                 return;
             }
@@ -1003,7 +1003,7 @@ namespace BRANODEX.File.DocMaker
                 return;
             }
 
-            if (this.PMmisc.msgBoxInfo("Bij het verwijderen van de batch worden de documenten en hun evt. registraties NIET verwijderd. Weet u zeker dat u deze batch wilt verwijderen?", MessageBoxButton.YesNo, this) == System.Windows.Forms.DialogResult.No)
+            if (this.PMmisc.msgBoxInfo("Bij het verwijderen van de batch worden de documenten en hun evt. registraties NIET verwijderd. Weet u zeker dat u deze batch wilt verwijderen?", MessageBoxButton.YesNo, this) == MessageBoxResult.No)
             {
                 return;
             }
@@ -1316,12 +1316,12 @@ namespace BRANODEX.File.DocMaker
             // Yes passes true to SendToMails, No passes false, and Cancel stops before anything is
             // sent.
             var resultAdjust = this.PMmisc.msgBoxInfo("De applicatie staat op het punt de geselecteerde emails te verzenden. Wilt u de evt. registratiedatum van de document(en) wijzigen in de verzenddatum?", MessageBoxButton.YesNoCancel, this);
-            if (resultAdjust == System.Windows.Forms.DialogResult.Cancel)
+            if (resultAdjust == MessageBoxResult.Cancel)
             {
                 return;
             }
 
-            if (resultAdjust == System.Windows.Forms.DialogResult.Yes)
+            if (resultAdjust == MessageBoxResult.Yes)
             {
                 blVroegerAanpassen = true;
             }
@@ -1444,12 +1444,12 @@ namespace BRANODEX.File.DocMaker
                 }
             }
 
-            if (this.PMmisc.msgBoxInfo("Bij het omzetten naar " + sToType + " worden de oorpronkelijke bestanden verwijderd. Weet u zeker dat u door wilt gaan?", MessageBoxButton.YesNo, this) == System.Windows.Forms.DialogResult.No)
+            if (this.PMmisc.msgBoxInfo("Bij het omzetten naar " + sToType + " worden de oorpronkelijke bestanden verwijderd. Weet u zeker dat u door wilt gaan?", MessageBoxButton.YesNo, this) == MessageBoxResult.No)
             {
                 return;
             }
 
-            if (this.PMmisc.msgBoxInfo("Zorg ervoor dat alle bestanden uit deze batch gesloten zijn! Weet u zeker dat u dit hebt gecontroleerd?", MessageBoxButton.YesNo, this) == System.Windows.Forms.DialogResult.No)
+            if (this.PMmisc.msgBoxInfo("Zorg ervoor dat alle bestanden uit deze batch gesloten zijn! Weet u zeker dat u dit hebt gecontroleerd?", MessageBoxButton.YesNo, this) == MessageBoxResult.No)
             {
                 return;
             }

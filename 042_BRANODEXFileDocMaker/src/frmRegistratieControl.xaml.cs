@@ -10,6 +10,9 @@ namespace BRANODEX.File.DocMaker
 {
     public partial class frmRegistratieControl : Window
     {
+        // The title label is the header's content; a name given inside another XAML control's content does not register.
+        private Label TitleLabel => (Label)DialogHeaderView.Content;
+
         /// <summary>
         /// Inputs set by the caller before the window is shown, because they are only read in
         /// ContentRendered. A DocID greater than 0 means editing an existing registration. Id
@@ -122,7 +125,7 @@ namespace BRANODEX.File.DocMaker
             // stored setting.
             if (pub_bOverride_RecordFileDeleteSource)
             {
-                this.DocumentRegistration.Settings.RecordFileDeleteSource = AllowExecute.AlwaysNo;
+                this.DocumentRegistration.Settings.RecordFileDeleteSource = AllowExecute.No;
             }
 
             if (pub_sDoorgegevenBestandspad != "")
@@ -210,7 +213,7 @@ namespace BRANODEX.File.DocMaker
                 }
                 else
                 {
-                    mail.Flow = MailFlow.Post;
+                    mail.Flow = MailFlow.PostalMail;
                 }
 
                 mail.SenderEmployeeId = pub_iPostUitAfzenderPersoonID;

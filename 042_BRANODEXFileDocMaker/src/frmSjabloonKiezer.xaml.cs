@@ -436,7 +436,7 @@ namespace BRANODEX.File.DocMaker
             catch (System.Runtime.InteropServices.SEHException ex)
             {
                 LoggingService.Current.Log(ex);
-                Show.Dialog.Error("Er is een systeemfout opgetreden.", ex.ToString());
+                BRANODEX.CompositeControls.Show.Dialog.Error("Er is een systeemfout opgetreden.", ex.ToString());
             }
             catch (Exception ex)
             {
@@ -626,7 +626,7 @@ namespace BRANODEX.File.DocMaker
             }
             catch (LicentieException ex)
             {
-                Show.Dialog.Information(ex.Message);
+                BRANODEX.CompositeControls.Show.Dialog.Information(ex.Message);
                 // A licence error ends the whole process, so the licence use below is only reached
                 // with a result.
                 Environment.Exit(Environment.ExitCode);

@@ -8,6 +8,7 @@ using BRANODEX.Online.DigiRecord;
 using System;
 using System.Linq;
 using System.Windows.Input;
+using Document = BRANODEX.Online.DigiRecord.Document;
 
 namespace BRANODEX.File.Registration
 {
@@ -427,7 +428,7 @@ namespace BRANODEX.File.Registration
             // folder is selected.
             if (targetFolder.DocumentExists(Document.FileName))
             {
-              BRANODEX.CompositeControls.Show.Dialog.Information(LocalizationSource.Instance["RegisterDocument_DigiRecord_ErrorMessage_AlreadyRegistered_Message"], LocalizationSource.Instance["RegisterDocument_DigiRecord_ErrorMessage_AlreadyRegistered_Title"]);
+              BRANODEX.CompositeControls.Show.Dialog.Information(LocalizationSource.Instance["RegisterDocument_DigiRecord_ErrorMessage_AlreadyRegistered_Message"], LocalizationSource.Instance["RegisterDocument_DigiRecord_ErrorMessage_AlreadyRegistered_Title"], null);
 
               DossierTree.ClearSelection();
 

@@ -11,23 +11,16 @@ using System.Windows.Input;
 using System.Windows.Shell;
 using System.Windows.Threading;
 using BRANODEX.CompositeControls;
-using BRANODEX.CompositeControls.Show;
+using static BRANODEX.CompositeControls.Show;
 using BRANODEX.CompositeControls.ViewModels;
-using BRANODEX.File.Base;
 using BRANODEX.File.DigiRecord;
 using BRANODEX.File.RecordFile;
-using BRANODEX.File.Services;
-using BRANODEX.File.UserControls;
-using BRANODEX.FileCommon;
-using BRANODEX.FileCommon.Views;
 using BRANODEX.ModelRegistratie;
-using RelationType = BRANODEX.ModelRegistratie.RelationType;
 
 namespace BRANODEX.File.Registration
 {
 	using System.ComponentModel.DataAnnotations;
 	using Configuration;
-	using DigiRecord.Abstractions;
 
 	public class DocumentRegistrationViewModel : ValidatableViewModel, IDisposable
 	{
@@ -227,7 +220,7 @@ namespace BRANODEX.File.Registration
 				}
 				catch (Exception exception)
 				{
-					Dialog.Error("Verwijderen van het bronbestand is mislukt.", exception.ToString(), true);
+					Dialog.Error("Verwijderen van het bronbestand is mislukt.", exception.ToString(), true, null);
 
 					// Declining the retry ends the loop without an exception. Save then continues
 					// and raises Saved with the source file still present.
@@ -368,7 +361,7 @@ namespace BRANODEX.File.Registration
 			}
 			catch (Exception exception)
 			{
-				Dialog.Error("Er is een fout opgetreden bij het opslaan van de registratie", exception.ToString(), true);
+				Dialog.Error("Er is een fout opgetreden bij het opslaan van de registratie", exception.ToString(), true, null);
 			}
 		}
 

@@ -1,6 +1,6 @@
 using BRANODEX.CompositeControls;
 using BRANODEX.CompositeControls.ViewModels;
-using BRANODEX.CompositeControls.Show;
+using static BRANODEX.CompositeControls.Show;
 using BRANODEX.Configuration;
 using BRANODEX.File.RecordFile;
 using BRANODEX.ModelRegistratie;

@@ -23,6 +23,11 @@ namespace BRANODEX.File.Registration
         /// </summary>
         Confirm,
 
+        /// <summary>
+        /// The same as Confirm: ask the user each time.
+        /// </summary>
+        Ask = Confirm,
+
         No,
 
         Yes,

@@ -7,10 +7,8 @@ using System.Linq.Expressions;
 using System.Reflection;
 using System.Windows.Input;
 using BRANODEX.CompositeControls;
-using BRANODEX.CompositeControls.Converters;
 using BRANODEX.CompositeControls.ViewModels;
 using BRANODEX.Configuration;
-using BRANODEX.Domain;
 using BRANODEX.ModelRegistratie;
 
 namespace BRANODEX.File.Registration

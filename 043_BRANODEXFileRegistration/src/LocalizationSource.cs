@@ -21,7 +21,7 @@ namespace BRANODEX.File.Registration
 
         protected LocalizationSource()
         {
-            ResourceManager = Resources.ResourceManager;
+            ResourceManager = Properties.Resources.ResourceManager;
             // The "Culture" setting must be a valid culture name; nl-NL applies when it is unset.
             Culture = CultureInfo.GetCultureInfo(ConfigService.Current.GetVariable("Culture", "nl-NL"));
         }

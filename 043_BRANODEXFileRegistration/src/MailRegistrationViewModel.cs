@@ -3,7 +3,8 @@ using System.ComponentModel;
 using System.Windows.Input;
 using BRANODEX.CompositeControls.ViewModels;
 using BRANODEX.Configuration;
-using BRANODEX.Domain;
+using Licentie = BRANODEX.Domain.Licentie;
+using LicentieID = BRANODEX.Domain.LicentieID;
 using BRANODEX.ModelRegistratie;
 using BRANODEX.Services;
 

@@ -544,7 +544,7 @@ namespace BRANODEX.File.Registration
                     // the user must pick another folder.
                     if (samePath || !ConfirmCreateRevision())
                     {
-                        Show.Dialog.Information(LocalizationSource.Instance["RegisterDocument_RecordFile_ErrorMessage_AlreadyRegistered_Message"], LocalizationSource.Instance["RegisterDocument_RecordFile_ErrorMessage_AlreadyRegistered_Title"]);
+                        Show.Dialog.Information(LocalizationSource.Instance["RegisterDocument_RecordFile_ErrorMessage_AlreadyRegistered_Message"], LocalizationSource.Instance["RegisterDocument_RecordFile_ErrorMessage_AlreadyRegistered_Title"], null);
                         DossierTree.ClearSelection();
                         return;
                     }
@@ -810,7 +810,7 @@ namespace BRANODEX.File.Registration
                     break;
 
                 case "Flow":
-                    if (incomingMail.Flow != IncomingMailFlow.None)
+                    if (incomingMail.Flow != MailFlow.NotSet)
                     {
                         SelectInitialDirectoryPath();
                     }
@@ -839,7 +839,7 @@ namespace BRANODEX.File.Registration
                     break;
 
                 case "Flow":
-                    if (outgoingMail.Flow != OutgoingMailFlow.None)
+                    if (outgoingMail.Flow != MailFlow.NotSet)
                     {
                         SelectInitialDirectoryPath();
                     }
@@ -887,8 +887,8 @@ namespace BRANODEX.File.Registration
 
                     DossierTree.SelectPath(relativeDirectoryPath);
                 }
-                else if (MailRegistration.IncomingMail.IsEnabled && MailRegistration.IncomingMail.Flow != IncomingMailFlow.None ||
-                         MailRegistration.OutgoingMail.IsEnabled && MailRegistration.OutgoingMail.Flow != OutgoingMailFlow.None)
+                else if (MailRegistration.IncomingMail.IsEnabled && MailRegistration.IncomingMail.Flow != MailFlow.NotSet ||
+                         MailRegistration.OutgoingMail.IsEnabled && MailRegistration.OutgoingMail.Flow != MailFlow.NotSet)
                 {
                     // When incoming mail is enabled its flow decides the default folder; otherwise
                     // the outgoing flow does.

@@ -1,0 +1,92 @@
+extern alias file;
+
+using System;
+using System.IO;
+using BRANODEX.Configuration;
+using file::BRANODEX.File.DocMaker;
+using BRANODEX.Tests.BaseLayer;
+using Microsoft.Win32;
+using Xunit;
+
+namespace BRANODEX.Tests.Documents
+{
+    [Collection("ConfigService")]
+    public class DocMakerTests
+    {
+        private const string DocMakerKey = @"SOFTWARE\WelraLor\BRANODEX-Record\Data";
+
+        [Fact]
+        public void ADocumentForARelationIsMadeFromATemplateFromTheDocMakerSettingsWithItsFieldsFilled()
+        {
+            using (var sandbox = new ConfigSandbox())
+            using (var key = Registry.CurrentUser.CreateSubKey(DocMakerKey))
+            {
+                var sjablonen = Path.Combine(sandbox.Root, "Sjablonen");
+                Directory.CreateDirectory(sjablonen);
+                var sjabloon = Path.Combine(sjablonen, "Offerte.dotx");
+                System.IO.File.WriteAllText(sjabloon, "{DOCVARIABLE BedrijfsNaamTav}\n{DOCVARIABLE BriefAdres}\n{DOCVARIABLE Datum}\n{DOCVARIABLE BriefAanhef}\nBetreft: {DOCVARIABLE Onderwerp} ({DOCVARIABLE PoststuknummerUit})\n{DOCVARIABLE Groet}\n{DOCVARIABLE AfzenderNaam}{DOCVARIABLE Handtekening}");
+                key.SetValue("DocMakerSjablonenPad", sjablonen);
+                key.SetValue("DocMakerDateFormat", "d MMMM yyyy");
+                try
+                {
+                    var docMaker = new ClsDocMakerCreate();
+                    docMaker.GetDefaultValuesFromDocMakerRegistry();
+                    docMaker.doc_strZoekcode = "ABC";
+                    docMaker.doc_strAdresNaam = "Jansen BV";
+                    docMaker.doc_strCPNaam = "P. de Vries";
+                    docMaker.doc_strAdres = "Dorpsstraat 1";
+                    docMaker.doc_strAanhef = "Geachte heer De Vries,";
+                    docMaker.doc_sOnderwerp = "Offerte 2024";
+                    docMaker.doc_sReservedPoststuknummerUIT = "42";
+                    docMaker.doc_sAfzenderNaam = "K. Bakker";
+                    docMaker.doc_dDatum = new DateTime(2024, 3, 5);
+
+                    var document = docMaker.MaakDocument(Path.Combine(docMaker.doc_sDocMakerSjabloonLocatie, "Offerte.dotx"));
+                    var pdf = docMaker.ConvertWordToPDF(document);
+
+                    Assert.StartsWith("Offerte_ABC_", Path.GetFileName(document));
+                    Assert.EndsWith(".docx", document);
+                    Assert.Equal("Jansen BV\nT.a.v. P. de Vries\nDorpsstraat 1\n5 maart 2024\nGeachte heer De Vries,\nBetreft: Offerte 2024 (42)\nMet vriendelijke groet,\nK. BakkerFout! Er is geen documentvariabele opgegeven.",
+                        System.IO.File.ReadAllText(pdf).Replace("\r", ""));
+                    Assert.Equal(".docm", docMaker.GetDocumentExtensie("Brief.dotm"));
+                }
+                finally
+                {
+                    Registry.CurrentUser.DeleteSubKeyTree(@"SOFTWARE\WelraLor\BRANODEX-Record", false);
+                }
+            }
+        }
+
+        [Fact]
+        public void ThePdfGoesIntoAMailFromTheOutlookTemplateSentFromTheSendersAccount()
+        {
+            using (var sandbox = new ConfigSandbox())
+            {
+                var store = Path.Combine(sandbox.Root, "Outlook");
+                Directory.CreateDirectory(store);
+                Environment.SetEnvironmentVariable("OUTLOOK_STANDIN_STORE", store);
+                try
+                {
+                    System.IO.File.WriteAllText(Path.Combine(store, "accounts.txt"), "k.bakker@kantoor.example\n");
+                    var sjabloon = Path.Combine(sandbox.Root, "Mail.oft");
+                    System.IO.File.WriteAllText(sjabloon, "To: \nSubject: \n\nBijgaand ontvangt u onze brief.");
+                    var pdf = Path.Combine(sandbox.Root, "Brief.pdf");
+                    System.IO.File.WriteAllText(pdf, "%PDF brief");
+
+                    var msg = new ClsDocMakerCreate().AttachPDF_ToMail(sjabloon, pdf, "K.Bakker@kantoor.example", "jansen@klant.example", "Uw offerte");
+                    System.IO.File.Delete(pdf);
+                    var mail = (Microsoft.Office.Interop.Outlook.MailItem)new Microsoft.Office.Interop.Outlook.Application().CreateItemFromTemplate(msg);
+
+                    Assert.Equal(Path.ChangeExtension(pdf, ".msg"), msg);
+                    Assert.Equal(("jansen@klant.example", "Uw offerte", "k.bakker@kantoor.example"), (mail.To, mail.Subject, mail.SendUsingAccount.SmtpAddress));
+                    Assert.Equal("Bijgaand ontvangt u onze brief.", mail.Body);
+                    Assert.Equal("%PDF brief", System.IO.File.ReadAllText(mail.Attachments[0]));
+                }
+                finally
+                {
+                    Environment.SetEnvironmentVariable("OUTLOOK_STANDIN_STORE", null);
+                }
+            }
+        }
+    }
+}
