@@ -37,6 +37,16 @@ public enum eFDFFormat
 	/// </summary>
 	[Description("eol.xml")] ExactOnline = 7,  
 	/// <summary>
+	/// Names the callers use for the formats above: Xml and PMStyle are the trial balance XML (XML), xml is the
+	/// audit file (a connector "uses an audit file" when its format is xml), TRIALBALANCE_EXTERNAL_DEFAULT is the
+	/// layout of the trial balance XML that connectors write (XMLNotInLine), dontCare: no FDF needed.
+	/// </summary>
+	[Description(".xml")] Xml = XML,
+	[Description(".xml")] PMStyle = XML,
+	[Description("auditfile.xml")] xml = AuditFile,
+	[Description("xmlNotInLine.xml")] TRIALBALANCE_EXTERNAL_DEFAULT = XMLNotInLine,
+	[Description("")] dontCare = 0,
+	/// <summary>
 	/// Import Extensie
 	/// </summary>
 	[Description("tfws.xml")] TwinfieldWebServices = 8,  
@@ -79,7 +89,20 @@ public enum PmConnectors
     [Description("BRANODEX-Connector iMUIS Online|IMUIS")] IMuisOnline = -11,
     [Description("BRANODEX-Connector Asperion|ASPERION")] Asperion = -12,
     [Description("BRANODEX-Connector Visma eAccounting|VEA")] VismaEAccounting = -13,
-    [Description("BRANODEX-Connector Multivers|MUL")] Multivers = -14
+    [Description("BRANODEX-Connector Multivers|MUL")] Multivers = -14,
+
+    // Names the callers use for the ids above; each carries the same Description as the member it equals.
+    [Description("None|")] Undefined = None,
+    [Description("XML Auditfile Financieel|XmlAudit")] XMLAuditFile = -1,
+    [Description("BRANODEX-Connector SnelStart|SNCG")] SnelstartWindows = SnelStart,
+    [Description("BRANODEX-Connector SnelStart|SNCG")] SnelStartPart = SnelStart,
+    [Description("BRANODEX-Connector SnelStart|SNCG")] SNELSTART_BbZip = SnelStart,
+    [Description("BRANODEX-Connector Twinfield|TFWS")] Directe_koppeling_Twinfield_Saldibalans = Twinfield,
+    [Description("BRANODEX-Connector King DataDigger|KGDD")] King = KingDD,
+    [Description("BRANODEX-Connector Exact Online|EOL")] ExactOnline = Exact,
+    [Description("BRANODEX-Connector SnelStart Online|SSB2BAPI")] SnelstartNederland = SnelStartOnline,
+    [Description("BRANODEX-Connector iMUIS Online|IMUIS")] Imuis = IMuisOnline,
+    [Description("BRANODEX-Connector Visma eAccounting|VEA")] Visma = VismaEAccounting
 }
 
 /// <summary>
@@ -106,7 +129,12 @@ public enum DescriptionType
     /// The value is the index into the "|"-split Description used by splitEnumDescription.
     /// </summary>
     FriendlyName = 0,
-    MacroName = 1
+    MacroName = 1,
+
+    // Names the callers use for the two parts.
+    FDFName = FriendlyName, FdfName = FriendlyName, Normal = FriendlyName, ShortDescription = FriendlyName,
+    WithSpace = FriendlyName, DisplayName = FriendlyName, Description = FriendlyName,
+    Macro = MacroName, LongDescription = MacroName, WithoutSpace = MacroName, Alias = MacroName, ConnectorMacro = MacroName
 }
 
 /// <summary>
@@ -283,4 +311,13 @@ public enum PMConnectApplicatieID
     /// </summary>
     [Description("IMUISBB")]
     IMuisOnlineBb = 30,
+
+    // Names the callers use for the ids above: the SnelStart gateway in BB/TordeLix, Afas and King in BB.
+    [Description("")] Onbekend = None,
+    [Description("SNCGBB")] Snelstart_Com_Gateway = SnelstartGwBb,
+    [Description("SNCGBB")] SnelStart = SnelstartGwBb,
+    [Description("SNCGBB")] ApkBalansBasis = SnelstartGwBb,
+    [Description("SNCGBB")] TordeLix = SnelstartGwBb,
+    [Description("AFGCBB")] AFAS = AfasBb,
+    [Description("KGDDBB")] King = KingDDBb,
 }

@@ -50,7 +50,9 @@ namespace BRANODEX.Connect
             // The id name is built as connector name + type name, e.g. SnelStart + Bb gives
             // "SnelStartBb"; the parse is case-sensitive, so it must equal an enum member name
             // exactly.
-            if (!Enum.TryParse(pmConnector.ToString() + pmConnectorType.ToString(), out appId))
+            // A connector id can carry more than one name, so every name of the id is tried.
+            if (!Enum.GetNames(typeof(PmConnectors)).Any(name => (PmConnectors)Enum.Parse(typeof(PmConnectors), name) == pmConnector
+                    && Enum.TryParse(name + pmConnectorType.ToString(), out appId)))
             {
                 appId = PMConnectApplicatieID.None;
             }
@@ -63,7 +65,7 @@ namespace BRANODEX.Connect
         /// </summary>
         /// <param name="macro">macro value from the database</param>
         /// <returns>PmConnectors enum</returns>
-        public static PmConnectors getPmConnectorByMacroField(string macro)
+        public static PmConnectors getPmConnectorByMacroField(this string macro)
         {
             PmConnectors ms = PmConnectors.None;
             foreach (PmConnectors enumItem in Enum.GetValues(typeof(PmConnectors)))
@@ -123,7 +125,7 @@ namespace BRANODEX.Connect
             return Enum.IsDefined(typeof(PmConnectors), fdfId) && fdfId < -1;
         }
 
-        public static string splitEnumDescription(string fullDescription, DescriptionType dt)
+        public static string splitEnumDescription(this string fullDescription, DescriptionType dt = DescriptionType.FriendlyName)
         {
             // Splits at most once, so only the first "|" separates friendly name (index 0) from
             // macro name (index 1).

@@ -11,7 +11,9 @@ namespace BRANODEX.Connect.AppLogic
         public static void AddFdfWebservices(System.Data.DataTable formats)
         {
             //alle api's
-            foreach (var c in ((PmConnectors[])Enum.GetValues(typeof(PmConnectors))).Where(c => c != PmConnectors.Undefined))
+            // Several names share one id, so each id is added once; the audit file row (-1) comes from
+            // AddFinancialAuditFileFormat.
+            foreach (var c in ((PmConnectors[])Enum.GetValues(typeof(PmConnectors))).Where(c => c != PmConnectors.Undefined && c != PmConnectors.XMLAuditFile).Distinct())
             {
                 var fdf = GetFdfSettings(c);
                 // The values are placed by position, so the DataTable columns must exist in

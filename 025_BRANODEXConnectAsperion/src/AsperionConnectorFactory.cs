@@ -4,6 +4,7 @@ using System.Net.Http;
 using BRANODEX.Configuration;
 using BRANODEX.IdentityModel;
 using BRANODEX.IdentityModel.Storage;
+using IMessageHandler = BRANODEX.IdentityModel.IMessageHandler;
 using Microsoft.Extensions.DependencyInjection;
 using System.Windows;
 using System.Windows.Threading;

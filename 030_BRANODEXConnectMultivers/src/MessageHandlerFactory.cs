@@ -2,6 +2,7 @@ using System;
 using System.Windows.Threading;
 using BRANODEX.IdentityModel;
 using BRANODEX.IdentityModel.Storage;
+using IMessageHandler = BRANODEX.IdentityModel.IMessageHandler;
 
 namespace BRANODEX.Connect.Multivers
 {

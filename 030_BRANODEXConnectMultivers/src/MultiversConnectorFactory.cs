@@ -3,6 +3,7 @@ using BRANODEX.Configuration;
 using BRANODEX.Connect.Multivers;
 using BRANODEX.IdentityModel;
 using BRANODEX.IdentityModel.Storage;
+using IMessageHandler = BRANODEX.IdentityModel.IMessageHandler;
 using BRANODEX.IO.Pipes;
 using System;
 using System.IO;

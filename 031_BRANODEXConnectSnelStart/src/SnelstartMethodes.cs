@@ -31,6 +31,13 @@ namespace BRANODEX.Connect.SnelStart
         /// tell the two apart.
         /// </summary>
         [Description("Is de gekozen administratie aanwezig?")]
-        TestConnectAdministratieInternal
+        TestConnectAdministratieInternal,
+
+        // Names the callers use for the members above.
+        [Description("Geen bekende functie.")]
+        Unknown = Onbekend,
+
+        [Description("Haal gegevens op bij Snelstart.")]
+        getSaldiSaldibalans = GetAuditFile
     }
 }

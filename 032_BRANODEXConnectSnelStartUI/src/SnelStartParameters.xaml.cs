@@ -9,6 +9,7 @@ using Show = BRANODEX.CompositeControls.Show;
 using BRANODEX.Connect.SnelStart.AppLogic;
 using System.ComponentModel;
 using BRANODEX.Connect.SnelStart.AppLogic.Models;
+using SnelStartGatewayNET;
 
 namespace BRANODEX.Connect.SnelStart.UI
 {
@@ -62,9 +63,9 @@ namespace BRANODEX.Connect.SnelStart.UI
             if (this.PropertyChanged != null) this.PropertyChanged(this, new System.ComponentModel.PropertyChangedEventArgs(propertyName));
         }
 
-        private BRANODEX.Connect.SnelStart.AppLogic.clsGWayLoginSettings loginSettings;
+        private SnelStartGatewayNET.clsGWayLoginSettings loginSettings;
 
-        public BRANODEX.Connect.SnelStart.AppLogic.clsGWayLoginSettings LoginSettings
+        public SnelStartGatewayNET.clsGWayLoginSettings LoginSettings
         {
             get { return loginSettings; }
             set { loginSettings = value; this.RaisePropertyChanged("LoginSettings"); }
@@ -190,7 +191,7 @@ namespace BRANODEX.Connect.SnelStart.UI
             // personal ones with this user's id. Cancel leaves everything unchanged.
             if (this.LoginSettings.AllUsers)
             {
-                if (Show.Dialog.Question("Deze instelling is voor alle gebruikers binnen uw organisatie van toepassing. Indien u deze verwijderd moet ieder zelf opnieuw een administratie kiezen of iemand moet opnieuw een administratie kiezen en aanvinken dat deze voor alle gebruikers van toepassing is!", System.Windows.MessageBoxButton.OKCancel,this) != MessageBoxResult.OK)
+                if (CompositeControls.Show.Dialog.Question("Deze instelling is voor alle gebruikers binnen uw organisatie van toepassing. Indien u deze verwijderd moet ieder zelf opnieuw een administratie kiezen of iemand moet opnieuw een administratie kiezen en aanvinken dat deze voor alle gebruikers van toepassing is!", System.Windows.MessageBoxButton.OKCancel,this) != MessageBoxResult.OK)
                 {
                     return;
                 }
@@ -199,7 +200,7 @@ namespace BRANODEX.Connect.SnelStart.UI
             }
             else
             {
-                if (Show.Dialog.Question("Wilt u uw administratiegegevens verwijderen? ", System.Windows.MessageBoxButton.OKCancel, this) != MessageBoxResult.OK)
+                if (CompositeControls.Show.Dialog.Question("Wilt u uw administratiegegevens verwijderen? ", System.Windows.MessageBoxButton.OKCancel, this) != MessageBoxResult.OK)
                 {
                     return;
                 }
@@ -276,11 +277,11 @@ namespace BRANODEX.Connect.SnelStart.UI
             this.Cursor = System.Windows.Input.Cursors.Arrow;
             if (connectResult.ConnectionSucceeded)
             {
-                Show.Dialog.Information("Er kan verbinding worden gemaakt met de administratie in Snelstart", this);
+                CompositeControls.Show.Dialog.Information("Er kan verbinding worden gemaakt met de administratie in Snelstart", this);
                 return;
             }
 
-            Show.Dialog.Error(String.Format("Er kan op dit moment geen verbinding worden gemaakt met de gekozen administratie. \r\n\r\n{0}", connectResult.ErrorMessage), this);
+            CompositeControls.Show.Dialog.Error(String.Format("Er kan op dit moment geen verbinding worden gemaakt met de gekozen administratie. \r\n\r\n{0}", connectResult.ErrorMessage), this);
 
         }
 
@@ -344,7 +345,7 @@ namespace BRANODEX.Connect.SnelStart.UI
 
         private void handleFoutmelding(string foutmelding)
         {
-            Show.Dialog.Error(foutmelding, this);
+            CompositeControls.Show.Dialog.Error(foutmelding, this);
         }
 
         private string getPassword()
@@ -392,7 +393,7 @@ namespace BRANODEX.Connect.SnelStart.UI
                 // replaces it.
                 this.LoginSettings.Foutmelding = response.FoutMelding;
 
-                Show.Dialog.Error(response.FoutMelding + System.Environment.NewLine + System.Environment.NewLine + "U kunt geen SnelStart instellingen aanpassen.", this);
+                CompositeControls.Show.Dialog.Error(response.FoutMelding + System.Environment.NewLine + System.Environment.NewLine + "U kunt geen SnelStart instellingen aanpassen.", this);
             }
             else
             {

@@ -1,5 +1,6 @@
 using BRANODEX.IdentityModel;
 using System;
+using System.Configuration;
 using System.IO;
 using System.Linq;
 using System.Xml.Serialization;
@@ -41,7 +42,7 @@ namespace BRANODEX.Connect.Twinfield
             try
             {
                 var authorizationClient = this.Factory.CreateAuthorizationClient();
-                var token = authorizationClient.Login();
+                var token = authorizationClient.Login(this.Factory.GetClientOptions().DefaultScope);
 
                 // Retrieve introspection data.
                 var introspectionData = authorizationClient.IntrospectToken(token.Value);

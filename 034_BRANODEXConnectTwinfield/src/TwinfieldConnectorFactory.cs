@@ -2,7 +2,7 @@ using BRANODEX.Configuration;
 using BRANODEX.IdentityModel;
 using BRANODEX.IdentityModel.Storage;
 using BRANODEX.IO.Pipes;
-using BRANODEX.IO.Pipes.Abstractions;
+using IMessageHandler = BRANODEX.IdentityModel.IMessageHandler;
 using BRANODEX.Connect.Twinfield.ProcessXmlService;
 using System;
 using System.IO;

@@ -3,6 +3,7 @@ using System.Windows.Threading;
 
 using BRANODEX.IdentityModel;
 using BRANODEX.IdentityModel.Storage;
+using IMessageHandler = BRANODEX.IdentityModel.IMessageHandler;
 
 namespace BRANODEX.Connect.Visma
 {

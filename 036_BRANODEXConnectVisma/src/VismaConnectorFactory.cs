@@ -2,6 +2,7 @@ using BRANODEX.Configuration;
 using BRANODEX.Connect.Visma.Services;
 using BRANODEX.IdentityModel;
 using BRANODEX.IdentityModel.Storage;
+using IMessageHandler = BRANODEX.IdentityModel.IMessageHandler;
 using BRANODEX.IO.Pipes;
 using System;
 using System.IO;

@@ -50,7 +50,7 @@ namespace BRANODEX.Connect.Yuki
 			if (DataContext is SettingsWindowModel connector)
 			{
 				var message = connector.AllUsers ? Yuki.Resources.Messages.DeleteAllUsersSettingsQuestion : Yuki.Resources.Messages.DeleteUserSettingsQuestion;
-				eventArgs.Cancel = Show.Dialog.Question(message, new QuestionProperties
+				eventArgs.Cancel = CompositeControls.Show.Dialog.Question(message, new QuestionProperties
 				{
 					Title = Yuki.Resources.Labels.DeleteSettings,
 					OkButtonText = Yuki.Resources.Labels.Delete,

@@ -8,6 +8,6 @@ namespace BRANODEX.Connect.EBoekhouden.Services
 		/// <summary>
 		/// Needs the user name and both security codes.
 		/// </summary>
-		BRANODEX.Connect.EBoekhouden.ServiceReference.Session CreateSession(string userName, string securityCode1, string securityCode2);
+		Session CreateSession(string userName, string securityCode1, string securityCode2);
 	}
 }

@@ -305,7 +305,7 @@ END
             }
             // Cloud administrations are refused before the null check. The ?. lets a null
             // selection fall through to the message below.
-            if (loginResponse.GWayLoginSettings?.DatabaseTypeGet == DatabaseType.AzureSql) {
+            if ((int?)loginResponse.GWayLoginSettings?.DatabaseTypeGet == (int)DatabaseType.AzureSql) {
                 loginResponse.Error = true;
                 loginResponse.ErrorMessage = string.Format("U heeft administratie {0} gekozen. Deze administratie wordt door Snelstart in de Cloud (online) aangeboden.\r\n\r\nHet is niet meer mogelijk dit type administraties met deze BRANODEX Snelstart connector uit te vragen. \r\n\r\nVoor het ophalen van Snelstart Online administraties dient u vanaf juni 2021 gebruik te maken van de BRANODEX Snelstart Online connector. Deze kunt u selecteren in de lijst met FDF instellingen.", loginResponse.GWayLoginSettings.OnlineAdministrationNameGet);
                 return loginResponse;

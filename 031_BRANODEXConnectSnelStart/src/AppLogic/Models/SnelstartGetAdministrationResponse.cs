@@ -1,3 +1,5 @@
+using SnelStartGatewayNET;
+
 namespace BRANODEX.Connect.SnelStart.AppLogic.Models
 {
     /// <summary>

@@ -2,6 +2,7 @@ using System;
 using System.IO;
 using BRANODEX.Configuration;
 using BRANODEX.Security.Cryptography;
+using SnelStartGatewayNET;
 
 namespace BRANODEX.Connect.SnelStart.AppLogic.helpers
 {

@@ -1,0 +1,16 @@
+using System;
+using System.Windows;
+
+namespace BRANODEX.Connect.IMuisOnline
+{
+    public partial class SettingsWindow : Window
+    {
+        public SettingsWindow(SettingsWindowModel model, Window owner)
+        {
+            InitializeComponent();
+            DataContext = model ?? throw new ArgumentNullException(nameof(model));
+            Owner = owner;
+            model.Canceled += (sender, args) => Close();
+        }
+    }
+}
