@@ -20,7 +20,7 @@ Public Class clsCheckConfig
     ''' </summary>
     ''' <returns></returns>
     Public Function sGetCredentialsErrorDetails() As String
-        Dim credentials As ConfigService.DatabaseCredentials
+        Dim credentials As BRANODEX.Base.Credentials
         Dim Info As String = ""
         Try
             Try
@@ -66,7 +66,7 @@ Public Class clsCheckConfig
     End Function
 
     Public Function CheckDBconnectieViaConfigService() As String
-        Dim credentials As ConfigService.DatabaseCredentials
+        Dim credentials As BRANODEX.Base.Credentials
         Dim Info As String = ""
         Try
             credentials = ConfigService.Current.Credentials
@@ -458,7 +458,7 @@ Public Class clsCheckConfig
                 ' non-empty, and creation errors are ignored.
                 If String.IsNullOrEmpty(ConfigService.Current.ProgPath) Then
                     sDefaultPath = ServerDir
-                    ConfigService.Current.SetPad(ConfigLevel.Gebruiker, StandardLocation.Programma, sDefaultPath & "\BRANODEX-RecordR9")
+                    ConfigService.Current.SetPad(ConfigLevel.User, StandardLocation.ProgPath, sDefaultPath & "\BRANODEX-RecordR9")
                     Try
                         If Not String.IsNullOrEmpty(sDefaultPath) AndAlso
                             Not System.IO.Directory.Exists(sDefaultPath & "\BRANODEX-RecordR9") Then
@@ -469,7 +469,7 @@ Public Class clsCheckConfig
                 End If
                 If String.IsNullOrEmpty(ConfigService.Current.DataPath) Then
                     sDefaultPath = ServerDir
-                    ConfigService.Current.SetPad(ConfigLevel.Gebruiker, StandardLocation.Data, sDefaultPath & "\Basismap")
+                    ConfigService.Current.SetPad(ConfigLevel.User, StandardLocation.DataPath, sDefaultPath & "\Basismap")
                     Try
                         If Not String.IsNullOrEmpty(sDefaultPath) AndAlso
                             Not System.IO.Directory.Exists(sDefaultPath & "\Basismap") Then
@@ -481,7 +481,7 @@ Public Class clsCheckConfig
                 End If
                 If String.IsNullOrEmpty(ConfigService.Current.LogPath) Then
                     sDefaultPath = ServerDir
-                    ConfigService.Current.SetPad(ConfigLevel.Gebruiker, StandardLocation.Log, sDefaultPath & "\Logging")
+                    ConfigService.Current.SetPad(ConfigLevel.User, StandardLocation.LogPath, sDefaultPath & "\Logging")
                     Try
                         If Not String.IsNullOrEmpty(sDefaultPath) AndAlso
                             Not System.IO.Directory.Exists(sDefaultPath & "\Logging") Then
@@ -500,7 +500,7 @@ Public Class clsCheckConfig
                     If sDefaultPath = "" Then
                         sDefaultPath = Convert.ToString(keyWelraLor_PMRecord.GetValue("DataPad")).Replace("\\", "\")
                     End If
-                    ConfigService.Current.SetPad(ConfigLevel.Gebruiker, StandardLocation.Classic, sDefaultPath)
+                    ConfigService.Current.SetPad(ConfigLevel.User, StandardLocation.ClassicPath, sDefaultPath)
                 End If
             Catch ex As Exception
             End Try
@@ -508,7 +508,7 @@ Public Class clsCheckConfig
             Try
                 If String.IsNullOrEmpty(ConfigService.Current.LicensePath) Then
                     sDefaultPath = Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData) & "\WelraLor"
-                    ConfigService.Current.SetPad(ConfigLevel.Gebruiker, StandardLocation.MachLicense, sDefaultPath.Replace("\\", "\"))
+                    ConfigService.Current.SetPad(ConfigLevel.User, StandardLocation.LicensePath, sDefaultPath.Replace("\\", "\"))
                     ' OrElse short-circuits, so loginOK is called only when both the key and the
                     ' password are non-empty.
                     If Application.pub_sLicentieSleutel = "" OrElse Application.pub_sLicentiePWD = "" OrElse

@@ -318,11 +318,11 @@ Public Class clsCheckLicentie
         Dim licenseService As LicenseFileServiceClient = New LicenseFileServiceClient(SettingsInit.GetLicenseFileServiceUri, licenseKey, passWord)
 
         ' Download the license file
-        Dim RecordLFTName As LicenseFileTypeName = LicenseFileTypeName.Record
+        Dim RecordLFTName As LicenseFileTypeName = LicenseFileTypeName.PmLicense
         Dim licenseFileType = Models.LicenseFileType.GetLicenseFileTypeByName(RecordLFTName.ToString)
         Dim fileSave = Await licenseService.DownloadAndSaveLicensefileAsync(BRANODEX.Configuration.ConfigService.Current.LicenseFile, licenseFileType)
 
-        Dim ClassicLFTName As LicenseFileTypeName = LicenseFileTypeName.ClassicLicensefile
+        Dim ClassicLFTName As LicenseFileTypeName = LicenseFileTypeName.PmRecord
         licenseFileType = Models.LicenseFileType.GetLicenseFileTypeByName(ClassicLFTName.ToString)
         Dim fileSaveClassic = Await licenseService.DownloadAndSaveLicensefileAsync(BRANODEX.Configuration.ConfigService.Current.ClassicPath, licenseFileType)
 
@@ -365,7 +365,7 @@ Public Class clsCheckLicentie
             , licenseKey _
             , passWord)
 
-        Dim RepLFTName As LicenseFileTypeName = LicenseFileTypeName.Report
+        Dim RepLFTName As LicenseFileTypeName = LicenseFileTypeName.PmReport
         Dim licenseFileType = Models.LicenseFileType.GetLicenseFileTypeByName(RepLFTName.ToString)
 
         ' Download the license file

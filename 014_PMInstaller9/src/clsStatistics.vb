@@ -15,7 +15,7 @@ Public Class clsStatistics
         Try
             Task.Factory.StartNew(
                 Function()
-                    Dim service As New PmrStatisticsService(StatisticsSenderAthentication.Licensekey, ConfigService.Current.MachineSettings.ValueOf(Of OtapEnvironments)("PM.Statistiek.Environment", OtapEnvironments.Prod))
+                    Dim service As New PmrStatisticsService(StatisticsSenderAthentication.Licensekey, ConfigService.Current.MachineSettings.ValueOf(Of OtapEnvironments)("PM.Statistiek.Environment", OtapEnvironments.production))
                     Dim record As New serviceUpdateManagerUsageRecord
                     With record
                         .Datum = DateTime.Now()

@@ -469,7 +469,7 @@ Public Class UpdateManagerWindow
             lblPadInstallerBestand.Text = pub_sInstallerFolder
         End If
 
-        If Not FrmMain.pub_bInstalledItemsFileBestaatJN Then
+        If Not Application.pub_bInstalledItemsFileBestaatJN Then
             Try
                 Directory.CreateDirectory(pub_sInstallerFolder)
                 Call Thread.Sleep(500)
@@ -1191,7 +1191,7 @@ Opruimen:
             PMCheckDB.SSQLserverInfo()
         End If
 
-        Dim bStatisctics As New BRANODEX.Services.Statistics.Library.clsStatistics
+        Dim bStatisctics As New clsStatistics
         bStatisctics.SendUserStatistics(pub_bdataCollectionDeniedJN, pub_bManualUpdateJN, False)
 
         frmMSG.Close()
