@@ -501,7 +501,8 @@ Partial Public Class InvoiceExportWindow
         xlWb.SaveAs(sPath, Microsoft.Office.Interop.Excel.XlFileFormat.xlWorkbookNormal)
         xlApp.DisplayAlerts = True
         xlApp.ScreenUpdating = True
-        System.Runtime.InteropServices.Marshal.ReleaseComObject(xlApp)
+        ' The Excel stand-in (no COM here) is a plain object, which ReleaseComObject rejects.
+        If System.Runtime.InteropServices.Marshal.IsComObject(xlApp) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(xlApp)
         xlApp = Nothing
     End Sub
 

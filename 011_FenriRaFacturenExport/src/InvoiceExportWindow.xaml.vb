@@ -3,7 +3,6 @@ Imports PM.CustomFunctions
 Imports SortableWPFGridView
 Imports PM.AppFunctions
 
-<Microsoft.VisualBasic.CompilerServices.DesignerGenerated>
 Partial Public Class InvoiceExportWindow
 	Inherits System.Windows.Window
 

@@ -269,9 +269,9 @@ Partial Public Class InvoiceExportWindow
             Case Else
                 strError = "U heeft een ongeldige waarde ingevoerd."
         End Select
-        SetCursor(Me, False)
-        msgBoxError(strError, "", Me)
-        SetCursor(Me, True)
+        PMmisc.SetCursor(Me, False)
+        PMmisc.msgBoxError(strError, "", Me)
+        PMmisc.SetCursor(Me, True)
         ' Focus goes to the offending field after the message is closed, so the user can correct
         ' it directly.
         ctrl.Focus()
@@ -282,7 +282,7 @@ Partial Public Class InvoiceExportWindow
     End Sub
 
     Private Sub mnuNietGeexporteerd_Click(ByVal sender As Object, ByVal e As RoutedEventArgs)
-        If Question("U staat op het punt de status van de geselecteerde factuur in de database te wijzigen naar 'Niet geëxporteerd'." & _
+        If PMmisc.Question("U staat op het punt de status van de geselecteerde factuur in de database te wijzigen naar 'Niet geëxporteerd'." & _
                     Environment.NewLine & Environment.NewLine & _
                     "U kunt deze actie achteraf niet meer ongedaan maken, tenzij u de factuur opnieuw exporteert." & _
                     Environment.NewLine & Environment.NewLine & _
@@ -319,12 +319,12 @@ Partial Public Class InvoiceExportWindow
         ' code comes from VariabelItem1; otherwise it comes from GroupItem.
         If chkTab1Klant.IsChecked Then
             If chkKlantNr.IsChecked Then
-                sKlantCode = GetValueFromSelectedRow(PMmisc.GetSelectedDataRowFromListView(lvwTab1FacturenLijst), "VariabelItem1").ToString
+                sKlantCode = PMmisc.GetValueFromSelectedRow(PMmisc.GetSelectedDataRowFromListView(lvwTab1FacturenLijst), "VariabelItem1").ToString
             Else
-                sKlantCode = GetValueFromSelectedRow(PMmisc.GetSelectedDataRowFromListView(lvwTab1FacturenLijst), "GroupItem").ToString
+                sKlantCode = PMmisc.GetValueFromSelectedRow(PMmisc.GetSelectedDataRowFromListView(lvwTab1FacturenLijst), "GroupItem").ToString
             End If
         Else
-            sKlantCode = GetValueFromSelectedRow(PMmisc.GetSelectedDataRowFromListView(lvwTab1FacturenLijst), "VariabelItem1").ToString
+            sKlantCode = PMmisc.GetValueFromSelectedRow(PMmisc.GetSelectedDataRowFromListView(lvwTab1FacturenLijst), "VariabelItem1").ToString
         End If
         ' An empty customer code opens no dialog.
         If sKlantCode <> "" Then
@@ -336,71 +336,30 @@ Partial Public Class InvoiceExportWindow
     End Sub
 
     Private Sub mnuSetCustomIndex_Click(ByVal sender As Object, ByVal e As RoutedEventArgs)
-        SetCursor(Me, True)
+        PMmisc.SetCursor(Me, True)
         ' The column order is saved under the assembly name and window name; renaming either makes
         ' saved layouts unreachable.
-        WegschrijvenListViewCustomizedColumnOrder(My.Application.Info.AssemblyName, Me.Name, lvwTab1FacturenLijst)
-        SetCursor(Me, False)
+        PMlvwCustomizeColumns.WegschrijvenListViewCustomizedColumnOrder(My.Application.Info.AssemblyName, Me.Name, lvwTab1FacturenLijst)
+        PMmisc.SetCursor(Me, False)
     End Sub
     Private Sub mnuShowDefaultIndex_Click(ByVal sender As Object, ByVal e As RoutedEventArgs)
         ' This uses the same assembly name and window name key as the save, so both must stay in
         ' step.
-        OphalenListViewDefaultColumnOrder(My.Application.Info.AssemblyName, Me.Name, lvwTab1FacturenLijst)
+        PMlvwCustomizeColumns.OphalenListViewDefaultColumnOrder(My.Application.Info.AssemblyName, Me.Name, lvwTab1FacturenLijst)
     End Sub
     Private Sub mnuShowCustomizedIndex_Click(ByVal sender As Object, ByVal e As RoutedEventArgs)
-        OphalenListViewCustomizedColumnOrder(My.Application.Info.AssemblyName, Me.Name, lvwTab1FacturenLijst)
+        PMlvwCustomizeColumns.OphalenListViewCustomizedColumnOrder(My.Application.Info.AssemblyName, Me.Name, lvwTab1FacturenLijst)
     End Sub
 
     ' -------------------------- 
 
     Private Sub frmHelp()
-        PM_ShowHelp("https://help.example/handleidingen/export_facturen.pdf")
+        PMmisc.PM_ShowHelp("https://help.example/handleidingen/export_facturen.pdf")
     End Sub
 
     ' Close huidig formulier:
     Private Sub frmClose()
         Me.Close()
     End Sub
-
-    Friend WithEvents frmExport As InvoiceExportWindow
-    Friend WithEvents LayoutRoot As System.Windows.Controls.Grid
-    Friend WithEvents tbCtrl As System.Windows.Controls.TabControl
-    Friend WithEvents tabSelecteren As System.Windows.Controls.TabItem
-    Friend WithEvents cmbEntiteit As BRANODEX.Controls.FilteredComboBox
-    Friend WithEvents cmbDeclarant As BRANODEX.Controls.FilteredComboBox
-    Friend WithEvents cmbBatch As BRANODEX.Controls.FilteredComboBox
-    Friend WithEvents cmbFactuurNrVan As BRANODEX.Controls.FilteredComboBox
-    Friend WithEvents cmbFactuurNrTot As BRANODEX.Controls.FilteredComboBox
-    Friend WithEvents cmdCleanFactuurnummer As System.Windows.Controls.Button
-    Friend WithEvents chkZoekcode As System.Windows.Controls.RadioButton
-    Friend WithEvents chkKlantNr As System.Windows.Controls.RadioButton
-    Friend WithEvents cmbKlantVan As BRANODEX.Controls.FilteredComboBox
-    Friend WithEvents cmbKlantTot As BRANODEX.Controls.FilteredComboBox
-    Friend WithEvents cmdCleanKlant As System.Windows.Controls.Button
-    Friend WithEvents chkViaDatum As System.Windows.Controls.RadioButton
-    Friend WithEvents chkViaJaar As System.Windows.Controls.RadioButton
-    Friend WithEvents chkWeek As System.Windows.Controls.RadioButton
-    Friend WithEvents chkMaand As System.Windows.Controls.RadioButton
-    Friend WithEvents chkKwartaal As System.Windows.Controls.RadioButton
-    Friend WithEvents dpDatumVan As BRANODEX.DatePicker
-    Friend WithEvents dpDatumTot As BRANODEX.DatePicker
-    Friend WithEvents txtInfoDatum As System.Windows.Controls.TextBlock
-    Friend WithEvents txtInfoJaarVan As System.Windows.Controls.TextBlock
-    Friend WithEvents txtInfoWeekVan As System.Windows.Controls.TextBlock
-    Friend WithEvents txtInfoJaarTot As System.Windows.Controls.TextBlock
-    Friend WithEvents cmbJaarVan As BRANODEX.Controls.FilteredComboBox
-    Friend WithEvents cmbWeekVan As BRANODEX.Controls.FilteredComboBox
-    Friend WithEvents btnVorige As System.Windows.Controls.Button
-    Friend WithEvents btnVolgende As System.Windows.Controls.Button
-    Friend WithEvents txtInfoWeekTot As System.Windows.Controls.TextBlock
-    Friend WithEvents txtInfoJaar As System.Windows.Controls.TextBlock
-    Friend WithEvents cmbJaarTot As BRANODEX.Controls.FilteredComboBox
-    Friend WithEvents cmbWeekTot As BRANODEX.Controls.FilteredComboBox
-    Friend WithEvents btnVorigeTM As System.Windows.Controls.Button
-    Friend WithEvents btnVolgendeTM As System.Windows.Controls.Button
-    Friend WithEvents chkTab1AlleFacturenZoeken As System.Windows.Controls.CheckBox
-    Friend WithEvents cmdTab1Zoeken As System.Windows.Controls.Button
-    Friend WithEvents cmdRapporten As System.Windows.Controls.Button
-    Friend WithEvents imgCleanBatch As System.Windows.Controls.Image
 
 End Class

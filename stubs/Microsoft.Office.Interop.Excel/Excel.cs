@@ -11,6 +11,11 @@ using ClosedXML.Excel;
 
 namespace Microsoft.Office.Interop.Excel
 {
+    public enum XlFileFormat
+    {
+        xlWorkbookNormal = -4143
+    }
+
     [ProgId("Excel.Application")]
     public class Application
     {
@@ -23,6 +28,9 @@ namespace Microsoft.Office.Interop.Excel
         public bool Visible { get; set; }
         public bool DisplayAlerts { get; set; }
         public bool ScreenUpdating { get; set; }
+
+        /// <summary>The cells of the active sheet of the workbook added last.</summary>
+        public Range Cells { get { return ((Worksheet)Workbooks.Active.ActiveSheet).Cells; } }
 
         public void Quit()
         {
@@ -50,7 +58,9 @@ namespace Microsoft.Office.Interop.Excel
         {
             if (!System.IO.File.Exists(Filename)) throw new COMException("'" + Filename + "' could not be found.");
             Workbook workbook = new Workbook(Filename);
-            using (XLWorkbook book = new XLWorkbook(Filename))
+            // Read through a stream, so a name such as .xls (written by SaveAs below) loads as well.
+            using (FileStream stream = System.IO.File.OpenRead(Filename))
+            using (XLWorkbook book = new XLWorkbook(stream))
             {
                 foreach (IXLWorksheet sheet in book.Worksheets)
                 {
@@ -75,6 +85,8 @@ namespace Microsoft.Office.Interop.Excel
             workbooks.Clear();
         }
 
+        internal Workbook Active { get { return workbooks[workbooks.Count - 1]; } }
+
         public IEnumerator GetEnumerator() { return workbooks.GetEnumerator(); }
     }
 
@@ -89,6 +101,9 @@ namespace Microsoft.Office.Interop.Excel
         public string FullName { get; private set; }
         public Sheets Sheets { get; private set; }
         public Sheets Worksheets { get { return Sheets; } }
+
+        /// <summary>The first sheet, which is the active one of a new or opened workbook.</summary>
+        public object ActiveSheet { get { return Sheets[1]; } }
         public bool Saved { get; set; }
 
         public void Save()
@@ -108,8 +123,11 @@ namespace Microsoft.Office.Interop.Excel
                     IXLWorksheet sheet = book.Worksheets.Add(worksheet.Name);
                     foreach (KeyValuePair<Tuple<int, int>, object> cell in worksheet.CellsWithValue)
                         sheet.Cell(cell.Key.Item1, cell.Key.Item2).Value = cell.Value;
+                    if (worksheet.autoFit) sheet.ColumnsUsed().AdjustToContents();
                 }
-                book.SaveAs(file);
+                // Always .xlsx content; through a stream, so any FileFormat name (e.g. .xls) is written.
+                using (FileStream stream = System.IO.File.Create(file))
+                    book.SaveAs(stream);
             }
             FullName = file;
             Saved = true;
@@ -157,9 +175,12 @@ namespace Microsoft.Office.Interop.Excel
         }
 
         public string Name { get; set; }
+        internal bool autoFit;
 
         /// <summary>All cells of the sheet; Cells[row, column] is one cell.</summary>
         public Range Cells { get { return new Range(this, 1, 1, 1048576, 16384); } }
+
+        public Range Columns { get { return Cells.Columns; } }
 
         /// <summary>Range["A1"], Range["A1:C3"] or Range[cell1, cell2].</summary>
         public Range Range { get { return Cells; } }
@@ -225,6 +246,19 @@ namespace Microsoft.Office.Interop.Excel
                 int column = Cell2 == null ? 1 : Convert.ToInt32(Cell2);
                 return new Range(sheet, firstRow + row - 1, firstColumn + column - 1, firstRow + row - 1, firstColumn + column - 1);
             }
+        }
+
+        /// <summary>Cells[row, column] as Visual Basic reads and assigns it: the cell, or its value set.</summary>
+        public object this[int RowIndex, int ColumnIndex]
+        {
+            get { return this[(object)RowIndex, (object)ColumnIndex]; }
+            set { this[(object)RowIndex, (object)ColumnIndex].Value2 = value is Range ? ((Range)value).Value2 : value; }
+        }
+
+        /// <summary>Column widths of the sheet are fitted to the contents when the workbook is saved.</summary>
+        public void AutoFit()
+        {
+            sheet.autoFit = true;
         }
 
         private Range Address(string address)

@@ -1,0 +1,6 @@
+''' <summary>
+''' Layout lives in the XAML (txtMsg, txtProcedureInfo).
+''' </summary>
+Public Class frmMsgBox
+
+End Class
