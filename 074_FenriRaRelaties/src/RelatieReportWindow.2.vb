@@ -7,8 +7,6 @@ Partial Public Class RelatieReportWindow
 
     'ADVISEUR gerelateerde aanvullende criteria
 
-    Friend WithEvents chkActief As System.Windows.Controls.RadioButton
-    Friend WithEvents chkInactief As System.Windows.Controls.RadioButton
 #End Region
 
 

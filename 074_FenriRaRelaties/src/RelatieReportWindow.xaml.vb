@@ -6,21 +6,6 @@ Partial Public Class RelatieReportWindow
     Inherits System.Windows.Window
 
     Friend WithEvents tblRelatiesBindingSource As System.Windows.Forms.BindingSource
-    Friend WithEvents EntiteitTreeItem As System.Windows.Controls.TreeViewItem
-    Friend WithEvents ContactTreeItem As System.Windows.Controls.TreeViewItem
-    Friend WithEvents EntityItem7 As System.Windows.Controls.TreeViewItem
-    Friend WithEvents AdvisorItem2 As System.Windows.Controls.TreeViewItem
-    Friend WithEvents AdvisorItem1 As System.Windows.Controls.TreeViewItem
-    Friend WithEvents AdresTreeItem As System.Windows.Controls.TreeViewItem
-    Friend WithEvents AdvisorItem4 As System.Windows.Controls.TreeViewItem
-    Friend WithEvents RelationItem1 As System.Windows.Controls.TreeViewItem
-    Friend WithEvents RelationItem2 As System.Windows.Controls.TreeViewItem
-    Friend WithEvents OtherItem1 As System.Windows.Controls.TreeViewItem
-    Friend WithEvents OtherItem2 As System.Windows.Controls.TreeViewItem
-    Friend WithEvents OtherItem3 As System.Windows.Controls.TreeViewItem
-    Friend WithEvents txtInfoTekst_Copy8 As System.Windows.Controls.TextBlock
-    Friend WithEvents chkAlle As System.Windows.Controls.RadioButton
-    Friend WithEvents txtAantal As System.Windows.Controls.TextBlock
 
     'Database connectie openen
     Private PMdb As BRANODEX.DataBase = Nothing

@@ -1,14 +1,6 @@
 Partial Public Class RelatieReportWindow
     Inherits System.Windows.Window
 
-    Friend WithEvents chkKlanten As System.Windows.Controls.RadioButton
-
-    Friend WithEvents chkInactiefCPJN As System.Windows.Controls.CheckBox
-
-    Friend WithEvents chkPrimaireCPJN As System.Windows.Controls.CheckBox
-
-    Friend WithEvents chkInclKlantNr As System.Windows.Controls.CheckBox
-
 
 #Region " CP-REPORTS "
 

@@ -21,6 +21,7 @@ Public Class clsAlgemeenOnderhoud
         Dim sDossier As String = ConfigService.Current.DigitaalDossier
         Dim sResult As String = ""
         Dim iAantal As Integer = 0
+        Dim dtDocs As DataTable = Nothing
 
         For Each row As DataRow In dtNAW.Rows
             Dim sOud As String = row("Zoekcode").ToString
@@ -48,9 +49,11 @@ Public Class clsAlgemeenOnderhoud
                 Directory.Move(Path.Combine(sDossier, sOud), Path.Combine(sDossier, sNieuw))
             End If
 
-            Dim dtDocs As New DataTable
-            database.GetData("SELECT Doc_id, Pad FROM tblDocs WHERE Rel_id=" & CInt(row("RelatieID")), dtDocs)
-            For Each doc As DataRow In dtDocs.Rows
+            If dtDocs Is Nothing Then
+                dtDocs = New DataTable
+                database.GetData("SELECT Doc_id, Rel_id, Pad FROM tblDocs", dtDocs)
+            End If
+            For Each doc As DataRow In dtDocs.Select("Rel_id = " & CInt(row("RelatieID")))
                 Dim sPad As String = doc("Pad").ToString & "\"
                 If sPad.Contains("\" & sOud & "\") Then
                     sPad = sPad.Replace("\" & sOud & "\", "\" & sNieuw & "\")

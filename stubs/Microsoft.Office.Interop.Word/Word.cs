@@ -23,15 +23,32 @@ namespace Microsoft.Office.Interop.Word
 
     public enum WdSaveOptions { wdPromptToSaveChanges = -2, wdSaveChanges = -1, wdDoNotSaveChanges = 0 }
 
+    public enum WdOrientation { wdOrientPortrait = 0, wdOrientLandscape = 1 }
+
+    public enum WdMailMergeMainDocType { wdNotAMergeDocument = -1, wdFormLetters = 0, wdMailingLabels = 1, wdEnvelopes = 2, wdDirectory = 3, wdEMail = 4, wdFax = 6 }
+
+    public enum WdUnits { wdCharacter = 1, wdWord = 2, wdSentence = 3, wdParagraph = 4, wdLine = 5, wdStory = 6 }
+
+    public enum WdMovementType { wdMove = 0, wdExtend = 1 }
+
     [ProgId("Word.Application")]
     public class Application
     {
         public Application()
         {
             Documents = new Documents(this);
+            Selection = new Selection(this);
         }
 
         public Documents Documents { get; }
+
+        /// <summary>The document added or opened last; Word refuses when none is open.</summary>
+        public Document ActiveDocument => Documents.ToList().LastOrDefault() ?? throw new COMException("Deze opdracht is niet beschikbaar omdat er geen document is geopend.");
+
+        /// <summary>The insertion point in the active document.</summary>
+        public Selection Selection { get; }
+
+        public Template NormalTemplate { get; } = new Template();
 
         public bool Visible { get; set; }
 
@@ -92,7 +109,12 @@ namespace Microsoft.Office.Interop.Word
         {
             Fields = new Fields(this);
             Variables = new Variables();
+            MailMerge = new MailMerge();
         }
+
+        public PageSetup PageSetup { get; } = new PageSetup();
+
+        public MailMerge MailMerge { get; }
 
         public Application Application { get; internal set; }
 
@@ -300,5 +322,66 @@ namespace Microsoft.Office.Interop.Word
         internal void Remove(Variable variable) => _variables.Remove(variable);
 
         public IEnumerator GetEnumerator() => _variables.ToList().GetEnumerator();
+    }
+
+    public class PageSetup
+    {
+        public WdOrientation Orientation { get; set; } = WdOrientation.wdOrientPortrait;
+    }
+
+    /// <summary>The template a document is based on (Normal); Saved false means Word asks to save it on quitting.</summary>
+    public class Template
+    {
+        public bool Saved { get; set; } = true;
+    }
+
+    /// <summary>A mail merge: its main document type and its data source, a file whose first line names the merge fields.</summary>
+    public class MailMerge
+    {
+        public WdMailMergeMainDocType MainDocumentType { get; set; } = WdMailMergeMainDocType.wdNotAMergeDocument;
+
+        public MailMergeDataSource DataSource { get; private set; }
+
+        public void OpenDataSource(string Name, object Format = null, object ConfirmConversions = null, object ReadOnly = null,
+            object LinkToSource = null, object AddToRecentFiles = null, object PasswordDocument = null, object PasswordTemplate = null,
+            object Revert = null, object WritePasswordDocument = null, object WritePasswordTemplate = null, object Connection = null,
+            object SQLStatement = null, object SQLStatement1 = null, object OpenExclusive = null, object SubType = null)
+        {
+            if (!System.IO.File.Exists(Name)) throw new COMException("Word kan de gegevensbron niet openen: " + Name);
+            DataSource = new MailMergeDataSource(Name, (System.IO.File.ReadLines(Name, Encoding.UTF8).FirstOrDefault() ?? "").Split(','));
+        }
+    }
+
+    public class MailMergeDataSource
+    {
+        internal MailMergeDataSource(string name, string[] fieldNames) { Name = name; FieldNames = fieldNames; }
+
+        public string Name { get; }
+
+        public IList<string> FieldNames { get; }
+    }
+
+    /// <summary>The insertion point: a position in the text of the active document.</summary>
+    public class Selection
+    {
+        private readonly Application _application;
+
+        internal Selection(Application application) { _application = application; }
+
+        public int Start { get; set; }
+
+        public int End { get; set; }
+
+        /// <summary>Moves to the start of the document (wdStory) or of the line; returns how far the start moved.</summary>
+        public int HomeKey(object Unit = null, object Extend = null)
+        {
+            var text = _application.ActiveDocument.Text;
+            var start = Math.Min(Start, text.Length);
+            var target = start == 0 || Unit != null && Convert.ToInt32(Unit) == (int)WdUnits.wdStory ? 0 : text.LastIndexOf('\n', start - 1) + 1;
+            if (Extend == null || Convert.ToInt32(Extend) == (int)WdMovementType.wdMove) End = target;
+            var moved = start - target;
+            Start = target;
+            return moved;
+        }
     }
 }

@@ -48,6 +48,12 @@ namespace Microsoft.Reporting.WinForms
             page.Controls.Clear();
         }
 
+        /// <summary>Empties the view; the report definition and its data sources stay.</summary>
+        public void Clear()
+        {
+            page.Controls.Clear();
+        }
+
         public void RefreshReport()
         {
             page.SuspendLayout();
