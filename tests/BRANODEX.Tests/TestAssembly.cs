@@ -1,0 +1,4 @@
+using Xunit;
+
+// Mono's configuration system and registry are not safe for parallel use, so test collections run one at a time.
+[assembly: CollectionBehavior(DisableTestParallelization = true)]
