@@ -1,7 +1,6 @@
 using System.Windows;
 using System.Windows.Controls;
 using System.Windows.Media;
-using BRANODEX.Base.Drawing;
 using BRANODEX.SBR.Manager.Domain.SBRServices;
 using BRANODEX.SBR.Manager.Domain.Services;
 using BRANODEX.SBRManager.ViewModels;
@@ -43,7 +42,7 @@ namespace BRANODEX.SBRManager
 		
 		private void cmdHelp(object sender, System.Windows.RoutedEventArgs e)
 		{
-			BRANODEX.Base.Drawing.Miscelaneous misc = new BRANODEX.Base.Drawing.Miscelaneous();
+			BRANODEX.Miscelaneous misc = new BRANODEX.Miscelaneous();
 			misc.PM_ShowHelp("http://help.example/BRANODEX-SBR-Manager/sbr-manager-hoofdscherm.html#aanlevering");
 		}
 	}

@@ -84,7 +84,7 @@ namespace BRANODEX.SBRManager
 					// The service may return null or a one-character string. Only longer text is
 					// shown to the user.
 					if (infomessage != null && infomessage.Length > 1)
-						Show.Dialog.Information(infomessage, App.GetActiveWindow());
+						BRANODEX.CompositeControls.Show.Dialog.Information(infomessage, App.GetActiveWindow());
 				}
 			}
 
@@ -131,7 +131,7 @@ namespace BRANODEX.SBRManager
 
 		private void cmdHelp(object sender, RoutedEventArgs e)
 		{
-			BRANODEX.Base.Drawing.Miscelaneous misc = new BRANODEX.Base.Drawing.Miscelaneous();
+			BRANODEX.Miscelaneous misc = new BRANODEX.Miscelaneous();
 			misc.PM_ShowHelp("http://help.example/BRANODEX-SBR-Manager/sbr-manager-hoofdscherm.html#nieuwe-aanlevering");
 		}
 

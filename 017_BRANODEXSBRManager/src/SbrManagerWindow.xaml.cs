@@ -1,7 +1,6 @@
 using System;
 using System.Linq;
 using System.Windows;
-using PM.Security;
 using BRANODEX.SBRManager.ViewModels;
 using System.Security.Principal;
 using System.Windows.Controls;

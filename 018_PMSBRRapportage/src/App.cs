@@ -10,7 +10,6 @@ using System.Threading;
 using System.Diagnostics;
 using BRANODEX;
 using BRANODEX.Base;
-using BRANODEX.Base.ServiceInterfaces;
 using BRANODEX.Domain;
 using BRANODEX.Services;
 using System.Text;

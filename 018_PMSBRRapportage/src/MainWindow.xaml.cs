@@ -1,4 +1,5 @@
 using BRANODEX;
+using BRANODEX.Base;
 using BRANODEX.CompositeControls;
 using BRANODEX.Configuration;
 using BRANODEX.Domain;
@@ -19,6 +20,9 @@ using System.Threading;
 using System.Windows;
 using System.Windows.Input;
 using System.Windows.Threading;
+using ServiceAdres = BRANODEX.SBR.ServiceAdres;
+using ServiceKlant = BRANODEX.SBR.ServiceKlant;
+using XBRLParameters = BRANODEX.SBR.XBRLParameters;
 
 namespace PM_SBRRapportage
 {
@@ -86,11 +90,11 @@ namespace PM_SBRRapportage
                 string result = null;
                 switch (SettingsInit.Current.OtapEnvironment)
                 {
-                    case BRANODEX.Webservice.Base.OtapEnvironments.Ontwikkeling:
+                    case BRANODEX.Webservice.Base.OtapEnvironments.development:
                         result = "ONTWIKKELOMGEVING";
                         break;
-                    case BRANODEX.Webservice.Base.OtapEnvironments.Acceptatie:
-                    case BRANODEX.Webservice.Base.OtapEnvironments.Test:
+                    case BRANODEX.Webservice.Base.OtapEnvironments.acceptance:
+                    case BRANODEX.Webservice.Base.OtapEnvironments.test:
                         result = "ACCEPTATIEOMGEVING";
                         break;
                     default:
@@ -357,7 +361,7 @@ namespace PM_SBRRapportage
                     b.Startdatum <= DateTime.Today || !b.Startdatum.HasValue)
                     && (b.Einddatum > DateTime.Today || !b.Einddatum.HasValue));
 
-                if (SettingsInit.Current.OtapEnvironment == BRANODEX.Webservice.Base.OtapEnvironments.Productie)
+                if (SettingsInit.Current.OtapEnvironment == BRANODEX.Webservice.Base.OtapEnvironments.production)
                 {
                     reeleBestemmendeBanken = reeleBestemmendeBanken.Where(b => !b.IsAlleenTestBestemmendeBank);
                 }
@@ -881,7 +885,7 @@ namespace PM_SBRRapportage
             ConfigService.Current.SetVariable<bool>(this._sbrSaveSetter, false);
             ConfigService.Current.SetVariable<string>(this._sbrEMailSetter, "");
             this.IsOpslaanAanmeldgegevens = false;
-            Show.Dialog.Information("Uw opgeslagen aanmeldgegevens zijn verwijderd. De volgende keer dat u een SBR module opstart dient u uw aanmeldgegevens in te vullen.");
+            BRANODEX.CompositeControls.Show.Dialog.Information("Uw opgeslagen aanmeldgegevens zijn verwijderd. De volgende keer dat u een SBR module opstart dient u uw aanmeldgegevens in te vullen.");
         }
 
         private void ListenForEvents_InSbrReportParameters(SbrReportParameters sbrReportParameters)
@@ -1024,7 +1028,7 @@ namespace PM_SBRRapportage
                         if (sbrReportParameters.IsControleplichtig)
                         {
                             string newString = "Er geldt een controleplicht voor deze rapportage. Dit betekent dat er een accountant betrokken is binnen het SBR proces. \r\n\r\nDe in de SBR Manager vastgelegde accountant ontvangt de SBR rapportage via de SBR Webmanager en kan daar een assurance verklaring aan toevoegen. \r\n\r\nHierna kan de rapportage (inclusief assurance verklaring) via de SBR Manager worden verzonden naar de uitvragende partij.\r\n\r\nMocht er (nog) geen sprake zijn van een controleplicht, dan kunt u de optie uitschakelen.";
-                            Show.Dialog.Information(newString, this);
+                            BRANODEX.CompositeControls.Show.Dialog.Information(newString, this);
                         }
                         break;
                 }
@@ -1436,7 +1440,7 @@ namespace PM_SBRRapportage
 
                     // Outside production, a copy of the transport data is written to a fixed local
                     // folder. If that fails, the user is told and generation still goes on.
-                    if (SettingsInit.Current.OtapEnvironment != BRANODEX.Webservice.Base.OtapEnvironments.Productie)
+                    if (SettingsInit.Current.OtapEnvironment != BRANODEX.Webservice.Base.OtapEnvironments.production)
                     {
                         // Java OutputText bestand bijwerken
                         string javaOutputMappen = @"D:\BRANODEX Post-build\SBR";
@@ -1447,7 +1451,7 @@ namespace PM_SBRRapportage
                         }
                         catch
                         {
-                            Show.Dialog.Information(string.Format("Aanmaken pad '{0}' t.b.v. intern wegschrijven ADT mislukt. Zorg dat het pad aanwezig is en probeer eventueel opnieuw. De procedure gaat verder.", javaOutputMappen), this);
+                            BRANODEX.CompositeControls.Show.Dialog.Information(string.Format("Aanmaken pad '{0}' t.b.v. intern wegschrijven ADT mislukt. Zorg dat het pad aanwezig is en probeer eventueel opnieuw. De procedure gaat verder.", javaOutputMappen), this);
                         }
                     }
                 }
@@ -1574,7 +1578,7 @@ namespace PM_SBRRapportage
                 message += "Voordat u de rapportage tot SBR bericht kunt verwerken dient u een accountant te registreren in de SBR Manager.";
             }
 
-            Show.Dialog.Information(message, this);
+            BRANODEX.CompositeControls.Show.Dialog.Information(message, this);
             return canDoorgaan;
         }
 
@@ -1648,7 +1652,7 @@ namespace PM_SBRRapportage
 
             string question = "U staat op het punt een rapportage van {0} ({1}) definitief te verwijderen. Hierdoor gaan gegevens verloren.\r\n\r\nWeet u zeker dat u door wilt gaan met verwijderen?";
             question = string.Format(question, this.CurrentRelatie.Naam, this.CurrentRelatie.Klant.Klantnummer);
-            var result = Show.Dialog.Question(question, this);
+            var result = BRANODEX.CompositeControls.Show.Dialog.Question(question, this);
             if (result != System.Windows.MessageBoxResult.OK)
             {
                 return;
@@ -1671,7 +1675,7 @@ namespace PM_SBRRapportage
 
             string question = "U staat op het punt een rapportage van {0} ({1}) definitief te verwerken tot SBR aanlevering.\r\n\r\nNa verwerking kunt u geen wijzigingen meer doorvoeren en wordt de rapportage aangeboden aan het SBR proces. Met de SBR Manager kunt u de aanlevering verder beheren.\r\n\r\nWeet u zeker dat u door wilt gaan met verwerken?";
             question = string.Format(question, this.CurrentRelatie.Naam, this.CurrentRelatie.Klant.Klantnummer);
-            var result = Show.Dialog.Question(question, this);
+            var result = BRANODEX.CompositeControls.Show.Dialog.Question(question, this);
             if (result != System.Windows.MessageBoxResult.OK)
             {
                 return;
@@ -1718,7 +1722,7 @@ namespace PM_SBRRapportage
                         : "verzonden dient te worden naar de uitvragende partij.";
 
                     message = message + Environment.NewLine + Environment.NewLine + "Voer een geldige deadline in en kies daarna nogmaals op verwerken.";
-                    Show.Dialog.Information(message, this);
+                    BRANODEX.CompositeControls.Show.Dialog.Information(message, this);
 
                     // The deadline field is shown so the user can enter the date and choose
                     // process again.
@@ -1771,11 +1775,11 @@ namespace PM_SBRRapportage
             }
             catch (System.ServiceModel.EndpointNotFoundException ex)
             {
-                Show.Dialog.Information("Er kon geen verbinding gemaakt worden met de BRANODEX-SbrRapportservice. Werkt uw internet verbinding?" + System.Environment.NewLine + ex.Message, this);
+                BRANODEX.CompositeControls.Show.Dialog.Information("Er kon geen verbinding gemaakt worden met de BRANODEX-SbrRapportservice. Werkt uw internet verbinding?" + System.Environment.NewLine + ex.Message, this);
             }
             catch (Exception ex)
             {
-                Show.Dialog.Information("Kon geen gegevens ophalen. Heeft u verbinding met het internet?" + System.Environment.NewLine + System.Environment.NewLine + ex.Message, this);
+                BRANODEX.CompositeControls.Show.Dialog.Information("Kon geen gegevens ophalen. Heeft u verbinding met het internet?" + System.Environment.NewLine + System.Environment.NewLine + ex.Message, this);
             }
 
             this.IsBusy = false;
@@ -1801,7 +1805,7 @@ namespace PM_SBRRapportage
             }
             catch (AcceptSbrException ex)
             {
-                Show.Dialog.Information(ex.Message + System.Environment.NewLine + pmSbrDefinitionFile, this);
+                BRANODEX.CompositeControls.Show.Dialog.Information(ex.Message + System.Environment.NewLine + pmSbrDefinitionFile, this);
             }
             this.IsBusy = false;
 
@@ -1829,7 +1833,7 @@ namespace PM_SBRRapportage
             }
             catch (Exception ex)
             {
-                Show.Dialog.Information(ex.Message, this);
+                BRANODEX.CompositeControls.Show.Dialog.Information(ex.Message, this);
             }
             this.SbrReports = reports;
             this.IsBusy = false;
@@ -1852,7 +1856,7 @@ namespace PM_SBRRapportage
             }
             catch (AcceptSbrException ex)
             {
-                Show.Dialog.Information(ex.Message, this);
+                BRANODEX.CompositeControls.Show.Dialog.Information(ex.Message, this);
             }
             this.IsBusy = false;
 
@@ -1885,7 +1889,7 @@ namespace PM_SBRRapportage
             }
             catch (AcceptSbrException ex)
             {
-                Show.Dialog.Information(ex.Message, this);
+                BRANODEX.CompositeControls.Show.Dialog.Information(ex.Message, this);
             }
             this.IsBusy = false;
 
@@ -1903,7 +1907,7 @@ namespace PM_SBRRapportage
                 case PmSbrReportStatus.Concept:
                     message = "Van de rapportage die u wilt genereren ({0}) is reeds eenzelfde rapportage in bewerking. Op het tabblad 'In bewerking' ziet u alle rapportages van deze relatie.\r\n\r\nEr wordt getracht de betreffende rapportage te openen.";
                     message = string.Format(message, this.SbrReportParameters.SbrEntrypoint.FriendlyName);
-                    Show.Dialog.Information(message, this);
+                    BRANODEX.CompositeControls.Show.Dialog.Information(message, this);
                     // The existing concept is opened and selected, but creation itself still
                     // stops.
                     string url = openSbrReport.Url;
@@ -1920,7 +1924,7 @@ namespace PM_SBRRapportage
                 case PmSbrReportStatus.ProcessStartedControleplichtig:
                     message = "Van de rapportage die u wilt genereren ({0}) is reeds eenzelfde rapportage in behandeling in het SBR proces. Via de SBR Manager kunt u de status van deze rapportage volgen.\r\n\r\nEen nieuwe rapportage kan vooralsnog niet worden aangemaakt.";
                     message = string.Format(message, this.SbrReportParameters.SbrEntrypoint.FriendlyName);
-                    Show.Dialog.Information(message, this);
+                    BRANODEX.CompositeControls.Show.Dialog.Information(message, this);
                     return false;
 
                 // Nog niet geconcludeerd
@@ -1937,12 +1941,12 @@ namespace PM_SBRRapportage
                     // name, in that order. The text added for another intermediary uses the same
                     // placeholders.
                     message = string.Format(message, this.CurrentRelatie.Naam, this.CurrentRelatie.Klant.Klantnummer, berichtsoort);
-                    var result = Show.Dialog.Question(message, this);
+                    var result = BRANODEX.CompositeControls.Show.Dialog.Question(message, this);
                     if (result != System.Windows.MessageBoxResult.OK)
                     {
                         message = "De registratie voor het verzorgen van de {2} van {0} ({1}), is geannuleerd.\r\n\r\nDe procedure wordt afgebroken.";
                         message = string.Format(message, this.CurrentRelatie.Naam, this.CurrentRelatie.Klant.Klantnummer, berichtsoort);
-                        Show.Dialog.Error(message, this);
+                        BRANODEX.CompositeControls.Show.Dialog.Error(message, this);
                         return false;
                     }
                     // Only a client unknown to the SBR Manager is created before registration.
@@ -1994,7 +1998,7 @@ namespace PM_SBRRapportage
             }
             catch (AcceptSbrException ex)
             {
-                Show.Dialog.Information(ex.Message, this);
+                BRANODEX.CompositeControls.Show.Dialog.Information(ex.Message, this);
             }
             this.IsBusy = false;
 
@@ -2019,7 +2023,7 @@ namespace PM_SBRRapportage
             }
             catch (AcceptSbrException ex)
             {
-                Show.Dialog.Information(ex.Message, this);
+                BRANODEX.CompositeControls.Show.Dialog.Information(ex.Message, this);
             }
             this.IsBusy = false;
 
@@ -2040,7 +2044,7 @@ namespace PM_SBRRapportage
             }
             catch (AcceptSbrException ex)
             {
-                Show.Dialog.Information(ex.Message, this);
+                BRANODEX.CompositeControls.Show.Dialog.Information(ex.Message, this);
             }
             this.IsBusy = false;
 
@@ -2064,7 +2068,7 @@ namespace PM_SBRRapportage
             }
             catch (AcceptSbrException ex)
             {
-                Show.Dialog.Information(ex.Message, this);
+                BRANODEX.CompositeControls.Show.Dialog.Information(ex.Message, this);
             }
             this.IsBusy = false;
 
@@ -2085,7 +2089,7 @@ namespace PM_SBRRapportage
             }
             catch (AcceptSbrException ex)
             {
-                Show.Dialog.Information(ex.Message, this);
+                BRANODEX.CompositeControls.Show.Dialog.Information(ex.Message, this);
             }
             this.IsBusy = false;
 
@@ -2108,7 +2112,7 @@ namespace PM_SBRRapportage
             }
             catch (AcceptSbrException ex)
             {
-                Show.Dialog.Information(ex.Message, this);
+                BRANODEX.CompositeControls.Show.Dialog.Information(ex.Message, this);
             }
             this.IsBusy = false;
 
@@ -2152,7 +2156,7 @@ namespace PM_SBRRapportage
             }
             catch (AcceptSbrException ex)
             {
-                Show.Dialog.Information(ex.Message, this);
+                BRANODEX.CompositeControls.Show.Dialog.Information(ex.Message, this);
             }
             this.IsBusy = false;
 
@@ -2207,7 +2211,7 @@ namespace PM_SBRRapportage
             }
             catch (ServiceException ex)
             {
-                Show.Dialog.Information(ex.Message, this);
+                BRANODEX.CompositeControls.Show.Dialog.Information(ex.Message, this);
             }
         }
 

@@ -26,6 +26,13 @@ namespace BRANODEX
       remove { CommandManager.RequerySuggested -= value; }
     }
 
+    /// <summary>
+    /// What the view tells about the command, such as why its module can't start.
+    /// </summary>
+    public string Information { get; set; }
+
+    public bool HasWarning { get; set; }
+
     public bool CanExecute(object parameter)
     {
       return _canExecute == null || _canExecute(parameter);

@@ -95,6 +95,29 @@ namespace BRANODEX.CompositeControls
 
         public bool ShowRecentRelations { get; set; }
 
+        public bool IsParticulier
+        {
+            get => _filter.IsParticuliereKlantOn;
+            set => _filter.IsParticuliereKlantOn = value;
+        }
+
+        public bool IsOrganisatie
+        {
+            get => _filter.IsOrganisatieKlantOn;
+            set => _filter.IsOrganisatieKlantOn = value;
+        }
+
+        // The picker has no filter switches of its own to enable; these keep what the callers set.
+        public bool IsKlantsoortFilterEnabled { get; set; }
+        public bool IsKvkFilterEnabled { get; set; }
+        public bool IsLeverancierFilterEnabled { get; set; }
+        public bool IsAdviseurFilterEnabled { get; set; }
+        public bool IsProspectFilterEnabled { get; set; }
+        public bool IsOverigeFilterEnabled { get; set; }
+        public bool IsUwvFilterEnabled { get; set; }
+        public bool IsBelastingdienstFilterEnabled { get; set; }
+        public bool IsActief { get; set; }
+
         public Relatie CurrentRelatie { get; private set; }
 
         public RelatieContactpersoon CurrentContactpersoon { get; private set; }

@@ -7,6 +7,7 @@ using System.Linq;
 using System.ServiceModel;
 using System.ServiceModel.Channels;
 using BRANODEX.Security.Cryptography;
+using BRANODEX.Services;
 
 namespace BRANODEX.SbrReportsClient
 {

@@ -23,11 +23,11 @@ namespace BB_Library
 
         public void Initialize()
         {
-            var env = OtapEnvironments.Production;
+            var env = OtapEnvironments.production;
 
             if (!System.Enum.TryParse(ConfigService.Current.MachineSettings.ValueOf<string>("PM.Statistiek.Environment", "Production").ToLower(), out env))
             {
-                OtapEnvironment = OtapEnvironments.Undefined;
+                OtapEnvironment = OtapEnvironments.undefined;
             }
             else
             {
@@ -36,19 +36,18 @@ namespace BB_Library
 
             switch (OtapEnvironment)
             {
-                case OtapEnvironments.Development:
-                    statisticsServiceLocatie = StatisticsServiceLocatie.Local;
+                case OtapEnvironments.development:
+                    statisticsServiceLocatie = StatisticsServiceLocatie.Ontwikkel;
                     break;
-                case OtapEnvironments.Test:
-                case OtapEnvironments.CustomTest:
+                case OtapEnvironments.test:
                     statisticsServiceLocatie = StatisticsServiceLocatie.Test;
                     break;
-                case OtapEnvironments.Undefined:
-                case OtapEnvironments.Production:
-                    statisticsServiceLocatie = StatisticsServiceLocatie.Production;
+                case OtapEnvironments.undefined:
+                case OtapEnvironments.production:
+                    statisticsServiceLocatie = StatisticsServiceLocatie.Productie;
                     break;
                 default:
-                    statisticsServiceLocatie = StatisticsServiceLocatie.Production;
+                    statisticsServiceLocatie = StatisticsServiceLocatie.Productie;
                     break;
             }
         }

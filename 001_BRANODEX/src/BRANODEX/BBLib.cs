@@ -3,6 +3,7 @@
 using System;
 using System.Collections;
 using System.Collections.Generic;
+using System.Configuration;
 using System.Data;
 using System.Diagnostics;
 using System.IO;
@@ -154,7 +155,7 @@ namespace BRANODEX
 
                     if (parameters.Count < 3) return false;
                     exportTable.TableName = zoekCode + "-Balans-" + parameters["Year"] + "-" + parameters["Period"];
-                    var dataModelType = eFDFFormat.TEXT; // Het standaard datamodel
+                    var dataModelType = eFDFFormat.Text; // Het standaard datamodel
 
                     ht = this.Database.GetRecord(paramMutatieSql, klantenFdfSettings);
 
@@ -164,7 +165,7 @@ namespace BRANODEX
                         (ConnectCommonApplogic.GetConnectorUsesAuditFile(this.CurrentConnector) ||
                          (this.snelStartParms != null && this.snelStartParms.IsSelected)))
                     {
-                        dataModelType = eFDFFormat.XmlAuditFile; // Uitgebreide XML
+                        dataModelType = eFDFFormat.AuditFile; // Uitgebreide XML
                     }
                     else
                     {
@@ -179,24 +180,24 @@ namespace BRANODEX
                     if (dataModelType == eFDFFormat.XML)
                     {
                         if (fdfSettings["InLine"].ToString().ToUpper() == "N" || fdfSettings["InLine"].ToString() == "False")
-                            dataModelType = eFDFFormat.XmlNOTInLine;
+                            dataModelType = eFDFFormat.XMLNotInLine;
                     }
                     switch (dataModelType)
                     {
-                        case eFDFFormat.XmlAuditFile:
+                        case eFDFFormat.AuditFile:
                             filters = new[] { "xaf", "xml", "*" };
                             break;
-                        case eFDFFormat.EXCEL:
+                        case eFDFFormat.Excel:
                             filters = new[] { "xlsx", "xls", "*" };
                             break;
-                        case eFDFFormat.FIXED:
+                        case eFDFFormat.Fixed:
                             filters = new[] { "txt", "dat", "*" };
                             break;
-                        case eFDFFormat.TEXT:
+                        case eFDFFormat.Text:
                             filters = new[] { "csv", "txt", "*" };
                             break;
                         case eFDFFormat.XML:
-                        case eFDFFormat.XmlNOTInLine:
+                        case eFDFFormat.XMLNotInLine:
                             filters = new[] { "xml", "*" };
                             break;
                     }
@@ -914,7 +915,7 @@ namespace BRANODEX
                                                 int period,
                                                 Delegate func, string user = null, string password = null, string administration = "0", bool naBoeken = false, string omgevingsnaam = null)
         {
-            var dataModelType = eFDFFormat.TEXT;
+            var dataModelType = eFDFFormat.Text;
             string lineBuffer = null;
             var iWaarden = new ImportWaarden();
             var fdfSql = "SELECT bb_fdf.* FROM bb_fdf, klanten WHERE RelatieID = " + iCompany + " AND klanten.FDFID = bb_fdf.FDFID";
@@ -948,7 +949,7 @@ namespace BRANODEX
                 ((this.snelStartParms != null && this.snelStartParms.IsSelected) ||
             ConnectCommonApplogic.GetConnectorUsesAuditFile(this.CurrentConnector)))
             {
-                dataModelType = eFDFFormat.XmlAuditFile; // Uitgebreide XML
+                dataModelType = eFDFFormat.AuditFile; // Uitgebreide XML
             }
             else
             {
@@ -963,7 +964,7 @@ namespace BRANODEX
             if (dataModelType == eFDFFormat.XML)
             {
                 if (htFDF["InLine"].ToString().ToUpper() == "N" || htFDF["InLine"].ToString() == "False")
-                    dataModelType = eFDFFormat.XmlNOTInLine;
+                    dataModelType = eFDFFormat.XMLNotInLine;
             }
 
             Input importInput;
@@ -971,7 +972,7 @@ namespace BRANODEX
             {
                 importInput = new Input(xBalans, xAccounts);
             }
-            else if (dataModelType == eFDFFormat.EXCEL)
+            else if (dataModelType == eFDFFormat.Excel)
             {
                 var maxValue = Enumerable.Max(new[]{
                     this.misc.Null2Int(htFDF["JournalCodeFormat"], 1), 
@@ -1004,11 +1005,11 @@ namespace BRANODEX
             var lineBreakChar = "";
             switch (dataModelType)
             {
-                case eFDFFormat.XmlAuditFile:
+                case eFDFFormat.AuditFile:
                 case eFDFFormat.ExactOnline:
                     break;
                 default:
-                    if (dataModelType != eFDFFormat.EXCEL)
+                    if (dataModelType != eFDFFormat.Excel)
                     {
                         for (var headerLineCounter = 1;
                             headerLineCounter <= Convert.ToInt32(htFDF["HeaderLines"]); headerLineCounter++)
@@ -1049,16 +1050,16 @@ namespace BRANODEX
                 if (linesRead > 10 & alreadyCheckedFirstValidLine)
                     break;
                 var skipCurrentLine = false;
-                if (dataModelType == eFDFFormat.XmlNOTInLine ||
+                if (dataModelType == eFDFFormat.XMLNotInLine ||
                     dataModelType == eFDFFormat.XML)
                 {
                     xmlNode = importInput.ReadNode();
                 }
-                else if (dataModelType == eFDFFormat.EXCEL)
+                else if (dataModelType == eFDFFormat.Excel)
                 {
                     rowToHash = importInput.ReadRow();
                 }
-                else if (dataModelType == eFDFFormat.XmlAuditFile)
+                else if (dataModelType == eFDFFormat.AuditFile)
                 {
                     xmlAuditFileRecord = importInput.ReadAuditFileSaldiLine();
                 }
@@ -1073,7 +1074,7 @@ namespace BRANODEX
                 }
                 else
                 {
-                    if (dataModelType == eFDFFormat.FIXED)
+                    if (dataModelType == eFDFFormat.Fixed)
                         lineBuffer = importInput.ReadLine();
                     else
                         lineBuffer = importInput.ReadLine().Trim();
@@ -1086,22 +1087,22 @@ namespace BRANODEX
                       exactRecord != null)) continue;
                 switch (dataModelType)
                 {
-                    case eFDFFormat.FIXED:
+                    case eFDFFormat.Fixed:
                         skipCurrentLine = this.ImportRegelFIXED(lineBuffer, ref iWaarden, htFDF, skipLine);
                         break;
-                    case eFDFFormat.EXCEL:
+                    case eFDFFormat.Excel:
                         skipCurrentLine = this.ImportRegelEXCEL(rowToHash, ref iWaarden, htFDF, skipLine);
                         break;
-                    case eFDFFormat.TEXT:
+                    case eFDFFormat.Text:
                         skipCurrentLine = this.ImportRegelTEXT(lineBuffer, ref iWaarden, htFDF, skipLine, lineBreakChar);
                         break;
                     case eFDFFormat.XML:
                         skipCurrentLine = this.ImportRegelXMLInLine(xmlNode, ref iWaarden, htFDF, skipLine);
                         break;
-                    case eFDFFormat.XmlNOTInLine:
+                    case eFDFFormat.XMLNotInLine:
                         skipCurrentLine = this.ImportRegelXMLNotInLine(xmlNode, ref iWaarden, htFDF, skipLine);
                         break;
-                    case eFDFFormat.XmlAuditFile:
+                    case eFDFFormat.AuditFile:
                         iWaarden.PVALUE = period.ToString();
                         iWaarden.YVALUE = year.ToString();
                         skipCurrentLine = this.ImportRegelXMLAuditFile(xmlAuditFileRecord, ref iWaarden, htFDF, skipLine);
@@ -1172,7 +1173,7 @@ namespace BRANODEX
                 this.Database.BatchStatements.Add(DictionaryEntry.Value as DataBase.BatchStatement);
             }
 
-            if (dataModelType == eFDFFormat.XmlAuditFile &&
+            if (dataModelType == eFDFFormat.AuditFile &&
                 Type == BalanceType.Real)
             {
                 DataRow xmlAuditTransactionRecord;
@@ -1808,7 +1809,7 @@ namespace BRANODEX
                     iWaarden.AMCValue = "0";
                 tmpDebit = this.MakeAmount(iWaarden.AMDValue, misc.NullValue(htFDF["DecimalPoint"], ",").ToString());
                 tmpCredit = this.MakeAmount(iWaarden.AMCValue, misc.NullValue(htFDF["DecimalPoint"], ",").ToString());
-                if (format == eFDFFormat.XmlAuditFile)
+                if (format == eFDFFormat.AuditFile)
                 {
                     iWaarden.AMValue = tmpDebit - tmpCredit;
                 }
@@ -2336,7 +2337,7 @@ namespace BRANODEX
         {
             StatisticsServiceLocatie statisticsService = SettingsInit.Current.statisticsServiceLocatie;
 
-            if (statisticsService == StatisticsServiceLocatie.None)
+            if (statisticsService == StatisticsServiceLocatie.none)
             {
                 return;
             }

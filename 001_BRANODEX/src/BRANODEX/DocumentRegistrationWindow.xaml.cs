@@ -85,13 +85,13 @@ namespace BRANODEX
         }
         private void DocumentRegistration_Canceled(object sender, EventArgs eventArgs)
         {
-            Show.Dialog.Information($"Registratie geannuleerd.", this);
+            CompositeControls.Show.Dialog.Information($"Registratie geannuleerd.", this);
             Close();
         }
         private void DocumentRegistration_Saved(object sender, EventArgs eventArgs)
         {
             // Reads the document ids from the model after saving has completed.
-            Show.Dialog.Information($"Registratie opgeslagen.{Environment.NewLine}{Environment.NewLine}DocumentId: {DocumentRegistration.Document.Id}{Environment.NewLine}{Environment.NewLine}DigiRecord DocumentId:{DocumentRegistration.Document.DigiRecordDocumentId}", this);
+            CompositeControls.Show.Dialog.Information($"Registratie opgeslagen.{Environment.NewLine}{Environment.NewLine}DocumentId: {DocumentRegistration.Document.Id}{Environment.NewLine}{Environment.NewLine}DigiRecord DocumentId:{DocumentRegistration.Document.DigiRecordDocumentId}", this);
             Close();
         }
     }

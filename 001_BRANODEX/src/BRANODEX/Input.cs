@@ -23,7 +23,7 @@ namespace BRANODEX
     public int RowInFile, TotalRowsInFile = 10000;
     private readonly Miscelaneous misc = new Miscelaneous();
     private string sFileName = "";
-    private eFDFFormat eFormat = eFDFFormat.excel2003;
+    private eFDFFormat eFormat = eFDFFormat.Excel;
     private FileStream fileStream;
     private StreamReader streamReader;
     private XmlDocument xmlDocument;
@@ -90,7 +90,7 @@ namespace BRANODEX
       if (func != null) _func = func;
 
       totalSheets = sheets;
-      Initialize(sFilePath, eFDFFormat.excel2007);
+      Initialize(sFilePath, eFDFFormat.Excel);
       // ReadRow opens sheet 1 itself when currentSheet is below 1, so it must stay -1 here after
       // Initialize has walked all sheets.
       currentSheet = -1; // First run do not read first/next sheet
@@ -101,7 +101,7 @@ namespace BRANODEX
     // Create Exact online maker.
     public Input(XmlDocument xmlDocBalance, XmlDocument xmlDocGlAccounts)
     {
-      eFormat = eFDFFormat.exact;
+      eFormat = eFDFFormat.ExactOnline;
 
       // Exact balances come from an already loaded document, so Initialize is never called and no
       // file is opened.
@@ -119,12 +119,12 @@ namespace BRANODEX
       int index = 0;
 
       // Every file based format needs the file on disk; the Exact constructor skips this check.
-      if (!File.Exists(sFileName))
+      if (!System.IO.File.Exists(sFileName))
       {
         throw new FileNotFoundException();
       }
 
-      if (eFormat == eFDFFormat.excel2007)
+      if (eFormat == eFDFFormat.Excel)
       {
         // Create the Excel Application object
         ExcelApplication = new Application();
@@ -141,7 +141,7 @@ namespace BRANODEX
           TotalRowsInFile += ExcelRange.Rows.Count;
         }
       }
-      else if (eFormat == eFDFFormat.auditFileFinance)
+      else if (eFormat == eFDFFormat.AuditFile)
       {
         IFormatProvider ciProvider = System.Globalization.CultureInfo.InvariantCulture;
 
@@ -441,7 +441,7 @@ namespace BRANODEX
         // reports against this total.
         TotalRowsInFile = ledgerAccount.Rows.Count;
       }
-      else if ((eFormat == eFDFFormat.XAF) || (eFormat == eFDFFormat.xml))
+      else if ((eFormat == eFDFFormat.XMLNotInLine) || (eFormat == eFDFFormat.XML))
       {
         fileStream = new FileStream(sFileName, FileMode.Open, FileAccess.Read);
         xmlDocument = new XmlDocument();
@@ -481,7 +481,7 @@ namespace BRANODEX
 
       while (true)
       {
-        if ((nodeList == null) || eof || (eFormat != eFDFFormat.exact))
+        if ((nodeList == null) || eof || (eFormat != eFDFFormat.ExactOnline))
           return null;
 
         // Skips nodes whose close value parses to zero.
@@ -547,7 +547,7 @@ namespace BRANODEX
 
     private string GetRgsCodeExact(string glAccountCode)
     {
-      if (xmlDocGlAccounts == null || eFormat != eFDFFormat.exact)
+      if (xmlDocGlAccounts == null || eFormat != eFDFFormat.ExactOnline)
         return null;
 
       // The account code is put straight into the XPath expression, so a code containing a quote
@@ -609,7 +609,7 @@ namespace BRANODEX
 
     public string ReadLine()
     {
-      if ((eFormat == eFDFFormat.xml) || (eFormat == eFDFFormat.auditFileFinance) || (eFormat == eFDFFormat.XAF))
+      if ((eFormat == eFDFFormat.XML) || (eFormat == eFDFFormat.AuditFile) || (eFormat == eFDFFormat.XMLNotInLine))
         return null;
 
       if (streamReader.EndOfStream)
@@ -629,7 +629,7 @@ namespace BRANODEX
 
     public DataRow ReadAuditFileSaldiLine()
     {
-      if ((eFormat != eFDFFormat.auditFileFinance) || eof)
+      if ((eFormat != eFDFFormat.AuditFile) || eof)
         return null;
 
       currentRow++;
@@ -646,7 +646,7 @@ namespace BRANODEX
 
     public DataRow ReadAuditFileTransacties()
     {
-      if (eFormat != eFDFFormat.auditFileFinance)
+      if (eFormat != eFDFFormat.AuditFile)
         return null;
 
       if (currentTransRow < transactions.Rows.Count)
@@ -657,7 +657,7 @@ namespace BRANODEX
 
     public string ReadTag()
     {
-      if (eFormat != eFDFFormat.XAF)
+      if (eFormat != eFDFFormat.XMLNotInLine)
         return null;
 
       string sReadText = "";
@@ -688,7 +688,7 @@ namespace BRANODEX
 
     public XmlNode ReadNode()
     {
-      if ((nodeList == null) || eof || ((eFormat != eFDFFormat.xml) && (eFormat != eFDFFormat.XAF)))
+      if ((nodeList == null) || eof || ((eFormat != eFDFFormat.XML) && (eFormat != eFDFFormat.XMLNotInLine)))
         return null;
 
       CurrentNode++;
@@ -706,7 +706,7 @@ namespace BRANODEX
 
     public Hashtable ReadRow()
     {
-      if (eFormat != eFDFFormat.excel2007)
+      if (eFormat != eFDFFormat.Excel)
         return null;
 
       Hashtable result;
@@ -806,7 +806,7 @@ namespace BRANODEX
         fileStream.Close();
         fileStream = null;
       }
-      if (eFormat == eFDFFormat.excel2007)
+      if (eFormat == eFDFFormat.Excel)
         ExcelWorkbook.Close(false, Type.Missing, Type.Missing);
     }
   }

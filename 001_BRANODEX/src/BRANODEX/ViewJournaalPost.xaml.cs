@@ -92,7 +92,7 @@ namespace BRANODEX
         private void lvPopupBalance_MouseDoubleClick(object sender, MouseButtonEventArgs e)
         {
             lvPopupBalance.SelectedItem = MC.GetListViewItem(lvPopupBalance, e.GetPosition(lvPopupBalance));
-            var sGLCode = MC.GetValueFromSelectedRow(MC.GetSelectedDataRowFromListView(lvPopupBalance), "Code");
+            var sGLCode = MC.GetValueFromSelectedRow(MC.GetSelectedDataRowFromListView(lvPopupBalance), "Code")?.ToString();
 
             if (sGLCode != null)
             {

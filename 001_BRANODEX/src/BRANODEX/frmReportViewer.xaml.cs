@@ -25,7 +25,7 @@ namespace BRANODEX {
 		private static readonly DependencyProperty _width        = DependencyProperty.Register("iWidth"      , typeof(double), typeof(frmReportViewer));
 		private readonly Miscelaneous misc = new Miscelaneous();
 		private readonly System.Data.DataTable dtRapport = new DataTable();
-		private readonly BRANODEX.Configuration.Setter _taalSetter = new Setter("TordeLix", "LocalSettings", "Taal");
+		private readonly BRANODEX.Configuration.Setter _taalSetter = new BRANODEX.Configuration.Setter("TordeLix", "LocalSettings", "Taal");
 		private Hashtable htKlant = new Hashtable();
 		private string[] gewenstePeriodenTekst;
 		private readonly DataBase DB;

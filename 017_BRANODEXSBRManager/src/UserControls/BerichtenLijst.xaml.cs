@@ -1,11 +1,5 @@
 using System.Windows;
 using System.Windows.Controls;
-using BRANODEX.DataAccess;
-using BRANODEX.Domain.Models;
-using BRANODEX.SBR.Library;
-using BRANODEX.SBR.Library.Classes;
-using BRANODEX.SBR.Manager.ViewModels;
-using BRANODEX.SBRManager.Model;
 using BRANODEX.SBRManager.ViewModels;
 using BRANODEX.Services;
 

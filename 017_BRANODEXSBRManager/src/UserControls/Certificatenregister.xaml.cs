@@ -1,9 +1,7 @@
 using System.Windows;
 using System.Windows.Controls;
 using BRANODEX.SBRManager.ViewModels;
-using BRANODEX.SBRManager.Properties;
 using BRANODEX.CompositeControls;
-using BRANODEX.Services.SBRManager;
 
 namespace BRANODEX.SBRManager.UserControls
 {

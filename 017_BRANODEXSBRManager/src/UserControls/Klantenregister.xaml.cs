@@ -1,12 +1,4 @@
 using BRANODEX.Controls;
-using BRANODEX.DataAccess;
-using BRANODEX.Domain.Models;
-using BRANODEX.SBR.Library;
-using BRANODEX.SBR.Library.Classes;
-using BRANODEX.SBR.Library.Funcs;
-using BRANODEX.SBR.Manager.ViewModels;
-using BRANODEX.SBRManager.Model;
-using BRANODEX.SBRManager.UserControls.Dialog_Boxes;
 using BRANODEX.SBRManager.ViewModels;
 using System.Windows;
 using System.Windows.Controls;

@@ -2,7 +2,6 @@ using System;
 using System.Windows;
 using System.Windows.Controls;
 using BRANODEX.SBRManager.ViewModels;
-using BRANODEX.Services.SBRManager;
 
 namespace BRANODEX.SBRManager.UserControls
 {

@@ -1,8 +1,6 @@
 using System.Windows;
 using System.Windows.Controls;
 using BRANODEX.SBRManager.ViewModels;
-using BRANODEX.SBRManager.Domain;
-using BRANODEX.Services.SBRManager;
 using System.ComponentModel;
 
 namespace BRANODEX.SBRManager.UserControls

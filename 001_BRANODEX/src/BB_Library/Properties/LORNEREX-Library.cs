@@ -12,7 +12,6 @@ using BRANODEX.CompositeControls;
 using BRANODEX.Configuration;
 using BRANODEX.Connect;
 using BRANODEX.Services;
-using BRANODEX.Services.Statistics.Library;
 using Font = System.Drawing.Font;
 using Binding = System.Windows.Data.Binding;
 using BRANODEX.Domain;

@@ -630,19 +630,16 @@ namespace BRANODEX.SBR
 
             switch (regel.DataType)
             {
-                case SbrSpecificatieRegel.SbrDataType.Tekst:
+                case SbrSpecificatieRegel.SbrDataType.KorteTekst:
                 case SbrSpecificatieRegel.SbrDataType.LangeTekst:
-                case SbrSpecificatieRegel.SbrDataType.Tuple:
+                case SbrSpecificatieRegel.SbrDataType.Keuzelijst:
                     if (regel.Tekst == null)
                         return null;
                     return regel.Tekst.Trim();
                 case SbrSpecificatieRegel.SbrDataType.Bedrag:
                 case SbrSpecificatieRegel.SbrDataType.Percentage:
-                case SbrSpecificatieRegel.SbrDataType.BedragPerKalenderjaar:
-                case SbrSpecificatieRegel.SbrDataType.BedragPerMaand:
-                case SbrSpecificatieRegel.SbrDataType.Bedrag2Dec:
-                case SbrSpecificatieRegel.SbrDataType.BedragEUR:
-                case SbrSpecificatieRegel.SbrDataType.BedragEUR2Dec:
+                case SbrSpecificatieRegel.SbrDataType.PositiefBedrag:
+                case SbrSpecificatieRegel.SbrDataType.Aantal:
                     if (regel.Numeriek == null)
                         return null;
                     // Every numeric rule type is written with two decimals and without rounding
@@ -1690,16 +1687,16 @@ namespace BRANODEX.SBR
                 {
                     if (Accountancy.AfwijkendeSubcodes.Contains(subcode))
                     {
-                        Accountancy.SoortTelling soortTelling = Accountancy.SoortTelling.None;
+                        Accountancy.SoortTelling soortTelling = Accountancy.SoortTelling.NVT;
 
                         if (Accountancy.AfwijkendeSubcodesHeleGroepDebetOfCredit.Contains(subcode))
-                            soortTelling = b.IsCredit ? Accountancy.SoortTelling.Crediteuren : Accountancy.SoortTelling.Debiteuren;
+                            soortTelling = b.IsCredit ? Accountancy.SoortTelling.NegatiefGroep : Accountancy.SoortTelling.PositiefGroep;
                         else if (Accountancy.AfwijkendeSubcodesIndividueleSubcodeDebetOfCredit.Contains(subcode))
-                            soortTelling = b.IsCredit ? Accountancy.SoortTelling.CrediteurenIndividueleSubcodes : Accountancy.SoortTelling.DebiteurenIndividueleSubcodes;
+                            soortTelling = b.IsCredit ? Accountancy.SoortTelling.NegatiefIndividueel : Accountancy.SoortTelling.PositiefIndividueel;
 
                         try
                         {
-                            saldoSubcodeBedrag += accountancy.GetSaldo(this.Parameters.Relatie.ID, jaar, periode, new string[] { subcode }, subcodesNegerenArray, Accountancy.RBE.Beide, this.Parameters.SbrReportParameters.IsFiscaal, 0, soortTelling, true);
+                            saldoSubcodeBedrag += accountancy.GetSaldo(this.Parameters.Relatie.ID, jaar, periode, new string[] { subcode }, subcodesNegerenArray, Accountancy.RBE.Real, this.Parameters.SbrReportParameters.IsFiscaal, 0, soortTelling, true);
                             
                             // For deviating subcodes only a non-zero running total counts as
                             // found; if every one sums to zero, saldoSubcode stays null and the
@@ -1718,7 +1715,7 @@ namespace BRANODEX.SBR
                     {
                         try
                         {
-                            saldoSubcodeBedrag += accountancy.GetSaldo(this.Parameters.Relatie.ID, jaar, periode, new string[] { subcode }, subcodesNegerenArray, Accountancy.RBE.Beide, this.Parameters.SbrReportParameters.IsFiscaal, 0, Accountancy.SoortTelling.None, true);
+                            saldoSubcodeBedrag += accountancy.GetSaldo(this.Parameters.Relatie.ID, jaar, periode, new string[] { subcode }, subcodesNegerenArray, Accountancy.RBE.Real, this.Parameters.SbrReportParameters.IsFiscaal, 0, Accountancy.SoortTelling.NVT, true);
                             // Ordinary subcodes count as found as soon as GetSaldo returns, even
                             // when the amount is zero, unlike the deviating subcodes above.
                             subcodesCounter++;
@@ -1741,7 +1738,7 @@ namespace BRANODEX.SBR
             {
                 try
                 {
-                    saldoSubcodeBedrag = accountancy.GetSaldo(this.Parameters.Relatie.ID, jaar, periode, b.Subcodes.Split(new char[] { ';' }), subcodesNegerenArray, Accountancy.RBE.Beide, this.Parameters.SbrReportParameters.IsFiscaal, 0, Accountancy.SoortTelling.None, false);
+                    saldoSubcodeBedrag = accountancy.GetSaldo(this.Parameters.Relatie.ID, jaar, periode, b.Subcodes.Split(new char[] { ';' }), subcodesNegerenArray, Accountancy.RBE.Real, this.Parameters.SbrReportParameters.IsFiscaal, 0, Accountancy.SoortTelling.NVT, false);
                     saldoSubcode = saldoSubcodeBedrag * saldoSubcodeMultiplier;
                 }
                 catch (BRANODEX.Accountancy.NoDataException)
@@ -1813,11 +1810,11 @@ namespace BRANODEX.SBR
             switch (tordeLixType)
             {
                 case TordeLixType.PriveOpnames:
-                    soortTelling = Accountancy.SoortTelling.DebiteurenIndividueleSubcodes;
+                    soortTelling = Accountancy.SoortTelling.PositiefIndividueel;
                     saldoSubcodeMultiplier = 1;
                     break;
                 case TordeLixType.PriveStortingen:
-                    soortTelling = Accountancy.SoortTelling.CrediteurenIndividueleSubcodes;
+                    soortTelling = Accountancy.SoortTelling.NegatiefIndividueel;
                     saldoSubcodeMultiplier = -1;
                     break;
                 default:
@@ -1836,7 +1833,7 @@ namespace BRANODEX.SBR
 
             try
             {
-                saldoSubcodeBedrag += accountancy.GetSaldo(this.Parameters.Relatie.ID, jaar, periode, subcodes, subcodesNegerenArray, Accountancy.RBE.Beide, this.Parameters.SbrReportParameters.IsFiscaal, 0, soortTelling, true);
+                saldoSubcodeBedrag += accountancy.GetSaldo(this.Parameters.Relatie.ID, jaar, periode, subcodes, subcodesNegerenArray, Accountancy.RBE.Real, this.Parameters.SbrReportParameters.IsFiscaal, 0, soortTelling, true);
 
                 if (saldoSubcodeBedrag != 0)
                     subcodesCounter++;

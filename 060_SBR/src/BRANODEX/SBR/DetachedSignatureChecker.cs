@@ -3,7 +3,6 @@ using System.Collections.Generic;
 using System.ComponentModel;
 using System.Linq;
 using System.Xml;
-using BRANODEX.SBR.ValidateEntrypoint;
 
 namespace BRANODEX.SBR
 {

@@ -9,6 +9,22 @@ using System.ComponentModel.DataAnnotations;
 namespace BRANODEX.SBR
 {
     /// <summary>
+    /// Basis van de SBR gegevensklassen: meldt wijzigingen van eigenschappen.
+    /// </summary>
+    [Serializable]
+    [System.Runtime.Serialization.DataContract]
+    public abstract class SbrBase : System.ComponentModel.INotifyPropertyChanged
+    {
+        [field: NonSerialized]
+        public event System.ComponentModel.PropertyChangedEventHandler PropertyChanged;
+
+        protected void RaisePropertyChanged(string propertyName)
+        {
+            PropertyChanged?.Invoke(this, new System.ComponentModel.PropertyChangedEventArgs(propertyName));
+        }
+    }
+
+    /// <summary>
     /// Bevat extension methods voor de BerichtSoort enum.
     /// </summary>
     public static class BerichtSoortExtensions

@@ -10,6 +10,14 @@ namespace BRANODEX.SBR
 		Banken = 2,
 		Belastingdienst = 3,
 		CBS = 4,
-		Wonen = 5
+		Wonen = 5,
+		Mkb = 6,
+		Accountant = 7,
+		// Namen waaronder andere delen dezelfde partij kennen.
+		Kvk = KvK,
+		BqSimplify = Banken,
+		BBWonen = Wonen,
+		Corporatie = Wonen,
+		Omzetbelasting = Mkb
 	}
 }

@@ -1,13 +1,8 @@
 using Microsoft.Win32;
 using BRANODEX.Base;
-using BRANODEX.Base.Classes;
-using BRANODEX.Base.Controls;
-using BRANODEX.Base.Helpers;
 using BRANODEX.CompositeControls;
 using BRANODEX.Configuration;
 using BRANODEX.Domain;
-using BRANODEX.SBR.Manager.Domain.Exceptions;
-using BRANODEX.SBR.Manager.Domain.Extensions;
 using BRANODEX.SBR.Manager.Domain.Model;
 using BRANODEX.SBR.Manager.Domain.SBRServices;
 using BRANODEX.Services;
@@ -24,7 +19,7 @@ namespace BRANODEX.SBR.Manager.Domain.Services
 {
     public class CommonService
     {
-        private readonly Setter _lokaalOpslaanSetter = new Setter("LokaalOpslagPad");
+        private readonly BRANODEX.Configuration.Setter _lokaalOpslaanSetter = new BRANODEX.Configuration.Setter("LokaalOpslagPad");
         private readonly string assuranceDetachedSignatureFileName = "Detached_Signature_{0}.xml";
 
         public PmSbrServiceLocatie sbrServiceLocatie;
@@ -155,7 +150,7 @@ namespace BRANODEX.SBR.Manager.Domain.Services
                     case AanmeldenError.FoutGeenError:
                     {
                         //Intermediair ophalen
-                        ServiceAdres intermediair = this.SBR.GetIntermediair(this.Credentials);
+                        SBRServices.ServiceAdres intermediair = this.SBR.GetIntermediair(this.Credentials);
 
                         //Intermediair toevoegen als deze nog niet bestaat
                         if (intermediair == null)
@@ -176,7 +171,7 @@ namespace BRANODEX.SBR.Manager.Domain.Services
                             bedrijfsNummer = bedrijfsNummer.Replace(" ", "");
 
 
-                            ServiceAdres klant = new ServiceAdres();
+                            SBRServices.ServiceAdres klant = new SBRServices.ServiceAdres();
                             klant.KlantNummer = bedrijfsNummer;
                             // Address details are copied only when logging in with the license
                             // holder's own license number.
@@ -231,7 +226,7 @@ namespace BRANODEX.SBR.Manager.Domain.Services
                 BRANODEX.CompositeControls.Show.Dialog.Error(
                     "\r\nEr zijn problemen bij het controleren van uw licentie. Probeer het later nog eens." +
                     "\r\n\r\nEen van de servers van Northwind is niet bereikbaar. Blijft dit probleem zich voordoen neem dan contact op met Northwind. De SBR Manager wordt nu afgesloten.\r\n",
-                    ex.ToString(), true);
+                    ex.ToString(), true, null);
 
                 // Any other failure during login ends the process after the dialog.
                 Environment.Exit(-1);
@@ -765,7 +760,7 @@ namespace BRANODEX.SBR.Manager.Domain.Services
         public DateTime PeriodeEind { get; set; }
         public int Verslagjaar { get; set; }
         public BerichtSoort BerichtSoort { get; set; }
-        public ServiceAdres Klant { get; set; }
+        public SBRServices.ServiceAdres Klant { get; set; }
         public Exception Exception { get; set; }
         public string ErrorMessage { get; set; }
     }

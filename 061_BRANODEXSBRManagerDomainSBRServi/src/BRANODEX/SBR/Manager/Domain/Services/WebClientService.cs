@@ -2,7 +2,7 @@ using System;
 using BRANODEX.SBR.Manager.Domain.SBRServices;
 using System.ServiceModel;
 using System.ServiceModel.Channels;
-using BRANODEX.SBR.Manager.Domain.Extensions;
+using BRANODEX.Services;
 using System.ServiceModel.Description;
 using BRANODEX.Base;
 
