@@ -470,6 +470,16 @@ namespace BRANODEX
             System.IO.File.WriteAllText(fileName, text.ToString());
         }
 
+        /// <summary>
+        /// Writes the table as a CSV file in the temp folder and opens it in Excel.
+        /// </summary>
+        public void DataTableToCSV_ToXL(DataTable table)
+        {
+            string fileName = Path.Combine(Path.GetTempPath(), "Export_" + DateTime.Now.ToString("yyyyMMdd_HHmmss") + ".csv");
+            table.WriteToCsv(fileName);
+            Process.Start(GetOfficeComponentPath(OfficeComponents.Excel), "\"" + fileName + "\"");
+        }
+
         public string Encrypt(string text)
         {
             return EncryptionService.EncryptString(text);

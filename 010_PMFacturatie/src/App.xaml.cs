@@ -26,6 +26,9 @@ using PM_Facturatie.BusinessLogic;
 using PM_Facturatie.MVVM;
 using PM_Facturatie.ViewModels;
 using PM_Facturatie.Windows;
+using Entities = BRANODEX.Facturatie.Domain.Entities;
+using Personeelslid = BRANODEX.Facturatie.Domain.Personeelslid;
+using HelperService = PM_Facturatie.BusinessLogic.HelperService;
 
 namespace PM_Facturatie
 {

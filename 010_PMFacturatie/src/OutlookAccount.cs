@@ -57,7 +57,7 @@ namespace PM_Facturatie
             // Manual Cleanup
             if (Account != null)
             {
-                System.Runtime.InteropServices.Marshal.ReleaseComObject(Account);
+                if (System.Runtime.InteropServices.Marshal.IsComObject(Account)) System.Runtime.InteropServices.Marshal.ReleaseComObject(Account);
             }
 
             _disposed = true;

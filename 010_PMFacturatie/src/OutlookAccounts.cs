@@ -80,7 +80,7 @@ namespace PM_Facturatie
             // Manual Cleanup
             if (Accounts != null)
             {
-                System.Runtime.InteropServices.Marshal.ReleaseComObject(Accounts);
+                if (System.Runtime.InteropServices.Marshal.IsComObject(Accounts)) System.Runtime.InteropServices.Marshal.ReleaseComObject(Accounts);
             }
 
             _disposed = true;

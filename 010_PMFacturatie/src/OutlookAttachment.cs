@@ -198,7 +198,7 @@ namespace PM_Facturatie
             {
                 if (propertyAccessor != null)
                 {
-                    _ = Marshal.ReleaseComObject(propertyAccessor);
+                    if (Marshal.IsComObject(propertyAccessor)) _ = Marshal.ReleaseComObject(propertyAccessor);
                 }
             }
         }
@@ -231,7 +231,7 @@ namespace PM_Facturatie
             {
                 if (propertyAccessor != null)
                 {
-                    _ = Marshal.ReleaseComObject(propertyAccessor);
+                    if (Marshal.IsComObject(propertyAccessor)) _ = Marshal.ReleaseComObject(propertyAccessor);
                 }
             }
         }
@@ -264,7 +264,7 @@ namespace PM_Facturatie
             // finalizer.
             if (Attachment != null)
             {
-                _ = Marshal.ReleaseComObject(Attachment);
+                if (Marshal.IsComObject(Attachment)) _ = Marshal.ReleaseComObject(Attachment);
             }
 
             _disposed = true;

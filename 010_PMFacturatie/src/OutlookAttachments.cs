@@ -236,7 +236,7 @@ namespace PM_Facturatie
             // their own references.
             if (Attachments != null)
             {
-                _ = Marshal.ReleaseComObject(Attachments);
+                if (Marshal.IsComObject(Attachments)) _ = Marshal.ReleaseComObject(Attachments);
             }
 
             _disposed = true;

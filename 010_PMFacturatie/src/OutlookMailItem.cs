@@ -252,22 +252,22 @@ namespace PM_Facturatie
             {
                 if (nativeOutlookAccount != null)
                 {
-                    _ = Marshal.ReleaseComObject(nativeOutlookAccount);
+                    if (Marshal.IsComObject(nativeOutlookAccount)) _ = Marshal.ReleaseComObject(nativeOutlookAccount);
                 }
 
                 if (nativeOutlookAccounts != null)
                 {
-                    _ = Marshal.ReleaseComObject(nativeOutlookAccounts);
+                    if (Marshal.IsComObject(nativeOutlookAccounts)) _ = Marshal.ReleaseComObject(nativeOutlookAccounts);
                 }
 
                 if (nativeOutlookSession != null)
                 {
-                    _ = Marshal.ReleaseComObject(nativeOutlookSession);
+                    if (Marshal.IsComObject(nativeOutlookSession)) _ = Marshal.ReleaseComObject(nativeOutlookSession);
                 }
 
                 if (nativeOutlookApplication != null)
                 {
-                    _ = Marshal.ReleaseComObject(nativeOutlookApplication);
+                    if (Marshal.IsComObject(nativeOutlookApplication)) _ = Marshal.ReleaseComObject(nativeOutlookApplication);
                 }
             }
         }
@@ -328,7 +328,7 @@ namespace PM_Facturatie
             // The mail item is released on both paths, after its child collections.
             if (MailItem != null)
             {
-                _ = Marshal.ReleaseComObject(MailItem);
+                if (Marshal.IsComObject(MailItem)) _ = Marshal.ReleaseComObject(MailItem);
             }
 
             _disposed = true;

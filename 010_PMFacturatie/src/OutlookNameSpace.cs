@@ -97,7 +97,7 @@ namespace PM_Facturatie
 
             if (NameSpace != null)
             {
-                _ = Marshal.ReleaseComObject(NameSpace);
+                if (Marshal.IsComObject(NameSpace)) _ = Marshal.ReleaseComObject(NameSpace);
             }
 
             _disposed = true;

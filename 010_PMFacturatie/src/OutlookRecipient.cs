@@ -145,12 +145,12 @@ namespace PM_Facturatie
                 // Released in reverse order of acquisition, each only if it was obtained.
                 if (exchangeUser != null)
                 {
-                    _ = Marshal.ReleaseComObject(exchangeUser);
+                    if (Marshal.IsComObject(exchangeUser)) _ = Marshal.ReleaseComObject(exchangeUser);
                 }
 
                 if (addressEntry != null)
                 {
-                    _ = Marshal.ReleaseComObject(addressEntry);
+                    if (Marshal.IsComObject(addressEntry)) _ = Marshal.ReleaseComObject(addressEntry);
                 }
             }
 
@@ -310,7 +310,7 @@ namespace PM_Facturatie
             {
                 if (propertyAccessor != null)
                 {
-                    _ = Marshal.ReleaseComObject(propertyAccessor);
+                    if (Marshal.IsComObject(propertyAccessor)) _ = Marshal.ReleaseComObject(propertyAccessor);
                 }
             }
         }
@@ -342,7 +342,7 @@ namespace PM_Facturatie
 
             if (Recipient != null)
             {
-                _ = Marshal.ReleaseComObject(Recipient);
+                if (Marshal.IsComObject(Recipient)) _ = Marshal.ReleaseComObject(Recipient);
             }
 
             _disposed = true;

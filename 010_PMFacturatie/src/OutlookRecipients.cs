@@ -211,7 +211,7 @@ namespace PM_Facturatie
 
             if (Recipients != null)
             {
-                _ = Marshal.ReleaseComObject(Recipients);
+                if (Marshal.IsComObject(Recipients)) _ = Marshal.ReleaseComObject(Recipients);
             }
 
             _disposed = true;

@@ -7,9 +7,10 @@ namespace BRANODEX
   /// <summary>
   /// Base class of the view models and models that notify a change of their properties.
   /// </summary>
-  public abstract class ObservableObject : INotifyPropertyChanged
+  public abstract class ObservableObject : INotifyPropertyChanged, INotifyPropertyChanging
   {
     public event PropertyChangedEventHandler PropertyChanged;
+    public event PropertyChangingEventHandler PropertyChanging;
 
     protected virtual void OnPropertyChanged([CallerMemberName] string propertyName = null)
     {
@@ -26,6 +27,7 @@ namespace BRANODEX
         return false;
       }
 
+      PropertyChanging?.Invoke(this, new PropertyChangingEventArgs(propertyName));
       field = value;
       OnPropertyChanged(propertyName);
       return true;

@@ -78,6 +78,11 @@ namespace BRANODEX.Facturatie.Domain
 
       public string VolledigHuisnummer => string.IsNullOrWhiteSpace(Huisnummertoevoeging) ? Huisnummer : string.Format("{0} {1}", Huisnummer, Huisnummertoevoeging).Trim();
 
+      /// <summary>
+      /// "Kerkstraat 12 A"; a post office box is printed as "Postbus 123".
+      /// </summary>
+      public string StraatEnHuisnummer => (IsPostbus ? "Postbus " + Huisnummer : string.Format("{0} {1}", Straat, VolledigHuisnummer)).Trim();
+
         public class Metadata
         {
         }

@@ -18,6 +18,8 @@ namespace BRANODEX.Facturatie.Domain
         // Names the invoicing program uses for these values.
         Fysiek = Vestiging,
         Postadres = Post,
+        Vestigingsadres = Vestiging,
+        Factuuradres = Factuur,
         Aflever = 5
     }
 }

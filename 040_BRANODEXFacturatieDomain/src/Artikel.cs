@@ -19,7 +19,7 @@ namespace BRANODEX.Facturatie.Domain
         private bool _isActief;
         private bool _isSub;
         private int? _eenheidID;
-        private int? _werkcodegroepID;
+        private int _werkcodegroepID;
         private Artikeleenheid _eenheid;
         private Werkcodegroep _werkcodegroep;
         private ObservableCollection<ArtikelBtwType> _artikelBtwTypen;
@@ -75,7 +75,7 @@ namespace BRANODEX.Facturatie.Domain
             set { _eenheidID = value; RaisePropertyChanged("EenheidID"); }
         }
 
-        public int? WerkcodegroepID
+        public int WerkcodegroepID
         {
             get { return _werkcodegroepID; }
             set { _werkcodegroepID = value; RaisePropertyChanged("WerkcodegroepID"); }
@@ -112,6 +112,19 @@ namespace BRANODEX.Facturatie.Domain
         }
 
       public override string ToString() => string.IsNullOrWhiteSpace(Omschrijving) ? Code : string.Format("{0} - {1}", Code, Omschrijving);
+
+      /// <summary>
+      /// The unit price of the article in the price period of today; null without one.
+      /// </summary>
+      public decimal? CurrentEenheidsprijs
+      {
+          get
+          {
+              var vandaag = System.DateTime.Today;
+              return System.Linq.Enumerable.FirstOrDefault(Artikelprijzen, a => a.Prijsperiode != null && a.Prijsperiode.Startdatum <= vandaag
+                  && (a.Prijsperiode.Einddatum == null || a.Prijsperiode.Einddatum >= vandaag))?.Eenheidsprijs;
+          }
+      }
 
         public class Metadata
         {

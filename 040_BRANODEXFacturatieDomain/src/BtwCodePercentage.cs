@@ -15,7 +15,7 @@ namespace BRANODEX.Facturatie.Domain
         private int _iD;
         private int _btwCodeID;
         private decimal _percentage;
-        private DateTime _startdatum;
+        private DateTime? _startdatum;
         private DateTime? _einddatum;
         private BtwCode _btwCode;
 
@@ -37,7 +37,7 @@ namespace BRANODEX.Facturatie.Domain
             set { _percentage = value; RaisePropertyChanged("Percentage"); }
         }
 
-        public DateTime Startdatum
+        public DateTime? Startdatum
         {
             get { return _startdatum; }
             set { _startdatum = value; RaisePropertyChanged("Startdatum"); }

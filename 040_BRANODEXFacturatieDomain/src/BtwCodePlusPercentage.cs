@@ -1,9 +1,11 @@
+using System;
+
 namespace BRANODEX.Facturatie.Domain
 {
     /// <summary>
     /// A VAT code together with one of its percentages, as a line or choice list shows it.
     /// </summary>
-    public class BtwCodePlusPercentage
+    public class BtwCodePlusPercentage : System.IComparable
     {
         public BtwCodePlusPercentage(BtwCode btwCode)
             : this(btwCode, null)
@@ -25,6 +27,17 @@ namespace BRANODEX.Facturatie.Domain
             return obj is BtwCodePlusPercentage other
                 && Equals(BtwCode, other.BtwCode)
                 && BtwPercentage == other.BtwPercentage;
+        }
+
+        /// <summary>
+        /// Invoice lines are ordered by VAT code and then by percentage.
+        /// </summary>
+        public int CompareTo(object obj)
+        {
+            var other = obj as BtwCodePlusPercentage;
+            if (other == null) return 1;
+            int result = (BtwCode?.ID ?? 0).CompareTo(other.BtwCode?.ID ?? 0);
+            return result != 0 ? result : Nullable.Compare(BtwPercentage, other.BtwPercentage);
         }
 
         public override int GetHashCode() => (BtwCode?.GetHashCode() ?? 0) ^ BtwPercentage.GetHashCode();

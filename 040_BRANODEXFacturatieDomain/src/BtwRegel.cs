@@ -44,10 +44,19 @@ namespace BRANODEX.Facturatie.Domain
             set { _btwPercentage = value; RaisePropertyChanged("BtwPercentage"); }
         }
 
+        /// <summary>
+        /// The amount the VAT is charged over; setting it also sets the VAT amount at the line's
+        /// percentage, rounded to cents.
+        /// </summary>
         public decimal Bedrag
         {
             get { return _bedrag; }
-            set { _bedrag = value; RaisePropertyChanged("Bedrag"); }
+            set
+            {
+                _bedrag = value;
+                RaisePropertyChanged("Bedrag");
+                BtwBedrag = System.Math.Round(value * BtwPercentage / 100, 2, System.MidpointRounding.AwayFromZero);
+            }
         }
 
         public decimal BtwBedrag

@@ -34,6 +34,22 @@ namespace BRANODEX.Facturatie.Domain
             set { _persoon = value; RaisePropertyChanged("Persoon"); }
         }
 
+        private int? _relatieID;
+
+        public int? RelatieID
+        {
+            get { return _relatieID; }
+            set { _relatieID = value; RaisePropertyChanged("RelatieID"); }
+        }
+
+        private bool _isVervallen;
+
+        public bool IsVervallen
+        {
+            get { return _isVervallen; }
+            set { _isVervallen = value; RaisePropertyChanged("IsVervallen"); }
+        }
+
         public class Metadata
         {
         }

@@ -21,7 +21,9 @@ namespace BRANODEX.Facturatie.Domain
         private int? _jaarcode;
         private string _item;
         private string _werkcodegroep;
-        private string _functie;
+        private int? _functieID;
+        private Functie _functie;
+        private Tariefcode _tariefcode;
         private string _toelichting;
         private bool _isUitgesteld;
         private int? _persoonID;
@@ -104,10 +106,22 @@ namespace BRANODEX.Facturatie.Domain
             set { _werkcodegroep = value; RaisePropertyChanged("Werkcodegroep"); }
         }
 
-        public string Functie
+        public int? FunctieID
+        {
+            get { return _functieID; }
+            set { _functieID = value; RaisePropertyChanged("FunctieID"); }
+        }
+
+        public virtual Functie Functie
         {
             get { return _functie; }
             set { _functie = value; RaisePropertyChanged("Functie"); }
+        }
+
+        public virtual Tariefcode Tariefcode
+        {
+            get { return _tariefcode; }
+            set { _tariefcode = value; RaisePropertyChanged("Tariefcode"); }
         }
 
         public string Toelichting

@@ -368,6 +368,39 @@ namespace BRANODEX.Facturatie.Domain
 
       public override string ToString() => Naam ?? base.ToString();
 
+        private string _huisnummertoevoeging;
+
+        public string Huisnummertoevoeging
+        {
+            get { return _huisnummertoevoeging; }
+            set { _huisnummertoevoeging = value; RaisePropertyChanged("Huisnummertoevoeging"); }
+        }
+
+        /// <summary>
+        /// Addresses in this country are printed without the country line.
+        /// </summary>
+        private int? _skipAdresseringLandID;
+
+        public int? SkipAdresseringLandID
+        {
+            get { return _skipAdresseringLandID; }
+            set { _skipAdresseringLandID = value; RaisePropertyChanged("SkipAdresseringLandID"); }
+        }
+
+        private bool _isActief;
+
+        public bool IsActief
+        {
+            get { return _isActief; }
+            set { _isActief = value; RaisePropertyChanged("IsActief"); }
+        }
+
+      /// <summary>
+      /// An entity without a country counts as established in the Netherlands.
+      /// </summary>
+      [System.ComponentModel.DataAnnotations.Schema.NotMapped]
+      public bool IsGevestigdInNederland => Land == null || string.Equals(Land.IsoCode2, "NL", StringComparison.OrdinalIgnoreCase);
+
         public class Metadata
         {
         }

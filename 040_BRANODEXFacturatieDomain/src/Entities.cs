@@ -117,6 +117,8 @@ namespace BRANODEX.Facturatie.Domain
             
             // The client role shares the key of its relation, the PDF of an invoice that of the invoice.
             modelBuilder.Entity<Klant>().HasRequired(k => k.Relatie).WithOptional(r => r.Klant);
+            // Sub-customers are the clients invoiced to another relation.
+            modelBuilder.Entity<Klant>().HasOptional(k => k.FactuurNaarRelatie).WithMany(r => r.Subklanten).HasForeignKey(k => k.FactuurNaarRelatieID);
             modelBuilder.Entity<FactuurData>().HasRequired(d => d.Factuur).WithOptional(f => f.Data);
             
             modelBuilder.Entity<FactuurReportDefinition>().HasRequired(d => d.Factuur).WithOptional(f => f.FactuursjabloonData);

@@ -121,9 +121,65 @@ namespace BRANODEX.Facturatie.Domain
       public Facturatie(Dagregistratie dagregistratie)
       {
           Dagregistratie = dagregistratie;
-          Aantal = dagregistratie.Aantal - dagregistratie.AantalAfgeboekt;
           Eenheidsprijs = dagregistratie.Eenheidsprijs;
-          Bedrag = Math.Round(Aantal * Eenheidsprijs, 2, MidpointRounding.AwayFromZero);
+          MaxAantal = dagregistratie.AantalOpen;
+          _isUitstellen = dagregistratie.IsUitgesteld;
+      }
+
+      private decimal _maxAantal;
+      private bool _isUitstellen;
+
+      /// <summary>
+      /// What is still open of the registration: the most this invoicing can invoice or write off.
+      /// </summary>
+      [System.ComponentModel.DataAnnotations.Schema.NotMapped]
+      public decimal MaxAantal
+      {
+          get { return _maxAantal; }
+          set { _maxAantal = value; RaisePropertyChanged("MaxAantal"); }
+      }
+
+      /// <summary>
+      /// Ticking invoices the whole open quantity (and no write-off); unticking invoices nothing.
+      /// </summary>
+      [System.ComponentModel.DataAnnotations.Schema.NotMapped]
+      public bool IsFactureren
+      {
+          get { return Aantal != 0; }
+          set
+          {
+              if (value == IsFactureren) return;
+              if (value) IsAfboeken = false;
+              Aantal = value ? MaxAantal : 0;
+              Bedrag = Math.Round(Aantal * Eenheidsprijs, 2, MidpointRounding.AwayFromZero);
+              RaisePropertyChanged("IsFactureren");
+          }
+      }
+
+      /// <summary>
+      /// Ticking writes off the whole open quantity (and invoices nothing).
+      /// </summary>
+      [System.ComponentModel.DataAnnotations.Schema.NotMapped]
+      public bool IsAfboeken
+      {
+          get { return AantalAfboeken != 0; }
+          set
+          {
+              if (value == IsAfboeken) return;
+              if (value) IsFactureren = false;
+              AantalAfboeken = value ? MaxAantal : 0;
+              RaisePropertyChanged("IsAfboeken");
+          }
+      }
+
+      /// <summary>
+      /// Whether the registration is to be deferred; it starts as the registration is.
+      /// </summary>
+      [System.ComponentModel.DataAnnotations.Schema.NotMapped]
+      public bool IsUitstellen
+      {
+          get { return _isUitstellen; }
+          set { _isUitstellen = value; RaisePropertyChanged("IsUitstellen"); }
       }
 
       [System.ComponentModel.DataAnnotations.Schema.NotMapped]

@@ -15,9 +15,10 @@ namespace BRANODEX.Facturatie.Domain
         private int _iD;
         private int _afspraakID;
         private int _indexatielabelID;
-        private DateTime _datum;
+        private DateTime? _datum;
         private bool _isArtikel;
-        private bool _eerstePeriodiekeFactuur;
+        private int? _eerstePeriodiekeFactuurID;
+        private Factuur _eerstePeriodiekeFactuur;
         private int? _personeelslidID;
         private Factuurafspraak _afspraak;
         private Indexatielabel _indexatielabel;
@@ -41,7 +42,7 @@ namespace BRANODEX.Facturatie.Domain
             set { _indexatielabelID = value; RaisePropertyChanged("IndexatielabelID"); }
         }
 
-        public DateTime Datum
+        public DateTime? Datum
         {
             get { return _datum; }
             set { _datum = value; RaisePropertyChanged("Datum"); }
@@ -53,7 +54,16 @@ namespace BRANODEX.Facturatie.Domain
             set { _isArtikel = value; RaisePropertyChanged("IsArtikel"); }
         }
 
-        public bool EerstePeriodiekeFactuur
+        public int? EerstePeriodiekeFactuurID
+        {
+            get { return _eerstePeriodiekeFactuurID; }
+            set { _eerstePeriodiekeFactuurID = value; RaisePropertyChanged("EerstePeriodiekeFactuurID"); }
+        }
+
+        /// <summary>
+        /// The first periodic invoice the label was applied to.
+        /// </summary>
+        public virtual Factuur EerstePeriodiekeFactuur
         {
             get { return _eerstePeriodiekeFactuur; }
             set { _eerstePeriodiekeFactuur = value; RaisePropertyChanged("EerstePeriodiekeFactuur"); }

@@ -237,6 +237,41 @@ namespace BRANODEX.Facturatie.Domain
 
       public Factuurregel Clone() => (Factuurregel)MemberwiseClone();
 
+      /// <summary>
+      /// A new line for another invoice with the content of this one; its texts go through the
+      /// text options, which may replace the book year.
+      /// </summary>
+      public Factuurregel Clone(FactuurTekstOptiesService factuurTekstOptiesService)
+      {
+          return new Factuurregel
+          {
+              Volgnummer = Volgnummer,
+              Datum = Datum,
+              Groep = Groep,
+              Omschrijving = factuurTekstOptiesService == null ? Omschrijving : factuurTekstOptiesService.ReplaceBookyear(Omschrijving),
+              Toelichting = factuurTekstOptiesService == null ? Toelichting : factuurTekstOptiesService.ReplaceBookyear(Toelichting),
+              Eenheid = Eenheid,
+              Functie = Functie,
+              Persoon = Persoon,
+              Relatie = Relatie,
+              Werkcode = Werkcode,
+              Aantal = Aantal,
+              Eenheidsprijs = Eenheidsprijs,
+              Bedrag = Bedrag,
+              BtwPercentage = BtwPercentage,
+              IsArtikel = IsArtikel,
+              AfrondingsMethode = AfrondingsMethode,
+              BtwCodeID = BtwCodeID,
+              BtwCode = BtwCode,
+              BtwRekeningID = BtwRekeningID,
+              BtwRekening = BtwRekening,
+              OmzetrekeningID = OmzetrekeningID,
+              Omzetrekening = Omzetrekening,
+              SubrelatieID = SubrelatieID,
+              Subrelatie = Subrelatie
+          };
+      }
+
         public class Metadata
         {
         }

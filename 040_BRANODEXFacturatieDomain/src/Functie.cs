@@ -10,7 +10,7 @@ namespace BRANODEX.Facturatie.Domain
     /// </summary>
     [DisplayName("Functie")]
     [MetadataType(typeof(Metadata))]
-    public class Functie : EntityBase, IEntity
+    public class Functie : EntityBase, IEntity, IComparable
     {
         private int _iD;
         private string _naam;
@@ -28,6 +28,11 @@ namespace BRANODEX.Facturatie.Domain
         }
 
       public override string ToString() => Naam ?? base.ToString();
+
+      /// <summary>
+      /// Invoice lines per function are ordered by the name of the function.
+      /// </summary>
+      public int CompareTo(object obj) => string.Compare(Naam, (obj as Functie)?.Naam, StringComparison.CurrentCulture);
 
         public class Metadata
         {

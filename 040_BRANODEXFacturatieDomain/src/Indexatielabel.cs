@@ -14,7 +14,7 @@ namespace BRANODEX.Facturatie.Domain
     {
         private int _iD;
         private string _naam;
-        private DateTime _datum;
+        private DateTime? _datum;
         private decimal _percentage;
 
         public int ID
@@ -29,7 +29,7 @@ namespace BRANODEX.Facturatie.Domain
             set { _naam = value; RaisePropertyChanged("Naam"); }
         }
 
-        public DateTime Datum
+        public DateTime? Datum
         {
             get { return _datum; }
             set { _datum = value; RaisePropertyChanged("Datum"); }
@@ -46,6 +46,14 @@ namespace BRANODEX.Facturatie.Domain
       /// </summary>
       [System.ComponentModel.DataAnnotations.Schema.NotMapped]
       public bool IsEditable { get; set; } = true;
+
+        private string _omschrijving;
+
+        public string Omschrijving
+        {
+            get { return _omschrijving; }
+            set { _omschrijving = value; RaisePropertyChanged("Omschrijving"); }
+        }
 
         public class Metadata
         {

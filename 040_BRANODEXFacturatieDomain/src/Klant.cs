@@ -300,6 +300,22 @@ namespace BRANODEX.Facturatie.Domain
             set { _isGevestigdInNederland = value; RaisePropertyChanged("IsGevestigdInNederland"); }
         }
 
+        private string _licentienummer;
+
+        public string Licentienummer
+        {
+            get { return _licentienummer; }
+            set { _licentienummer = value; RaisePropertyChanged("Licentienummer"); }
+        }
+
+        private string _licentiewachtwoord;
+
+        public string Licentiewachtwoord
+        {
+            get { return _licentiewachtwoord; }
+            set { _licentiewachtwoord = value; RaisePropertyChanged("Licentiewachtwoord"); }
+        }
+
         public class Metadata
         {
         }

@@ -13,9 +13,9 @@ namespace BRANODEX.Facturatie.Domain
     public class PersoneelTariefcode : EntityBase, IEntity
     {
         private int _iD;
-        private int _personeelslidID;
+        private int _persoonID;
         private string _tariefcodeID;
-        private DateTime _startdatum;
+        private DateTime? _startdatum;
         private DateTime? _einddatum;
         private Personeelslid _personeelslid;
         private Tariefcode _tariefcode;
@@ -26,10 +26,10 @@ namespace BRANODEX.Facturatie.Domain
             set { _iD = value; RaisePropertyChanged("ID"); }
         }
 
-        public int PersoneelslidID
+        public int PersoonID
         {
-            get { return _personeelslidID; }
-            set { _personeelslidID = value; RaisePropertyChanged("PersoneelslidID"); }
+            get { return _persoonID; }
+            set { _persoonID = value; RaisePropertyChanged("PersoonID"); }
         }
 
         public string TariefcodeID
@@ -38,7 +38,7 @@ namespace BRANODEX.Facturatie.Domain
             set { _tariefcodeID = value; RaisePropertyChanged("TariefcodeID"); }
         }
 
-        public DateTime Startdatum
+        public DateTime? Startdatum
         {
             get { return _startdatum; }
             set { _startdatum = value; RaisePropertyChanged("Startdatum"); }
@@ -50,6 +50,7 @@ namespace BRANODEX.Facturatie.Domain
             set { _einddatum = value; RaisePropertyChanged("Einddatum"); }
         }
 
+        [System.ComponentModel.DataAnnotations.Schema.ForeignKey("PersoonID")]
         public virtual Personeelslid Personeelslid
         {
             get { return _personeelslid; }

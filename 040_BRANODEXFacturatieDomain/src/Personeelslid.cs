@@ -120,6 +120,28 @@ namespace BRANODEX.Facturatie.Domain
 
       public override string ToString() => DisplayText ?? base.ToString();
 
+        private string _gebruikersnaam;
+
+        public string Gebruikersnaam
+        {
+            get { return _gebruikersnaam; }
+            set { _gebruikersnaam = value; RaisePropertyChanged("Gebruikersnaam"); }
+        }
+
+      /// <summary>
+      /// The rate code of the staff member that applies today, with its hourly rate today.
+      /// </summary>
+      public TariefcodePlusUurtarief CurrentTariefcodePlusUurtarief
+      {
+          get
+          {
+              var vandaag = DateTime.Today;
+              var tariefcode = System.Linq.Enumerable.FirstOrDefault(System.Linq.Enumerable.OrderByDescending(PersoneelTariefcodes, p => p.Startdatum),
+                  p => (p.Startdatum == null || p.Startdatum <= vandaag) && (p.Einddatum == null || p.Einddatum >= vandaag))?.Tariefcode;
+              return tariefcode?.TariefcodePlusCurrentUurtarief;
+          }
+      }
+
         public class Metadata
         {
         }

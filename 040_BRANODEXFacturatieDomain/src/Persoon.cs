@@ -43,6 +43,11 @@ namespace BRANODEX.Facturatie.Domain
 
       public override string ToString() => VolledigeNaam ?? base.ToString();
 
+      /// <summary>
+      /// The name as it is printed on an invoice (for the attention of).
+      /// </summary>
+      public string FactuurNaam => VolledigeNaam;
+
         public class Metadata
         {
         }

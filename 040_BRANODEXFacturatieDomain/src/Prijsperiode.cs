@@ -13,7 +13,7 @@ namespace BRANODEX.Facturatie.Domain
     public class Prijsperiode : EntityBase, IEntity
     {
         private int _iD;
-        private DateTime _startdatum;
+        private DateTime? _startdatum;
         private DateTime? _einddatum;
         private ObservableCollection<Artikelprijs> _artikelprijzen;
         private ObservableCollection<Abonnementsartikelprijs> _abonnementsartikelprijzen;
@@ -32,7 +32,7 @@ namespace BRANODEX.Facturatie.Domain
             set { _iD = value; RaisePropertyChanged("ID"); }
         }
 
-        public DateTime Startdatum
+        public DateTime? Startdatum
         {
             get { return _startdatum; }
             set { _startdatum = value; RaisePropertyChanged("Startdatum"); }

@@ -21,7 +21,7 @@ namespace BRANODEX.Facturatie.Domain
         private Entiteit _entiteit;
         private Klant _klant;
         private ObservableCollection<RelatieAdres> _relatieAdressen;
-        private ObservableCollection<Relatie> _subklanten;
+        private ObservableCollection<Klant> _subklanten;
         private ObservableCollection<KlantArtikelprijs> _artikelprijzen;
         private ObservableCollection<KlantPersoneelstarief> _personeelstarieven;
         private ObservableCollection<KlantWerkcodetarief> _werkcodetarieven;
@@ -29,7 +29,7 @@ namespace BRANODEX.Facturatie.Domain
         public Relatie()
         {
             RelatieAdressen = new ObservableCollection<RelatieAdres>();
-            Subklanten = new ObservableCollection<Relatie>();
+            Subklanten = new ObservableCollection<Klant>();
             Artikelprijzen = new ObservableCollection<KlantArtikelprijs>();
             Personeelstarieven = new ObservableCollection<KlantPersoneelstarief>();
             Werkcodetarieven = new ObservableCollection<KlantWerkcodetarief>();
@@ -89,7 +89,7 @@ namespace BRANODEX.Facturatie.Domain
             set { _relatieAdressen = value; RaisePropertyChanged("RelatieAdressen"); }
         }
 
-        public virtual ObservableCollection<Relatie> Subklanten
+        public virtual ObservableCollection<Klant> Subklanten
         {
             get { return _subklanten; }
             set { _subklanten = value; RaisePropertyChanged("Subklanten"); }
@@ -114,6 +114,17 @@ namespace BRANODEX.Facturatie.Domain
         }
 
       public override string ToString() => Naam ?? Zoekcode ?? base.ToString();
+
+      public Adres Vestigingsadres => GetAdres(AdresType.Vestiging);
+
+      public Adres Postadres => GetAdres(AdresType.Post);
+
+      public Adres Factuuradres => GetAdres(AdresType.Factuur);
+
+      private Adres GetAdres(AdresType adresType)
+      {
+          return System.Linq.Enumerable.FirstOrDefault(RelatieAdressen, r => r.AdresType == adresType)?.Adres;
+      }
 
         public class Metadata
         {

@@ -198,7 +198,19 @@ namespace BRANODEX.Facturatie.Domain {
 		public ReportDefinition Clone() {
 			var clone = ReadFromXml(ToXml());
 			clone.HasChanges = HasChanges;
+			CopyGroepering(FactuurReport, clone.FactuurReport);
+			CopyGroepering(FactuurspecificatieReport, clone.FactuurspecificatieReport);
 			return clone;
+		}
+
+		/// <summary>
+		/// The grouping an invoice sets on its layout is not stored, so it is copied by hand.
+		/// </summary>
+		private static void CopyGroepering(FactuurReportBase bron, FactuurReportBase doel) {
+			if(bron == null || doel == null) return;
+			doel.IsRelatiegroepering = bron.IsRelatiegroepering;
+			doel.FactuurgroepniveauID = bron.FactuurgroepniveauID;
+			doel.FactuurniveauID = bron.FactuurniveauID;
 		}
 	}
 }

@@ -19,7 +19,7 @@ namespace BRANODEX.Facturatie.Domain
         private bool _isDirect;
         private bool _isIndirect;
         private bool _isSub;
-        private int? _werkcodegroepID;
+        private int _werkcodegroepID;
         private Werkcodegroep _werkcodegroep;
         private ObservableCollection<WerkcodeArtikel> _werkcodeArtikelen;
         private ObservableCollection<WerkcodeBtwType> _werkcodeBtwTypen;
@@ -74,7 +74,7 @@ namespace BRANODEX.Facturatie.Domain
             set { _isSub = value; RaisePropertyChanged("IsSub"); }
         }
 
-        public int? WerkcodegroepID
+        public int WerkcodegroepID
         {
             get { return _werkcodegroepID; }
             set { _werkcodegroepID = value; RaisePropertyChanged("WerkcodegroepID"); }
@@ -105,6 +105,20 @@ namespace BRANODEX.Facturatie.Domain
         }
 
       public override string ToString() => string.IsNullOrWhiteSpace(Omschrijving) ? ID : string.Format("{0} - {1}", ID, Omschrijving);
+
+      /// <summary>
+      /// The rate code of the work code that applies today, with its hourly rate today.
+      /// </summary>
+      public TariefcodePlusUurtarief CurrentTariefcodePlusUurtarief
+      {
+          get
+          {
+              var vandaag = System.DateTime.Today;
+              var tariefcode = System.Linq.Enumerable.FirstOrDefault(System.Linq.Enumerable.OrderByDescending(WerkcodeTariefcodes, w => w.Startdatum),
+                  w => (w.Startdatum == null || w.Startdatum <= vandaag) && (w.Einddatum == null || w.Einddatum >= vandaag))?.Tariefcode;
+              return tariefcode?.TariefcodePlusCurrentUurtarief;
+          }
+      }
 
         public class Metadata
         {

@@ -15,7 +15,7 @@ namespace BRANODEX.Facturatie.Domain
         private int _iD;
         private string _werkcodeID;
         private string _tariefcodeID;
-        private DateTime _startdatum;
+        private DateTime? _startdatum;
         private DateTime? _einddatum;
         private Werkcode _werkcode;
         private Tariefcode _tariefcode;
@@ -38,7 +38,7 @@ namespace BRANODEX.Facturatie.Domain
             set { _tariefcodeID = value; RaisePropertyChanged("TariefcodeID"); }
         }
 
-        public DateTime Startdatum
+        public DateTime? Startdatum
         {
             get { return _startdatum; }
             set { _startdatum = value; RaisePropertyChanged("Startdatum"); }

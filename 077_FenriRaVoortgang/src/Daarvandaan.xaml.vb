@@ -144,7 +144,7 @@ Partial Public Class ProgressWindow2
         ' ShowDialog blocks until the management window closes. The first tab and the current week
         ' are then reloaded, so edits made there show up here.
         frmMijnBeheerVoortgang.ShowDialog()
-        MainTabControl.SelectedIndex = 0
+        tbCtrl.SelectedIndex = 0
         cmdNaarHuidigeWeek_Click(Nothing, Nothing)
 
         Me.Cursor = Cursors.Arrow

@@ -268,6 +268,60 @@ Partial Class ProgressWindow2
         Mouse.OverrideCursor = Nothing
     End Sub
 
+    ''' <summary>
+    ''' Exports the overdue list (tab 7) in the order it is shown, the latest deadline first: a title, the export date,
+    ''' a header row and one row per overdue phase.
+    ''' </summary>
+    Private Sub AchterstalligLijstNaarExcel()
+
+        Me.Cursor = Cursors.Wait
+        Mouse.OverrideCursor = Me.Cursor
+
+        Dim frmMsgBox As New frmMsgBox
+        frmMsgBox.txtMsg.Text = "Bezig met initialisatie van MS Excel sheet..."
+        frmMsgBox.txtProcedureInfo.Text = "De applicatie exporteert het gevraagde overzicht naar MS Excel"
+        frmMsgBox.Show()
+        PMmisc.DoEvents()
+
+        Try
+            Dim xlBook As New Microsoft.Office.Interop.Excel.Application
+            Dim sh1 As Microsoft.Office.Interop.Excel.Worksheet = xlBook.Workbooks.Add.Sheets(1)
+
+            sh1.Cells(1, 1) = "Achterstallige deadlines van " & App.PersoneelsID & " (" & txtInfoAchterstallig.Text & ")"
+            sh1.Cells(1, 1).Font.Bold = True
+            sh1.Cells(2, 1) = "exportdatum: " & Date.Now.Date.ToString("dddd d MMMM yyyy") & ""
+
+            Dim sKolommen() As String = {"Datum", "Achterstallig", "Deadline", "Werkcode", "Cat", "Fase", "Zoekcode", "Uitvoerder1", "Uitvoerder2"}
+            Dim sKoppen() As String = {"Deadline", "Dagen te laat", "Periode", "Werkcode", "Categorie", "Fase", "Klant", "Uitvoerder 1", "Uitvoerder 2"}
+            For iKolom As Integer = 0 To sKolommen.Length - 1
+                sh1.Cells(4, iKolom + 1) = sKoppen(iKolom)
+                sh1.Cells(4, iKolom + 1).Font.Bold = True
+            Next
+
+            ' The default view carries the sort of the list (Datum DESC), so the sheet follows the screen.
+            Dim iRij As Integer = 4
+            For Each rowView As DataRowView In priv_virtualPMdtAchterstallig.DefaultView
+                iRij += 1
+                frmMsgBox.txtMsg.Text = "Bezig met schrijven van regel " & (iRij - 4).ToString & " naar sheet..."
+                PMmisc.DoEvents()
+                For iKolom As Integer = 0 To sKolommen.Length - 1
+                    sh1.Cells(iRij, iKolom + 1) = rowView(sKolommen(iKolom))
+                Next
+            Next
+            sh1.Columns.AutoFit()
+
+            xlBook.Visible = True
+        Catch ex As Exception
+            PMmisc.msgBoxError("Er is een fout opgetreden bij het exporteren van gegevens naar MS Excel!" & Environment.NewLine & Environment.NewLine &
+                               ".NET foutmelding: " & ex.Message, ex.Message, Me)
+        End Try
+
+        frmMsgBox.Close()
+        Me.Cursor = Cursors.Arrow
+        Mouse.OverrideCursor = Nothing
+
+    End Sub
+
 
 #End Region
 

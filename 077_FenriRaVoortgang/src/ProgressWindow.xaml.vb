@@ -23,7 +23,7 @@ Partial Public Class ProgressWindow
     Public pub_sDefaultJaar As String = ""
 
     Private priv_sDagDatum As String = ""
-    Private parentFormMijnVoortgang As FenriRaVoortgang.frmMijnVoortgang = Nothing
+    Friend parentFormMijnVoortgang As FenriRaVoortgang.ProgressWindow2 = Nothing
 
     Public Sub New()
 

@@ -88,6 +88,34 @@ Partial Public Class ProgressWindow2
         System.Windows.Input.Mouse.OverrideCursor = Nothing
     End Sub
 
+    ''' <summary>
+    ''' Reports the notes found on the notes tab (tab 5), as listed, with the year and the search text in the title.
+    ''' </summary>
+    Private Sub AantekeningenNaarRapport()
+        Me.Cursor = System.Windows.Input.Cursors.Wait
+        System.Windows.Input.Mouse.OverrideCursor = Me.Cursor
+        Dim f As New frmMsgBox
+        f.txtMsg.Text = "Bezig met initialisatie van rapport..."
+        f.txtProcedureInfo.Text = "De applicatie genereert het gevraagde overzicht"
+        f.Show()
+        PMmisc.DoEvents()
+
+        Dim ReportTitle As String = "Aantekeningen voortgang"
+        Try
+            ReportTitle += " " + CInt(CType(cmbJarenAantekening.SelectedItem, System.Windows.Controls.ComboBoxItem).Content.ToString).ToString
+        Catch ex As Exception
+        End Try
+        Dim ReportSubTitle As String = ""
+        If txtZoekTekst.Text.Trim <> "" Then
+            ReportSubTitle += " - gezocht op '" + txtZoekTekst.Text.Trim + "'"
+        End If
+        FunctiesLocal.GenereerRapportInFrmReport(PMdb, "tblAantekeningen", "dsVoortgang_tblAantekeningen", "rptAantekeningen", ReportTitle, ReportSubTitle, "", priv_PMdtAantekeningen)
+
+        f.Close()
+        Me.Cursor = System.Windows.Input.Cursors.Arrow
+        System.Windows.Input.Mouse.OverrideCursor = Nothing
+    End Sub
+
 #End Region
 
 #Region "Properties"

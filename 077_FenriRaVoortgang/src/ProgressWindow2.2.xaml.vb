@@ -57,7 +57,7 @@ Partial Public Class ProgressWindow2
 
                 ' Quotes are doubled so a value containing one stays inside the SQL string literal
                 ' it is pasted into.
-                Dim sPlandatum_ As String = GetValueFromSelectedRow(GetSelectedDataRowFromCombo(cmbPlandatums), "Plandatum").ToString.Replace("'", "''")
+                Dim sPlandatum_ As String = PMmisc.GetValueFromSelectedRow(PMmisc.GetSelectedDataRowFromCombo(cmbPlandatums), "Plandatum").ToString.Replace("'", "''")
 
                 If optJR.IsChecked = True Then
                     ' CONVERT(char(5), d, 105) keeps only the day and month of style 105
@@ -74,7 +74,7 @@ Partial Public Class ProgressWindow2
 
             Else
 
-                Dim sWerkzaamheid_ As String = GetValueFromSelectedRow(GetSelectedDataRowFromCombo(cboWerkzaamheden), "Werkzaamheid").ToString
+                Dim sWerkzaamheid_ As String = PMmisc.GetValueFromSelectedRow(PMmisc.GetSelectedDataRowFromCombo(cboWerkzaamheden), "Werkzaamheid").ToString
                 ' The comparison is exact, including the leading space. Any other text, including
                 ' " alle" or "Alle", is treated as a task code and filters on it.
                 If Not (sWerkzaamheid_ = " Alle") Then
@@ -290,7 +290,7 @@ Partial Public Class ProgressWindow2
 
             ' The full .NET message is shown to the user, and the method then continues to close
             ' the wait form and restore the cursor.
-            msgBoxError("Er is een fout opgetreden bij het vullen van de klantenlijst!" & Environment.NewLine &
+            PMmisc.msgBoxError("Er is een fout opgetreden bij het vullen van de klantenlijst!" & Environment.NewLine &
                         Environment.NewLine & ".NET foutmelding: " & ex.Message,
                         ex.Message, Me)
 

@@ -520,12 +520,12 @@ Partial Public Class ProgressWindow2
                     Me.txtAantekening.IsHitTestVisible = True
                     Me.txtAantekening.Text = "Aantekening: " & dr("Commentaar").ToString
                     Me.txtAantekening.ToolTip = PMfuncties.SplitToolTip("Aantekening: " & dr("Commentaar").ToString)
-                    Me.imgAantekening.Visibility = Windows.Visibility.Visible
+                    Me.imgAantekening.Visibility = System.Windows.Visibility.Visible
                 Else
                     Me.txtAantekening.Text = ""
                     ' With no note the box stops taking clicks and the icon is collapsed.
                     Me.txtAantekening.IsHitTestVisible = False
-                    Me.imgAantekening.Visibility = Windows.Visibility.Collapsed
+                    Me.imgAantekening.Visibility = System.Windows.Visibility.Collapsed
                 End If
                 Me.txtID.Text = iID.ToString
                 Me.cmdUren.IsEnabled = True

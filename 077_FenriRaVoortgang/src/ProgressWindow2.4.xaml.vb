@@ -408,9 +408,9 @@ Partial Public Class ProgressWindow2
             ' The title shows PM.App.PersoneelsID as a number. With neither option checked, the
             ' title states that all deadlines are included.
             If optMonitor.IsChecked = True Then
-                strRptTitel = strRptTitel & " (waarvan " & BRANODEX.App.PersoneelsID.ToString & " monitor is)"
+                strRptTitel = strRptTitel & " (waarvan " & App.PersoneelsID.ToString & " monitor is)"
             ElseIf optUitvoerder.IsChecked = True Then
-                strRptTitel = strRptTitel & " (waarvan " & BRANODEX.App.PersoneelsID.ToString & " uitvoerder is)"
+                strRptTitel = strRptTitel & " (waarvan " & App.PersoneelsID.ToString & " uitvoerder is)"
             Else
                 strRptTitel = strRptTitel & " (betreft alle deadlines - geen selectie op monitor of uitvoerder)"
             End If

@@ -346,13 +346,13 @@ Partial Public Class ProgressWindow2
 
          ' A fresh DataTable is made on every call instead of reusing the old one. This keeps rows
          ' from a previous client or year out of the new result.
-         m_PMdtLijstWerkzaamheden = New DataTable
-         PMdb.GetData(SSQL, m_PMdtLijstWerkzaamheden)
+         priv_PMdtLijstWerkzaamheden = New DataTable
+         PMdb.GetData(SSQL, priv_PMdtLijstWerkzaamheden)
 
          ' Assigning Source rebinds the CollectionViewSource to the new table. If the
          ' "GroupSource" resource is missing or of another type, this line throws and the Catch
          ' takes it.
-         DirectCast(Me.Resources("GroupSource"), CollectionViewSource).Source = m_PMdtLijstWerkzaamheden
+         DirectCast(Me.Resources("GroupSource"), CollectionViewSource).Source = priv_PMdtLijstWerkzaamheden
 
          ' -1 clears the selection, so no row index from the previous list stays selected against
          ' the new data.

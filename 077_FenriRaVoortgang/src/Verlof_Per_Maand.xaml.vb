@@ -1,5 +1,5 @@
 Partial Public Class ProgressWindow
     Inherits System.Windows.Window
-    Implements System.Windows.Markup.IComponentConnector, Windows.Markup.IStyleConnector
+    Implements System.Windows.Markup.IComponentConnector
 
 End Class

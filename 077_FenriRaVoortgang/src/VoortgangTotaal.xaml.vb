@@ -291,6 +291,14 @@ Partial Public Class ProgressWindow2
 
 #Region "Deadline"
     ''' <summary>
+    ''' A date button in the rows of the work lists: opens the date picker for that deadline, as a single click on a
+    ''' period button does.
+    ''' </summary>
+    Private Sub cmdDatumToevoegen_Click(sender As Object, e As RoutedEventArgs)
+        DeadlineAfvinken(CType(sender, Button), "Click")
+    End Sub
+
+    ''' <summary>
     ''' sButton is "MouseDoubleClick" to stamp today's date. Any other value opens the date picker
     ''' at the mouse.
     ''' </summary>

@@ -9,8 +9,6 @@ Imports System.Windows.Input
 Partial Public Class ProgressReportWindow
   Inherits System.Windows.Window
 
-  Friend WithEvents cmbWerkcodeCategorie As BRANODEX.Controls.FilteredComboBox
-  Friend WithEvents cmbKlantenGroep As BRANODEX.Controls.FilteredComboBox
 
 
 #Region "Vullen combo werkzaamheden per jaar"
@@ -408,6 +406,78 @@ Partial Public Class ProgressReportWindow
 
   Private Sub cmdZoeken_Click(sender As Object, e As System.Windows.RoutedEventArgs)
     VulLijstValues()
+  End Sub
+
+  ''' <summary>
+  ''' Lists the progress of the chosen year on tab 0, one row per client, work code and phase (as the lists of "my
+  ''' progress" do), within the chosen category, work code, client group, client and executor. With a deadline and a
+  ''' period chosen, only the rows where that deadline of that period is still open. The rows go to
+  ''' PMdtLijstWerkzaamheden, which the grouped list and the time-bar report read.
+  ''' </summary>
+  Private Sub VulLijstValues()
+    If Not CheckValues() Then Exit Sub
+
+    Me.Cursor = Cursors.Wait
+    System.Windows.Input.Mouse.OverrideCursor = Me.Cursor
+    Try
+      Dim iJaar As Integer = CInt(CType(cmbJaar.SelectedItem, ComboBoxItem).Content.ToString)
+      Dim sWhere As String = " AND (tblProgress.Jaar=" & iJaar & ")"
+      If pub_bToonInactieveKlanten = False Then sWhere &= " AND (Klanten.Vervallen=0)"
+      Dim sCategorie As String = PMmisc.GetValueFromSelectedRow(PMmisc.GetSelectedDataRowFromCombo(cmbWerkcodeCategorie), "Categorie").ToString
+      If sCategorie <> "" AndAlso sCategorie <> " Alle categorieën" Then sWhere &= " AND (tblWerkcodegroepen.Naam='" & sCategorie.Replace("'", "''") & "')"
+      Dim sWerkcode As String = ""
+      If cmbWerkcodes.SelectedIndex <> -1 Then
+        sWerkcode = PMmisc.GetValueFromSelectedRow(PMmisc.GetSelectedDataRowFromCombo(cmbWerkcodes), "Werkzaamheid").ToString
+        sWhere &= " AND (tblProgress.Werkzaamheid='" & sWerkcode.Replace("'", "''") & "')"
+      End If
+      If cmbKlantenGroep.SelectedIndex <> -1 Then sWhere &= " AND (Klanten.Groepsnaam=" & CInt(PMmisc.GetValueFromSelectedRow(PMmisc.GetSelectedDataRowFromCombo(cmbKlantenGroep), "ID")) & ")"
+      If cmbKlanten.SelectedIndex <> -1 Then sWhere &= " AND (tblProgress.RelatieID=" & CInt(PMmisc.GetValueFromSelectedRow(PMmisc.GetSelectedDataRowFromCombo(cmbKlanten), "RelatieID")) & ")"
+      If cmbUitvoerders.SelectedIndex <> -1 Then
+        Dim iPersoonID As Integer = CInt(PMmisc.GetValueFromSelectedRow(PMmisc.GetSelectedDataRowFromCombo(cmbUitvoerders), "PersoonID"))
+        sWhere &= " AND ((tblProgress.Verantw1=" & iPersoonID & ") OR (tblProgress.Verantw2=" & iPersoonID & "))"
+      End If
+      ' CheckValues lets a deadline through only together with a period.
+      If cmbDeadlines.SelectedIndex <> -1 Then
+        sWhere &= GetSQLperiode(sWerkcode, PMmisc.GetValueFromSelectedRow(PMmisc.GetSelectedDataRowFromCombo(cmbDeadlines), "VolgordeBepaler").ToString, CInt(CType(cmbPeriodes.SelectedItem, ComboBoxItem).Content.ToString))
+      End If
+
+      ' Per phase: the field suffix, the default text, the limit column (0 = phase not used) and the text column.
+      Dim sFasen(,) As String = {{"Ontv", "Ontvangen", "LimietDatumOntvangen", "tekstDatumOntvangen"}, {"Bespreken", "Bespreken", "LimietDatumBespreken", "tekstDatumBespreken"},
+                                 {"Ger", "Behandelen", "LimietDatumBehandelen", "tekstDatumBehandelen"}, {"Ver", "Verzenden", "LimietDatumVerzenden", "tekstDatumVerzenden"}}
+      ' The number of periods (1, 2, 4, 12 or 13) for which column PerN stays empty, as in the lists of "my progress".
+      Dim sGeenPeriode() As String = {"2,4", "1,2,4", "1,2", "1,2,4", "1,2,4", "1", "1,2,4", "1,2,4", "1,2", "1,2,4", "1,2,4", "1", "1,2,4,12"}
+      Dim sSQL As String = ""
+      For iFase As Integer = 0 To 3
+        Dim sPart As String = " SELECT tblNAW.ZoekCode + ' - ' + tblNAW.BedrijfsNaam + ' (' + tblProgress.Werkzaamheid + ' - ' + tblWerkcodes.Omschrijving + ')' AS GroupItem, '" & iFase + 1 & "' AS VolgordeBepaler, " &
+            "tblNAW.RelatieID, tblNAW.ZoekCode, tblNAW.BedrijfsNaam, tblProgress.ID, tblProgress.Jaar, tblVoortgangsControle.Periodes, tblProgress.Werkzaamheid AS Werkcode, tblWerkcodes.Omschrijving, tblWerkcodegroepen.Naam AS Categorie, " &
+            "CASE WHEN tblPersoneelEigen.PersoneelsId Is NULL OR tblPersoneelEigen.PersoneelsId='' THEN '-' ELSE tblPersoneelEigen.PersoneelsId END AS Uitvoerder1, " &
+            "CASE WHEN tblPersoneelEigen_1.PersoneelsId Is NULL OR tblPersoneelEigen_1.PersoneelsId='' THEN '-' ELSE tblPersoneelEigen_1.PersoneelsId END AS Uitvoerder2, " &
+            "CASE WHEN tblVoortgangsControle." & sFasen(iFase, 3) & " IS NULL OR tblVoortgangsControle." & sFasen(iFase, 3) & "='' THEN '" & sFasen(iFase, 1) & "' ELSE tblVoortgangsControle." & sFasen(iFase, 3) & " END AS Fase"
+        For iPeriode As Integer = 1 To 13
+          sPart &= ", CASE WHEN tblVoortgangsControle.Periodes IN (" & sGeenPeriode(iPeriode - 1) & ") THEN '' ELSE (CASE WHEN Per" & iPeriode & sFasen(iFase, 0) & " Is Null THEN '-' ELSE 'x' END) END AS Per" & iPeriode
+        Next
+        sPart &= " FROM ((((((tblProgress LEFT JOIN tblNAW ON tblProgress.RelatieID = tblNAW.RelatieID)" &
+            " LEFT JOIN tblVoortgangsControle ON tblProgress.Werkzaamheid = tblVoortgangsControle.Werkcode)" &
+            " LEFT JOIN tblWerkcodes ON tblVoortgangsControle.Werkcode = tblWerkcodes.Werkcode)" &
+            " LEFT JOIN tblWerkcodegroepen ON tblWerkcodegroepen.ID = tblWerkcodes.WerkcodegroepID)" &
+            " LEFT JOIN tblPersoneelEigen ON tblProgress.Verantw1 = tblPersoneelEigen.PersoonID)" &
+            " LEFT JOIN tblPersoneelEigen AS tblPersoneelEigen_1 ON tblProgress.Verantw2 = tblPersoneelEigen_1.PersoonID)" &
+            " LEFT JOIN Klanten ON tblProgress.RelatieID = Klanten.RelatieID" &
+            " WHERE (tblVoortgangsControle." & sFasen(iFase, 2) & "<>0)" & sWhere
+        sSQL &= If(iFase = 0, "", " UNION") & sPart
+      Next
+      sSQL &= " ORDER BY ZoekCode, Werkcode, VolgordeBepaler"
+
+      PMdtLijstWerkzaamheden = New DataTable
+      PMdb.GetData(sSQL, PMdtLijstWerkzaamheden)
+      CType(Resources("GroupSource"), CollectionViewSource).Source = PMdtLijstWerkzaamheden
+    Catch ex As Exception
+      PMmisc.msgBoxError("Er is een fout opgetreden bij het zoeken naar de voortgang!" & Environment.NewLine & Environment.NewLine & ".NET foutmelding: " & ex.Message, ex.Message, Me)
+    End Try
+    ExcelKnopVisibleJN()
+
+    Me.Cursor = Cursors.Arrow
+    System.Windows.Input.Mouse.OverrideCursor = Nothing
   End Sub
 
 End Class

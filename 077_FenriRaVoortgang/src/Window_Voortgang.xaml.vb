@@ -12,7 +12,7 @@ Partial Public Class ProgressWindow2
     Inherits Window
 
     Private Sub VulTijdBalkenFromTab2and3and4(ByVal lvw As ListView)
-        Dim iID As Integer = GetValueFromSelectedRow(GetSelectedDataRowFromListView(lvw), "ID")
+        Dim iID As Integer = PMmisc.GetValueFromSelectedRow(PMmisc.GetSelectedDataRowFromListView(lvw), "ID")
         Dim sSQL As String = ""
         ' The INNER JOINs drop a progress row that has no matching control, NAW or work code
         ' record. The loop below then never runs and the window keeps whatever it showed before.
@@ -21,7 +21,7 @@ Partial Public Class ProgressWindow2
         sSQL = " SELECT *, tblWerkcodegroepen.Naam AS Categorie FROM (((tblVoortgangsControle INNER JOIN tblProgress ON tblVoortgangsControle.Werkcode = tblProgress.Werkzaamheid) INNER JOIN tblNAW ON tblProgress.RelatieID = tblNAW.RelatieID) INNER JOIN tblWerkcodes ON tblVoortgangsControle.Werkcode = tblWerkcodes.Werkcode LEFT JOIN tblWerkcodegroepen ON tblWerkcodegroepen.ID = tblWerkcodes.WerkcodegroepID) WHERE tblProgress.ID=" & iID
 
         Dim dt As New DataTable
-        GetData(sSQL, dt)
+        PMdb.GetData(sSQL, dt)
         Dim drSelectedRow As DataRow
         ' Every row writes to the same controls, so with several rows the last one wins.
         For Each dr As DataRow In dt.Rows
@@ -515,7 +515,7 @@ Partial Public Class ProgressWindow2
             Dim sZaterdag As String = ""
             Dim sZondag As String = ""
             Dim sSQL As String = " SELECT Van, TM FROM DatumTabel13 WHERE Jaar=" & iJaar & " AND Week=" & iWeekNummer & ""
-            Dim rdr As Odbc.OdbcDataReader = GetReader(sSQL)
+            Dim rdr As Odbc.OdbcDataReader = PMdb.GetReader(sSQL)
             ' With several matching rows the last one is used. With none, both dates keep their
             ' default Date value and the labels show that.
             While rdr.Read()
@@ -542,7 +542,7 @@ Partial Public Class ProgressWindow2
             Me.lblZondag.Content = sZondag
 
         Catch ex As Exception
-            msgBoxError("Er is een fout opgetreden bij het vullen van de weekdatums (Sub GetWeekDatums)!" _
+            PMmisc.msgBoxError("Er is een fout opgetreden bij het vullen van de weekdatums (Sub GetWeekDatums)!" _
                       & Environment.NewLine _
                       & Environment.NewLine _
                       & ".NET foutmelding: " & ex.Message, ex.Message, Me)

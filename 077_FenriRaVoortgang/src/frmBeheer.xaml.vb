@@ -13,31 +13,18 @@ Partial Public Class ProgressReportWindow
 #Region "Declaraties"
     ' datatables
 
-    Friend WithEvents PopUpTijdBalkKlant As System.Windows.Controls.Primitives.Popup
 
-    Friend WithEvents tbCtrl As System.Windows.Controls.TabControl
 
-    Friend WithEvents lvwVoortgangsKlanten As SortableWPFGridView.SortableListView
 
-    Friend WithEvents cmbJaarTab3 As BRANODEX.Controls.FilteredComboBox
 
-    Friend WithEvents cmdSelectAll As System.Windows.Controls.Button
 
-    Friend WithEvents cmdDeSelectAll As System.Windows.Controls.Button
 
-    Friend WithEvents txtCountSelected As System.Windows.Controls.TextBlock
 
-    Friend WithEvents cmdExcel As System.Windows.Controls.Button
 
-    Friend WithEvents cmdRapportJaarrekeningen As System.Windows.Controls.Button
 
-    Friend WithEvents cmdOverzichtAlleWerkzaamheden As System.Windows.Controls.Button
 
-    Friend WithEvents cmdRapportPlandatumsJaarrekeningen As System.Windows.Controls.Button
 
-    Friend WithEvents optJR As System.Windows.Controls.RadioButton
 
-    Friend WithEvents optIB As System.Windows.Controls.RadioButton
 
 #End Region
 

@@ -21,7 +21,6 @@ Partial Public Class ProgressWindow
     ''' field breaks every Handles clause and every reference that uses that name.
     ''' </summary>
     Friend WithEvents frmMain As ProgressWindow
-    Friend WithEvents LayoutRoot As System.Windows.Controls.Grid
     Friend WithEvents mnuVerantwoordelijkheden As System.Windows.Controls.MenuItem
     Friend WithEvents mnuOpschonenWPs As System.Windows.Controls.MenuItem
     ''' <summary>

@@ -5,8 +5,7 @@ Partial Public Class ProgressWindow2
     Friend WithEvents LayoutRoot As Global.System.Windows.Controls.Grid
     Friend WithEvents mnuBeheerVoortgang As Global.System.Windows.Controls.MenuItem
     Friend WithEvents mnuOverzichten As Global.System.Windows.Controls.MenuItem
-    Friend WithEvents PopupDatePicker As Global.System.Windows.Controls.Primitives.Popup
-    Friend WithEvents dpFactuurDatum As Global.PM.DatePicker
+    Friend WithEvents dpFactuurDatum As Global.BRANODEX.DatePicker
     Friend WithEvents grdDatumVerwijderen As Global.System.Windows.Controls.Grid
     Friend WithEvents imgVerwijderDatum As Global.System.Windows.Controls.Image
     Friend WithEvents txtVerwijdeDatum As Global.System.Windows.Controls.TextBlock
@@ -26,7 +25,6 @@ Partial Public Class ProgressWindow2
     Friend WithEvents txtInfoUrenTotalen As Global.System.Windows.Controls.TextBox
     Friend WithEvents textBlock_Copy1 As Global.System.Windows.Controls.TextBlock
     Friend WithEvents grdMain As Global.System.Windows.Controls.Grid
-    Friend WithEvents lblKlant As Global.System.Windows.Controls.TextBlock
     Friend WithEvents lblPer1 As Global.System.Windows.Controls.TextBlock
     Friend WithEvents lblPer2 As Global.System.Windows.Controls.TextBlock
     Friend WithEvents lblPer3 As Global.System.Windows.Controls.TextBlock
@@ -40,7 +38,6 @@ Partial Public Class ProgressWindow2
     Friend WithEvents lblPer11 As Global.System.Windows.Controls.TextBlock
     Friend WithEvents lblPer12 As Global.System.Windows.Controls.TextBlock
     Friend WithEvents lblPer13 As Global.System.Windows.Controls.TextBlock
-    Friend WithEvents grdFase1 As Global.System.Windows.Controls.Grid
     Friend WithEvents Per1Ontv As Global.System.Windows.Controls.Button
     Friend WithEvents Per2Ontv As Global.System.Windows.Controls.Button
     Friend WithEvents Per3Ontv As Global.System.Windows.Controls.Button
@@ -55,7 +52,6 @@ Partial Public Class ProgressWindow2
     Friend WithEvents Per12Ontv As Global.System.Windows.Controls.Button
     Friend WithEvents Per13Ontv As Global.System.Windows.Controls.Button
     Friend WithEvents lblOntvangen As Global.System.Windows.Controls.TextBlock
-    Friend WithEvents grdFase2 As Global.System.Windows.Controls.Grid
     Friend WithEvents Per1Bespreken As Global.System.Windows.Controls.Button
     Friend WithEvents Per2Bespreken As Global.System.Windows.Controls.Button
     Friend WithEvents Per3Bespreken As Global.System.Windows.Controls.Button
@@ -70,7 +66,6 @@ Partial Public Class ProgressWindow2
     Friend WithEvents Per12Bespreken As Global.System.Windows.Controls.Button
     Friend WithEvents Per13Bespreken As Global.System.Windows.Controls.Button
     Friend WithEvents lblBespreken As Global.System.Windows.Controls.TextBlock
-    Friend WithEvents grdFase3 As Global.System.Windows.Controls.Grid
     Friend WithEvents Per1Ger As Global.System.Windows.Controls.Button
     Friend WithEvents Per2Ger As Global.System.Windows.Controls.Button
     Friend WithEvents Per3Ger As Global.System.Windows.Controls.Button
@@ -85,7 +80,6 @@ Partial Public Class ProgressWindow2
     Friend WithEvents Per12Ger As Global.System.Windows.Controls.Button
     Friend WithEvents Per13Ger As Global.System.Windows.Controls.Button
     Friend WithEvents lblBehandelen As Global.System.Windows.Controls.TextBlock
-    Friend WithEvents grdFase4 As Global.System.Windows.Controls.Grid
     Friend WithEvents Per1Ver As Global.System.Windows.Controls.Button
     Friend WithEvents Per2Ver As Global.System.Windows.Controls.Button
     Friend WithEvents Per3Ver As Global.System.Windows.Controls.Button
@@ -100,9 +94,7 @@ Partial Public Class ProgressWindow2
     Friend WithEvents Per12Ver As Global.System.Windows.Controls.Button
     Friend WithEvents Per13Ver As Global.System.Windows.Controls.Button
     Friend WithEvents lblVerzenden As Global.System.Windows.Controls.TextBlock
-    Friend WithEvents tbCtrl As Global.System.Windows.Controls.TabControl
     Friend WithEvents tabMijnVoortgang As Global.System.Windows.Controls.TabItem
-    Friend WithEvents chkActiveerDeactiveerWeeklijst As Global.System.Windows.Controls.CheckBox
     Friend WithEvents lblMijnVoortgang As Global.System.Windows.Controls.TextBlock
     Friend WithEvents cmdVorigeMaand As Global.System.Windows.Controls.Button
     Friend WithEvents cmdVolgendeMaand As Global.System.Windows.Controls.Button
@@ -131,7 +123,6 @@ Partial Public Class ProgressWindow2
     Friend WithEvents txtTab2SelectieInfo_Copy8 As Global.System.Windows.Controls.TextBlock
     Friend WithEvents chkToonInactieveKlanten As Global.System.Windows.Controls.CheckBox
     Friend WithEvents tabVoortgangPerKlant As Global.System.Windows.Controls.TabItem
-    Friend WithEvents chkActiveerKlantenlijst As Global.System.Windows.Controls.CheckBox
     Friend WithEvents lvwKlantenVoortgang As Global.System.Windows.Controls.ListView
     Friend WithEvents lblJaarKlanten As Global.System.Windows.Controls.TextBlock
     Friend WithEvents cmbJarenKlanten As Global.BRANODEX.Controls.FilteredComboBox
@@ -146,8 +137,6 @@ Partial Public Class ProgressWindow2
     Friend WithEvents chkKlantnr As Global.System.Windows.Controls.RadioButton
     Friend WithEvents chkBedrijfsnaam As Global.System.Windows.Controls.RadioButton
     Friend WithEvents tabVoortgangPerWerkzaamheid As Global.System.Windows.Controls.TabItem
-    Friend WithEvents chkActiveerWerkzaamhedenlijst As Global.System.Windows.Controls.CheckBox
-    Friend WithEvents lvwWerkzaamhedenVoortgang As Global.System.Windows.Controls.ListView
     Friend WithEvents lblJaarwerkzaamheden As Global.System.Windows.Controls.TextBlock
     Friend WithEvents cmbJarenWerkzaamheden As Global.BRANODEX.Controls.FilteredComboBox
     Friend WithEvents lblWerkzaamheidTab3 As Global.System.Windows.Controls.TextBlock
@@ -162,7 +151,6 @@ Partial Public Class ProgressWindow2
     Friend WithEvents chkKlantnrTab3 As Global.System.Windows.Controls.RadioButton
     Friend WithEvents chkBedrijfsnaamTab3 As Global.System.Windows.Controls.RadioButton
     Friend WithEvents tabVoortgangPerUitvoerder As Global.System.Windows.Controls.TabItem
-    Friend WithEvents chkActiveerUitvoerderslijst As Global.System.Windows.Controls.CheckBox
     Friend WithEvents cmbJarenUitvoerders As Global.BRANODEX.Controls.FilteredComboBox
     Friend WithEvents cmbUitvoerders As Global.BRANODEX.Controls.FilteredComboBox
     Friend WithEvents cmbWerkzaamhedenUitvoerders As Global.BRANODEX.Controls.FilteredComboBox
@@ -171,7 +159,6 @@ Partial Public Class ProgressWindow2
     Friend WithEvents lblWerkzaamheidUitvoerders As Global.System.Windows.Controls.TextBlock
     Friend WithEvents lvwUitvoerdersVoortgang As Global.System.Windows.Controls.ListView
     Friend WithEvents tabVoortgangPlandatum As Global.System.Windows.Controls.TabItem
-    Friend WithEvents chkActiveerPlandatumlijst As Global.System.Windows.Controls.CheckBox
     Friend WithEvents lvwPlandatumsVoortgang As Global.System.Windows.Controls.ListView
     Friend WithEvents lblJarenPlandatums As Global.System.Windows.Controls.TextBlock
     Friend WithEvents cmbJarenPlandatums As Global.BRANODEX.Controls.FilteredComboBox
@@ -181,19 +168,14 @@ Partial Public Class ProgressWindow2
     Friend WithEvents lblPlandatums As Global.System.Windows.Controls.TextBlock
     Friend WithEvents cmbPlandatums As Global.BRANODEX.Controls.FilteredComboBox
     Friend WithEvents tabVoortgangPerAantekening As Global.System.Windows.Controls.TabItem
-    Friend WithEvents chkAantekeningenlijst As Global.System.Windows.Controls.CheckBox
-    Friend WithEvents lvwAantekeningenZoeken As Global.SortableWPFGridView.SortableListView
     Friend WithEvents lblJarenAantekeningen As Global.System.Windows.Controls.TextBlock
     Friend WithEvents cmbJarenAantekening As Global.BRANODEX.Controls.FilteredComboBox
     Friend WithEvents txtZoekTekst As Global.System.Windows.Controls.TextBox
     Friend WithEvents lblZoekTekst As Global.System.Windows.Controls.TextBlock
     Friend WithEvents imgWerkcodeZoeken As Global.System.Windows.Controls.Image
     Friend WithEvents tabVoortgangAfgevinkt As Global.System.Windows.Controls.TabItem
-    Friend WithEvents chkToonAfgevinkt As Global.System.Windows.Controls.CheckBox
-    Friend WithEvents lvwWerkzaamhedenAfgevinkt As Global.System.Windows.Controls.ListView
     Friend WithEvents txtTab2SelectieInfo_Copy3 As Global.System.Windows.Controls.TextBlock
     Friend WithEvents tabVoortgangAchterstallig As Global.System.Windows.Controls.TabItem
-    Friend WithEvents chkAchterstalliglijst As Global.System.Windows.Controls.CheckBox
     Friend WithEvents lblSelectieMedewerkerType As Global.System.Windows.Controls.TextBlock
     Friend WithEvents stackSelectieMedewerkerType As Global.System.Windows.Controls.StackPanel
     Friend WithEvents optMonitorAchterstallig As Global.System.Windows.Controls.RadioButton
@@ -207,13 +189,6 @@ Partial Public Class ProgressWindow2
     Friend WithEvents cmbJarenAchterstallig As Global.BRANODEX.Controls.FilteredComboBox
     Friend WithEvents lblWerkzaamhedenAchterstallig As Global.System.Windows.Controls.TextBlock
     Friend WithEvents cmbWerkzaamhedenAchterstallig As Global.BRANODEX.Controls.FilteredComboBox
-    Friend WithEvents lvwAchterstallig As Global.SortableWPFGridView.SortableListView
-    Friend WithEvents txtInfoAchterstallig As Global.System.Windows.Controls.TextBlock
-    Friend WithEvents cmdUren As Global.System.Windows.Controls.Button
-    Friend WithEvents txtID As Global.System.Windows.Controls.TextBlock
-    Friend WithEvents cmdCommentaar As Global.System.Windows.Controls.Button
-    Friend WithEvents txtAantekening As Global.System.Windows.Controls.TextBox
-    Friend WithEvents imgAantekening As Global.System.Windows.Controls.Image
     Friend WithEvents cmdExcel As Global.System.Windows.Controls.Button
     Friend WithEvents imgWissel As Global.System.Windows.Controls.Image
     Friend WithEvents stackFilterOpties As Global.System.Windows.Controls.StackPanel

@@ -27,51 +27,6 @@ Partial Public Class ProgressReportWindow
     Dim PMdtWerkzaamhedenTab4 As New DataTable
 
     Friend WithEvents frmOverzichten As ProgressReportWindow
-    Friend WithEvents LayoutRoot As Global.System.Windows.Controls.Grid
-    Friend WithEvents PopupDeadlines As Global.System.Windows.Controls.Primitives.Popup
-    Friend WithEvents txtDeadline As Global.System.Windows.Controls.TextBlock
-    Friend WithEvents lvwKlantenTijdBalk As Global.System.Windows.Controls.ListView
-    Friend WithEvents grdMain As Global.System.Windows.Controls.Grid
-    Friend WithEvents tabSelecties As Global.System.Windows.Controls.TabItem
-    Friend WithEvents txtTab2SelectieInfo_Copy1 As Global.System.Windows.Controls.TextBlock
-    Friend WithEvents txtTab2SelectieInfo_Copy As Global.System.Windows.Controls.TextBlock
-    Friend WithEvents txtTab2SelectieInfo_Copy2 As Global.System.Windows.Controls.TextBlock
-    Friend WithEvents txtTab2SelectieInfo_Copy4 As Global.System.Windows.Controls.TextBlock
-    Friend WithEvents lbl1 As Global.System.Windows.Controls.TextBlock
-    Friend WithEvents cmdPeriodeVerwijderen As Global.System.Windows.Controls.Button
-    Friend WithEvents cmdZoeken As Global.System.Windows.Controls.Button
-    Friend WithEvents lbl2 As Global.System.Windows.Controls.TextBlock
-    Friend WithEvents lbl3 As Global.System.Windows.Controls.TextBlock
-    Friend WithEvents lvwKlantenVoortgangValues As Global.System.Windows.Controls.ListView
-    Friend WithEvents imgWerkcodeVerwijderen As Global.System.Windows.Controls.Image
-    Friend WithEvents imgKlantengroepVerwijderen As Global.System.Windows.Controls.Image
-    Friend WithEvents imgUitvoerderVerwijderen As Global.System.Windows.Controls.Image
-    Friend WithEvents lblWerkcodeCategorie As Global.System.Windows.Controls.TextBlock
-    Friend WithEvents imgWerkcodeCategorieVerwijderen As Global.System.Windows.Controls.Image
-    Friend WithEvents txtTab2SelectieInfo_Copy6 As Global.System.Windows.Controls.TextBlock
-    Friend WithEvents imgKlantVerwijderen As Global.System.Windows.Controls.Image
-    Friend WithEvents tabRapportage As Global.System.Windows.Controls.TabItem
-    Friend WithEvents cmdZoekenTab2 As Global.System.Windows.Controls.Button
-    Friend WithEvents lbl2_Copy As Global.System.Windows.Controls.TextBlock
-    Friend WithEvents cmbPeriodeTab2 As Global.BRANODEX.Controls.FilteredComboBox
-    Friend WithEvents lvwKlantenPerPeriodeTab2 As Global.SortableWPFGridView.SortableListView
-    Friend WithEvents txtTab2SelectieInfo_Copy3 As Global.System.Windows.Controls.TextBlock
-    Friend WithEvents cmbJaarTab2 As Global.BRANODEX.Controls.FilteredComboBox
-    Friend WithEvents cmbWerkcodesTab2 As Global.BRANODEX.Controls.FilteredComboBox
-    Friend WithEvents cmbWerkcodeCategorieTab2 As Global.BRANODEX.Controls.FilteredComboBox
-    Friend WithEvents txtTab2SelectieInfo_Copy5 As Global.System.Windows.Controls.TextBlock
-    Friend WithEvents imgWerkcodesTab2Verwijderen As Global.System.Windows.Controls.Image
-    Friend WithEvents lblWerkcodeCategorie_Copy As Global.System.Windows.Controls.TextBlock
-    Friend WithEvents imgWerkcodeCategorieVerwijderenTab2 As Global.System.Windows.Controls.Image
-    Friend WithEvents tabJaarOverzicht As Global.System.Windows.Controls.TabItem
-    Friend WithEvents txtTab2SelectieInfo_Copy8 As Global.System.Windows.Controls.TextBlock
-    Friend WithEvents txtTab2SelectieInfo_Copy10 As Global.System.Windows.Controls.TextBlock
-    Friend WithEvents tabJaarOverzichtWerkcodes As Global.System.Windows.Controls.TabItem
-    Friend WithEvents lvwWerkcodes As Global.System.Windows.Controls.ListView
-    Friend WithEvents imgWissel As Global.System.Windows.Controls.Image
-    Friend WithEvents txtID As Global.System.Windows.Controls.TextBlock
-    Friend WithEvents chkToonInactieveKlanten As Global.System.Windows.Controls.CheckBox
-    Friend WithEvents lblActiveerDeactiveerWeekLijst_Copy As Global.System.Windows.Controls.TextBlock
 
 
     Public Sub New()

@@ -3,12 +3,6 @@ Imports System.Windows.Controls
 Partial Public Class ProgressReportWindow
     Inherits System.Windows.Window
 
-    Friend WithEvents cmbJaar As BRANODEX.Controls.FilteredComboBox
-    Friend WithEvents cmbWerkcodes As BRANODEX.Controls.FilteredComboBox
-    Friend WithEvents cmbUitvoerders As BRANODEX.Controls.FilteredComboBox
-    Friend WithEvents cmbDeadlines As BRANODEX.Controls.FilteredComboBox
-    Friend WithEvents cmbPeriodes As BRANODEX.Controls.FilteredComboBox
-    Friend WithEvents cmbKlanten As BRANODEX.Controls.FilteredComboBox
 
     Private Function SGetAangevinktClausule() As String
 

@@ -41,12 +41,12 @@ Partial Public Class ProgressWindow2
 
             ' An empty filter returns every row. A row was just added above, so there is always at
             ' least one, and the OR list below can never end up as an empty " AND ()".
-            Dim rowafvink As DataRow() = priv_virtualPMdt.Select("")
+            Dim rowsAfvink As DataRow() = priv_virtualPMdt.Select("")
             Dim selectStatement As String = ""
             Dim WhereStatementVirtual As String = " AND ("
             Dim WhereStatementCombined As String = ""
             Dim index As Integer = 0
-            For Each row As DataRow In rowafvink
+            For Each row As DataRow In rowsAfvink
                 index += 1
                 If index = 1 Then
                     ' Going through CInt keeps the spliced value a whole number. A non-integer
@@ -256,7 +256,7 @@ Partial Public Class ProgressWindow2
             ' Every result row is checked against every tick with the same ID. A record ticked in
             ' several fields therefore gets several marks, each in the row of its own phase.
             For Each dsRow As DataRow In ds.Tables("MijnAfhandelingen").Rows
-                For Each rowAfvink As DataRow In rowafvink
+                For Each rowAfvink As DataRow In rowsAfvink
                     If CInt(dsRow("ID")) = CInt(rowAfvink("ProgressID")) Then
                         Dim sAfvinkLetter As String = ""
                         ' These suffixes must be spelled exactly like the endings of the field

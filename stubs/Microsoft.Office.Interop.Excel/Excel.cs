@@ -1,6 +1,7 @@
 // Stand-in for Microsoft.Office.Interop.Excel (Office interop, not served here; there is no Excel and no
 // COM on this machine). Workbooks live in memory; Open reads and SaveAs/Save write .xlsx files through
-// ClosedXML. Application carries the ProgId, so CreateObject("Excel.Application") finds it.
+// ClosedXML (values, and of the formatting: bold, font size, merged cells and column widths). Application carries the
+// ProgId, so CreateObject("Excel.Application") finds it.
 using System;
 using System.Collections;
 using System.Collections.Generic;
@@ -14,6 +15,30 @@ namespace Microsoft.Office.Interop.Excel
     public enum XlFileFormat
     {
         xlWorkbookNormal = -4143
+    }
+
+    public enum Constants
+    {
+        xlBoth = 1,
+        xlCenter = -4108
+    }
+
+    public enum XlBordersIndex
+    {
+        xlEdgeLeft = 7,
+        xlEdgeTop = 8,
+        xlEdgeBottom = 9,
+        xlEdgeRight = 10
+    }
+
+    public enum XlLineStyle
+    {
+        xlContinuous = 1
+    }
+
+    public enum XlBorderWeight
+    {
+        xlThin = 2
     }
 
     [ProgId("Excel.Application")]
@@ -31,6 +56,16 @@ namespace Microsoft.Office.Interop.Excel
 
         /// <summary>The cells of the active sheet of the workbook added last.</summary>
         public Range Cells { get { return ((Worksheet)Workbooks.Active.ActiveSheet).Cells; } }
+
+        /// <summary>The rows, Rows["5:5"], and Range[cell1, cell2] of the active sheet.</summary>
+        public Range Rows { get { return Cells.Rows; } }
+        public Range Range { get { return Cells; } }
+
+        /// <summary>The range last selected (Range.Select) on the active sheet.</summary>
+        public object Selection { get { return ((Worksheet)Workbooks.Active.ActiveSheet).selection; } }
+
+        public Window ActiveWindow { get { return activeWindow; } }
+        private readonly Window activeWindow = new Window();
 
         public void Quit()
         {
@@ -123,7 +158,17 @@ namespace Microsoft.Office.Interop.Excel
                     IXLWorksheet sheet = book.Worksheets.Add(worksheet.Name);
                     foreach (KeyValuePair<Tuple<int, int>, object> cell in worksheet.CellsWithValue)
                         sheet.Cell(cell.Key.Item1, cell.Key.Item2).Value = cell.Value;
+                    foreach (KeyValuePair<Tuple<int, int>, Font> font in worksheet.fonts)
+                    {
+                        IXLFont style = sheet.Cell(font.Key.Item1, font.Key.Item2).Style.Font;
+                        style.Bold = font.Value.Bold;
+                        if (font.Value.Size > 0) style.FontSize = font.Value.Size;
+                    }
+                    foreach (Range range in worksheet.merged)
+                        sheet.Range(range.Row, range.Column, range.LastRow, range.LastColumn).Merge();
                     if (worksheet.autoFit) sheet.ColumnsUsed().AdjustToContents();
+                    foreach (KeyValuePair<int, double> width in worksheet.columnWidths)
+                        sheet.Column(width.Key).Width = width.Value;
                 }
                 // Always .xlsx content; through a stream, so any FileFormat name (e.g. .xls) is written.
                 using (FileStream stream = System.IO.File.Create(file))
@@ -176,6 +221,10 @@ namespace Microsoft.Office.Interop.Excel
 
         public string Name { get; set; }
         internal bool autoFit;
+        internal Range selection;
+        internal readonly Dictionary<Tuple<int, int>, Font> fonts = new Dictionary<Tuple<int, int>, Font>();
+        internal readonly List<Range> merged = new List<Range>();
+        internal readonly Dictionary<int, double> columnWidths = new Dictionary<int, double>();
 
         /// <summary>All cells of the sheet; Cells[row, column] is one cell.</summary>
         public Range Cells { get { return new Range(this, 1, 1, 1048576, 16384); } }
@@ -284,6 +333,47 @@ namespace Microsoft.Office.Interop.Excel
         public int Count { get { return countColumns ? lastColumn - firstColumn + 1 : lastRow - firstRow + 1; } }
         public int Row { get { return firstRow; } }
         public int Column { get { return firstColumn; } }
+        internal int LastRow { get { return lastRow; } }
+        internal int LastColumn { get { return lastColumn; } }
+
+        /// <summary>The whole columns of this range.</summary>
+        public Range EntireColumn { get { return new Range(sheet, 1, firstColumn, 1048576, lastColumn); } }
+
+        /// <summary>Bold and size are kept per cell and written to the file; colour is kept only.</summary>
+        public Font Font { get { return new Font(this); } }
+        public Interior Interior { get { return interior; } }
+        private readonly Interior interior = new Interior();
+        public Borders Borders { get { return borders; } }
+        private readonly Borders borders = new Borders();
+        public object HorizontalAlignment { get; set; }
+        public object RowHeight { get; set; }
+
+        /// <summary>Width of the columns of this range, written to the file.</summary>
+        public object ColumnWidth
+        {
+            get { double w; return sheet.columnWidths.TryGetValue(firstColumn, out w) ? (object)w : null; }
+            set { for (int c = firstColumn; c <= lastColumn; c++) sheet.columnWidths[c] = Convert.ToDouble(value); }
+        }
+
+        /// <summary>Makes this range the selection that Application.Selection returns.</summary>
+        public object Select()
+        {
+            sheet.selection = this;
+            return true;
+        }
+
+        /// <summary>The cells of this range become one merged cell in the file.</summary>
+        public void Merge(object Across = null)
+        {
+            sheet.merged.Add(this);
+        }
+
+        internal IEnumerable<Tuple<int, int>> CellKeys()
+        {
+            for (int r = firstRow; r <= lastRow; r++)
+                for (int c = firstColumn; c <= lastColumn; c++)
+                    yield return Tuple.Create(r, c);
+        }
         public Worksheet Worksheet { get { return sheet; } }
 
         /// <summary>One cell: its value; more cells: a 1-based object[rows, columns].</summary>
@@ -321,5 +411,98 @@ namespace Microsoft.Office.Interop.Excel
                 for (int c = firstColumn; c <= lastColumn; c++)
                     yield return new Range(sheet, r, c, r, c);
         }
+    }
+
+    public class Font
+    {
+        private readonly Range range;
+
+        internal Font(Range range)
+        {
+            this.range = range;
+        }
+
+        public bool Bold
+        {
+            get { return First().Bold; }
+            set { foreach (Font f in Each()) f.bold = value; }
+        }
+
+        public double Size
+        {
+            get { return First().size; }
+            set { foreach (Font f in Each()) f.size = value; }
+        }
+
+        public object ColorIndex
+        {
+            get { return First().colorIndex; }
+            set { foreach (Font f in Each()) f.colorIndex = value; }
+        }
+
+        private bool bold;
+        private double size;
+        private object colorIndex;
+
+        private Font First()
+        {
+            Font f;
+            return range.Worksheet.fonts.TryGetValue(Tuple.Create(range.Row, range.Column), out f) ? f : new Font(range);
+        }
+
+        private IEnumerable<Font> Each()
+        {
+            foreach (Tuple<int, int> key in range.CellKeys())
+            {
+                Font f;
+                if (!range.Worksheet.fonts.TryGetValue(key, out f)) range.Worksheet.fonts[key] = f = new Font(range);
+                yield return f;
+            }
+        }
+    }
+
+    public class Interior
+    {
+        public object ColorIndex { get; set; }
+        public object Pattern { get; set; }
+    }
+
+    public class Border
+    {
+        public object LineStyle { get; set; }
+        public object Weight { get; set; }
+    }
+
+    /// <summary>Borders[edge] is one edge; LineStyle and Weight set here apply to all four.</summary>
+    public class Borders
+    {
+        private readonly Dictionary<XlBordersIndex, Border> edges = new Dictionary<XlBordersIndex, Border>();
+
+        public Border this[XlBordersIndex Index]
+        {
+            get
+            {
+                Border b;
+                if (!edges.TryGetValue(Index, out b)) edges[Index] = b = new Border();
+                return b;
+            }
+        }
+
+        public object LineStyle
+        {
+            get { return this[XlBordersIndex.xlEdgeBottom].LineStyle; }
+            set { foreach (XlBordersIndex i in Enum.GetValues(typeof(XlBordersIndex))) this[i].LineStyle = value; }
+        }
+
+        public object Weight
+        {
+            get { return this[XlBordersIndex.xlEdgeBottom].Weight; }
+            set { foreach (XlBordersIndex i in Enum.GetValues(typeof(XlBordersIndex))) this[i].Weight = value; }
+        }
+    }
+
+    public class Window
+    {
+        public bool FreezePanes { get; set; }
     }
 }

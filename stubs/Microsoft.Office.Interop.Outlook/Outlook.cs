@@ -3,6 +3,7 @@
 // temp folder, or OUTLOOK_STANDIN_STORE): Send and Save write them, GetItemFromID reads them back.
 // SaveAs writes a mail (attachments included) to a file of its own, which CreateItemFromTemplate reads;
 // the session's accounts are the SMTP addresses listed in accounts.txt of the store folder.
+// Collections that Outlook numbers from 1 (Accounts, Attachments, Recipients) are indexed from 1 here too.
 using System;
 using System.Collections.Generic;
 using System.IO;
@@ -19,6 +20,22 @@ namespace Microsoft.Office.Interop.Outlook
 
     public enum OlSaveAsType { olTXT = 0, olMSG = 3 }
 
+    public enum OlAttachmentType { olByValue = 1, olByReference = 4, olEmbeddeditem = 5, olOLE = 6 }
+
+    public enum OlBodyFormat { olFormatUnspecified = 0, olFormatPlain = 1, olFormatHTML = 2, olFormatRichText = 3 }
+
+    public enum OlSensitivity { olNormal = 0, olPersonal = 1, olPrivate = 2, olConfidential = 3 }
+
+    public enum OlMailRecipientType { olOriginator = 0, olTo = 1, olCC = 2, olBCC = 3 }
+
+    // MAPI properties of an item, kept by schema name.
+    public class PropertyAccessor
+    {
+        private readonly Dictionary<string, object> properties = new Dictionary<string, object>();
+        public dynamic GetProperty(string SchemaName) { object value; return properties.TryGetValue(SchemaName, out value) ? value : null; }
+        public void SetProperty(string SchemaName, object Value) { properties[SchemaName] = Value; }
+    }
+
     public class MAPIFolder
     {
         internal MAPIFolder(OlDefaultFolders folder) { Name = folder.ToString(); }
@@ -30,31 +47,67 @@ namespace Microsoft.Office.Interop.Outlook
     {
         internal Account(string smtpAddress) { SmtpAddress = smtpAddress; }
         public string SmtpAddress { get; }
+        public string DisplayName { get { return SmtpAddress; } }
+        public Recipient CurrentUser { get { return new Recipient(SmtpAddress); } }
     }
 
-    public class Accounts : List<Account> { }
+    public class Accounts : List<Account>
+    {
+        public new Account this[int index] { get { return base[index - 1]; } }
+    }
 
     public class ExchangeUser
     {
         public string PrimarySmtpAddress { get; internal set; }
+        public string Name { get; internal set; }
     }
 
     // Without Exchange the current user is an SMTP entry, which has no Exchange user.
     public class AddressEntry
     {
-        internal AddressEntry(string address) { Address = address; }
-        public string Address { get; }
         public string Type { get { return "SMTP"; } }
+        public string Address { get; internal set; }
         public ExchangeUser GetExchangeUser() { return null; }
     }
 
     public class Recipient
     {
-        internal Recipient(string address) { AddressEntry = new AddressEntry(address); }
-        public AddressEntry AddressEntry { get; }
+        public Recipient() { }
+        internal Recipient(string name) { Name = name; Type = (int)OlMailRecipientType.olTo; }
+        public AddressEntry AddressEntry { get; } = new AddressEntry();
+        public string Name { get; internal set; }
+        public int Type { get; set; }
+        public PropertyAccessor PropertyAccessor { get; } = new PropertyAccessor();
+
+        // An SMTP address resolves; other names need an address book, which is not here.
+        public bool Resolve() { return Name != null && Name.Contains("@"); }
     }
 
-    public class Recipients : List<Recipient> { }
+    public class Recipients : List<Recipient>
+    {
+        public new Recipient this[int index] { get { return base[index - 1]; } }
+        public Recipient Add(string Name) { var recipient = new Recipient(Name); base.Add(recipient); return recipient; }
+        public void Remove(int Index) { RemoveAt(Index - 1); }
+    }
+
+    public class Attachment
+    {
+        internal Attachment(string pathName, OlAttachmentType type, int position, string displayName)
+        {
+            PathName = pathName;
+            FileName = System.IO.Path.GetFileName(pathName);
+            Type = type;
+            Position = position;
+            DisplayName = displayName ?? FileName;
+        }
+        public string PathName { get; }
+        public string FileName { get; }
+        public OlAttachmentType Type { get; }
+        public int Position { get; set; }
+        public string DisplayName { get; set; }
+        public PropertyAccessor PropertyAccessor { get; } = new PropertyAccessor();
+        public void SaveAsFile(string Path) { System.IO.File.Copy(PathName, Path, true); }
+    }
 
     public interface MailItem
     {
@@ -63,28 +116,44 @@ namespace Microsoft.Office.Interop.Outlook
         string CC { get; set; }
         string Subject { get; set; }
         string Body { get; set; }
+        string HTMLBody { get; set; }
+        byte[] RTFBody { get; set; }
+        OlBodyFormat BodyFormat { get; set; }
         OlImportance Importance { get; set; }
+        OlSensitivity Sensitivity { get; set; }
+        bool OriginatorDeliveryReportRequested { get; set; }
+        bool ReadReceiptRequested { get; set; }
+        string SentOnBehalfOfName { get; set; }
+        Recipients Recipients { get; }
+        Recipients ReplyRecipients { get; }
+        Application Application { get; }
+        NameSpace Session { get; }
+        AddressEntry Sender { get; }
         Attachments Attachments { get; }
         bool Sent { get; }
         Account SendUsingAccount { get; set; }
-        NameSpace Session { get; }
-        AddressEntry Sender { get; }
-        Recipients Recipients { get; }
         void SaveAs(string Path, object Type = null);
         void Display(object Modal = null);
         void Send();
         void Save();
+        void Delete();
     }
 
-    public class Attachments : List<string>
+    public class Attachments : List<Attachment>
     {
-        public string Add(object Source, object Type = null, object Position = null, object DisplayName = null)
+        public new Attachment this[int index] { get { return base[index - 1]; } }
+
+        public Attachment Add(object Source, object Type = null, object Position = null, object DisplayName = null)
         {
             string path = Convert.ToString(Source);
             if (!System.IO.File.Exists(path)) throw new FileNotFoundException("Attachment not found.", path);
-            base.Add(path);
-            return path;
+            var attachment = new Attachment(path, Type == null ? OlAttachmentType.olByValue : (OlAttachmentType)Convert.ToInt32(Type),
+                Position == null ? Count + 1 : Convert.ToInt32(Position), DisplayName as string);
+            base.Add(attachment);
+            return attachment;
         }
+
+        public void Remove(int Index) { RemoveAt(Index - 1); }
     }
 
     public class NameSpace
@@ -111,8 +180,7 @@ namespace Microsoft.Office.Interop.Outlook
             }
         }
 
-        // The current user is the session's first account.
-        public Recipient CurrentUser { get { return new Recipient(Accounts.Count > 0 ? Accounts[0].SmtpAddress : ""); } }
+        public Recipient CurrentUser { get; } = new Recipient();
     }
 
     [ProgId("Outlook.Application")]
@@ -142,7 +210,7 @@ namespace Microsoft.Office.Interop.Outlook
         public NameSpace Session { get { return new NameSpace(); } }
 
         // A mail saved before (SaveAs) or a template in the same form; the new item has an EntryID of its own.
-        public object CreateItemFromTemplate(string TemplatePath, object InFolder = null)
+        public dynamic CreateItemFromTemplate(string TemplatePath, object InFolder = null)
         {
             if (!System.IO.File.Exists(TemplatePath)) throw new COMException("Cannot open file: " + TemplatePath);
             var mail = StoredMail.Read(Guid.NewGuid().ToString("N"), TemplatePath);
@@ -167,24 +235,22 @@ namespace Microsoft.Office.Interop.Outlook
         public string CC { get; set; }
         public string Subject { get; set; }
         public string Body { get; set; }
+        public string HTMLBody { get; set; }
+        public byte[] RTFBody { get; set; }
+        public OlBodyFormat BodyFormat { get; set; }
         public OlImportance Importance { get; set; }
+        public OlSensitivity Sensitivity { get; set; }
+        public bool OriginatorDeliveryReportRequested { get; set; }
+        public bool ReadReceiptRequested { get; set; }
+        public string SentOnBehalfOfName { get; set; }
+        public Recipients Recipients { get; } = new Recipients();
+        public Recipients ReplyRecipients { get; } = new Recipients();
+        public Application Application { get { return new Application(); } }
+        public NameSpace Session { get { return new NameSpace(); } }
+        public AddressEntry Sender { get { return SendUsingAccount == null ? null : new AddressEntry { Address = SendUsingAccount.SmtpAddress }; } }
         public Attachments Attachments { get { return attachments; } }
         public bool Sent { get; private set; }
         public Account SendUsingAccount { get; set; }
-        public NameSpace Session { get { return new NameSpace(); } }
-        public AddressEntry Sender { get { return SendUsingAccount == null ? null : new AddressEntry(SendUsingAccount.SmtpAddress); } }
-
-        // The addresses in To and CC, separated by ";".
-        public Recipients Recipients
-        {
-            get
-            {
-                var recipients = new Recipients();
-                foreach (string address in ((To ?? "") + ";" + (CC ?? "")).Split(';'))
-                    if (address.Trim().Length > 0) recipients.Add(new Recipient(address.Trim()));
-                return recipients;
-            }
-        }
 
         public void SaveAs(string Path, object Type = null)
         {
@@ -195,9 +261,16 @@ namespace Microsoft.Office.Interop.Outlook
 
         public void Send()
         {
+            if (string.IsNullOrWhiteSpace(To) && Recipients.Count > 0) To = string.Join("; ", Recipients.ConvertAll(r => r.Name));
             if (string.IsNullOrWhiteSpace(To)) throw new COMException("Outlook does not recognize one or more names.");
             Sent = true;
             Save();
+        }
+
+        // Removes the item from the store; an item never saved leaves nothing behind.
+        public void Delete()
+        {
+            System.IO.File.Delete(Path.Combine(Application.StorePath, EntryID + ".eml"));
         }
 
         public void Save()
@@ -214,13 +287,14 @@ namespace Microsoft.Office.Interop.Outlook
             text.AppendLine("Subject: " + Subject);
             text.AppendLine("Importance: " + Importance);
             text.AppendLine("X-Sent: " + Sent);
+            text.AppendLine("X-Format: " + BodyFormat);
             if (SendUsingAccount != null) text.AppendLine("X-Account: " + SendUsingAccount.SmtpAddress);
-            foreach (string attachment in attachments)
+            foreach (string attachment in attachments.ConvertAll(a => a.PathName))
                 text.AppendLine(embedAttachments
                     ? "X-Attachment-Data: " + System.IO.Path.GetFileName(attachment) + ";" + Convert.ToBase64String(System.IO.File.ReadAllBytes(attachment))
                     : "X-Attachment: " + attachment);
             text.AppendLine();
-            text.Append(Body);
+            text.Append(BodyFormat == OlBodyFormat.olFormatHTML ? HTMLBody : Body);
             return text.ToString();
         }
 
@@ -242,6 +316,7 @@ namespace Microsoft.Office.Interop.Outlook
                     case "Importance": mail.Importance = (OlImportance)Enum.Parse(typeof(OlImportance), value); break;
                     case "X-Sent": mail.Sent = value == "True"; break;
                     case "X-Attachment": mail.attachments.Add(value); break;
+                    case "X-Format": mail.BodyFormat = (OlBodyFormat)Enum.Parse(typeof(OlBodyFormat), value); break;
                     case "X-Account": mail.SendUsingAccount = new Account(value); break;
                     case "X-Attachment-Data":
                         string folder = Path.Combine(Application.StorePath, "attachments", Guid.NewGuid().ToString("N"));
@@ -254,6 +329,7 @@ namespace Microsoft.Office.Interop.Outlook
                 }
             }
             mail.Body = string.Join(Environment.NewLine, lines, Math.Min(i + 1, lines.Length), Math.Max(0, lines.Length - i - 1));
+            if (mail.BodyFormat == OlBodyFormat.olFormatHTML) mail.HTMLBody = mail.Body;
             return mail;
         }
     }

@@ -27,12 +27,12 @@ namespace Microsoft.Office.Interop.Word
 
     public enum WdMailMergeMainDocType { wdNotAMergeDocument = -1, wdFormLetters = 0, wdMailingLabels = 1, wdEnvelopes = 2, wdDirectory = 3, wdEMail = 4, wdFax = 6 }
 
-    public enum WdUnits { wdCharacter = 1, wdWord = 2, wdSentence = 3, wdParagraph = 4, wdLine = 5, wdStory = 6 }
+    public enum WdUnits { wdCharacter = 1, wdWord = 2, wdSentence = 3, wdParagraph = 4, wdLine = 5, wdStory = 6, wdCell = 12 }
 
     public enum WdMovementType { wdMove = 0, wdExtend = 1 }
 
     [ProgId("Word.Application")]
-    public class Application
+    public partial class Application
     {
         public Application()
         {
@@ -98,7 +98,7 @@ namespace Microsoft.Office.Interop.Word
         public IEnumerator GetEnumerator() => _documents.ToList().GetEnumerator();
     }
 
-    public class Document
+    public partial class Document
     {
         private static readonly Regex FieldPattern = new Regex(@"\{([^{}|]*)(?:\|([^{}]*))?\}");
 
@@ -362,7 +362,7 @@ namespace Microsoft.Office.Interop.Word
     }
 
     /// <summary>The insertion point: a position in the text of the active document.</summary>
-    public class Selection
+    public partial class Selection
     {
         private readonly Application _application;
 

@@ -1,7 +1,8 @@
 // Stand-in for Microsoft.Reporting.WinForms.LocalReport and ReportPageSettings
 // (Microsoft.ReportViewer.WinForms), which are not served here. It loads the RDLC definition
 // (embedded resource or file), checks parameters and data sources against it and hands the rows
-// of each data set of the definition to the viewer.
+// of each data set of the definition to the viewer. Subreport definitions loaded by name get their
+// rows through SubreportProcessing, with the parameter values that the main definition gives as text.
 using System;
 using System.Collections;
 using System.Collections.Generic;
@@ -31,8 +32,9 @@ namespace Microsoft.Reporting.WinForms
         public bool IsLandscape { get { return PaperSize.Width > PaperSize.Height; } }
     }
 
-    public sealed class LocalReport
+    public sealed class LocalReport : IDisposable
     {
+        private readonly Dictionary<string, XDocument> subreports = new Dictionary<string, XDocument>(StringComparer.OrdinalIgnoreCase);
         private string embeddedResource;
         private Assembly resourceAssembly;
         private string reportPath;
@@ -45,6 +47,24 @@ namespace Microsoft.Reporting.WinForms
         }
 
         public ReportDataSourceCollection DataSources { get; private set; }
+
+        public event SubreportProcessingEventHandler SubreportProcessing;
+
+        public void LoadReportDefinition(Stream report)
+        {
+            definition = LoadDefinition(report);
+            embeddedResource = null;
+            reportPath = null;
+        }
+
+        public void LoadSubreportDefinition(string reportName, Stream report)
+        {
+            subreports[reportName] = LoadDefinition(report);
+        }
+
+        public void ReleaseSandboxAppDomain() { }
+
+        public void Dispose() { }
 
         public string DisplayName { get; set; }
 
@@ -180,6 +200,35 @@ namespace Microsoft.Reporting.WinForms
                 }
                 tables.Add(table);
             }
+            foreach (XElement sub in Definition().Descendants().Where(e => e.Name.LocalName == "Subreport"))
+            {
+                string reportName = Value(sub, "ReportName");
+                XDocument subDefinition;
+                if (reportName == null || !subreports.TryGetValue(reportName, out subDefinition)) continue;
+                // The parameters the subreport declares; a value is known when the main report passes it as text.
+                var passed = sub.Descendants().Where(e => e.Name.LocalName == "Parameter")
+                    .ToDictionary(e => (string)e.Attribute("Name"), e => Value(e, "Value") != null && !Value(e, "Value").StartsWith("=") ? Value(e, "Value") : null, StringComparer.OrdinalIgnoreCase);
+                var parameterInfos = subDefinition.Descendants().Where(e => e.Name.LocalName == "ReportParameter").Select(e => (string)e.Attribute("Name"))
+                    .Union(passed.Keys, StringComparer.OrdinalIgnoreCase)
+                    .Select(name => { string value; passed.TryGetValue(name, out value); return new ReportParameterInfo(name, new List<string> { value }); })
+                    .ToList();
+                var names = subDefinition.Descendants().Where(e => e.Name.LocalName == "DataSet").Select(e => (string)e.Attribute("Name")).ToList();
+                var args = new SubreportProcessingEventArgs(reportName, new ReportParameterInfoCollection(parameterInfos), names);
+                SubreportProcessing?.Invoke(this, args);
+                foreach (ReportDataSource source in args.DataSources)
+                {
+                    var table = new DataTable(reportName + "." + source.Name);
+                    IEnumerable list = source.Value == null ? null : ListBindingHelper.GetList(source.Value) as IEnumerable;
+                    foreach (object item in list ?? new object[0])
+                    {
+                        PropertyDescriptorCollection props = TypeDescriptor.GetProperties(item);
+                        if (table.Columns.Count == 0)
+                            foreach (PropertyDescriptor pd in props) table.Columns.Add(pd.Name, typeof(object));
+                        table.Rows.Add(props.Cast<PropertyDescriptor>().Select(pd => pd.GetValue(item) ?? DBNull.Value).ToArray());
+                    }
+                    tables.Add(table);
+                }
+            }
             return tables;
         }
 
@@ -196,10 +245,15 @@ namespace Microsoft.Reporting.WinForms
                     embeddedResource ?? reportPath ?? DisplayName));
             using (stream)
             {
-                try { definition = XDocument.Load(stream); }
-                catch (System.Xml.XmlException ex) { throw new LocalProcessingException("The definition of the report is invalid.", ex); }
+                definition = LoadDefinition(stream);
             }
             return definition;
+        }
+
+        private static XDocument LoadDefinition(Stream stream)
+        {
+            try { return XDocument.Load(stream); }
+            catch (System.Xml.XmlException ex) { throw new LocalProcessingException("The definition of the report is invalid.", ex); }
         }
 
         private static string Value(XContainer parent, string localName)

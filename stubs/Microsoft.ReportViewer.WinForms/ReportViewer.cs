@@ -31,6 +31,7 @@ namespace Microsoft.Reporting.WinForms
         public DisplayMode DisplayMode { get { return displayMode; } }
         public bool ShowDocumentMapButton { get; set; }
         public ZoomMode ZoomMode { get; set; }
+        public int ZoomPercent { get; set; } = 100;
 
         public event EventHandler<ReportErrorEventArgs> ReportError;
         public event EventHandler<RenderingCompleteEventArgs> RenderingComplete;

@@ -78,7 +78,7 @@ namespace PM_Facturatie.BusinessLogic
 			// and the constant values in slots 1 and 7 must stay as they are.
 			var cmdArg = $"\"{filePath}\" /cmd @1{"1"}@2{ApplicationState.Current.Gebruiker.ID}@3{ConfigService.Current.ProgPath}@4{ConfigService.Current.DataBaseDetails.ServerNaam}@5{ConfigService.Current.DataBaseDetails.DataBaseNaam}@6{ApplicationState.Current.Gebruiker.Gebruikersnaam}@7{0}@8{classicFactuur.Factuurnummer}@";
 
-			var appPath = HelperService.GetOfficePath(OfficeComponent.Access);
+			var appPath = BRANODEX.Services.HelperService.GetOfficePath(OfficeComponent.Access);
 			if (string.IsNullOrEmpty(appPath))
 			{
 				WindowService.Current.ShowMessageDialog("Pad naar MS Access niet gevonden.");

@@ -1,4 +1,3 @@
-using BRANODEX.Base.HelperClasses.Extensions;
 using BRANODEX.Facturatie.Domain;
 using System;
 using System.Collections.Generic;
@@ -6,7 +5,6 @@ using System.Data.Entity;
 using System.IO;
 using System.Linq;
 using System.Security.Cryptography;
-using PM_Facturatie.Properties;
 using System.Windows;
 using Microsoft.Reporting.WinForms;
 using PM_Facturatie.MVVM;

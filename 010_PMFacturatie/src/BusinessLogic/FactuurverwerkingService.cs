@@ -141,7 +141,7 @@ namespace PM_Facturatie.BusinessLogic
                 return false;
             }
 
-            var verbondenAfspraken = facturen.Where(f => f.AfspraakID != null).GroupBy(f => f.Afspraak).OrderBy(g => g.Key.Naam);
+            IEnumerable<IGrouping<Factuurafspraak, Factuur>> verbondenAfspraken = facturen.Where(f => f.AfspraakID != null).GroupBy(f => f.Afspraak).OrderBy(g => g.Key.Naam);
 
             foreach (var group in verbondenAfspraken)
             {
@@ -346,7 +346,7 @@ namespace PM_Facturatie.BusinessLogic
                 throw new ArgumentNullException(nameof(facturen));
             }
 
-            var verbondenAfspraken = facturen.Where(f => f.AfspraakID != null).GroupBy(f => f.Afspraak).OrderBy(g => g.Key.Naam);
+            IEnumerable<IGrouping<Factuurafspraak, Factuur>> verbondenAfspraken = facturen.Where(f => f.AfspraakID != null).GroupBy(f => f.Afspraak).OrderBy(g => g.Key.Naam);
 
             foreach (var group in verbondenAfspraken)
             {

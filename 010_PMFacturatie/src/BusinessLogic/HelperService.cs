@@ -50,7 +50,7 @@ namespace PM_Facturatie.BusinessLogic
 			return colors;
 		}
 
-		public static int[][] SplitIDs(IEnumerable<int> ids, int maxListSize = 100)
+		public static int[][] SplitIDs(this IEnumerable<int> ids, int maxListSize = 100)
 		{
 			List<int[]> result = new List<int[]>();
 			List<int> remaining = new List<int>(ids);
@@ -68,7 +68,7 @@ namespace PM_Facturatie.BusinessLogic
 			return result.ToArray();
 		}
 
-		public static string[][] SplitIDs(IEnumerable<string> ids, int maxListSize = 100)
+		public static string[][] SplitIDs(this IEnumerable<string> ids, int maxListSize = 100)
 		{
 			List<string[]> result = new List<string[]>();
 			List<string> remaining = new List<string>(ids);

@@ -5,6 +5,9 @@ using System.Text;
 using System.Text.RegularExpressions;
 using BRANODEX.Facturatie.Domain;
 using BRANODEX.Domain;
+using Factuur = BRANODEX.Facturatie.Domain.Factuur;
+using Adres = BRANODEX.Facturatie.Domain.Adres;
+using AdresType = BRANODEX.Facturatie.Domain.AdresType;
 using PM_Facturatie.Payments;
 
 

@@ -292,7 +292,7 @@ namespace PM_Facturatie.MVVM
                 Environment.NewLine + Environment.NewLine +
                 validationErrorMessage);
         }
-        public OpenFileResult ShowOpenFileDialog(string title, string filter, string initialDirectory)
+        public OpenFileResult ShowOpenFileDialog(string title, string filter, string initialDirectory = null)
         {
             EnableUserInput();
 
@@ -338,7 +338,7 @@ namespace PM_Facturatie.MVVM
             return File.ReadAllBytes(path);
         }
 
-        public string ShowSaveFileDialog(string title, string filter, string filePath)
+        public string ShowSaveFileDialog(string title, string filter, string filePath = null)
         {
             EnableUserInput();
 

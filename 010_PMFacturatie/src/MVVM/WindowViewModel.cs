@@ -1,4 +1,3 @@
-using PM_Facturatie.Messages;
 using PM_Facturatie.ViewModels;
 using System.Text;
 using System.Globalization;

@@ -1,5 +1,4 @@
 using BRANODEX.Facturatie.Domain;
-using BRANODEX.ValueConverters;
 using System;
 using System.Globalization;
 using System.Windows.Data;

@@ -3,8 +3,6 @@ using BRANODEX.Facturatie.Domain;
 using BRANODEX.Services;
 using PM_Facturatie.BusinessLogic;
 using PM_Facturatie.MVVM;
-using PM_Facturatie.MVVM.Dialogs;
-using PM_Facturatie.ViewModels.Dialogs;
 using System.Data.Entity;
 using System.Linq;
 using System.Windows.Input;

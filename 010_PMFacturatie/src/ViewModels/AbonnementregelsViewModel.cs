@@ -1,18 +1,15 @@
 using BRANODEX;
-using BRANODEX.Domain;
 using BRANODEX.Facturatie.Domain;
 using PM_Facturatie.BusinessLogic;
 using PM_Facturatie.Extensions;
 using PM_Facturatie.MVVM;
 using PM_Facturatie.Resources;
 using BRANODEX.Configuration;
-using BRANODEX.ValueConverters.Converters;
 using System;
 using System.Collections.Generic;
 using System.Data.Entity;
 using System.Linq;
 using System.Windows.Input;
-using BRANODEX.ValueConverters;
 
 namespace PM_Facturatie.ViewModels
 {

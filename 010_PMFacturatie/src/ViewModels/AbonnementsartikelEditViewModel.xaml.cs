@@ -249,7 +249,7 @@ namespace PM_Facturatie.ViewModels
             this.rekeningService = new RekeningService(base.DbContext);
             (from p in base.DbContext.Prijsperiodes
             orderby p.Startdatum descending
-            select p).Load<Prijsperiode>();
+            select p).Load();
             if (this.artikelID > 0)
             {
                 this.EditArtikel();
@@ -295,7 +295,7 @@ namespace PM_Facturatie.ViewModels
             // amount sum becomes 0. The loop below then adds further lines on top of this total.
             this.ArticleStats.YearRevenue = (from ar in base.DbContext.Abonnementregels.Include((Abonnementregel ar) => ar.Factuurafspraak)
             where ar.ArtikelID == this.Artikel.ID && ar.IsActief == true && ar.Factuurafspraak.IsAfgesloten != true && ar.Factuurafspraak.Einddatum < DateTime.Today
-            select ar).Sum((Abonnementregel ar) => ar.PeriodiekBedrag).GetValueOrDefault();
+            select ar).Sum((Abonnementregel ar) => (decimal?)ar.PeriodiekBedrag).GetValueOrDefault();
             // Only open agreements with EntiteitID 0, active lines, and an end date of today or
             // later (or none) are counted here. Relatie.Klant is included so each line's related
             // data loads in the same query.
@@ -414,10 +414,10 @@ namespace PM_Facturatie.ViewModels
             }
             (from a in base.DbContext.ArtikelWerkcodes.Include((ArtikelWerkcode a) => a.Werkcode)
             where a.ArtikelID == this.artikelID
-            select a).Load<ArtikelWerkcode>();
+            select a).Load();
             (from w in base.DbContext.WerkcodeArtikelen.Include((WerkcodeArtikel w) => w.Werkcode)
             where w.ArtikelID == this.artikelID
-            select w).Load<WerkcodeArtikel>();
+            select w).Load();
             this.Artikel = (from a in base.DbContext.Abonnementsartikelen
             where a.ID == this.artikelID
             select a).FirstOrDefault<Abonnementsartikel>();

@@ -187,7 +187,7 @@ namespace PM_Facturatie.ViewModels
 
             // Starts from the summed periodic amount of rows whose agreement ended before today; a
             // null sum becomes 0.
-            stats.YearRevenue = DbContext.Abonnementregels.Include(ar => ar.Factuurafspraak).Where(ar => ar.ArtikelID == Id && (ar.IsActief == true && ar.Factuurafspraak.IsAfgesloten != true && ar.Factuurafspraak.Einddatum < DateTime.Today)).Sum(ar => ar.PeriodiekBedrag) ?? 0;
+            stats.YearRevenue = DbContext.Abonnementregels.Include(ar => ar.Factuurafspraak).Where(ar => ar.ArtikelID == Id && (ar.IsActief == true && ar.Factuurafspraak.IsAfgesloten != true && ar.Factuurafspraak.Einddatum < DateTime.Today)).Sum(ar => (decimal?)ar.PeriodiekBedrag) ?? 0;
 
             // Then adds the total periodic amount of every currently active row. AddDays with 0
             // keeps today's date.

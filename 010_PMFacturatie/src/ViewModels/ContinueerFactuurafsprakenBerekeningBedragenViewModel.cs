@@ -1,7 +1,6 @@
 using System.ComponentModel;
 using PM_Facturatie.BusinessLogic;
 using PM_Facturatie.MVVM;
-using BRANODEX.Domain;
 using BRANODEX.Facturatie.Domain;
 
 namespace PM_Facturatie.ViewModels

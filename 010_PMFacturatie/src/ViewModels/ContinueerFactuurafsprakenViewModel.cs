@@ -12,9 +12,8 @@ using BRANODEX.Facturatie.Domain;
 using PM_Facturatie.MVVM;
 using PM_Facturatie.BusinessLogic;
 using PM_Facturatie.Resources;
-using PM.ValueConverters;
 using PM_Facturatie.Windows;
-using ErrorMessages = PM.Resources.ErrorMessages;
+using ErrorMessages = BRANODEX.Resources.ErrorMessages;
 
 namespace PM_Facturatie.ViewModels
 {
@@ -1067,7 +1066,7 @@ namespace PM_Facturatie.ViewModels
                     {
                         WerkcodeIndexatielabel = werkcodeIndexatielabel,
                         ArtikelIndexatielabel = artikelIndexatielabel
-                    }.Indexeer(periodiekeFactuur, overwriteBedrag: true, estimatedAmount);
+                    }.Indexeer(periodiekeFactuur, basisIsBegrootBedrag: true, estimatedAmount);
                     basisfactuur = periodiekeFactuur;
                 }
                 periodiekeFacturen.Add(periodiekeFactuur);
@@ -1117,7 +1116,7 @@ namespace PM_Facturatie.ViewModels
                     {
                         WerkcodeIndexatielabel = werkcodeIndexatielabel,
                         ArtikelIndexatielabel = artikelIndexatielabel
-                    }.Indexeer(periodiekeFactuur, overwriteBedrag: false, decimal.Zero);
+                    }.Indexeer(periodiekeFactuur, basisIsBegrootBedrag: false, decimal.Zero);
                     basisfactuur = periodiekeFactuur;
                 }
                 periodiekeFacturen.Add(periodiekeFactuur);

@@ -1,11 +1,9 @@
 using BRANODEX;
 using BRANODEX.Configuration;
-using BRANODEX.Extensions;
 using BRANODEX.Facturatie.Domain;
 using PM_Facturatie.BusinessLogic;
 using PM_Facturatie.Controls;
 using PM_Facturatie.MVVM;
-using PM_Facturatie.Properties;
 using PM_Facturatie.Windows;
 using System;
 using System.Collections.Generic;

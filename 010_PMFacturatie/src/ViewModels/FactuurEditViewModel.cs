@@ -11,7 +11,6 @@ using BRANODEX.Facturatie.Domain;
 using PM_Facturatie.BusinessLogic;
 
 using PM_Facturatie.MVVM;
-using PM_Facturatie.Properties;
 
 namespace PM_Facturatie.ViewModels
 {
@@ -503,7 +502,7 @@ namespace PM_Facturatie.ViewModels
             // view model gets the same list, so stepping can go on. The window is replaced without
             // asking to confirm closing.
             var factuurEditVM = new FactuurEditViewModel(_factuurIds[_factuurIds.IndexOf(Factuur.ID) - 1], _factuurIds);
-            WindowService.Current.GoTo(factuurEditVM, confirmClosing: false);
+            WindowService.Current.GoTo(factuurEditVM, saveInHistory: false);
         }
 
         private bool CanLoadVorigeFactuur()
@@ -520,7 +519,7 @@ namespace PM_Facturatie.ViewModels
         {
             // Index plus 1 is valid because CanLoadVolgendeFactuur blocks the last id.
             var factuurEditVM = new FactuurEditViewModel(_factuurIds[_factuurIds.IndexOf(Factuur.ID) + 1], _factuurIds);
-            WindowService.Current.GoTo(factuurEditVM, confirmClosing: false);
+            WindowService.Current.GoTo(factuurEditVM, saveInHistory: false);
         }
 
         private bool CanLoadVolgendeFactuur()
@@ -854,7 +853,7 @@ namespace PM_Facturatie.ViewModels
                 var heeftSpecificatie = DbContext.Entry(Factuur).Property(factuur => factuur.HeeftSpecificatie);
                 if (heeftSpecificatie.IsModified && Factuur.HeeftSpecificatie)
                 {
-                    var data = factuurService.CreatePdfData(createSpecificatie: true);
+                    var data = factuurService.CreatePdfData(isSpecificatie: true);
                     if (!FactuurdossierService.IsFactuurdossier)
                     {
                         // The data reference is loaded on demand. If there is still no row, the

@@ -181,7 +181,7 @@ namespace PM_Facturatie.ViewModels
                     return;
 
                 var service = new FactuurService(DbContext);
-                var factuur = service.CreateAfspraakfactuur(Afspraak, updateStartDate: true, factuurToCopy: Basisfactuur, factuurSjabloonId: dialogViewModel.Factuursjabloon.ID, factuurdatum: DateTime.Today, isIncasso: dialogViewModel.IsIncasso);
+                var factuur = service.CreateAfspraakfactuur(Afspraak, isBasisfactuur: true, basisfactuur: Basisfactuur, factuursjabloonId: dialogViewModel.Factuursjabloon.ID, startdatum: Afspraak.Startdatum, einddatum: Afspraak.Einddatum, factuurdatum: DateTime.Today, isIncasso: dialogViewModel.IsIncasso);
                 if (factuur != null)
                 {
                     DbContext.Facturen.Add(factuur);

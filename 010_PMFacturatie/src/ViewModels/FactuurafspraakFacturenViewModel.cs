@@ -225,32 +225,32 @@ namespace PM_Facturatie.ViewModels
         private void GoToAfspraak()
         {
             var viewModel = new FactuurafspraakEditViewModel(Factuurafspraak.ID);
-            WindowService.Current.GoTo(viewModel, backButton: false);
+            WindowService.Current.GoTo(viewModel, saveInHistory: false);
         }
 
         public ICommand OnAfspraakregelsCommand { get; private set; }
         private void GoToAfspraakregels()
         {
             var viewModel = new FactuurafspraakregelsViewModel(Factuurafspraak.ID);
-            WindowService.Current.GoTo(viewModel, backButton: false);
+            WindowService.Current.GoTo(viewModel, saveInHistory: false);
         }
 
         public ICommand OnAfspraakregistratiesCommand { get; private set; }
         private void GoToAfspraakregistraties()
         {
             var viewModel = new AfspraakregistratiesViewModel(Factuurafspraak.ID);
-            WindowService.Current.GoTo(viewModel, backButton: false);
+            WindowService.Current.GoTo(viewModel, saveInHistory: false);
         }
 
         public ICommand CreateBasisfactuurCommand { get; private set; }
         private void CreateBasisfactuur()
         {
-            var viewModel = new CreateAfspraakLosseFactuurViewModel(Factuurafspraak.ID, isBasisfactuur: true);
+            var viewModel = new CreateAfspraakLosseFactuurViewModel(Factuurafspraak.ID, isAfspraakBasisfactuur: true);
             viewModel.DialogConfirmed += (sender, eventArgs) =>
             {
                 if (sender is CreateAfspraakLosseFactuurViewModel model)
                 {
-                    var editViewModel = new FactuurEditViewModel(Factuurafspraak, isBasisfactuur: true, model.Factuursjabloon.ID, model.FactuurgroepniveauID, model.FactuurniveauID, model.IsIncasso, model.IsFactuurregelsGenereren, model.Factuuromschrijving, model.Factuurtoelichting, model.Factuurbedrag, model.BtwCodePlusPercentage);
+                    var editViewModel = new FactuurEditViewModel(Factuurafspraak, isAfspraakBasisfactuur: true, model.Factuursjabloon.ID, model.FactuurgroepniveauID, model.FactuurniveauID, model.IsIncasso, model.IsFactuurregelsGenereren, model.Factuuromschrijving, model.Factuurtoelichting, model.Factuurbedrag, model.BtwCodePlusPercentage);
                     WindowService.Current.GoTo(editViewModel);
                 }
             };
@@ -369,12 +369,12 @@ namespace PM_Facturatie.ViewModels
                 return;
             }
 
-            var viewModel = new CreateAfspraakLosseFactuurViewModel(Factuurafspraak.ID, isBasisfactuur: false);
+            var viewModel = new CreateAfspraakLosseFactuurViewModel(Factuurafspraak.ID, isAfspraakBasisfactuur: false);
             viewModel.DialogConfirmed += (sender, eventArgs) =>
             {
                 if (sender is CreateAfspraakLosseFactuurViewModel model)
                 {
-                    var editViewModel = new FactuurEditViewModel(Factuurafspraak, isBasisfactuur: false, model.Factuursjabloon.ID, model.FactuurgroepniveauID, model.FactuurniveauID, model.IsIncasso, isFactuurregelsGenereren: false, model.Factuuromschrijving, model.Factuurtoelichting, model.Factuurbedrag, model.BtwCodePlusPercentage);
+                    var editViewModel = new FactuurEditViewModel(Factuurafspraak, isAfspraakBasisfactuur: false, model.Factuursjabloon.ID, model.FactuurgroepniveauID, model.FactuurniveauID, model.IsIncasso, isFactuurregelsGenereren: false, model.Factuuromschrijving, model.Factuurtoelichting, model.Factuurbedrag, model.BtwCodePlusPercentage);
                     WindowService.Current.GoTo(editViewModel);
                 }
             };

@@ -8,7 +8,6 @@ using System.Windows;
 using BRANODEX;
 using PM_Facturatie.BusinessLogic;
 using PM_Facturatie.MVVM;
-using BRANODEX.Domain;
 using BRANODEX.Facturatie.Domain;
 
 namespace PM_Facturatie.ViewModels

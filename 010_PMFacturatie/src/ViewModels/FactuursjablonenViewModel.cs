@@ -9,7 +9,6 @@ using BRANODEX;
 using BRANODEX.Facturatie.Domain;
 using BRANODEX.CompositeControls;
 using PM_Facturatie.MVVM;
-using PM_Facturatie.Report;
 using PM_Facturatie.ViewModels;
 using System.Xml.Serialization;
 using System.Windows.Controls;

@@ -6,6 +6,7 @@ using BRANODEX.Services;
 using PM_Facturatie.BusinessLogic;
 using PM_Facturatie.MVVM;
 using PM_Facturatie.Payments;
+using Factuur = BRANODEX.Facturatie.Domain.Factuur;
 using System;
 using System.Collections.Generic;
 using System.Diagnostics;
@@ -526,7 +527,7 @@ namespace PM_Facturatie.ViewModels
 			// Toon melding indien er entiteiten zijn waarvan het eerstvolgende factuurnummer nog niet is vastgelegd. 
 			// Dit dient te gebeuren indien deze entiteiten factuurgerelateerde registraties bevatten die nog niet zijn gefactureerd.
 			var entiteitenZonderEerstvolgendFactuurnummer = DbContext.Facturen
-				.Where(f => f.FactuurstatusID == (int)FactuurstatusId.Nieuw)
+				.Where(f => f.FactuurstatusID == (int)Factuurstatus.Concept)
 				.Select(f => f.Entiteit)
 				.Distinct().ToList()
 				.Where(e => e.EerstvolgendFactuurnummer == null).ToList();

@@ -1,6 +1,5 @@
 using BRANODEX;
 using BRANODEX.Facturatie.Domain;
-using BRANODEX.ValueConverters;
 using PM_Facturatie.BusinessLogic;
 using PM_Facturatie.MVVM;
 using System;

@@ -7,7 +7,6 @@ using PM_Facturatie.BusinessLogic;
 using System.Data.Entity;
 using PM_Facturatie.MVVM;
 using System.Windows.Controls;
-using BRANODEX.Base.Services;
 
 namespace PM_Facturatie.ViewModels
 {
@@ -313,7 +312,7 @@ namespace PM_Facturatie.ViewModels
                                   select new View
                                          {
                                              Entity = g.Key.Relatie,
-                                             Datum = DbFunctions.CreateDateTime(g.Key.Year, g.Key.Month, 1, 0, 0, 0, 0.0),
+                                             Datum = DbFunctions.CreateDateTime(g.Key.Year, g.Key.Month, 1, 0, 0, 0.0),
                                              Bedrag = g.Sum(f => f.BedragExBtw)
                                          };
 
@@ -335,7 +334,7 @@ namespace PM_Facturatie.ViewModels
                                                 Entity = g.Key.Relatie,
                                                 Datum =
                                                     DbFunctions.CreateDateTime(g.Key.Year, g.Key.Kwartaal * 3, 1, 0, 0,
-                                                                               0, 0.0),
+                                                                               0.0),
                                                 Bedrag = g.Sum(f => f.BedragExBtw)
                                             };
 
@@ -354,7 +353,7 @@ namespace PM_Facturatie.ViewModels
                                  select new View
                                         {
                                             Entity = g.Key.Relatie,
-                                            Datum = DbFunctions.CreateDateTime(g.Key.Year, 1, 1, 0, 0, 0, 0.0),
+                                            Datum = DbFunctions.CreateDateTime(g.Key.Year, 1, 1, 0, 0, 0.0),
                                             Bedrag = g.Sum(f => f.BedragExBtw)
                                         };
 
@@ -432,7 +431,7 @@ namespace PM_Facturatie.ViewModels
                         select new View
                         {
                             Entity = g.Key.Entiteit,
-                            Datum = DbFunctions.CreateDateTime(g.Key.Year, g.Key.Month, 1, 0, 0, 0, 0.0),
+                            Datum = DbFunctions.CreateDateTime(g.Key.Year, g.Key.Month, 1, 0, 0, 0.0),
                             Bedrag = g.Sum(f => f.BedragExBtw)
                         });
 
@@ -453,7 +452,7 @@ namespace PM_Facturatie.ViewModels
                                                 Entity = g.Key.Entiteit,
                                                 Datum =
                                                     DbFunctions.CreateDateTime(g.Key.Year, g.Key.Kwartaal * 3, 1, 0, 0,
-                                                                               0, 0.0),
+                                                                               0.0),
                                                 Bedrag = g.Sum(f => f.BedragExBtw)
                                             };
 
@@ -471,7 +470,7 @@ namespace PM_Facturatie.ViewModels
                                  select new View
                                         {
                                             Entity = g.Key.Entiteit,
-                                            Datum = DbFunctions.CreateDateTime(g.Key.Year, 1, 1, 0, 0, 0, 0.0),
+                                            Datum = DbFunctions.CreateDateTime(g.Key.Year, 1, 1, 0, 0, 0.0),
                                             Bedrag = g.Sum(f => f.BedragExBtw)
                                         };
 
@@ -537,7 +536,7 @@ namespace PM_Facturatie.ViewModels
                                   select new View
                                          {
                                              Entity = g.Key.Declarant,
-                                             Datum = DbFunctions.CreateDateTime(g.Key.Year, g.Key.Month, 1, 0, 0, 0, 0.0),
+                                             Datum = DbFunctions.CreateDateTime(g.Key.Year, g.Key.Month, 1, 0, 0, 0.0),
                                              Bedrag = g.Sum(f => f.BedragExBtw)
                                          };
 
@@ -559,7 +558,7 @@ namespace PM_Facturatie.ViewModels
                                                 Entity = g.Key.Declarant,
                                                 Datum =
                                                     DbFunctions.CreateDateTime(g.Key.Year, g.Key.Kwartaal * 3, 1, 0, 0,
-                                                                               0, 0.0),
+                                                                               0.0),
                                                 Bedrag = g.Sum(f => f.BedragExBtw)
                                             };
 
@@ -578,7 +577,7 @@ namespace PM_Facturatie.ViewModels
                                  select new View
                                         {
                                             Entity = g.Key.Declarant,
-                                            Datum = DbFunctions.CreateDateTime(g.Key.Year, 1, 1, 0, 0, 0, 0.0),
+                                            Datum = DbFunctions.CreateDateTime(g.Key.Year, 1, 1, 0, 0, 0.0),
                                             Bedrag = g.Sum(f => f.BedragExBtw)
                                         };
 
@@ -650,7 +649,7 @@ namespace PM_Facturatie.ViewModels
                      select new View
                             {
                                 // The first of the month labels the month.
-                                Datum = DbFunctions.CreateDateTime(g.Key.Year, g.Key.Month, 1, 0, 0, 0, 0.0),
+                                Datum = DbFunctions.CreateDateTime(g.Key.Year, g.Key.Month, 1, 0, 0, 0.0),
                                 Bedrag = g.Sum(f => f.BedragExBtw)
                             };
 
@@ -672,7 +671,7 @@ namespace PM_Facturatie.ViewModels
                                 // Quarter 1 is dated 1 March, quarter 3 is dated 1 September.
                                 Datum = 
                                     DbFunctions.CreateDateTime(g.Key.Year, g.Key.Kwartaal * 3, 1, 0, 0,
-                                                               0, 0.0),
+                                                               0.0),
                                 Bedrag = g.Sum(f => f.BedragExBtw)
                             };
 
@@ -688,7 +687,7 @@ namespace PM_Facturatie.ViewModels
                       select new View
                       {
                           // 1 January labels the year.
-                          Datum = DbFunctions.CreateDateTime(g.Key, 1, 1, 0, 0, 0, 0.0),
+                          Datum = DbFunctions.CreateDateTime(g.Key, 1, 1, 0, 0, 0.0),
                           Bedrag = g.Sum(f => f.BedragExBtw)
                       });
             return qf.ToList();

@@ -3,7 +3,6 @@ namespace PM_Facturatie.ViewModels
     using System.Collections.Generic;
 
     using PM_Facturatie.MVVM;
-    using PM_Facturatie.ViewModels.Dialogs;
 
 
     /// <summary>

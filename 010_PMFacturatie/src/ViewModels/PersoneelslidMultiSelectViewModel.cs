@@ -1,11 +1,7 @@
 using BRANODEX;
-using BRANODEX.Controls.Shadows;
-using BRANODEX.Controls.Shared;
-using BRANODEX.Events;
 using PM_Facturatie.MVVM;
 using System.Windows;
 using System.Windows.Input;
-using BRANODEX.Shared;
 
 namespace PM_Facturatie.ViewModels
 {

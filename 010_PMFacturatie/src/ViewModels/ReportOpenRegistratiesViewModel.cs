@@ -1,5 +1,4 @@
 using Microsoft.Reporting.WinForms;
-using BRANODEX.Controls.Shadows;
 using BRANODEX.Facturatie.Domain;
 using PM_Facturatie.BusinessLogic;
 using PM_Facturatie.MVVM;

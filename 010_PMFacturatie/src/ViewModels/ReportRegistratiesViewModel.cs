@@ -1,6 +1,5 @@
 using Microsoft.Reporting.WinForms;
 using Microsoft.SqlServer.Server;
-using BRANODEX.Controls.Shadows;
 using BRANODEX.Facturatie.Domain;
 using PM_Facturatie.BusinessLogic;
 using PM_Facturatie.MVVM;

@@ -1,10 +1,8 @@
 using PM_Facturatie.BusinessLogic;
 using Microsoft.Reporting.WinForms;
-using BRANODEX.Controls.Shadows;
 using PM_Facturatie.MVVM;
 using System.Collections.Generic;
 using System.Threading;
-using BRANODEX.Shared;
 
 namespace PM_Facturatie.ViewModels
 {

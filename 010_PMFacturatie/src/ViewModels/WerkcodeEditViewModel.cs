@@ -1,5 +1,4 @@
 using PM_Facturatie.BusinessLogic;
-using PM_Facturatie.DataAccess;
 using PM_Facturatie.MVVM;
 using PM_Facturatie.Resources;
 using BRANODEX.Facturatie.Domain;

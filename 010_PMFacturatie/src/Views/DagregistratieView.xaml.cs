@@ -1,7 +1,5 @@
 using System.Windows;
 using System.Windows.Controls;
-using BRANODEX.Runtime;
-using BRANODEX.Services.ModalityManagement;
 using PM_Facturatie.ViewModels;
 
 namespace PM_Facturatie.Views

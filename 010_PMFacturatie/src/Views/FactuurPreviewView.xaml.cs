@@ -3,7 +3,6 @@ using PM_Facturatie.MVVM;
 using PM_Facturatie.ViewModels;
 using System.Windows;
 using System.Windows.Controls;
-using PM_Facturatie.Properties;
 
 namespace PM_Facturatie.Views
 {

@@ -1,7 +1,4 @@
 using System.Windows.Controls;
-using BRANODEX.Domain;
-using PM_Facturatie.Domain.Constants;
-using PM_Facturatie.Domain.Dtos;
 
 namespace PM_Facturatie.Views
 {

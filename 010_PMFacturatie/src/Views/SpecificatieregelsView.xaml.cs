@@ -1,8 +1,6 @@
 using System.Windows;
 using System.Windows.Controls;
-using BRANODEX.Domain;
 using BRANODEX;
-using PM_Facturatie.Domain.Dtos;
 
 namespace PM_Facturatie.Views
 {

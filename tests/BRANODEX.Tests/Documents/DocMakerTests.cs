@@ -80,7 +80,7 @@ namespace BRANODEX.Tests.Documents
                     Assert.Equal(Path.ChangeExtension(pdf, ".msg"), msg);
                     Assert.Equal(("jansen@klant.example", "Uw offerte", "k.bakker@kantoor.example"), (mail.To, mail.Subject, mail.SendUsingAccount.SmtpAddress));
                     Assert.Equal("Bijgaand ontvangt u onze brief.", mail.Body);
-                    Assert.Equal("%PDF brief", System.IO.File.ReadAllText(mail.Attachments[0]));
+                    Assert.Equal("%PDF brief", System.IO.File.ReadAllText(mail.Attachments[1].PathName));
                 }
                 finally
                 {

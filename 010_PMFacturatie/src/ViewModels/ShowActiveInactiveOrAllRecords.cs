@@ -1,0 +1,9 @@
+namespace PM_Facturatie.ViewModels
+{
+    public enum ShowActiveInactiveOrAllRecords
+    {
+        All,
+        OnlyActive,
+        OnlyInActive
+    }
+}

@@ -1,0 +1,113 @@
+// Stand-in for WPF's PresentationFramework under Mono, which has no WPF: the element tree's base classes and the
+// state that the VB programs' window code reads and sets on its controls (013's VatReturnWindow and
+// IcpDeclarationWindow), kept as plain values, so that the tests can run that code on controls they name and fill.
+// Nothing is drawn or bound.
+using System.Collections;
+using System.Collections.Generic;
+
+namespace System.Windows
+{
+    public class FrameworkElement : UIElement
+    {
+        public string Name { get; set; } = "";
+        public object ToolTip { get; set; }
+    }
+}
+
+namespace System.Windows.Controls
+{
+    public partial class Control : FrameworkElement { }
+
+    public class ContentControl : Control
+    {
+        public object Content { get; set; }
+    }
+
+    public partial class TextBox : Control
+    {
+        public string Text { get; set; } = "";
+    }
+
+    public partial class TextBlock : FrameworkElement
+    {
+        public string Text { get; set; } = "";
+    }
+
+    public partial class Label : ContentControl { }
+    public partial class Button : ContentControl { }
+    public partial class CheckBox : Primitives.ToggleButton { }
+    public partial class RadioButton : Primitives.ToggleButton { }
+
+    public partial class DatePicker : Control
+    {
+        public DateTime? SelectedDate { get; set; }
+    }
+
+    /// <summary>The items of a list: Add gives the new item's index, as the real collection does.</summary>
+    public class ItemCollection : IEnumerable
+    {
+        private readonly List<object> items = new List<object>();
+
+        public int Count { get { return items.Count; } }
+        public object this[int index] { get { return items[index]; } }
+        public int Add(object item) { items.Add(item); return items.Count - 1; }
+        public void Clear() { items.Clear(); }
+        public IEnumerator GetEnumerator() { return items.GetEnumerator(); }
+    }
+
+    public class ItemsControl : Control
+    {
+        public ItemCollection Items { get; } = new ItemCollection();
+        public bool HasItems { get { return Items.Count > 0; } }
+    }
+
+    public delegate void SelectionChangedEventHandler(object sender, SelectionChangedEventArgs e);
+
+    public class SelectionChangedEventArgs : EventArgs { }
+
+    public class GridView { }
+    public partial class ListView : Primitives.Selector { }
+    public partial class ComboBox : Primitives.Selector { }
+}
+
+namespace System.Windows.Controls.Primitives
+{
+    public class ToggleButton : System.Windows.Controls.ContentControl
+    {
+        public bool? IsChecked { get; set; } = false;
+    }
+
+    /// <summary>A selection over the items: SelectedIndex and SelectedItem follow each other.</summary>
+    public class Selector : System.Windows.Controls.ItemsControl
+    {
+        private int selectedIndex = -1;
+
+        public event System.Windows.Controls.SelectionChangedEventHandler SelectionChanged;
+
+        public int SelectedIndex
+        {
+            get { return selectedIndex; }
+            set { selectedIndex = value < Items.Count ? value : -1; SelectionChanged?.Invoke(this, new System.Windows.Controls.SelectionChangedEventArgs()); }
+        }
+
+        public object SelectedItem
+        {
+            get { return selectedIndex < 0 ? null : Items[selectedIndex]; }
+            set
+            {
+                int index = -1;
+                for (int i = 0; i < Items.Count; i++)
+                    if (Equals(Items[i], value)) index = i;
+                SelectedIndex = index;
+            }
+        }
+    }
+
+    public class DatePickerTextBox : System.Windows.Controls.TextBox { }
+
+    public partial class Popup : System.Windows.FrameworkElement
+    {
+        public bool IsOpen { get; set; }
+        public bool StaysOpen { get; set; } = true;
+    }
+}

@@ -1,0 +1,44 @@
+Imports System.IO
+Imports System.Reflection
+Imports System.Runtime.ExceptionServices
+Imports System.Runtime.Serialization
+Imports BRANODEX
+
+Namespace Voortgang
+
+    ''' <summary>
+    ''' A window of the progress program without its view: WPF does not run under Mono, so the window is made without
+    ''' its constructor (the PresentationFramework stand-in names its control types) and its steps are called as the
+    ''' window calls them, with the fields they read. Its database is SQLite over ODBC, holding the tables a step reads.
+    ''' </summary>
+    Friend Class Venster
+        Private Const Alles As BindingFlags = BindingFlags.NonPublic Or BindingFlags.Instance
+        Private ReadOnly soort As Type
+        Private ReadOnly w As Object
+        Friend ReadOnly Db As New DataBase("Driver=SQLite3;Database=" & Path.Combine(Path.GetTempPath(), "voortgang" & Guid.NewGuid.ToString("N") & ".db"))
+
+        Friend Sub New(naam As String, ParamArray sql As String())
+            soort = GetType(FenriRaVoortgang.App).Assembly.GetType("FenriRaVoortgang." & naam)
+            w = FormatterServices.GetUninitializedObject(soort)
+            For Each s As String In sql
+                Db.ExecSQL(s)
+            Next
+        End Sub
+
+        Friend Sub Zet(veld As String, waarde As Object)
+            soort.GetField(veld, Alles).SetValue(w, waarde)
+        End Sub
+
+        ''' <summary>Calls a step; a ByRef argument comes back in args.</summary>
+        Friend Function Roep(methode As String, ParamArray args As Object()) As Object
+            Try
+                Return soort.GetMethod(methode, Alles).Invoke(w, args)
+            Catch ex As TargetInvocationException
+                ExceptionDispatchInfo.Capture(ex.InnerException).Throw()
+                Return Nothing
+            End Try
+        End Function
+
+    End Class
+
+End Namespace
