@@ -12,7 +12,8 @@ namespace BRANODEX
         {
             VK_TAB = 0x09,
             UP = 0x26,
-            DOWN = 0x28
+            DOWN = 0x28,
+            OEM_COMMA = 0xBC
         }
 
         private const uint KEYEVENTF_KEYUP = 0x0002;

@@ -15,6 +15,7 @@ using BRANODEX.Configuration;
 using BRANODEX.CompositeControls.Views;
 using BRANODEX.CompositeControls.ViewModels;
 using BRANODEX.Domain;
+using BRANODEX.Base;
 using ConfigService = BRANODEX.Configuration.ConfigService;
 
 namespace PM_TordeLix
@@ -213,7 +214,7 @@ namespace PM_TordeLix
             //If we need to display a leadsheet
             else if (!String.IsNullOrEmpty(Leadsheet))
             {
-                this.MainWindow = new Leadsheet(Rubriek, Jaar, Periode, Leadsheet, leadsheetHuidig, Uitvoeren);
+                this.MainWindow = new PM_TordeLix.Leadsheet(Rubriek, Jaar, Periode, Leadsheet, leadsheetHuidig, Uitvoeren);
             }
 
             //We need to display a balance

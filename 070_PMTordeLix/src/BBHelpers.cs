@@ -14,7 +14,7 @@ namespace PM_TordeLix
 	/// Process-wide singleton reached through Current. The constructor opens the database and loads
 	/// settings, languages and the bridge scheme, so first use of Current does database work.
 	/// </summary>
-	internal class BBHelpers
+	public class BBHelpers
     {
         public List<BridgeSchemeData> BridgeScheme;
         public List<BridgeSchemeData> FullBridgeScheme;

@@ -10,38 +10,29 @@ using System.Runtime.InteropServices;
 using System.Windows;
 using System.Windows.Input;
 using System.Windows.Controls;
-using Extensions = PM.DataRowExtensions;
 using BRANODEX;
-using PM.Miscelaneous;
-using BRANODEX.CompositeControls.Show;
+using static BRANODEX.BBLib;
+using static BRANODEX.CompositeControls.Show;
 using BRANODEX.Configuration;
 using Excel = Microsoft.Office.Interop.Excel;
-using PM.BBLib;
-using PM.Printing;
-using BRANODEX.CompositeControls.Controls;
-using PM.DataBase;
-using BRANODEX.CompositeControls.Classes;
 using System.Threading.Tasks;
-using PM.Rights;
 using BRANODEX.CompositeControls;
 using BRANODEX.Connect.SnelStart;
-using PM.Base.Classes.Service;
 using BRANODEX.Connect.AppLogic;
 using BRANODEX.Connect.SnelStart.AppLogic;
 using BRANODEX.Connect.SnelStart.UI;
-using BRANODEX.Connect.SnelStart.Resources;
 using BRANODEX.Connect;
 using BRANODEX.Connect.UI;
 
 namespace PM_TordeLix
 {
-	public partial class Balansen : Window, INotifyPropertyChanged, System.Windows.Markup.IComponentConnector, System.Windows.Markup.IStyleConnector
+	public partial class Balansen : Window, INotifyPropertyChanged
     {
         //Instellingen voor PM-Report
         private void ExecuteStartReport(object sender, ExecutedRoutedEventArgs e)
         {
-            DataRow jaarRow = cmbJaar.GetSelectedDataRow();
-            DataRow periodeRow = cmbPeriode.GetSelectedDataRow();
+            DataRow jaarRow = cmbJaar.SelectedDataRow();
+            DataRow periodeRow = cmbPeriode.SelectedDataRow();
             if (selRow == null || jaarRow == null || periodeRow == null) return;
             int iRelatieId = (int)selRow["RelatieID"];
             string sPath = GetReportSjabloonKlant(iRelatieId);
@@ -166,8 +157,8 @@ namespace PM_TordeLix
         private void CanKopieerBudget(object sender, CanExecuteRoutedEventArgs e)
         {
             e.CanExecute = true;
-            DataRow jaarRow = cmbJaar.GetSelectedDataRow();
-            DataRow periodeRow = cmbPeriode.GetSelectedDataRow();
+            DataRow jaarRow = cmbJaar.SelectedDataRow();
+            DataRow periodeRow = cmbPeriode.SelectedDataRow();
             if (selRow == null || jaarRow == null || periodeRow == null) e.CanExecute = false;
 
         }
@@ -213,8 +204,8 @@ namespace PM_TordeLix
                 e.CanExecute = false;
                 return;
             }
-            DataRow jaarRow = cmbJaar.GetSelectedDataRow();
-            DataRow periodeRow = cmbPeriode.GetSelectedDataRow();
+            DataRow jaarRow = cmbJaar.SelectedDataRow();
+            DataRow periodeRow = cmbPeriode.SelectedDataRow();
             if (selRow == null || jaarRow == null || periodeRow == null) e.CanExecute = false;
         }
 
@@ -225,8 +216,8 @@ namespace PM_TordeLix
 
         private async void ImporteerBalans_Click(object sender, RoutedEventArgs eventArgs)
         {
-            DataRow jaarRow = cmbJaar.GetSelectedDataRow();
-            DataRow periodeRow = cmbPeriode.GetSelectedDataRow();
+            DataRow jaarRow = cmbJaar.SelectedDataRow();
+            DataRow periodeRow = cmbPeriode.SelectedDataRow();
             if (selRow == null || jaarRow == null || periodeRow == null) return;
 
             int iFdfId = MC.Null2Int(selRow["FDFID"], -1);
@@ -318,7 +309,7 @@ Selecteer eerst een FDF via de knop 'Wijzig instellingen (FDF)' en probeer daarn
                     jaarRow["Bestaat"] = jaarRow["Jaar"].ToString() + " *";
                     periodeRow["Bestaat"] = periodeRow["Periode"].ToString() + " *";
                     BalansPerioden.Add(iJaar, iPeriode);
-                    int iIndex = BalansPerioden.Find(iJaar, iPeriode);
+                    var iIndex = BalansPerioden.Find(iJaar, iPeriode);
                     lblJaarPeriode.Content = iPeriode.ToString() + " - " + iJaar.ToString();
                     SelecteerBalans();
                     pbImport.Visibility = Visibility.Collapsed;
@@ -384,7 +375,7 @@ Selecteer eerst een FDF via de knop 'Wijzig instellingen (FDF)' en probeer daarn
             bbLin.Database = DB;
             string sOpslagPad = ConfigService.Current.GetVariable<string>(ConfigService.Current.ModuleName, Name, "ImportMap", ""); //haal laatst gekozen opslagpad op
             bbLin.OpslagPad = sOpslagPad; //stel laatst gekozen opslagpad in
-            progressFunc progresFunc = new progressFunc(Voortgang);
+            DataBase.progressFunc progresFunc = new DataBase.progressFunc(Voortgang);
 
             // The SnelStart path applies only when both the macro and column 5 of the selected FDF
             // row equal "SNCG".
@@ -438,7 +429,7 @@ Selecteer eerst een FDF via de knop 'Wijzig instellingen (FDF)' en probeer daarn
             bbLin.DeleteBoekingen = MustVerwijderBoekingen;
             // SnelStart parameters are passed only for the SnelStartPart connector; all other
             // connectors get null.
-            bool importResult = bbLin.ImportData(DataSource.Real_w_o_journals, importParms, progresFunc, this, null, null, "0", false, currentConnector == PmConnectors.SnelStartPart ? snelStartParameters : null);
+            bool importResult = bbLin.ImportData(DataSource.Balance, importParms, progresFunc, this, null, null, "0", false, currentConnector == PmConnectors.SnelStartPart ? snelStartParameters : null);
 
             // The import may change the storage folder, so a changed folder is saved for the next
             // import.
@@ -471,7 +462,7 @@ Selecteer eerst een FDF via de knop 'Wijzig instellingen (FDF)' en probeer daarn
                     ApplyRules(relationId, iJaar, iPeriode);
                 }
                 BalansPerioden.Add(iJaar, iPeriode);
-                int iIndex = BalansPerioden.Find(iJaar, iPeriode);
+                var iIndex = BalansPerioden.Find(iJaar, iPeriode);
                 lblJaarPeriode.Content = iPeriode.ToString() + " - " + iJaar.ToString();
             }
 
@@ -521,8 +512,8 @@ Selecteer eerst een FDF via de knop 'Wijzig instellingen (FDF)' en probeer daarn
                 e.CanExecute = false;
                 return;
             }
-            DataRow jaarRow = cmbJaar.GetSelectedDataRow();
-            DataRow periodeRow = cmbPeriode.GetSelectedDataRow();
+            DataRow jaarRow = cmbJaar.SelectedDataRow();
+            DataRow periodeRow = cmbPeriode.SelectedDataRow();
             if (selRow == null || jaarRow == null || periodeRow == null) e.CanExecute = false;
         }
 
@@ -557,8 +548,8 @@ Selecteer eerst een FDF via de knop 'Wijzig instellingen (FDF)' en probeer daarn
         {
             e.CanExecute = true;
             if (dtBalance.Rows.Count == 0) e.CanExecute = false;
-            DataRow jaarRow = cmbJaar.GetSelectedDataRow();
-            DataRow periodeRow = cmbPeriode.GetSelectedDataRow();
+            DataRow jaarRow = cmbJaar.SelectedDataRow();
+            DataRow periodeRow = cmbPeriode.SelectedDataRow();
             if (selRow == null || jaarRow == null || periodeRow == null) e.CanExecute = false;
             // A blocked period still allows this command when postings already exist.
             if (bPeriodeGeblokkeerdReal && aantalBoekingen == 0) e.CanExecute = false;
@@ -654,11 +645,11 @@ Selecteer eerst een FDF via de knop 'Wijzig instellingen (FDF)' en probeer daarn
             // The year and period are captured before the reloads below clear the lists, and are
             // selected again afterwards. Without a selection the defaults are period 12 and last
             // year.
-            DataRow periodeRow = cmbPeriode.GetSelectedDataRow();
+            DataRow periodeRow = cmbPeriode.SelectedDataRow();
             int iPeriode = 12;
             if (periodeRow != null) iPeriode = (int)periodeRow["Periode"];
 
-            DataRow jaarRow = cmbJaar.GetSelectedDataRow();
+            DataRow jaarRow = cmbJaar.SelectedDataRow();
             int iJaar = DateTime.Today.Year - 1;
             if (jaarRow != null) iJaar = (int)(double)jaarRow["Jaar"];
 

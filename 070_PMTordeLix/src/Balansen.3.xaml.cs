@@ -14,32 +14,20 @@ using System.Globalization;
 using System.Threading;
 
 using BRANODEX;
-using PM.Base;
-using BRANODEX.Connect.SnelStart.Services;
 using BRANODEX.Connect.SnelStart.AppLogic;
 using BRANODEX.CompositeControls;
 using BRANODEX.Configuration;
 using BRANODEX.Connect;
 using BRANODEX.Connect.UI;
 using BRANODEX.Controls;
-using BRANODEX.Controls.Fav;
-using BRANODEX.Controls.Search;
-using BRANODEX.Controls.TourControls;
 using BRANODEX.Domain;
 using BRANODEX.File.Registration;
 using BRANODEX.Services;
-using BRANODEX.Services.Interface;
-using BB = PM.Base.Balance;
 
 using BB_Library;
-using BB_Library.AppLogic;
-using BB_Library.LeadsheetWithLinksService;
-using BB_Library.NewDataSet;
-using BB_Library.PrintDataSet;
-using PM_TordeLix.Acties;
-using BRANODEX.Domain.Commando;
+using static BB_Library.NewDataSet;
+using static BB_Library.PrintDataSet;
 using BRANODEX.Connect.SnelStart.UI;
-using BRANODEX.Services.ClienteoService.Domain.ClienteoIntegrationReference.ExternalAppLogic;
 
 namespace PM_TordeLix
 {
@@ -355,7 +343,7 @@ namespace PM_TordeLix
         private void Balans_ContentRendered(object sender, EventArgs e)
         {
             // Laatst gebruikte taal namelijk de huidige taal van het systeem ophalen uit de PC-General instellingen.
-            string strTaalSetter = _taalSetter;
+            var strTaalSetter = _taalSetter;
             // "--" is the value when no language is stored locally. It never equals a database
             // language, so the first start always copies the language from the database.
             string strHuidigeTaal = BRANODEX.Configuration.ConfigService.Current.GetVariable<string>(strTaalSetter, "--");

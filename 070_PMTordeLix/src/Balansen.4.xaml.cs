@@ -505,7 +505,7 @@ ORDER BY dbo.bb_balance.JournalCode,
                     BalansPerioden.Add(jaar, periode);
                 }
                 catch (ArgumentOutOfRangeException) { }
-                catch (Exception ex) { Show.Dialog.Error(ex.Message, this); }
+                catch (Exception ex) { BRANODEX.CompositeControls.Show.Dialog.Error(ex.Message, this); }
             }
 
             // Jaren als rows in de datatable, waar je er uit kunt kiezen

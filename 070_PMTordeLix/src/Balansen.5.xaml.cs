@@ -5,20 +5,14 @@ using System.ComponentModel;
 using System.Collections;
 using System.Collections.Generic;
 using BRANODEX.Connect;
-using PM.AppLogic.TordeLix;
-using BRANODEX.File.Registration.AppLogic;
 using BRANODEX.Configuration;
 using System.Windows;
-using BB_Library.NewDataSet;
-using BB_Library.StandaardDataSetTableAdapters;
+using static BB_Library.NewDataSet;
 using Microsoft.Win32;
 using System.Text;
 using System.Data;
 using BRANODEX.Controls;
 using BRANODEX.Services;
-using PM.UI.Win;
-using PM.Base;
-using BRANODEX.File.Registration.UI;
 using System.Security.Policy;
 
 namespace PM_TordeLix

@@ -293,9 +293,9 @@ namespace PM_TordeLix
 				return;
 			}
 
-			string sRelatieId = MC.GetValueFromSelectedRow(selRow, "RelatieID");
-			string sJaar = MC.GetValueFromSelectedRow(MC.GetSelectedDataRowFromCombo(cmbJaar), "Jaar");
-			string sPeriode = MC.GetValueFromSelectedRow(MC.GetSelectedDataRowFromCombo(cmbPeriode), "Periode");
+			string sRelatieId = MC.GetValueFromSelectedRow(selRow, "RelatieID")?.ToString();
+			string sJaar = MC.GetValueFromSelectedRow(MC.GetSelectedDataRowFromCombo(cmbJaar), "Jaar")?.ToString();
+			string sPeriode = MC.GetValueFromSelectedRow(MC.GetSelectedDataRowFromCombo(cmbPeriode), "Periode")?.ToString();
 
 			Hashtable sqlCond = new Hashtable();
 			sqlCond.Add("JournalCode", BalanceItem.JournalCode);
@@ -321,9 +321,9 @@ namespace PM_TordeLix
 				return;
 			}
 
-			string sRelatieId = MC.GetValueFromSelectedRow(selRow, "RelatieID");
-			string sJaar = MC.GetValueFromSelectedRow(MC.GetSelectedDataRowFromCombo(cmbJaar), "Jaar");
-			string sPeriode = MC.GetValueFromSelectedRow(MC.GetSelectedDataRowFromCombo(cmbPeriode), "Periode");
+			string sRelatieId = MC.GetValueFromSelectedRow(selRow, "RelatieID")?.ToString();
+			string sJaar = MC.GetValueFromSelectedRow(MC.GetSelectedDataRowFromCombo(cmbJaar), "Jaar")?.ToString();
+			string sPeriode = MC.GetValueFromSelectedRow(MC.GetSelectedDataRowFromCombo(cmbPeriode), "Periode")?.ToString();
 			Hashtable sqlCond = new Hashtable();
 			sqlCond.Add("JournalCode", BudgetItem.JournalCode);
 			sqlCond.Add("Year", sJaar);
@@ -378,7 +378,7 @@ namespace PM_TordeLix
 				DB.UpdateRecords("bb_balance", sqlColumnValues, sqlCond);
 				if (DB.DbError())
 				{
-					Show.Dialog.Error(DB.GetErrorMessages(), this);
+					BRANODEX.CompositeControls.Show.Dialog.Error(DB.GetErrorMessages(), this);
 				}
 			}
 		}
@@ -673,7 +673,7 @@ namespace PM_TordeLix
 			}
 
 			// Nothing is written until the user confirms.
-			if (Show.Dialog.Question((string)htTeksten[sMsgBlock], MessageBoxButton.YesNo, this) == MessageBoxResult.No)
+			if (BRANODEX.CompositeControls.Show.Dialog.Question((string)htTeksten[sMsgBlock], MessageBoxButton.YesNo, this) == MessageBoxResult.No)
 			{
 				return;
 			}
@@ -835,7 +835,7 @@ namespace PM_TordeLix
 		{
 			if (!string.IsNullOrWhiteSpace(fdfUitleg))
 			{
-				Show.Dialog.Information(fdfUitleg, null);
+				BRANODEX.CompositeControls.Show.Dialog.Information(fdfUitleg, null);
 			}
 		}
 

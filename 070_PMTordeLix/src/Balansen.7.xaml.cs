@@ -13,13 +13,9 @@ using BRANODEX.Controls;
 using BRANODEX.CompositeControls;
 using BRANODEX.File.Registration;
 
-using PM.Communication;
-using PM.DataAccess;
 using BRANODEX.Domain;
-using Log = PM.DataAccess.Log;
 using MessageBox = System.Windows.MessageBox;
 using UserControl = System.Windows.Controls.UserControl;
-using BBL;
 
 namespace PM_TordeLix
 {

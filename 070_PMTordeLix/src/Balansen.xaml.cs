@@ -1,4 +1,3 @@
-using BRANODEX.Helpers;
 using System.Collections;
 using System.Collections.Generic;
 using System.ComponentModel;
@@ -10,29 +9,18 @@ using System.Windows;
 using System.Windows.Controls;
 using System.Windows.Input;
 using System.Windows.Media;
-using BB_Library.BalResult;
 using BRANODEX;
 using BRANODEX.Connect.SnelStart.AppLogic;
-using BRANODEX.SbrNl.FiscaleCorrectie;
 using BRANODEX.CompositeControls;
 using BRANODEX.Configuration;
 using BRANODEX.Controls;
 using BRANODEX.Domain;
 using BRANODEX.File.Registration;
-using BRANODEX.Rpt;
 using BRANODEX.Services;
-using BB_Library.NewDataSet;
-using PipelineSolutions.AccountingModule;
-using BRANODEX.RecordsTable;
+using static BB_Library.NewDataSet;
 using BRANODEX.Connect.SnelStart.UI;
-using FileHandler;
-using BRANODEX.SbrNl;
-using Formatters = BRANODEX.SbrNl.Formatters;
-using StringHelper = BRANODEX.Helpers.StringHelper;
 
 
-using static BRANODEX.Services.QueryExtensions;
-using BRANODEX.Services.ImportServices;
 
 
 namespace PM_TordeLix
@@ -165,6 +153,11 @@ namespace PM_TordeLix
         }
 
         public event PropertyChangedEventHandler PropertyChanged;
+
+        protected void OnPropertyChanged(string propertyName)
+        {
+            PropertyChanged?.Invoke(this, new PropertyChangedEventArgs(propertyName));
+        }
 
         #endregion
 
@@ -629,7 +622,7 @@ namespace PM_TordeLix
             DB.UpdateRecords("Klanten", htFields, htWhere);
             if (DB.ErrorCount > 0)
             {
-                Show.Dialog.Error("Er is een fout opgetreden bij het wegschrijven van het reportsjabloon naar de database.", DB.GetErrorMessages(), this);
+                BRANODEX.CompositeControls.Show.Dialog.Error("Er is een fout opgetreden bij het wegschrijven van het reportsjabloon naar de database.", DB.GetErrorMessages(), this);
             }
         }
 

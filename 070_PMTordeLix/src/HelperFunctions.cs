@@ -7,7 +7,7 @@ using System.Text;
 using System.Windows;
 using System.Windows.Controls;
 using BRANODEX;
-using BRANODEX.CompositeControls.Show;
+using static BRANODEX.CompositeControls.Show;
 
 namespace PM_TordeLix
 {
@@ -387,7 +387,7 @@ namespace PM_TordeLix
                 filterFields["Code"] = (relatieId == -1 ? boeking.RekeningRecord.SubCode : boeking.RekeningRecord.Rekening);
                 filterFields["Name"] = sjabloonNaam;
 
-                var insert = new BRANODEX.DataBase.BatchStatement(BRANODEX.DataBase.Actions.Insert, "bb_journaaltemplates", true, false, filterFields);
+                var insert = new BRANODEX.DataBase.BatchStatement(BRANODEX.DataBase.Actions.Insert, "bb_journaaltemplates", true, false, filterFields, null);
                 db.BatchStatements.Add(insert);
             }
             return CommitDataBaseActions();
@@ -400,7 +400,7 @@ namespace PM_TordeLix
         /// </summary>
         public static bool CommitDataBaseActions()
         {
-            if (!db.ExecuteBatch())
+            if (!db.ExecuteBatch(null))
             {
                 BewaarFoutMelding = "ERROR: " + db.GetErrorMessages() + Environment.NewLine + Environment.NewLine + db.Statement;
                 db.BatchStatements.Clear();
@@ -511,7 +511,7 @@ namespace PM_TordeLix
                 filterFields["Recat"] = "N";
             }
 
-            var insert = new BRANODEX.DataBase.BatchStatement(BRANODEX.DataBase.Actions.Insert, "bb_Balance", false, false, filterFields);
+            var insert = new BRANODEX.DataBase.BatchStatement(BRANODEX.DataBase.Actions.Insert, "bb_Balance", false, false, filterFields, null);
             db.BatchStatements.Add(insert);
         }
 

@@ -9,6 +9,7 @@ using System.ComponentModel;
 using BRANODEX;
 using BRANODEX.Configuration;
 using BRANODEX.CompositeControls;
+using Setter = BRANODEX.Configuration.Setter;
 
 namespace PM_TordeLix
 {
@@ -651,7 +652,7 @@ namespace PM_TordeLix
             DataBase.BatchStatement DBS = new DataBase.BatchStatement(DataBase.Actions.Delete, "bb_copybudgetrules", true, true);
             DBS.condition.Add("CompanyID", CompanyID);
             DB.BatchStatements.Add(DBS);
-            DB.ExecuteBatch();
+            DB.ExecuteBatch(null);
             DB.ClearBatch();
 
             // After the delete no rule rows remain for this scope, so the reload shows every
@@ -700,7 +701,7 @@ namespace PM_TordeLix
 
             // The default percentages go to configuration only when the batch succeeded, so they
             // stay in step with the stored rules.
-            if (DB.ExecuteBatch())
+            if (DB.ExecuteBatch(null))
             {
                 ConfigService.Current.SetVariable(ConfigService.Current.ModuleName, this.Name, "BudgetBalansWaardenAanpassenMet", BalansPercentage);
                 ConfigService.Current.SetVariable(ConfigService.Current.ModuleName, this.Name, "BudgetWinstEnVerliesWaardenAanpassenMet", VenWPercentage);

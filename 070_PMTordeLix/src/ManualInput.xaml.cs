@@ -249,7 +249,7 @@ ORDER BY 1", SqlText(sRBE), sPeriod, sYear, sCompany, SqlText(sLanguage));
 
     if (db.ErrorCount > 0)
     {
-        Show.Dialog.Error(db.GetErrorMessages(false) + Environment.NewLine + sbSQL.ToString(), this);
+        BRANODEX.CompositeControls.Show.Dialog.Error(db.GetErrorMessages(false) + Environment.NewLine + sbSQL.ToString(), this);
         misc.ResetCursor(this);
         this.Close();
     }

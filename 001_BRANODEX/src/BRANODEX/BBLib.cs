@@ -2201,8 +2201,21 @@ namespace BRANODEX
             return retValue;
         }
 
+        /// <summary>
+        /// Loads the client's financial data format from bb_fdf as the current one; false when it does not exist.
+        /// </summary>
         public bool isValidFDF(int fdfID, ref Hashtable htFDF)
         {
+            var fdf = new DataTable();
+            using (var adapter = new System.Data.Odbc.OdbcDataAdapter("SELECT * FROM bb_fdf WHERE FDFID = ?", this.Database.ConnectionString))
+            {
+                adapter.SelectCommand.Parameters.AddWithValue("@FDFID", fdfID);
+                adapter.Fill(fdf);
+            }
+            if (fdf.Rows.Count == 0)
+                return false;
+            this.currentFDF = CurrentFDF.Convert(fdf.Rows[0]);
+            htFDF = (Hashtable)this.currentFDF;
             return true;
         }
 

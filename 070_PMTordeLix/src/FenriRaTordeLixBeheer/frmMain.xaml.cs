@@ -296,22 +296,22 @@ namespace FenriRaTordeLixBeheer
             }
             catch (LicentieReader.LicenseInitializationException)
             {
-                Show.Dialog.Information(htTeksten[sMsgLicenseNoFile].ToString(), this);
+                BRANODEX.CompositeControls.Show.Dialog.Information(htTeksten[sMsgLicenseNoFile].ToString(), this);
                 this.Close();
             }
             catch (LicentieReader.InvalidModuleException)
             {
-                Show.Dialog.Information(htTeksten[sMsgLicenseInvalidModule].ToString(), this);
+                BRANODEX.CompositeControls.Show.Dialog.Information(htTeksten[sMsgLicenseInvalidModule].ToString(), this);
                 this.Close();
             }
             catch (LicentieReader.LicenseInvalidKeyException)
             {
-                Show.Dialog.Information(htTeksten[sMsgLicenseInvalidKey].ToString(), this);
+                BRANODEX.CompositeControls.Show.Dialog.Information(htTeksten[sMsgLicenseInvalidKey].ToString(), this);
                 this.Close();
             }
             catch (LicentieReader.SystemDateException)
             {
-                Show.Dialog.Information(htTeksten[sMsgLicenseDate].ToString(), this);
+                BRANODEX.CompositeControls.Show.Dialog.Information(htTeksten[sMsgLicenseDate].ToString(), this);
                 this.Close();
             }
 
@@ -320,13 +320,13 @@ namespace FenriRaTordeLixBeheer
 
             if (!Lic.IsValid)
             {
-                Show.Dialog.Information(htTeksten[sMsgNoLicense].ToString(), this);
+                BRANODEX.CompositeControls.Show.Dialog.Information(htTeksten[sMsgNoLicense].ToString(), this);
                 this.Close();
             }
 
             if (Lic.HasWarning == true)
             {
-                Show.Dialog.Information(Lic.InformationMessage, this);
+                BRANODEX.CompositeControls.Show.Dialog.Information(Lic.InformationMessage, this);
                 this.Close();
             }
 
@@ -392,7 +392,7 @@ namespace FenriRaTordeLixBeheer
             if (this.previousPage != null && this.previousPage.Name == "tabFDF"
                 && this.WorkingRow != null && this.OriginalRow != null
                 && RowChanged(WorkingRow, OriginalRow)
-                && Show.Dialog.Question(htTeksten[sMsgWantToSave].ToString(), MessageBoxButton.YesNo, this) == MessageBoxResult.OK)
+                && BRANODEX.CompositeControls.Show.Dialog.Question(htTeksten[sMsgWantToSave].ToString(), MessageBoxButton.YesNo, this) == MessageBoxResult.OK)
             {
                 SaveRowFDF(this.WorkingRow, this.OriginalRow);
             }
@@ -473,7 +473,7 @@ namespace FenriRaTordeLixBeheer
                 }
                 else
                 {
-                    Show.Dialog.Error(htTeksten[sMsgBBNotFound].ToString(), this);
+                    BRANODEX.CompositeControls.Show.Dialog.Error(htTeksten[sMsgBBNotFound].ToString(), this);
                     return;
                 }
             }
@@ -485,7 +485,7 @@ namespace FenriRaTordeLixBeheer
             catch (System.ComponentModel.Win32Exception exc)
             {
                 string foutmelding = exc.Message;
-                Show.Dialog.Error(foutmelding, this);
+                BRANODEX.CompositeControls.Show.Dialog.Error(foutmelding, this);
             }
 
         }
@@ -498,7 +498,7 @@ namespace FenriRaTordeLixBeheer
             }
             else
             {
-                Show.Dialog.Information(htTeksten[msgNoSettingsInstalled].ToString(), null);
+                BRANODEX.CompositeControls.Show.Dialog.Information(htTeksten[msgNoSettingsInstalled].ToString(), null);
             }
         }
         private void btnRefreshLeadsheet_Click(System.Object sender, System.Windows.RoutedEventArgs e)
@@ -709,7 +709,7 @@ namespace FenriRaTordeLixBeheer
                 if (nrErrors > 1)
                     sErrorMessage = this.htTeksten[sMsgMoreErrors].ToString();
                 sErrorMessage = sErrorMessage + Environment.NewLine + sErrorMesssage;
-                Show.Dialog.Error(sErrorMessage, this);
+                BRANODEX.CompositeControls.Show.Dialog.Error(sErrorMessage, this);
                 return false;
             }
 
@@ -722,7 +722,7 @@ namespace FenriRaTordeLixBeheer
                 TableHash.Remove("FormatText");
                 if (this.DB.CheckRowChanged("bb_fdf", TableHash))
                 {
-                    if (Show.Dialog.Question(htTeksten[sMsgChangedByAnotherUser].ToString(), MessageBoxButton.YesNo, this) == MessageBoxResult.No)
+                    if (BRANODEX.CompositeControls.Show.Dialog.Question(htTeksten[sMsgChangedByAnotherUser].ToString(), MessageBoxButton.YesNo, this) == MessageBoxResult.No)
                         Go = false;
                 }
                 if (Go == true)
@@ -785,14 +785,14 @@ namespace FenriRaTordeLixBeheer
             if (this.WorkingRow != null && this.OriginalRow != null)
             {
                 if (this.RowChanged(WorkingRow, OriginalRow)
-                     && Show.Dialog.Question(htTeksten[sMsgWantToSave].ToString(), MessageBoxButton.YesNo, this) == MessageBoxResult.OK)
+                     && BRANODEX.CompositeControls.Show.Dialog.Question(htTeksten[sMsgWantToSave].ToString(), MessageBoxButton.YesNo, this) == MessageBoxResult.OK)
                 {
                     this.SaveRowFDF(this.WorkingRow, this.OriginalRow);
                 }
             }
             else if (WorkingRow != null && OriginalRow == null)
             {
-                if (Show.Dialog.Question(htTeksten[sMsgWantToSave].ToString(), MessageBoxButton.YesNo, this) == MessageBoxResult.OK)
+                if (BRANODEX.CompositeControls.Show.Dialog.Question(htTeksten[sMsgWantToSave].ToString(), MessageBoxButton.YesNo, this) == MessageBoxResult.OK)
                 {
                     SaveRowFDF(this.WorkingRow, null);
                 }
@@ -1170,7 +1170,7 @@ namespace FenriRaTordeLixBeheer
                 }
                 else
                 {
-                    Show.Dialog.Information(htTeksten[sMsgFormatStillUsed].ToString(), this);
+                    BRANODEX.CompositeControls.Show.Dialog.Information(htTeksten[sMsgFormatStillUsed].ToString(), this);
                 }
                 this.OriginalRow = null;
                 WorkingRow = null;
@@ -1215,7 +1215,7 @@ namespace FenriRaTordeLixBeheer
         }
         private void btnImportFDF_Click(object sender, RoutedEventArgs e)
         {
-            MessageBoxResult Result = Show.Dialog.SelectFileDialog(null, new string[] { "fdf", "*" });
+            MessageBoxResult Result = BRANODEX.CompositeControls.Show.Dialog.SelectFileDialog(null, new string[] { "fdf", "*" });
             if (Result == MessageBoxResult.OK)
             {
                 int nrOfInsertErrors = 0;
@@ -1224,7 +1224,7 @@ namespace FenriRaTordeLixBeheer
                 // The file is split on a semicolon followed by CRLF, the separator WriteAllLines
                 // produces on Windows for the exported statements. A file with other line endings
                 // arrives as one large statement and fails the shape check.
-                string[] Statements = File.ReadAllText(Show.Dialog.File).Split(new string[] { ";\r\n" }, StringSplitOptions.RemoveEmptyEntries);
+                string[] Statements = File.ReadAllText(BRANODEX.CompositeControls.Show.Dialog.File).Split(new string[] { ";\r\n" }, StringSplitOptions.RemoveEmptyEntries);
                 foreach (string q in Statements)
                 {
                     // A trailing semicolon on the last statement is removed so that the shape
@@ -1243,7 +1243,7 @@ namespace FenriRaTordeLixBeheer
                         // failure.
                         if (this.DB.GetErrorMessages(false).ToLower().IndexOf("duplic") < 0)
                         {
-                            Show.Dialog.Information(this.DB.GetErrorMessages(false), this);
+                            BRANODEX.CompositeControls.Show.Dialog.Information(this.DB.GetErrorMessages(false), this);
                             nrOfInsertErrors++;
                         }
                         else
@@ -1256,7 +1256,7 @@ namespace FenriRaTordeLixBeheer
                 // Successes are derived rather than counted. With 10 statements, 2 duplicates and
                 // 1 error, the dialog reports 7 imported.
                 SB.AppendFormat(htTeksten[msgImportDone].ToString(), Statements.Length, nrOfDupl, nrOfInsertErrors, (Statements.Length - nrOfInsertErrors - nrOfDupl));
-                Show.Dialog.Information(SB.ToString(), this);
+                BRANODEX.CompositeControls.Show.Dialog.Information(SB.ToString(), this);
             }
             // The tab is reloaded even after a cancelled dialog, so the list always reflects the
             // database.
@@ -1359,7 +1359,7 @@ namespace FenriRaTordeLixBeheer
         /// </summary>
         private void btnExportFDF_Click(object sender, RoutedEventArgs e)
         {
-            MessageBoxResult Result = Show.Dialog.SaveFileDialog(null, null, new string[] { "fdf", "*" });
+            MessageBoxResult Result = BRANODEX.CompositeControls.Show.Dialog.SaveFileDialog(null, null, new string[] { "fdf", "*" });
             if (Result == MessageBoxResult.OK)
             {
                 // The array is sized from a separate count query. The rows are then read by a
@@ -1407,10 +1407,10 @@ namespace FenriRaTordeLixBeheer
                     Statements[i] = Statements[i].Replace(",''", ",null");
                     i++;
                 }
-                File.WriteAllLines(Show.Dialog.File, Statements);
+                File.WriteAllLines(BRANODEX.CompositeControls.Show.Dialog.File, Statements);
                 StringBuilder SB2 = new System.Text.StringBuilder("");
                 SB2.AppendFormat(htTeksten[msgExportDone].ToString(), i);
-                Show.Dialog.Information(SB2.ToString(), this);
+                BRANODEX.CompositeControls.Show.Dialog.Information(SB2.ToString(), this);
             }
             this.bFDFTabInitialized = false;
             this.InitializeFDFTab();
@@ -1863,7 +1863,7 @@ namespace FenriRaTordeLixBeheer
             dsTordeLix.bb_bridgeschemeRow BSRRightClickedItem = this.RightClickedItem.Tag as dsTordeLix.bb_bridgeschemeRow;
             if (BSRRightClickedItem.LastLevel == "Y")
             {
-                Show.Dialog.Information(htTeksten[sMsg3Levels].ToString(), this);
+                BRANODEX.CompositeControls.Show.Dialog.Information(htTeksten[sMsg3Levels].ToString(), this);
                 return;
             }
             this.BSRParentRow = this.RightClickedItem;
@@ -1909,7 +1909,7 @@ namespace FenriRaTordeLixBeheer
             }
             else
             {
-                Show.Dialog.Information(htTeksten[sMsgBridgeCodeStillUsed].ToString(), this);
+                BRANODEX.CompositeControls.Show.Dialog.Information(htTeksten[sMsgBridgeCodeStillUsed].ToString(), this);
             }
         }
 
@@ -2062,11 +2062,11 @@ namespace FenriRaTordeLixBeheer
             string pad = BRANODEX.Configuration.ConfigService.Current.GetVariable<string>(_imExportPathSetter, Environment.GetFolderPath(Environment.SpecialFolder.Personal));
             BRANODEX.CompositeControls.Show.Dialog.SelectFileDialog(pad, new string[] { "bbs" }, this, _imExportPathSetter);
             //BB-IMEX-1-End
-            if (Show.Dialog.File != null)
+            if (BRANODEX.CompositeControls.Show.Dialog.File != null)
             {
-                if (File.Exists(Show.Dialog.File) == false)
+                if (File.Exists(BRANODEX.CompositeControls.Show.Dialog.File) == false)
                 {
-                    Show.Dialog.Error(htTeksten[sMsgFileNotExists].ToString(), this);
+                    BRANODEX.CompositeControls.Show.Dialog.Error(htTeksten[sMsgFileNotExists].ToString(), this);
                     return;
                 }
                 this.DB.GetData(this.settingsSQL, this.bb_settings);
@@ -2075,10 +2075,10 @@ namespace FenriRaTordeLixBeheer
                 string linkchar = (this.bb_settings.Rows[0] as dsTordeLix.bb_settingsRow).LinkCharacter;
                 if (linkchar.Length > 1)
                     linkchar = linkchar.Substring(linkchar.Length - 1);
-                DataTable newTable = MISC.ImportData(Show.Dialog.File, linkchar[0]);
+                DataTable newTable = MISC.ImportData(BRANODEX.CompositeControls.Show.Dialog.File, linkchar[0]);
                 if (newTable.Columns.Count != 8)
                 {
-                    Show.Dialog.Error(htTeksten[sMsgFileInvalid].ToString(), this);
+                    BRANODEX.CompositeControls.Show.Dialog.Error(htTeksten[sMsgFileInvalid].ToString(), this);
                     return;
                 }
                 newTable.Columns[0].ColumnName = "BridgeCode";
@@ -2101,7 +2101,7 @@ namespace FenriRaTordeLixBeheer
                 SB.AppendFormat(BridgeSchemeSQL, _languageId);
                 this.DB.GetData(SB.ToString(), this.bb_bridgescheme);
                 this.InitializeBridgeSchemeTab();
-                Show.Dialog.Information(htTeksten[sMsgFileImported].ToString(), this);
+                BRANODEX.CompositeControls.Show.Dialog.Information(htTeksten[sMsgFileImported].ToString(), this);
             }
 
         }
@@ -2116,11 +2116,11 @@ namespace FenriRaTordeLixBeheer
             string pad = BRANODEX.Configuration.ConfigService.Current.GetVariable<string>(_imExportPathSetter, Environment.GetFolderPath(Environment.SpecialFolder.Personal));
             BRANODEX.CompositeControls.Show.Dialog.SaveFileDialog(pad, new string[] { "bbs" }, true, this, _imExportPathSetter);
             //BB-IMEX-1-End
-            if (Show.Dialog.File != null)
+            if (BRANODEX.CompositeControls.Show.Dialog.File != null)
             {
-                if (File.Exists(Show.Dialog.File) == true)
+                if (File.Exists(BRANODEX.CompositeControls.Show.Dialog.File) == true)
                 {
-                    if (Show.Dialog.Question(htTeksten[sMsgFileExists].ToString(), MessageBoxButton.YesNo, this) == MessageBoxResult.No)
+                    if (BRANODEX.CompositeControls.Show.Dialog.Question(htTeksten[sMsgFileExists].ToString(), MessageBoxButton.YesNo, this) == MessageBoxResult.No)
                         return;
                 }
 
@@ -2130,8 +2130,8 @@ namespace FenriRaTordeLixBeheer
                 string linkchar = (this.bb_settings.Rows[0] as dsTordeLix.bb_settingsRow).LinkCharacter;
                 if (linkchar.Length > 1)
                     linkchar = linkchar.Substring(linkchar.Length - 1);
-                MISC.ExportData(SaveTable, Show.Dialog.File, linkchar[0]);
-                Show.Dialog.Information(htTeksten[sMsgFileSaved].ToString(), this);
+                MISC.ExportData(SaveTable, BRANODEX.CompositeControls.Show.Dialog.File, linkchar[0]);
+                BRANODEX.CompositeControls.Show.Dialog.Information(htTeksten[sMsgFileSaved].ToString(), this);
             }
 
         }
@@ -2505,12 +2505,12 @@ namespace FenriRaTordeLixBeheer
             {
                 if (this.txtPopupLanguageCode.Text.Trim().Length == 0)
                 {
-                    Show.Dialog.Error(this.sMsgLanguageNotEmpty, this);
+                    BRANODEX.CompositeControls.Show.Dialog.Error(this.sMsgLanguageNotEmpty, this);
                     return;
                 }
                 if (this.DB.GetValue(colnameIDLang, tableName, colnameIDLang + " = '" + SqlText(this.txtPopupLanguageCode.Text.Trim().ToUpper()) + "'", "").ToString().Length > 0)
                 {
-                    Show.Dialog.Error(this.sMsgLanguageDuplicate, this);
+                    BRANODEX.CompositeControls.Show.Dialog.Error(this.sMsgLanguageDuplicate, this);
                     return;
                 }
                 Hashtable iHash = new Hashtable();
@@ -2643,7 +2643,7 @@ namespace FenriRaTordeLixBeheer
 
                 if (this.DB.DbError())
                 {
-                    Show.Dialog.Error(this.DB.GetErrorMessages(false), this);
+                    BRANODEX.CompositeControls.Show.Dialog.Error(this.DB.GetErrorMessages(false), this);
                 }
 
                 if (LeadsheetRubrieken.Columns.IndexOf("Gekoppeld") == -1)
@@ -2787,7 +2787,7 @@ namespace FenriRaTordeLixBeheer
                 }
                 else
                 {
-                    Show.Dialog.Information(htTeksten[sMsgSubCodeStillUsed]
+                    BRANODEX.CompositeControls.Show.Dialog.Information(htTeksten[sMsgSubCodeStillUsed]
                                       + Environment.NewLine + "Rubrieksjabloon : " + sRubriekSjabloon
                                       + Environment.NewLine + "Leadsheet       : " + this.cmbLeadsheetCode.SelectedValue.ToString()
                                       + Environment.NewLine + "Subcode         : " + ItemBSR.BridgeCode
@@ -3232,7 +3232,7 @@ namespace FenriRaTordeLixBeheer
             }
             else
             {
-                Show.Dialog.Information(htTeksten[sMsgSettingsNotFound].ToString(), this);
+                BRANODEX.CompositeControls.Show.Dialog.Information(htTeksten[sMsgSettingsNotFound].ToString(), this);
             }
         }
 
@@ -3374,7 +3374,7 @@ namespace FenriRaTordeLixBeheer
                 }
                 catch(Exception ex)
                 {
-                    Show.Dialog.Error(ex.Message, this);
+                    BRANODEX.CompositeControls.Show.Dialog.Error(ex.Message, this);
                 }
 
                 this.cmbSjabloon_SelectionChanged(null, null);
