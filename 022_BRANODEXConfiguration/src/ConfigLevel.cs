@@ -10,6 +10,8 @@ namespace BRANODEX.Configuration
         User,
         Unknown,
         // Settings of the application as a whole; stored and looked up like Unknown.
-        Application
+        Application,
+        // Used by the personnel card for the dossier root; stored and looked up like Unknown.
+        Global
     }
 }

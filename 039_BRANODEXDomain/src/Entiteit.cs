@@ -73,6 +73,16 @@ namespace BRANODEX.Domain
             set { _landID = value; RaisePropertyChanged("LandID"); }
         }
 
+        /// <summary>
+        /// Column tblEntiteiten.IsActief; a lapsed entity is only offered when asked for.
+        /// </summary>
+        public bool IsActief
+        {
+            get { return _isActief; }
+            set { _isActief = value; RaisePropertyChanged("IsActief"); }
+        }
+        private bool _isActief = true;
+
         public bool IsDefault
         {
             get { return _isDefault; }

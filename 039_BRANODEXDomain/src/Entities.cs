@@ -156,6 +156,8 @@ namespace BRANODEX.Domain
             modelBuilder.Entity<Persoonsdocument>().ToTable("tblPersoonsdocumenten");
             modelBuilder.Entity<PmReportBasisConfiguratie>().ToTable("tblPMReport");
             modelBuilder.Entity<PmReportSpecificatie>().ToTable("tblPMReportSpecificaties");
+            modelBuilder.Entity<PmReportSpecificatie>().HasOptional(p => p.Klant).WithMany(k => k.PmReportSpecificaties).HasForeignKey(p => p.RelatieID);
+            modelBuilder.Entity<Klant>().HasOptional(k => k.FactuurRelatie).WithMany().HasForeignKey(k => k.FactuurRelatieID);
             modelBuilder.Entity<Rechtsvorm>().ToTable("tblRechtsvormen");
             modelBuilder.Entity<RelatieAandeelhouder>().ToTable("tblAandeelhouders");
             modelBuilder.Entity<RelatieAdres>().ToTable("tblRelatieAdressen");

@@ -318,6 +318,43 @@ namespace BRANODEX.Domain
             set { _vestigingsnummer = value; RaisePropertyChanged("Vestigingsnummer"); }
         }
 
+        /// <summary>
+        /// The client's own bank (not one of its KlantBanken).
+        /// </summary>
+        public int? BankID
+        {
+            get { return _bankID; }
+            set { _bankID = value; RaisePropertyChanged("BankID"); }
+        }
+        private int? _bankID;
+
+        /// <summary>
+        /// The relation that receives this client's invoices.
+        /// </summary>
+        public int? FactuurRelatieID
+        {
+            get { return _factuurRelatieID; }
+            set { _factuurRelatieID = value; RaisePropertyChanged("FactuurRelatieID"); }
+        }
+        private int? _factuurRelatieID;
+
+        public virtual Relatie FactuurRelatie
+        {
+            get { return _factuurRelatie; }
+            set { _factuurRelatie = value; RaisePropertyChanged("FactuurRelatie"); }
+        }
+        private Relatie _factuurRelatie;
+
+        /// <summary>
+        /// The client's own PMReport specifications (tblPMReportSpecificaties.RelatieID).
+        /// </summary>
+        public virtual ObservableCollection<PmReportSpecificatie> PmReportSpecificaties
+        {
+            get { return _pmReportSpecificaties; }
+            set { _pmReportSpecificaties = value; RaisePropertyChanged("PmReportSpecificaties"); }
+        }
+        private ObservableCollection<PmReportSpecificatie> _pmReportSpecificaties = new ObservableCollection<PmReportSpecificatie>();
+
         public int? ClientbegeleiderID
         {
             get { return _clientbegeleiderID; }

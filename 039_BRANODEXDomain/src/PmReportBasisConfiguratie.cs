@@ -57,6 +57,16 @@ namespace BRANODEX.Domain
             set { _accountant = value; RaisePropertyChanged("Accountant"); }
         }
 
+        /// <summary>
+        /// The function of the accountant, as it appears under the report.
+        /// </summary>
+        public string AccountantFunctie
+        {
+            get { return _accountantFunctie; }
+            set { _accountantFunctie = value; RaisePropertyChanged("AccountantFunctie"); }
+        }
+        private string _accountantFunctie;
+
         public int? AccountantAanhefID
         {
             get { return _accountantAanhefID; }

@@ -24,8 +24,8 @@ Partial Public Class PersonnelCardWindow
 
         ' OverrideCursor makes the wait cursor show over every element of the window, not only
         ' where Me.Cursor applies.
-        Me.Cursor = Windows.Input.Cursors.Wait
-        Windows.Input.Mouse.OverrideCursor = Me.Cursor
+        Me.Cursor = System.Windows.Input.Cursors.Wait
+        System.Windows.Input.Mouse.OverrideCursor = Me.Cursor
 
         Try
 
@@ -45,15 +45,15 @@ Partial Public Class PersonnelCardWindow
 
             VulVerlofSchema()
 
-            Me.Cursor = Windows.Input.Cursors.Arrow
-            Windows.Input.Mouse.OverrideCursor = Me.Cursor
+            Me.Cursor = System.Windows.Input.Cursors.Arrow
+            System.Windows.Input.Mouse.OverrideCursor = Me.Cursor
 
             PMmisc.msgBoxInfo("Uw verlofaanvraag is ingetrokken!", MessageBoxButton.OK, Me)
 
         Catch ex As Exception
 
-            Me.Cursor = Windows.Input.Cursors.Arrow
-            Windows.Input.Mouse.OverrideCursor = Me.Cursor
+            Me.Cursor = System.Windows.Input.Cursors.Arrow
+            System.Windows.Input.Mouse.OverrideCursor = Me.Cursor
 
             PMmisc.msgBoxError("Fout bij verwijderen van verlofaanvraag." & Environment.NewLine & Environment.NewLine & ".NET foutmelding: " & ex.Message, ex.Message, Nothing)
         End Try
@@ -72,8 +72,8 @@ Partial Public Class PersonnelCardWindow
             Exit Sub
         End If
 
-        Me.Cursor = Windows.Input.Cursors.Wait
-        Windows.Input.Mouse.OverrideCursor = Me.Cursor
+        Me.Cursor = System.Windows.Input.Cursors.Wait
+        System.Windows.Input.Mouse.OverrideCursor = Me.Cursor
 
         Dim iAanvraagID As Integer
         Dim sSQL As String
@@ -148,8 +148,8 @@ Partial Public Class PersonnelCardWindow
                     ' Updates already written for earlier dates in this loop are not undone.
                     If _database.ErrorCount > 0 Then
 
-                        Me.Cursor = Windows.Input.Cursors.Arrow
-                        Windows.Input.Mouse.OverrideCursor = Me.Cursor
+                        Me.Cursor = System.Windows.Input.Cursors.Arrow
+                        System.Windows.Input.Mouse.OverrideCursor = Me.Cursor
 
                         Dim sDbError As String = _database.GetErrorText(1)
                         PMmisc.msgBoxError("Er is een fout opgetreden bij het wegschrijven van de plangegevens naar SQL Server!" & Environment.NewLine & Environment.NewLine &
@@ -185,15 +185,15 @@ Partial Public Class PersonnelCardWindow
 
             VulVerlofSchema()
 
-            Me.Cursor = Windows.Input.Cursors.Arrow
-            Windows.Input.Mouse.OverrideCursor = Me.Cursor
+            Me.Cursor = System.Windows.Input.Cursors.Arrow
+            System.Windows.Input.Mouse.OverrideCursor = Me.Cursor
 
             PMmisc.msgBoxInfo("Uw verlofaanvraag, alsmede de geplande uren, zijn verwijderd!", MessageBoxButton.OK, Me)
 
         Catch ex As Exception
 
-            Me.Cursor = Windows.Input.Cursors.Arrow
-            Windows.Input.Mouse.OverrideCursor = Me.Cursor
+            Me.Cursor = System.Windows.Input.Cursors.Arrow
+            System.Windows.Input.Mouse.OverrideCursor = Me.Cursor
 
             PMmisc.msgBoxError("Fout bij verwijderen van planuren en verlofaanvraag." & Environment.NewLine & Environment.NewLine & ".NET foutmelding: " & ex.Message, ex.Message, Nothing)
 
@@ -208,8 +208,8 @@ Partial Public Class PersonnelCardWindow
     ''' </summary>
     Private Sub mnuAanvraagBekijken_Click(sender As Object, e As RoutedEventArgs)
 
-        Me.Cursor = Windows.Input.Cursors.Wait
-        Windows.Input.Mouse.OverrideCursor = Me.Cursor
+        Me.Cursor = System.Windows.Input.Cursors.Wait
+        System.Windows.Input.Mouse.OverrideCursor = Me.Cursor
 
         Try
 
@@ -251,8 +251,8 @@ Partial Public Class PersonnelCardWindow
                 sMessage &= " - " & sDagnaam & "  " & sDatumGewoon & "  (week " & iWeek.ToString & "): " & decUren & " uur" & Environment.NewLine & Environment.NewLine
             Next
 
-            Me.Cursor = Windows.Input.Cursors.Arrow
-            Windows.Input.Mouse.OverrideCursor = Me.Cursor
+            Me.Cursor = System.Windows.Input.Cursors.Arrow
+            System.Windows.Input.Mouse.OverrideCursor = Me.Cursor
 
             PMmisc.msgBoxInfo(sMessage, MessageBoxButton.OK, Me)
 
@@ -262,8 +262,8 @@ Partial Public Class PersonnelCardWindow
 
         ' Reached on success and on a swallowed exception, so the wait cursor is always reset
         ' here.
-        Me.Cursor = Windows.Input.Cursors.Arrow
-        Windows.Input.Mouse.OverrideCursor = Me.Cursor
+        Me.Cursor = System.Windows.Input.Cursors.Arrow
+        System.Windows.Input.Mouse.OverrideCursor = Me.Cursor
 
     End Sub
 #End Region
@@ -275,8 +275,8 @@ Partial Public Class PersonnelCardWindow
     ''' </summary>
     Private Sub cmdExcel_Click(sender As Object, e As RoutedEventArgs)
 
-        Me.Cursor = Windows.Input.Cursors.Wait
-        Windows.Input.Mouse.OverrideCursor = Me.Cursor
+        Me.Cursor = System.Windows.Input.Cursors.Wait
+        System.Windows.Input.Mouse.OverrideCursor = Me.Cursor
 
         Dim iJaar As Integer = CInt((DirectCast(cmbJaren.SelectedItem, ComboBoxItem)).Content.ToString)
         Dim tblResult As New DataTable
@@ -312,9 +312,9 @@ Partial Public Class PersonnelCardWindow
         End If
 
         If tblResult.Rows.Count = 0 Then
-            Me.Cursor = Windows.Input.Cursors.Arrow
+            Me.Cursor = System.Windows.Input.Cursors.Arrow
             ' Setting OverrideCursor to Nothing returns cursor control to the individual elements.
-            Windows.Input.Mouse.OverrideCursor = Nothing
+            System.Windows.Input.Mouse.OverrideCursor = Nothing
 
             PMmisc.msgBoxInfo("Uw selectie heeft geen verlofgegevens opgeleverd! Het rapport wordt niet geopend.", MessageBoxButton.OK, Me)
             Exit Sub
@@ -323,8 +323,8 @@ Partial Public Class PersonnelCardWindow
         FunctiesLocal.GenereerUrenRapportInFrmReport(_database, "tblVerlofPerWeek", "dsVerlofUrenStaat_tblVerlofPerWeek",
                                                      "rptVerlofOverzichtPerWeek", sTitel, sSelection, "", tblResult, False)
 
-        Me.Cursor = Windows.Input.Cursors.Arrow
-        Windows.Input.Mouse.OverrideCursor = Nothing
+        Me.Cursor = System.Windows.Input.Cursors.Arrow
+        System.Windows.Input.Mouse.OverrideCursor = Nothing
 
     End Sub
 
@@ -366,7 +366,7 @@ Partial Public Class PersonnelCardWindow
 
         If TreeData.isLeaf(oTVI) Then
             ' bestand
-            Dim sDir As String = IO.Path.GetDirectoryName(oTVI.Tag.ToString)
+            Dim sDir As String = System.IO.Path.GetDirectoryName(oTVI.Tag.ToString)
             Dim sFile As String = oTVI.Header.ToString
             ' BestandsPad is stored relative to the dossier root. For example, with root
             ' "D:\Dossiers" (11 chars) and Tag "D:\Dossiers\Contracten\a.pdf", sRelDir is

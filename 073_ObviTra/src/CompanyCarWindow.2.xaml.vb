@@ -10,7 +10,7 @@ Partial Public Class CompanyCarWindow
 
     Private Sub imgEditToewijzing_MouseLeftButtonUp(sender As Object, e As System.Windows.Input.MouseButtonEventArgs)
         If pub_sPersDosPad = "" Then
-            msgBoxInfo("Er is geen pad opgegeven voor het personeelsdossier!" & Environment.NewLine & Environment.NewLine &
+            PMmisc.msgBoxInfo("Er is geen pad opgegeven voor het personeelsdossier!" & Environment.NewLine & Environment.NewLine &
                        "De procedure is afgebroken.", MessageBoxButton.OK, Me)
             Exit Sub
         End If
@@ -24,25 +24,25 @@ Partial Public Class CompanyCarWindow
         pub_bNieuwDocument = False
         Try
             'Ophalen geselecteerde regel
-            Dim iBestandsPad As String = GetValueFromSelectedRow(GetSelectedDataRowFromListView(lvwDocumentatie), "BestandsPad").ToString()
-            Dim iBestandsNaam As String = GetValueFromSelectedRow(GetSelectedDataRowFromListView(lvwDocumentatie), "BestandsNaam").ToString()
+            Dim iBestandsPad As String = PMmisc.GetValueFromSelectedRow(PMmisc.GetSelectedDataRowFromListView(lvwDocumentatie), "BestandsPad").ToString()
+            Dim iBestandsNaam As String = PMmisc.GetValueFromSelectedRow(PMmisc.GetSelectedDataRowFromListView(lvwDocumentatie), "BestandsNaam").ToString()
             Dim iBestandsPadTotaal As String = pub_sPersDosPad & iBestandsPad & "\" & iBestandsNaam
             txtBestandsPad.Inlines.AddRange(ConvertToHyperlinkedText(iBestandsPadTotaal))
             ' When the path did not become a hyperlink, the Text is still empty, so the plain path
             ' is shown instead.
             If txtBestandsPad.Text = "" Then txtBestandsPad.Text = iBestandsPadTotaal
             txtToewijzingDetailsTitel.Text = "Bestandsregistratie bewerken"
-            Dim iDatumRegistratie As Date = CDate(GetValueFromSelectedRow(GetSelectedDataRowFromListView(lvwDocumentatie), "DatumRegistratie"))
+            Dim iDatumRegistratie As Date = CDate(PMmisc.GetValueFromSelectedRow(PMmisc.GetSelectedDataRowFromListView(lvwDocumentatie), "DatumRegistratie"))
             dpDatumPopUp.SelectedDate = iDatumRegistratie
-            Dim iOnderwerp As String = GetValueFromSelectedRow(GetSelectedDataRowFromListView(lvwDocumentatie), "Onderwerp").ToString()
+            Dim iOnderwerp As String = PMmisc.GetValueFromSelectedRow(PMmisc.GetSelectedDataRowFromListView(lvwDocumentatie), "Onderwerp").ToString()
             txtOmschrijvingPopUp.Text = iOnderwerp
             ' The combo lists must be loaded before SelectedValue is set, or the selection finds
             ' no item.
             GetPersoneelGekoppeldAanPeriodes()
-            Dim iDossierVan As Integer = CInt(GetValueFromSelectedRow(GetSelectedDataRowFromListView(lvwDocumentatie), "DossierVan"))
+            Dim iDossierVan As Integer = CInt(PMmisc.GetValueFromSelectedRow(PMmisc.GetSelectedDataRowFromListView(lvwDocumentatie), "DossierVan"))
             cmbPersoneelPopUp.SelectedValue = iDossierVan
             GetPeriodes()
-            Dim iPeriode As Integer = CInt(GetValueFromSelectedRow(GetSelectedDataRowFromListView(lvwDocumentatie), "Periode"))
+            Dim iPeriode As Integer = CInt(PMmisc.GetValueFromSelectedRow(PMmisc.GetSelectedDataRowFromListView(lvwDocumentatie), "Periode"))
             cmbPeriodePopUp.SelectedValue = iPeriode
         Catch ex As Exception
         End Try
@@ -77,7 +77,7 @@ Partial Public Class CompanyCarWindow
 
     Private Sub grdNieuwDocument_MouseLeftButtonUp_1(sender As Object, e As System.Windows.Input.MouseButtonEventArgs)
         If pub_sPersDosPad = "" Then
-            msgBoxInfo("Er is geen pad opgegeven voor het personeelsdossier!" & Environment.NewLine & Environment.NewLine &
+            PMmisc.msgBoxInfo("Er is geen pad opgegeven voor het personeelsdossier!" & Environment.NewLine & Environment.NewLine &
                        "De procedure is afgebroken.", MessageBoxButton.OK, Me)
             Exit Sub
         End If
@@ -86,7 +86,7 @@ Partial Public Class CompanyCarWindow
         ' vehicle's ID, which is stored as VoertuigID on insert.
         For Each iRow As DataRow In PMdtgegevens.Rows
             If iRow("TempID").ToString() <> "0" Then
-                msgBoxInfo("Er is een nieuwe voertuigregistratie aangelegd. Sla deze eerst op of klik op 'Herstellen' om ongedaan te maken s.v.p.", MessageBoxButton.OK, Me)
+                PMmisc.msgBoxInfo("Er is een nieuwe voertuigregistratie aangelegd. Sla deze eerst op of klik op 'Herstellen' om ongedaan te maken s.v.p.", MessageBoxButton.OK, Me)
                 PopupToewijzingDocumentatie.IsOpen = False
                 Exit Sub
             End If
@@ -94,7 +94,7 @@ Partial Public Class CompanyCarWindow
 
         ' An enabled save button means there are pending changes.
         If cmdOpslaan.IsEnabled = True Then
-            msgBoxInfo("Er zijn wijzigingen aangebracht! Sla deze eerst op of klik op 'Herstellen' om wijzigingen ongedaan te maken s.v.p.", MessageBoxButton.OK, Me)
+            PMmisc.msgBoxInfo("Er zijn wijzigingen aangebracht! Sla deze eerst op of klik op 'Herstellen' om wijzigingen ongedaan te maken s.v.p.", MessageBoxButton.OK, Me)
             PopupToewijzingDocumentatie.IsOpen = False
             Exit Sub
         End If
@@ -104,9 +104,9 @@ Partial Public Class CompanyCarWindow
 
     Private Sub grdVerwijderenDocument_MouseLeftButtonUp(sender As Object, e As System.Windows.Input.MouseButtonEventArgs)
         Try
-            Dim idtID As Integer = CInt(GetValueFromSelectedRow(GetSelectedDataRowFromListView(lvwDocumentatie), "ID"))
+            Dim idtID As Integer = CInt(PMmisc.GetValueFromSelectedRow(PMmisc.GetSelectedDataRowFromListView(lvwDocumentatie), "ID"))
             If idtID <> "0" Then
-                Dim iAntwoord As Windows.Forms.DialogResult = msgBoxInfo("Weet u heel zeker, dat u deze documentregistratie wilt verwijderen?", MessageBoxButton.YesNo, Me)
+                Dim iAntwoord As Windows.Forms.DialogResult = PMmisc.msgBoxInfo("Weet u heel zeker, dat u deze documentregistratie wilt verwijderen?", MessageBoxButton.YesNo, Me)
                 If iAntwoord = Windows.Forms.DialogResult.No Then Exit Sub
                 Dim iSQLstring As String
 
@@ -141,7 +141,7 @@ Partial Public Class CompanyCarWindow
             txtToewijzingDetailsTitel.Text = "Nieuw bestand"
             dpDatumPopUp.SelectedDate = Date.Now
         Else
-            Dim iDossierVan As Integer = CInt(GetValueFromSelectedRow(GetSelectedDataRowFromListView(lvwDocumentatie), "DossierVan"))
+            Dim iDossierVan As Integer = CInt(PMmisc.GetValueFromSelectedRow(PMmisc.GetSelectedDataRowFromListView(lvwDocumentatie), "DossierVan"))
             cmbPersoneelPopUp.SelectedValue = iDossierVan
             txtBestandsPad.Inlines.Clear()
         End If
@@ -194,15 +194,15 @@ Partial Public Class CompanyCarWindow
 
     Private Sub cmdBevestigenBestandsregistratie_Click(sender As Object, e As System.Windows.RoutedEventArgs)
         If txtBestandsPad.Text = "" Then
-            msgBoxInfo("Er is geen bestand ingevuld. Doe dit alsnog s.v.p.", MessageBoxButton.OK, Me)
+            PMmisc.msgBoxInfo("Er is geen bestand ingevuld. Doe dit alsnog s.v.p.", MessageBoxButton.OK, Me)
             Exit Sub
         End If
         If txtOmschrijvingPopUp.Text = "" Then
-            msgBoxInfo("Er is geen omschrijving ingevuld. Doe dit alsnog s.v.p.", MessageBoxButton.OK, Me)
+            PMmisc.msgBoxInfo("Er is geen omschrijving ingevuld. Doe dit alsnog s.v.p.", MessageBoxButton.OK, Me)
             Exit Sub
         End If
         If dpDatumPopUp.SelectedDate.HasValue = False Then
-            msgBoxInfo("Er is geen datum ingevuld. Doe dit alsnog s.v.p.", MessageBoxButton.OK, Me)
+            PMmisc.msgBoxInfo("Er is geen datum ingevuld. Doe dit alsnog s.v.p.", MessageBoxButton.OK, Me)
             Exit Sub
         End If
         Dim ihlDossierPersoneel As String = pub_sPersDosPad
@@ -219,13 +219,13 @@ Partial Public Class CompanyCarWindow
         ' Without a selected employee, the ID stays 0 and the file goes to the general folder. A
         ' period of 0 is left out of the record.
         Try
-            idtPersoneelID = CInt(GetValueFromSelectedRow(GetSelectedDataRowFromCombo(cmbPersoneelPopUp), "PersoonID"))
-            iPersoneelsDossier = GetValueFromSelectedRow(GetSelectedDataRowFromCombo(cmbPersoneelPopUp), "PersoneelsId").ToString()
+            idtPersoneelID = CInt(PMmisc.GetValueFromSelectedRow(PMmisc.GetSelectedDataRowFromCombo(cmbPersoneelPopUp), "PersoonID"))
+            iPersoneelsDossier = PMmisc.GetValueFromSelectedRow(PMmisc.GetSelectedDataRowFromCombo(cmbPersoneelPopUp), "PersoneelsId").ToString()
         Catch ex As Exception
         End Try
 
         Try
-            iPeriodeID = CInt(GetValueFromSelectedRow(GetSelectedDataRowFromCombo(cmbPeriodePopUp), "Periode"))
+            iPeriodeID = CInt(PMmisc.GetValueFromSelectedRow(PMmisc.GetSelectedDataRowFromCombo(cmbPeriodePopUp), "Periode"))
         Catch ex As Exception
         End Try
 
@@ -236,20 +236,20 @@ Partial Public Class CompanyCarWindow
                 ' prepended again when a row is read.
                 ihlDossierPersoneel = ihlDossierPersoneel & "\" & idtPersoneelID.ToString() & " - " & iPersoneelsDossier & "\ID-Bescheiden in PDF"
                 iGekozenBestandPadLegeMap = "\" & idtPersoneelID.ToString() & " - " & iPersoneelsDossier & "\ID-Bescheiden in PDF"
-                If IO.Directory.Exists(ihlDossierPersoneel) = False Then MaakDossier(ConfigService.Current.PersoneelsDossier & "\" & idtPersoneelID.ToString() & " - " & iPersoneelsDossier)
+                If IO.Directory.Exists(ihlDossierPersoneel) = False Then FunctiesLocal.MaakDossier(ConfigService.Current.PersoneelsDossier & "\" & idtPersoneelID.ToString() & " - " & iPersoneelsDossier)
             Else
                 ' With no employee chosen (ID 0), the file goes to the general folder "0 -
                 ' Bedrijfsmiddelenmap".
                 ihlDossierPersoneel += "\0 - Bedrijfsmiddelenmap\ID-Bescheiden in PDF"
                 iGekozenBestandPadLegeMap = "\0 - Bedrijfsmiddelenmap\ID-Bescheiden in PDF"
-                If IO.Directory.Exists(ihlDossierPersoneel) = False Then MaakDossier(ConfigService.Current.PersoneelsDossier & "\0 - Bedrijfsmiddelenmap")
+                If IO.Directory.Exists(ihlDossierPersoneel) = False Then FunctiesLocal.MaakDossier(ConfigService.Current.PersoneelsDossier & "\0 - Bedrijfsmiddelenmap")
             End If
 
             Dim iNieuwPad As Boolean = True
 
             If pub_bNieuwDocument = False Then
-                Dim iGekozenBestandPad As String = GetValueFromSelectedRow(GetSelectedDataRowFromListView(lvwDocumentatie), "BestandsPad").ToString()
-                Dim iGekozenBestandNaam As String = GetValueFromSelectedRow(GetSelectedDataRowFromListView(lvwDocumentatie), "BestandsNaam").ToString()
+                Dim iGekozenBestandPad As String = PMmisc.GetValueFromSelectedRow(PMmisc.GetSelectedDataRowFromListView(lvwDocumentatie), "BestandsPad").ToString()
+                Dim iGekozenBestandNaam As String = PMmisc.GetValueFromSelectedRow(PMmisc.GetSelectedDataRowFromListView(lvwDocumentatie), "BestandsNaam").ToString()
                 ' When editing, the file is copied only if the new full path differs from the
                 ' stored one, which happens when the file was swapped or moved to another dossier.
                 ' An unchanged path means the file is already in place.
@@ -276,11 +276,11 @@ Partial Public Class CompanyCarWindow
                     ' therefore throws IOException and lands in the first Catch.
                     IO.File.Copy(txtBestandsPad.Text, ihlDossierPersoneel & "\" & iGekozenBestand)
                 Catch ex As IO.IOException
-                    msgBoxError("Het geselecteerde bestand is reeds op deze locatie aangetroffen!" & Environment.NewLine & Environment.NewLine &
+                    PMmisc.msgBoxError("Het geselecteerde bestand is reeds op deze locatie aangetroffen!" & Environment.NewLine & Environment.NewLine &
                             "De procedure is afgebroken.", "", Nothing)
                     Exit Sub
                 Catch ex As Exception
-                    msgBoxError("Fout bij het kopiëren van het geselecteerde bestand." & Environment.NewLine & Environment.NewLine & "De procedure is afgebroken." _
+                    PMmisc.msgBoxError("Fout bij het kopiëren van het geselecteerde bestand." & Environment.NewLine & Environment.NewLine & "De procedure is afgebroken." _
                                              & Environment.NewLine & Environment.NewLine & ".NET foutmelding: " & ex.Message, ex.Message, Nothing)
                     Exit Sub
                 End Try
@@ -301,7 +301,7 @@ Partial Public Class CompanyCarWindow
                 iBestandsID = _database.InsertRecord("tblDocsPersoneel", htbFields)
 
             Else
-                iBestandsID = CInt(GetValueFromSelectedRow(GetSelectedDataRowFromListView(lvwDocumentatie), "ID"))
+                iBestandsID = CInt(PMmisc.GetValueFromSelectedRow(PMmisc.GetSelectedDataRowFromListView(lvwDocumentatie), "ID"))
                 Dim iSelectCriteria As New Hashtable
                 iSelectCriteria.Add("ID", iBestandsID)
                 htbFields.Add("BestandsPad", iGekozenBestandPadLegeMap)
@@ -313,7 +313,7 @@ Partial Public Class CompanyCarWindow
                 _database.UpdateRecords("tblDocsPersoneel", htbFields, iSelectCriteria)
                 If _database.ErrorCount > 0 Then
                     Dim SQLerror As String = _database.GetErrorText(1)
-                    msgBoxError("Er is een fout opgetreden bij het wegschrijven naar SQL Server!" & Environment.NewLine & Environment.NewLine &
+                    PMmisc.msgBoxError("Er is een fout opgetreden bij het wegschrijven naar SQL Server!" & Environment.NewLine & Environment.NewLine &
                                 "De gewijzigde gegevens zijn NIET opgeslagen. Probeert u het nog een keer of neem contact op met de systeembeheerder." _
                                 & Environment.NewLine & Environment.NewLine & "SQL Server foutmelding: " & SQLerror, "", Me)
                 End If
@@ -334,7 +334,7 @@ Partial Public Class CompanyCarWindow
     Private Sub cmdOpslaan_Click(sender As Object, e As System.Windows.RoutedEventArgs)
         OpslaanInDB_Voertuigen()
         Try
-            SelectDataRowInListView(lvwWagenpark, "ID", _vehicleId)
+            PMmisc.SelectDataRowInListView(lvwWagenpark, "ID", _vehicleId)
             ' If the saved vehicle is not found, SelectedIndex is -1, Items.Item throws, and the
             ' first row is selected instead.
             lvwWagenpark.ScrollIntoView(lvwWagenpark.Items.Item(lvwWagenpark.SelectedIndex))

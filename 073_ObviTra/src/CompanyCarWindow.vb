@@ -12,24 +12,9 @@ Partial Public Class CompanyCarWindow
     Private Sub imgLeverancierZoeken_MouseLeftButtonUp(ByVal sender As System.Object, ByVal e As System.Windows.Input.MouseButtonEventArgs)
 
         Try
-            Dim objPopup As New BRANODEX.CompositeControls.ZoekRelatie
+            Dim objPopup As New BRANODEX.CompositeControls.ZoekRelatie(New BRANODEX.CompositeControls.ZoekRelatieFilter With {.IsLeverancierOn = True})
 
             With objPopup
-                .IsOrganisatie = True
-                .IsParticulier = False
-
-                .RelatieType = BRANODEX.Domain.RelatieType.Leverancier
-
-                .IsKlantFilterEnabled = False
-                .IsKlantsoortFilterEnabled = False
-                .IsKvkFilterEnabled = False
-                .IsLeverancierFilterEnabled = True
-                .IsAdviseurFilterEnabled = False
-                .IsProspectFilterEnabled = False
-                .IsOverigeFilterEnabled = False
-                .IsUwvFilterEnabled = False
-                .IsBelastingdienstFilterEnabled = False
-                .IsActief = True
                 .ShowInTaskbar = False
             End With
 
@@ -180,7 +165,7 @@ Partial Public Class CompanyCarWindow
         ' end. Equal or reversed dates show 0.
         If dpIngangsdatumLease.SelectedDate.HasValue = True AndAlso dpEinddatumLease.SelectedDate.HasValue = True Then
             If dpIngangsdatumLease.SelectedDate.Value < dpEinddatumLease.SelectedDate.Value Then
-                BerekenLooptijd(dpIngangsdatumLease.SelectedDate.Value, dpEinddatumLease.SelectedDate.Value, txtLooptijdLease_Berekening)
+                FunctiesLocal.BerekenLooptijd(dpIngangsdatumLease.SelectedDate.Value, dpEinddatumLease.SelectedDate.Value, txtLooptijdLease_Berekening)
 
             Else
                 txtLooptijdLease_Berekening.Text = "0"
@@ -195,7 +180,7 @@ Partial Public Class CompanyCarWindow
 
         If dpIngangsdatumLease.SelectedDate.HasValue = True AndAlso dpEinddatumLease.SelectedDate.HasValue = True Then
             If dpIngangsdatumLease.SelectedDate.Value < dpEinddatumLease.SelectedDate.Value Then
-                BerekenLooptijd(dpIngangsdatumLease.SelectedDate.Value, dpEinddatumLease.SelectedDate.Value, txtLooptijdLease_Berekening)
+                FunctiesLocal.BerekenLooptijd(dpIngangsdatumLease.SelectedDate.Value, dpEinddatumLease.SelectedDate.Value, txtLooptijdLease_Berekening)
 
             Else
                 txtLooptijdLease_Berekening.Text = "0"
@@ -246,7 +231,7 @@ Partial Public Class CompanyCarWindow
         ' every case, even when the dates are incomplete.
         If dpBegindatumEigendom.SelectedDate.HasValue = True AndAlso dpEinddatumEigendom.SelectedDate.HasValue = True Then
             If dpBegindatumEigendom.SelectedDate.Value < dpEinddatumEigendom.SelectedDate.Value Then
-                BerekenLooptijd(dpBegindatumEigendom.SelectedDate.Value, dpEinddatumEigendom.SelectedDate.Value, txtLooptijdEigendom_Berekening)
+                FunctiesLocal.BerekenLooptijd(dpBegindatumEigendom.SelectedDate.Value, dpEinddatumEigendom.SelectedDate.Value, txtLooptijdEigendom_Berekening)
 
             Else
                 txtLooptijdEigendom_Berekening.Text = "0"
@@ -263,7 +248,7 @@ Partial Public Class CompanyCarWindow
 
         If dpBegindatumEigendom.SelectedDate.HasValue = True AndAlso dpEinddatumEigendom.SelectedDate.HasValue = True Then
             If dpBegindatumEigendom.SelectedDate.Value < dpEinddatumEigendom.SelectedDate.Value Then
-                BerekenLooptijd(dpBegindatumEigendom.SelectedDate.Value, dpEinddatumEigendom.SelectedDate.Value, txtLooptijdEigendom_Berekening)
+                FunctiesLocal.BerekenLooptijd(dpBegindatumEigendom.SelectedDate.Value, dpEinddatumEigendom.SelectedDate.Value, txtLooptijdEigendom_Berekening)
 
             Else
                 txtLooptijdEigendom_Berekening.Text = "0"
@@ -383,7 +368,7 @@ Partial Public Class CompanyCarWindow
         System.Windows.Input.Mouse.OverrideCursor = Nothing
         Dim strURL As String = "http://www.anwb.nl/auto/koerslijst#stap1"
         If strURL <> "" Then
-            PM_ShowHelp(strURL)
+            PMmisc.PM_ShowHelp(strURL)
 
         End If
         Me.Cursor = Cursors.Arrow
@@ -403,7 +388,7 @@ Partial Public Class CompanyCarWindow
         System.Windows.Input.Mouse.OverrideCursor = Nothing
         Dim strURL As String = "http://www.belastingdienst.nl/rekenhulpen/motorrijtuigenbelasting/"
         If strURL <> "" Then
-            PM_ShowHelp(strURL)
+            PMmisc.PM_ShowHelp(strURL)
         End If
         Me.Cursor = Cursors.Arrow
         System.Windows.Input.Mouse.OverrideCursor = Nothing
@@ -639,7 +624,7 @@ Partial Public Class CompanyCarWindow
 
             ' The path is root\folder\file. For example "X:\Dossiers", "1234" and "contract.pdf"
             ' give "X:\Dossiers\1234\contract.pdf".
-            OpenPDFinExterneViewer(pub_sPersDosPad & "\" & strPersoneelsDossierPad & "\" & strBestandsnaam)
+            FunctiesLocal.OpenPDFinExterneViewer(pub_sPersDosPad & "\" & strPersoneelsDossierPad & "\" & strBestandsnaam)
 
         Catch ex As Exception
 

@@ -397,6 +397,13 @@ Partial Public Class PersonnelCardWindow
         NaamConcatenatie()
     End Sub
 
+    ''' <summary>
+    ''' Niet opgeslagen wijzigingen (zoals het adres) worden eerst aangeboden om vast te leggen; False bij Annuleren.
+    ''' </summary>
+    Private Function ActualiseerAdres() As Boolean
+        Return CheckWijzigingenJN()
+    End Function
+
     Private Sub cmdGoogle_Click(sender As Object, e As RoutedEventArgs)
         ' When ActualiseerAdres returns False, no map is opened.
         If Me.ActualiseerAdres = False Then

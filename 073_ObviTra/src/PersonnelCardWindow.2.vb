@@ -199,7 +199,7 @@ Partial Public Class PersonnelCardWindow
 
                 ' A non-manager may open only their own dossier. For anyone else the tab is
                 ' disabled and the card returns to the first tab without a message.
-                If Not BRANODEX.Services.App.PersoneelsID = txtPersoneelsId.Text Then
+                If Not App.PersoneelsID = txtPersoneelsId.Text Then
                     tbCtrl.SelectedIndex = 0
                     txtNaamPersoneel.Focus()
                     tabDossier.IsEnabled = False

@@ -351,7 +351,7 @@ Partial Public Class PersonnelCardWindow
                     End If
                     'iniset
 
-                    ConfigService.Current.SetDossier(ConfigLevel.Global, DossierType.Personnel, pub_sPersDos)
+                    ConfigService.Current.SetDossier(ConfigLevel.Global, DossierType.Personeel, pub_sPersDos)
                 Catch ex As Exception
                     PMmisc.msgBoxError("Er is een fout opgetreden bij het genereren van de root van het dossier!" & _
                                        Environment.NewLine & Environment.NewLine & _
@@ -370,7 +370,7 @@ Partial Public Class PersonnelCardWindow
                 ' Relocation: the chosen folder itself, with a trailing backslash, becomes the
                 ' root. No Personeel subfolder is added here.
                 pub_sPersDos = sISNode & "\"
-                ConfigService.Current.SetDossier(ConfigLevel.Global, DossierType.Personnel, pub_sPersDos)
+                ConfigService.Current.SetDossier(ConfigLevel.Global, DossierType.Personeel, pub_sPersDos)
                 'Vervangen door acces-techniek
                 If _database.TableExists("Systeem_Schaduw") Then
                     Try

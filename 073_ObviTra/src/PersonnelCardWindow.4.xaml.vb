@@ -77,9 +77,9 @@ Partial Public Class PersonnelCardWindow
 
         Dim oItem As Object
         For Each oItem In grdMaanden.Children
-            If TypeOf oItem Is Windows.Controls.WrapPanel Then
-                Dim MonthWrapPanel As Windows.Controls.WrapPanel
-                MonthWrapPanel = CType(oItem, Windows.Controls.WrapPanel)
+            If TypeOf oItem Is System.Windows.Controls.WrapPanel Then
+                Dim MonthWrapPanel As System.Windows.Controls.WrapPanel
+                MonthWrapPanel = CType(oItem, System.Windows.Controls.WrapPanel)
                 If MonthWrapPanel.Name = sWrapPanelName Then
                     Dim chk As CheckBox
                     For Each chk In MonthWrapPanel.Children
@@ -124,7 +124,7 @@ Partial Public Class PersonnelCardWindow
 
                             ' Foreground is set as a local value, which WPF ranks above style
                             ' setters, so the white text stays after the style below is applied.
-                            Dim frgrSolidBrush As New SolidColorBrush(Windows.Media.Colors.White)
+                            Dim frgrSolidBrush As New SolidColorBrush(System.Windows.Media.Colors.White)
                             chk.Foreground = frgrSolidBrush
 
                             ' FindResource throws if the key is not found anywhere up the resource
@@ -206,9 +206,9 @@ Partial Public Class PersonnelCardWindow
 
         Dim oItem As Object
         For Each oItem In grdMaanden.Children
-            If TypeOf oItem Is Windows.Controls.WrapPanel Then
-                Dim MonthWrapPanel As Windows.Controls.WrapPanel
-                MonthWrapPanel = CType(oItem, Windows.Controls.WrapPanel)
+            If TypeOf oItem Is System.Windows.Controls.WrapPanel Then
+                Dim MonthWrapPanel As System.Windows.Controls.WrapPanel
+                MonthWrapPanel = CType(oItem, System.Windows.Controls.WrapPanel)
                 If MonthWrapPanel.Name = sWrapPanelName Then
                     Dim chk As CheckBox
                     For Each chk In MonthWrapPanel.Children
@@ -238,7 +238,7 @@ Partial Public Class PersonnelCardWindow
 
                             If dVV + dBV + dTvT + dSV = 0 Then Continue For ' Op geen enkel moment in aanvraag!
 
-                            Dim frgrSolidBrush As New SolidColorBrush(Windows.Media.Colors.White)
+                            Dim frgrSolidBrush As New SolidColorBrush(System.Windows.Media.Colors.White)
                             chk.Foreground = frgrSolidBrush
 
                             ' Both fills set a style, so on a day marked by both, the fill that

@@ -185,7 +185,7 @@ Partial Public Class PersonnelCardWindow
 
         Try
             ' Onderhoud en Controle creëren en starten
-            Dim ONDERHOUD_THREAD As New Threading.Thread(AddressOf BG_Onderhoud)
+            Dim ONDERHOUD_THREAD As New System.Threading.Thread(AddressOf BG_Onderhoud)
             ' As a background thread it does not keep the process alive when the window closes.
             ONDERHOUD_THREAD.IsBackground = True
             ONDERHOUD_THREAD.Start()

@@ -1,6 +1,5 @@
 Partial Public Class PersonnelCardWindow
     Inherits System.Windows.Window
-    Implements System.Windows.Markup.IComponentConnector, System.Windows.Markup.IStyleConnector
 
     Friend WithEvents txtBankNummer2 As System.Windows.Controls.TextBox
 

@@ -23,7 +23,7 @@ Partial Public Class LeaveRequestWindow
     Friend WithEvents HeaderLabel11 As System.Windows.Controls.Label
 
     Private PMmisc As New Miscelaneous
-    Private ReadOnly PMFuncties As New Functies
+    Private ReadOnly PMFuncties As New BRANODEX.Functies
     Private ReadOnly FunctiesLocal As New clsFuncties
     Private PMOnderhoud As New clsOnderhoud
     Private PMverlof As New clsVerlofKaartExcel
@@ -255,7 +255,7 @@ Partial Public Class LeaveRequestWindow
         ElseIf sDag = "Sunday" Then
             sTextBoxName = "txtZo" & sEvenOneven
         End If
-        Dim bc As New Windows.Media.BrushConverter
+        Dim bc As New System.Windows.Media.BrushConverter
         For Each Child As Object In grdContractUren.Children
             If TypeOf Child Is TextBox Then
                 Dim txtBox As TextBox = CType(Child, TextBox)

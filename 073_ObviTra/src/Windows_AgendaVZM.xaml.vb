@@ -3,7 +3,6 @@ Imports System.Windows.Controls
 
 Partial Public Class LeaveRequestWindow
     Inherits Window
-    Implements System.Windows.Markup.IComponentConnector, System.Windows.Markup.IStyleConnector
 
     ''' <summary>
     ''' Loads one person's weekly planning and marks each shown day that has planned hours. Each

@@ -1,7 +1,5 @@
-<Microsoft.VisualBasic.CompilerServices.DesignerGenerated>
 Partial Public Class SickLeavePlanningWindow
     Inherits System.Windows.Window
-    Implements System.Windows.Markup.IComponentConnector, System.Windows.Markup.IStyleConnector
 
     ''' <summary>
     ''' This Boolean reads False until assigned.
@@ -404,24 +402,9 @@ Partial Public Class SickLeavePlanningWindow
     ''' parsing rule.
     ''' </summary>
     Friend WithEvents txtMaOneven As System.Windows.Controls.TextBox
-    Friend WithEvents txtZoOneven As System.Windows.Controls.TextBox
-    Friend WithEvents txtZaOneven As System.Windows.Controls.TextBox
-    Friend WithEvents txtVrOneven As System.Windows.Controls.TextBox
-    Friend WithEvents txtDoOneven As System.Windows.Controls.TextBox
-    Friend WithEvents txtWoOneven As System.Windows.Controls.TextBox
-    Friend WithEvents txtDiOneven As System.Windows.Controls.TextBox
-    ''' <summary>
-    ''' The odd-week total is also a TextBlock, so it is display-only like the even-week total.
-    ''' </summary>
-    Friend WithEvents txtTotaalWerkweekOneven As System.Windows.Controls.TextBlock
-    Friend WithEvents txtFunctie_Copy As System.Windows.Controls.TextBlock
-    Friend WithEvents txtFunctie_Copy1 As System.Windows.Controls.TextBlock
-    Friend WithEvents lblInfotekst As System.Windows.Controls.TextBlock
-    Friend WithEvents lblInfo As System.Windows.Controls.TextBlock
 
     ''' <summary>
     ''' This flag is False until set. In the usual WPF pattern, InitializeComponent checks it so
     ''' that the XAML is loaded into a given instance only once.
     ''' </summary>
-    Private _contentLoaded As Boolean
 End Class

@@ -558,56 +558,5 @@ Partial Public Class ChecklistWindow
     Friend WithEvents chkMa1125 As CheckBox
     Friend WithEvents chkMa1126 As CheckBox
 
-    Friend WithEvents lblVirtueelSaldoHuidigJaar As TextBlock
-    ''' <summary>
-    ''' The names of these two ListViews differ only by a trailing n, so check which one a change is
-    ''' meant for.
-    ''' </summary>
-    Friend WithEvents lvwVerlofAanvraag As ListView
-    Friend WithEvents lvwVerlofAanvragen As ListView
-    Friend WithEvents lblVerlofverantwoordelijke_Copy1 As TextBlock
-    ''' <summary>
-    ''' WPF radio buttons exclude each other only when they share a parent panel or a GroupName.
-    ''' Keep this pair in one group, otherwise both can be checked at once.
-    ''' </summary>
-    Friend WithEvents optGoedkeuren As RadioButton
-    Friend WithEvents optAfwijzen As RadioButton
-    ''' <summary>
-    ''' This pair follows the same grouping rule as the one above. It must not share a group with
-    ''' the other pair, or choosing an option here would clear that pair's choice.
-    ''' </summary>
-    Friend WithEvents optAlleUren As RadioButton
-    Friend WithEvents optVerlofUren As RadioButton
-    Friend WithEvents txtWeekInfo_Copy As TextBlock
-    Friend WithEvents txtOmschrijving As TextBox
-    Friend WithEvents grdContractUren As Grid
-    Friend WithEvents txtWeekInfo As TextBlock
-    ''' <summary>
-    ''' Seven weekly hour inputs form one set, and a second set of seven follows below. Each set has
-    ''' its own total, declared as a TextBlock, so the total is shown but cannot be typed into.
-    ''' </summary>
-    Friend WithEvents txtMaEven As TextBox
-    Friend WithEvents txtZoEven As TextBox
-    Friend WithEvents txtZaEven As TextBox
-    Friend WithEvents txtVrEven As TextBox
-    Friend WithEvents txtDoEven As TextBox
-    Friend WithEvents txtWoEven As TextBox
-    Friend WithEvents txtDiEven As TextBox
-    Friend WithEvents txtInfoTekst_Copy26 As TextBlock
-    ''' <summary>
-    ''' This total belongs to the set of seven inputs whose names end in Even. The total for the set
-    ''' ending in Oneven is declared separately, after that set's inputs.
-    ''' </summary>
-    Friend WithEvents txtTotaalWerkweekEven As TextBlock
-    Friend WithEvents txtMaOneven As TextBox
-    Friend WithEvents txtZoOneven As TextBox
-    Friend WithEvents txtZaOneven As TextBox
-    Friend WithEvents txtVrOneven As TextBox
-    Friend WithEvents txtDoOneven As TextBox
-    Friend WithEvents txtWoOneven As TextBox
-    Friend WithEvents txtDiOneven As TextBox
-    Friend WithEvents txtTotaalWerkweekOneven As TextBlock
-    Friend WithEvents txtFunctie_Copy As TextBlock
-    Friend WithEvents txtFunctie_Copy1 As TextBlock
 
 End Class

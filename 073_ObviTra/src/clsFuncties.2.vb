@@ -102,6 +102,88 @@ Public Class clsFuncties
         Return False
     End Function
 
+#Region "Excel"
+    ''' <summary>
+    ''' Zet de tabel als HTML-tabel in een .xls-bestand in de tijdelijke map en opent dat met Excel.
+    ''' Een lege tabel levert niets op.
+    ''' </summary>
+    Public Sub Create__Excel_Stream(dt As DataTable)
+        If dt.Rows.Count = 0 Then Exit Sub
+        Try
+            Dim dg As New System.Web.UI.WebControls.DataGrid
+            dg.HeaderStyle.Font.Bold = True
+            dg.DataSource = dt
+            dg.DataBind()
+            Dim d As String = DateTime.Now.ToShortDateString().Replace("/", "-").Replace("\", "-")
+            Dim sFileName As String = Path.Combine(ConfigService.Current.TempPath, "Export" & "_" & d & ".xls")
+            Using sw As New StreamWriter(sFileName)
+                Using hw As New System.Web.UI.HtmlTextWriter(sw)
+                    dg.RenderControl(hw)
+                End Using
+            End Using
+            Dim oProcess As New Process()
+            oProcess.StartInfo.FileName = sFileName
+            Try
+                oProcess.Start()
+            Catch ex As Exception
+                PMmisc.msgBoxError("Fout bij openen van bestand." & System.Environment.NewLine & System.Environment.NewLine & ".NET foutmelding: " & ex.Message, ex.Message, Nothing)
+            End Try
+        Catch ex As Exception
+            PMmisc.msgBoxError("Fout bij genereren van Excelbestand." & System.Environment.NewLine & System.Environment.NewLine & ".NET foutmelding: " & ex.Message, ex.Message, Nothing)
+        End Try
+    End Sub
+#End Region
+
+#Region "MailMerge"
+    ''' <summary>
+    ''' De aangevinkte regels van de personeelslijst, zonder de kolom Aangevinkt.
+    ''' </summary>
+    Public Shared Function GeselecteerdPersoneel(dtPersoneel As DataTable) As DataTable
+        Dim dt As DataTable = dtPersoneel.Clone()
+        For Each row As DataRow In dtPersoneel.Select("Aangevinkt=True")
+            dt.ImportRow(row)
+        Next
+        dt.Columns.Remove("Aangevinkt")
+        Return dt
+    End Function
+
+    ''' <summary>
+    ''' Een regel per kind van een aangevinkt personeelslid: de kolommen van het kind, gevolgd door naam, aanhef en
+    ''' postadres van de ouder.
+    ''' </summary>
+    Public Shared Function KinderenVanSelectie(dtKinderen As DataTable, dtPersoneel As DataTable) As DataTable
+        Dim sOuder() As String = {"NaamPersoneel", "Aanhef", "PersoneelPostadres", "PersoneelPostadresPostcode", "PersoneelPostadresPlaats"}
+        Dim dt As DataTable = dtKinderen.Clone()
+        For Each sKolom As String In sOuder
+            If Not dt.Columns.Contains(sKolom) Then dt.Columns.Add(sKolom)
+        Next
+        For Each rowKind As DataRow In dtKinderen.Rows
+            For Each rowOuder As DataRow In dtPersoneel.Select("Aangevinkt=True And PersoonID=" & CInt(rowKind("PersoonID")))
+                Dim row As DataRow = dt.Rows.Add(rowKind.ItemArray)
+                For Each sKolom As String In sOuder
+                    row(sKolom) = rowOuder(sKolom)
+                Next
+            Next
+        Next
+        Return dt
+    End Function
+
+    ''' <summary>
+    ''' Schrijft de tabel als csv-bronbestand voor Word MailMerge: een kopregel met de kolomnamen (de samenvoegvelden)
+    ''' en een regel per rij; waarden met een komma, aanhalingsteken of regeleinde staan tussen aanhalingstekens.
+    ''' </summary>
+    Public Shared Sub SchrijfMailMergeBron(dt As DataTable, sBestand As String)
+        Dim Veld = Function(sWaarde As String) If(sWaarde.IndexOfAny({","c, """"c, ControlChars.Cr, ControlChars.Lf}) >= 0, """" & sWaarde.Replace("""", """""") & """", sWaarde)
+        Using writer As New StreamWriter(sBestand, False)
+            writer.WriteLine(String.Join(",", dt.Columns.Cast(Of DataColumn).Select(Function(c) Veld(c.ColumnName))))
+            For Each row As DataRow In dt.Rows
+                writer.WriteLine(String.Join(",", row.ItemArray.Select(Function(v) If(TypeOf v Is Date, CDate(v).ToString("d-M-yyyy"), Veld(v.ToString)))))
+            Next
+        End Using
+    End Sub
+
+#End Region
+
 #Region "Personeelsdossier"
     Public Sub OpenPDFinExterneViewer(sPath As String)
         If sPath <> "" Then

@@ -477,7 +477,7 @@ Public Class clsOnderhoud
             sSQL = "ALTER TABLE [dbo].[tblPersoneelEigen] DROP COLUMN [PostPlaats]"
             PMdbConnClone1.ExecSQL(sSQL)
             If PMdbConnClone1.ErrorCount > 0 Then
-                Dim dr As DataRow = PMdbConnClone1.GetErrorText(1)
+                Dim dr As String = PMdbConnClone1.GetErrorText(1)
             End If
         End If
 
@@ -880,7 +880,7 @@ Public Class clsOnderhoud
             PMdbConnClone1.ExecSQL(sSQL)
 
             If PMdbConnClone1.ErrorCount > 0 Then
-                Dim dr As DataRow = PMdbConnClone1.GetErrorText(1)
+                Dim dr As String = PMdbConnClone1.GetErrorText(1)
             End If
 
             ' Each assignment needs a person, an item and an Uitleendatum; both foreign keys are
@@ -1046,7 +1046,7 @@ Public Class clsOnderhoud
             PMdbConnClone1.ExecSQL(sSQL)
 
             If PMdbConnClone1.ErrorCount > 0 Then
-                Dim dr As DataRow = PMdbConnClone1.GetErrorText(1)
+                Dim dr As String = PMdbConnClone1.GetErrorText(1)
             End If
         End If
 
@@ -1159,7 +1159,7 @@ Public Class clsOnderhoud
 
 
             If PMdbConnClone1.ErrorCount > 0 Then
-                Dim dr As DataRow = PMdbConnClone1.GetErrorText(1)
+                Dim dr As String = PMdbConnClone1.GetErrorText(1)
             End If
         End If
 
@@ -1266,7 +1266,7 @@ Public Class clsOnderhoud
         End If
 
         If PMdbConnClone1.ErrorCount > 0 Then
-            dr = PMdbConnClone1.GetErrorText(1)
+            Dim sFout As String = PMdbConnClone1.GetErrorText(1)
         End If
     End Sub
     ''' <summary>

@@ -42,27 +42,12 @@ Partial Public Class LeaveRequestWindow
     Friend WithEvents LeaveLabel12 As Label
     Friend WithEvents txtWeekInfo_Copy2 As TextBlock
     Friend WithEvents txtVerlofInfo As TextBlock
-    ''' <summary>
-    ''' Only one of these RadioButtons can be checked at a time if they share a parent panel or a
-    ''' GroupName. This declaration does not group them.
-    ''' </summary>
-    Friend WithEvents optVV As RadioButton
-    Friend WithEvents optBV As RadioButton
-    Friend WithEvents optATV As RadioButton
-    Friend WithEvents optSV As RadioButton
-    Friend WithEvents cmdAanvragen As Button
     Friend WithEvents lblVerlofVan As TextBlock
     Friend WithEvents chkPostPeriodeJN As CheckBox
-    Friend WithEvents tabCtrl As TabControl
     Friend WithEvents tabJaar1 As TabItem
-    Friend WithEvents lvwVerlofAanvraagJaar1 As ListView
     Friend WithEvents colSaldo As GridViewColumn
     Friend WithEvents celAanvragenJaar1 As GridViewColumn
-    Friend WithEvents lblVerlofType As TextBlock
-    Friend WithEvents lblRechtHuidigJaar1 As TextBlock
     Friend WithEvents lblSaldoHuidigJaar1 As TextBlock
-    Friend WithEvents lblUrenInAanvraagJaar1 As TextBlock
-    Friend WithEvents lblSaldoVirtueelJaar1 As TextBlock
     Friend WithEvents lblJaar1 As TextBlock
     Friend WithEvents lblOpgenomenHuidigJaar1 As TextBlock
     Friend WithEvents lbGeplandHuidigJaar1 As TextBlock
@@ -72,12 +57,8 @@ Partial Public Class LeaveRequestWindow
     ''' counterpart.
     ''' </summary>
     Friend WithEvents tabJaar2 As TabItem
-    Friend WithEvents lvwVerlofAanvraagJaar2 As ListView
     Friend WithEvents celAanvragenJaar2 As GridViewColumn
-    Friend WithEvents lblRechtHuidigJaar2 As TextBlock
     Friend WithEvents lblSaldoHuidigJaar2 As TextBlock
-    Friend WithEvents lblUrenInAanvraagJaar2 As TextBlock
-    Friend WithEvents lblSaldoVirtueelJaar2 As TextBlock
     Friend WithEvents lblJaar2 As TextBlock
     Friend WithEvents lblOpgenomenHuidigJaar2 As TextBlock
     Friend WithEvents lbGeplandHuidigJaar2 As TextBlock

@@ -204,7 +204,7 @@ Public Class DepartmentsWindow
                                 ' Uitzondering is Afdelingshoofd. Dit mag leeg zijn
                                 If PMcol.ColumnName <> "Afdelingshoofd" Then
 
-                                    PMmisc.msgBoxError("U kunt geen lege afdelingsnaam opslaan!", , Me)
+                                    PMmisc.msgBoxError("U kunt geen lege afdelingsnaam opslaan!", "", Me)
                                     ' Exit Try leaves the loop at once. Rows handled earlier in
                                     ' this loop are already written, and AcceptChanges and the
                                     ' reload are skipped, so the table keeps its pending changes.
@@ -226,7 +226,7 @@ Public Class DepartmentsWindow
                         Dim sSQLError As String = PMdb.GetErrorText(1)
                         PMmisc.msgBoxError("Er is een fout opgetreden bij het wegschrijven naar SQL Server!" & Environment.NewLine & Environment.NewLine & _
                                        "De gewijzigde gegevens zijn NIET opgeslagen. Probeert u het nog een keer of neem contact op met de systeembeheerder." & Environment.NewLine & Environment.NewLine & _
-                                       "SQL Server foutmelding: " & sSQLError, , Me)
+                                       "SQL Server foutmelding: " & sSQLError, sSQLError, Me)
                         Exit Try
                     End If
                 End If
@@ -247,7 +247,7 @@ Public Class DepartmentsWindow
                                 ' Uitzondering is Afdelingshoofd. Dit mag leeg zijn
                                 If PMcol.ColumnName <> "Afdelingshoofd" Then
 
-                                    PMmisc.msgBoxError("U kunt geen lege afdelingsnaam opslaan!", , Me)
+                                    PMmisc.msgBoxError("U kunt geen lege afdelingsnaam opslaan!", "", Me)
                                     Exit Try
 
                                 End If
@@ -265,7 +265,7 @@ Public Class DepartmentsWindow
                         Dim sSQLError As String = PMdb.GetErrorText(1)
                         PMmisc.msgBoxError("Er is een fout opgetreden bij het wegschrijven naar SQL Server!" & Environment.NewLine & Environment.NewLine & _
                                        "De gewijzigde gegevens zijn NIET opgeslagen. Probeert u het nog een keer of neem contact op met de systeembeheerder." & Environment.NewLine & Environment.NewLine & _
-                                       "SQL Server foutmelding: " & sSQLError, , Me)
+                                       "SQL Server foutmelding: " & sSQLError, sSQLError, Me)
                         Exit Try
                     End If
 

@@ -143,8 +143,8 @@ Partial Public Class SickLeavePlanningWindow
             Me.Title = "Ziekmelding(en) intrekken"
             dHeader.Title = "Ziekmelding(en) intrekken"
             cmdAanvragen.Content = "Intrekken bevestigen"
-            lblInfo.Visibility = Windows.Visibility.Visible
-            lblInfotekst.Visibility = Windows.Visibility.Hidden
+            lblInfo.Visibility = System.Windows.Visibility.Visible
+            lblInfotekst.Visibility = System.Windows.Visibility.Hidden
         End If
 
         If pub_bIsPlanningVerwijderenJN = False Then
@@ -461,8 +461,8 @@ Partial Public Class SickLeavePlanningWindow
                     pub_iJaar2 = pub_iJaar
 
                     If pub_iJaar2 = pub_iJaar1 Then
-                        tabJaar2.Visibility = Windows.Visibility.Hidden
-                    Else : tabJaar2.Visibility = Windows.Visibility.Visible
+                        tabJaar2.Visibility = System.Windows.Visibility.Hidden
+                    Else : tabJaar2.Visibility = System.Windows.Visibility.Visible
                     End If
                 End If
                 Dim myDag As String = ""

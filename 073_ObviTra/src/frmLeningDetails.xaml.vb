@@ -82,23 +82,7 @@ Partial Public Class LoanDetailsWindow
 
     Private Sub imgKlantZoeken_MouseLeftButtonDown(ByVal sender As Object, ByVal e As MouseButtonEventArgs)
         Try
-            Dim frmZoekRelatie As New BRANODEX.CompositeControls.ZoekRelatie
-
-            frmZoekRelatie.IsParticulier = False
-            frmZoekRelatie.IsOrganisatie = True
-
-            frmZoekRelatie.IsKlantFilterEnabled = False
-            frmZoekRelatie.IsKlantsoortFilterEnabled = True
-            frmZoekRelatie.IsKvkFilterEnabled = False
-            frmZoekRelatie.IsLeverancierFilterEnabled = False
-            frmZoekRelatie.IsAdviseurFilterEnabled = False
-            frmZoekRelatie.IsProspectFilterEnabled = False
-            frmZoekRelatie.IsOverigeFilterEnabled = True
-            frmZoekRelatie.RelatieType = BRANODEX.Domain.RelatieType.OverigeRelatie
-            frmZoekRelatie.IsUwvFilterEnabled = False
-            frmZoekRelatie.IsBelastingdienstFilterEnabled = False
-
-            frmZoekRelatie.IsActief = True
+            Dim frmZoekRelatie As New BRANODEX.CompositeControls.ZoekRelatie(New BRANODEX.CompositeControls.ZoekRelatieFilter With {.IsOverigeOn = True})
             frmZoekRelatie.ShowInTaskbar = False
 
             Try

@@ -271,7 +271,7 @@ Partial Public Class LoansWindow
     End Sub
 
     Private Sub cmdExcelStream_Click(sender As Object, e As RoutedEventArgs)
-        Create__Excel_Stream(PMdtgegevens)
+        FunctiesLocal.Create__Excel_Stream(PMdtgegevens)
     End Sub
 
 #End Region

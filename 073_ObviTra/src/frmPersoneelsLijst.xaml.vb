@@ -183,6 +183,14 @@ Partial Public Class PersoneelsLijst
         End If
     End Sub
 
+    Private Sub cmdExcel_Click(sender As Object, e As RoutedEventArgs)
+        ' De getoonde lijst, zonder de foto's, naar Excel.
+        If PMdt Is Nothing Then Exit Sub
+        Dim dtExport As DataTable = PMdt.Copy
+        If dtExport.Columns.Contains("foto") Then dtExport.Columns.Remove("foto")
+        Call New clsFuncties().Create__Excel_Stream(dtExport)
+    End Sub
+
     Private Sub imgPersoneel_MouseLeftButtonDown(sender As Object, e As Input.MouseButtonEventArgs)
         PopupFoto.Placement = PlacementMode.Mouse
         PopupFoto.IsOpen = True

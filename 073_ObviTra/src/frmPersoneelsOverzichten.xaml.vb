@@ -30,7 +30,7 @@ Partial Public Class PersoneelsOverzichtenWindow
     Dim PMdtPersoneelTab1 As DataTable = Nothing
 
     Private PMfoto As New clsFotoos
-    Private ReadOnly PMFuncties As New Functies
+    Private ReadOnly PMFuncties As New BRANODEX.Functies
 
     Dim PMXL As New clsVerlofKaartExcel
 

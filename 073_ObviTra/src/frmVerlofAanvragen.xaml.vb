@@ -5,7 +5,6 @@ Imports PM.DomainModel.Modules.Shared
 Imports PM.ModuleShared
 Imports PM.TextBoxFormatting
 
-<Microsoft.VisualBasic.CompilerServices.DesignerGenerated>
 Partial Public Class LeaveRequestWindow
     Inherits System.Windows.Window
 

@@ -9,8 +9,8 @@ Imports BRANODEX.Configuration
 
 Class VerzekeringDetailsForm
 
-    Private PMdb As PM.DataBase = Nothing
-    Private ReadOnly PMmisc As New PM.Miscelaneous
+    Private PMdb As BRANODEX.DataBase = Nothing
+    Private ReadOnly PMmisc As New BRANODEX.Miscelaneous
     Private ReadOnly FunctiesLocal As New clsFuncties
 
     Private PMdtVerzekeringgegevens As New DataTable
@@ -34,7 +34,7 @@ Class VerzekeringDetailsForm
 
         InitializeComponent()
 
-        PMdb = New PM.DataBase(ConfigService.Current.OdbcConnectionString)
+        PMdb = New BRANODEX.DataBase(ConfigService.Current.OdbcConnectionString)
         pub_sDigDos = ConfigService.Current.DigitaalDossier
 
         Me.Cursor = Cursors.Arrow
@@ -94,20 +94,7 @@ Class VerzekeringDetailsForm
 
         Try
 
-            Dim zRelatie As New PM.CompositeControls.ZoekRelatie With {
-                .IsParticulier = False,
-                .IsOrganisatie = True,
-                .IsKlantFilterEnabled = False,
-                .IsKlantsoortFilterEnabled = True,
-                .IsKvkFilterEnabled = False,
-                .IsLeverancierFilterEnabled = False,
-                .IsAdviseurFilterEnabled = False,
-                .IsProspectFilterEnabled = False,
-                .IsOverigeFilterEnabled = True,
-                .RelatieType = RelatieType.Overig,
-                .IsUwvFilterEnabled = False,
-                .IsBelastingdienstFilterEnabled = False,
-                .IsActief = True,
+            Dim zRelatie As New BRANODEX.CompositeControls.ZoekRelatie(New BRANODEX.CompositeControls.ZoekRelatieFilter With {.IsOverigeOn = True}) With {
                 .ShowInTaskbar = False
             }
 
@@ -120,7 +107,7 @@ Class VerzekeringDetailsForm
                 Mouse.OverrideCursor = Nothing
 
                 LoggingService.Current.Log(ex2)
-                PM.CompositeControls.Show.Dialog.Error("Er is een systeemfout opgetreden.", ex2.ToString, Nothing)
+                BRANODEX.CompositeControls.Show.Dialog.Error("Er is een systeemfout opgetreden.", ex2.ToString, Nothing)
 
             Catch ex As Exception
 

@@ -274,7 +274,7 @@ Public Class InsuranceWindow
 
     Private Sub cmdExcelStream_Click(sender As Object, e As RoutedEventArgs)
         ' Gets the whole table rather than its filtered DefaultView.
-        Call Create__Excel_Stream(PMdtgegevens)
+        Call FunctiesLocal.Create__Excel_Stream(PMdtgegevens)
     End Sub
 #End Region
 

@@ -2,10 +2,8 @@ Imports System.Windows
 Imports System.Windows.Controls
 Imports BRANODEX
 
-<Microsoft.VisualBasic.CompilerServices.DesignerGenerated>
 Partial Public Class PersonnelCardWindow
     Inherits Window
-    Implements System.Windows.Markup.IComponentConnector, System.Windows.Markup.IStyleConnector
 
     ''' <summary>
     ''' The Friend WithEvents fields below are filled when the XAML loader calls
@@ -53,7 +51,7 @@ Partial Public Class PersonnelCardWindow
     ''' </summary>
     Friend WithEvents frmPersoneelsKaart As PersonnelCardWindow
     Friend WithEvents LayoutRoot As System.Windows.Controls.Grid
-    Friend WithEvents frmHeader As BRANODEX.CompositeControls.WindowHeader
+    Friend WithEvents frmHeader As BRANODEX.WindowHeader
     Friend WithEvents mnuBeheer As System.Windows.Controls.MenuItem
     Friend WithEvents mnuGebruikers As System.Windows.Controls.MenuItem
     Friend WithEvents mnuToewijzingBedrijfsmiddelen As System.Windows.Controls.MenuItem
@@ -105,13 +103,6 @@ Partial Public Class PersonnelCardWindow
     Friend WithEvents txtTab1LabelID1 As System.Windows.Controls.TextBlock
     Friend WithEvents txtMelding As System.Windows.Controls.TextBox
     Friend WithEvents cmdResetVerlofcodes As System.Windows.Controls.Button
-    ''' <summary>
-    ''' Same separate visual tree as the other popups: reach txtMapNaam and cmdMapBevestigen through
-    ''' their fields.
-    ''' </summary>
-    Friend WithEvents PopupNieuweMap As System.Windows.Controls.Primitives.Popup
-    Friend WithEvents cmdMapBevestigen As System.Windows.Controls.Button
-    Friend WithEvents txtMapNaam As System.Windows.Controls.TextBox
     Friend WithEvents PopupLocatiePersDossier As System.Windows.Controls.Primitives.Popup
     Friend WithEvents OuterBorder_Copy4 As System.Windows.Controls.Border
     Friend WithEvents txtTab1LabelID3 As System.Windows.Controls.TextBlock
@@ -123,16 +114,10 @@ Partial Public Class PersonnelCardWindow
     Friend WithEvents PopupFoto As System.Windows.Controls.Primitives.Popup
     Friend WithEvents imgPhotoLarge As System.Windows.Controls.Image
     Friend WithEvents grdMain As System.Windows.Controls.Grid
-    ''' <summary>
-    ''' A TabControl's SelectedIndex follows the order of its items. Code that selects tabs by index
-    ''' depends on tabNAW through tabDossier keeping their current order.
-    ''' </summary>
-    Friend WithEvents tbCtrl As System.Windows.Controls.TabControl
     Friend WithEvents tabNAW As System.Windows.Controls.TabItem
     Friend WithEvents grdTabNAW As System.Windows.Controls.Grid
     Friend WithEvents lblFoto As System.Windows.Controls.TextBlock
     Friend WithEvents recFoto As System.Windows.Shapes.Rectangle
-    Friend WithEvents txtNaamPersoneel As System.Windows.Controls.TextBox
     Friend WithEvents cmbVoorvoegsels As System.Windows.Controls.ComboBox
     Friend WithEvents txtVoorletters As System.Windows.Controls.TextBox
     Friend WithEvents txtVoornamen As System.Windows.Controls.TextBox
@@ -177,7 +162,6 @@ Partial Public Class PersonnelCardWindow
     Friend WithEvents txtInfoTekst_Copy11 As System.Windows.Controls.TextBlock
     Friend WithEvents txtInfoTekst_Copy12 As System.Windows.Controls.TextBlock
     Friend WithEvents txtInfoTekst_Copy15 As System.Windows.Controls.TextBlock
-    Friend WithEvents txtPersoonID As System.Windows.Controls.TextBox
     Friend WithEvents lblOverlijdensDatum As System.Windows.Controls.TextBlock
     Friend WithEvents txtInfoTekst_Copy37 As System.Windows.Controls.TextBlock
     Friend WithEvents txtInfoTekst_Copy41 As System.Windows.Controls.TextBlock
@@ -309,9 +293,7 @@ Partial Public Class PersonnelCardWindow
     Friend WithEvents lblSVVhuidigVirtueel As System.Windows.Controls.TextBlock
     Friend WithEvents lblSATVhuidigVirtueel As System.Windows.Controls.TextBlock
     Friend WithEvents lblSSVhuidigVirtueel As System.Windows.Controls.TextBlock
-    Friend WithEvents cmbVerlofVerantw As BRANODEX.Controls.FilteredComboBox
     Friend WithEvents txtInfoTekst_Copy35 As System.Windows.Controls.TextBlock
-    Friend WithEvents lvwVerlofAanvragen As SortableWPFGridView.SortableListView
     Friend WithEvents grdMaanden As System.Windows.Controls.Grid
     ''' <summary>
     ''' Each of the three month panels is followed by 42 check box fields. Laid out seven to a row,
@@ -461,7 +443,6 @@ Partial Public Class PersonnelCardWindow
     Friend WithEvents chkMaMid41 As System.Windows.Controls.CheckBox
     Friend WithEvents chkMaMid42 As System.Windows.Controls.CheckBox
     Friend WithEvents cmbMaanden As System.Windows.Controls.ComboBox
-    Friend WithEvents cmbJaren As BRANODEX.Controls.FilteredComboBox
     Friend WithEvents cmdVorigeMaand As System.Windows.Controls.Button
     Friend WithEvents cmdVolgendeMaand As System.Windows.Controls.Button
     ''' <summary>
@@ -472,17 +453,6 @@ Partial Public Class PersonnelCardWindow
     Friend WithEvents lblMaandMidden As System.Windows.Controls.Label
     Friend WithEvents lblMaandRechts As System.Windows.Controls.Label
     ''' <summary>
-    ''' optAlleVerlofTypen through optZV and optPlanning through optAlles1 act as two independent
-    ''' filters only if each set has its own parent panel or GroupName. If they share one, selecting
-    ''' a status clears the leave type.
-    ''' </summary>
-    Friend WithEvents optAlleVerlofTypen As System.Windows.Controls.RadioButton
-    Friend WithEvents optVV As System.Windows.Controls.RadioButton
-    Friend WithEvents optBV As System.Windows.Controls.RadioButton
-    Friend WithEvents optATV As System.Windows.Controls.RadioButton
-    Friend WithEvents optSV As System.Windows.Controls.RadioButton
-    Friend WithEvents optZV As System.Windows.Controls.RadioButton
-    ''' <summary>
     ''' The second filter set starts here. Its independence from the set above depends on the same
     ''' grouping rule.
     ''' </summary>
@@ -492,7 +462,6 @@ Partial Public Class PersonnelCardWindow
     Friend WithEvents optAlles1 As System.Windows.Controls.RadioButton
     Friend WithEvents txtWeekInfo_Copy1 As System.Windows.Controls.TextBlock
     Friend WithEvents txtWeekInfo_Copy2 As System.Windows.Controls.TextBlock
-    Friend WithEvents cmdExcel As System.Windows.Controls.Button
     Friend WithEvents txtWeekInfo_Copy As System.Windows.Controls.TextBlock
     Friend WithEvents cmdVerlofAanvragen As BRANODEX.Controls.LinkButton
     Friend WithEvents cmdVerlofPlannen As BRANODEX.Controls.LinkButton
@@ -503,7 +472,6 @@ Partial Public Class PersonnelCardWindow
     Friend WithEvents cmdZiekmeldingPlanningVerwijderen As BRANODEX.Controls.LinkButton
     Friend WithEvents tabDossier As System.Windows.Controls.TabItem
     Friend WithEvents grdDossier As System.Windows.Controls.Grid
-    Friend WithEvents tvPersDossier As System.Windows.Controls.TreeView
     Friend WithEvents txtOnderwerp As System.Windows.Controls.TextBox
     Friend WithEvents txtInfoTekst_Copy10 As System.Windows.Controls.TextBlock
     Friend WithEvents dpDatumRegistratie As BRANODEX.DatePicker
@@ -543,5 +511,4 @@ Partial Public Class PersonnelCardWindow
     Friend WithEvents txtInfoTekst_Copy22 As System.Windows.Controls.TextBlock
     Friend WithEvents cmdOpslaanFTE As System.Windows.Controls.Button
 
-    Private _contentLoaded As Boolean
 End Class

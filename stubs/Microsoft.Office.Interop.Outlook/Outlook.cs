@@ -4,6 +4,8 @@
 // SaveAs writes a mail (attachments included) to a file of its own, which CreateItemFromTemplate reads;
 // the session's accounts are the SMTP addresses listed in accounts.txt of the store folder.
 // Collections that Outlook numbers from 1 (Accounts, Attachments, Recipients) are indexed from 1 here too.
+// OutlookProfile.cs adds the profile that an Application's Session holds in memory (stores, folders, address book,
+// categories, windows).
 using System;
 using System.Collections.Generic;
 using System.IO;
@@ -12,11 +14,11 @@ using System.Text;
 
 namespace Microsoft.Office.Interop.Outlook
 {
-    public enum OlItemType { olMailItem = 0 }
+    public enum OlItemType { olMailItem = 0, olContactItem = 2 }
 
     public enum OlImportance { olImportanceLow = 0, olImportanceNormal = 1, olImportanceHigh = 2 }
 
-    public enum OlDefaultFolders { olFolderOutbox = 4, olFolderSentMail = 5, olFolderInbox = 6 }
+    public enum OlDefaultFolders { olFolderOutbox = 4, olFolderSentMail = 5, olFolderInbox = 6, olFolderContacts = 10 }
 
     public enum OlSaveAsType { olTXT = 0, olMSG = 3 }
 
@@ -29,26 +31,26 @@ namespace Microsoft.Office.Interop.Outlook
     public enum OlMailRecipientType { olOriginator = 0, olTo = 1, olCC = 2, olBCC = 3 }
 
     // MAPI properties of an item, kept by schema name.
-    public class PropertyAccessor
+    public partial class PropertyAccessor
     {
         private readonly Dictionary<string, object> properties = new Dictionary<string, object>();
         public dynamic GetProperty(string SchemaName) { object value; return properties.TryGetValue(SchemaName, out value) ? value : null; }
         public void SetProperty(string SchemaName, object Value) { properties[SchemaName] = Value; }
     }
 
-    public class MAPIFolder
+    public partial class MAPIFolder
     {
         internal MAPIFolder(OlDefaultFolders folder) { Name = folder.ToString(); }
         public string Name { get; }
     }
 
     // The accounts of the session: one SMTP address a line in accounts.txt of the store folder.
-    public class Account
+    public partial class Account
     {
         internal Account(string smtpAddress) { SmtpAddress = smtpAddress; }
         public string SmtpAddress { get; }
         public string DisplayName { get { return SmtpAddress; } }
-        public Recipient CurrentUser { get { return new Recipient(SmtpAddress); } }
+        public Recipient CurrentUser { get { return user ?? new Recipient(SmtpAddress); } }
     }
 
     public class Accounts : List<Account>
@@ -70,23 +72,23 @@ namespace Microsoft.Office.Interop.Outlook
         public ExchangeUser GetExchangeUser() { return null; }
     }
 
-    public class Recipient
+    public partial class Recipient
     {
         public Recipient() { }
-        internal Recipient(string name) { Name = name; Type = (int)OlMailRecipientType.olTo; }
+        internal Recipient(string name) { Name = name; Type = (int)OlMailRecipientType.olTo; if (name != null && name.Contains("@")) UseSmtpAddress(name); }
         public AddressEntry AddressEntry { get; } = new AddressEntry();
         public string Name { get; internal set; }
         public int Type { get; set; }
         public PropertyAccessor PropertyAccessor { get; } = new PropertyAccessor();
 
         // An SMTP address resolves; other names need an address book, which is not here.
-        public bool Resolve() { return Name != null && Name.Contains("@"); }
+        public bool Resolve() { return ResolveFromAddressBook() || Name != null && Name.Contains("@"); }
     }
 
-    public class Recipients : List<Recipient>
+    public partial class Recipients : List<Recipient>
     {
         public new Recipient this[int index] { get { return base[index - 1]; } }
-        public Recipient Add(string Name) { var recipient = new Recipient(Name); base.Add(recipient); return recipient; }
+        public Recipient Add(string Name) { var recipient = new Recipient(Name) { session = session }; base.Add(recipient); return recipient; }
         public void Remove(int Index) { RemoveAt(Index - 1); }
     }
 
@@ -109,7 +111,7 @@ namespace Microsoft.Office.Interop.Outlook
         public void SaveAsFile(string Path) { System.IO.File.Copy(PathName, Path, true); }
     }
 
-    public interface MailItem
+    public partial interface MailItem
     {
         string EntryID { get; }
         string To { get; set; }
@@ -156,16 +158,16 @@ namespace Microsoft.Office.Interop.Outlook
         public void Remove(int Index) { RemoveAt(Index - 1); }
     }
 
-    public class NameSpace
+    public partial class NameSpace
     {
         public object GetItemFromID(string EntryIDItem, object EntryIDStore = null)
         {
             string file = Path.Combine(Application.StorePath, EntryIDItem + ".eml");
             if (!System.IO.File.Exists(file)) throw new COMException("The item does not exist.");
-            return StoredMail.Read(EntryIDItem, file);
+            return StoredMail.Read(EntryIDItem, file).In(this);
         }
 
-        public MAPIFolder GetDefaultFolder(OlDefaultFolders FolderType) { return new MAPIFolder(FolderType); }
+        public MAPIFolder GetDefaultFolder(OlDefaultFolders FolderType) { return DefaultStore.GetDefaultFolder(FolderType); }
 
         public Accounts Accounts
         {
@@ -176,6 +178,7 @@ namespace Microsoft.Office.Interop.Outlook
                 if (System.IO.File.Exists(file))
                     foreach (string line in System.IO.File.ReadAllLines(file))
                         if (line.Trim().Length > 0) accounts.Add(new Account(line.Trim()));
+                accounts.AddRange(profileAccounts);
                 return accounts;
             }
         }
@@ -184,7 +187,7 @@ namespace Microsoft.Office.Interop.Outlook
     }
 
     [ProgId("Outlook.Application")]
-    public class Application
+    public partial class Application
     {
         internal static string StorePath
         {
@@ -199,28 +202,28 @@ namespace Microsoft.Office.Interop.Outlook
 
         public object CreateItem(OlItemType ItemType)
         {
-            return new StoredMail(Guid.NewGuid().ToString("N"));
+            return new StoredMail(Guid.NewGuid().ToString("N")).In(Session);
         }
 
         public NameSpace GetNamespace(string Type)
         {
-            return new NameSpace();
+            return Session;
         }
 
-        public NameSpace Session { get { return new NameSpace(); } }
+        public NameSpace Session { get { return session ?? (session = new NameSpace { Application = this }); } }
 
         // A mail saved before (SaveAs) or a template in the same form; the new item has an EntryID of its own.
         public dynamic CreateItemFromTemplate(string TemplatePath, object InFolder = null)
         {
             if (!System.IO.File.Exists(TemplatePath)) throw new COMException("Cannot open file: " + TemplatePath);
-            var mail = StoredMail.Read(Guid.NewGuid().ToString("N"), TemplatePath);
+            var mail = StoredMail.Read(Guid.NewGuid().ToString("N"), TemplatePath).In(Session);
             return mail;
         }
 
         public void Quit() { }
     }
 
-    internal class StoredMail : MailItem
+    internal partial class StoredMail : MailItem
     {
         private readonly Attachments attachments = new Attachments();
 
@@ -245,8 +248,8 @@ namespace Microsoft.Office.Interop.Outlook
         public string SentOnBehalfOfName { get; set; }
         public Recipients Recipients { get; } = new Recipients();
         public Recipients ReplyRecipients { get; } = new Recipients();
-        public Application Application { get { return new Application(); } }
-        public NameSpace Session { get { return new NameSpace(); } }
+        public Application Application { get { return session?.Application ?? new Application(); } }
+        public NameSpace Session { get { return session ?? new NameSpace(); } }
         public AddressEntry Sender { get { return SendUsingAccount == null ? null : new AddressEntry { Address = SendUsingAccount.SmtpAddress }; } }
         public Attachments Attachments { get { return attachments; } }
         public bool Sent { get; private set; }
@@ -264,6 +267,7 @@ namespace Microsoft.Office.Interop.Outlook
             if (string.IsNullOrWhiteSpace(To) && Recipients.Count > 0) To = string.Join("; ", Recipients.ConvertAll(r => r.Name));
             if (string.IsNullOrWhiteSpace(To)) throw new COMException("Outlook does not recognize one or more names.");
             Sent = true;
+            MoveToSentItems();
             Save();
         }
 

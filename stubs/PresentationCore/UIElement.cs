@@ -16,6 +16,10 @@ namespace System.Windows
     {
     }
 
+    public class RoutedEventArgs : EventArgs
+    {
+    }
+
     public class UIElement
     {
         public Visibility Visibility { get; set; }
@@ -34,7 +38,11 @@ namespace System.Windows.Input
     {
     }
 
-    public class KeyEventArgs : EventArgs
+    public class KeyEventArgs : RoutedEventArgs
+    {
+    }
+
+    public class MouseEventArgs : RoutedEventArgs
     {
     }
 

@@ -57,7 +57,9 @@ namespace System.Windows.Controls
 
     public class ItemsControl : Control
     {
-        public ItemCollection Items { get; } = new ItemCollection();
+        private ItemCollection items;
+
+        public ItemCollection Items { get { return items ?? (items = new ItemCollection()); } }
         public bool HasItems { get { return Items.Count > 0; } }
     }
 
@@ -66,8 +68,22 @@ namespace System.Windows.Controls
     public class SelectionChangedEventArgs : EventArgs { }
 
     public class GridView { }
-    public partial class ListView : Primitives.Selector { }
+    public class ListBox : Primitives.Selector
+    {
+        /// <summary>Nothing is drawn, so there is nothing to scroll.</summary>
+        public void ScrollIntoView(object item) { }
+    }
+
+    public partial class ListView : ListBox { }
     public partial class ComboBox : Primitives.Selector { }
+}
+
+namespace System.Windows.Data
+{
+    public partial class CollectionViewSource
+    {
+        public object Source { get; set; }
+    }
 }
 
 namespace System.Windows.Controls.Primitives
@@ -80,19 +96,20 @@ namespace System.Windows.Controls.Primitives
     /// <summary>A selection over the items: SelectedIndex and SelectedItem follow each other.</summary>
     public class Selector : System.Windows.Controls.ItemsControl
     {
-        private int selectedIndex = -1;
+        // One more than the index, so that 0 (also in a list made without its constructor) means no selection.
+        private int selected;
 
         public event System.Windows.Controls.SelectionChangedEventHandler SelectionChanged;
 
         public int SelectedIndex
         {
-            get { return selectedIndex; }
-            set { selectedIndex = value < Items.Count ? value : -1; SelectionChanged?.Invoke(this, new System.Windows.Controls.SelectionChangedEventArgs()); }
+            get { return selected - 1; }
+            set { selected = value >= 0 && value < Items.Count ? value + 1 : 0; SelectionChanged?.Invoke(this, new System.Windows.Controls.SelectionChangedEventArgs()); }
         }
 
         public object SelectedItem
         {
-            get { return selectedIndex < 0 ? null : Items[selectedIndex]; }
+            get { return selected == 0 ? null : Items[selected - 1]; }
             set
             {
                 int index = -1;

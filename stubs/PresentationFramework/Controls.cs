@@ -61,5 +61,5 @@ namespace System.Windows.Shapes
 
 namespace System.Windows.Data
 {
-    public class CollectionViewSource { }
+    public partial class CollectionViewSource { }
 }

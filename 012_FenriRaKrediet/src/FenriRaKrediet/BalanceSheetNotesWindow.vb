@@ -17,9 +17,9 @@ Partial Public Class BalanceSheetNotesWindow
     ''' </summary>
     Private ReadOnly PMmisc As New Miscelaneous
     ''' <summary>
-    ''' Klasse Farben voor het gebruiken van kleuren
+    ''' Klasse Accountancy voor de saldi uit de boekhouding
     ''' </summary>
-    Dim PMacc As Farben = Nothing
+    Dim PMacc As Accountancy = Nothing
     ''' <summary>
     ''' De pub_... variabelen zijn Public in de hele applicatie beschikbaar.
     ''' pub_iRelatieID houdt de actieve klant vast en pub_sBedrijfsnaam de bijbehorende omschrijving/naam.

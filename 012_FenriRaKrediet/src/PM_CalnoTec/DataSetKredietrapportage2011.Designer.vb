@@ -1,14 +1,13 @@
 Option Strict Off
 Option Explicit On
 
-Namespace PM_CalnoTec
+Namespace FenriRaKrediet
 Partial Public Class DataSetKredietrapportage2011
     Inherits Global.System.Data.DataSet
     
     Partial Public Class virtualPMdtBalansVorigePeriodeRow
         Inherits Global.System.Data.DataRow
         
-        Private tablevirtualPMdtBalansVorigePeriode As virtualPMdtBalansVorigePeriodeDataTable
         
         <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
          Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "16.0.0.0")>  _

@@ -1,156 +1,82 @@
-Namespace PM_CalnoTec
+Namespace FenriRaKrediet
 Partial Public Class DataSetKredietrapportage2015
     Inherits Global.System.Data.DataSet
     
     Partial Public Class virtualPMdtToelichtingBalansDataTable
         Inherits Global.System.Data.TypedTableBase(Of virtualPMdtToelichtingBalansRow)
         
-        Private columnIntangibleAssetsDisclosure As Global.System.Data.DataColumn
         
-        Private columnIntangibleAssetsLimitedOwnership As Global.System.Data.DataColumn
         
-        Private columnPropertyPlantEquipmentDisclosure As Global.System.Data.DataColumn
         
-        Private columnPropertyPlantEquipmentLimitedOwnership As Global.System.Data.DataColumn
         
-        Private columnConstructionInProgress As Global.System.Data.DataColumn
         
-        Private columnPrepaymentsOfPropertyPlantAndEquipment As Global.System.Data.DataColumn
         
-        Private columnPurchasePropertyPlantAndEquipment As Global.System.Data.DataColumn
         
-        Private columnReplacementPurchasePropertyPlantAndEquipment As Global.System.Data.DataColumn
         
-        Private columnExpansionPurchasePropertyPlantAndEquipment As Global.System.Data.DataColumn
         
-        Private columnFinancialAssetsDisclosure As Global.System.Data.DataColumn
         
-        Private columnParticipatingInterestsDisclosure As Global.System.Data.DataColumn
         
-        Private columnSecuritiesListed As Global.System.Data.DataColumn
         
-        Private columnSecuritiesNonListed As Global.System.Data.DataColumn
         
-        Private columnConstructionContractsDisclosure As Global.System.Data.DataColumn
         
-        Private columnInventoriesDisclosure As Global.System.Data.DataColumn
         
-        Private columnProvisionUnmarketableInventories As Global.System.Data.DataColumn
         
-        Private columnInventoriesInterestCapitalisedDuringPeriod As Global.System.Data.DataColumn
         
-        Private columnReceivablesDisclosure As Global.System.Data.DataColumn
         
-        Private columnReceivablesMaturityExceedingOneYearDisclosure As Global.System.Data.DataColumn
         
-        Private columnAccruedIncomeDisclosure As Global.System.Data.DataColumn
         
-        Private columnTradeReceivablesNominal As Global.System.Data.DataColumn
         
-        Private columnTradeReceivablesIntercompany As Global.System.Data.DataColumn
         
-        Private columnTradeReceivablesProvisionBadDebts As Global.System.Data.DataColumn
         
-        Private columnSecuritiesDisclosure As Global.System.Data.DataColumn
         
-        Private columnCashAndCashEquivalentsDisclosure As Global.System.Data.DataColumn
         
-        Private columnEquityDisclosure As Global.System.Data.DataColumn
         
-        Private columnEquityWithheldPartResult As Global.System.Data.DataColumn
         
-        Private columnNonControllingInterestDisclosure As Global.System.Data.DataColumn
         
-        Private columnEquityGroupDisclosure As Global.System.Data.DataColumn
         
-        Private columnOrdinaryShares As Global.System.Data.DataColumn
         
-        Private columnPriorityShares As Global.System.Data.DataColumn
         
-        Private columnPreferentShares As Global.System.Data.DataColumn
         
-        Private columnDividendExceptParticipatingInterestDividend As Global.System.Data.DataColumn
         
-        Private columnPrivateIntakesNaturalPersons As Global.System.Data.DataColumn
         
-        Private columnPrivateDepositesNaturalPersons As Global.System.Data.DataColumn
         
-        Private columnProvisionsDisclosure As Global.System.Data.DataColumn
         
-        Private columnOperationalProvisionsOther As Global.System.Data.DataColumn
         
-        Private columnNotOperationalProvisionsOther As Global.System.Data.DataColumn
         
-        Private columnLiabilitiesNonCurrentDisclosure As Global.System.Data.DataColumn
         
-        Private columnLiabilitiesCurrentDisclosure As Global.System.Data.DataColumn
         
-        Private columnShortTermPartLongTermPayablesShareholdersParticipatingInterestsNonCurrent As Global.System.Data.DataColumn
         
-        Private columnCurrentAccountShareholdersParticipatingInterests As Global.System.Data.DataColumn
         
-        Private columnShortTermPartLongTermPayablesGroupCompanies As Global.System.Data.DataColumn
         
-        Private columnCurrentAccountGroupCompanies As Global.System.Data.DataColumn
         
-        Private columnShortTermPartLongTermPayablesOtherRelatedPartiesNonCurrent As Global.System.Data.DataColumn
         
-        Private columnCurrentAccountOtherRelatedParties As Global.System.Data.DataColumn
         
-        Private columnShortTermPartLongTermPayablesCreditInstitutions As Global.System.Data.DataColumn
         
-        Private columnCurrentAccountCreditInstitutions As Global.System.Data.DataColumn
         
-        Private columnFinancialInstrumentsDisclosure As Global.System.Data.DataColumn
         
-        Private columnContingentLiabilitiesDisclosure As Global.System.Data.DataColumn
         
-        Private columnContingentLiabilitiesLiabilityClaim As Global.System.Data.DataColumn
         
-        Private columnContingentLiabilitiesPurchaseCommitments As Global.System.Data.DataColumn
         
-        Private columnContingentLiabilitiesGuarantees As Global.System.Data.DataColumn
         
-        Private columnInventoriesPurchaseCommitments As Global.System.Data.DataColumn
         
-        Private columnArrangementsNotCompletedDisclosure As Global.System.Data.DataColumn
         
-        Private columnDeferredTaxReceivablesAndLiabilitiesUnrecognisedDisclosure As Global.System.Data.DataColumn
         
-        Private columnRentalObligationDisclosure As Global.System.Data.DataColumn
         
-        Private columnRentContracts As Global.System.Data.DataColumn
         
-        Private columnOperatingLeasesCommitmentsDisclosure As Global.System.Data.DataColumn
         
-        Private columnContractsOperatingLease As Global.System.Data.DataColumn
         
-        Private columnNumberOperatingLeaseContracts As Global.System.Data.DataColumn
         
-        Private columnMultiannualFinancialLiabilitiesOtherDisclosure As Global.System.Data.DataColumn
         
-        Private columnContingentAssetsDisclosure As Global.System.Data.DataColumn
         
-        Private columnContingentLiabilitiesOther As Global.System.Data.DataColumn
         
-        Private columnTradeReceivablesThirtyDays As Global.System.Data.DataColumn
         
-        Private columnTradeReceivablesSixtyDays As Global.System.Data.DataColumn
         
-        Private columnTradeReceivablesNinetyDays As Global.System.Data.DataColumn
         
-        Private columnTradeReceivablesAboveNinetyDays As Global.System.Data.DataColumn
         
-        Private columnTradePayablesThirtyDays As Global.System.Data.DataColumn
         
-        Private columnTradePayablesSixtyDays As Global.System.Data.DataColumn
         
-        Private columnTradePayablesNinetyDays As Global.System.Data.DataColumn
         
-        Private columnTradePayablesAboveNinetyDays As Global.System.Data.DataColumn
         
-        <Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "16.0.0.0")>  _
-        Public Event virtualPMdtToelichtingBalansRowDeleted As virtualPMdtToelichtingBalansRowChangeEventHandler
         
         <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
          Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "16.0.0.0")>  _

@@ -1,4 +1,4 @@
-Namespace PM_CalnoTec
+Namespace FenriRaKrediet
 Partial Public Class DataSetKredietrapportage2015
     Inherits Global.System.Data.DataSet
     

@@ -1,7 +1,7 @@
 Option Strict Off
 Option Explicit On
 
-Namespace PM_CalnoTec
+Namespace FenriRaKrediet
 Partial Public Class DataSetKredietrapportage2016
     Inherits Global.System.Data.DataSet
     
@@ -278,33 +278,19 @@ Partial Public Class DataSetKredietrapportage2016
     Partial Public Class virtualPMdtToelichtingWenvMeervoudigDataTable
         Inherits Global.System.Data.TypedTableBase(Of virtualPMdtToelichtingWenvMeervoudigRow)
         
-        Private columnID As Global.System.Data.DataColumn
         
-        Private columnGUID As Global.System.Data.DataColumn
         
-        Private columnIsVorigePeriode As Global.System.Data.DataColumn
         
-        Private columnNameOperation As Global.System.Data.DataColumn
         
-        Private columnTurnoverOperation As Global.System.Data.DataColumn
         
-        Private columnCostPriceTurnoverOperation As Global.System.Data.DataColumn
         
-        Private columnPurchaseCostsOperation As Global.System.Data.DataColumn
         
-        Private columnWagesSalariesSocialSecurityChargesOperation As Global.System.Data.DataColumn
         
-        Private columnOtherOperatingExpensesOperation As Global.System.Data.DataColumn
         
-        Private columnTurnoverOperationVorigePeriode As Global.System.Data.DataColumn
         
-        Private columnCostPriceTurnoverOperationVorigePeriode As Global.System.Data.DataColumn
         
-        Private columnPurchaseCostsOperationVorigePeriode As Global.System.Data.DataColumn
         
-        Private columnWagesSalariesSocialSecurityChargesOperationVorigePeriode As Global.System.Data.DataColumn
         
-        Private columnOtherOperatingExpensesOperationVorigePeriode As Global.System.Data.DataColumn
         
         <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
          Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "16.0.0.0")>  _
@@ -445,17 +431,9 @@ Partial Public Class DataSetKredietrapportage2016
             End Get
         End Property
         
-        <Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "16.0.0.0")>  _
-        Public Event virtualPMdtToelichtingWenvMeervoudigRowChanging As virtualPMdtToelichtingWenvMeervoudigRowChangeEventHandler
         
-        <Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "16.0.0.0")>  _
-        Public Event virtualPMdtToelichtingWenvMeervoudigRowChanged As virtualPMdtToelichtingWenvMeervoudigRowChangeEventHandler
         
-        <Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "16.0.0.0")>  _
-        Public Event virtualPMdtToelichtingWenvMeervoudigRowDeleting As virtualPMdtToelichtingWenvMeervoudigRowChangeEventHandler
         
-        <Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "16.0.0.0")>  _
-        Public Event virtualPMdtToelichtingWenvMeervoudigRowDeleted As virtualPMdtToelichtingWenvMeervoudigRowChangeEventHandler
         
     End Class
     

@@ -1,7 +1,7 @@
 Option Strict Off
 Option Explicit On
 
-Namespace PM_CalnoTec
+Namespace FenriRaKrediet
 Partial Public Class DataSetKredietrapportage2017
     Inherits Global.System.Data.DataSet
     

@@ -2,12 +2,7 @@ using BRANODEX;
 using Microsoft.Win32;
 using System.Windows;
 using BRANODEX.Configuration;
-using BRANODEX.ValueConverters;
-using BRANODEX.Services.Statistics.Library;
-using BRANODEX.Webservice.Base.Classes;
-using BRANODEX.IdentityModel.Abstractions;
 using BRANODEX.LicenseFileService.Base;
-using BRANODEX.Online.Portal.Abstractions;
 
 namespace BusinessLogic
 {

@@ -2,21 +2,7 @@ using System;
 using System.Data;
 using System.Linq;
 using BRANODEX;
-using BRANODEX.Web;
-using EnableBytes.DocumentLib;
-using BRANODEX.ObjectBuilder;
-using BRANODEX.Services.Reporting;
-using BRANODEX.Services.Adapters.UpgradeServices.Adapters;
-using BRANODEX.Services.Adapters;
-using PMOnline = BRANODEX.Online.Portal.Model;
-using BRANODEX.Services.Adapters.BackupServices;
-using BRANODEX.Security.Cryptography.Aes;
-using BRANODEX.Online.Common;
-using BRANODEX.Services.Adapters.ReportServices.GenerateQueries;
-using BRANODEX.Services.Adapters.ReportServices.Entities;
 using System.Data.OleDb;
-using BRANODEX.Online.Common.Synchronization;
-using BRANODEX.CollectionExtensions;
 
 namespace BusinessLogic
 {

@@ -22,7 +22,7 @@ namespace BusinessLogic
     /// database-owner check. Every step swallows its own exceptions, so a failure never stops
     /// startup.
     /// </summary>
-    public class InitializationService
+    public partial class InitializationService
     {
 
         /// <summary>
@@ -70,7 +70,8 @@ namespace BusinessLogic
                 WshShell shell = new WshShell();
                 // Location is a Windows Script Host special-folder name such as "Desktop". An
                 // unknown name makes the outer catch end the scan with false.
-                DirectoryInfo folder = new DirectoryInfo(shell.SpecialFolders.Item(Location));
+                object specialFolder = Location;
+                DirectoryInfo folder = new DirectoryInfo(Convert.ToString(shell.SpecialFolders.Item(ref specialFolder)));
 
                 foreach (FileInfo fileInfo in folder.GetFiles().Where(f => f.Extension == ".lnk"))
                 {
@@ -135,7 +136,8 @@ namespace BusinessLogic
 
                 // An existing "BRANODEX-Report.lnk" is never overwritten; the method then returns
                 // false.
-                string location = Convert.ToString(shell.SpecialFolders.Item(@"Desktop")) + @"\BRANODEX-Report.lnk";
+                object desktop = @"Desktop";
+                string location = Convert.ToString(shell.SpecialFolders.Item(ref desktop)) + @"\BRANODEX-Report.lnk";
 
 
                 if (!System.IO.File.Exists(location))
@@ -278,7 +280,6 @@ namespace BusinessLogic
             }
         }
 
-        private bool BlnIsDBOwner { get; set; }
 
         private bool BGetDBOwner()
         {

@@ -6,34 +6,14 @@ using System.Windows.Controls;
 using System.Windows.Annotations;
 using System.Threading.Tasks;
 using System.Data.Odbc;
-using BRANODEX.DB;
 using BRANODEX.File;
 using BRANODEX.Base;
-using BRANODEX.VersionInfo;
-using BRANODEX.EntityLookup;
 using BRANODEX.Synchronization;
 using BRANODEX;
 using BRANODEX.Configuration;
 using BRANODEX.Services;
-using BRANODEX.Services.Logging;
 using BRANODEX.Domain;
 using BusinessLogic;
-using BRANODEX.Domain.Relations;
-using BRANODEX.Domain.Documents;
-using BRANODEX.Domain.SbiCodes;
-using BRANODEX.Domain.Client;
-using BRANODEX.Domain.Licenses;
-using BRANODEX.Domain.Firms;
-using BRANODEX.Domain.Settings;
-using BRANODEX.Domain.Users;
-using BRANODEX.Domain.Demo;
-using BRANODEX.Domain.Kvk;
-using BRANODEX.Report;
-using BRANODEX.Reporting.Configuration;
-using BRANODEX.Services.FileRegistration;
-using BRANODEX.Synchronization.Models;
-using BRANODEX.Configuration.Models;
-using BusinessLogic.Rest;
 
 namespace BusinessLogic
 {

@@ -1,43 +1,13 @@
-using EF.DbContexts;
-using Exact.PM.Kvk.Abstractions;
-using Exact.PM.Online.Portal.Abstractions;
 using BRANODEX;
-using PM.Base.Common;
 using BRANODEX.Configuration;
-using PM.Converters;
-using BRANODEX.Domain.Enums;
-using PM.EF.DbContexts;
-using PM.EF.DbContexts.Repositories;
-using PM.Record.Business;
-using PM.Record.Business.BusinessLogic.Schermen.ForeignDossiers;
-using PM.Record.Business.BusinessLogic.Schermen.ForeignDossiers.Services;
-using PM.Record.Data;
-using PM.Record.Frontend.Mappers.NAW;
-using PM.Record.Services.Accountantslabel;
 using BRANODEX.Services;
-using BRANODEX.Services.LT;
-using BRANODEX.Services.LT.Adapters;
-using BRANODEX.Services.LT.Interfaces;
-using BRANODEX.Services.LT.Interfaces.Facades;
-using BRANODEX.Services.Statistics.Client;
-using BRANODEX.Services.Statistics.Generated;
 using BRANODEX.Synchronization;
-using BRANODEX.Synchronization.PmOnline.Business;
-using PM.UserInterface.Controls.Behaviors;
-using PM.Utils;
-using PM.Utils.PerformanceAnalyzer;
-using PM.ValueConverters.VatNumber;
 using BRANODEX.Webservice.Base;
-using BRANODEX.Webservice.Base.Enums;
 using System;
 using System.Linq;
 using System.Windows;
 using UserInterface;
-using UserInterface.KvK;
-using UserInterface.LicenseeInformationReceived;
 using UserInterface.Windows;
-using UserInterface.Windows.Agenda;
-using static BRANODEX.Base.Common.Constants;
 
 namespace BusinessLogic
 {

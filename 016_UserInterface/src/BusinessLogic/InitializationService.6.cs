@@ -1,22 +1,12 @@
 using System.Windows;
 using System.Windows.Interop;
 
-using PM.Base;
-using PM.Base.Helpers;
-using PM.Base.Services;
 using BRANODEX.Configuration;
 using BRANODEX.Domain;
 
 using UserInterface.Windows;
 using UserInterface.MVVM;
 using System.Data.SqlClient;
-using PM.Security;
-using PM.Security.Services;
-using UserInterface.Actions;
-using static BRANODEX.Synchronization.PmOnline.Services.PmOnlineSynchronizationService;
-using UserInterface.Services;
-using PM.Module.Entiteiten.References;
-using PM.DataAccess;
 
 
 namespace BusinessLogic

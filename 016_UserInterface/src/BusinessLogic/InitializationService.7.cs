@@ -2,7 +2,6 @@ using System.Windows;
 
 using BRANODEX;
 using BRANODEX.File.Registration;
-using BRANODEX.Services.Statistics.Library;
 
 namespace BusinessLogic
 {

@@ -6,12 +6,9 @@ using BRANODEX.Configuration;
 using BRANODEX.Domain;
 using BRANODEX.Services;
 using BRANODEX.Synchronization;
-using BRANODEX.UserInterface.Windows;
 using BRANODEX.File.Registration;
 using System.IO;
-using BRANODEX.Base.Helpers;
 using BRANODEX.File.RecordFile;
-using BRANODEX.File.Registration.Review;
 
 namespace BusinessLogic
 {

@@ -2,7 +2,6 @@ using System.Collections.Generic;
 using System.Data.Entity;
 using System.Linq;
 using BRANODEX.Domain;
-using BRANODEX.Webservice.Base.ExtraPosDataTypes.V01_01_00;
 
 namespace BusinessLogic
 {

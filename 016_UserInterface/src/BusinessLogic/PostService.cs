@@ -1,5 +1,4 @@
 using BRANODEX.Domain;
-using PM.Security;
 using System;
 using System.Data.Entity;
 using System.Linq;

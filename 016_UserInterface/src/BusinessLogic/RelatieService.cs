@@ -3,7 +3,6 @@ using System;
 using System.Linq.Expressions;
 using System.Linq;
 using System.Data.Entity;
-using PM.Security;
 
 namespace BusinessLogic
 {
@@ -21,10 +20,12 @@ namespace BusinessLogic
         /// selects lapsed rows and null selects both. Returns null for any type not listed, such as
         /// AssOpdrachtgever, which the caller must handle.
         /// </summary>
-        public static Expression<Func<Relatie, bool>> CreateRelatieTypeFilter(RelatieType relatieType, bool? isActief)
+        public static Expression<Func<Relatie, bool>> CreateRelatieTypeFilter(RelatieType relatieType, bool? isActief = null)
         {
             switch (relatieType)
             {
+                // Iedere is every client, organisation or private person.
+                case RelatieType.Iedere:
                 case RelatieType.Klant:
                     return r => r.Klant != null && (isActief == null || r.Klant.IsVervallen != isActief);
                 case RelatieType.Prospect:
@@ -113,10 +114,10 @@ namespace BusinessLogic
             switch (relatieType)
             {
                 case RelatieType.Klant:
-                    relatie.CreateKlant(assurantieOpdrachtgever: false);
+                    relatie.CreateKlant(isParticulier: false);
                     break;
                 case RelatieType.AssOpdrachtgever:
-                    relatie.CreateKlant(assurantieOpdrachtgever: true);
+                    relatie.CreateKlant(isParticulier: false);
                     break;
                 case RelatieType.Prospect:
                     relatie.CreateProspect();

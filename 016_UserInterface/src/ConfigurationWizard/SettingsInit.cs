@@ -12,12 +12,12 @@ namespace ConfigurationWizard
             get {
                 // Falls back to Production when no server settings are loaded or the key is
                 // absent, so an unconfigured install reaches the production license file service.
-                var otapEnvironment = OtapEnvironments.Production;
+                var otapEnvironment = OtapEnvironments.production;
                 // Exceptions are switched off only around the settings lookup and switched back on
                 // before returning; code after this assumes RaiseException is true again.
                 ConfigService.Current.RaiseException = false;
                 if (ConfigService.Current.ServerSettings != null) {
-                    otapEnvironment = ConfigService.Current.ServerSettings.ValueOf("BRANODEX.LicenseFileService.Environment", OtapEnvironments.Production);
+                    otapEnvironment = ConfigService.Current.ServerSettings.ValueOf("BRANODEX.LicenseFileService.Environment", OtapEnvironments.production);
                 }
                 ConfigService.Current.RaiseException = true;
                 return LicenseFileServiceLocation.GetLicenseFileServiceUriByOtapEnvironment(otapEnvironment);
@@ -28,10 +28,10 @@ namespace ConfigurationWizard
             get {
                 // Same pattern as the license file service: Production unless the downloads
                 // environment setting says otherwise.
-                var otapEnvironment = OtapEnvironments.Production;
+                var otapEnvironment = OtapEnvironments.production;
                 ConfigService.Current.RaiseException = false;
                 if (ConfigService.Current.ServerSettings != null) {
-                    otapEnvironment = ConfigService.Current.ServerSettings.ValueOf("BRANODEX.DownloadsService.Environment", OtapEnvironments.Production);
+                    otapEnvironment = ConfigService.Current.ServerSettings.ValueOf("BRANODEX.DownloadsService.Environment", OtapEnvironments.production);
                 }
                 ConfigService.Current.RaiseException = true;
                 return UpdateManagerDownloadsLocation.GetUpdateManagerDownloadsLocationByOtapEnvironment(otapEnvironment).Uri;
@@ -43,10 +43,10 @@ namespace ConfigurationWizard
             {
                 // Production is the default here too; each service reads its own environment key,
                 // so services can point at different environments.
-                var otapEnvironment = OtapEnvironments.Production;
+                var otapEnvironment = OtapEnvironments.production;
                 ConfigService.Current.RaiseException = false;
                 if (ConfigService.Current.ServerSettings != null) {
-                    otapEnvironment = ConfigService.Current.ServerSettings.ValueOf("BRANODEX.LicenseService.Environment", OtapEnvironments.Production);
+                    otapEnvironment = ConfigService.Current.ServerSettings.ValueOf("BRANODEX.LicenseService.Environment", OtapEnvironments.production);
                 }
                 ConfigService.Current.RaiseException = true;
                 return LicenseServiceLocation.GetLicenseServiceLocationByOtapEnvironment(otapEnvironment).Uri;

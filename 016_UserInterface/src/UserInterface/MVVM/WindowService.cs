@@ -1,6 +1,5 @@
 using BusinessLogic;
 using BRANODEX.CompositeControls;
-using BRANODEX.CompositeControls.WizardControl.Entities;
 using BRANODEX.Configuration;
 using BRANODEX.Domain;
 using BRANODEX.Services;
@@ -103,7 +102,7 @@ namespace UserInterface.MVVM
         //
         // Public methods
         //
-        public bool ShowConfigurationWindow(ConfigurationWizard configurationWizardSteps)
+        public bool ShowConfigurationWindow(BRANODEX.Configuration.ConfigurationWizard configurationWizardSteps)
         {
             if (ConfigurationWindow != null)
             {
@@ -525,7 +524,7 @@ U wijzigingen kunnen niet opgeslagen worden vanwege de volgende validatiefout(-e
             ShowErrorDialog(message);
         }
 
-        public OpenFileResult ShowOpenFileDialog(string title, string filter, string initialDirectory)
+        public OpenFileResult ShowOpenFileDialog(string title, string filter, string initialDirectory = null)
         {
             var fileDialog = new OpenFileDialog()
             {

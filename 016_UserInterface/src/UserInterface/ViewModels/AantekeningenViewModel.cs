@@ -8,7 +8,6 @@ using System.Data.Entity;
 using System.Data.Entity.Validation;
 using System.Linq;
 using System.Windows.Input;
-using UserInterface.Helpers;
 using UserInterface.MVVM;
 using UserInterface.Resources;
 

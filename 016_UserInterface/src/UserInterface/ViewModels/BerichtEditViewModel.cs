@@ -4,6 +4,7 @@ using System.Linq;
 using System.Windows.Controls;
 using System.Windows.Input;
 using BRANODEX;
+using BusinessLogic;
 using UserInterface.MVVM;
 using BRANODEX.Domain;
 using System.Data.Entity;
@@ -307,7 +308,7 @@ namespace UserInterface.ViewModels
       // The full staff set is loaded into Local so later lookups of the current user also find
       // inactive staff. The pick list shows only active staff.
       DbContext.Personeel.Load();
-      Personeelsleden = DbContext.Personeel.Local.Where(p => p.IsActief).OrderBy(p => p.VolledigeNaam).ToList();
+      Personeelsleden = new PersoneelService(DbContext).GetPersoneel(true).ToList();
 
       Onderwerpen = DbContext.BerichtOnderwerpen.OrderBy(p => p.Naam).ToList();
       Acties = DbContext.BerichtActies.OrderBy(a => a.Naam).ToList();

@@ -1,5 +1,4 @@
 using BRANODEX;
-using BRANODEX.ValueConverters;
 using System;
 using System.Collections.Generic;
 using System.ComponentModel;

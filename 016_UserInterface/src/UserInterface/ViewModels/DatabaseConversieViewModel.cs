@@ -205,7 +205,7 @@ namespace UserInterface.ViewModels
                 stringBuilder.AppendLine("Er is een database update beschikbaar.");
                 stringBuilder.AppendLine();
 
-                if (moduleSupportResult.ModuleStatus == ModuleVersionStatus.NotSupported)
+                if (moduleSupportResult.ModuleStatus == ModuleVersionStatus.DatabaseUpdateRequired)
                 {
                     stringBuilder.AppendLine("Deze update is noodzakelijk om PM-Record te kunnen gebruiken.");
                 }

@@ -110,10 +110,54 @@ namespace UserInterface.ViewModels
             {
                 // Preselects the current document in the tree, but only after DialogConfirmed is
                 // hooked and before the dialog is shown.
-                viewModel.DossierTree.SelectDocument(DocumentId.Value);
+                SelectDocument(viewModel.DossierTree, DocumentPath);
             }
 
             WindowService.Current.ShowDialog(viewModel);
+        }
+
+        /// <summary>
+        /// Selects the document at this path in the tree and expands the folders above it; only
+        /// folders on the document's path are opened on the way.
+        /// </summary>
+        private static void SelectDocument(TreeViewModel tree, string documentPath)
+        {
+            var item = FindDocument(tree.Items, documentPath);
+            if (item == null)
+            {
+                return;
+            }
+
+            for (var parent = item.Parent; parent != null; parent = parent.Parent)
+            {
+                parent.IsExpanded = true;
+            }
+            tree.SelectedItem = item;
+            item.IsSelected = true;
+        }
+
+        private static ITreeViewItemModel FindDocument(System.Collections.Generic.IEnumerable<ITreeViewItemModel> items, string documentPath)
+        {
+            foreach (var item in items)
+            {
+                if (item is BRANODEX.File.DocumentTreeViewItemModel document)
+                {
+                    if (string.Equals(document.Document.Uri.LocalPath, documentPath, StringComparison.OrdinalIgnoreCase))
+                    {
+                        return item;
+                    }
+                }
+                else if (item is BRANODEX.File.IFolderTreeViewItemModel folder &&
+                         documentPath.StartsWith(folder.Folder.Uri.LocalPath, StringComparison.OrdinalIgnoreCase))
+                {
+                    var found = FindDocument(item.Items, documentPath);
+                    if (found != null)
+                    {
+                        return found;
+                    }
+                }
+            }
+            return null;
         }
 
         private bool CanSelectDocument()
@@ -240,7 +284,7 @@ namespace UserInterface.ViewModels
             DocumentSelectionViewModel viewModel = sender as DocumentSelectionViewModel;
             if (viewModel != null)
             {
-                DocumentTreeViewItemModel selectedModel = ((TreeViewModel)viewModel.DossierTree).SelectedItem as DocumentTreeViewItemModel;
+                BRANODEX.File.DocumentTreeViewItemModel selectedModel = ((TreeViewModel)viewModel.DossierTree).SelectedItem as BRANODEX.File.DocumentTreeViewItemModel;
                 if (selectedModel != null)
                 {
                     // The path is lowercased before matching, so the Pad and Naam comparison below

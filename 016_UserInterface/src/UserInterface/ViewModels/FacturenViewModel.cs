@@ -7,7 +7,6 @@ using System;
 using System.Collections.Generic;
 using System.Linq;
 using System.Windows.Input;
-using UserInterface.BusinessLogic;
 using UserInterface.MVVM;
 
 namespace UserInterface.ViewModels
@@ -323,7 +322,7 @@ namespace UserInterface.ViewModels
 
                 // Recorded before the start attempt, so a start that fails with a ServiceException
                 // is still counted.
-                StatisticsService.SendModuleUsageToStatistics(LicentieService.Current.Licentiehouder.LicentieNummer, StatisticsRecordModuleActions.FactuurPrint, 0, 0, factuur.Datum);
+                BRANODEX.File.DocMaker.ClsStatisticsService.SendModuleUsageToStatistics(StatisticsRecordModuleActions.FactuurPrint, 0, 0, factuur.Datum);
                 try
                 {
                     facturatieCommand.Start(factuur);

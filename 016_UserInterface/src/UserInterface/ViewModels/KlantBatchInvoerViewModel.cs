@@ -689,7 +689,7 @@ namespace UserInterface.ViewModels
             DataTable excelSchema = excelConnection.GetOleDbSchemaTable(OleDbSchemaGuid.Tables, null);
             if (excelSchema == null || excelSchema.Rows.Count < 1)
             {
-                throw new ServiceException("\r\nEr is een probleem met het inlezen van het Excel bestand:\r\n\r\nKan het eerste worksheet niet lezen.\r\n");
+                throw new BRANODEX.ServiceException("\r\nEr is een probleem met het inlezen van het Excel bestand:\r\n\r\nKan het eerste worksheet niet lezen.\r\n");
             }
 
             //Only worksheet PM-Record import

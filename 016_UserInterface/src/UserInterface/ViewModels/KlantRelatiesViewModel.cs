@@ -1,6 +1,5 @@
 using BRANODEX;
 using BRANODEX.Domain;
-using BRANODEX.Extentions;
 using BRANODEX.Services;
 using System.Collections.Generic;
 using System.Collections.ObjectModel;

@@ -6,7 +6,6 @@ using System.Windows.Input;
 using UserInterface.MVVM;
 using BRANODEX.Domain;
 using BRANODEX;
-using UserInterface.Dialogs;
 using BRANODEX.Services;
 
 namespace UserInterface.ViewModels

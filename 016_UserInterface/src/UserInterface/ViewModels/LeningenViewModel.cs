@@ -1,6 +1,5 @@
 using BRANODEX;
 using BRANODEX.Domain;
-using BRANODEX.Extentions;
 using BRANODEX.Services;
 using System.Collections.Generic;
 using System.Data.Entity;
@@ -9,7 +8,6 @@ using System.Windows.Data;
 using System.Windows.Input;
 using UserInterface.MVVM;
 using UserInterface.Resources;
-using UserInterface.ValueConverters;
 
 namespace UserInterface.ViewModels
 {

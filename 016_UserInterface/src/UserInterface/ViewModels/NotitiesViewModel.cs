@@ -1,3 +1,4 @@
+using BRANODEX;
 using BRANODEX.Domain;
 using BRANODEX.Services;
 using System.Collections.Generic;

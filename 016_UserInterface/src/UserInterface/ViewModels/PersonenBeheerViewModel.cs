@@ -280,7 +280,7 @@ namespace UserInterface.ViewModels
             {
                 IsBusy = true;
 
-                var persoonQuery = DbContext.Personen
+                IQueryable<Persoon> persoonQuery = DbContext.Personen
                     .AsNoTracking();
 
                 // A chosen relatie overrides both role flags: only persons with a non-lapsed

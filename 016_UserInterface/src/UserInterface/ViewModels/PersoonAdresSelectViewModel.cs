@@ -174,8 +174,8 @@ namespace UserInterface.ViewModels
             {
                 // Both directions are loaded because this person can be stored as partner 1 or
                 // partner 2, and the other partner's address must be included.
-                parentViewModel.DbContext.Entry(Persoon).Collection(p => p.IsPartner1relaties).Query().Include(r => r.Persoon2.Adres).Load();
-                parentViewModel.DbContext.Entry(Persoon).Collection(p => p.IsPartner2relaties).Query().Include(r => r.Persoon1.Adres).Load();
+                parentViewModel.DbContext.Partnerrelaties.Where(r => r.PersoonID1 == Persoon.ID).Include(r => r.Persoon2.Adres).Load();
+                parentViewModel.DbContext.Partnerrelaties.Where(r => r.PersoonID2 == Persoon.ID).Include(r => r.Persoon1.Adres).Load();
             }
             Partnerrelaties = Persoon.Partnerrelaties.ToList();
             

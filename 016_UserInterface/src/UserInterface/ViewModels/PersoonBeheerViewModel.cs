@@ -16,7 +16,6 @@ using BRANODEX.Synchronization;
 using BRANODEX.Synchronization.PmOnline;
 using UserInterface.MVVM;
 using UserInterface.Resources;
-using UserInterface.Utils;
 
 namespace UserInterface.ViewModels
 {

@@ -5,16 +5,11 @@ using System.Data.Entity;
 using System.Linq;
 using System.Windows;
 using System.Windows.Input;
-using UserInterface.Models;
 using BRANODEX;
-using BRANODEX.Air;
 using BRANODEX.Base;
 using BRANODEX.Domain;
-using BRANODEX.ExtensionMethods;
 using BRANODEX.Services;
-using BRANODEX.RCT.Common;
 using UserInterface.Views;
-using UserInterface.Views.AddressBook;
 
 namespace UserInterface.ViewModels
 {

@@ -13,7 +13,6 @@ using System.Linq.Expressions;
 using System.Text;
 using System.Windows.Data;
 using UserInterface.MVVM;
-using UserInterface.AdditionalDialogs;
 using UserInterface.Resources;
 
 namespace UserInterface.ViewModels

@@ -193,7 +193,7 @@ namespace UserInterface.ViewModels
             allPmReportSpecificatiesTemplate = DbContext.PmReportSpecificaties.Local.Where(p => p.HasGrondslag)
                 .OrderBy(p => p.TenBehoeveVanID).ThenBy(p => p.VolgordeID).ToList();
 
-            pmReportService = new PmReportService(DbContext);
+            pmReportService = new PmReportService(DbContext, null);
             pmReportService.LoadMetadata(allPmReportSpecificatiesTemplate);
 
             allPmReportSpecificatiesTemplate.ForEach(p => ListenForEvents(p));

@@ -10,7 +10,6 @@ using System.Windows.Input;
 using UserInterface.MVVM;
 using System.Threading;
 using System.ComponentModel;
-using UserInterface.Operations;
 
 namespace UserInterface.ViewModels
 {

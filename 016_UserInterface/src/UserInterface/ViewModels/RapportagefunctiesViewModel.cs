@@ -138,7 +138,7 @@ namespace UserInterface.ViewModels
 
                 // StoreWins overwrites the tracked entity with database values. The dialog saved
                 // its changes elsewhere, so without this the cached copy would hide them.
-                DbContext.Refresh(System.Data.Entity.Core.Objects.RefreshMode.StoreWins, CurrentContactpersoonFunctie);
+                DbContext.Refresh(System.Data.Entity.Core.Objects.RefreshMode.StoreWins, new[] { CurrentContactpersoonFunctie });
 
                 LoadData();
                 CurrentContactpersoonFunctie = ContactpersoonFuncties.SingleOrDefault(cf => cf.ID == dialogViewModel.ContactpersoonFunctie.ID);

@@ -1,8 +1,4 @@
 using BusinessLogic;
-using BusinessRules;
-using BusinessRules.ConcreteRules;
-using Domain.LoggingTableManagement;
-using Kvk.API.KvkClient;
 using BRANODEX;
 using BRANODEX.Domain;
 using System.Collections.Generic;
@@ -12,7 +8,6 @@ using System.Linq;
 using System.Windows.Input;
 using UserInterface.MVVM;
 using UserInterface.Resources;
-using UserInterface.ValidationRules;
 using UserInterface.Views;
 
 namespace UserInterface.ViewModels

@@ -117,7 +117,7 @@ namespace UserInterface.ViewModels
 
 		#region private RelatieSelectViewModel()
 
-		private RelatieSelectViewModel()
+		public RelatieSelectViewModel()
 		{
 			WindowTitle = "Selecteer een relatie";
 			IsReadOnly = true;

@@ -653,10 +653,9 @@ namespace UserInterface.ViewModels
 
             if (!result.GetValueOrDefault()) return;
 
-            // The type and active filter come from the search dialog, so previous/next then step
-            // through the list the user searched in.
-            RelatieType = dialog.RelatieType;
-            isActief    = dialog.IsActief;
+            // The search dialog has no type or active filter, so they are cleared and LoadRelatie
+            // derives them from the chosen relation; previous/next then step through its list.
+            RelatieType = null;
 
             // The relation is fetched again through this screen's context so that it is tracked by
             // the same context the rest of the screen uses.

@@ -1,11 +1,9 @@
 using BRANODEX;
 using BRANODEX.Configuration;
-using BRANODEX.Services.DataServices;
 using BRANODEX.Domain;
 using BRANODEX.File.DigiRecord;
 using System.Data.Entity;
 using System.Data.Entity.Validation;
-using UserInterface.Helpers;
 using UserInterface.MVVM;
 using UserInterface.Resources;
 

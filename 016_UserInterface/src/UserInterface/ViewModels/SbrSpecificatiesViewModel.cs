@@ -291,7 +291,7 @@ namespace UserInterface.ViewModels
         /// setters reload from the context, and the data is only loaded on Activate. Passing a role
         /// puts the screen at the Subject level.
         /// </summary>
-        public SbrSpecificatiesViewModel(ViewModel parentViewModel, Entities parentDbContext, int? typeID, ContactpersoonFunctie contactpersoonFunctie, bool isNiveauAndBetreftVisible, bool isTypeVisible) : base(parentViewModel)
+        public SbrSpecificatiesViewModel(ViewModel parentViewModel, Entities parentDbContext, int? typeID, ContactpersoonFunctie contactpersoonFunctie = null, bool isNiveauAndBetreftVisible = true, bool isTypeVisible = true) : base(parentViewModel)
         {
             this.parentDbContext = parentDbContext;
             this.typeID = typeID;

@@ -38,7 +38,7 @@ namespace UserInterface.ViewModels
                 .Where(r => r.Uwv != null && r.Uwv.IsVervallen != IsActief && (string.IsNullOrEmpty(Zoektekst) ||
                     r.Zoekcode.Contains(Zoektekst) ||
                     r.Naam.Contains(Zoektekst) ||
-                    r.RelatieAdressen.Any(ra => ra.AdresTypeID == (int)AdresType.Bezoekadres && ra.Adres.Plaats.Contains(Zoektekst))))
+                    r.RelatieAdressen.Any(ra => ra.AdresTypeID == (int)AdresType.Vestiging && ra.Adres.Plaats.Contains(Zoektekst))))
                 .Include(r => r.Uwv)
                 .Include(r => r.RelatieAdressen.Select(ra => ra.Adres.Land))
                 .OrderBy(r => r.Zoekcode).ToList();

@@ -1,5 +1,6 @@
 using System.Windows;
 using System.Windows.Controls;
+using BRANODEX.CompositeControls.ViewModels;
 
 namespace UserInterface.Views;
 
@@ -20,5 +21,16 @@ public partial class LoginView : UserControl
                 txtPasswordBox.Focus();
             }
         };
+    }
+
+    /// <summary>
+    /// A PasswordBox can't be bound, so its SecureString is handed to the view model here.
+    /// </summary>
+    private void OnPasswordChanged(object sender, RoutedEventArgs e)
+    {
+        if (DataContext is LoginViewModel viewModel)
+        {
+            viewModel.SecurePassword = txtPasswordBox.SecurePassword;
+        }
     }
 }

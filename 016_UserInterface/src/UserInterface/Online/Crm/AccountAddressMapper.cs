@@ -119,24 +119,24 @@ namespace UserInterface.Online.Crm
                 throw new ArgumentNullException(nameof(relatieAdres));
             }
 
-            // Ids 1 to 4 map to visit, correspondence, invoice and delivery; any other id,
-            // including a new type, becomes Unknown.
+            // Ids 1 to 4 map to registered (vestiging), postal, invoice and statutory; any other
+            // id, including a new type, becomes NotSet.
             switch (relatieAdres.AdresTypeID)
             {
                 case 1:
-                    address.AddressType = AddressType.Visit;
+                    address.AddressType = AddressType.Registered;
                     break;
                 case 2:
-                    address.AddressType = AddressType.Correspondence;
+                    address.AddressType = AddressType.Postal;
                     break;
                 case 3:
                     address.AddressType = AddressType.Invoice;
                     break;
                 case 4:
-                    address.AddressType = AddressType.Delivery;
+                    address.AddressType = AddressType.Statutory;
                     break;
                 default:
-                    address.AddressType = AddressType.Unknown;
+                    address.AddressType = AddressType.NotSet;
                     break;
             }
         }

@@ -11,6 +11,7 @@ using BRANODEX.Online.Crm;
 using BRANODEX.Synchronization;
 using BRANODEX.Synchronization.PmOnline;
 using UserInterface.MVVM;
+using UserInterface.Online.Crm.Migrations;
 using PmDomain = BRANODEX.Domain;
 
 namespace UserInterface.Online.Crm

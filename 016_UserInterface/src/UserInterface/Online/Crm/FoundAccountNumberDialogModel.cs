@@ -1,5 +1,4 @@
 using BRANODEX.Online.Crm;
-using BRANODEX.Online.Crm.Exceptions;
 using BRANODEX.Online.Crm.Resources;
 using System;
 using System.Windows;

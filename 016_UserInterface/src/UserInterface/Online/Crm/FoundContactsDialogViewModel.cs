@@ -2,6 +2,7 @@ using System;
 using System.Collections.Generic;
 using System.Collections.ObjectModel;
 using System.Linq;
+using BRANODEX;
 using BRANODEX.Online.Crm;
 using UserInterface.MVVM;
 using UserInterface.Online.Resources;

@@ -18,7 +18,6 @@ using BRANODEX.Services;
 using BRANODEX.Synchronization;
 using BRANODEX.Synchronization.PmOnline;
 using UserInterface.MVVM;
-using UserInterface.Utils;
 
 namespace UserInterface.Online.Crm
 {
@@ -730,7 +729,7 @@ namespace UserInterface.Online.Crm
 			// toggle. Zoektekst matches part of Naam or Zoekcode, ignoring case. An empty
 			// Zoektekst matches everything.
 			FilteredRelaties = _relaties.AsQueryable()
-			                            .Where(ZoekRelatie.CreateRelatieTypeFilter(RelatieType, IsActief))
+			                            .Where(RelatieService.CreateRelatieTypeFilter(RelatieType, IsActief))
 			                            .Where(relatie => RelatieType != RelatieType.Iedere || (IsOrganisatie && relatie.Klant.IsParticulier == false) || (IsParticulier && relatie.Klant.IsParticulier))
 			                            .Where(relatie => string.IsNullOrEmpty(Zoektekst) || (string.IsNullOrEmpty(relatie.Naam) == false && relatie.Naam.Contains(Zoektekst, StringComparison.OrdinalIgnoreCase)) || (string.IsNullOrEmpty(relatie.Zoekcode) == false && relatie.Zoekcode.Contains(Zoektekst, StringComparison.OrdinalIgnoreCase)))
 			                            .ToArray();

@@ -14,7 +14,6 @@ using BRANODEX.Synchronization;
 using BRANODEX.Synchronization.PmOnline;
 using UserInterface.MVVM;
 using System.Data.Entity;
-using UserInterface.Utils;
 using BusinessLogic;
 
 namespace UserInterface.Online.Crm

@@ -8,7 +8,6 @@ using BRANODEX.Domain;
 using BRANODEX.Online.Crm;
 using UserInterface.MVVM;
 using UserInterface.Online.Crm.Migrations;
-using UserInterface.Online.Crm.Persons;
 using UserInterface.Online.Resources;
 
 namespace UserInterface.Online.Crm;

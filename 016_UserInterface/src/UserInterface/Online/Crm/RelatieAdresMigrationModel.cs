@@ -1,7 +1,6 @@
 using BRANODEX;
 using BRANODEX.Domain;
 using BRANODEX.Online.Crm;
-using BRANODEX.Online.Crm.Exceptions;
 using BRANODEX.Online.Crm.Resources;
 using System;
 using System.Collections.ObjectModel;

@@ -1,0 +1,5808 @@
+Option Strict Off
+Option Explicit On
+
+' Completes the typed DataSet DataSetKredietrapportage2012: the members of the generator's shape (System.Data.Design.TypedDataSetGenerator)
+' that none of its Designer fragments holds, taken from the tables' columns as the fragments declare them.
+
+Namespace FenriRaKrediet
+Partial Public Class DataSetKredietrapportage2012
+    Inherits Global.System.Data.DataSet
+
+    Private tablevirtualPMdtKrediet As virtualPMdtKredietDataTable
+
+    Private tablevirtualPMdtAlgemeen As virtualPMdtAlgemeenDataTable
+
+    Private tablevirtualPMdtBalans As virtualPMdtBalansDataTable
+
+    Private tablevirtualPMdtWenv As virtualPMdtWenvDataTable
+
+    Private tablevirtualPMdtGrondslagen As virtualPMdtGrondslagenDataTable
+
+    Private tablevirtualPMdtToelichtingBalans As virtualPMdtToelichtingBalansDataTable
+
+    Private tablevirtualPMdtToelichtingBalansMeervoudig As virtualPMdtToelichtingBalansMeervoudigDataTable
+
+    Private tablevirtualPMdtToelichtingBalansBancairRegistergoederenMeervoudig As virtualPMdtToelichtingBalansBancairRegistergoederenMeervoudigDataTable
+
+    Private tablevirtualPMdtToelichtingBalansBancairVorderingenMeervoudig As virtualPMdtToelichtingBalansBancairVorderingenMeervoudigDataTable
+
+    Private tablevirtualPMdtToelichtingBalansBancairVerplichtingenMeervoudig As virtualPMdtToelichtingBalansBancairVerplichtingenMeervoudigDataTable
+
+    Private tablevirtualPMdtToelichtingWenv As virtualPMdtToelichtingWenvDataTable
+
+    Private tablevirtualPMdtToelichtingWenvMeervoudig As virtualPMdtToelichtingWenvMeervoudigDataTable
+
+    Private tablevirtualPMdtOverigeToelichtingen As virtualPMdtOverigeToelichtingenDataTable
+
+    Private tablevirtualPMdtOverigeToelichtingenMeervoudig As virtualPMdtOverigeToelichtingenMeervoudigDataTable
+
+    Private tablevirtualPMdtOverigeGegevens As virtualPMdtOverigeGegevensDataTable
+
+    Private tablevirtualPMdtGrondslagenMeervoudig As virtualPMdtGrondslagenMeervoudigDataTable
+
+    Public Sub New()
+        MyBase.New
+        Me.BeginInit
+        Me.InitClass
+        Dim schemaChangedHandler As Global.System.ComponentModel.CollectionChangeEventHandler = AddressOf Me.SchemaChanged
+        AddHandler MyBase.Tables.CollectionChanged, schemaChangedHandler
+        AddHandler MyBase.Relations.CollectionChanged, schemaChangedHandler
+        Me.EndInit
+    End Sub
+
+    <Global.System.ComponentModel.Browsable(false),  _
+     Global.System.ComponentModel.DesignerSerializationVisibility(Global.System.ComponentModel.DesignerSerializationVisibility.Content)>  _
+    Public ReadOnly Property virtualPMdtKrediet() As virtualPMdtKredietDataTable
+        Get
+            Return Me.tablevirtualPMdtKrediet
+        End Get
+    End Property
+
+    <Global.System.ComponentModel.Browsable(false),  _
+     Global.System.ComponentModel.DesignerSerializationVisibility(Global.System.ComponentModel.DesignerSerializationVisibility.Content)>  _
+    Public ReadOnly Property virtualPMdtAlgemeen() As virtualPMdtAlgemeenDataTable
+        Get
+            Return Me.tablevirtualPMdtAlgemeen
+        End Get
+    End Property
+
+    <Global.System.ComponentModel.Browsable(false),  _
+     Global.System.ComponentModel.DesignerSerializationVisibility(Global.System.ComponentModel.DesignerSerializationVisibility.Content)>  _
+    Public ReadOnly Property virtualPMdtBalans() As virtualPMdtBalansDataTable
+        Get
+            Return Me.tablevirtualPMdtBalans
+        End Get
+    End Property
+
+    <Global.System.ComponentModel.Browsable(false),  _
+     Global.System.ComponentModel.DesignerSerializationVisibility(Global.System.ComponentModel.DesignerSerializationVisibility.Content)>  _
+    Public ReadOnly Property virtualPMdtWenv() As virtualPMdtWenvDataTable
+        Get
+            Return Me.tablevirtualPMdtWenv
+        End Get
+    End Property
+
+    <Global.System.ComponentModel.Browsable(false),  _
+     Global.System.ComponentModel.DesignerSerializationVisibility(Global.System.ComponentModel.DesignerSerializationVisibility.Content)>  _
+    Public ReadOnly Property virtualPMdtGrondslagen() As virtualPMdtGrondslagenDataTable
+        Get
+            Return Me.tablevirtualPMdtGrondslagen
+        End Get
+    End Property
+
+    <Global.System.ComponentModel.Browsable(false),  _
+     Global.System.ComponentModel.DesignerSerializationVisibility(Global.System.ComponentModel.DesignerSerializationVisibility.Content)>  _
+    Public ReadOnly Property virtualPMdtToelichtingBalans() As virtualPMdtToelichtingBalansDataTable
+        Get
+            Return Me.tablevirtualPMdtToelichtingBalans
+        End Get
+    End Property
+
+    <Global.System.ComponentModel.Browsable(false),  _
+     Global.System.ComponentModel.DesignerSerializationVisibility(Global.System.ComponentModel.DesignerSerializationVisibility.Content)>  _
+    Public ReadOnly Property virtualPMdtToelichtingBalansMeervoudig() As virtualPMdtToelichtingBalansMeervoudigDataTable
+        Get
+            Return Me.tablevirtualPMdtToelichtingBalansMeervoudig
+        End Get
+    End Property
+
+    <Global.System.ComponentModel.Browsable(false),  _
+     Global.System.ComponentModel.DesignerSerializationVisibility(Global.System.ComponentModel.DesignerSerializationVisibility.Content)>  _
+    Public ReadOnly Property virtualPMdtToelichtingBalansBancairRegistergoederenMeervoudig() As virtualPMdtToelichtingBalansBancairRegistergoederenMeervoudigDataTable
+        Get
+            Return Me.tablevirtualPMdtToelichtingBalansBancairRegistergoederenMeervoudig
+        End Get
+    End Property
+
+    <Global.System.ComponentModel.Browsable(false),  _
+     Global.System.ComponentModel.DesignerSerializationVisibility(Global.System.ComponentModel.DesignerSerializationVisibility.Content)>  _
+    Public ReadOnly Property virtualPMdtToelichtingBalansBancairVorderingenMeervoudig() As virtualPMdtToelichtingBalansBancairVorderingenMeervoudigDataTable
+        Get
+            Return Me.tablevirtualPMdtToelichtingBalansBancairVorderingenMeervoudig
+        End Get
+    End Property
+
+    <Global.System.ComponentModel.Browsable(false),  _
+     Global.System.ComponentModel.DesignerSerializationVisibility(Global.System.ComponentModel.DesignerSerializationVisibility.Content)>  _
+    Public ReadOnly Property virtualPMdtToelichtingBalansBancairVerplichtingenMeervoudig() As virtualPMdtToelichtingBalansBancairVerplichtingenMeervoudigDataTable
+        Get
+            Return Me.tablevirtualPMdtToelichtingBalansBancairVerplichtingenMeervoudig
+        End Get
+    End Property
+
+    <Global.System.ComponentModel.Browsable(false),  _
+     Global.System.ComponentModel.DesignerSerializationVisibility(Global.System.ComponentModel.DesignerSerializationVisibility.Content)>  _
+    Public ReadOnly Property virtualPMdtToelichtingWenv() As virtualPMdtToelichtingWenvDataTable
+        Get
+            Return Me.tablevirtualPMdtToelichtingWenv
+        End Get
+    End Property
+
+    <Global.System.ComponentModel.Browsable(false),  _
+     Global.System.ComponentModel.DesignerSerializationVisibility(Global.System.ComponentModel.DesignerSerializationVisibility.Content)>  _
+    Public ReadOnly Property virtualPMdtToelichtingWenvMeervoudig() As virtualPMdtToelichtingWenvMeervoudigDataTable
+        Get
+            Return Me.tablevirtualPMdtToelichtingWenvMeervoudig
+        End Get
+    End Property
+
+    <Global.System.ComponentModel.Browsable(false),  _
+     Global.System.ComponentModel.DesignerSerializationVisibility(Global.System.ComponentModel.DesignerSerializationVisibility.Content)>  _
+    Public ReadOnly Property virtualPMdtOverigeToelichtingen() As virtualPMdtOverigeToelichtingenDataTable
+        Get
+            Return Me.tablevirtualPMdtOverigeToelichtingen
+        End Get
+    End Property
+
+    <Global.System.ComponentModel.Browsable(false),  _
+     Global.System.ComponentModel.DesignerSerializationVisibility(Global.System.ComponentModel.DesignerSerializationVisibility.Content)>  _
+    Public ReadOnly Property virtualPMdtOverigeToelichtingenMeervoudig() As virtualPMdtOverigeToelichtingenMeervoudigDataTable
+        Get
+            Return Me.tablevirtualPMdtOverigeToelichtingenMeervoudig
+        End Get
+    End Property
+
+    <Global.System.ComponentModel.Browsable(false),  _
+     Global.System.ComponentModel.DesignerSerializationVisibility(Global.System.ComponentModel.DesignerSerializationVisibility.Content)>  _
+    Public ReadOnly Property virtualPMdtOverigeGegevens() As virtualPMdtOverigeGegevensDataTable
+        Get
+            Return Me.tablevirtualPMdtOverigeGegevens
+        End Get
+    End Property
+
+    <Global.System.ComponentModel.Browsable(false),  _
+     Global.System.ComponentModel.DesignerSerializationVisibility(Global.System.ComponentModel.DesignerSerializationVisibility.Content)>  _
+    Public ReadOnly Property virtualPMdtGrondslagenMeervoudig() As virtualPMdtGrondslagenMeervoudigDataTable
+        Get
+            Return Me.tablevirtualPMdtGrondslagenMeervoudig
+        End Get
+    End Property
+
+    Protected Overrides Sub InitializeDerivedDataSet()
+        Me.BeginInit
+        Me.InitClass
+        Me.EndInit
+    End Sub
+
+    Public Overrides Function Clone() As Global.System.Data.DataSet
+        Dim cln As DataSetKredietrapportage2012 = CType(MyBase.Clone,DataSetKredietrapportage2012)
+        cln.InitVars
+        cln.SchemaSerializationMode = Me.SchemaSerializationMode
+        Return cln
+    End Function
+
+    Protected Overrides Function ShouldSerializeTables() As Boolean
+        Return false
+    End Function
+
+    Protected Overrides Function ShouldSerializeRelations() As Boolean
+        Return false
+    End Function
+
+    Protected Overrides Sub ReadXmlSerializable(ByVal reader As Global.System.Xml.XmlReader)
+        If (Me.DetermineSchemaSerializationMode(reader) = Global.System.Data.SchemaSerializationMode.IncludeSchema) Then
+            Me.Reset
+            Dim ds As Global.System.Data.DataSet = New Global.System.Data.DataSet()
+            ds.ReadXml(reader)
+            If (Not (ds.Tables("virtualPMdtKrediet")) Is Nothing) Then
+                MyBase.Tables.Add(New virtualPMdtKredietDataTable(ds.Tables("virtualPMdtKrediet")))
+            End If
+            If (Not (ds.Tables("virtualPMdtAlgemeen")) Is Nothing) Then
+                MyBase.Tables.Add(New virtualPMdtAlgemeenDataTable(ds.Tables("virtualPMdtAlgemeen")))
+            End If
+            If (Not (ds.Tables("virtualPMdtBalans")) Is Nothing) Then
+                MyBase.Tables.Add(New virtualPMdtBalansDataTable(ds.Tables("virtualPMdtBalans")))
+            End If
+            If (Not (ds.Tables("virtualPMdtWenv")) Is Nothing) Then
+                MyBase.Tables.Add(New virtualPMdtWenvDataTable(ds.Tables("virtualPMdtWenv")))
+            End If
+            If (Not (ds.Tables("virtualPMdtGrondslagen")) Is Nothing) Then
+                MyBase.Tables.Add(New virtualPMdtGrondslagenDataTable(ds.Tables("virtualPMdtGrondslagen")))
+            End If
+            If (Not (ds.Tables("virtualPMdtToelichtingBalans")) Is Nothing) Then
+                MyBase.Tables.Add(New virtualPMdtToelichtingBalansDataTable(ds.Tables("virtualPMdtToelichtingBalans")))
+            End If
+            If (Not (ds.Tables("virtualPMdtToelichtingBalansMeervoudig")) Is Nothing) Then
+                MyBase.Tables.Add(New virtualPMdtToelichtingBalansMeervoudigDataTable(ds.Tables("virtualPMdtToelichtingBalansMeervoudig")))
+            End If
+            If (Not (ds.Tables("virtualPMdtToelichtingBalansBancairRegistergoederenMeervoudig")) Is Nothing) Then
+                MyBase.Tables.Add(New virtualPMdtToelichtingBalansBancairRegistergoederenMeervoudigDataTable(ds.Tables("virtualPMdtToelichtingBalansBancairRegistergoederenMeervoudig")))
+            End If
+            If (Not (ds.Tables("virtualPMdtToelichtingBalansBancairVorderingenMeervoudig")) Is Nothing) Then
+                MyBase.Tables.Add(New virtualPMdtToelichtingBalansBancairVorderingenMeervoudigDataTable(ds.Tables("virtualPMdtToelichtingBalansBancairVorderingenMeervoudig")))
+            End If
+            If (Not (ds.Tables("virtualPMdtToelichtingBalansBancairVerplichtingenMeervoudig")) Is Nothing) Then
+                MyBase.Tables.Add(New virtualPMdtToelichtingBalansBancairVerplichtingenMeervoudigDataTable(ds.Tables("virtualPMdtToelichtingBalansBancairVerplichtingenMeervoudig")))
+            End If
+            If (Not (ds.Tables("virtualPMdtToelichtingWenv")) Is Nothing) Then
+                MyBase.Tables.Add(New virtualPMdtToelichtingWenvDataTable(ds.Tables("virtualPMdtToelichtingWenv")))
+            End If
+            If (Not (ds.Tables("virtualPMdtToelichtingWenvMeervoudig")) Is Nothing) Then
+                MyBase.Tables.Add(New virtualPMdtToelichtingWenvMeervoudigDataTable(ds.Tables("virtualPMdtToelichtingWenvMeervoudig")))
+            End If
+            If (Not (ds.Tables("virtualPMdtOverigeToelichtingen")) Is Nothing) Then
+                MyBase.Tables.Add(New virtualPMdtOverigeToelichtingenDataTable(ds.Tables("virtualPMdtOverigeToelichtingen")))
+            End If
+            If (Not (ds.Tables("virtualPMdtOverigeToelichtingenMeervoudig")) Is Nothing) Then
+                MyBase.Tables.Add(New virtualPMdtOverigeToelichtingenMeervoudigDataTable(ds.Tables("virtualPMdtOverigeToelichtingenMeervoudig")))
+            End If
+            If (Not (ds.Tables("virtualPMdtOverigeGegevens")) Is Nothing) Then
+                MyBase.Tables.Add(New virtualPMdtOverigeGegevensDataTable(ds.Tables("virtualPMdtOverigeGegevens")))
+            End If
+            If (Not (ds.Tables("virtualPMdtGrondslagenMeervoudig")) Is Nothing) Then
+                MyBase.Tables.Add(New virtualPMdtGrondslagenMeervoudigDataTable(ds.Tables("virtualPMdtGrondslagenMeervoudig")))
+            End If
+            Me.DataSetName = ds.DataSetName
+            Me.Prefix = ds.Prefix
+            Me.Namespace = ds.Namespace
+            Me.Locale = ds.Locale
+            Me.CaseSensitive = ds.CaseSensitive
+            Me.EnforceConstraints = ds.EnforceConstraints
+            Me.Merge(ds, false, Global.System.Data.MissingSchemaAction.Add)
+            Me.InitVars
+        Else
+            Me.ReadXml(reader)
+            Me.InitVars
+        End If
+    End Sub
+
+    Protected Overrides Function GetSchemaSerializable() As Global.System.Xml.Schema.XmlSchema
+        Dim stream As Global.System.IO.MemoryStream = New Global.System.IO.MemoryStream()
+        Me.WriteXmlSchema(New Global.System.Xml.XmlTextWriter(stream, Nothing))
+        stream.Position = 0
+        Return Global.System.Xml.Schema.XmlSchema.Read(New Global.System.Xml.XmlTextReader(stream), Nothing)
+    End Function
+
+    Friend Overloads Sub InitVars()
+        Me.InitVars(true)
+    End Sub
+
+    Friend Overloads Sub InitVars(ByVal initTable As Boolean)
+        Me.tablevirtualPMdtKrediet = CType(MyBase.Tables("virtualPMdtKrediet"),virtualPMdtKredietDataTable)
+        If (initTable = true) Then
+            If (Not (Me.tablevirtualPMdtKrediet) Is Nothing) Then
+                Me.tablevirtualPMdtKrediet.InitVars
+            End If
+        End If
+        Me.tablevirtualPMdtAlgemeen = CType(MyBase.Tables("virtualPMdtAlgemeen"),virtualPMdtAlgemeenDataTable)
+        If (initTable = true) Then
+            If (Not (Me.tablevirtualPMdtAlgemeen) Is Nothing) Then
+                Me.tablevirtualPMdtAlgemeen.InitVars
+            End If
+        End If
+        Me.tablevirtualPMdtBalans = CType(MyBase.Tables("virtualPMdtBalans"),virtualPMdtBalansDataTable)
+        If (initTable = true) Then
+            If (Not (Me.tablevirtualPMdtBalans) Is Nothing) Then
+                Me.tablevirtualPMdtBalans.InitVars
+            End If
+        End If
+        Me.tablevirtualPMdtWenv = CType(MyBase.Tables("virtualPMdtWenv"),virtualPMdtWenvDataTable)
+        If (initTable = true) Then
+            If (Not (Me.tablevirtualPMdtWenv) Is Nothing) Then
+                Me.tablevirtualPMdtWenv.InitVars
+            End If
+        End If
+        Me.tablevirtualPMdtGrondslagen = CType(MyBase.Tables("virtualPMdtGrondslagen"),virtualPMdtGrondslagenDataTable)
+        If (initTable = true) Then
+            If (Not (Me.tablevirtualPMdtGrondslagen) Is Nothing) Then
+                Me.tablevirtualPMdtGrondslagen.InitVars
+            End If
+        End If
+        Me.tablevirtualPMdtToelichtingBalans = CType(MyBase.Tables("virtualPMdtToelichtingBalans"),virtualPMdtToelichtingBalansDataTable)
+        If (initTable = true) Then
+            If (Not (Me.tablevirtualPMdtToelichtingBalans) Is Nothing) Then
+                Me.tablevirtualPMdtToelichtingBalans.InitVars
+            End If
+        End If
+        Me.tablevirtualPMdtToelichtingBalansMeervoudig = CType(MyBase.Tables("virtualPMdtToelichtingBalansMeervoudig"),virtualPMdtToelichtingBalansMeervoudigDataTable)
+        If (initTable = true) Then
+            If (Not (Me.tablevirtualPMdtToelichtingBalansMeervoudig) Is Nothing) Then
+                Me.tablevirtualPMdtToelichtingBalansMeervoudig.InitVars
+            End If
+        End If
+        Me.tablevirtualPMdtToelichtingBalansBancairRegistergoederenMeervoudig = CType(MyBase.Tables("virtualPMdtToelichtingBalansBancairRegistergoederenMeervoudig"),virtualPMdtToelichtingBalansBancairRegistergoederenMeervoudigDataTable)
+        If (initTable = true) Then
+            If (Not (Me.tablevirtualPMdtToelichtingBalansBancairRegistergoederenMeervoudig) Is Nothing) Then
+                Me.tablevirtualPMdtToelichtingBalansBancairRegistergoederenMeervoudig.InitVars
+            End If
+        End If
+        Me.tablevirtualPMdtToelichtingBalansBancairVorderingenMeervoudig = CType(MyBase.Tables("virtualPMdtToelichtingBalansBancairVorderingenMeervoudig"),virtualPMdtToelichtingBalansBancairVorderingenMeervoudigDataTable)
+        If (initTable = true) Then
+            If (Not (Me.tablevirtualPMdtToelichtingBalansBancairVorderingenMeervoudig) Is Nothing) Then
+                Me.tablevirtualPMdtToelichtingBalansBancairVorderingenMeervoudig.InitVars
+            End If
+        End If
+        Me.tablevirtualPMdtToelichtingBalansBancairVerplichtingenMeervoudig = CType(MyBase.Tables("virtualPMdtToelichtingBalansBancairVerplichtingenMeervoudig"),virtualPMdtToelichtingBalansBancairVerplichtingenMeervoudigDataTable)
+        If (initTable = true) Then
+            If (Not (Me.tablevirtualPMdtToelichtingBalansBancairVerplichtingenMeervoudig) Is Nothing) Then
+                Me.tablevirtualPMdtToelichtingBalansBancairVerplichtingenMeervoudig.InitVars
+            End If
+        End If
+        Me.tablevirtualPMdtToelichtingWenv = CType(MyBase.Tables("virtualPMdtToelichtingWenv"),virtualPMdtToelichtingWenvDataTable)
+        If (initTable = true) Then
+            If (Not (Me.tablevirtualPMdtToelichtingWenv) Is Nothing) Then
+                Me.tablevirtualPMdtToelichtingWenv.InitVars
+            End If
+        End If
+        Me.tablevirtualPMdtToelichtingWenvMeervoudig = CType(MyBase.Tables("virtualPMdtToelichtingWenvMeervoudig"),virtualPMdtToelichtingWenvMeervoudigDataTable)
+        If (initTable = true) Then
+            If (Not (Me.tablevirtualPMdtToelichtingWenvMeervoudig) Is Nothing) Then
+                Me.tablevirtualPMdtToelichtingWenvMeervoudig.InitVars
+            End If
+        End If
+        Me.tablevirtualPMdtOverigeToelichtingen = CType(MyBase.Tables("virtualPMdtOverigeToelichtingen"),virtualPMdtOverigeToelichtingenDataTable)
+        If (initTable = true) Then
+            If (Not (Me.tablevirtualPMdtOverigeToelichtingen) Is Nothing) Then
+                Me.tablevirtualPMdtOverigeToelichtingen.InitVars
+            End If
+        End If
+        Me.tablevirtualPMdtOverigeToelichtingenMeervoudig = CType(MyBase.Tables("virtualPMdtOverigeToelichtingenMeervoudig"),virtualPMdtOverigeToelichtingenMeervoudigDataTable)
+        If (initTable = true) Then
+            If (Not (Me.tablevirtualPMdtOverigeToelichtingenMeervoudig) Is Nothing) Then
+                Me.tablevirtualPMdtOverigeToelichtingenMeervoudig.InitVars
+            End If
+        End If
+        Me.tablevirtualPMdtOverigeGegevens = CType(MyBase.Tables("virtualPMdtOverigeGegevens"),virtualPMdtOverigeGegevensDataTable)
+        If (initTable = true) Then
+            If (Not (Me.tablevirtualPMdtOverigeGegevens) Is Nothing) Then
+                Me.tablevirtualPMdtOverigeGegevens.InitVars
+            End If
+        End If
+        Me.tablevirtualPMdtGrondslagenMeervoudig = CType(MyBase.Tables("virtualPMdtGrondslagenMeervoudig"),virtualPMdtGrondslagenMeervoudigDataTable)
+        If (initTable = true) Then
+            If (Not (Me.tablevirtualPMdtGrondslagenMeervoudig) Is Nothing) Then
+                Me.tablevirtualPMdtGrondslagenMeervoudig.InitVars
+            End If
+        End If
+    End Sub
+
+    Private Sub InitClass()
+        Me.DataSetName = "DataSetKredietrapportage2012"
+        Me.Prefix = ""
+        Me.EnforceConstraints = true
+        Me.SchemaSerializationMode = Global.System.Data.SchemaSerializationMode.IncludeSchema
+        Me.tablevirtualPMdtKrediet = New virtualPMdtKredietDataTable()
+        MyBase.Tables.Add(Me.tablevirtualPMdtKrediet)
+        Me.tablevirtualPMdtAlgemeen = New virtualPMdtAlgemeenDataTable()
+        MyBase.Tables.Add(Me.tablevirtualPMdtAlgemeen)
+        Me.tablevirtualPMdtBalans = New virtualPMdtBalansDataTable()
+        MyBase.Tables.Add(Me.tablevirtualPMdtBalans)
+        Me.tablevirtualPMdtWenv = New virtualPMdtWenvDataTable()
+        MyBase.Tables.Add(Me.tablevirtualPMdtWenv)
+        Me.tablevirtualPMdtGrondslagen = New virtualPMdtGrondslagenDataTable()
+        MyBase.Tables.Add(Me.tablevirtualPMdtGrondslagen)
+        Me.tablevirtualPMdtToelichtingBalans = New virtualPMdtToelichtingBalansDataTable()
+        MyBase.Tables.Add(Me.tablevirtualPMdtToelichtingBalans)
+        Me.tablevirtualPMdtToelichtingBalansMeervoudig = New virtualPMdtToelichtingBalansMeervoudigDataTable()
+        MyBase.Tables.Add(Me.tablevirtualPMdtToelichtingBalansMeervoudig)
+        Me.tablevirtualPMdtToelichtingBalansBancairRegistergoederenMeervoudig = New virtualPMdtToelichtingBalansBancairRegistergoederenMeervoudigDataTable()
+        MyBase.Tables.Add(Me.tablevirtualPMdtToelichtingBalansBancairRegistergoederenMeervoudig)
+        Me.tablevirtualPMdtToelichtingBalansBancairVorderingenMeervoudig = New virtualPMdtToelichtingBalansBancairVorderingenMeervoudigDataTable()
+        MyBase.Tables.Add(Me.tablevirtualPMdtToelichtingBalansBancairVorderingenMeervoudig)
+        Me.tablevirtualPMdtToelichtingBalansBancairVerplichtingenMeervoudig = New virtualPMdtToelichtingBalansBancairVerplichtingenMeervoudigDataTable()
+        MyBase.Tables.Add(Me.tablevirtualPMdtToelichtingBalansBancairVerplichtingenMeervoudig)
+        Me.tablevirtualPMdtToelichtingWenv = New virtualPMdtToelichtingWenvDataTable()
+        MyBase.Tables.Add(Me.tablevirtualPMdtToelichtingWenv)
+        Me.tablevirtualPMdtToelichtingWenvMeervoudig = New virtualPMdtToelichtingWenvMeervoudigDataTable()
+        MyBase.Tables.Add(Me.tablevirtualPMdtToelichtingWenvMeervoudig)
+        Me.tablevirtualPMdtOverigeToelichtingen = New virtualPMdtOverigeToelichtingenDataTable()
+        MyBase.Tables.Add(Me.tablevirtualPMdtOverigeToelichtingen)
+        Me.tablevirtualPMdtOverigeToelichtingenMeervoudig = New virtualPMdtOverigeToelichtingenMeervoudigDataTable()
+        MyBase.Tables.Add(Me.tablevirtualPMdtOverigeToelichtingenMeervoudig)
+        Me.tablevirtualPMdtOverigeGegevens = New virtualPMdtOverigeGegevensDataTable()
+        MyBase.Tables.Add(Me.tablevirtualPMdtOverigeGegevens)
+        Me.tablevirtualPMdtGrondslagenMeervoudig = New virtualPMdtGrondslagenMeervoudigDataTable()
+        MyBase.Tables.Add(Me.tablevirtualPMdtGrondslagenMeervoudig)
+    End Sub
+
+    Private Function ShouldSerializevirtualPMdtKrediet() As Boolean
+        Return false
+    End Function
+
+    Private Function ShouldSerializevirtualPMdtAlgemeen() As Boolean
+        Return false
+    End Function
+
+    Private Function ShouldSerializevirtualPMdtBalans() As Boolean
+        Return false
+    End Function
+
+    Private Function ShouldSerializevirtualPMdtWenv() As Boolean
+        Return false
+    End Function
+
+    Private Function ShouldSerializevirtualPMdtGrondslagen() As Boolean
+        Return false
+    End Function
+
+    Private Function ShouldSerializevirtualPMdtToelichtingBalans() As Boolean
+        Return false
+    End Function
+
+    Private Function ShouldSerializevirtualPMdtToelichtingBalansMeervoudig() As Boolean
+        Return false
+    End Function
+
+    Private Function ShouldSerializevirtualPMdtToelichtingBalansBancairRegistergoederenMeervoudig() As Boolean
+        Return false
+    End Function
+
+    Private Function ShouldSerializevirtualPMdtToelichtingBalansBancairVorderingenMeervoudig() As Boolean
+        Return false
+    End Function
+
+    Private Function ShouldSerializevirtualPMdtToelichtingBalansBancairVerplichtingenMeervoudig() As Boolean
+        Return false
+    End Function
+
+    Private Function ShouldSerializevirtualPMdtToelichtingWenv() As Boolean
+        Return false
+    End Function
+
+    Private Function ShouldSerializevirtualPMdtToelichtingWenvMeervoudig() As Boolean
+        Return false
+    End Function
+
+    Private Function ShouldSerializevirtualPMdtOverigeToelichtingen() As Boolean
+        Return false
+    End Function
+
+    Private Function ShouldSerializevirtualPMdtOverigeToelichtingenMeervoudig() As Boolean
+        Return false
+    End Function
+
+    Private Function ShouldSerializevirtualPMdtOverigeGegevens() As Boolean
+        Return false
+    End Function
+
+    Private Function ShouldSerializevirtualPMdtGrondslagenMeervoudig() As Boolean
+        Return false
+    End Function
+
+    Private Sub SchemaChanged(ByVal sender As Object, ByVal e As Global.System.ComponentModel.CollectionChangeEventArgs)
+        If (e.Action = Global.System.ComponentModel.CollectionChangeAction.Remove) Then
+            Me.InitVars
+        End If
+    End Sub
+
+    Public Delegate Sub virtualPMdtKredietRowChangeEventHandler(ByVal sender As Object, ByVal e As virtualPMdtKredietRowChangeEvent)
+
+    Public Delegate Sub virtualPMdtAlgemeenRowChangeEventHandler(ByVal sender As Object, ByVal e As virtualPMdtAlgemeenRowChangeEvent)
+
+    Public Delegate Sub virtualPMdtBalansRowChangeEventHandler(ByVal sender As Object, ByVal e As virtualPMdtBalansRowChangeEvent)
+
+    Public Delegate Sub virtualPMdtWenvRowChangeEventHandler(ByVal sender As Object, ByVal e As virtualPMdtWenvRowChangeEvent)
+
+    Public Delegate Sub virtualPMdtGrondslagenRowChangeEventHandler(ByVal sender As Object, ByVal e As virtualPMdtGrondslagenRowChangeEvent)
+
+    Public Delegate Sub virtualPMdtToelichtingBalansRowChangeEventHandler(ByVal sender As Object, ByVal e As virtualPMdtToelichtingBalansRowChangeEvent)
+
+    Public Delegate Sub virtualPMdtToelichtingBalansMeervoudigRowChangeEventHandler(ByVal sender As Object, ByVal e As virtualPMdtToelichtingBalansMeervoudigRowChangeEvent)
+
+    Public Delegate Sub virtualPMdtToelichtingBalansBancairRegistergoederenMeervoudigRowChangeEventHandler(ByVal sender As Object, ByVal e As virtualPMdtToelichtingBalansBancairRegistergoederenMeervoudigRowChangeEvent)
+
+    Public Delegate Sub virtualPMdtToelichtingBalansBancairVorderingenMeervoudigRowChangeEventHandler(ByVal sender As Object, ByVal e As virtualPMdtToelichtingBalansBancairVorderingenMeervoudigRowChangeEvent)
+
+    Public Delegate Sub virtualPMdtToelichtingBalansBancairVerplichtingenMeervoudigRowChangeEventHandler(ByVal sender As Object, ByVal e As virtualPMdtToelichtingBalansBancairVerplichtingenMeervoudigRowChangeEvent)
+
+    Public Delegate Sub virtualPMdtToelichtingWenvRowChangeEventHandler(ByVal sender As Object, ByVal e As virtualPMdtToelichtingWenvRowChangeEvent)
+
+    Public Delegate Sub virtualPMdtToelichtingWenvMeervoudigRowChangeEventHandler(ByVal sender As Object, ByVal e As virtualPMdtToelichtingWenvMeervoudigRowChangeEvent)
+
+    Public Delegate Sub virtualPMdtOverigeToelichtingenRowChangeEventHandler(ByVal sender As Object, ByVal e As virtualPMdtOverigeToelichtingenRowChangeEvent)
+
+    Public Delegate Sub virtualPMdtOverigeToelichtingenMeervoudigRowChangeEventHandler(ByVal sender As Object, ByVal e As virtualPMdtOverigeToelichtingenMeervoudigRowChangeEvent)
+
+    Public Delegate Sub virtualPMdtOverigeGegevensRowChangeEventHandler(ByVal sender As Object, ByVal e As virtualPMdtOverigeGegevensRowChangeEvent)
+
+    Public Delegate Sub virtualPMdtGrondslagenMeervoudigRowChangeEventHandler(ByVal sender As Object, ByVal e As virtualPMdtGrondslagenMeervoudigRowChangeEvent)
+
+    Partial Public Class virtualPMdtKredietDataTable
+        Inherits Global.System.Data.TypedTableBase(Of virtualPMdtKredietRow)
+
+        Public Sub New()
+            MyBase.New
+            Me.TableName = "virtualPMdtKrediet"
+            Me.BeginInit
+            Me.InitClass
+            Me.EndInit
+        End Sub
+
+        Friend Sub New(ByVal table As Global.System.Data.DataTable)
+            MyBase.New
+            Me.TableName = table.TableName
+            If (table.CaseSensitive <> table.DataSet.CaseSensitive) Then
+                Me.CaseSensitive = table.CaseSensitive
+            End If
+            If (table.Locale.ToString <> table.DataSet.Locale.ToString) Then
+                Me.Locale = table.Locale
+            End If
+            If (table.Namespace <> table.DataSet.Namespace) Then
+                Me.Namespace = table.Namespace
+            End If
+            Me.Prefix = table.Prefix
+            Me.MinimumCapacity = table.MinimumCapacity
+        End Sub
+
+        Protected Sub New(ByVal info As Global.System.Runtime.Serialization.SerializationInfo, ByVal context As Global.System.Runtime.Serialization.StreamingContext)
+            MyBase.New(info, context)
+            Me.InitVars
+        End Sub
+
+        Public ReadOnly Property AlgemeenBuitenlandsAdresColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnAlgemeenBuitenlandsAdres
+            End Get
+        End Property
+
+        Public ReadOnly Property AlgemeenPostbusAdresColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnAlgemeenPostbusAdres
+            End Get
+        End Property
+
+        Public ReadOnly Property AlgemeenPostbusAdres_StatColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnAlgemeenPostbusAdres_Stat
+            End Get
+        End Property
+
+        Public ReadOnly Property AlgemeenGrondslagTypeColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnAlgemeenGrondslagType
+            End Get
+        End Property
+
+        Public ReadOnly Property TordeLixJaarColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnTordeLixJaar
+            End Get
+        End Property
+
+        Public ReadOnly Property TordeLixPeriodeColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnTordeLixPeriode
+            End Get
+        End Property
+
+        Public ReadOnly Property TordeLixJaarVorigColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnTordeLixJaarVorig
+            End Get
+        End Property
+
+        Public ReadOnly Property TordeLixPeriodeVorigColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnTordeLixPeriodeVorig
+            End Get
+        End Property
+
+        Public ReadOnly Property TordeLixGrondslagFiscaalColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnTordeLixGrondslagFiscaal
+            End Get
+        End Property
+
+        Public ReadOnly Property KeuzesGewijzigdMaarVorigePeriodeNogNietColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnKeuzesGewijzigdMaarVorigePeriodeNogNiet
+            End Get
+        End Property
+
+        Public ReadOnly Property StartDateForFinancialPeriodVorigePeriodeColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnStartDateForFinancialPeriodVorigePeriode
+            End Get
+        End Property
+
+        Public ReadOnly Property EndDateForFinancialPeriodVorigePeriodeColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnEndDateForFinancialPeriodVorigePeriode
+            End Get
+        End Property
+
+        Public ReadOnly Property AverageNumberEmployeesVorigePeriodeColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnAverageNumberEmployeesVorigePeriode
+            End Get
+        End Property
+
+        Public ReadOnly Property AverageNumberEmployeesNetherlandsVorigePeriodeColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnAverageNumberEmployeesNetherlandsVorigePeriode
+            End Get
+        End Property
+
+        Public ReadOnly Property AverageNumberEmployeesAbroadVorigePeriodeColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnAverageNumberEmployeesAbroadVorigePeriode
+            End Get
+        End Property
+
+        <Global.System.ComponentModel.Browsable(false)>  _
+        Public ReadOnly Property Count() As Integer
+            Get
+                Return Me.Rows.Count
+            End Get
+        End Property
+
+        Public Default ReadOnly Property Item(ByVal index As Integer) As virtualPMdtKredietRow
+            Get
+                Return CType(Me.Rows(index),virtualPMdtKredietRow)
+            End Get
+        End Property
+
+        Public Event virtualPMdtKredietRowChanging As virtualPMdtKredietRowChangeEventHandler
+
+    End Class
+
+    Partial Public Class virtualPMdtKredietRow
+        Inherits Global.System.Data.DataRow
+
+        Private tablevirtualPMdtKrediet As virtualPMdtKredietDataTable
+
+        Friend Sub New(ByVal rb As Global.System.Data.DataRowBuilder)
+            MyBase.New(rb)
+            Me.tablevirtualPMdtKrediet = CType(Me.Table,virtualPMdtKredietDataTable)
+        End Sub
+
+    End Class
+
+    Partial Public Class virtualPMdtKredietRowChangeEvent
+        Inherits Global.System.EventArgs
+
+        Private eventRow As virtualPMdtKredietRow
+
+        Private eventAction As Global.System.Data.DataRowAction
+
+        Public Sub New(ByVal row As virtualPMdtKredietRow, ByVal action As Global.System.Data.DataRowAction)
+            MyBase.New
+            Me.eventRow = row
+            Me.eventAction = action
+        End Sub
+
+        Public ReadOnly Property Row() As virtualPMdtKredietRow
+            Get
+                Return Me.eventRow
+            End Get
+        End Property
+
+        Public ReadOnly Property Action() As Global.System.Data.DataRowAction
+            Get
+                Return Me.eventAction
+            End Get
+        End Property
+
+    End Class
+
+    Partial Public Class virtualPMdtAlgemeenDataTable
+        Inherits Global.System.Data.TypedTableBase(Of virtualPMdtAlgemeenRow)
+
+        Protected Sub New(ByVal info As Global.System.Runtime.Serialization.SerializationInfo, ByVal context As Global.System.Runtime.Serialization.StreamingContext)
+            MyBase.New(info, context)
+            Me.InitVars
+        End Sub
+
+        Public ReadOnly Property GroupStructureUltimateParentNameColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnGroupStructureUltimateParentName
+            End Get
+        End Property
+
+        Public ReadOnly Property GroupStructureUltimateParentLocationColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnGroupStructureUltimateParentLocation
+            End Get
+        End Property
+
+        Public ReadOnly Property GoingConcernDisclosureColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnGoingConcernDisclosure
+            End Get
+        End Property
+
+        Public ReadOnly Property GoingConcernBasisForPreparationFinancialStatementsWhenNotGoingConcernBasisColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnGoingConcernBasisForPreparationFinancialStatementsWhenNotGoingConcernBasis
+            End Get
+        End Property
+
+        Public ReadOnly Property GoingConcernExplanationWhyEntiyNotRegardedGoingConcernColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnGoingConcernExplanationWhyEntiyNotRegardedGoingConcern
+            End Get
+        End Property
+
+        Public ReadOnly Property GoingConcernUncertaintiesEntitysAbilityToContinueAsGoingConcernColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnGoingConcernUncertaintiesEntitysAbilityToContinueAsGoingConcern
+            End Get
+        End Property
+
+        Public ReadOnly Property GoingConcernEffectNotGoingConcernBasisOnEquityAndResultsColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnGoingConcernEffectNotGoingConcernBasisOnEquityAndResults
+            End Get
+        End Property
+
+        Public ReadOnly Property DiscontinuedOperationsDisclosureColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnDiscontinuedOperationsDisclosure
+            End Get
+        End Property
+
+        Public ReadOnly Property MergersAcquisitionsDisclosureColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnMergersAcquisitionsDisclosure
+            End Get
+        End Property
+
+        Public ReadOnly Property SquareMeterSalesSurfaceColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnSquareMeterSalesSurface
+            End Get
+        End Property
+
+        Public ReadOnly Property NumberLocationsColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnNumberLocations
+            End Get
+        End Property
+
+        Public ReadOnly Property SbiBusinessCodeColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnSbiBusinessCode
+            End Get
+        End Property
+
+        Public ReadOnly Property BalanceSheetBeforeAfterAppropriationResultsColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnBalanceSheetBeforeAfterAppropriationResults
+            End Get
+        End Property
+
+        Public ReadOnly Property FinancialStatementTypeColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnFinancialStatementType
+            End Get
+        End Property
+
+        Public ReadOnly Property FinancialPeriodDifferentThanAnnualStatusColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnFinancialPeriodDifferentThanAnnualStatus
+            End Get
+        End Property
+
+        Public ReadOnly Property FinancialPeriodDifferentThanAnnualReasonColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnFinancialPeriodDifferentThanAnnualReason
+            End Get
+        End Property
+
+        Public ReadOnly Property FinancialPeriodDifferentThanAnnualImpactComparativesColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnFinancialPeriodDifferentThanAnnualImpactComparatives
+            End Get
+        End Property
+
+        Public ReadOnly Property StartDateForFinancialPeriodColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnStartDateForFinancialPeriod
+            End Get
+        End Property
+
+        Public ReadOnly Property EndDateForFinancialPeriodColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnEndDateForFinancialPeriod
+            End Get
+        End Property
+
+        Public ReadOnly Property DocumentCreationDateColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnDocumentCreationDate
+            End Get
+        End Property
+
+        Public ReadOnly Property DocumentAdoptionStatusColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnDocumentAdoptionStatus
+            End Get
+        End Property
+
+        Public ReadOnly Property DocumentAdoptionDateColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnDocumentAdoptionDate
+            End Get
+        End Property
+
+        Public ReadOnly Property bankcd_RegistrationChamberOfCommerceColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnbankcd_RegistrationChamberOfCommerce
+            End Get
+        End Property
+
+        Public ReadOnly Property NamebusinessColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnNamebusiness
+            End Get
+        End Property
+
+        Public ReadOnly Property StatutoryNameEntityColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnStatutoryNameEntity
+            End Get
+        End Property
+
+        Public ReadOnly Property DateEstablishmentEntityColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnDateEstablishmentEntity
+            End Get
+        End Property
+
+        Public ReadOnly Property DateChangeRegulationsEntityColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnDateChangeRegulationsEntity
+            End Get
+        End Property
+
+        Public ReadOnly Property LegalFormColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnLegalForm
+            End Get
+        End Property
+
+        Public ReadOnly Property EmailAddressFullColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnEmailAddressFull
+            End Get
+        End Property
+
+        Public ReadOnly Property ExclusiveVATColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnExclusiveVAT
+            End Get
+        End Property
+
+        Public ReadOnly Property DescriptionLocationAbroadColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnDescriptionLocationAbroad
+            End Get
+        End Property
+
+        Public ReadOnly Property HouseNumberAbroadColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnHouseNumberAbroad
+            End Get
+        End Property
+
+        Public ReadOnly Property HouseNumberAdditionAbroadColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnHouseNumberAdditionAbroad
+            End Get
+        End Property
+
+        Public ReadOnly Property NameRegionAbroadColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnNameRegionAbroad
+            End Get
+        End Property
+
+        Public ReadOnly Property PlaceOfResidenceAbroadColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnPlaceOfResidenceAbroad
+            End Get
+        End Property
+
+        Public ReadOnly Property POBoxNumberAbroadColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnPOBoxNumberAbroad
+            End Get
+        End Property
+
+        Public ReadOnly Property PostalCodeAbroadColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnPostalCodeAbroad
+            End Get
+        End Property
+
+        Public ReadOnly Property StreetNameAbroadColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnStreetNameAbroad
+            End Get
+        End Property
+
+        Public ReadOnly Property CountryNameISO_AbroadColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnCountryNameISO_Abroad
+            End Get
+        End Property
+
+        Public ReadOnly Property DescriptionLocationNLColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnDescriptionLocationNL
+            End Get
+        End Property
+
+        Public ReadOnly Property HouseNumberAdditionNLColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnHouseNumberAdditionNL
+            End Get
+        End Property
+
+        Public ReadOnly Property HouseNumberNLColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnHouseNumberNL
+            End Get
+        End Property
+
+        Public ReadOnly Property PlaceOfResidenceNLColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnPlaceOfResidenceNL
+            End Get
+        End Property
+
+        Public ReadOnly Property PostalCodeNLColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnPostalCodeNL
+            End Get
+        End Property
+
+        Public ReadOnly Property StreetNameNLColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnStreetNameNL
+            End Get
+        End Property
+
+        Public ReadOnly Property POBoxNumberNLColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnPOBoxNumberNL
+            End Get
+        End Property
+
+        Public ReadOnly Property NameRegionNLColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnNameRegionNL
+            End Get
+        End Property
+
+        Public ReadOnly Property CountryNameISO_NLColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnCountryNameISO_NL
+            End Get
+        End Property
+
+        Public ReadOnly Property DescriptionLocationNL_StatColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnDescriptionLocationNL_Stat
+            End Get
+        End Property
+
+        Public ReadOnly Property HouseNumberAdditionNL_StatColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnHouseNumberAdditionNL_Stat
+            End Get
+        End Property
+
+        Public ReadOnly Property HouseNumberNL_StatColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnHouseNumberNL_Stat
+            End Get
+        End Property
+
+        Public ReadOnly Property PlaceOfResidenceNL_StatColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnPlaceOfResidenceNL_Stat
+            End Get
+        End Property
+
+        Public ReadOnly Property PostalCodeNL_StatColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnPostalCodeNL_Stat
+            End Get
+        End Property
+
+        Public ReadOnly Property StreetNameNL_StatColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnStreetNameNL_Stat
+            End Get
+        End Property
+
+        Public ReadOnly Property POBoxNumberNL_StatColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnPOBoxNumberNL_Stat
+            End Get
+        End Property
+
+        Public ReadOnly Property NameRegionNL_StatColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnNameRegionNL_Stat
+            End Get
+        End Property
+
+        Public ReadOnly Property CountryNameISO_NL_StatColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnCountryNameISO_NL_Stat
+            End Get
+        End Property
+
+        Public ReadOnly Property NameIntermediaryColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnNameIntermediary
+            End Get
+        End Property
+
+        Public ReadOnly Property DomicileIntermediaryColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnDomicileIntermediary
+            End Get
+        End Property
+
+        Public ReadOnly Property HTCovenantIntermediaryColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnHTCovenantIntermediary
+            End Get
+        End Property
+
+        Public ReadOnly Property QualificationIntermediaryColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnQualificationIntermediary
+            End Get
+        End Property
+
+        Public ReadOnly Property TelephoneNumberIntermediaryColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnTelephoneNumberIntermediary
+            End Get
+        End Property
+
+        Public ReadOnly Property EmailAddressIntermediaryColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnEmailAddressIntermediary
+            End Get
+        End Property
+
+        Public ReadOnly Property NameCompilerColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnNameCompiler
+            End Get
+        End Property
+
+        Public ReadOnly Property AccountNumberBankColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnAccountNumberBank
+            End Get
+        End Property
+
+        Public ReadOnly Property CreditCodeColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnCreditCode
+            End Get
+        End Property
+
+        Public ReadOnly Property BankNameColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnBankName
+            End Get
+        End Property
+
+        <Global.System.ComponentModel.Browsable(false)>  _
+        Public ReadOnly Property Count() As Integer
+            Get
+                Return Me.Rows.Count
+            End Get
+        End Property
+
+        Public Default ReadOnly Property Item(ByVal index As Integer) As virtualPMdtAlgemeenRow
+            Get
+                Return CType(Me.Rows(index),virtualPMdtAlgemeenRow)
+            End Get
+        End Property
+
+        Public Event virtualPMdtAlgemeenRowChanging As virtualPMdtAlgemeenRowChangeEventHandler
+
+        Public Event virtualPMdtAlgemeenRowChanged As virtualPMdtAlgemeenRowChangeEventHandler
+
+        Public Event virtualPMdtAlgemeenRowDeleting As virtualPMdtAlgemeenRowChangeEventHandler
+
+        Protected Overrides Function NewRowFromBuilder(ByVal builder As Global.System.Data.DataRowBuilder) As Global.System.Data.DataRow
+            Return New virtualPMdtAlgemeenRow(builder)
+        End Function
+
+        Protected Overrides Function GetRowType() As Global.System.Type
+            Return GetType(virtualPMdtAlgemeenRow)
+        End Function
+
+        Protected Overrides Sub OnRowChanged(ByVal e As Global.System.Data.DataRowChangeEventArgs)
+            MyBase.OnRowChanged(e)
+            If (Not (Me.virtualPMdtAlgemeenRowChangedEvent) Is Nothing) Then
+                RaiseEvent virtualPMdtAlgemeenRowChanged(Me, New virtualPMdtAlgemeenRowChangeEvent(CType(e.Row,virtualPMdtAlgemeenRow), e.Action))
+            End If
+        End Sub
+
+        Protected Overrides Sub OnRowChanging(ByVal e As Global.System.Data.DataRowChangeEventArgs)
+            MyBase.OnRowChanging(e)
+            If (Not (Me.virtualPMdtAlgemeenRowChangingEvent) Is Nothing) Then
+                RaiseEvent virtualPMdtAlgemeenRowChanging(Me, New virtualPMdtAlgemeenRowChangeEvent(CType(e.Row,virtualPMdtAlgemeenRow), e.Action))
+            End If
+        End Sub
+
+        Protected Overrides Sub OnRowDeleted(ByVal e As Global.System.Data.DataRowChangeEventArgs)
+            MyBase.OnRowDeleted(e)
+            If (Not (Me.virtualPMdtAlgemeenRowDeletedEvent) Is Nothing) Then
+                RaiseEvent virtualPMdtAlgemeenRowDeleted(Me, New virtualPMdtAlgemeenRowChangeEvent(CType(e.Row,virtualPMdtAlgemeenRow), e.Action))
+            End If
+        End Sub
+
+        Protected Overrides Sub OnRowDeleting(ByVal e As Global.System.Data.DataRowChangeEventArgs)
+            MyBase.OnRowDeleting(e)
+            If (Not (Me.virtualPMdtAlgemeenRowDeletingEvent) Is Nothing) Then
+                RaiseEvent virtualPMdtAlgemeenRowDeleting(Me, New virtualPMdtAlgemeenRowChangeEvent(CType(e.Row,virtualPMdtAlgemeenRow), e.Action))
+            End If
+        End Sub
+
+        Public Sub RemovevirtualPMdtAlgemeenRow(ByVal row As virtualPMdtAlgemeenRow)
+            Me.Rows.Remove(row)
+        End Sub
+
+    End Class
+
+    Partial Public Class virtualPMdtAlgemeenRow
+        Inherits Global.System.Data.DataRow
+
+        Friend Sub New(ByVal rb As Global.System.Data.DataRowBuilder)
+            MyBase.New(rb)
+            Me.tablevirtualPMdtAlgemeen = CType(Me.Table,virtualPMdtAlgemeenDataTable)
+        End Sub
+
+    End Class
+
+    Partial Public Class virtualPMdtAlgemeenRowChangeEvent
+        Inherits Global.System.EventArgs
+
+        Private eventRow As virtualPMdtAlgemeenRow
+
+        Private eventAction As Global.System.Data.DataRowAction
+
+        Public Sub New(ByVal row As virtualPMdtAlgemeenRow, ByVal action As Global.System.Data.DataRowAction)
+            MyBase.New
+            Me.eventRow = row
+            Me.eventAction = action
+        End Sub
+
+        Public ReadOnly Property Row() As virtualPMdtAlgemeenRow
+            Get
+                Return Me.eventRow
+            End Get
+        End Property
+
+        Public ReadOnly Property Action() As Global.System.Data.DataRowAction
+            Get
+                Return Me.eventAction
+            End Get
+        End Property
+
+    End Class
+
+    Partial Public Class virtualPMdtBalansDataTable
+        Inherits Global.System.Data.TypedTableBase(Of virtualPMdtBalansRow)
+
+        Public Sub New()
+            MyBase.New
+            Me.TableName = "virtualPMdtBalans"
+            Me.BeginInit
+            Me.InitClass
+            Me.EndInit
+        End Sub
+
+        Friend Sub New(ByVal table As Global.System.Data.DataTable)
+            MyBase.New
+            Me.TableName = table.TableName
+            If (table.CaseSensitive <> table.DataSet.CaseSensitive) Then
+                Me.CaseSensitive = table.CaseSensitive
+            End If
+            If (table.Locale.ToString <> table.DataSet.Locale.ToString) Then
+                Me.Locale = table.Locale
+            End If
+            If (table.Namespace <> table.DataSet.Namespace) Then
+                Me.Namespace = table.Namespace
+            End If
+            Me.Prefix = table.Prefix
+            Me.MinimumCapacity = table.MinimumCapacity
+        End Sub
+
+        Protected Sub New(ByVal info As Global.System.Runtime.Serialization.SerializationInfo, ByVal context As Global.System.Runtime.Serialization.StreamingContext)
+            MyBase.New(info, context)
+            Me.InitVars
+        End Sub
+
+        Public ReadOnly Property GoodwillColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnGoodwill
+            End Get
+        End Property
+
+        Public ReadOnly Property CostsIncorporationShareIssueColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnCostsIncorporationShareIssue
+            End Get
+        End Property
+
+        Public ReadOnly Property ResearchAndDevelopmentCostsColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnResearchAndDevelopmentCosts
+            End Get
+        End Property
+
+        Public ReadOnly Property PatentsTrademarksOtherRightsColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnPatentsTrademarksOtherRights
+            End Get
+        End Property
+
+        Public ReadOnly Property PrepaymentsIntangibleAssetsColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnPrepaymentsIntangibleAssets
+            End Get
+        End Property
+
+        Public ReadOnly Property IntangibleFixedAssetsOtherColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnIntangibleFixedAssetsOther
+            End Get
+        End Property
+
+        Public ReadOnly Property IntangibleAssetsColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnIntangibleAssets
+            End Get
+        End Property
+
+        Public ReadOnly Property BusinessPremisesColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnBusinessPremises
+            End Get
+        End Property
+
+        Public ReadOnly Property LandColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnLand
+            End Get
+        End Property
+
+        Public ReadOnly Property LandAndBuildingsColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnLandAndBuildings
+            End Get
+        End Property
+
+        Public ReadOnly Property LesseesInvestmentsColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnLesseesInvestments
+            End Get
+        End Property
+
+        Public ReadOnly Property InvestmentPropertyColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnInvestmentProperty
+            End Get
+        End Property
+
+        Public ReadOnly Property AircraftsBalanceSheetValueColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnAircraftsBalanceSheetValue
+            End Get
+        End Property
+
+        Public ReadOnly Property ShipsBalanceSheetValueColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnShipsBalanceSheetValue
+            End Get
+        End Property
+
+        Public ReadOnly Property MachineryColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnMachinery
+            End Get
+        End Property
+
+        Public ReadOnly Property TangibleAssetsOtherColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnTangibleAssetsOther
+            End Get
+        End Property
+
+        Public ReadOnly Property FixturesAndFittingsColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnFixturesAndFittings
+            End Get
+        End Property
+
+        Public ReadOnly Property CarsAndOtherTransportMeansColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnCarsAndOtherTransportMeans
+            End Get
+        End Property
+
+        Public ReadOnly Property ConstructionInProgressPrepaymentsPropertyPlantEquipmentColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnConstructionInProgressPrepaymentsPropertyPlantEquipment
+            End Get
+        End Property
+
+        Public ReadOnly Property AssetsNotUsedInOperationsColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnAssetsNotUsedInOperations
+            End Get
+        End Property
+
+        Public ReadOnly Property PropertyPlantEquipmentColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnPropertyPlantEquipment
+            End Get
+        End Property
+
+        Public ReadOnly Property ReceivablesShareholdersParticipatingInterestsNoncurrentColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnReceivablesShareholdersParticipatingInterestsNoncurrent
+            End Get
+        End Property
+
+        Public ReadOnly Property ReceivablesGroupCompaniesNoncurrentColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnReceivablesGroupCompaniesNoncurrent
+            End Get
+        End Property
+
+        Public ReadOnly Property ReceivablesOtherRelatedPartiesNoncurrentColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnReceivablesOtherRelatedPartiesNoncurrent
+            End Get
+        End Property
+
+        Public ReadOnly Property InvestmentsGroupCompaniesColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnInvestmentsGroupCompanies
+            End Get
+        End Property
+
+        Public ReadOnly Property InvestmentsOtherRelatedPartiesColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnInvestmentsOtherRelatedParties
+            End Get
+        End Property
+
+        Public ReadOnly Property InvestmentsOtherColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnInvestmentsOther
+            End Get
+        End Property
+
+        Public ReadOnly Property SecuritiesOtherNoncurrentColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnSecuritiesOtherNoncurrent
+            End Get
+        End Property
+
+        Public ReadOnly Property FinancialFixedAssetsOtherColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnFinancialFixedAssetsOther
+            End Get
+        End Property
+
+        Public ReadOnly Property FinancialAssetsColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnFinancialAssets
+            End Get
+        End Property
+
+        Public ReadOnly Property AssetsNoncurrentColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnAssetsNoncurrent
+            End Get
+        End Property
+
+        Public ReadOnly Property ReceivablesShareholdersParticipatingInterestsCurrentColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnReceivablesShareholdersParticipatingInterestsCurrent
+            End Get
+        End Property
+
+        Public ReadOnly Property TradeReceivablesColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnTradeReceivables
+            End Get
+        End Property
+
+        Public ReadOnly Property ReceivablesGroupCompaniesCurrentColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnReceivablesGroupCompaniesCurrent
+            End Get
+        End Property
+
+        Public ReadOnly Property ReceivablesOtherRelatedPartiesCurrentColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnReceivablesOtherRelatedPartiesCurrent
+            End Get
+        End Property
+
+        Public ReadOnly Property ShortTermPartLongTermReceivablesGroupCompaniesColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnShortTermPartLongTermReceivablesGroupCompanies
+            End Get
+        End Property
+
+        Public ReadOnly Property ShortTermPartLongTermReceivablesParticipatingInterestsNoncurrentColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnShortTermPartLongTermReceivablesParticipatingInterestsNoncurrent
+            End Get
+        End Property
+
+        Public ReadOnly Property ShortTermPartLongTermReceivablesOtherRelatedPartiesNoncurrentColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnShortTermPartLongTermReceivablesOtherRelatedPartiesNoncurrent
+            End Get
+        End Property
+
+        Public ReadOnly Property ReceivablesOtherCurrentColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnReceivablesOtherCurrent
+            End Get
+        End Property
+
+        Public ReadOnly Property DeferredTaxAssetsCurrentColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnDeferredTaxAssetsCurrent
+            End Get
+        End Property
+
+        Public ReadOnly Property CalledUpShareCapitalColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnCalledUpShareCapital
+            End Get
+        End Property
+
+        Public ReadOnly Property PensionReceivablesColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnPensionReceivables
+            End Get
+        End Property
+
+        Public ReadOnly Property TaxReceivablesColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnTaxReceivables
+            End Get
+        End Property
+
+        Public ReadOnly Property CurrentAccountDirectorsColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnCurrentAccountDirectors
+            End Get
+        End Property
+
+        Public ReadOnly Property AccruedIncomeColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnAccruedIncome
+            End Get
+        End Property
+
+        Public ReadOnly Property ReceivablesColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnReceivables
+            End Get
+        End Property
+
+        Public ReadOnly Property WorkInProgressColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnWorkInProgress
+            End Get
+        End Property
+
+        Public ReadOnly Property InventoryRawMaterialsConsumablesColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnInventoryRawMaterialsConsumables
+            End Get
+        End Property
+
+        Public ReadOnly Property InventoryFinishedTradeGoodsColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnInventoryFinishedTradeGoods
+            End Get
+        End Property
+
+        Public ReadOnly Property PrepaymentsInventoriesColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnPrepaymentsInventories
+            End Get
+        End Property
+
+        Public ReadOnly Property InventoriesColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnInventories
+            End Get
+        End Property
+
+        Public ReadOnly Property ConstructionContractsAssetsColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnConstructionContractsAssets
+            End Get
+        End Property
+
+        Public ReadOnly Property SecuritiesColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnSecurities
+            End Get
+        End Property
+
+        Public ReadOnly Property BankCreditsColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnBankCredits
+            End Get
+        End Property
+
+        Public ReadOnly Property BalanceGBankAccountsColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnBalanceGBankAccounts
+            End Get
+        End Property
+
+        Public ReadOnly Property LiquidAssetsOtherColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnLiquidAssetsOther
+            End Get
+        End Property
+
+        Public ReadOnly Property CashAndCashEquivalentsColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnCashAndCashEquivalents
+            End Get
+        End Property
+
+        Public ReadOnly Property AssetsCurrentColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnAssetsCurrent
+            End Get
+        End Property
+
+        Public ReadOnly Property AssetsColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnAssets
+            End Get
+        End Property
+
+        Public ReadOnly Property ShareCapitalColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnShareCapital
+            End Get
+        End Property
+
+        Public ReadOnly Property EquityBusinessNaturalPersonsColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnEquityBusinessNaturalPersons
+            End Get
+        End Property
+
+        Public ReadOnly Property SharePremiumColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnSharePremium
+            End Get
+        End Property
+
+        Public ReadOnly Property RevaluationReserveColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnRevaluationReserve
+            End Get
+        End Property
+
+        Public ReadOnly Property StatutoryReservesColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnStatutoryReserves
+            End Get
+        End Property
+
+        Public ReadOnly Property LegalReservesColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnLegalReserves
+            End Get
+        End Property
+
+        Public ReadOnly Property ReinvestmentReserveColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnReinvestmentReserve
+            End Get
+        End Property
+
+        Public ReadOnly Property FiscalReservesOtherColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnFiscalReservesOther
+            End Get
+        End Property
+
+        Public ReadOnly Property ReservesOtherColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnReservesOther
+            End Get
+        End Property
+
+        Public ReadOnly Property RetainedEarningsColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnRetainedEarnings
+            End Get
+        End Property
+
+        Public ReadOnly Property ResultForTheYearColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnResultForTheYear
+            End Get
+        End Property
+
+        Public ReadOnly Property EquityColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnEquity
+            End Get
+        End Property
+
+        Public ReadOnly Property NoncontrollingInterestColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnNoncontrollingInterest
+            End Get
+        End Property
+
+        Public ReadOnly Property EquityGroupColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnEquityGroup
+            End Get
+        End Property
+
+        Public ReadOnly Property ProvisionPensionObligationsColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnProvisionPensionObligations
+            End Get
+        End Property
+
+        Public ReadOnly Property ProvisionTaxLiabilitiesColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnProvisionTaxLiabilities
+            End Get
+        End Property
+
+        Public ReadOnly Property ProvisionsOtherColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnProvisionsOther
+            End Get
+        End Property
+
+        Public ReadOnly Property ProvisionsColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnProvisions
+            End Get
+        End Property
+
+        Public ReadOnly Property ConstructionContractsLiabilitiesColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnConstructionContractsLiabilities
+            End Get
+        End Property
+
+        Public ReadOnly Property TradePayablesCurrentColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnTradePayablesCurrent
+            End Get
+        End Property
+
+        Public ReadOnly Property SubordinatedLoansCurrentColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnSubordinatedLoansCurrent
+            End Get
+        End Property
+
+        Public ReadOnly Property PayablesShareholdersParticipatingInterestsCurrentColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnPayablesShareholdersParticipatingInterestsCurrent
+            End Get
+        End Property
+
+        Public ReadOnly Property PayablesGroupCompaniesCurrentColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnPayablesGroupCompaniesCurrent
+            End Get
+        End Property
+
+        Public ReadOnly Property PayablesOtherRelatedPartiesCurrentColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnPayablesOtherRelatedPartiesCurrent
+            End Get
+        End Property
+
+        Public ReadOnly Property ShortTermPartLongTermPayablesShareholdersParticipatingInterestsNoncurrentColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnShortTermPartLongTermPayablesShareholdersParticipatingInterestsNoncurrent
+            End Get
+        End Property
+
+        Public ReadOnly Property PayablesCreditInstitutionsCurrentColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnPayablesCreditInstitutionsCurrent
+            End Get
+        End Property
+
+        Public ReadOnly Property ShortTermPartLongTermPayablesCreditInstitutionsColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnShortTermPartLongTermPayablesCreditInstitutions
+            End Get
+        End Property
+
+        Public ReadOnly Property ShortTermPartLongTermPayablesGroupCompaniesColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnShortTermPartLongTermPayablesGroupCompanies
+            End Get
+        End Property
+
+        Public ReadOnly Property ShortTermPartLongTermPayablesOtherRelatedPartiesNoncurrentColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnShortTermPartLongTermPayablesOtherRelatedPartiesNoncurrent
+            End Get
+        End Property
+
+        Public ReadOnly Property PensionPayablesCurrentColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnPensionPayablesCurrent
+            End Get
+        End Property
+
+        Public ReadOnly Property TaxesSocialSecurityContributionsPayableCurrentColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnTaxesSocialSecurityContributionsPayableCurrent
+            End Get
+        End Property
+
+        Public ReadOnly Property ReceivedAdvancePaymentsWorkInProgressColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnReceivedAdvancePaymentsWorkInProgress
+            End Get
+        End Property
+
+        Public ReadOnly Property DividendsPayablesColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnDividendsPayables
+            End Get
+        End Property
+
+        Public ReadOnly Property AccrualsCurrentColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnAccrualsCurrent
+            End Get
+        End Property
+
+        Public ReadOnly Property PayablesOtherCurrentColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnPayablesOtherCurrent
+            End Get
+        End Property
+
+        Public ReadOnly Property LiabilitiesCurrentColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnLiabilitiesCurrent
+            End Get
+        End Property
+
+        Public ReadOnly Property SubordinatedLoansNoncurrentColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnSubordinatedLoansNoncurrent
+            End Get
+        End Property
+
+        Public ReadOnly Property PayablesShareholdersParticipatingInterestsNoncurrentColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnPayablesShareholdersParticipatingInterestsNoncurrent
+            End Get
+        End Property
+
+        Public ReadOnly Property PayablesGroupCompaniesNoncurrentColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnPayablesGroupCompaniesNoncurrent
+            End Get
+        End Property
+
+        Public ReadOnly Property PayablesOtherRelatedPartiesNoncurrentColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnPayablesOtherRelatedPartiesNoncurrent
+            End Get
+        End Property
+
+        Public ReadOnly Property PayablesOtherNoncurrentColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnPayablesOtherNoncurrent
+            End Get
+        End Property
+
+        Public ReadOnly Property PayablesCreditInstitutionsNoncurrentColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnPayablesCreditInstitutionsNoncurrent
+            End Get
+        End Property
+
+        Public ReadOnly Property PensionPayablesNoncurrentColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnPensionPayablesNoncurrent
+            End Get
+        End Property
+
+        Public ReadOnly Property TaxesSocialSecurityContributionsPayableNoncurrentColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnTaxesSocialSecurityContributionsPayableNoncurrent
+            End Get
+        End Property
+
+        Public ReadOnly Property LiabilitiesNoncurrentColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnLiabilitiesNoncurrent
+            End Get
+        End Property
+
+        Public ReadOnly Property EquityAndLiabilitiesColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnEquityAndLiabilities
+            End Get
+        End Property
+
+        <Global.System.ComponentModel.Browsable(false)>  _
+        Public ReadOnly Property Count() As Integer
+            Get
+                Return Me.Rows.Count
+            End Get
+        End Property
+
+        Public Default ReadOnly Property Item(ByVal index As Integer) As virtualPMdtBalansRow
+            Get
+                Return CType(Me.Rows(index),virtualPMdtBalansRow)
+            End Get
+        End Property
+
+        Public Event virtualPMdtBalansRowChanging As virtualPMdtBalansRowChangeEventHandler
+
+        Public Event virtualPMdtBalansRowChanged As virtualPMdtBalansRowChangeEventHandler
+
+        Public Event virtualPMdtBalansRowDeleting As virtualPMdtBalansRowChangeEventHandler
+
+        Public Event virtualPMdtBalansRowDeleted As virtualPMdtBalansRowChangeEventHandler
+
+        Public Overloads Sub AddvirtualPMdtBalansRow(ByVal row As virtualPMdtBalansRow)
+            Me.Rows.Add(row)
+        End Sub
+
+        Public Function NewvirtualPMdtBalansRow() As virtualPMdtBalansRow
+            Return CType(Me.NewRow,virtualPMdtBalansRow)
+        End Function
+
+        Protected Overrides Function NewRowFromBuilder(ByVal builder As Global.System.Data.DataRowBuilder) As Global.System.Data.DataRow
+            Return New virtualPMdtBalansRow(builder)
+        End Function
+
+        Protected Overrides Function GetRowType() As Global.System.Type
+            Return GetType(virtualPMdtBalansRow)
+        End Function
+
+        Protected Overrides Sub OnRowChanged(ByVal e As Global.System.Data.DataRowChangeEventArgs)
+            MyBase.OnRowChanged(e)
+            If (Not (Me.virtualPMdtBalansRowChangedEvent) Is Nothing) Then
+                RaiseEvent virtualPMdtBalansRowChanged(Me, New virtualPMdtBalansRowChangeEvent(CType(e.Row,virtualPMdtBalansRow), e.Action))
+            End If
+        End Sub
+
+        Protected Overrides Sub OnRowChanging(ByVal e As Global.System.Data.DataRowChangeEventArgs)
+            MyBase.OnRowChanging(e)
+            If (Not (Me.virtualPMdtBalansRowChangingEvent) Is Nothing) Then
+                RaiseEvent virtualPMdtBalansRowChanging(Me, New virtualPMdtBalansRowChangeEvent(CType(e.Row,virtualPMdtBalansRow), e.Action))
+            End If
+        End Sub
+
+        Protected Overrides Sub OnRowDeleted(ByVal e As Global.System.Data.DataRowChangeEventArgs)
+            MyBase.OnRowDeleted(e)
+            If (Not (Me.virtualPMdtBalansRowDeletedEvent) Is Nothing) Then
+                RaiseEvent virtualPMdtBalansRowDeleted(Me, New virtualPMdtBalansRowChangeEvent(CType(e.Row,virtualPMdtBalansRow), e.Action))
+            End If
+        End Sub
+
+        Protected Overrides Sub OnRowDeleting(ByVal e As Global.System.Data.DataRowChangeEventArgs)
+            MyBase.OnRowDeleting(e)
+            If (Not (Me.virtualPMdtBalansRowDeletingEvent) Is Nothing) Then
+                RaiseEvent virtualPMdtBalansRowDeleting(Me, New virtualPMdtBalansRowChangeEvent(CType(e.Row,virtualPMdtBalansRow), e.Action))
+            End If
+        End Sub
+
+        Public Sub RemovevirtualPMdtBalansRow(ByVal row As virtualPMdtBalansRow)
+            Me.Rows.Remove(row)
+        End Sub
+
+    End Class
+
+    Partial Public Class virtualPMdtBalansRow
+        Inherits Global.System.Data.DataRow
+
+        Friend Sub New(ByVal rb As Global.System.Data.DataRowBuilder)
+            MyBase.New(rb)
+            Me.tablevirtualPMdtBalans = CType(Me.Table,virtualPMdtBalansDataTable)
+        End Sub
+
+    End Class
+
+    Partial Public Class virtualPMdtBalansRowChangeEvent
+        Inherits Global.System.EventArgs
+
+        Private eventRow As virtualPMdtBalansRow
+
+        Private eventAction As Global.System.Data.DataRowAction
+
+        Public Sub New(ByVal row As virtualPMdtBalansRow, ByVal action As Global.System.Data.DataRowAction)
+            MyBase.New
+            Me.eventRow = row
+            Me.eventAction = action
+        End Sub
+
+        Public ReadOnly Property Row() As virtualPMdtBalansRow
+            Get
+                Return Me.eventRow
+            End Get
+        End Property
+
+        Public ReadOnly Property Action() As Global.System.Data.DataRowAction
+            Get
+                Return Me.eventAction
+            End Get
+        End Property
+
+    End Class
+
+    Partial Public Class virtualPMdtWenvDataTable
+        Inherits Global.System.Data.TypedTableBase(Of virtualPMdtWenvRow)
+
+        Private columnNetRevenue As Global.System.Data.DataColumn
+
+        Private columnChangesConstructionContracts As Global.System.Data.DataColumn
+
+        Private columnChangesInventoriesWorkInProgress As Global.System.Data.DataColumn
+
+        Private columnCapitalisedProductionCosts As Global.System.Data.DataColumn
+
+        Private columnOperatingIncomeOther As Global.System.Data.DataColumn
+
+        Private columnPrivateUseOwnBusiness As Global.System.Data.DataColumn
+
+        Private columnOperatingIncome As Global.System.Data.DataColumn
+
+        Private columnCostsRawMaterialsConsumables As Global.System.Data.DataColumn
+
+        Private columnEmployeeBenefitsExpenses As Global.System.Data.DataColumn
+
+        Private columnCostsOutsourcedWorkOtherExternalExpenses As Global.System.Data.DataColumn
+
+        Private columnDepreciationTangibleAssetsAmortisationIntangibleAssets As Global.System.Data.DataColumn
+
+        Private columnChangesInValueIntangibleTangibleAssets As Global.System.Data.DataColumn
+
+        Private columnImpairmentCurrentAssets As Global.System.Data.DataColumn
+
+        Private columnOperatingExpensesOther As Global.System.Data.DataColumn
+
+        Private columnOperatingExpenses As Global.System.Data.DataColumn
+
+        Private columnOperatingResult As Global.System.Data.DataColumn
+
+        Private columnIncomeReceivablesNoncurrentSecurities As Global.System.Data.DataColumn
+
+        Private columnInvestmentPropertyRevaluations As Global.System.Data.DataColumn
+
+        Private columnRevaluationReserveRelease As Global.System.Data.DataColumn
+
+        Private columnGovernmentGrants As Global.System.Data.DataColumn
+
+        Private columnInterestIncomeRelatedIncome As Global.System.Data.DataColumn
+
+        Private columnInterestExpensesRelatedExpenses As Global.System.Data.DataColumn
+
+        Private columnChangesValueReceivablesNoncurrentSecurities As Global.System.Data.DataColumn
+
+        Private columnForeignCurrencyExchangeDifferences As Global.System.Data.DataColumn
+
+        Private columnResultBeforeTaxOrdinaryActivities As Global.System.Data.DataColumn
+
+        Private columnIncomeTaxExpenseOrdinaryActivities As Global.System.Data.DataColumn
+
+        Private columnShareInResultsPartners As Global.System.Data.DataColumn
+
+        Private columnShareInResultsParticipatingInterests As Global.System.Data.DataColumn
+
+        Private columnResultAfterTaxOrdinaryActivities As Global.System.Data.DataColumn
+
+        Private columnResultOrdinaryActivities As Global.System.Data.DataColumn
+
+        Private columnExtraordinaryIncome As Global.System.Data.DataColumn
+
+        Private columnExtraordinaryExpenses As Global.System.Data.DataColumn
+
+        Private columnIncomeTaxExpenseExtraordinaryItems As Global.System.Data.DataColumn
+
+        Private columnResultAfterTaxExtraordinaryItems As Global.System.Data.DataColumn
+
+        Private columnResultExtraordinaryItems As Global.System.Data.DataColumn
+
+        Private columnResultAfterTax As Global.System.Data.DataColumn
+
+        Private columnResultAttributableNoncontrollingInterest As Global.System.Data.DataColumn
+
+        Private columnNetResultAfterTax As Global.System.Data.DataColumn
+
+        Private columnTotalResult As Global.System.Data.DataColumn
+
+        Public Sub New()
+            MyBase.New
+            Me.TableName = "virtualPMdtWenv"
+            Me.BeginInit
+            Me.InitClass
+            Me.EndInit
+        End Sub
+
+        Friend Sub New(ByVal table As Global.System.Data.DataTable)
+            MyBase.New
+            Me.TableName = table.TableName
+            If (table.CaseSensitive <> table.DataSet.CaseSensitive) Then
+                Me.CaseSensitive = table.CaseSensitive
+            End If
+            If (table.Locale.ToString <> table.DataSet.Locale.ToString) Then
+                Me.Locale = table.Locale
+            End If
+            If (table.Namespace <> table.DataSet.Namespace) Then
+                Me.Namespace = table.Namespace
+            End If
+            Me.Prefix = table.Prefix
+            Me.MinimumCapacity = table.MinimumCapacity
+        End Sub
+
+        Protected Sub New(ByVal info As Global.System.Runtime.Serialization.SerializationInfo, ByVal context As Global.System.Runtime.Serialization.StreamingContext)
+            MyBase.New(info, context)
+            Me.InitVars
+        End Sub
+
+        Public ReadOnly Property NetRevenueColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnNetRevenue
+            End Get
+        End Property
+
+        Public ReadOnly Property ChangesConstructionContractsColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnChangesConstructionContracts
+            End Get
+        End Property
+
+        Public ReadOnly Property ChangesInventoriesWorkInProgressColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnChangesInventoriesWorkInProgress
+            End Get
+        End Property
+
+        Public ReadOnly Property CapitalisedProductionCostsColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnCapitalisedProductionCosts
+            End Get
+        End Property
+
+        Public ReadOnly Property OperatingIncomeOtherColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnOperatingIncomeOther
+            End Get
+        End Property
+
+        Public ReadOnly Property PrivateUseOwnBusinessColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnPrivateUseOwnBusiness
+            End Get
+        End Property
+
+        Public ReadOnly Property OperatingIncomeColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnOperatingIncome
+            End Get
+        End Property
+
+        Public ReadOnly Property CostsRawMaterialsConsumablesColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnCostsRawMaterialsConsumables
+            End Get
+        End Property
+
+        Public ReadOnly Property EmployeeBenefitsExpensesColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnEmployeeBenefitsExpenses
+            End Get
+        End Property
+
+        Public ReadOnly Property CostsOutsourcedWorkOtherExternalExpensesColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnCostsOutsourcedWorkOtherExternalExpenses
+            End Get
+        End Property
+
+        Public ReadOnly Property DepreciationTangibleAssetsAmortisationIntangibleAssetsColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnDepreciationTangibleAssetsAmortisationIntangibleAssets
+            End Get
+        End Property
+
+        Public ReadOnly Property ChangesInValueIntangibleTangibleAssetsColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnChangesInValueIntangibleTangibleAssets
+            End Get
+        End Property
+
+        Public ReadOnly Property ImpairmentCurrentAssetsColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnImpairmentCurrentAssets
+            End Get
+        End Property
+
+        Public ReadOnly Property OperatingExpensesOtherColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnOperatingExpensesOther
+            End Get
+        End Property
+
+        Public ReadOnly Property OperatingExpensesColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnOperatingExpenses
+            End Get
+        End Property
+
+        Public ReadOnly Property OperatingResultColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnOperatingResult
+            End Get
+        End Property
+
+        Public ReadOnly Property IncomeReceivablesNoncurrentSecuritiesColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnIncomeReceivablesNoncurrentSecurities
+            End Get
+        End Property
+
+        Public ReadOnly Property InvestmentPropertyRevaluationsColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnInvestmentPropertyRevaluations
+            End Get
+        End Property
+
+        Public ReadOnly Property RevaluationReserveReleaseColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnRevaluationReserveRelease
+            End Get
+        End Property
+
+        Public ReadOnly Property GovernmentGrantsColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnGovernmentGrants
+            End Get
+        End Property
+
+        Public ReadOnly Property InterestIncomeRelatedIncomeColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnInterestIncomeRelatedIncome
+            End Get
+        End Property
+
+        Public ReadOnly Property InterestExpensesRelatedExpensesColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnInterestExpensesRelatedExpenses
+            End Get
+        End Property
+
+        Public ReadOnly Property ChangesValueReceivablesNoncurrentSecuritiesColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnChangesValueReceivablesNoncurrentSecurities
+            End Get
+        End Property
+
+        Public ReadOnly Property ForeignCurrencyExchangeDifferencesColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnForeignCurrencyExchangeDifferences
+            End Get
+        End Property
+
+        Public ReadOnly Property ResultBeforeTaxOrdinaryActivitiesColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnResultBeforeTaxOrdinaryActivities
+            End Get
+        End Property
+
+        Public ReadOnly Property IncomeTaxExpenseOrdinaryActivitiesColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnIncomeTaxExpenseOrdinaryActivities
+            End Get
+        End Property
+
+        Public ReadOnly Property ShareInResultsPartnersColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnShareInResultsPartners
+            End Get
+        End Property
+
+        Public ReadOnly Property ShareInResultsParticipatingInterestsColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnShareInResultsParticipatingInterests
+            End Get
+        End Property
+
+        Public ReadOnly Property ResultAfterTaxOrdinaryActivitiesColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnResultAfterTaxOrdinaryActivities
+            End Get
+        End Property
+
+        Public ReadOnly Property ResultOrdinaryActivitiesColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnResultOrdinaryActivities
+            End Get
+        End Property
+
+        Public ReadOnly Property ExtraordinaryIncomeColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnExtraordinaryIncome
+            End Get
+        End Property
+
+        Public ReadOnly Property ExtraordinaryExpensesColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnExtraordinaryExpenses
+            End Get
+        End Property
+
+        Public ReadOnly Property IncomeTaxExpenseExtraordinaryItemsColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnIncomeTaxExpenseExtraordinaryItems
+            End Get
+        End Property
+
+        Public ReadOnly Property ResultAfterTaxExtraordinaryItemsColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnResultAfterTaxExtraordinaryItems
+            End Get
+        End Property
+
+        Public ReadOnly Property ResultExtraordinaryItemsColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnResultExtraordinaryItems
+            End Get
+        End Property
+
+        Public ReadOnly Property ResultAfterTaxColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnResultAfterTax
+            End Get
+        End Property
+
+        Public ReadOnly Property ResultAttributableNoncontrollingInterestColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnResultAttributableNoncontrollingInterest
+            End Get
+        End Property
+
+        Public ReadOnly Property NetResultAfterTaxColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnNetResultAfterTax
+            End Get
+        End Property
+
+        Public ReadOnly Property TotalResultColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnTotalResult
+            End Get
+        End Property
+
+        <Global.System.ComponentModel.Browsable(false)>  _
+        Public ReadOnly Property Count() As Integer
+            Get
+                Return Me.Rows.Count
+            End Get
+        End Property
+
+        Public Default ReadOnly Property Item(ByVal index As Integer) As virtualPMdtWenvRow
+            Get
+                Return CType(Me.Rows(index),virtualPMdtWenvRow)
+            End Get
+        End Property
+
+        Public Event virtualPMdtWenvRowChanging As virtualPMdtWenvRowChangeEventHandler
+
+        Public Event virtualPMdtWenvRowChanged As virtualPMdtWenvRowChangeEventHandler
+
+    End Class
+
+    Partial Public Class virtualPMdtWenvRow
+        Inherits Global.System.Data.DataRow
+
+        Private tablevirtualPMdtWenv As virtualPMdtWenvDataTable
+
+        Friend Sub New(ByVal rb As Global.System.Data.DataRowBuilder)
+            MyBase.New(rb)
+            Me.tablevirtualPMdtWenv = CType(Me.Table,virtualPMdtWenvDataTable)
+        End Sub
+
+    End Class
+
+    Partial Public Class virtualPMdtWenvRowChangeEvent
+        Inherits Global.System.EventArgs
+
+        Private eventRow As virtualPMdtWenvRow
+
+        Private eventAction As Global.System.Data.DataRowAction
+
+        Public Sub New(ByVal row As virtualPMdtWenvRow, ByVal action As Global.System.Data.DataRowAction)
+            MyBase.New
+            Me.eventRow = row
+            Me.eventAction = action
+        End Sub
+
+        Public ReadOnly Property Row() As virtualPMdtWenvRow
+            Get
+                Return Me.eventRow
+            End Get
+        End Property
+
+        Public ReadOnly Property Action() As Global.System.Data.DataRowAction
+            Get
+                Return Me.eventAction
+            End Get
+        End Property
+
+    End Class
+
+    Partial Public Class virtualPMdtGrondslagenDataTable
+        Inherits Global.System.Data.TypedTableBase(Of virtualPMdtGrondslagenRow)
+
+        Private columnGeneralPolicies As Global.System.Data.DataColumn
+
+        Private columnGeneralPoliciesLayoutOtherPresentationAspects As Global.System.Data.DataColumn
+
+        Private columnForeignCurrencyTranslationPolicy As Global.System.Data.DataColumn
+
+        Private columnChangeAccountingPolicies As Global.System.Data.DataColumn
+
+        Private columnChangeAccountingEstimates As Global.System.Data.DataColumn
+
+        Private columnAccountingPoliciesBalanceSheet As Global.System.Data.DataColumn
+
+        Private columnAssetsPolicy As Global.System.Data.DataColumn
+
+        Private columnAssetsNoncurrentPolicy As Global.System.Data.DataColumn
+
+        Private columnIntangibleAssetsPolicy As Global.System.Data.DataColumn
+
+        Private columnPropertyPlantEquipmentPolicy As Global.System.Data.DataColumn
+
+        Private columnFinancialAssetsPolicy As Global.System.Data.DataColumn
+
+        Private columnAssetsCurrentPolicy As Global.System.Data.DataColumn
+
+        Private columnConstructionContractsPolicy As Global.System.Data.DataColumn
+
+        Private columnInventoriesPolicy As Global.System.Data.DataColumn
+
+        Private columnReceivablesPolicy As Global.System.Data.DataColumn
+
+        Private columnAccruedIncomePolicy As Global.System.Data.DataColumn
+
+        Private columnSecuritiesPolicy As Global.System.Data.DataColumn
+
+        Private columnCashAndCashEquivalentsPolicy As Global.System.Data.DataColumn
+
+        Private columnEquityAndLiabilitiesPolicy As Global.System.Data.DataColumn
+
+        Private columnEquityPolicy As Global.System.Data.DataColumn
+
+        Private columnProvisionsPolicy As Global.System.Data.DataColumn
+
+        Private columnProvisionPensionObligationsDescription As Global.System.Data.DataColumn
+
+        Private columnProvisionPensionObligationsValuationMethods As Global.System.Data.DataColumn
+
+        Private columnProvisionPensionObligationsActuarialAssumptions As Global.System.Data.DataColumn
+
+        Private columnLiabilitiesNoncurrentPolicy As Global.System.Data.DataColumn
+
+        Private columnLiabilitiesCurrentPolicy As Global.System.Data.DataColumn
+
+        Private columnAccountingPoliciesIncomeStatement As Global.System.Data.DataColumn
+
+        Private columnOperatingIncomePolicy As Global.System.Data.DataColumn
+
+        Private columnOperatingExpensesPolicy As Global.System.Data.DataColumn
+
+        Private columnShareInResultsParticipatingInterestsPolicy As Global.System.Data.DataColumn
+
+        Private columnExtraordinaryIncomePolicy As Global.System.Data.DataColumn
+
+        Private columnExtraordinaryExpensesPolicy As Global.System.Data.DataColumn
+
+        Public Sub New()
+            MyBase.New
+            Me.TableName = "virtualPMdtGrondslagen"
+            Me.BeginInit
+            Me.InitClass
+            Me.EndInit
+        End Sub
+
+        Friend Sub New(ByVal table As Global.System.Data.DataTable)
+            MyBase.New
+            Me.TableName = table.TableName
+            If (table.CaseSensitive <> table.DataSet.CaseSensitive) Then
+                Me.CaseSensitive = table.CaseSensitive
+            End If
+            If (table.Locale.ToString <> table.DataSet.Locale.ToString) Then
+                Me.Locale = table.Locale
+            End If
+            If (table.Namespace <> table.DataSet.Namespace) Then
+                Me.Namespace = table.Namespace
+            End If
+            Me.Prefix = table.Prefix
+            Me.MinimumCapacity = table.MinimumCapacity
+        End Sub
+
+        Protected Sub New(ByVal info As Global.System.Runtime.Serialization.SerializationInfo, ByVal context As Global.System.Runtime.Serialization.StreamingContext)
+            MyBase.New(info, context)
+            Me.InitVars
+        End Sub
+
+        Public ReadOnly Property GeneralPoliciesColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnGeneralPolicies
+            End Get
+        End Property
+
+        Public ReadOnly Property GeneralPoliciesLayoutOtherPresentationAspectsColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnGeneralPoliciesLayoutOtherPresentationAspects
+            End Get
+        End Property
+
+        Public ReadOnly Property ForeignCurrencyTranslationPolicyColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnForeignCurrencyTranslationPolicy
+            End Get
+        End Property
+
+        Public ReadOnly Property ChangeAccountingPoliciesColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnChangeAccountingPolicies
+            End Get
+        End Property
+
+        Public ReadOnly Property ChangeAccountingEstimatesColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnChangeAccountingEstimates
+            End Get
+        End Property
+
+        Public ReadOnly Property AccountingPoliciesBalanceSheetColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnAccountingPoliciesBalanceSheet
+            End Get
+        End Property
+
+        Public ReadOnly Property AssetsPolicyColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnAssetsPolicy
+            End Get
+        End Property
+
+        Public ReadOnly Property AssetsNoncurrentPolicyColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnAssetsNoncurrentPolicy
+            End Get
+        End Property
+
+        Public ReadOnly Property IntangibleAssetsPolicyColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnIntangibleAssetsPolicy
+            End Get
+        End Property
+
+        Public ReadOnly Property PropertyPlantEquipmentPolicyColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnPropertyPlantEquipmentPolicy
+            End Get
+        End Property
+
+        Public ReadOnly Property FinancialAssetsPolicyColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnFinancialAssetsPolicy
+            End Get
+        End Property
+
+        Public ReadOnly Property AssetsCurrentPolicyColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnAssetsCurrentPolicy
+            End Get
+        End Property
+
+        Public ReadOnly Property ConstructionContractsPolicyColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnConstructionContractsPolicy
+            End Get
+        End Property
+
+        Public ReadOnly Property InventoriesPolicyColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnInventoriesPolicy
+            End Get
+        End Property
+
+        Public ReadOnly Property ReceivablesPolicyColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnReceivablesPolicy
+            End Get
+        End Property
+
+        Public ReadOnly Property AccruedIncomePolicyColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnAccruedIncomePolicy
+            End Get
+        End Property
+
+        Public ReadOnly Property SecuritiesPolicyColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnSecuritiesPolicy
+            End Get
+        End Property
+
+        Public ReadOnly Property CashAndCashEquivalentsPolicyColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnCashAndCashEquivalentsPolicy
+            End Get
+        End Property
+
+        Public ReadOnly Property EquityAndLiabilitiesPolicyColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnEquityAndLiabilitiesPolicy
+            End Get
+        End Property
+
+        Public ReadOnly Property EquityPolicyColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnEquityPolicy
+            End Get
+        End Property
+
+        Public ReadOnly Property ProvisionsPolicyColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnProvisionsPolicy
+            End Get
+        End Property
+
+        Public ReadOnly Property ProvisionPensionObligationsDescriptionColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnProvisionPensionObligationsDescription
+            End Get
+        End Property
+
+        Public ReadOnly Property ProvisionPensionObligationsValuationMethodsColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnProvisionPensionObligationsValuationMethods
+            End Get
+        End Property
+
+        Public ReadOnly Property ProvisionPensionObligationsActuarialAssumptionsColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnProvisionPensionObligationsActuarialAssumptions
+            End Get
+        End Property
+
+        Public ReadOnly Property LiabilitiesNoncurrentPolicyColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnLiabilitiesNoncurrentPolicy
+            End Get
+        End Property
+
+        Public ReadOnly Property LiabilitiesCurrentPolicyColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnLiabilitiesCurrentPolicy
+            End Get
+        End Property
+
+        Public ReadOnly Property AccountingPoliciesIncomeStatementColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnAccountingPoliciesIncomeStatement
+            End Get
+        End Property
+
+        Public ReadOnly Property OperatingIncomePolicyColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnOperatingIncomePolicy
+            End Get
+        End Property
+
+        Public ReadOnly Property OperatingExpensesPolicyColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnOperatingExpensesPolicy
+            End Get
+        End Property
+
+        Public ReadOnly Property ShareInResultsParticipatingInterestsPolicyColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnShareInResultsParticipatingInterestsPolicy
+            End Get
+        End Property
+
+        Public ReadOnly Property ExtraordinaryIncomePolicyColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnExtraordinaryIncomePolicy
+            End Get
+        End Property
+
+        Public ReadOnly Property ExtraordinaryExpensesPolicyColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnExtraordinaryExpensesPolicy
+            End Get
+        End Property
+
+        <Global.System.ComponentModel.Browsable(false)>  _
+        Public ReadOnly Property Count() As Integer
+            Get
+                Return Me.Rows.Count
+            End Get
+        End Property
+
+        Public Default ReadOnly Property Item(ByVal index As Integer) As virtualPMdtGrondslagenRow
+            Get
+                Return CType(Me.Rows(index),virtualPMdtGrondslagenRow)
+            End Get
+        End Property
+
+        Public Event virtualPMdtGrondslagenRowChanging As virtualPMdtGrondslagenRowChangeEventHandler
+
+        Public Event virtualPMdtGrondslagenRowChanged As virtualPMdtGrondslagenRowChangeEventHandler
+
+        Public Event virtualPMdtGrondslagenRowDeleting As virtualPMdtGrondslagenRowChangeEventHandler
+
+        Public Event virtualPMdtGrondslagenRowDeleted As virtualPMdtGrondslagenRowChangeEventHandler
+
+        Public Sub AddvirtualPMdtGrondslagenRow(ByVal row As virtualPMdtGrondslagenRow)
+            Me.Rows.Add(row)
+        End Sub
+
+    End Class
+
+    Partial Public Class virtualPMdtGrondslagenRow
+        Inherits Global.System.Data.DataRow
+
+        Private tablevirtualPMdtGrondslagen As virtualPMdtGrondslagenDataTable
+
+        Friend Sub New(ByVal rb As Global.System.Data.DataRowBuilder)
+            MyBase.New(rb)
+            Me.tablevirtualPMdtGrondslagen = CType(Me.Table,virtualPMdtGrondslagenDataTable)
+        End Sub
+
+    End Class
+
+    Partial Public Class virtualPMdtGrondslagenRowChangeEvent
+        Inherits Global.System.EventArgs
+
+        Private eventRow As virtualPMdtGrondslagenRow
+
+        Private eventAction As Global.System.Data.DataRowAction
+
+        Public Sub New(ByVal row As virtualPMdtGrondslagenRow, ByVal action As Global.System.Data.DataRowAction)
+            MyBase.New
+            Me.eventRow = row
+            Me.eventAction = action
+        End Sub
+
+        Public ReadOnly Property Row() As virtualPMdtGrondslagenRow
+            Get
+                Return Me.eventRow
+            End Get
+        End Property
+
+        Public ReadOnly Property Action() As Global.System.Data.DataRowAction
+            Get
+                Return Me.eventAction
+            End Get
+        End Property
+
+    End Class
+
+    Partial Public Class virtualPMdtToelichtingBalansDataTable
+        Inherits Global.System.Data.TypedTableBase(Of virtualPMdtToelichtingBalansRow)
+
+        Public ReadOnly Property IntangibleAssetsDisclosureColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnIntangibleAssetsDisclosure
+            End Get
+        End Property
+
+        Public ReadOnly Property IntangibleAssetsLimitedOwnershipColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnIntangibleAssetsLimitedOwnership
+            End Get
+        End Property
+
+        Public ReadOnly Property PropertyPlantEquipmentDisclosureColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnPropertyPlantEquipmentDisclosure
+            End Get
+        End Property
+
+        Public ReadOnly Property PropertyPlantEquipmentLimitedOwnershipColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnPropertyPlantEquipmentLimitedOwnership
+            End Get
+        End Property
+
+        Public ReadOnly Property ConstructionInProgressColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnConstructionInProgress
+            End Get
+        End Property
+
+        Public ReadOnly Property PrepaymentsOfPropertyPlantAndEquipmentColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnPrepaymentsOfPropertyPlantAndEquipment
+            End Get
+        End Property
+
+        Public ReadOnly Property FinancialAssetsDisclosureColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnFinancialAssetsDisclosure
+            End Get
+        End Property
+
+        Public ReadOnly Property ParticipatingInterestsDisclosureColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnParticipatingInterestsDisclosure
+            End Get
+        End Property
+
+        Public ReadOnly Property SecuritiesOtherNotListedOnStockMarketColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnSecuritiesOtherNotListedOnStockMarket
+            End Get
+        End Property
+
+        Public ReadOnly Property SecuritiesOtherListedOnStockMarketColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnSecuritiesOtherListedOnStockMarket
+            End Get
+        End Property
+
+        Public ReadOnly Property ConstructionContractsDisclosureColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnConstructionContractsDisclosure
+            End Get
+        End Property
+
+        Public ReadOnly Property InventoriesDisclosureColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnInventoriesDisclosure
+            End Get
+        End Property
+
+        Public ReadOnly Property ProvisionUnmarketableInventoriesColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnProvisionUnmarketableInventories
+            End Get
+        End Property
+
+        Public ReadOnly Property InventoriesInterestCapitalisedDuringPeriodColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnInventoriesInterestCapitalisedDuringPeriod
+            End Get
+        End Property
+
+        Public ReadOnly Property ReceivablesDisclosureColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnReceivablesDisclosure
+            End Get
+        End Property
+
+        Public ReadOnly Property ReceivablesMaturityExceedingOneYearDisclosureColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnReceivablesMaturityExceedingOneYearDisclosure
+            End Get
+        End Property
+
+        Public ReadOnly Property AccruedIncomeDisclosureColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnAccruedIncomeDisclosure
+            End Get
+        End Property
+
+        Public ReadOnly Property TradeReceivablesNominalColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnTradeReceivablesNominal
+            End Get
+        End Property
+
+        Public ReadOnly Property TradeReceivablesIntercompanyColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnTradeReceivablesIntercompany
+            End Get
+        End Property
+
+        Public ReadOnly Property TradeReceivablesProvisionBadDebtsColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnTradeReceivablesProvisionBadDebts
+            End Get
+        End Property
+
+        Public ReadOnly Property SecuritiesDisclosureColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnSecuritiesDisclosure
+            End Get
+        End Property
+
+        Public ReadOnly Property CashAndCashEquivalentsDisclosureColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnCashAndCashEquivalentsDisclosure
+            End Get
+        End Property
+
+        Public ReadOnly Property EquityDisclosureColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnEquityDisclosure
+            End Get
+        End Property
+
+        Public ReadOnly Property EquityWithheldPartResultColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnEquityWithheldPartResult
+            End Get
+        End Property
+
+        Public ReadOnly Property NoncontrollingInterestDisclosureColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnNoncontrollingInterestDisclosure
+            End Get
+        End Property
+
+        Public ReadOnly Property EquityGroupDisclosureColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnEquityGroupDisclosure
+            End Get
+        End Property
+
+        Public ReadOnly Property OrdinarySharesColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnOrdinaryShares
+            End Get
+        End Property
+
+        Public ReadOnly Property PrioritySharesColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnPriorityShares
+            End Get
+        End Property
+
+        Public ReadOnly Property PreferentSharesColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnPreferentShares
+            End Get
+        End Property
+
+        Public ReadOnly Property DividendExceptParticipatingInterestDividendColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnDividendExceptParticipatingInterestDividend
+            End Get
+        End Property
+
+        Public ReadOnly Property PrivateIntakesAndDepositsNaturalPersonsColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnPrivateIntakesAndDepositsNaturalPersons
+            End Get
+        End Property
+
+        Public ReadOnly Property ProvisionsDisclosureColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnProvisionsDisclosure
+            End Get
+        End Property
+
+        Public ReadOnly Property OperationalProvisionsOtherColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnOperationalProvisionsOther
+            End Get
+        End Property
+
+        Public ReadOnly Property NotOperationalProvisionsOtherColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnNotOperationalProvisionsOther
+            End Get
+        End Property
+
+        Public ReadOnly Property LiabilitiesNoncurrentDisclosureColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnLiabilitiesNoncurrentDisclosure
+            End Get
+        End Property
+
+        Public ReadOnly Property LiabilitiesCurrentDisclosureColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnLiabilitiesCurrentDisclosure
+            End Get
+        End Property
+
+        Public ReadOnly Property FinancialInstrumentsDisclosureColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnFinancialInstrumentsDisclosure
+            End Get
+        End Property
+
+        Public ReadOnly Property ContingentLiabilitiesDisclosureColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnContingentLiabilitiesDisclosure
+            End Get
+        End Property
+
+        Public ReadOnly Property ContingentLiabilitiesLiabilityClaimColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnContingentLiabilitiesLiabilityClaim
+            End Get
+        End Property
+
+        Public ReadOnly Property ContingentLiabilitiesPurchaseCommitmentsColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnContingentLiabilitiesPurchaseCommitments
+            End Get
+        End Property
+
+        Public ReadOnly Property ContingentLiabilitiesGuaranteesColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnContingentLiabilitiesGuarantees
+            End Get
+        End Property
+
+        Public ReadOnly Property InventoriesPurchaseCommitmentsColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnInventoriesPurchaseCommitments
+            End Get
+        End Property
+
+        Public ReadOnly Property ArrangementsNotCompletedDisclosureColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnArrangementsNotCompletedDisclosure
+            End Get
+        End Property
+
+        Public ReadOnly Property DeferredTaxReceivablesAndLiabilitiesUnrecognisedDisclosureColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnDeferredTaxReceivablesAndLiabilitiesUnrecognisedDisclosure
+            End Get
+        End Property
+
+        Public ReadOnly Property RentalObligationDisclosureColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnRentalObligationDisclosure
+            End Get
+        End Property
+
+        Public ReadOnly Property RentContractsColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnRentContracts
+            End Get
+        End Property
+
+        Public ReadOnly Property OperatingLeasesCommitmentsDisclosureColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnOperatingLeasesCommitmentsDisclosure
+            End Get
+        End Property
+
+        Public ReadOnly Property ContractsOperatingLeaseColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnContractsOperatingLease
+            End Get
+        End Property
+
+        Public ReadOnly Property NumberOperatingLeaseContractsColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnNumberOperatingLeaseContracts
+            End Get
+        End Property
+
+        Public ReadOnly Property MultiannualFinancialLiabilitiesOtherDisclosureColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnMultiannualFinancialLiabilitiesOtherDisclosure
+            End Get
+        End Property
+
+        Public ReadOnly Property ContingentAssetsDisclosureColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnContingentAssetsDisclosure
+            End Get
+        End Property
+
+        Public ReadOnly Property ContingentLiabilitiesOtherColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnContingentLiabilitiesOther
+            End Get
+        End Property
+
+        Public ReadOnly Property TradeReceivablesThirtyDaysColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnTradeReceivablesThirtyDays
+            End Get
+        End Property
+
+        Public ReadOnly Property TradeReceivablesSixtyDaysColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnTradeReceivablesSixtyDays
+            End Get
+        End Property
+
+        Public ReadOnly Property TradeReceivablesNinetyDaysColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnTradeReceivablesNinetyDays
+            End Get
+        End Property
+
+        Public ReadOnly Property TradeReceivablesAboveNinetyDaysColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnTradeReceivablesAboveNinetyDays
+            End Get
+        End Property
+
+        Public ReadOnly Property TradePayablesThirtyDaysColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnTradePayablesThirtyDays
+            End Get
+        End Property
+
+        Public ReadOnly Property TradePayablesSixtyDaysColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnTradePayablesSixtyDays
+            End Get
+        End Property
+
+        Public ReadOnly Property TradePayablesNinetyDaysColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnTradePayablesNinetyDays
+            End Get
+        End Property
+
+        Public ReadOnly Property TradePayablesAboveNinetyDaysColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnTradePayablesAboveNinetyDays
+            End Get
+        End Property
+
+        <Global.System.ComponentModel.Browsable(false)>  _
+        Public ReadOnly Property Count() As Integer
+            Get
+                Return Me.Rows.Count
+            End Get
+        End Property
+
+        Public Default ReadOnly Property Item(ByVal index As Integer) As virtualPMdtToelichtingBalansRow
+            Get
+                Return CType(Me.Rows(index),virtualPMdtToelichtingBalansRow)
+            End Get
+        End Property
+
+        Public Overloads Sub AddvirtualPMdtToelichtingBalansRow(ByVal row As virtualPMdtToelichtingBalansRow)
+            Me.Rows.Add(row)
+        End Sub
+
+        Protected Overrides Function NewRowFromBuilder(ByVal builder As Global.System.Data.DataRowBuilder) As Global.System.Data.DataRow
+            Return New virtualPMdtToelichtingBalansRow(builder)
+        End Function
+
+        Protected Overrides Function GetRowType() As Global.System.Type
+            Return GetType(virtualPMdtToelichtingBalansRow)
+        End Function
+
+        Protected Overrides Sub OnRowChanged(ByVal e As Global.System.Data.DataRowChangeEventArgs)
+            MyBase.OnRowChanged(e)
+            If (Not (Me.virtualPMdtToelichtingBalansRowChangedEvent) Is Nothing) Then
+                RaiseEvent virtualPMdtToelichtingBalansRowChanged(Me, New virtualPMdtToelichtingBalansRowChangeEvent(CType(e.Row,virtualPMdtToelichtingBalansRow), e.Action))
+            End If
+        End Sub
+
+        Protected Overrides Sub OnRowChanging(ByVal e As Global.System.Data.DataRowChangeEventArgs)
+            MyBase.OnRowChanging(e)
+            If (Not (Me.virtualPMdtToelichtingBalansRowChangingEvent) Is Nothing) Then
+                RaiseEvent virtualPMdtToelichtingBalansRowChanging(Me, New virtualPMdtToelichtingBalansRowChangeEvent(CType(e.Row,virtualPMdtToelichtingBalansRow), e.Action))
+            End If
+        End Sub
+
+        Protected Overrides Sub OnRowDeleted(ByVal e As Global.System.Data.DataRowChangeEventArgs)
+            MyBase.OnRowDeleted(e)
+            If (Not (Me.virtualPMdtToelichtingBalansRowDeletedEvent) Is Nothing) Then
+                RaiseEvent virtualPMdtToelichtingBalansRowDeleted(Me, New virtualPMdtToelichtingBalansRowChangeEvent(CType(e.Row,virtualPMdtToelichtingBalansRow), e.Action))
+            End If
+        End Sub
+
+        Protected Overrides Sub OnRowDeleting(ByVal e As Global.System.Data.DataRowChangeEventArgs)
+            MyBase.OnRowDeleting(e)
+            If (Not (Me.virtualPMdtToelichtingBalansRowDeletingEvent) Is Nothing) Then
+                RaiseEvent virtualPMdtToelichtingBalansRowDeleting(Me, New virtualPMdtToelichtingBalansRowChangeEvent(CType(e.Row,virtualPMdtToelichtingBalansRow), e.Action))
+            End If
+        End Sub
+
+        Public Sub RemovevirtualPMdtToelichtingBalansRow(ByVal row As virtualPMdtToelichtingBalansRow)
+            Me.Rows.Remove(row)
+        End Sub
+
+    End Class
+
+    Partial Public Class virtualPMdtToelichtingBalansRow
+        Inherits Global.System.Data.DataRow
+
+        Friend Sub New(ByVal rb As Global.System.Data.DataRowBuilder)
+            MyBase.New(rb)
+            Me.tablevirtualPMdtToelichtingBalans = CType(Me.Table,virtualPMdtToelichtingBalansDataTable)
+        End Sub
+
+    End Class
+
+    Partial Public Class virtualPMdtToelichtingBalansRowChangeEvent
+        Inherits Global.System.EventArgs
+
+        Private eventRow As virtualPMdtToelichtingBalansRow
+
+        Private eventAction As Global.System.Data.DataRowAction
+
+        Public Sub New(ByVal row As virtualPMdtToelichtingBalansRow, ByVal action As Global.System.Data.DataRowAction)
+            MyBase.New
+            Me.eventRow = row
+            Me.eventAction = action
+        End Sub
+
+        Public ReadOnly Property Row() As virtualPMdtToelichtingBalansRow
+            Get
+                Return Me.eventRow
+            End Get
+        End Property
+
+        Public ReadOnly Property Action() As Global.System.Data.DataRowAction
+            Get
+                Return Me.eventAction
+            End Get
+        End Property
+
+    End Class
+
+    Partial Public Class virtualPMdtToelichtingBalansMeervoudigDataTable
+        Inherits Global.System.Data.TypedTableBase(Of virtualPMdtToelichtingBalansMeervoudigRow)
+
+        Private columnID As Global.System.Data.DataColumn
+
+        Private columnGUID As Global.System.Data.DataColumn
+
+        Private columnIsVorigePeriode As Global.System.Data.DataColumn
+
+        Private columnEntityReasonConsolidation As Global.System.Data.DataColumn
+
+        Private columnEntityReasonUseDifferentAccountingPoliciesThanConsolidated As Global.System.Data.DataColumn
+
+        Private columnEntityName As Global.System.Data.DataColumn
+
+        Private columnEntityLocation As Global.System.Data.DataColumn
+
+        Private columnRegistrationChamberOfCommerce As Global.System.Data.DataColumn
+
+        Private columnEntityInterestInShareCapital As Global.System.Data.DataColumn
+
+        Private columnEntityInterestInVotingRights As Global.System.Data.DataColumn
+
+        Private columnEntityDateLastFinancialStatements As Global.System.Data.DataColumn
+
+        Private columnEntityEquityLastFinancialStatements As Global.System.Data.DataColumn
+
+        Private columnEntityResultsLastFinancialStatements As Global.System.Data.DataColumn
+
+        Private columnEntityReasonNonConsolidation As Global.System.Data.DataColumn
+
+        Private columnEntityLiabilityDisclosure As Global.System.Data.DataColumn
+
+        Private columnEntityAccumulatedLosses As Global.System.Data.DataColumn
+
+        Private columnEntityReasonDeviationNetAssetValue As Global.System.Data.DataColumn
+
+        Private columnEquityBusinessNaturalPerson As Global.System.Data.DataColumn
+
+        Private columnnlcd_FirstName As Global.System.Data.DataColumn
+
+        Private columnnlcd_FamilyName As Global.System.Data.DataColumn
+
+        Private columnnlcd_DateOfBirth As Global.System.Data.DataColumn
+
+        Private columnObjectSecurities As Global.System.Data.DataColumn
+
+        Private columnRankSecurities As Global.System.Data.DataColumn
+
+        Private columnValueSecurities As Global.System.Data.DataColumn
+
+        Private columnSecuritiesDescription As Global.System.Data.DataColumn
+
+        Private columnObjectIdentificationRentContracts As Global.System.Data.DataColumn
+
+        Private columnRentCostsYearlyRentContracts As Global.System.Data.DataColumn
+
+        Private columnFixedMaturityRentContracts As Global.System.Data.DataColumn
+
+        Private columnMaturityInMonthsRentContracts As Global.System.Data.DataColumn
+
+        Private columnClosingDateRentContracts As Global.System.Data.DataColumn
+
+        Private columnIdentificationNumber As Global.System.Data.DataColumn
+
+        Private columnContractsOperatingLeaseNameCompany As Global.System.Data.DataColumn
+
+        Private columnObligatoryLeaseContractYearly As Global.System.Data.DataColumn
+
+        Private columnFixedMaturityLeaseContracts As Global.System.Data.DataColumn
+
+        Private columnMaturityInMonthsContractsOperatingLease As Global.System.Data.DataColumn
+
+        Private columnClosingDateContractsOperatingLease As Global.System.Data.DataColumn
+
+        Public Sub New()
+            MyBase.New
+            Me.TableName = "virtualPMdtToelichtingBalansMeervoudig"
+            Me.BeginInit
+            Me.InitClass
+            Me.EndInit
+        End Sub
+
+        Friend Sub New(ByVal table As Global.System.Data.DataTable)
+            MyBase.New
+            Me.TableName = table.TableName
+            If (table.CaseSensitive <> table.DataSet.CaseSensitive) Then
+                Me.CaseSensitive = table.CaseSensitive
+            End If
+            If (table.Locale.ToString <> table.DataSet.Locale.ToString) Then
+                Me.Locale = table.Locale
+            End If
+            If (table.Namespace <> table.DataSet.Namespace) Then
+                Me.Namespace = table.Namespace
+            End If
+            Me.Prefix = table.Prefix
+            Me.MinimumCapacity = table.MinimumCapacity
+        End Sub
+
+        Protected Sub New(ByVal info As Global.System.Runtime.Serialization.SerializationInfo, ByVal context As Global.System.Runtime.Serialization.StreamingContext)
+            MyBase.New(info, context)
+            Me.InitVars
+        End Sub
+
+        Public ReadOnly Property IDColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnID
+            End Get
+        End Property
+
+        Public ReadOnly Property GUIDColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnGUID
+            End Get
+        End Property
+
+        Public ReadOnly Property IsVorigePeriodeColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnIsVorigePeriode
+            End Get
+        End Property
+
+        Public ReadOnly Property EntityReasonConsolidationColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnEntityReasonConsolidation
+            End Get
+        End Property
+
+        Public ReadOnly Property EntityReasonUseDifferentAccountingPoliciesThanConsolidatedColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnEntityReasonUseDifferentAccountingPoliciesThanConsolidated
+            End Get
+        End Property
+
+        Public ReadOnly Property EntityNameColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnEntityName
+            End Get
+        End Property
+
+        Public ReadOnly Property EntityLocationColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnEntityLocation
+            End Get
+        End Property
+
+        Public ReadOnly Property RegistrationChamberOfCommerceColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnRegistrationChamberOfCommerce
+            End Get
+        End Property
+
+        Public ReadOnly Property EntityInterestInShareCapitalColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnEntityInterestInShareCapital
+            End Get
+        End Property
+
+        Public ReadOnly Property EntityInterestInVotingRightsColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnEntityInterestInVotingRights
+            End Get
+        End Property
+
+        Public ReadOnly Property EntityDateLastFinancialStatementsColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnEntityDateLastFinancialStatements
+            End Get
+        End Property
+
+        Public ReadOnly Property EntityEquityLastFinancialStatementsColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnEntityEquityLastFinancialStatements
+            End Get
+        End Property
+
+        Public ReadOnly Property EntityResultsLastFinancialStatementsColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnEntityResultsLastFinancialStatements
+            End Get
+        End Property
+
+        Public ReadOnly Property EntityReasonNonConsolidationColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnEntityReasonNonConsolidation
+            End Get
+        End Property
+
+        Public ReadOnly Property EntityLiabilityDisclosureColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnEntityLiabilityDisclosure
+            End Get
+        End Property
+
+        Public ReadOnly Property EntityAccumulatedLossesColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnEntityAccumulatedLosses
+            End Get
+        End Property
+
+        Public ReadOnly Property EntityReasonDeviationNetAssetValueColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnEntityReasonDeviationNetAssetValue
+            End Get
+        End Property
+
+        Public ReadOnly Property EquityBusinessNaturalPersonColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnEquityBusinessNaturalPerson
+            End Get
+        End Property
+
+        Public ReadOnly Property nlcd_FirstNameColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnnlcd_FirstName
+            End Get
+        End Property
+
+        Public ReadOnly Property nlcd_FamilyNameColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnnlcd_FamilyName
+            End Get
+        End Property
+
+        Public ReadOnly Property nlcd_DateOfBirthColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnnlcd_DateOfBirth
+            End Get
+        End Property
+
+        Public ReadOnly Property ObjectSecuritiesColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnObjectSecurities
+            End Get
+        End Property
+
+        Public ReadOnly Property RankSecuritiesColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnRankSecurities
+            End Get
+        End Property
+
+        Public ReadOnly Property ValueSecuritiesColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnValueSecurities
+            End Get
+        End Property
+
+        Public ReadOnly Property SecuritiesDescriptionColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnSecuritiesDescription
+            End Get
+        End Property
+
+        Public ReadOnly Property ObjectIdentificationRentContractsColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnObjectIdentificationRentContracts
+            End Get
+        End Property
+
+        Public ReadOnly Property RentCostsYearlyRentContractsColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnRentCostsYearlyRentContracts
+            End Get
+        End Property
+
+        Public ReadOnly Property FixedMaturityRentContractsColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnFixedMaturityRentContracts
+            End Get
+        End Property
+
+        Public ReadOnly Property MaturityInMonthsRentContractsColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnMaturityInMonthsRentContracts
+            End Get
+        End Property
+
+        Public ReadOnly Property ClosingDateRentContractsColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnClosingDateRentContracts
+            End Get
+        End Property
+
+        Public ReadOnly Property IdentificationNumberColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnIdentificationNumber
+            End Get
+        End Property
+
+        Public ReadOnly Property ContractsOperatingLeaseNameCompanyColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnContractsOperatingLeaseNameCompany
+            End Get
+        End Property
+
+        Public ReadOnly Property ObligatoryLeaseContractYearlyColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnObligatoryLeaseContractYearly
+            End Get
+        End Property
+
+        Public ReadOnly Property FixedMaturityLeaseContractsColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnFixedMaturityLeaseContracts
+            End Get
+        End Property
+
+        Public ReadOnly Property MaturityInMonthsContractsOperatingLeaseColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnMaturityInMonthsContractsOperatingLease
+            End Get
+        End Property
+
+        Public ReadOnly Property ClosingDateContractsOperatingLeaseColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnClosingDateContractsOperatingLease
+            End Get
+        End Property
+
+        <Global.System.ComponentModel.Browsable(false)>  _
+        Public ReadOnly Property Count() As Integer
+            Get
+                Return Me.Rows.Count
+            End Get
+        End Property
+
+        Public Default ReadOnly Property Item(ByVal index As Integer) As virtualPMdtToelichtingBalansMeervoudigRow
+            Get
+                Return CType(Me.Rows(index),virtualPMdtToelichtingBalansMeervoudigRow)
+            End Get
+        End Property
+
+        Public Event virtualPMdtToelichtingBalansMeervoudigRowChanging As virtualPMdtToelichtingBalansMeervoudigRowChangeEventHandler
+
+        Public Event virtualPMdtToelichtingBalansMeervoudigRowChanged As virtualPMdtToelichtingBalansMeervoudigRowChangeEventHandler
+
+    End Class
+
+    Partial Public Class virtualPMdtToelichtingBalansMeervoudigRowChangeEvent
+        Inherits Global.System.EventArgs
+
+        Private eventRow As virtualPMdtToelichtingBalansMeervoudigRow
+
+        Private eventAction As Global.System.Data.DataRowAction
+
+        Public Sub New(ByVal row As virtualPMdtToelichtingBalansMeervoudigRow, ByVal action As Global.System.Data.DataRowAction)
+            MyBase.New
+            Me.eventRow = row
+            Me.eventAction = action
+        End Sub
+
+        Public ReadOnly Property Row() As virtualPMdtToelichtingBalansMeervoudigRow
+            Get
+                Return Me.eventRow
+            End Get
+        End Property
+
+        Public ReadOnly Property Action() As Global.System.Data.DataRowAction
+            Get
+                Return Me.eventAction
+            End Get
+        End Property
+
+    End Class
+
+    Partial Public Class virtualPMdtToelichtingBalansBancairRegistergoederenMeervoudigDataTable
+        Inherits Global.System.Data.TypedTableBase(Of virtualPMdtToelichtingBalansBancairRegistergoederenMeervoudigRow)
+
+        Private columnID As Global.System.Data.DataColumn
+
+        Private columnGUID As Global.System.Data.DataColumn
+
+        Private columnIsVorigePeriode As Global.System.Data.DataColumn
+
+        Private columnRegistryNumberRegisterBoundGood As Global.System.Data.DataColumn
+
+        Private columnPurchaseValueRegisterBoundGood As Global.System.Data.DataColumn
+
+        Private columnPurchaseYearRegisterBoundGood As Global.System.Data.DataColumn
+
+        Private columnBalanceSheetValueRegisterBoundGood As Global.System.Data.DataColumn
+
+        Private columnAmortisationMethodRegisterBoundGood As Global.System.Data.DataColumn
+
+        Private columnValuePurposesValuationOfImmovablePropertyActRegisterBoundGood As Global.System.Data.DataColumn
+
+        Private columnBuildingIndicator As Global.System.Data.DataColumn
+
+        Private columnDateOfAdoptionForValueOfImmovablePropertyActRegisterBoundGood As Global.System.Data.DataColumn
+
+        Public Sub New()
+            MyBase.New
+            Me.TableName = "virtualPMdtToelichtingBalansBancairRegistergoederenMeervoudig"
+            Me.BeginInit
+            Me.InitClass
+            Me.EndInit
+        End Sub
+
+        Friend Sub New(ByVal table As Global.System.Data.DataTable)
+            MyBase.New
+            Me.TableName = table.TableName
+            If (table.CaseSensitive <> table.DataSet.CaseSensitive) Then
+                Me.CaseSensitive = table.CaseSensitive
+            End If
+            If (table.Locale.ToString <> table.DataSet.Locale.ToString) Then
+                Me.Locale = table.Locale
+            End If
+            If (table.Namespace <> table.DataSet.Namespace) Then
+                Me.Namespace = table.Namespace
+            End If
+            Me.Prefix = table.Prefix
+            Me.MinimumCapacity = table.MinimumCapacity
+        End Sub
+
+        Protected Sub New(ByVal info As Global.System.Runtime.Serialization.SerializationInfo, ByVal context As Global.System.Runtime.Serialization.StreamingContext)
+            MyBase.New(info, context)
+            Me.InitVars
+        End Sub
+
+        Public ReadOnly Property IDColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnID
+            End Get
+        End Property
+
+        Public ReadOnly Property GUIDColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnGUID
+            End Get
+        End Property
+
+        Public ReadOnly Property IsVorigePeriodeColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnIsVorigePeriode
+            End Get
+        End Property
+
+        Public ReadOnly Property RegistryNumberRegisterBoundGoodColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnRegistryNumberRegisterBoundGood
+            End Get
+        End Property
+
+        Public ReadOnly Property PurchaseValueRegisterBoundGoodColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnPurchaseValueRegisterBoundGood
+            End Get
+        End Property
+
+        Public ReadOnly Property PurchaseYearRegisterBoundGoodColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnPurchaseYearRegisterBoundGood
+            End Get
+        End Property
+
+        Public ReadOnly Property BalanceSheetValueRegisterBoundGoodColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnBalanceSheetValueRegisterBoundGood
+            End Get
+        End Property
+
+        Public ReadOnly Property AmortisationMethodRegisterBoundGoodColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnAmortisationMethodRegisterBoundGood
+            End Get
+        End Property
+
+        Public ReadOnly Property ValuePurposesValuationOfImmovablePropertyActRegisterBoundGoodColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnValuePurposesValuationOfImmovablePropertyActRegisterBoundGood
+            End Get
+        End Property
+
+        Public ReadOnly Property BuildingIndicatorColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnBuildingIndicator
+            End Get
+        End Property
+
+        Public ReadOnly Property DateOfAdoptionForValueOfImmovablePropertyActRegisterBoundGoodColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnDateOfAdoptionForValueOfImmovablePropertyActRegisterBoundGood
+            End Get
+        End Property
+
+        <Global.System.ComponentModel.Browsable(false)>  _
+        Public ReadOnly Property Count() As Integer
+            Get
+                Return Me.Rows.Count
+            End Get
+        End Property
+
+        Public Default ReadOnly Property Item(ByVal index As Integer) As virtualPMdtToelichtingBalansBancairRegistergoederenMeervoudigRow
+            Get
+                Return CType(Me.Rows(index),virtualPMdtToelichtingBalansBancairRegistergoederenMeervoudigRow)
+            End Get
+        End Property
+
+        Public Event virtualPMdtToelichtingBalansBancairRegistergoederenMeervoudigRowChanging As virtualPMdtToelichtingBalansBancairRegistergoederenMeervoudigRowChangeEventHandler
+
+        Public Event virtualPMdtToelichtingBalansBancairRegistergoederenMeervoudigRowChanged As virtualPMdtToelichtingBalansBancairRegistergoederenMeervoudigRowChangeEventHandler
+
+        Public Event virtualPMdtToelichtingBalansBancairRegistergoederenMeervoudigRowDeleting As virtualPMdtToelichtingBalansBancairRegistergoederenMeervoudigRowChangeEventHandler
+
+        Public Event virtualPMdtToelichtingBalansBancairRegistergoederenMeervoudigRowDeleted As virtualPMdtToelichtingBalansBancairRegistergoederenMeervoudigRowChangeEventHandler
+
+        Public Overloads Sub AddvirtualPMdtToelichtingBalansBancairRegistergoederenMeervoudigRow(ByVal row As virtualPMdtToelichtingBalansBancairRegistergoederenMeervoudigRow)
+            Me.Rows.Add(row)
+        End Sub
+
+        Public Overloads Function AddvirtualPMdtToelichtingBalansBancairRegistergoederenMeervoudigRow(ByVal ID As String, ByVal GUID As String, ByVal IsVorigePeriode As String, ByVal RegistryNumberRegisterBoundGood As String, ByVal PurchaseValueRegisterBoundGood As String, ByVal PurchaseYearRegisterBoundGood As String, ByVal BalanceSheetValueRegisterBoundGood As String, ByVal AmortisationMethodRegisterBoundGood As String, ByVal ValuePurposesValuationOfImmovablePropertyActRegisterBoundGood As String, ByVal BuildingIndicator As String, ByVal DateOfAdoptionForValueOfImmovablePropertyActRegisterBoundGood As String) As virtualPMdtToelichtingBalansBancairRegistergoederenMeervoudigRow
+            Dim rowvirtualPMdtToelichtingBalansBancairRegistergoederenMeervoudigRow As virtualPMdtToelichtingBalansBancairRegistergoederenMeervoudigRow = CType(Me.NewRow,virtualPMdtToelichtingBalansBancairRegistergoederenMeervoudigRow)
+            Dim columnValuesArray() As Object = New Object() {ID, GUID, IsVorigePeriode, RegistryNumberRegisterBoundGood, PurchaseValueRegisterBoundGood, PurchaseYearRegisterBoundGood, BalanceSheetValueRegisterBoundGood, AmortisationMethodRegisterBoundGood, ValuePurposesValuationOfImmovablePropertyActRegisterBoundGood, BuildingIndicator, DateOfAdoptionForValueOfImmovablePropertyActRegisterBoundGood}
+            rowvirtualPMdtToelichtingBalansBancairRegistergoederenMeervoudigRow.ItemArray = columnValuesArray
+            Me.Rows.Add(rowvirtualPMdtToelichtingBalansBancairRegistergoederenMeervoudigRow)
+            Return rowvirtualPMdtToelichtingBalansBancairRegistergoederenMeervoudigRow
+        End Function
+
+        Public Overrides Function Clone() As Global.System.Data.DataTable
+            Dim cln As virtualPMdtToelichtingBalansBancairRegistergoederenMeervoudigDataTable = CType(MyBase.Clone,virtualPMdtToelichtingBalansBancairRegistergoederenMeervoudigDataTable)
+            cln.InitVars
+            Return cln
+        End Function
+
+        Protected Overrides Function CreateInstance() As Global.System.Data.DataTable
+            Return New virtualPMdtToelichtingBalansBancairRegistergoederenMeervoudigDataTable()
+        End Function
+
+        Friend Sub InitVars()
+            Me.columnID = MyBase.Columns("ID")
+            Me.columnGUID = MyBase.Columns("GUID")
+            Me.columnIsVorigePeriode = MyBase.Columns("IsVorigePeriode")
+            Me.columnRegistryNumberRegisterBoundGood = MyBase.Columns("RegistryNumberRegisterBoundGood")
+            Me.columnPurchaseValueRegisterBoundGood = MyBase.Columns("PurchaseValueRegisterBoundGood")
+            Me.columnPurchaseYearRegisterBoundGood = MyBase.Columns("PurchaseYearRegisterBoundGood")
+            Me.columnBalanceSheetValueRegisterBoundGood = MyBase.Columns("BalanceSheetValueRegisterBoundGood")
+            Me.columnAmortisationMethodRegisterBoundGood = MyBase.Columns("AmortisationMethodRegisterBoundGood")
+            Me.columnValuePurposesValuationOfImmovablePropertyActRegisterBoundGood = MyBase.Columns("ValuePurposesValuationOfImmovablePropertyActRegisterBoundGood")
+            Me.columnBuildingIndicator = MyBase.Columns("BuildingIndicator")
+            Me.columnDateOfAdoptionForValueOfImmovablePropertyActRegisterBoundGood = MyBase.Columns("DateOfAdoptionForValueOfImmovablePropertyActRegisterBoundGood")
+        End Sub
+
+        Private Sub InitClass()
+            Me.columnID = New Global.System.Data.DataColumn("ID", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnID)
+            Me.columnGUID = New Global.System.Data.DataColumn("GUID", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnGUID)
+            Me.columnIsVorigePeriode = New Global.System.Data.DataColumn("IsVorigePeriode", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnIsVorigePeriode)
+            Me.columnRegistryNumberRegisterBoundGood = New Global.System.Data.DataColumn("RegistryNumberRegisterBoundGood", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnRegistryNumberRegisterBoundGood)
+            Me.columnPurchaseValueRegisterBoundGood = New Global.System.Data.DataColumn("PurchaseValueRegisterBoundGood", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnPurchaseValueRegisterBoundGood)
+            Me.columnPurchaseYearRegisterBoundGood = New Global.System.Data.DataColumn("PurchaseYearRegisterBoundGood", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnPurchaseYearRegisterBoundGood)
+            Me.columnBalanceSheetValueRegisterBoundGood = New Global.System.Data.DataColumn("BalanceSheetValueRegisterBoundGood", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnBalanceSheetValueRegisterBoundGood)
+            Me.columnAmortisationMethodRegisterBoundGood = New Global.System.Data.DataColumn("AmortisationMethodRegisterBoundGood", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnAmortisationMethodRegisterBoundGood)
+            Me.columnValuePurposesValuationOfImmovablePropertyActRegisterBoundGood = New Global.System.Data.DataColumn("ValuePurposesValuationOfImmovablePropertyActRegisterBoundGood", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnValuePurposesValuationOfImmovablePropertyActRegisterBoundGood)
+            Me.columnBuildingIndicator = New Global.System.Data.DataColumn("BuildingIndicator", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnBuildingIndicator)
+            Me.columnDateOfAdoptionForValueOfImmovablePropertyActRegisterBoundGood = New Global.System.Data.DataColumn("DateOfAdoptionForValueOfImmovablePropertyActRegisterBoundGood", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnDateOfAdoptionForValueOfImmovablePropertyActRegisterBoundGood)
+        End Sub
+
+        Public Function NewvirtualPMdtToelichtingBalansBancairRegistergoederenMeervoudigRow() As virtualPMdtToelichtingBalansBancairRegistergoederenMeervoudigRow
+            Return CType(Me.NewRow,virtualPMdtToelichtingBalansBancairRegistergoederenMeervoudigRow)
+        End Function
+
+        Protected Overrides Function NewRowFromBuilder(ByVal builder As Global.System.Data.DataRowBuilder) As Global.System.Data.DataRow
+            Return New virtualPMdtToelichtingBalansBancairRegistergoederenMeervoudigRow(builder)
+        End Function
+
+        Protected Overrides Function GetRowType() As Global.System.Type
+            Return GetType(virtualPMdtToelichtingBalansBancairRegistergoederenMeervoudigRow)
+        End Function
+
+        Protected Overrides Sub OnRowChanged(ByVal e As Global.System.Data.DataRowChangeEventArgs)
+            MyBase.OnRowChanged(e)
+            If (Not (Me.virtualPMdtToelichtingBalansBancairRegistergoederenMeervoudigRowChangedEvent) Is Nothing) Then
+                RaiseEvent virtualPMdtToelichtingBalansBancairRegistergoederenMeervoudigRowChanged(Me, New virtualPMdtToelichtingBalansBancairRegistergoederenMeervoudigRowChangeEvent(CType(e.Row,virtualPMdtToelichtingBalansBancairRegistergoederenMeervoudigRow), e.Action))
+            End If
+        End Sub
+
+        Protected Overrides Sub OnRowChanging(ByVal e As Global.System.Data.DataRowChangeEventArgs)
+            MyBase.OnRowChanging(e)
+            If (Not (Me.virtualPMdtToelichtingBalansBancairRegistergoederenMeervoudigRowChangingEvent) Is Nothing) Then
+                RaiseEvent virtualPMdtToelichtingBalansBancairRegistergoederenMeervoudigRowChanging(Me, New virtualPMdtToelichtingBalansBancairRegistergoederenMeervoudigRowChangeEvent(CType(e.Row,virtualPMdtToelichtingBalansBancairRegistergoederenMeervoudigRow), e.Action))
+            End If
+        End Sub
+
+        Protected Overrides Sub OnRowDeleted(ByVal e As Global.System.Data.DataRowChangeEventArgs)
+            MyBase.OnRowDeleted(e)
+            If (Not (Me.virtualPMdtToelichtingBalansBancairRegistergoederenMeervoudigRowDeletedEvent) Is Nothing) Then
+                RaiseEvent virtualPMdtToelichtingBalansBancairRegistergoederenMeervoudigRowDeleted(Me, New virtualPMdtToelichtingBalansBancairRegistergoederenMeervoudigRowChangeEvent(CType(e.Row,virtualPMdtToelichtingBalansBancairRegistergoederenMeervoudigRow), e.Action))
+            End If
+        End Sub
+
+        Protected Overrides Sub OnRowDeleting(ByVal e As Global.System.Data.DataRowChangeEventArgs)
+            MyBase.OnRowDeleting(e)
+            If (Not (Me.virtualPMdtToelichtingBalansBancairRegistergoederenMeervoudigRowDeletingEvent) Is Nothing) Then
+                RaiseEvent virtualPMdtToelichtingBalansBancairRegistergoederenMeervoudigRowDeleting(Me, New virtualPMdtToelichtingBalansBancairRegistergoederenMeervoudigRowChangeEvent(CType(e.Row,virtualPMdtToelichtingBalansBancairRegistergoederenMeervoudigRow), e.Action))
+            End If
+        End Sub
+
+        Public Sub RemovevirtualPMdtToelichtingBalansBancairRegistergoederenMeervoudigRow(ByVal row As virtualPMdtToelichtingBalansBancairRegistergoederenMeervoudigRow)
+            Me.Rows.Remove(row)
+        End Sub
+
+    End Class
+
+    Partial Public Class virtualPMdtToelichtingBalansBancairRegistergoederenMeervoudigRow
+        Inherits Global.System.Data.DataRow
+
+        Private tablevirtualPMdtToelichtingBalansBancairRegistergoederenMeervoudig As virtualPMdtToelichtingBalansBancairRegistergoederenMeervoudigDataTable
+
+        Friend Sub New(ByVal rb As Global.System.Data.DataRowBuilder)
+            MyBase.New(rb)
+            Me.tablevirtualPMdtToelichtingBalansBancairRegistergoederenMeervoudig = CType(Me.Table,virtualPMdtToelichtingBalansBancairRegistergoederenMeervoudigDataTable)
+        End Sub
+
+    End Class
+
+    Partial Public Class virtualPMdtToelichtingBalansBancairRegistergoederenMeervoudigRowChangeEvent
+        Inherits Global.System.EventArgs
+
+        Private eventRow As virtualPMdtToelichtingBalansBancairRegistergoederenMeervoudigRow
+
+        Private eventAction As Global.System.Data.DataRowAction
+
+        Public Sub New(ByVal row As virtualPMdtToelichtingBalansBancairRegistergoederenMeervoudigRow, ByVal action As Global.System.Data.DataRowAction)
+            MyBase.New
+            Me.eventRow = row
+            Me.eventAction = action
+        End Sub
+
+        Public ReadOnly Property Row() As virtualPMdtToelichtingBalansBancairRegistergoederenMeervoudigRow
+            Get
+                Return Me.eventRow
+            End Get
+        End Property
+
+        Public ReadOnly Property Action() As Global.System.Data.DataRowAction
+            Get
+                Return Me.eventAction
+            End Get
+        End Property
+
+    End Class
+
+    Partial Public Class virtualPMdtToelichtingBalansBancairVorderingenMeervoudigDataTable
+        Inherits Global.System.Data.TypedTableBase(Of virtualPMdtToelichtingBalansBancairVorderingenMeervoudigRow)
+
+        Private columnID As Global.System.Data.DataColumn
+
+        Private columnGUID As Global.System.Data.DataColumn
+
+        Private columnIsVorigePeriode As Global.System.Data.DataColumn
+
+        Private columnIdentificationNumberReceivables As Global.System.Data.DataColumn
+
+        Private columnBalanceSheetValueReceivables As Global.System.Data.DataColumn
+
+        Public Sub New()
+            MyBase.New
+            Me.TableName = "virtualPMdtToelichtingBalansBancairVorderingenMeervoudig"
+            Me.BeginInit
+            Me.InitClass
+            Me.EndInit
+        End Sub
+
+        Friend Sub New(ByVal table As Global.System.Data.DataTable)
+            MyBase.New
+            Me.TableName = table.TableName
+            If (table.CaseSensitive <> table.DataSet.CaseSensitive) Then
+                Me.CaseSensitive = table.CaseSensitive
+            End If
+            If (table.Locale.ToString <> table.DataSet.Locale.ToString) Then
+                Me.Locale = table.Locale
+            End If
+            If (table.Namespace <> table.DataSet.Namespace) Then
+                Me.Namespace = table.Namespace
+            End If
+            Me.Prefix = table.Prefix
+            Me.MinimumCapacity = table.MinimumCapacity
+        End Sub
+
+        Protected Sub New(ByVal info As Global.System.Runtime.Serialization.SerializationInfo, ByVal context As Global.System.Runtime.Serialization.StreamingContext)
+            MyBase.New(info, context)
+            Me.InitVars
+        End Sub
+
+        Public ReadOnly Property IDColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnID
+            End Get
+        End Property
+
+        Public ReadOnly Property GUIDColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnGUID
+            End Get
+        End Property
+
+        Public ReadOnly Property IsVorigePeriodeColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnIsVorigePeriode
+            End Get
+        End Property
+
+        Public ReadOnly Property IdentificationNumberReceivablesColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnIdentificationNumberReceivables
+            End Get
+        End Property
+
+        Public ReadOnly Property BalanceSheetValueReceivablesColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnBalanceSheetValueReceivables
+            End Get
+        End Property
+
+        <Global.System.ComponentModel.Browsable(false)>  _
+        Public ReadOnly Property Count() As Integer
+            Get
+                Return Me.Rows.Count
+            End Get
+        End Property
+
+        Public Default ReadOnly Property Item(ByVal index As Integer) As virtualPMdtToelichtingBalansBancairVorderingenMeervoudigRow
+            Get
+                Return CType(Me.Rows(index),virtualPMdtToelichtingBalansBancairVorderingenMeervoudigRow)
+            End Get
+        End Property
+
+        Public Event virtualPMdtToelichtingBalansBancairVorderingenMeervoudigRowChanging As virtualPMdtToelichtingBalansBancairVorderingenMeervoudigRowChangeEventHandler
+
+        Public Event virtualPMdtToelichtingBalansBancairVorderingenMeervoudigRowChanged As virtualPMdtToelichtingBalansBancairVorderingenMeervoudigRowChangeEventHandler
+
+        Public Event virtualPMdtToelichtingBalansBancairVorderingenMeervoudigRowDeleting As virtualPMdtToelichtingBalansBancairVorderingenMeervoudigRowChangeEventHandler
+
+        Public Event virtualPMdtToelichtingBalansBancairVorderingenMeervoudigRowDeleted As virtualPMdtToelichtingBalansBancairVorderingenMeervoudigRowChangeEventHandler
+
+        Public Overloads Sub AddvirtualPMdtToelichtingBalansBancairVorderingenMeervoudigRow(ByVal row As virtualPMdtToelichtingBalansBancairVorderingenMeervoudigRow)
+            Me.Rows.Add(row)
+        End Sub
+
+        Public Overloads Function AddvirtualPMdtToelichtingBalansBancairVorderingenMeervoudigRow(ByVal ID As String, ByVal GUID As String, ByVal IsVorigePeriode As Boolean, ByVal IdentificationNumberReceivables As String, ByVal BalanceSheetValueReceivables As String) As virtualPMdtToelichtingBalansBancairVorderingenMeervoudigRow
+            Dim rowvirtualPMdtToelichtingBalansBancairVorderingenMeervoudigRow As virtualPMdtToelichtingBalansBancairVorderingenMeervoudigRow = CType(Me.NewRow,virtualPMdtToelichtingBalansBancairVorderingenMeervoudigRow)
+            Dim columnValuesArray() As Object = New Object() {ID, GUID, IsVorigePeriode, IdentificationNumberReceivables, BalanceSheetValueReceivables}
+            rowvirtualPMdtToelichtingBalansBancairVorderingenMeervoudigRow.ItemArray = columnValuesArray
+            Me.Rows.Add(rowvirtualPMdtToelichtingBalansBancairVorderingenMeervoudigRow)
+            Return rowvirtualPMdtToelichtingBalansBancairVorderingenMeervoudigRow
+        End Function
+
+        Public Overrides Function Clone() As Global.System.Data.DataTable
+            Dim cln As virtualPMdtToelichtingBalansBancairVorderingenMeervoudigDataTable = CType(MyBase.Clone,virtualPMdtToelichtingBalansBancairVorderingenMeervoudigDataTable)
+            cln.InitVars
+            Return cln
+        End Function
+
+        Protected Overrides Function CreateInstance() As Global.System.Data.DataTable
+            Return New virtualPMdtToelichtingBalansBancairVorderingenMeervoudigDataTable()
+        End Function
+
+        Friend Sub InitVars()
+            Me.columnID = MyBase.Columns("ID")
+            Me.columnGUID = MyBase.Columns("GUID")
+            Me.columnIsVorigePeriode = MyBase.Columns("IsVorigePeriode")
+            Me.columnIdentificationNumberReceivables = MyBase.Columns("IdentificationNumberReceivables")
+            Me.columnBalanceSheetValueReceivables = MyBase.Columns("BalanceSheetValueReceivables")
+        End Sub
+
+        Private Sub InitClass()
+            Me.columnID = New Global.System.Data.DataColumn("ID", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnID)
+            Me.columnGUID = New Global.System.Data.DataColumn("GUID", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnGUID)
+            Me.columnIsVorigePeriode = New Global.System.Data.DataColumn("IsVorigePeriode", GetType(Boolean), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnIsVorigePeriode)
+            Me.columnIdentificationNumberReceivables = New Global.System.Data.DataColumn("IdentificationNumberReceivables", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnIdentificationNumberReceivables)
+            Me.columnBalanceSheetValueReceivables = New Global.System.Data.DataColumn("BalanceSheetValueReceivables", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnBalanceSheetValueReceivables)
+            Me.columnIsVorigePeriode.DefaultValue = CType(false,Boolean)
+        End Sub
+
+        Public Function NewvirtualPMdtToelichtingBalansBancairVorderingenMeervoudigRow() As virtualPMdtToelichtingBalansBancairVorderingenMeervoudigRow
+            Return CType(Me.NewRow,virtualPMdtToelichtingBalansBancairVorderingenMeervoudigRow)
+        End Function
+
+        Protected Overrides Function NewRowFromBuilder(ByVal builder As Global.System.Data.DataRowBuilder) As Global.System.Data.DataRow
+            Return New virtualPMdtToelichtingBalansBancairVorderingenMeervoudigRow(builder)
+        End Function
+
+        Protected Overrides Function GetRowType() As Global.System.Type
+            Return GetType(virtualPMdtToelichtingBalansBancairVorderingenMeervoudigRow)
+        End Function
+
+        Protected Overrides Sub OnRowChanged(ByVal e As Global.System.Data.DataRowChangeEventArgs)
+            MyBase.OnRowChanged(e)
+            If (Not (Me.virtualPMdtToelichtingBalansBancairVorderingenMeervoudigRowChangedEvent) Is Nothing) Then
+                RaiseEvent virtualPMdtToelichtingBalansBancairVorderingenMeervoudigRowChanged(Me, New virtualPMdtToelichtingBalansBancairVorderingenMeervoudigRowChangeEvent(CType(e.Row,virtualPMdtToelichtingBalansBancairVorderingenMeervoudigRow), e.Action))
+            End If
+        End Sub
+
+        Protected Overrides Sub OnRowChanging(ByVal e As Global.System.Data.DataRowChangeEventArgs)
+            MyBase.OnRowChanging(e)
+            If (Not (Me.virtualPMdtToelichtingBalansBancairVorderingenMeervoudigRowChangingEvent) Is Nothing) Then
+                RaiseEvent virtualPMdtToelichtingBalansBancairVorderingenMeervoudigRowChanging(Me, New virtualPMdtToelichtingBalansBancairVorderingenMeervoudigRowChangeEvent(CType(e.Row,virtualPMdtToelichtingBalansBancairVorderingenMeervoudigRow), e.Action))
+            End If
+        End Sub
+
+        Protected Overrides Sub OnRowDeleted(ByVal e As Global.System.Data.DataRowChangeEventArgs)
+            MyBase.OnRowDeleted(e)
+            If (Not (Me.virtualPMdtToelichtingBalansBancairVorderingenMeervoudigRowDeletedEvent) Is Nothing) Then
+                RaiseEvent virtualPMdtToelichtingBalansBancairVorderingenMeervoudigRowDeleted(Me, New virtualPMdtToelichtingBalansBancairVorderingenMeervoudigRowChangeEvent(CType(e.Row,virtualPMdtToelichtingBalansBancairVorderingenMeervoudigRow), e.Action))
+            End If
+        End Sub
+
+        Protected Overrides Sub OnRowDeleting(ByVal e As Global.System.Data.DataRowChangeEventArgs)
+            MyBase.OnRowDeleting(e)
+            If (Not (Me.virtualPMdtToelichtingBalansBancairVorderingenMeervoudigRowDeletingEvent) Is Nothing) Then
+                RaiseEvent virtualPMdtToelichtingBalansBancairVorderingenMeervoudigRowDeleting(Me, New virtualPMdtToelichtingBalansBancairVorderingenMeervoudigRowChangeEvent(CType(e.Row,virtualPMdtToelichtingBalansBancairVorderingenMeervoudigRow), e.Action))
+            End If
+        End Sub
+
+        Public Sub RemovevirtualPMdtToelichtingBalansBancairVorderingenMeervoudigRow(ByVal row As virtualPMdtToelichtingBalansBancairVorderingenMeervoudigRow)
+            Me.Rows.Remove(row)
+        End Sub
+
+    End Class
+
+    Partial Public Class virtualPMdtToelichtingBalansBancairVorderingenMeervoudigRow
+        Inherits Global.System.Data.DataRow
+
+        Private tablevirtualPMdtToelichtingBalansBancairVorderingenMeervoudig As virtualPMdtToelichtingBalansBancairVorderingenMeervoudigDataTable
+
+        Friend Sub New(ByVal rb As Global.System.Data.DataRowBuilder)
+            MyBase.New(rb)
+            Me.tablevirtualPMdtToelichtingBalansBancairVorderingenMeervoudig = CType(Me.Table,virtualPMdtToelichtingBalansBancairVorderingenMeervoudigDataTable)
+        End Sub
+
+    End Class
+
+    Partial Public Class virtualPMdtToelichtingBalansBancairVorderingenMeervoudigRowChangeEvent
+        Inherits Global.System.EventArgs
+
+        Private eventRow As virtualPMdtToelichtingBalansBancairVorderingenMeervoudigRow
+
+        Private eventAction As Global.System.Data.DataRowAction
+
+        Public Sub New(ByVal row As virtualPMdtToelichtingBalansBancairVorderingenMeervoudigRow, ByVal action As Global.System.Data.DataRowAction)
+            MyBase.New
+            Me.eventRow = row
+            Me.eventAction = action
+        End Sub
+
+        Public ReadOnly Property Row() As virtualPMdtToelichtingBalansBancairVorderingenMeervoudigRow
+            Get
+                Return Me.eventRow
+            End Get
+        End Property
+
+        Public ReadOnly Property Action() As Global.System.Data.DataRowAction
+            Get
+                Return Me.eventAction
+            End Get
+        End Property
+
+    End Class
+
+    Partial Public Class virtualPMdtToelichtingBalansBancairVerplichtingenMeervoudigDataTable
+        Inherits Global.System.Data.TypedTableBase(Of virtualPMdtToelichtingBalansBancairVerplichtingenMeervoudigRow)
+
+        Public Sub New()
+            MyBase.New
+            Me.TableName = "virtualPMdtToelichtingBalansBancairVerplichtingenMeervoudig"
+            Me.BeginInit
+            Me.InitClass
+            Me.EndInit
+        End Sub
+
+        Friend Sub New(ByVal table As Global.System.Data.DataTable)
+            MyBase.New
+            Me.TableName = table.TableName
+            If (table.CaseSensitive <> table.DataSet.CaseSensitive) Then
+                Me.CaseSensitive = table.CaseSensitive
+            End If
+            If (table.Locale.ToString <> table.DataSet.Locale.ToString) Then
+                Me.Locale = table.Locale
+            End If
+            If (table.Namespace <> table.DataSet.Namespace) Then
+                Me.Namespace = table.Namespace
+            End If
+            Me.Prefix = table.Prefix
+            Me.MinimumCapacity = table.MinimumCapacity
+        End Sub
+
+        Protected Sub New(ByVal info As Global.System.Runtime.Serialization.SerializationInfo, ByVal context As Global.System.Runtime.Serialization.StreamingContext)
+            MyBase.New(info, context)
+            Me.InitVars
+        End Sub
+
+        Public ReadOnly Property IDColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnID
+            End Get
+        End Property
+
+        Public ReadOnly Property GUIDColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnGUID
+            End Get
+        End Property
+
+        Public ReadOnly Property IsVorigePeriodeColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnIsVorigePeriode
+            End Get
+        End Property
+
+        Public ReadOnly Property IdentificationNumberPayablesColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnIdentificationNumberPayables
+            End Get
+        End Property
+
+        Public ReadOnly Property BalanceSheetValuePayablesColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnBalanceSheetValuePayables
+            End Get
+        End Property
+
+        Public ReadOnly Property NameCounterpartyPayablesColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnNameCounterpartyPayables
+            End Get
+        End Property
+
+        Public ReadOnly Property RedemptionYearlyPayablesColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnRedemptionYearlyPayables
+            End Get
+        End Property
+
+        Public ReadOnly Property InterestRatePayablesIndicatorColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnInterestRatePayablesIndicator
+            End Get
+        End Property
+
+        Public ReadOnly Property InterestRateYearlyPayablesPercentageColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnInterestRateYearlyPayablesPercentage
+            End Get
+        End Property
+
+        Public ReadOnly Property SecurityPayablesColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnSecurityPayables
+            End Get
+        End Property
+
+        Public ReadOnly Property CapitalSumBorrowingArrangementsColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnCapitalSumBorrowingArrangements
+            End Get
+        End Property
+
+        Public ReadOnly Property FixedMaturityPayablesIndicatorColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnFixedMaturityPayablesIndicator
+            End Get
+        End Property
+
+        Public ReadOnly Property OriginalMaturityInMonthsBorrowingArrangementsColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnOriginalMaturityInMonthsBorrowingArrangements
+            End Get
+        End Property
+
+        Public ReadOnly Property NominalCreditLimitColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnNominalCreditLimit
+            End Get
+        End Property
+
+        Public ReadOnly Property AdditionalCreditLimitColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnAdditionalCreditLimit
+            End Get
+        End Property
+
+        <Global.System.ComponentModel.Browsable(false)>  _
+        Public ReadOnly Property Count() As Integer
+            Get
+                Return Me.Rows.Count
+            End Get
+        End Property
+
+        Public Default ReadOnly Property Item(ByVal index As Integer) As virtualPMdtToelichtingBalansBancairVerplichtingenMeervoudigRow
+            Get
+                Return CType(Me.Rows(index),virtualPMdtToelichtingBalansBancairVerplichtingenMeervoudigRow)
+            End Get
+        End Property
+
+        Public Event virtualPMdtToelichtingBalansBancairVerplichtingenMeervoudigRowChanging As virtualPMdtToelichtingBalansBancairVerplichtingenMeervoudigRowChangeEventHandler
+
+        Public Event virtualPMdtToelichtingBalansBancairVerplichtingenMeervoudigRowChanged As virtualPMdtToelichtingBalansBancairVerplichtingenMeervoudigRowChangeEventHandler
+
+        Public Event virtualPMdtToelichtingBalansBancairVerplichtingenMeervoudigRowDeleting As virtualPMdtToelichtingBalansBancairVerplichtingenMeervoudigRowChangeEventHandler
+
+    End Class
+
+    Partial Public Class virtualPMdtToelichtingBalansBancairVerplichtingenMeervoudigRow
+        Inherits Global.System.Data.DataRow
+
+        Private tablevirtualPMdtToelichtingBalansBancairVerplichtingenMeervoudig As virtualPMdtToelichtingBalansBancairVerplichtingenMeervoudigDataTable
+
+        Friend Sub New(ByVal rb As Global.System.Data.DataRowBuilder)
+            MyBase.New(rb)
+            Me.tablevirtualPMdtToelichtingBalansBancairVerplichtingenMeervoudig = CType(Me.Table,virtualPMdtToelichtingBalansBancairVerplichtingenMeervoudigDataTable)
+        End Sub
+
+    End Class
+
+    Partial Public Class virtualPMdtToelichtingBalansBancairVerplichtingenMeervoudigRowChangeEvent
+        Inherits Global.System.EventArgs
+
+        Private eventRow As virtualPMdtToelichtingBalansBancairVerplichtingenMeervoudigRow
+
+        Private eventAction As Global.System.Data.DataRowAction
+
+        Public Sub New(ByVal row As virtualPMdtToelichtingBalansBancairVerplichtingenMeervoudigRow, ByVal action As Global.System.Data.DataRowAction)
+            MyBase.New
+            Me.eventRow = row
+            Me.eventAction = action
+        End Sub
+
+        Public ReadOnly Property Row() As virtualPMdtToelichtingBalansBancairVerplichtingenMeervoudigRow
+            Get
+                Return Me.eventRow
+            End Get
+        End Property
+
+        Public ReadOnly Property Action() As Global.System.Data.DataRowAction
+            Get
+                Return Me.eventAction
+            End Get
+        End Property
+
+    End Class
+
+    Partial Public Class virtualPMdtToelichtingWenvDataTable
+        Inherits Global.System.Data.TypedTableBase(Of virtualPMdtToelichtingWenvRow)
+
+        Public ReadOnly Property PensionCostsColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnPensionCosts
+            End Get
+        End Property
+
+        Public ReadOnly Property EmployeeBenefitsExpensesOtherColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnEmployeeBenefitsExpensesOther
+            End Get
+        End Property
+
+        Public ReadOnly Property AmortisationIntangibleAssetsColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnAmortisationIntangibleAssets
+            End Get
+        End Property
+
+        Public ReadOnly Property DepreciationsExpensesImmovablePropertyColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnDepreciationsExpensesImmovableProperty
+            End Get
+        End Property
+
+        Public ReadOnly Property DepreciationsExpensesMachineriesAndFixturesAndFittingsColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnDepreciationsExpensesMachineriesAndFixturesAndFittings
+            End Get
+        End Property
+
+        Public ReadOnly Property DepreciationsExpensesTransportationColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnDepreciationsExpensesTransportation
+            End Get
+        End Property
+
+        Public ReadOnly Property TangibleAssetsOtherDepreciationColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnTangibleAssetsOtherDepreciation
+            End Get
+        End Property
+
+        Public ReadOnly Property DepreciationTangibleAssetsColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnDepreciationTangibleAssets
+            End Get
+        End Property
+
+        Public ReadOnly Property ImpairmentIntangibleAssetsColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnImpairmentIntangibleAssets
+            End Get
+        End Property
+
+        Public ReadOnly Property ImpairmentTangibleAssetsColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnImpairmentTangibleAssets
+            End Get
+        End Property
+
+        Public ReadOnly Property ImpairmentIntangibleAssetsReversalColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnImpairmentIntangibleAssetsReversal
+            End Get
+        End Property
+
+        Public ReadOnly Property ImpairmentTangibleAssetsReversalColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnImpairmentTangibleAssetsReversal
+            End Get
+        End Property
+
+        Public ReadOnly Property OperationalExpensesColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnOperationalExpenses
+            End Get
+        End Property
+
+        Public ReadOnly Property ExpensesResearchAndDevelopmentColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnExpensesResearchAndDevelopment
+            End Get
+        End Property
+
+        Public ReadOnly Property CarAndTransportCostsColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnCarAndTransportCosts
+            End Get
+        End Property
+
+        Public ReadOnly Property OperationalLeaseCostsColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnOperationalLeaseCosts
+            End Get
+        End Property
+
+        Public ReadOnly Property AdministrationCostsColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnAdministrationCosts
+            End Get
+        End Property
+
+        Public ReadOnly Property RentalCostsColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnRentalCosts
+            End Get
+        End Property
+
+        Public ReadOnly Property AccommodationCostsOtherColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnAccommodationCostsOther
+            End Get
+        End Property
+
+        Public ReadOnly Property SalesRelatedExpensesColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnSalesRelatedExpenses
+            End Get
+        End Property
+
+        Public ReadOnly Property FranchiseFeeColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnFranchiseFee
+            End Get
+        End Property
+
+        Public ReadOnly Property ManagementFeeColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnManagementFee
+            End Get
+        End Property
+
+        Public ReadOnly Property CostOtherColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnCostOther
+            End Get
+        End Property
+
+        Public ReadOnly Property ResultBeforeTaxOrdinaryActivitiesDisclosureColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnResultBeforeTaxOrdinaryActivitiesDisclosure
+            End Get
+        End Property
+
+        Public ReadOnly Property ResultOrdinaryActivitiesDisclosureColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnResultOrdinaryActivitiesDisclosure
+            End Get
+        End Property
+
+        Public ReadOnly Property InterestIncomeRelatedIncomeDisclosureColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnInterestIncomeRelatedIncomeDisclosure
+            End Get
+        End Property
+
+        Public ReadOnly Property InterestExpensesRelatedExpensesDisclosureColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnInterestExpensesRelatedExpensesDisclosure
+            End Get
+        End Property
+
+        Public ReadOnly Property InterestExpensesInterestCapitalisedDuringPeriodDisclosureColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnInterestExpensesInterestCapitalisedDuringPeriodDisclosure
+            End Get
+        End Property
+
+        Public ReadOnly Property ResultAfterTaxOrdinaryActivitiesDisclosureColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnResultAfterTaxOrdinaryActivitiesDisclosure
+            End Get
+        End Property
+
+        Public ReadOnly Property ResultAfterTaxExtraordinaryItemsDisclosureColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnResultAfterTaxExtraordinaryItemsDisclosure
+            End Get
+        End Property
+
+        Public ReadOnly Property ResultAttributableNoncontrollingInterestDisclosureColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnResultAttributableNoncontrollingInterestDisclosure
+            End Get
+        End Property
+
+        Public ReadOnly Property NetResultAfterTaxDisclosureColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnNetResultAfterTaxDisclosure
+            End Get
+        End Property
+
+        Public ReadOnly Property TotalResultDisclosureColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnTotalResultDisclosure
+            End Get
+        End Property
+
+        <Global.System.ComponentModel.Browsable(false)>  _
+        Public ReadOnly Property Count() As Integer
+            Get
+                Return Me.Rows.Count
+            End Get
+        End Property
+
+        Public Default ReadOnly Property Item(ByVal index As Integer) As virtualPMdtToelichtingWenvRow
+            Get
+                Return CType(Me.Rows(index),virtualPMdtToelichtingWenvRow)
+            End Get
+        End Property
+
+        Public Event virtualPMdtToelichtingWenvRowChanging As virtualPMdtToelichtingWenvRowChangeEventHandler
+
+        Public Event virtualPMdtToelichtingWenvRowChanged As virtualPMdtToelichtingWenvRowChangeEventHandler
+
+        Public Event virtualPMdtToelichtingWenvRowDeleting As virtualPMdtToelichtingWenvRowChangeEventHandler
+
+        Public Event virtualPMdtToelichtingWenvRowDeleted As virtualPMdtToelichtingWenvRowChangeEventHandler
+
+        Public Overloads Sub AddvirtualPMdtToelichtingWenvRow(ByVal row As virtualPMdtToelichtingWenvRow)
+            Me.Rows.Add(row)
+        End Sub
+
+        Public Overloads Function AddvirtualPMdtToelichtingWenvRow(ByVal OperatingIncomeDisclosure As String, ByVal RevenuesConstructionContracts As String, ByVal RentalRevenues As String, ByVal RemainingOperatingIncome As String, ByVal PrivateUseOwnBusinessDisclosure As String, ByVal OperatingExpensesDisclosure As String, ByVal OutsourcedWork As String, ByVal ExternalCostOther As String, ByVal SalariesAndBenefitsDirectors As String, ByVal WagesAndSalariesEmployees As String, ByVal WagesSalaries As String, ByVal SocialSecurityContributions As String, ByVal PensionCosts As String, ByVal EmployeeBenefitsExpensesOther As String, ByVal AmortisationIntangibleAssets As String, ByVal DepreciationsExpensesImmovableProperty As String, ByVal DepreciationsExpensesMachineriesAndFixturesAndFittings As String, ByVal DepreciationsExpensesTransportation As String, ByVal TangibleAssetsOtherDepreciation As String, ByVal DepreciationTangibleAssets As String, ByVal ImpairmentIntangibleAssets As String, ByVal ImpairmentTangibleAssets As String, ByVal ImpairmentIntangibleAssetsReversal As String, ByVal ImpairmentTangibleAssetsReversal As String, ByVal OperationalExpenses As String, ByVal ExpensesResearchAndDevelopment As String, ByVal CarAndTransportCosts As String, ByVal OperationalLeaseCosts As String, ByVal AdministrationCosts As String, ByVal RentalCosts As String, ByVal AccommodationCostsOther As String, ByVal SalesRelatedExpenses As String, ByVal FranchiseFee As String, ByVal ManagementFee As String, ByVal CostOther As String, ByVal ResultBeforeTaxOrdinaryActivitiesDisclosure As String, ByVal ResultOrdinaryActivitiesDisclosure As String, ByVal InterestIncomeRelatedIncomeDisclosure As String, ByVal InterestExpensesRelatedExpensesDisclosure As String, ByVal InterestExpensesInterestCapitalisedDuringPeriodDisclosure As String, ByVal ResultAfterTaxOrdinaryActivitiesDisclosure As String, ByVal ResultAfterTaxExtraordinaryItemsDisclosure As String, ByVal ResultAttributableNoncontrollingInterestDisclosure As String, ByVal NetResultAfterTaxDisclosure As String, ByVal TotalResultDisclosure As String) As virtualPMdtToelichtingWenvRow
+            Dim rowvirtualPMdtToelichtingWenvRow As virtualPMdtToelichtingWenvRow = CType(Me.NewRow,virtualPMdtToelichtingWenvRow)
+            Dim columnValuesArray() As Object = New Object() {OperatingIncomeDisclosure, RevenuesConstructionContracts, RentalRevenues, RemainingOperatingIncome, PrivateUseOwnBusinessDisclosure, OperatingExpensesDisclosure, OutsourcedWork, ExternalCostOther, SalariesAndBenefitsDirectors, WagesAndSalariesEmployees, WagesSalaries, SocialSecurityContributions, PensionCosts, EmployeeBenefitsExpensesOther, AmortisationIntangibleAssets, DepreciationsExpensesImmovableProperty, DepreciationsExpensesMachineriesAndFixturesAndFittings, DepreciationsExpensesTransportation, TangibleAssetsOtherDepreciation, DepreciationTangibleAssets, ImpairmentIntangibleAssets, ImpairmentTangibleAssets, ImpairmentIntangibleAssetsReversal, ImpairmentTangibleAssetsReversal, OperationalExpenses, ExpensesResearchAndDevelopment, CarAndTransportCosts, OperationalLeaseCosts, AdministrationCosts, RentalCosts, AccommodationCostsOther, SalesRelatedExpenses, FranchiseFee, ManagementFee, CostOther, ResultBeforeTaxOrdinaryActivitiesDisclosure, ResultOrdinaryActivitiesDisclosure, InterestIncomeRelatedIncomeDisclosure, InterestExpensesRelatedExpensesDisclosure, InterestExpensesInterestCapitalisedDuringPeriodDisclosure, ResultAfterTaxOrdinaryActivitiesDisclosure, ResultAfterTaxExtraordinaryItemsDisclosure, ResultAttributableNoncontrollingInterestDisclosure, NetResultAfterTaxDisclosure, TotalResultDisclosure}
+            rowvirtualPMdtToelichtingWenvRow.ItemArray = columnValuesArray
+            Me.Rows.Add(rowvirtualPMdtToelichtingWenvRow)
+            Return rowvirtualPMdtToelichtingWenvRow
+        End Function
+
+        Public Overrides Function Clone() As Global.System.Data.DataTable
+            Dim cln As virtualPMdtToelichtingWenvDataTable = CType(MyBase.Clone,virtualPMdtToelichtingWenvDataTable)
+            cln.InitVars
+            Return cln
+        End Function
+
+        Protected Overrides Function CreateInstance() As Global.System.Data.DataTable
+            Return New virtualPMdtToelichtingWenvDataTable()
+        End Function
+
+        Friend Sub InitVars()
+            Me.columnOperatingIncomeDisclosure = MyBase.Columns("OperatingIncomeDisclosure")
+            Me.columnRevenuesConstructionContracts = MyBase.Columns("RevenuesConstructionContracts")
+            Me.columnRentalRevenues = MyBase.Columns("RentalRevenues")
+            Me.columnRemainingOperatingIncome = MyBase.Columns("RemainingOperatingIncome")
+            Me.columnPrivateUseOwnBusinessDisclosure = MyBase.Columns("PrivateUseOwnBusinessDisclosure")
+            Me.columnOperatingExpensesDisclosure = MyBase.Columns("OperatingExpensesDisclosure")
+            Me.columnOutsourcedWork = MyBase.Columns("OutsourcedWork")
+            Me.columnExternalCostOther = MyBase.Columns("ExternalCostOther")
+            Me.columnSalariesAndBenefitsDirectors = MyBase.Columns("SalariesAndBenefitsDirectors")
+            Me.columnWagesAndSalariesEmployees = MyBase.Columns("WagesAndSalariesEmployees")
+            Me.columnWagesSalaries = MyBase.Columns("WagesSalaries")
+            Me.columnSocialSecurityContributions = MyBase.Columns("SocialSecurityContributions")
+            Me.columnPensionCosts = MyBase.Columns("PensionCosts")
+            Me.columnEmployeeBenefitsExpensesOther = MyBase.Columns("EmployeeBenefitsExpensesOther")
+            Me.columnAmortisationIntangibleAssets = MyBase.Columns("AmortisationIntangibleAssets")
+            Me.columnDepreciationsExpensesImmovableProperty = MyBase.Columns("DepreciationsExpensesImmovableProperty")
+            Me.columnDepreciationsExpensesMachineriesAndFixturesAndFittings = MyBase.Columns("DepreciationsExpensesMachineriesAndFixturesAndFittings")
+            Me.columnDepreciationsExpensesTransportation = MyBase.Columns("DepreciationsExpensesTransportation")
+            Me.columnTangibleAssetsOtherDepreciation = MyBase.Columns("TangibleAssetsOtherDepreciation")
+            Me.columnDepreciationTangibleAssets = MyBase.Columns("DepreciationTangibleAssets")
+            Me.columnImpairmentIntangibleAssets = MyBase.Columns("ImpairmentIntangibleAssets")
+            Me.columnImpairmentTangibleAssets = MyBase.Columns("ImpairmentTangibleAssets")
+            Me.columnImpairmentIntangibleAssetsReversal = MyBase.Columns("ImpairmentIntangibleAssetsReversal")
+            Me.columnImpairmentTangibleAssetsReversal = MyBase.Columns("ImpairmentTangibleAssetsReversal")
+            Me.columnOperationalExpenses = MyBase.Columns("OperationalExpenses")
+            Me.columnExpensesResearchAndDevelopment = MyBase.Columns("ExpensesResearchAndDevelopment")
+            Me.columnCarAndTransportCosts = MyBase.Columns("CarAndTransportCosts")
+            Me.columnOperationalLeaseCosts = MyBase.Columns("OperationalLeaseCosts")
+            Me.columnAdministrationCosts = MyBase.Columns("AdministrationCosts")
+            Me.columnRentalCosts = MyBase.Columns("RentalCosts")
+            Me.columnAccommodationCostsOther = MyBase.Columns("AccommodationCostsOther")
+            Me.columnSalesRelatedExpenses = MyBase.Columns("SalesRelatedExpenses")
+            Me.columnFranchiseFee = MyBase.Columns("FranchiseFee")
+            Me.columnManagementFee = MyBase.Columns("ManagementFee")
+            Me.columnCostOther = MyBase.Columns("CostOther")
+            Me.columnResultBeforeTaxOrdinaryActivitiesDisclosure = MyBase.Columns("ResultBeforeTaxOrdinaryActivitiesDisclosure")
+            Me.columnResultOrdinaryActivitiesDisclosure = MyBase.Columns("ResultOrdinaryActivitiesDisclosure")
+            Me.columnInterestIncomeRelatedIncomeDisclosure = MyBase.Columns("InterestIncomeRelatedIncomeDisclosure")
+            Me.columnInterestExpensesRelatedExpensesDisclosure = MyBase.Columns("InterestExpensesRelatedExpensesDisclosure")
+            Me.columnInterestExpensesInterestCapitalisedDuringPeriodDisclosure = MyBase.Columns("InterestExpensesInterestCapitalisedDuringPeriodDisclosure")
+            Me.columnResultAfterTaxOrdinaryActivitiesDisclosure = MyBase.Columns("ResultAfterTaxOrdinaryActivitiesDisclosure")
+            Me.columnResultAfterTaxExtraordinaryItemsDisclosure = MyBase.Columns("ResultAfterTaxExtraordinaryItemsDisclosure")
+            Me.columnResultAttributableNoncontrollingInterestDisclosure = MyBase.Columns("ResultAttributableNoncontrollingInterestDisclosure")
+            Me.columnNetResultAfterTaxDisclosure = MyBase.Columns("NetResultAfterTaxDisclosure")
+            Me.columnTotalResultDisclosure = MyBase.Columns("TotalResultDisclosure")
+        End Sub
+
+    End Class
+
+    Partial Public Class virtualPMdtToelichtingWenvRow
+        Inherits Global.System.Data.DataRow
+
+        Private tablevirtualPMdtToelichtingWenv As virtualPMdtToelichtingWenvDataTable
+
+        Friend Sub New(ByVal rb As Global.System.Data.DataRowBuilder)
+            MyBase.New(rb)
+            Me.tablevirtualPMdtToelichtingWenv = CType(Me.Table,virtualPMdtToelichtingWenvDataTable)
+        End Sub
+
+    End Class
+
+    Partial Public Class virtualPMdtToelichtingWenvRowChangeEvent
+        Inherits Global.System.EventArgs
+
+        Private eventRow As virtualPMdtToelichtingWenvRow
+
+        Private eventAction As Global.System.Data.DataRowAction
+
+        Public Sub New(ByVal row As virtualPMdtToelichtingWenvRow, ByVal action As Global.System.Data.DataRowAction)
+            MyBase.New
+            Me.eventRow = row
+            Me.eventAction = action
+        End Sub
+
+        Public ReadOnly Property Row() As virtualPMdtToelichtingWenvRow
+            Get
+                Return Me.eventRow
+            End Get
+        End Property
+
+        Public ReadOnly Property Action() As Global.System.Data.DataRowAction
+            Get
+                Return Me.eventAction
+            End Get
+        End Property
+
+    End Class
+
+    Partial Public Class virtualPMdtToelichtingWenvMeervoudigDataTable
+        Inherits Global.System.Data.TypedTableBase(Of virtualPMdtToelichtingWenvMeervoudigRow)
+
+        Public Event virtualPMdtToelichtingWenvMeervoudigRowChanged As virtualPMdtToelichtingWenvMeervoudigRowChangeEventHandler
+
+        Public Event virtualPMdtToelichtingWenvMeervoudigRowDeleting As virtualPMdtToelichtingWenvMeervoudigRowChangeEventHandler
+
+        Public Event virtualPMdtToelichtingWenvMeervoudigRowDeleted As virtualPMdtToelichtingWenvMeervoudigRowChangeEventHandler
+
+        Public Overloads Sub AddvirtualPMdtToelichtingWenvMeervoudigRow(ByVal row As virtualPMdtToelichtingWenvMeervoudigRow)
+            Me.Rows.Add(row)
+        End Sub
+
+        Public Overloads Function AddvirtualPMdtToelichtingWenvMeervoudigRow(ByVal ID As String, ByVal GUID As String, ByVal IsVorigePeriode As Boolean, ByVal NameOperation As String, ByVal TurnoverOperation As String, ByVal CostPriceTurnoverOperation As String) As virtualPMdtToelichtingWenvMeervoudigRow
+            Dim rowvirtualPMdtToelichtingWenvMeervoudigRow As virtualPMdtToelichtingWenvMeervoudigRow = CType(Me.NewRow,virtualPMdtToelichtingWenvMeervoudigRow)
+            Dim columnValuesArray() As Object = New Object() {ID, GUID, IsVorigePeriode, NameOperation, TurnoverOperation, CostPriceTurnoverOperation}
+            rowvirtualPMdtToelichtingWenvMeervoudigRow.ItemArray = columnValuesArray
+            Me.Rows.Add(rowvirtualPMdtToelichtingWenvMeervoudigRow)
+            Return rowvirtualPMdtToelichtingWenvMeervoudigRow
+        End Function
+
+        Public Overrides Function Clone() As Global.System.Data.DataTable
+            Dim cln As virtualPMdtToelichtingWenvMeervoudigDataTable = CType(MyBase.Clone,virtualPMdtToelichtingWenvMeervoudigDataTable)
+            cln.InitVars
+            Return cln
+        End Function
+
+        Protected Overrides Function CreateInstance() As Global.System.Data.DataTable
+            Return New virtualPMdtToelichtingWenvMeervoudigDataTable()
+        End Function
+
+        Friend Sub InitVars()
+            Me.columnID = MyBase.Columns("ID")
+            Me.columnGUID = MyBase.Columns("GUID")
+            Me.columnIsVorigePeriode = MyBase.Columns("IsVorigePeriode")
+            Me.columnNameOperation = MyBase.Columns("NameOperation")
+            Me.columnTurnoverOperation = MyBase.Columns("TurnoverOperation")
+            Me.columnCostPriceTurnoverOperation = MyBase.Columns("CostPriceTurnoverOperation")
+        End Sub
+
+        Private Sub InitClass()
+            Me.columnID = New Global.System.Data.DataColumn("ID", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnID)
+            Me.columnGUID = New Global.System.Data.DataColumn("GUID", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnGUID)
+            Me.columnIsVorigePeriode = New Global.System.Data.DataColumn("IsVorigePeriode", GetType(Boolean), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnIsVorigePeriode)
+            Me.columnNameOperation = New Global.System.Data.DataColumn("NameOperation", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnNameOperation)
+            Me.columnTurnoverOperation = New Global.System.Data.DataColumn("TurnoverOperation", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnTurnoverOperation)
+            Me.columnCostPriceTurnoverOperation = New Global.System.Data.DataColumn("CostPriceTurnoverOperation", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnCostPriceTurnoverOperation)
+            Me.columnIsVorigePeriode.DefaultValue = CType(false,Boolean)
+            Me.columnTurnoverOperation.DefaultValue = CType("0",String)
+            Me.columnCostPriceTurnoverOperation.DefaultValue = CType("0",String)
+        End Sub
+
+        Public Function NewvirtualPMdtToelichtingWenvMeervoudigRow() As virtualPMdtToelichtingWenvMeervoudigRow
+            Return CType(Me.NewRow,virtualPMdtToelichtingWenvMeervoudigRow)
+        End Function
+
+        Protected Overrides Function NewRowFromBuilder(ByVal builder As Global.System.Data.DataRowBuilder) As Global.System.Data.DataRow
+            Return New virtualPMdtToelichtingWenvMeervoudigRow(builder)
+        End Function
+
+        Protected Overrides Function GetRowType() As Global.System.Type
+            Return GetType(virtualPMdtToelichtingWenvMeervoudigRow)
+        End Function
+
+        Protected Overrides Sub OnRowChanged(ByVal e As Global.System.Data.DataRowChangeEventArgs)
+            MyBase.OnRowChanged(e)
+            If (Not (Me.virtualPMdtToelichtingWenvMeervoudigRowChangedEvent) Is Nothing) Then
+                RaiseEvent virtualPMdtToelichtingWenvMeervoudigRowChanged(Me, New virtualPMdtToelichtingWenvMeervoudigRowChangeEvent(CType(e.Row,virtualPMdtToelichtingWenvMeervoudigRow), e.Action))
+            End If
+        End Sub
+
+        Protected Overrides Sub OnRowChanging(ByVal e As Global.System.Data.DataRowChangeEventArgs)
+            MyBase.OnRowChanging(e)
+            If (Not (Me.virtualPMdtToelichtingWenvMeervoudigRowChangingEvent) Is Nothing) Then
+                RaiseEvent virtualPMdtToelichtingWenvMeervoudigRowChanging(Me, New virtualPMdtToelichtingWenvMeervoudigRowChangeEvent(CType(e.Row,virtualPMdtToelichtingWenvMeervoudigRow), e.Action))
+            End If
+        End Sub
+
+        Protected Overrides Sub OnRowDeleted(ByVal e As Global.System.Data.DataRowChangeEventArgs)
+            MyBase.OnRowDeleted(e)
+            If (Not (Me.virtualPMdtToelichtingWenvMeervoudigRowDeletedEvent) Is Nothing) Then
+                RaiseEvent virtualPMdtToelichtingWenvMeervoudigRowDeleted(Me, New virtualPMdtToelichtingWenvMeervoudigRowChangeEvent(CType(e.Row,virtualPMdtToelichtingWenvMeervoudigRow), e.Action))
+            End If
+        End Sub
+
+        Protected Overrides Sub OnRowDeleting(ByVal e As Global.System.Data.DataRowChangeEventArgs)
+            MyBase.OnRowDeleting(e)
+            If (Not (Me.virtualPMdtToelichtingWenvMeervoudigRowDeletingEvent) Is Nothing) Then
+                RaiseEvent virtualPMdtToelichtingWenvMeervoudigRowDeleting(Me, New virtualPMdtToelichtingWenvMeervoudigRowChangeEvent(CType(e.Row,virtualPMdtToelichtingWenvMeervoudigRow), e.Action))
+            End If
+        End Sub
+
+        Public Sub RemovevirtualPMdtToelichtingWenvMeervoudigRow(ByVal row As virtualPMdtToelichtingWenvMeervoudigRow)
+            Me.Rows.Remove(row)
+        End Sub
+
+    End Class
+
+    Partial Public Class virtualPMdtToelichtingWenvMeervoudigRow
+        Inherits Global.System.Data.DataRow
+
+        Private tablevirtualPMdtToelichtingWenvMeervoudig As virtualPMdtToelichtingWenvMeervoudigDataTable
+
+        Friend Sub New(ByVal rb As Global.System.Data.DataRowBuilder)
+            MyBase.New(rb)
+            Me.tablevirtualPMdtToelichtingWenvMeervoudig = CType(Me.Table,virtualPMdtToelichtingWenvMeervoudigDataTable)
+        End Sub
+
+    End Class
+
+    Partial Public Class virtualPMdtToelichtingWenvMeervoudigRowChangeEvent
+        Inherits Global.System.EventArgs
+
+        Private eventRow As virtualPMdtToelichtingWenvMeervoudigRow
+
+        Private eventAction As Global.System.Data.DataRowAction
+
+        Public Sub New(ByVal row As virtualPMdtToelichtingWenvMeervoudigRow, ByVal action As Global.System.Data.DataRowAction)
+            MyBase.New
+            Me.eventRow = row
+            Me.eventAction = action
+        End Sub
+
+        Public ReadOnly Property Row() As virtualPMdtToelichtingWenvMeervoudigRow
+            Get
+                Return Me.eventRow
+            End Get
+        End Property
+
+        Public ReadOnly Property Action() As Global.System.Data.DataRowAction
+            Get
+                Return Me.eventAction
+            End Get
+        End Property
+
+    End Class
+
+    Partial Public Class virtualPMdtOverigeToelichtingenDataTable
+        Inherits Global.System.Data.TypedTableBase(Of virtualPMdtOverigeToelichtingenRow)
+
+        Private columnLoansAdvancesGuaranteesOnBehalfOfDirectorsDisclosure As Global.System.Data.DataColumn
+
+        Private columnAverageNumberEmployeesDisclosure As Global.System.Data.DataColumn
+
+        Private columnAverageNumberEmployees As Global.System.Data.DataColumn
+
+        Private columnAverageNumberEmployeesNetherlands As Global.System.Data.DataColumn
+
+        Private columnAverageNumberEmployeesAbroad As Global.System.Data.DataColumn
+
+        Private columnNumberOfManagingDirectorsInFTEs As Global.System.Data.DataColumn
+
+        Private columnNumberOfSupervisoryDirectorsInFTEs As Global.System.Data.DataColumn
+
+        Private columnNumberOfBusinessPartnersInFTEs As Global.System.Data.DataColumn
+
+        Private columnDeviationsRegulationsBasedTrueAndFairViewDisclosure As Global.System.Data.DataColumn
+
+        Private columnRemunerationManagingDirectorsCurrentFormer As Global.System.Data.DataColumn
+
+        Private columnRemunerationSupervisoryDirectorsCurrentFormer As Global.System.Data.DataColumn
+
+        Private columnRemunerationManagingSupervisoryDirectorsExemptionDescription As Global.System.Data.DataColumn
+
+        Public Sub New()
+            MyBase.New
+            Me.TableName = "virtualPMdtOverigeToelichtingen"
+            Me.BeginInit
+            Me.InitClass
+            Me.EndInit
+        End Sub
+
+        Friend Sub New(ByVal table As Global.System.Data.DataTable)
+            MyBase.New
+            Me.TableName = table.TableName
+            If (table.CaseSensitive <> table.DataSet.CaseSensitive) Then
+                Me.CaseSensitive = table.CaseSensitive
+            End If
+            If (table.Locale.ToString <> table.DataSet.Locale.ToString) Then
+                Me.Locale = table.Locale
+            End If
+            If (table.Namespace <> table.DataSet.Namespace) Then
+                Me.Namespace = table.Namespace
+            End If
+            Me.Prefix = table.Prefix
+            Me.MinimumCapacity = table.MinimumCapacity
+        End Sub
+
+        Protected Sub New(ByVal info As Global.System.Runtime.Serialization.SerializationInfo, ByVal context As Global.System.Runtime.Serialization.StreamingContext)
+            MyBase.New(info, context)
+            Me.InitVars
+        End Sub
+
+        Public ReadOnly Property LoansAdvancesGuaranteesOnBehalfOfDirectorsDisclosureColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnLoansAdvancesGuaranteesOnBehalfOfDirectorsDisclosure
+            End Get
+        End Property
+
+        Public ReadOnly Property AverageNumberEmployeesDisclosureColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnAverageNumberEmployeesDisclosure
+            End Get
+        End Property
+
+        Public ReadOnly Property AverageNumberEmployeesColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnAverageNumberEmployees
+            End Get
+        End Property
+
+        Public ReadOnly Property AverageNumberEmployeesNetherlandsColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnAverageNumberEmployeesNetherlands
+            End Get
+        End Property
+
+        Public ReadOnly Property AverageNumberEmployeesAbroadColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnAverageNumberEmployeesAbroad
+            End Get
+        End Property
+
+        Public ReadOnly Property NumberOfManagingDirectorsInFTEsColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnNumberOfManagingDirectorsInFTEs
+            End Get
+        End Property
+
+        Public ReadOnly Property NumberOfSupervisoryDirectorsInFTEsColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnNumberOfSupervisoryDirectorsInFTEs
+            End Get
+        End Property
+
+        Public ReadOnly Property NumberOfBusinessPartnersInFTEsColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnNumberOfBusinessPartnersInFTEs
+            End Get
+        End Property
+
+        Public ReadOnly Property DeviationsRegulationsBasedTrueAndFairViewDisclosureColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnDeviationsRegulationsBasedTrueAndFairViewDisclosure
+            End Get
+        End Property
+
+        Public ReadOnly Property RemunerationManagingDirectorsCurrentFormerColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnRemunerationManagingDirectorsCurrentFormer
+            End Get
+        End Property
+
+        Public ReadOnly Property RemunerationSupervisoryDirectorsCurrentFormerColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnRemunerationSupervisoryDirectorsCurrentFormer
+            End Get
+        End Property
+
+        Public ReadOnly Property RemunerationManagingSupervisoryDirectorsExemptionDescriptionColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnRemunerationManagingSupervisoryDirectorsExemptionDescription
+            End Get
+        End Property
+
+        <Global.System.ComponentModel.Browsable(false)>  _
+        Public ReadOnly Property Count() As Integer
+            Get
+                Return Me.Rows.Count
+            End Get
+        End Property
+
+        Public Default ReadOnly Property Item(ByVal index As Integer) As virtualPMdtOverigeToelichtingenRow
+            Get
+                Return CType(Me.Rows(index),virtualPMdtOverigeToelichtingenRow)
+            End Get
+        End Property
+
+        Public Event virtualPMdtOverigeToelichtingenRowChanging As virtualPMdtOverigeToelichtingenRowChangeEventHandler
+
+        Public Event virtualPMdtOverigeToelichtingenRowChanged As virtualPMdtOverigeToelichtingenRowChangeEventHandler
+
+        Public Event virtualPMdtOverigeToelichtingenRowDeleting As virtualPMdtOverigeToelichtingenRowChangeEventHandler
+
+        Public Event virtualPMdtOverigeToelichtingenRowDeleted As virtualPMdtOverigeToelichtingenRowChangeEventHandler
+
+        Public Overloads Sub AddvirtualPMdtOverigeToelichtingenRow(ByVal row As virtualPMdtOverigeToelichtingenRow)
+            Me.Rows.Add(row)
+        End Sub
+
+        Public Overloads Function AddvirtualPMdtOverigeToelichtingenRow(ByVal LoansAdvancesGuaranteesOnBehalfOfDirectorsDisclosure As String, ByVal AverageNumberEmployeesDisclosure As String, ByVal AverageNumberEmployees As String, ByVal AverageNumberEmployeesNetherlands As String, ByVal AverageNumberEmployeesAbroad As String, ByVal NumberOfManagingDirectorsInFTEs As String, ByVal NumberOfSupervisoryDirectorsInFTEs As String, ByVal NumberOfBusinessPartnersInFTEs As String, ByVal DeviationsRegulationsBasedTrueAndFairViewDisclosure As String, ByVal RemunerationManagingDirectorsCurrentFormer As String, ByVal RemunerationSupervisoryDirectorsCurrentFormer As String, ByVal RemunerationManagingSupervisoryDirectorsExemptionDescription As String) As virtualPMdtOverigeToelichtingenRow
+            Dim rowvirtualPMdtOverigeToelichtingenRow As virtualPMdtOverigeToelichtingenRow = CType(Me.NewRow,virtualPMdtOverigeToelichtingenRow)
+            Dim columnValuesArray() As Object = New Object() {LoansAdvancesGuaranteesOnBehalfOfDirectorsDisclosure, AverageNumberEmployeesDisclosure, AverageNumberEmployees, AverageNumberEmployeesNetherlands, AverageNumberEmployeesAbroad, NumberOfManagingDirectorsInFTEs, NumberOfSupervisoryDirectorsInFTEs, NumberOfBusinessPartnersInFTEs, DeviationsRegulationsBasedTrueAndFairViewDisclosure, RemunerationManagingDirectorsCurrentFormer, RemunerationSupervisoryDirectorsCurrentFormer, RemunerationManagingSupervisoryDirectorsExemptionDescription}
+            rowvirtualPMdtOverigeToelichtingenRow.ItemArray = columnValuesArray
+            Me.Rows.Add(rowvirtualPMdtOverigeToelichtingenRow)
+            Return rowvirtualPMdtOverigeToelichtingenRow
+        End Function
+
+        Public Overrides Function Clone() As Global.System.Data.DataTable
+            Dim cln As virtualPMdtOverigeToelichtingenDataTable = CType(MyBase.Clone,virtualPMdtOverigeToelichtingenDataTable)
+            cln.InitVars
+            Return cln
+        End Function
+
+        Protected Overrides Function CreateInstance() As Global.System.Data.DataTable
+            Return New virtualPMdtOverigeToelichtingenDataTable()
+        End Function
+
+        Friend Sub InitVars()
+            Me.columnLoansAdvancesGuaranteesOnBehalfOfDirectorsDisclosure = MyBase.Columns("LoansAdvancesGuaranteesOnBehalfOfDirectorsDisclosure")
+            Me.columnAverageNumberEmployeesDisclosure = MyBase.Columns("AverageNumberEmployeesDisclosure")
+            Me.columnAverageNumberEmployees = MyBase.Columns("AverageNumberEmployees")
+            Me.columnAverageNumberEmployeesNetherlands = MyBase.Columns("AverageNumberEmployeesNetherlands")
+            Me.columnAverageNumberEmployeesAbroad = MyBase.Columns("AverageNumberEmployeesAbroad")
+            Me.columnNumberOfManagingDirectorsInFTEs = MyBase.Columns("NumberOfManagingDirectorsInFTEs")
+            Me.columnNumberOfSupervisoryDirectorsInFTEs = MyBase.Columns("NumberOfSupervisoryDirectorsInFTEs")
+            Me.columnNumberOfBusinessPartnersInFTEs = MyBase.Columns("NumberOfBusinessPartnersInFTEs")
+            Me.columnDeviationsRegulationsBasedTrueAndFairViewDisclosure = MyBase.Columns("DeviationsRegulationsBasedTrueAndFairViewDisclosure")
+            Me.columnRemunerationManagingDirectorsCurrentFormer = MyBase.Columns("RemunerationManagingDirectorsCurrentFormer")
+            Me.columnRemunerationSupervisoryDirectorsCurrentFormer = MyBase.Columns("RemunerationSupervisoryDirectorsCurrentFormer")
+            Me.columnRemunerationManagingSupervisoryDirectorsExemptionDescription = MyBase.Columns("RemunerationManagingSupervisoryDirectorsExemptionDescription")
+        End Sub
+
+        Private Sub InitClass()
+            Me.columnLoansAdvancesGuaranteesOnBehalfOfDirectorsDisclosure = New Global.System.Data.DataColumn("LoansAdvancesGuaranteesOnBehalfOfDirectorsDisclosure", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnLoansAdvancesGuaranteesOnBehalfOfDirectorsDisclosure)
+            Me.columnAverageNumberEmployeesDisclosure = New Global.System.Data.DataColumn("AverageNumberEmployeesDisclosure", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnAverageNumberEmployeesDisclosure)
+            Me.columnAverageNumberEmployees = New Global.System.Data.DataColumn("AverageNumberEmployees", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnAverageNumberEmployees)
+            Me.columnAverageNumberEmployeesNetherlands = New Global.System.Data.DataColumn("AverageNumberEmployeesNetherlands", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnAverageNumberEmployeesNetherlands)
+            Me.columnAverageNumberEmployeesAbroad = New Global.System.Data.DataColumn("AverageNumberEmployeesAbroad", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnAverageNumberEmployeesAbroad)
+            Me.columnNumberOfManagingDirectorsInFTEs = New Global.System.Data.DataColumn("NumberOfManagingDirectorsInFTEs", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnNumberOfManagingDirectorsInFTEs)
+            Me.columnNumberOfSupervisoryDirectorsInFTEs = New Global.System.Data.DataColumn("NumberOfSupervisoryDirectorsInFTEs", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnNumberOfSupervisoryDirectorsInFTEs)
+            Me.columnNumberOfBusinessPartnersInFTEs = New Global.System.Data.DataColumn("NumberOfBusinessPartnersInFTEs", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnNumberOfBusinessPartnersInFTEs)
+            Me.columnDeviationsRegulationsBasedTrueAndFairViewDisclosure = New Global.System.Data.DataColumn("DeviationsRegulationsBasedTrueAndFairViewDisclosure", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnDeviationsRegulationsBasedTrueAndFairViewDisclosure)
+            Me.columnRemunerationManagingDirectorsCurrentFormer = New Global.System.Data.DataColumn("RemunerationManagingDirectorsCurrentFormer", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnRemunerationManagingDirectorsCurrentFormer)
+            Me.columnRemunerationSupervisoryDirectorsCurrentFormer = New Global.System.Data.DataColumn("RemunerationSupervisoryDirectorsCurrentFormer", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnRemunerationSupervisoryDirectorsCurrentFormer)
+            Me.columnRemunerationManagingSupervisoryDirectorsExemptionDescription = New Global.System.Data.DataColumn("RemunerationManagingSupervisoryDirectorsExemptionDescription", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnRemunerationManagingSupervisoryDirectorsExemptionDescription)
+        End Sub
+
+        Public Function NewvirtualPMdtOverigeToelichtingenRow() As virtualPMdtOverigeToelichtingenRow
+            Return CType(Me.NewRow,virtualPMdtOverigeToelichtingenRow)
+        End Function
+
+        Protected Overrides Function NewRowFromBuilder(ByVal builder As Global.System.Data.DataRowBuilder) As Global.System.Data.DataRow
+            Return New virtualPMdtOverigeToelichtingenRow(builder)
+        End Function
+
+        Protected Overrides Function GetRowType() As Global.System.Type
+            Return GetType(virtualPMdtOverigeToelichtingenRow)
+        End Function
+
+        Protected Overrides Sub OnRowChanged(ByVal e As Global.System.Data.DataRowChangeEventArgs)
+            MyBase.OnRowChanged(e)
+            If (Not (Me.virtualPMdtOverigeToelichtingenRowChangedEvent) Is Nothing) Then
+                RaiseEvent virtualPMdtOverigeToelichtingenRowChanged(Me, New virtualPMdtOverigeToelichtingenRowChangeEvent(CType(e.Row,virtualPMdtOverigeToelichtingenRow), e.Action))
+            End If
+        End Sub
+
+        Protected Overrides Sub OnRowChanging(ByVal e As Global.System.Data.DataRowChangeEventArgs)
+            MyBase.OnRowChanging(e)
+            If (Not (Me.virtualPMdtOverigeToelichtingenRowChangingEvent) Is Nothing) Then
+                RaiseEvent virtualPMdtOverigeToelichtingenRowChanging(Me, New virtualPMdtOverigeToelichtingenRowChangeEvent(CType(e.Row,virtualPMdtOverigeToelichtingenRow), e.Action))
+            End If
+        End Sub
+
+        Protected Overrides Sub OnRowDeleted(ByVal e As Global.System.Data.DataRowChangeEventArgs)
+            MyBase.OnRowDeleted(e)
+            If (Not (Me.virtualPMdtOverigeToelichtingenRowDeletedEvent) Is Nothing) Then
+                RaiseEvent virtualPMdtOverigeToelichtingenRowDeleted(Me, New virtualPMdtOverigeToelichtingenRowChangeEvent(CType(e.Row,virtualPMdtOverigeToelichtingenRow), e.Action))
+            End If
+        End Sub
+
+        Protected Overrides Sub OnRowDeleting(ByVal e As Global.System.Data.DataRowChangeEventArgs)
+            MyBase.OnRowDeleting(e)
+            If (Not (Me.virtualPMdtOverigeToelichtingenRowDeletingEvent) Is Nothing) Then
+                RaiseEvent virtualPMdtOverigeToelichtingenRowDeleting(Me, New virtualPMdtOverigeToelichtingenRowChangeEvent(CType(e.Row,virtualPMdtOverigeToelichtingenRow), e.Action))
+            End If
+        End Sub
+
+        Public Sub RemovevirtualPMdtOverigeToelichtingenRow(ByVal row As virtualPMdtOverigeToelichtingenRow)
+            Me.Rows.Remove(row)
+        End Sub
+
+    End Class
+
+    Partial Public Class virtualPMdtOverigeToelichtingenRow
+        Inherits Global.System.Data.DataRow
+
+        Private tablevirtualPMdtOverigeToelichtingen As virtualPMdtOverigeToelichtingenDataTable
+
+        Friend Sub New(ByVal rb As Global.System.Data.DataRowBuilder)
+            MyBase.New(rb)
+            Me.tablevirtualPMdtOverigeToelichtingen = CType(Me.Table,virtualPMdtOverigeToelichtingenDataTable)
+        End Sub
+
+    End Class
+
+    Partial Public Class virtualPMdtOverigeToelichtingenRowChangeEvent
+        Inherits Global.System.EventArgs
+
+        Private eventRow As virtualPMdtOverigeToelichtingenRow
+
+        Private eventAction As Global.System.Data.DataRowAction
+
+        Public Sub New(ByVal row As virtualPMdtOverigeToelichtingenRow, ByVal action As Global.System.Data.DataRowAction)
+            MyBase.New
+            Me.eventRow = row
+            Me.eventAction = action
+        End Sub
+
+        Public ReadOnly Property Row() As virtualPMdtOverigeToelichtingenRow
+            Get
+                Return Me.eventRow
+            End Get
+        End Property
+
+        Public ReadOnly Property Action() As Global.System.Data.DataRowAction
+            Get
+                Return Me.eventAction
+            End Get
+        End Property
+
+    End Class
+
+    Partial Public Class virtualPMdtOverigeToelichtingenMeervoudigDataTable
+        Inherits Global.System.Data.TypedTableBase(Of virtualPMdtOverigeToelichtingenMeervoudigRow)
+
+        Private columnID As Global.System.Data.DataColumn
+
+        Private columnGUID As Global.System.Data.DataColumn
+
+        Private columnIsVorigePeriode As Global.System.Data.DataColumn
+
+        Private columnFirstName As Global.System.Data.DataColumn
+
+        Private columnFamilyName As Global.System.Data.DataColumn
+
+        Private columnDateOfBirth As Global.System.Data.DataColumn
+
+        Private columnDirectorType As Global.System.Data.DataColumn
+
+        Private columnIsCommissaris As Global.System.Data.DataColumn
+
+        Private columnIsVoormaligBestuurderOfCommissaris As Global.System.Data.DataColumn
+
+        Private columnDirectorsRegistrationChamberOfCommerce As Global.System.Data.DataColumn
+
+        Public Sub New()
+            MyBase.New
+            Me.TableName = "virtualPMdtOverigeToelichtingenMeervoudig"
+            Me.BeginInit
+            Me.InitClass
+            Me.EndInit
+        End Sub
+
+        Friend Sub New(ByVal table As Global.System.Data.DataTable)
+            MyBase.New
+            Me.TableName = table.TableName
+            If (table.CaseSensitive <> table.DataSet.CaseSensitive) Then
+                Me.CaseSensitive = table.CaseSensitive
+            End If
+            If (table.Locale.ToString <> table.DataSet.Locale.ToString) Then
+                Me.Locale = table.Locale
+            End If
+            If (table.Namespace <> table.DataSet.Namespace) Then
+                Me.Namespace = table.Namespace
+            End If
+            Me.Prefix = table.Prefix
+            Me.MinimumCapacity = table.MinimumCapacity
+        End Sub
+
+        Protected Sub New(ByVal info As Global.System.Runtime.Serialization.SerializationInfo, ByVal context As Global.System.Runtime.Serialization.StreamingContext)
+            MyBase.New(info, context)
+            Me.InitVars
+        End Sub
+
+        Public ReadOnly Property IDColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnID
+            End Get
+        End Property
+
+        Public ReadOnly Property GUIDColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnGUID
+            End Get
+        End Property
+
+        Public ReadOnly Property IsVorigePeriodeColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnIsVorigePeriode
+            End Get
+        End Property
+
+        Public ReadOnly Property FirstNameColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnFirstName
+            End Get
+        End Property
+
+        Public ReadOnly Property FamilyNameColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnFamilyName
+            End Get
+        End Property
+
+        Public ReadOnly Property DateOfBirthColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnDateOfBirth
+            End Get
+        End Property
+
+        Public ReadOnly Property DirectorTypeColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnDirectorType
+            End Get
+        End Property
+
+        Public ReadOnly Property IsCommissarisColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnIsCommissaris
+            End Get
+        End Property
+
+        Public ReadOnly Property IsVoormaligBestuurderOfCommissarisColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnIsVoormaligBestuurderOfCommissaris
+            End Get
+        End Property
+
+        Public ReadOnly Property DirectorsRegistrationChamberOfCommerceColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnDirectorsRegistrationChamberOfCommerce
+            End Get
+        End Property
+
+        <Global.System.ComponentModel.Browsable(false)>  _
+        Public ReadOnly Property Count() As Integer
+            Get
+                Return Me.Rows.Count
+            End Get
+        End Property
+
+        Public Default ReadOnly Property Item(ByVal index As Integer) As virtualPMdtOverigeToelichtingenMeervoudigRow
+            Get
+                Return CType(Me.Rows(index),virtualPMdtOverigeToelichtingenMeervoudigRow)
+            End Get
+        End Property
+
+        Public Event virtualPMdtOverigeToelichtingenMeervoudigRowChanging As virtualPMdtOverigeToelichtingenMeervoudigRowChangeEventHandler
+
+        Public Event virtualPMdtOverigeToelichtingenMeervoudigRowChanged As virtualPMdtOverigeToelichtingenMeervoudigRowChangeEventHandler
+
+        Public Event virtualPMdtOverigeToelichtingenMeervoudigRowDeleting As virtualPMdtOverigeToelichtingenMeervoudigRowChangeEventHandler
+
+        Public Event virtualPMdtOverigeToelichtingenMeervoudigRowDeleted As virtualPMdtOverigeToelichtingenMeervoudigRowChangeEventHandler
+
+        Public Overloads Sub AddvirtualPMdtOverigeToelichtingenMeervoudigRow(ByVal row As virtualPMdtOverigeToelichtingenMeervoudigRow)
+            Me.Rows.Add(row)
+        End Sub
+
+        Public Overloads Function AddvirtualPMdtOverigeToelichtingenMeervoudigRow(ByVal ID As String, ByVal GUID As String, ByVal IsVorigePeriode As Boolean, ByVal FirstName As String, ByVal FamilyName As String, ByVal DateOfBirth As Date, ByVal DirectorType As String, ByVal IsCommissaris As Boolean, ByVal IsVoormaligBestuurderOfCommissaris As Boolean, ByVal DirectorsRegistrationChamberOfCommerce As String) As virtualPMdtOverigeToelichtingenMeervoudigRow
+            Dim rowvirtualPMdtOverigeToelichtingenMeervoudigRow As virtualPMdtOverigeToelichtingenMeervoudigRow = CType(Me.NewRow,virtualPMdtOverigeToelichtingenMeervoudigRow)
+            Dim columnValuesArray() As Object = New Object() {ID, GUID, IsVorigePeriode, FirstName, FamilyName, DateOfBirth, DirectorType, IsCommissaris, IsVoormaligBestuurderOfCommissaris, DirectorsRegistrationChamberOfCommerce}
+            rowvirtualPMdtOverigeToelichtingenMeervoudigRow.ItemArray = columnValuesArray
+            Me.Rows.Add(rowvirtualPMdtOverigeToelichtingenMeervoudigRow)
+            Return rowvirtualPMdtOverigeToelichtingenMeervoudigRow
+        End Function
+
+        Public Overrides Function Clone() As Global.System.Data.DataTable
+            Dim cln As virtualPMdtOverigeToelichtingenMeervoudigDataTable = CType(MyBase.Clone,virtualPMdtOverigeToelichtingenMeervoudigDataTable)
+            cln.InitVars
+            Return cln
+        End Function
+
+        Protected Overrides Function CreateInstance() As Global.System.Data.DataTable
+            Return New virtualPMdtOverigeToelichtingenMeervoudigDataTable()
+        End Function
+
+        Friend Sub InitVars()
+            Me.columnID = MyBase.Columns("ID")
+            Me.columnGUID = MyBase.Columns("GUID")
+            Me.columnIsVorigePeriode = MyBase.Columns("IsVorigePeriode")
+            Me.columnFirstName = MyBase.Columns("FirstName")
+            Me.columnFamilyName = MyBase.Columns("FamilyName")
+            Me.columnDateOfBirth = MyBase.Columns("DateOfBirth")
+            Me.columnDirectorType = MyBase.Columns("DirectorType")
+            Me.columnIsCommissaris = MyBase.Columns("IsCommissaris")
+            Me.columnIsVoormaligBestuurderOfCommissaris = MyBase.Columns("IsVoormaligBestuurderOfCommissaris")
+            Me.columnDirectorsRegistrationChamberOfCommerce = MyBase.Columns("DirectorsRegistrationChamberOfCommerce")
+        End Sub
+
+        Private Sub InitClass()
+            Me.columnID = New Global.System.Data.DataColumn("ID", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnID)
+            Me.columnGUID = New Global.System.Data.DataColumn("GUID", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnGUID)
+            Me.columnIsVorigePeriode = New Global.System.Data.DataColumn("IsVorigePeriode", GetType(Boolean), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnIsVorigePeriode)
+            Me.columnFirstName = New Global.System.Data.DataColumn("FirstName", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnFirstName)
+            Me.columnFamilyName = New Global.System.Data.DataColumn("FamilyName", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnFamilyName)
+            Me.columnDateOfBirth = New Global.System.Data.DataColumn("DateOfBirth", GetType(Date), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnDateOfBirth)
+            Me.columnDirectorType = New Global.System.Data.DataColumn("DirectorType", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnDirectorType)
+            Me.columnIsCommissaris = New Global.System.Data.DataColumn("IsCommissaris", GetType(Boolean), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnIsCommissaris)
+            Me.columnIsVoormaligBestuurderOfCommissaris = New Global.System.Data.DataColumn("IsVoormaligBestuurderOfCommissaris", GetType(Boolean), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnIsVoormaligBestuurderOfCommissaris)
+            Me.columnDirectorsRegistrationChamberOfCommerce = New Global.System.Data.DataColumn("DirectorsRegistrationChamberOfCommerce", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnDirectorsRegistrationChamberOfCommerce)
+            Me.columnIsVorigePeriode.DefaultValue = CType(false,Boolean)
+        End Sub
+
+        Public Function NewvirtualPMdtOverigeToelichtingenMeervoudigRow() As virtualPMdtOverigeToelichtingenMeervoudigRow
+            Return CType(Me.NewRow,virtualPMdtOverigeToelichtingenMeervoudigRow)
+        End Function
+
+        Protected Overrides Function NewRowFromBuilder(ByVal builder As Global.System.Data.DataRowBuilder) As Global.System.Data.DataRow
+            Return New virtualPMdtOverigeToelichtingenMeervoudigRow(builder)
+        End Function
+
+        Protected Overrides Function GetRowType() As Global.System.Type
+            Return GetType(virtualPMdtOverigeToelichtingenMeervoudigRow)
+        End Function
+
+        Protected Overrides Sub OnRowChanged(ByVal e As Global.System.Data.DataRowChangeEventArgs)
+            MyBase.OnRowChanged(e)
+            If (Not (Me.virtualPMdtOverigeToelichtingenMeervoudigRowChangedEvent) Is Nothing) Then
+                RaiseEvent virtualPMdtOverigeToelichtingenMeervoudigRowChanged(Me, New virtualPMdtOverigeToelichtingenMeervoudigRowChangeEvent(CType(e.Row,virtualPMdtOverigeToelichtingenMeervoudigRow), e.Action))
+            End If
+        End Sub
+
+        Protected Overrides Sub OnRowChanging(ByVal e As Global.System.Data.DataRowChangeEventArgs)
+            MyBase.OnRowChanging(e)
+            If (Not (Me.virtualPMdtOverigeToelichtingenMeervoudigRowChangingEvent) Is Nothing) Then
+                RaiseEvent virtualPMdtOverigeToelichtingenMeervoudigRowChanging(Me, New virtualPMdtOverigeToelichtingenMeervoudigRowChangeEvent(CType(e.Row,virtualPMdtOverigeToelichtingenMeervoudigRow), e.Action))
+            End If
+        End Sub
+
+        Protected Overrides Sub OnRowDeleted(ByVal e As Global.System.Data.DataRowChangeEventArgs)
+            MyBase.OnRowDeleted(e)
+            If (Not (Me.virtualPMdtOverigeToelichtingenMeervoudigRowDeletedEvent) Is Nothing) Then
+                RaiseEvent virtualPMdtOverigeToelichtingenMeervoudigRowDeleted(Me, New virtualPMdtOverigeToelichtingenMeervoudigRowChangeEvent(CType(e.Row,virtualPMdtOverigeToelichtingenMeervoudigRow), e.Action))
+            End If
+        End Sub
+
+        Protected Overrides Sub OnRowDeleting(ByVal e As Global.System.Data.DataRowChangeEventArgs)
+            MyBase.OnRowDeleting(e)
+            If (Not (Me.virtualPMdtOverigeToelichtingenMeervoudigRowDeletingEvent) Is Nothing) Then
+                RaiseEvent virtualPMdtOverigeToelichtingenMeervoudigRowDeleting(Me, New virtualPMdtOverigeToelichtingenMeervoudigRowChangeEvent(CType(e.Row,virtualPMdtOverigeToelichtingenMeervoudigRow), e.Action))
+            End If
+        End Sub
+
+        Public Sub RemovevirtualPMdtOverigeToelichtingenMeervoudigRow(ByVal row As virtualPMdtOverigeToelichtingenMeervoudigRow)
+            Me.Rows.Remove(row)
+        End Sub
+
+    End Class
+
+    Partial Public Class virtualPMdtOverigeToelichtingenMeervoudigRow
+        Inherits Global.System.Data.DataRow
+
+        Private tablevirtualPMdtOverigeToelichtingenMeervoudig As virtualPMdtOverigeToelichtingenMeervoudigDataTable
+
+        Friend Sub New(ByVal rb As Global.System.Data.DataRowBuilder)
+            MyBase.New(rb)
+            Me.tablevirtualPMdtOverigeToelichtingenMeervoudig = CType(Me.Table,virtualPMdtOverigeToelichtingenMeervoudigDataTable)
+        End Sub
+
+    End Class
+
+    Partial Public Class virtualPMdtOverigeToelichtingenMeervoudigRowChangeEvent
+        Inherits Global.System.EventArgs
+
+        Private eventRow As virtualPMdtOverigeToelichtingenMeervoudigRow
+
+        Private eventAction As Global.System.Data.DataRowAction
+
+        Public Sub New(ByVal row As virtualPMdtOverigeToelichtingenMeervoudigRow, ByVal action As Global.System.Data.DataRowAction)
+            MyBase.New
+            Me.eventRow = row
+            Me.eventAction = action
+        End Sub
+
+        Public ReadOnly Property Row() As virtualPMdtOverigeToelichtingenMeervoudigRow
+            Get
+                Return Me.eventRow
+            End Get
+        End Property
+
+        Public ReadOnly Property Action() As Global.System.Data.DataRowAction
+            Get
+                Return Me.eventAction
+            End Get
+        End Property
+
+    End Class
+
+    Partial Public Class virtualPMdtOverigeGegevensDataTable
+        Inherits Global.System.Data.TypedTableBase(Of virtualPMdtOverigeGegevensRow)
+
+        Private columnIntermediaryReportType As Global.System.Data.DataColumn
+
+        Private columnIntermediaryReport As Global.System.Data.DataColumn
+
+        Private columnSupervisoryBoardReport As Global.System.Data.DataColumn
+
+        Private columnProvisionsArticlesAssociationProfitAppropriation As Global.System.Data.DataColumn
+
+        Private columnResultsAppropriation As Global.System.Data.DataColumn
+
+        Private columnResultsAppropriationProposal As Global.System.Data.DataColumn
+
+        Private columnSubsequentEvents As Global.System.Data.DataColumn
+
+        Private columnProvisionsArticlesAssociationSpecialGoverningControlStructure As Global.System.Data.DataColumn
+
+        Private columnProfitCertificatesSimilarRights As Global.System.Data.DataColumn
+
+        Private columnBranchOffices As Global.System.Data.DataColumn
+
+        Private columnInformationOther As Global.System.Data.DataColumn
+
+        Public Sub New()
+            MyBase.New
+            Me.TableName = "virtualPMdtOverigeGegevens"
+            Me.BeginInit
+            Me.InitClass
+            Me.EndInit
+        End Sub
+
+        Friend Sub New(ByVal table As Global.System.Data.DataTable)
+            MyBase.New
+            Me.TableName = table.TableName
+            If (table.CaseSensitive <> table.DataSet.CaseSensitive) Then
+                Me.CaseSensitive = table.CaseSensitive
+            End If
+            If (table.Locale.ToString <> table.DataSet.Locale.ToString) Then
+                Me.Locale = table.Locale
+            End If
+            If (table.Namespace <> table.DataSet.Namespace) Then
+                Me.Namespace = table.Namespace
+            End If
+            Me.Prefix = table.Prefix
+            Me.MinimumCapacity = table.MinimumCapacity
+        End Sub
+
+        Protected Sub New(ByVal info As Global.System.Runtime.Serialization.SerializationInfo, ByVal context As Global.System.Runtime.Serialization.StreamingContext)
+            MyBase.New(info, context)
+            Me.InitVars
+        End Sub
+
+        Public ReadOnly Property IntermediaryReportTypeColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnIntermediaryReportType
+            End Get
+        End Property
+
+        Public ReadOnly Property IntermediaryReportColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnIntermediaryReport
+            End Get
+        End Property
+
+        Public ReadOnly Property SupervisoryBoardReportColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnSupervisoryBoardReport
+            End Get
+        End Property
+
+        Public ReadOnly Property ProvisionsArticlesAssociationProfitAppropriationColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnProvisionsArticlesAssociationProfitAppropriation
+            End Get
+        End Property
+
+        Public ReadOnly Property ResultsAppropriationColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnResultsAppropriation
+            End Get
+        End Property
+
+        Public ReadOnly Property ResultsAppropriationProposalColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnResultsAppropriationProposal
+            End Get
+        End Property
+
+        Public ReadOnly Property SubsequentEventsColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnSubsequentEvents
+            End Get
+        End Property
+
+        Public ReadOnly Property ProvisionsArticlesAssociationSpecialGoverningControlStructureColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnProvisionsArticlesAssociationSpecialGoverningControlStructure
+            End Get
+        End Property
+
+        Public ReadOnly Property ProfitCertificatesSimilarRightsColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnProfitCertificatesSimilarRights
+            End Get
+        End Property
+
+        Public ReadOnly Property BranchOfficesColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnBranchOffices
+            End Get
+        End Property
+
+        Public ReadOnly Property InformationOtherColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnInformationOther
+            End Get
+        End Property
+
+        <Global.System.ComponentModel.Browsable(false)>  _
+        Public ReadOnly Property Count() As Integer
+            Get
+                Return Me.Rows.Count
+            End Get
+        End Property
+
+        Public Default ReadOnly Property Item(ByVal index As Integer) As virtualPMdtOverigeGegevensRow
+            Get
+                Return CType(Me.Rows(index),virtualPMdtOverigeGegevensRow)
+            End Get
+        End Property
+
+        Public Event virtualPMdtOverigeGegevensRowChanging As virtualPMdtOverigeGegevensRowChangeEventHandler
+
+        Public Event virtualPMdtOverigeGegevensRowChanged As virtualPMdtOverigeGegevensRowChangeEventHandler
+
+        Public Event virtualPMdtOverigeGegevensRowDeleting As virtualPMdtOverigeGegevensRowChangeEventHandler
+
+        Public Event virtualPMdtOverigeGegevensRowDeleted As virtualPMdtOverigeGegevensRowChangeEventHandler
+
+        Public Overloads Sub AddvirtualPMdtOverigeGegevensRow(ByVal row As virtualPMdtOverigeGegevensRow)
+            Me.Rows.Add(row)
+        End Sub
+
+        Public Overloads Function AddvirtualPMdtOverigeGegevensRow(ByVal IntermediaryReportType As String, ByVal IntermediaryReport As String, ByVal SupervisoryBoardReport As String, ByVal ProvisionsArticlesAssociationProfitAppropriation As String, ByVal ResultsAppropriation As String, ByVal ResultsAppropriationProposal As String, ByVal SubsequentEvents As String, ByVal ProvisionsArticlesAssociationSpecialGoverningControlStructure As String, ByVal ProfitCertificatesSimilarRights As String, ByVal BranchOffices As String, ByVal InformationOther As String) As virtualPMdtOverigeGegevensRow
+            Dim rowvirtualPMdtOverigeGegevensRow As virtualPMdtOverigeGegevensRow = CType(Me.NewRow,virtualPMdtOverigeGegevensRow)
+            Dim columnValuesArray() As Object = New Object() {IntermediaryReportType, IntermediaryReport, SupervisoryBoardReport, ProvisionsArticlesAssociationProfitAppropriation, ResultsAppropriation, ResultsAppropriationProposal, SubsequentEvents, ProvisionsArticlesAssociationSpecialGoverningControlStructure, ProfitCertificatesSimilarRights, BranchOffices, InformationOther}
+            rowvirtualPMdtOverigeGegevensRow.ItemArray = columnValuesArray
+            Me.Rows.Add(rowvirtualPMdtOverigeGegevensRow)
+            Return rowvirtualPMdtOverigeGegevensRow
+        End Function
+
+        Public Overrides Function Clone() As Global.System.Data.DataTable
+            Dim cln As virtualPMdtOverigeGegevensDataTable = CType(MyBase.Clone,virtualPMdtOverigeGegevensDataTable)
+            cln.InitVars
+            Return cln
+        End Function
+
+        Protected Overrides Function CreateInstance() As Global.System.Data.DataTable
+            Return New virtualPMdtOverigeGegevensDataTable()
+        End Function
+
+        Friend Sub InitVars()
+            Me.columnIntermediaryReportType = MyBase.Columns("IntermediaryReportType")
+            Me.columnIntermediaryReport = MyBase.Columns("IntermediaryReport")
+            Me.columnSupervisoryBoardReport = MyBase.Columns("SupervisoryBoardReport")
+            Me.columnProvisionsArticlesAssociationProfitAppropriation = MyBase.Columns("ProvisionsArticlesAssociationProfitAppropriation")
+            Me.columnResultsAppropriation = MyBase.Columns("ResultsAppropriation")
+            Me.columnResultsAppropriationProposal = MyBase.Columns("ResultsAppropriationProposal")
+            Me.columnSubsequentEvents = MyBase.Columns("SubsequentEvents")
+            Me.columnProvisionsArticlesAssociationSpecialGoverningControlStructure = MyBase.Columns("ProvisionsArticlesAssociationSpecialGoverningControlStructure")
+            Me.columnProfitCertificatesSimilarRights = MyBase.Columns("ProfitCertificatesSimilarRights")
+            Me.columnBranchOffices = MyBase.Columns("BranchOffices")
+            Me.columnInformationOther = MyBase.Columns("InformationOther")
+        End Sub
+
+        Private Sub InitClass()
+            Me.columnIntermediaryReportType = New Global.System.Data.DataColumn("IntermediaryReportType", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnIntermediaryReportType)
+            Me.columnIntermediaryReport = New Global.System.Data.DataColumn("IntermediaryReport", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnIntermediaryReport)
+            Me.columnSupervisoryBoardReport = New Global.System.Data.DataColumn("SupervisoryBoardReport", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnSupervisoryBoardReport)
+            Me.columnProvisionsArticlesAssociationProfitAppropriation = New Global.System.Data.DataColumn("ProvisionsArticlesAssociationProfitAppropriation", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnProvisionsArticlesAssociationProfitAppropriation)
+            Me.columnResultsAppropriation = New Global.System.Data.DataColumn("ResultsAppropriation", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnResultsAppropriation)
+            Me.columnResultsAppropriationProposal = New Global.System.Data.DataColumn("ResultsAppropriationProposal", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnResultsAppropriationProposal)
+            Me.columnSubsequentEvents = New Global.System.Data.DataColumn("SubsequentEvents", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnSubsequentEvents)
+            Me.columnProvisionsArticlesAssociationSpecialGoverningControlStructure = New Global.System.Data.DataColumn("ProvisionsArticlesAssociationSpecialGoverningControlStructure", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnProvisionsArticlesAssociationSpecialGoverningControlStructure)
+            Me.columnProfitCertificatesSimilarRights = New Global.System.Data.DataColumn("ProfitCertificatesSimilarRights", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnProfitCertificatesSimilarRights)
+            Me.columnBranchOffices = New Global.System.Data.DataColumn("BranchOffices", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnBranchOffices)
+            Me.columnInformationOther = New Global.System.Data.DataColumn("InformationOther", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnInformationOther)
+        End Sub
+
+        Public Function NewvirtualPMdtOverigeGegevensRow() As virtualPMdtOverigeGegevensRow
+            Return CType(Me.NewRow,virtualPMdtOverigeGegevensRow)
+        End Function
+
+        Protected Overrides Function NewRowFromBuilder(ByVal builder As Global.System.Data.DataRowBuilder) As Global.System.Data.DataRow
+            Return New virtualPMdtOverigeGegevensRow(builder)
+        End Function
+
+        Protected Overrides Function GetRowType() As Global.System.Type
+            Return GetType(virtualPMdtOverigeGegevensRow)
+        End Function
+
+        Protected Overrides Sub OnRowChanged(ByVal e As Global.System.Data.DataRowChangeEventArgs)
+            MyBase.OnRowChanged(e)
+            If (Not (Me.virtualPMdtOverigeGegevensRowChangedEvent) Is Nothing) Then
+                RaiseEvent virtualPMdtOverigeGegevensRowChanged(Me, New virtualPMdtOverigeGegevensRowChangeEvent(CType(e.Row,virtualPMdtOverigeGegevensRow), e.Action))
+            End If
+        End Sub
+
+        Protected Overrides Sub OnRowChanging(ByVal e As Global.System.Data.DataRowChangeEventArgs)
+            MyBase.OnRowChanging(e)
+            If (Not (Me.virtualPMdtOverigeGegevensRowChangingEvent) Is Nothing) Then
+                RaiseEvent virtualPMdtOverigeGegevensRowChanging(Me, New virtualPMdtOverigeGegevensRowChangeEvent(CType(e.Row,virtualPMdtOverigeGegevensRow), e.Action))
+            End If
+        End Sub
+
+        Protected Overrides Sub OnRowDeleted(ByVal e As Global.System.Data.DataRowChangeEventArgs)
+            MyBase.OnRowDeleted(e)
+            If (Not (Me.virtualPMdtOverigeGegevensRowDeletedEvent) Is Nothing) Then
+                RaiseEvent virtualPMdtOverigeGegevensRowDeleted(Me, New virtualPMdtOverigeGegevensRowChangeEvent(CType(e.Row,virtualPMdtOverigeGegevensRow), e.Action))
+            End If
+        End Sub
+
+        Protected Overrides Sub OnRowDeleting(ByVal e As Global.System.Data.DataRowChangeEventArgs)
+            MyBase.OnRowDeleting(e)
+            If (Not (Me.virtualPMdtOverigeGegevensRowDeletingEvent) Is Nothing) Then
+                RaiseEvent virtualPMdtOverigeGegevensRowDeleting(Me, New virtualPMdtOverigeGegevensRowChangeEvent(CType(e.Row,virtualPMdtOverigeGegevensRow), e.Action))
+            End If
+        End Sub
+
+        Public Sub RemovevirtualPMdtOverigeGegevensRow(ByVal row As virtualPMdtOverigeGegevensRow)
+            Me.Rows.Remove(row)
+        End Sub
+
+    End Class
+
+    Partial Public Class virtualPMdtOverigeGegevensRow
+        Inherits Global.System.Data.DataRow
+
+        Private tablevirtualPMdtOverigeGegevens As virtualPMdtOverigeGegevensDataTable
+
+        Friend Sub New(ByVal rb As Global.System.Data.DataRowBuilder)
+            MyBase.New(rb)
+            Me.tablevirtualPMdtOverigeGegevens = CType(Me.Table,virtualPMdtOverigeGegevensDataTable)
+        End Sub
+
+    End Class
+
+    Partial Public Class virtualPMdtOverigeGegevensRowChangeEvent
+        Inherits Global.System.EventArgs
+
+        Private eventRow As virtualPMdtOverigeGegevensRow
+
+        Private eventAction As Global.System.Data.DataRowAction
+
+        Public Sub New(ByVal row As virtualPMdtOverigeGegevensRow, ByVal action As Global.System.Data.DataRowAction)
+            MyBase.New
+            Me.eventRow = row
+            Me.eventAction = action
+        End Sub
+
+        Public ReadOnly Property Row() As virtualPMdtOverigeGegevensRow
+            Get
+                Return Me.eventRow
+            End Get
+        End Property
+
+        Public ReadOnly Property Action() As Global.System.Data.DataRowAction
+            Get
+                Return Me.eventAction
+            End Get
+        End Property
+
+    End Class
+
+    Partial Public Class virtualPMdtGrondslagenMeervoudigDataTable
+        Inherits Global.System.Data.TypedTableBase(Of virtualPMdtGrondslagenMeervoudigRow)
+
+        Private columnID As Global.System.Data.DataColumn
+
+        Private columnGUID As Global.System.Data.DataColumn
+
+        Private columnChangeAccountingPoliciesImpactEquity As Global.System.Data.DataColumn
+
+        Private columnChangeAccountingPoliciesImpactResult As Global.System.Data.DataColumn
+
+        Private columnChangeAccountingPoliciesReasonForChange As Global.System.Data.DataColumn
+
+        Public Sub New()
+            MyBase.New
+            Me.TableName = "virtualPMdtGrondslagenMeervoudig"
+            Me.BeginInit
+            Me.InitClass
+            Me.EndInit
+        End Sub
+
+        Friend Sub New(ByVal table As Global.System.Data.DataTable)
+            MyBase.New
+            Me.TableName = table.TableName
+            If (table.CaseSensitive <> table.DataSet.CaseSensitive) Then
+                Me.CaseSensitive = table.CaseSensitive
+            End If
+            If (table.Locale.ToString <> table.DataSet.Locale.ToString) Then
+                Me.Locale = table.Locale
+            End If
+            If (table.Namespace <> table.DataSet.Namespace) Then
+                Me.Namespace = table.Namespace
+            End If
+            Me.Prefix = table.Prefix
+            Me.MinimumCapacity = table.MinimumCapacity
+        End Sub
+
+        Protected Sub New(ByVal info As Global.System.Runtime.Serialization.SerializationInfo, ByVal context As Global.System.Runtime.Serialization.StreamingContext)
+            MyBase.New(info, context)
+            Me.InitVars
+        End Sub
+
+        Public ReadOnly Property IDColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnID
+            End Get
+        End Property
+
+        Public ReadOnly Property GUIDColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnGUID
+            End Get
+        End Property
+
+        Public ReadOnly Property ChangeAccountingPoliciesImpactEquityColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnChangeAccountingPoliciesImpactEquity
+            End Get
+        End Property
+
+        Public ReadOnly Property ChangeAccountingPoliciesImpactResultColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnChangeAccountingPoliciesImpactResult
+            End Get
+        End Property
+
+        Public ReadOnly Property ChangeAccountingPoliciesReasonForChangeColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnChangeAccountingPoliciesReasonForChange
+            End Get
+        End Property
+
+        <Global.System.ComponentModel.Browsable(false)>  _
+        Public ReadOnly Property Count() As Integer
+            Get
+                Return Me.Rows.Count
+            End Get
+        End Property
+
+        Public Default ReadOnly Property Item(ByVal index As Integer) As virtualPMdtGrondslagenMeervoudigRow
+            Get
+                Return CType(Me.Rows(index),virtualPMdtGrondslagenMeervoudigRow)
+            End Get
+        End Property
+
+        Public Event virtualPMdtGrondslagenMeervoudigRowChanging As virtualPMdtGrondslagenMeervoudigRowChangeEventHandler
+
+        Public Event virtualPMdtGrondslagenMeervoudigRowChanged As virtualPMdtGrondslagenMeervoudigRowChangeEventHandler
+
+        Public Event virtualPMdtGrondslagenMeervoudigRowDeleting As virtualPMdtGrondslagenMeervoudigRowChangeEventHandler
+
+        Public Event virtualPMdtGrondslagenMeervoudigRowDeleted As virtualPMdtGrondslagenMeervoudigRowChangeEventHandler
+
+        Public Overloads Sub AddvirtualPMdtGrondslagenMeervoudigRow(ByVal row As virtualPMdtGrondslagenMeervoudigRow)
+            Me.Rows.Add(row)
+        End Sub
+
+        Public Overloads Function AddvirtualPMdtGrondslagenMeervoudigRow(ByVal ID As String, ByVal GUID As String, ByVal ChangeAccountingPoliciesImpactEquity As String, ByVal ChangeAccountingPoliciesImpactResult As String, ByVal ChangeAccountingPoliciesReasonForChange As String) As virtualPMdtGrondslagenMeervoudigRow
+            Dim rowvirtualPMdtGrondslagenMeervoudigRow As virtualPMdtGrondslagenMeervoudigRow = CType(Me.NewRow,virtualPMdtGrondslagenMeervoudigRow)
+            Dim columnValuesArray() As Object = New Object() {ID, GUID, ChangeAccountingPoliciesImpactEquity, ChangeAccountingPoliciesImpactResult, ChangeAccountingPoliciesReasonForChange}
+            rowvirtualPMdtGrondslagenMeervoudigRow.ItemArray = columnValuesArray
+            Me.Rows.Add(rowvirtualPMdtGrondslagenMeervoudigRow)
+            Return rowvirtualPMdtGrondslagenMeervoudigRow
+        End Function
+
+        Public Overrides Function Clone() As Global.System.Data.DataTable
+            Dim cln As virtualPMdtGrondslagenMeervoudigDataTable = CType(MyBase.Clone,virtualPMdtGrondslagenMeervoudigDataTable)
+            cln.InitVars
+            Return cln
+        End Function
+
+        Protected Overrides Function CreateInstance() As Global.System.Data.DataTable
+            Return New virtualPMdtGrondslagenMeervoudigDataTable()
+        End Function
+
+        Friend Sub InitVars()
+            Me.columnID = MyBase.Columns("ID")
+            Me.columnGUID = MyBase.Columns("GUID")
+            Me.columnChangeAccountingPoliciesImpactEquity = MyBase.Columns("ChangeAccountingPoliciesImpactEquity")
+            Me.columnChangeAccountingPoliciesImpactResult = MyBase.Columns("ChangeAccountingPoliciesImpactResult")
+            Me.columnChangeAccountingPoliciesReasonForChange = MyBase.Columns("ChangeAccountingPoliciesReasonForChange")
+        End Sub
+
+        Private Sub InitClass()
+            Me.columnID = New Global.System.Data.DataColumn("ID", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnID)
+            Me.columnGUID = New Global.System.Data.DataColumn("GUID", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnGUID)
+            Me.columnChangeAccountingPoliciesImpactEquity = New Global.System.Data.DataColumn("ChangeAccountingPoliciesImpactEquity", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnChangeAccountingPoliciesImpactEquity)
+            Me.columnChangeAccountingPoliciesImpactResult = New Global.System.Data.DataColumn("ChangeAccountingPoliciesImpactResult", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnChangeAccountingPoliciesImpactResult)
+            Me.columnChangeAccountingPoliciesReasonForChange = New Global.System.Data.DataColumn("ChangeAccountingPoliciesReasonForChange", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnChangeAccountingPoliciesReasonForChange)
+        End Sub
+
+        Public Function NewvirtualPMdtGrondslagenMeervoudigRow() As virtualPMdtGrondslagenMeervoudigRow
+            Return CType(Me.NewRow,virtualPMdtGrondslagenMeervoudigRow)
+        End Function
+
+        Protected Overrides Function NewRowFromBuilder(ByVal builder As Global.System.Data.DataRowBuilder) As Global.System.Data.DataRow
+            Return New virtualPMdtGrondslagenMeervoudigRow(builder)
+        End Function
+
+        Protected Overrides Function GetRowType() As Global.System.Type
+            Return GetType(virtualPMdtGrondslagenMeervoudigRow)
+        End Function
+
+        Protected Overrides Sub OnRowChanged(ByVal e As Global.System.Data.DataRowChangeEventArgs)
+            MyBase.OnRowChanged(e)
+            If (Not (Me.virtualPMdtGrondslagenMeervoudigRowChangedEvent) Is Nothing) Then
+                RaiseEvent virtualPMdtGrondslagenMeervoudigRowChanged(Me, New virtualPMdtGrondslagenMeervoudigRowChangeEvent(CType(e.Row,virtualPMdtGrondslagenMeervoudigRow), e.Action))
+            End If
+        End Sub
+
+        Protected Overrides Sub OnRowChanging(ByVal e As Global.System.Data.DataRowChangeEventArgs)
+            MyBase.OnRowChanging(e)
+            If (Not (Me.virtualPMdtGrondslagenMeervoudigRowChangingEvent) Is Nothing) Then
+                RaiseEvent virtualPMdtGrondslagenMeervoudigRowChanging(Me, New virtualPMdtGrondslagenMeervoudigRowChangeEvent(CType(e.Row,virtualPMdtGrondslagenMeervoudigRow), e.Action))
+            End If
+        End Sub
+
+        Protected Overrides Sub OnRowDeleted(ByVal e As Global.System.Data.DataRowChangeEventArgs)
+            MyBase.OnRowDeleted(e)
+            If (Not (Me.virtualPMdtGrondslagenMeervoudigRowDeletedEvent) Is Nothing) Then
+                RaiseEvent virtualPMdtGrondslagenMeervoudigRowDeleted(Me, New virtualPMdtGrondslagenMeervoudigRowChangeEvent(CType(e.Row,virtualPMdtGrondslagenMeervoudigRow), e.Action))
+            End If
+        End Sub
+
+        Protected Overrides Sub OnRowDeleting(ByVal e As Global.System.Data.DataRowChangeEventArgs)
+            MyBase.OnRowDeleting(e)
+            If (Not (Me.virtualPMdtGrondslagenMeervoudigRowDeletingEvent) Is Nothing) Then
+                RaiseEvent virtualPMdtGrondslagenMeervoudigRowDeleting(Me, New virtualPMdtGrondslagenMeervoudigRowChangeEvent(CType(e.Row,virtualPMdtGrondslagenMeervoudigRow), e.Action))
+            End If
+        End Sub
+
+        Public Sub RemovevirtualPMdtGrondslagenMeervoudigRow(ByVal row As virtualPMdtGrondslagenMeervoudigRow)
+            Me.Rows.Remove(row)
+        End Sub
+
+    End Class
+
+    Partial Public Class virtualPMdtGrondslagenMeervoudigRow
+        Inherits Global.System.Data.DataRow
+
+        Private tablevirtualPMdtGrondslagenMeervoudig As virtualPMdtGrondslagenMeervoudigDataTable
+
+        Friend Sub New(ByVal rb As Global.System.Data.DataRowBuilder)
+            MyBase.New(rb)
+            Me.tablevirtualPMdtGrondslagenMeervoudig = CType(Me.Table,virtualPMdtGrondslagenMeervoudigDataTable)
+        End Sub
+
+    End Class
+
+    Partial Public Class virtualPMdtGrondslagenMeervoudigRowChangeEvent
+        Inherits Global.System.EventArgs
+
+        Private eventRow As virtualPMdtGrondslagenMeervoudigRow
+
+        Private eventAction As Global.System.Data.DataRowAction
+
+        Public Sub New(ByVal row As virtualPMdtGrondslagenMeervoudigRow, ByVal action As Global.System.Data.DataRowAction)
+            MyBase.New
+            Me.eventRow = row
+            Me.eventAction = action
+        End Sub
+
+        Public ReadOnly Property Row() As virtualPMdtGrondslagenMeervoudigRow
+            Get
+                Return Me.eventRow
+            End Get
+        End Property
+
+        Public ReadOnly Property Action() As Global.System.Data.DataRowAction
+            Get
+                Return Me.eventAction
+            End Get
+        End Property
+
+    End Class
+
+End Class
+End Namespace

@@ -1,0 +1,203 @@
+Imports System.IO
+Imports System.Reflection
+Imports System.Runtime.Serialization
+Imports Microsoft.Reporting.WinForms
+Imports ObviTra
+Imports Xunit
+
+Namespace ObviTraTests
+
+    ''' <summary>
+    ''' The HRM module's work that needs no window: WPF does not run under Mono, so a window is made without its
+    ''' constructor (the PresentationFramework stand-in names its control types) and its methods are called as its
+    ''' handlers call them; the database is SQLite over ODBC.
+    ''' </summary>
+    Public Class ObviTraTests
+
+        Private Shared Function Db(ParamArray sql() As String) As BRANODEX.DataBase
+            Dim d As New BRANODEX.DataBase("Driver=SQLite3;Database=" & Path.Combine(Path.GetTempPath(), "obvitra-" & Guid.NewGuid().ToString("N") & ".db"))
+            For Each s As String In sql
+                d.ExecSQL(s)
+                If d.DbError() Then Throw New InvalidOperationException(d.GetErrorMessages())
+            Next
+            Return d
+        End Function
+
+        Private Shared Function Soort(naam As String) As Type
+            Return GetType(clsFuncties).Assembly.GetType("ObviTra." & naam)
+        End Function
+
+        Private Shared Function Start(methode As String, naam As String) As Object
+            Return Soort("App").GetMethod(methode).Invoke(Nothing, {naam})
+        End Function
+
+        Private Shared Function Venster(naam As String, ParamArray velden() As Object) As Object
+            Dim soort As Type = ObviTraTests.Soort(naam)
+            Dim w As Object = FormatterServices.GetUninitializedObject(soort)
+            For i As Integer = 0 To velden.Length - 1 Step 2
+                soort.GetField(CStr(velden(i)), BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(w, velden(i + 1))
+            Next
+            Return w
+        End Function
+
+        Private Shared Function Roep(w As Object, methode As String, ParamArray args() As Object) As Object
+            Return w.GetType().GetMethod(methode, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(w, args)
+        End Function
+
+        Private Shared Function Waarden(d As BRANODEX.DataBase, sql As String) As String()
+            Dim dt As New DataTable
+            d.GetData(sql, dt)
+            Return dt.Rows.Cast(Of DataRow).Select(Function(r) r(0).ToString).ToArray()
+        End Function
+
+        <Fact>
+        Public Sub StartNaamOpentHetVensterMetHetRechtVanModuleService()
+            For Each regel As String In {"frmPersoneelsKaart|PersonnelCardWindow|Flame_Personeelskaart", "frmVerlof|PersonnelCardWindow|Flame_Personeelskaart",
+                                         "frmPersoneelsLijst|PersoneelsLijst|Flame_Personeelskaart", "frmToDo|ImportantDatesWindow|Flame_MijnTaken",
+                                         "frmGebruikers|UserAccountsWindow|Flame_Gebruikersbeheer"}
+                Dim deel() As String = regel.Split("|"c)
+                Assert.Equal(Soort(deel(1)), Start("StartVenster", deel(0)))
+                Assert.Equal(deel(2), Start("StartRecht", deel(0)).ToString)
+            Next
+            Assert.Null(Start("StartVenster", "frmOnbekend"))
+        End Sub
+
+        <Fact>
+        Public Sub PersoneelskaartToetstBsnEnOverlappendeContractperiodes()
+            Dim w As Object = Venster("PersonnelCardWindow")
+            Assert.True(CBool(Roep(w, "CheckSofinummer", "111 222 333", "")))
+            Assert.False(CBool(Roep(w, "CheckSofinummer", "123456789", "")))
+            Assert.False(CBool(Roep(w, "CheckSofinummer", "12345678", "")))
+            Assert.True(CBool(Roep(w, "CheckSofinummer", "BE12345678958", "")))
+            Dim contracten As New DataTable
+            contracten.Columns.Add("BeginDatum", GetType(Date)) : contracten.Columns.Add("EindDatum", GetType(Date))
+            contracten.Rows.Add(#1/1/2023#, #12/31/2023#)
+            Assert.True(CBool(Roep(w, "CheckOverlap_EindDatums", #6/1/2023#, contracten)))
+            Assert.False(CBool(Roep(w, "CheckOverlap_EindDatums", #1/1/2024#, contracten)))
+            contracten.Rows.Add(#1/1/2024#, DBNull.Value)
+            Assert.True(CBool(Roep(w, "CheckOverlap_BeginDatums", #3/1/2024#, contracten)))
+            Assert.False(CBool(Roep(w, "CheckOverlap_BeginDatums", #12/1/2023#, contracten)))
+        End Sub
+
+        <Fact>
+        Public Sub PersoneelslijstGeeftDeAangevinktenEnHunKinderenAanMailMerge()
+            Dim personeel As New DataTable
+            For Each k As String In {"PersoonID", "Aangevinkt", "NaamPersoneel", "Aanhef", "PersoneelPostadres", "PersoneelPostadresPostcode", "PersoneelPostadresPlaats"}
+                personeel.Columns.Add(k)
+            Next
+            personeel.Rows.Add("1", "True", "Jansen, Piet", "Beste Piet", "Dorpsstraat 1", "1234 AB", "Ede")
+            personeel.Rows.Add("2", "False", "Vries, An", "Beste An", "Laan 2", "4321 BA", "Epe")
+            Dim kinderen As New DataTable
+            kinderen.Columns.Add("PersoonID", GetType(Integer)) : kinderen.Columns.Add("RoepnaamKind")
+            kinderen.Rows.Add(1, "Kim") : kinderen.Rows.Add(2, "Tim")
+
+            Dim lijst As DataTable = clsFuncties.GeselecteerdPersoneel(personeel)
+            Dim kids As DataTable = clsFuncties.KinderenVanSelectie(kinderen, personeel)
+            Dim bestand As String = Path.GetTempFileName()
+            clsFuncties.SchrijfMailMergeBron(lijst, bestand)
+
+            Assert.False(lijst.Columns.Contains("Aangevinkt"))
+            Assert.Equal({"PersoonID,NaamPersoneel,Aanhef,PersoneelPostadres,PersoneelPostadresPostcode,PersoneelPostadresPlaats",
+                          "1,""Jansen, Piet"",Beste Piet,Dorpsstraat 1,1234 AB,Ede"}, System.IO.File.ReadAllLines(bestand))
+            Assert.Equal("Kim|Jansen, Piet|Ede", String.Join("|", kids.Rows.Cast(Of DataRow).Select(Function(r) r("RoepnaamKind") & "|" & r("NaamPersoneel") & "|" & r("PersoneelPostadresPlaats"))))
+        End Sub
+
+        <Fact>
+        Public Sub VerlofkaartTeltOpgenomenUrenPerPersoonEnVerlofcode()
+            Dim d = Db("CREATE TABLE tblDagregistraties (PersoonId INT, Datum TEXT, WerkcodeID TEXT, Aantal NUMERIC)",
+                       "INSERT INTO tblDagregistraties VALUES (5, '15-6-2024', 'VAK', 8), (5, '16-6-2024', 'VAK', NULL), (5, '17-6-2024', 'ZK', 4), (6, '15-6-2024', 'VAK', 3)")
+            Soort("App").GetProperty("pub_sDatumSyntax").SetValue(Nothing, "DD-MM-YYYY")
+            Dim kaart = CType(FormatterServices.GetUninitializedObject(GetType(clsVerlofKaartExcel)), clsVerlofKaartExcel)
+            Assert.Equal(8.0, kaart.BerekenOpgenomenUren(d, "2024", "VAK", 5))
+            Assert.Equal(4.0, kaart.BerekenOpgenomenUren(d, "2024", "ZK", 5))
+            Assert.Equal(0.0, kaart.BerekenOpgenomenUren(d, "2024", "ZK", 6))
+        End Sub
+
+        <Theory>
+        <InlineData("rptVerlofOverzicht", "dsVerlofUrenStaat_tblVerlofUrenPerDag", "PersoneelsID|VerlofType|Dag01|Dag31")>
+        <InlineData("rptVerlofOverzichtPerWeek", "dsVerlofUrenStaat_tblVerlofPerWeek", "Week|Omschrijving|UrenMa|OpgenomenVV")>
+        <InlineData("rptVerlofJaarOverzicht", "dsVerlofUrenStaat_tblVerlofPerJaar", "NaamPersoneel|RechtVV|OpgenomenZV")>
+        <InlineData("rptWagenparkEnkelvoudigVoertuigOverzicht", "dsWagenParkbeheer_tblWagenPark", "Kenteken|BrutoCatalogusprijs|BerijderNaam")>
+        <InlineData("rptWagenparkJaarOverzicht", "dsWagenParkbeheer_tblWagenPark", "BerijderNaam|AantalDagenPeriode|BijtellingsBedragBerijder")>
+        <InlineData("rptWagenparkJaarOverzichtBTW", "dsWagenParkbeheer_tblWagenPark", "BerijderNaam|BTWBijtellingsBedragOverPrivegebruik")>
+        Public Sub RapportToontDeRijenEnDeSelectie(rapport As String, gegevens As String, kolommen As String)
+            Dim dt As New DataTable
+            For Each k As String In kolommen.Split("|"c)
+                dt.Columns.Add(k)
+            Next
+            dt.Rows.Add(dt.Columns.Cast(Of DataColumn).Select(Function(c) "w-" & c.ColumnName).ToArray())
+            Dim bestand As String = Path.GetTempFileName()
+            Using bron As Stream = GetType(clsFuncties).Assembly.GetManifestResourceStream("ObviTra." & rapport & ".rdlc"), doel As FileStream = System.IO.File.Create(bestand)
+                bron.CopyTo(doel)
+            End Using
+            ' The data source and the four parameters as clsFuncties.GenereerLocaalRapport hands them over.
+            Dim report As New LocalReport With {.ReportPath = bestand}
+            report.DataSources.Add(New ReportDataSource(gegevens, dt))
+            report.SetParameters({New ReportParameter("Titel", "Overzicht", False), New ReportParameter("Aanmaakdatum", "01-02-2024", False),
+                                  New ReportParameter("UserID", "JdV", False), New ReportParameter("CriteriaString", "- jaar 2024", False)})
+
+            Dim tekst As String = Text.Encoding.UTF8.GetString(report.Render("PDF", Nothing, Nothing, Nothing, Nothing, Nothing, Nothing))
+            For Each k As String In kolommen.Split("|"c)
+                Assert.Contains("w-" & k, tekst)
+            Next
+            Assert.Contains("CriteriaString: - jaar 2024", tekst)
+            Assert.Contains("UserID: JdV", tekst)
+        End Sub
+
+        <Fact>
+        Public Sub LeaseautoBijtellingEnBtwPrivegebruikGaanPerDagVanDePeriode()
+            Dim w As Object = Venster("CompanyCarWindow")
+            Assert.Equal(366, CInt(Roep(w, "BerekenDagenInPeriode", #1/1/2024#, #12/31/2024#)))
+            Assert.Equal(12.0, CDbl(Roep(w, "BerekenMaandenInPeriode", #1/1/2024#, #12/31/2024#)))
+            Assert.Equal(6.0, CDbl(Roep(w, "BerekenMaandenInPeriode", #1/1/2024#, #6/30/2024#)))
+            Assert.Equal(8824.11D, CDec(Roep(w, "GetBijtellingsbedrag", 22D, 40000D, 366)))
+            Assert.Equal(538.52D, CDec(Roep(w, "GetPeriodebedragBTWgebruik", 2.7D, 40000D, 182)))
+        End Sub
+
+        <Fact>
+        Public Sub ToewijzingVanBedrijfsmiddelWordtGecontroleerdEnGefilterd()
+            Dim d = Db("CREATE TABLE tblPersoneelEigenBedrijfseigendommenToewijzingen (ID INTEGER PRIMARY KEY AUTOINCREMENT, PersoonID INT, EigendomID INT, EigenBijdragePeriode TEXT, EigenBijdrageBedrag NUMERIC, Uitleendatum DATETIME, GeplandeInleverdatum DATETIME, WerkelijkeInleverdatum DATETIME, Omschrijving TEXT)",
+                       "INSERT INTO tblPersoneelEigenBedrijfseigendommenToewijzingen (PersoonID, EigendomID, Uitleendatum, WerkelijkeInleverdatum) VALUES (7, 3, '2024-01-01 00:00:00', '2024-02-01 00:00:00')")
+            Dim w As Object = Venster("AssetAssignmentWindow", "PMdb", d)
+            Roep(w, "LaadToewijzingen")
+            Dim dt As DataTable = CType(w.GetType().GetField("PMdtToewijzingen", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(w), DataTable)
+            Dim nieuw As DataRow = dt.NewRow()
+            nieuw("PersoonID") = 7 : nieuw("EigendomID") = 4
+            dt.Rows.Add(nieuw)
+            Assert.Equal("Vul de uitleendatum in.", Roep(w, "ControleerToewijzing", nieuw))
+            nieuw("Uitleendatum") = #3/1/2024# : nieuw("GeplandeInleverdatum") = #2/1/2024#
+            Assert.Equal("De inleverdatum ligt vóór de uitleendatum.", Roep(w, "ControleerToewijzing", nieuw))
+            nieuw("GeplandeInleverdatum") = #4/1/2024#
+            Assert.Equal("", Roep(w, "ControleerToewijzing", nieuw))
+            dt.DefaultView.RowFilter = CStr(Roep(w, "Filter", 7, True, #3/15/2024#))
+            Assert.Equal({"4"}, dt.DefaultView.Cast(Of DataRowView).Select(Function(r) r("EigendomID").ToString).ToArray())
+        End Sub
+
+        <Fact>
+        Public Sub GebruikersbeheerOpentHetHrmDeelAlleenMetLicentieEnToetstHetEmailadres()
+            Dim w As Object = Venster("UserAccountsWindow", "pub_bHRMLicentieAanwezig", True)
+            Roep(w, "CheckHRMLicentie")
+            Assert.False(CBool(w.GetType().GetField("pub_bHRMLicentieAanwezig", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(w)))
+            Assert.True(CBool(Roep(w, "IsValidEmail", "p@x.nl")))
+            Assert.False(CBool(Roep(w, "IsValidEmail", "p@")))
+        End Sub
+
+        <Fact>
+        Public Sub OnderhoudHernoemtDossiermappenNaarPersoneelsIdEnPastPadenAan()
+            Dim root As String = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), "dossier" & Guid.NewGuid().ToString("N"))).FullName
+            Directory.CreateDirectory(Path.Combine(root, "12 - oud"))
+            Directory.CreateDirectory(Path.Combine(root, "Overig"))
+            Dim d = Db("CREATE TABLE tblPersoneelEigen (PersoonID INT, PersoneelsID TEXT, PadPDFpaspoort TEXT, PadPDFidentiteitsbewijs TEXT)",
+                       "INSERT INTO tblPersoneelEigen VALUES (12, 'P012', '\12 - oud\pas.pdf', '')",
+                       "CREATE TABLE tblDocsPersoneel (DossierVan INT, BestandsPad TEXT)", "INSERT INTO tblDocsPersoneel VALUES (12, '\12 - oud\Contracten')")
+
+            CType(FormatterServices.GetUninitializedObject(GetType(clsOnderhoud)), clsOnderhoud).MaakJuisteMapNamenEnBestandsPadenInDossier(d, root)
+
+            Assert.Equal({"12 - P012", "Overig"}, Directory.GetDirectories(root).Select(Function(p) Path.GetFileName(p)).OrderBy(Function(n) n).ToArray())
+            Assert.Equal({"\12 - P012\Contracten"}, Waarden(d, "SELECT BestandsPad FROM tblDocsPersoneel"))
+            Assert.Equal({"\12 - P012\pas.pdf"}, Waarden(d, "SELECT PadPDFpaspoort FROM tblPersoneelEigen"))
+        End Sub
+
+    End Class
+
+End Namespace
