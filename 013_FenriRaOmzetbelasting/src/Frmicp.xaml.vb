@@ -51,7 +51,7 @@ Partial Public Class IcpDeclarationWindow
     Private sWaarden2Maands As String = "Januari/Februari;April/Mei;Juli/Augustus;Oktober/November"
 
     Private pub_Opmerking As String = ""
-    Private sBestandsnaamSBRManager As String = "PM-SBRManager.exe"
+    Private sBestandsnaamSBRManager As String = "BRANODEX-SBRManager.exe"
 
     Private PMdtDataTypen As New DataTable
     Private PMdtElementen As New DataTable
@@ -103,7 +103,7 @@ Partial Public Class IcpDeclarationWindow
 
         InitializeComponent()
 
-        pub_iPersoonID = BRANODEX.Application.PersoonID
+        pub_iPersoonID = Application.PersoonID
 
         pub_iRelatieID = iRelatieID
         bVerzendenToegestaan = bVerzendenToegestaan2

@@ -79,7 +79,7 @@ Partial Public Class IcpDeclarationWindow
 
     Friend WithEvents LayoutRoot As System.Windows.Controls.Grid
 
-    Friend WithEvents pmWindowHeader As BRANODEX.CompositeControls.WindowHeader
+    Friend WithEvents pmWindowHeader As BRANODEX.WindowHeader
 
     Friend WithEvents mnuOpslaan As System.Windows.Controls.MenuItem
 

@@ -111,9 +111,9 @@ Partial Public Class VatReturnWindow
 
     Friend WithEvents cmbPopupNieuwTijdvak As System.Windows.Controls.ComboBox
 
-    Friend WithEvents txtPopupNieuwBegindatum As Global.PM.DatePicker
+    Friend WithEvents txtPopupNieuwBegindatum As Global.BRANODEX.DatePicker
 
-    Friend WithEvents txtPopupNieuwEinddatum As Global.PM.DatePicker
+    Friend WithEvents txtPopupNieuwEinddatum As Global.BRANODEX.DatePicker
 
     Friend WithEvents chkPopupNieuwSuppletie As System.Windows.Controls.CheckBox
 
@@ -127,6 +127,6 @@ Partial Public Class VatReturnWindow
 
     Friend WithEvents txtAangifteOmzetbelastingnummer As System.Windows.Controls.TextBox
 
-    Friend WithEvents txtAangifteBegindatum As Global.PM.DatePicker
+    Friend WithEvents txtAangifteBegindatum As Global.BRANODEX.DatePicker
 
 End Class

@@ -48,7 +48,7 @@ Partial Public Class VatReturnWindow
             Return
         End If
         If (connectionId = 7) Then
-            Me.pmWindowHeader = CType(target, BRANODEX.CompositeControls.WindowHeader)
+            Me.pmWindowHeader = CType(target, BRANODEX.WindowHeader)
             Return
         End If
         If (connectionId = 8) Then

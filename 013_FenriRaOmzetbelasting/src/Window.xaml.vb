@@ -15,7 +15,6 @@ Partial Public Class VatReturnWindow
 	Private PMdtAangiftes As DataTable
 	Private viewAangiftes As CollectionViewSource
 
-	Public Property IsSuppletieSbr As Boolean
 
     Friend WithEvents lvwAangiftes As ListView
     Friend WithEvents gvAangiftes As GridView

@@ -208,7 +208,7 @@ Public Class clsFuncties
         process1.Start()
         Windows.Input.Mouse.OverrideCursor = Nothing
     End Sub
-    Public Function HaalAdres(ByVal PMdbCloneConn As BRANODEX.DataBase, ByVal iRelatieID As Integer, ByVal iAdresTypeID As Integer, ByRef sStraat As String, ByRef sHuisnummer As String, ByRef sHuisnummertoevoeging As String, ByRef sPostcode As String, ByRef sPlaats As String, ByRef sLocatieomschrijving As String, ByRef sRegionaam As String, ByRef sLand As String, ByRef bIsBuitenlandsAdres As Boolean, Optional ByRef sIsoCode3 As String = "") As Boolean
+    Public Function HaalAdres(ByVal PMdbCloneConn As BRANODEX.DataBase, ByVal iRelatieID As Integer, ByVal iAdresTypeID As Integer, ByRef sStraat As String, ByRef sHuisnummer As String, ByRef sHuisnummertoevoeging As String, ByRef sPostcode As String, ByRef sPlaats As String, Optional ByRef sLocatieomschrijving As String = "", Optional ByRef sRegionaam As String = "", Optional ByRef sLand As String = "", Optional ByRef bIsBuitenlandsAdres As Boolean = False, Optional ByRef sIsoCode3 As String = "") As Boolean
         ' All outputs are cleared first, so a caller never sees values from an earlier call when
         ' nothing is found.
         sStraat = ""

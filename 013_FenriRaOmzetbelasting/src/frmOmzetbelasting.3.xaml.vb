@@ -52,7 +52,7 @@ Partial Class VatReturnWindow
 
                 ' Haal alleen gegevens van huidige regel uit lvwAangiftes
 
-                Dim selectedDataRow As DataRow = GetSelectedDataRowFromListView(lvwAangiftes)
+                Dim selectedDataRow As DataRow = PMmisc.GetSelectedDataRowFromListView(lvwAangiftes)
                 ' With no selected row the method leaves before the wait message is shown.
                 If selectedDataRow Is Nothing Then
                     Exit Sub
@@ -232,7 +232,7 @@ Partial Class VatReturnWindow
                 reportparams.Clear()
                 reportparams.Add(New Microsoft.Reporting.WinForms.ReportParameter("Titel", sTitle, False))
                 reportparams.Add(New Microsoft.Reporting.WinForms.ReportParameter("Aanmaakdatum", Today.ToString("dd-MM-yyyy"), False))
-                reportparams.Add(New Microsoft.Reporting.WinForms.ReportParameter("UserID", BRANODEX.PMLicData.Application.PersoneelsID, False))
+                reportparams.Add(New Microsoft.Reporting.WinForms.ReportParameter("UserID", Application.PersoneelsID, False))
                 reportparams.Add(New Microsoft.Reporting.WinForms.ReportParameter("CriteriaString", sCriteria, False))
                 reportparams.Add(New Microsoft.Reporting.WinForms.ReportParameter("Betalingskenmerk", betalingskenmerk, False))
                 reportparams.Add(New Microsoft.Reporting.WinForms.ReportParameter("Omschrijving1", txtInfoOmschrijving1.Text, False))
@@ -333,7 +333,7 @@ Partial Class VatReturnWindow
             reportparams.Clear()
             reportparams.Add(New Microsoft.Reporting.WinForms.ReportParameter("Titel", "Overzicht omzetbelasting classic", False))
             reportparams.Add(New Microsoft.Reporting.WinForms.ReportParameter("Aanmaakdatum", Today.ToString("dd-MM-yyyy"), False))
-            reportparams.Add(New Microsoft.Reporting.WinForms.ReportParameter("UserID", BRANODEX.PMLicData.Application.PersoneelsID, False))
+            reportparams.Add(New Microsoft.Reporting.WinForms.ReportParameter("UserID", Application.PersoneelsID, False))
             reportparams.Add(New Microsoft.Reporting.WinForms.ReportParameter("CriteriaString", sCriteria, False))
 
             PMfuncties.GenereerRapportInFrmReport(PMdb, "tblClassic", "dsOmzetbelasting_tblClassic", "rptOmzetbelastingClassic", reportparams, WindowState.Maximized, "", dt)
@@ -369,7 +369,7 @@ Partial Class VatReturnWindow
 
         If Not CheckOpslaan() Then
 
-            SelectDataRowInListView(lvwAangiftes, "ID", CStr(iActieveAangifte))
+            PMmisc.SelectDataRowInListView(lvwAangiftes, "ID", CStr(iActieveAangifte))
             lvwAangiftes.ScrollIntoView(lvwAangiftes.Items(lvwAangiftes.SelectedIndex))
 
             Exit Sub

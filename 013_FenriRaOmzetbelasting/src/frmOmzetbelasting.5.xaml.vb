@@ -34,7 +34,7 @@ Partial Public Class VatReturnWindow
             Return
         End If
         _contentLoaded = True
-        Dim resourceLocater As System.Uri = New System.Uri("/PM-FlameOmzetbelasting;component/frmomzetbelasting.xaml", System.UriKind.Relative)
+        Dim resourceLocater As System.Uri = New System.Uri("/BRANODEX-FlameOmzetbelasting;component/frmomzetbelasting.xaml", System.UriKind.Relative)
 
         System.Windows.Application.LoadComponent(Me, resourceLocater)
     End Sub

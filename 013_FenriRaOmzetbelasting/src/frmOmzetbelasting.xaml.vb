@@ -8,7 +8,6 @@ Imports BRANODEX.CompositeControls
 Partial Public Class VatReturnWindow
     Inherits System.Windows.Window
     Implements System.ComponentModel.INotifyPropertyChanged
-    Public Event PropertyChanged As System.ComponentModel.PropertyChangedEventHandler Implements System.ComponentModel.INotifyPropertyChanged.PropertyChanged
 #Region "Application_variables"
     ' CLASSES '
     '=========='   

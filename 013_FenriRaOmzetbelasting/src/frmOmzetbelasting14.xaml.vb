@@ -45,7 +45,7 @@ Partial Public Class IcpDeclarationWindow
             Case 12
                 LayoutRoot = CType(target, System.Windows.Controls.Grid)
             Case 13
-                pmWindowHeader = CType(target, BRANODEX.CompositeControls.WindowHeader)
+                pmWindowHeader = CType(target, BRANODEX.WindowHeader)
             Case 14
                 ' Only MouseEnter is handled on this menu, and no field keeps a reference to
                 ' it.
@@ -400,6 +400,15 @@ Partial Public Class IcpDeclarationWindow
                 _contentLoaded = True
         End Select
 
+    End Sub
+
+    ''' <summary>Loads the window's view (frmICP.xaml) once; the loader then calls Connect for each connected element.</summary>
+    Public Sub InitializeComponent() Implements IComponentConnector.InitializeComponent
+        If _contentLoaded Then
+            Return
+        End If
+        _contentLoaded = True
+        System.Windows.Application.LoadComponent(Me, New System.Uri("/BRANODEX-FlameOmzetbelasting;component/frmicp.xaml", System.UriKind.Relative))
     End Sub
 
     Public Sub System_Windows_Markup_IStyleConnector_Connect(connectionId As Integer, target As Object) Implements IStyleConnector.Connect

@@ -38,7 +38,7 @@ Partial Public Class VatReturnWindow
     ''' when it is assigned. While a field is Nothing, its handlers receive no events.
     ''' </summary>
     Friend WithEvents LayoutRoot As System.Windows.Controls.Grid
-    Friend WithEvents pmWindowHeader As BRANODEX.CompositeControls.WindowHeader
+    Friend WithEvents pmWindowHeader As BRANODEX.WindowHeader
     Friend WithEvents mnuOverzichten As System.Windows.Controls.MenuItem
     Friend WithEvents mnuOverzichtJaarSom As System.Windows.Controls.MenuItem
     Friend WithEvents mnuOverzichtJaar As System.Windows.Controls.MenuItem
