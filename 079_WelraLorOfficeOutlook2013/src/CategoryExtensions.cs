@@ -37,7 +37,7 @@ namespace WelraLor.Office.Outlook2013
 			{
 				// Each Category returned by Add is a COM reference and is released at once, since
 				// only the side effect of adding is needed.
-				if (category != null)
+				if (category != null && Marshal.IsComObject(category))
 				{
 					Marshal.ReleaseComObject(category);
 				}
@@ -67,7 +67,7 @@ namespace WelraLor.Office.Outlook2013
 			}
 			finally
 			{
-				if (category != null)
+				if (category != null && Marshal.IsComObject(category))
 				{
 					Marshal.ReleaseComObject(category);
 				}

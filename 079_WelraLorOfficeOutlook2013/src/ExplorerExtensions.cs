@@ -48,17 +48,17 @@ namespace WelraLor.Office.Outlook2013
 			{
 				// Every COM object obtained here is released whatever path is taken, so Outlook
 				// does not keep references alive.
-				if (mapiFolder != null)
+				if (mapiFolder != null && Marshal.IsComObject(mapiFolder))
 				{
 					Marshal.ReleaseComObject(mapiFolder);
 				}
 
-				if (selection != null)
+				if (selection != null && Marshal.IsComObject(selection))
 				{
 					Marshal.ReleaseComObject(selection);
 				}
 
-				if (item != null)
+				if (item != null && Marshal.IsComObject(item))
 				{
 					Marshal.ReleaseComObject(item);
 				}

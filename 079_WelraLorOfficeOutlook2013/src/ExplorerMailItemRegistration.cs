@@ -3,6 +3,7 @@ using System;
 using Microsoft.Office.Interop.Outlook;
 
 using BRANODEX.CompositeControls;
+using BRANODEX.ModelRegistratie;
 
 using System.Diagnostics.CodeAnalysis;
 using Microsoft.VisualStudio.Tools.Applications.Runtime;
@@ -16,6 +17,13 @@ namespace WelraLor.Office.Outlook2013
 
 
 		public Explorer Explorer { get; }
+
+		public ExplorerMailItemRegistration(Entities dbContext, Explorer explorer)
+			: base(dbContext)
+		{
+			Explorer = explorer ?? throw new ArgumentNullException(nameof(explorer));
+			((ExplorerEvents_10_Event)Explorer).Close += Explorer_Close;
+		}
 
 
 		public override void DisplayCustomTaskPane()
@@ -40,5 +48,16 @@ namespace WelraLor.Office.Outlook2013
 
 		private void Explorer_Close()
 			=> OnClosing();
+
+		protected override void Dispose(bool disposing)
+		{
+			if (!_disposed && disposing)
+			{
+				((ExplorerEvents_10_Event)Explorer).Close -= Explorer_Close;
+			}
+
+			_disposed = true;
+			base.Dispose(disposing);
+		}
 	}
 }

@@ -24,7 +24,7 @@ namespace WelraLor.Office.Outlook2013
 			}
 			finally
 			{
-				if (item != null)
+				if (item != null && Marshal.IsComObject(item))
 				{
 					Marshal.ReleaseComObject(item);
 				}
@@ -48,7 +48,7 @@ namespace WelraLor.Office.Outlook2013
 			}
 			finally
 			{
-				if (item != null)
+				if (item != null && Marshal.IsComObject(item))
 				{
 					Marshal.ReleaseComObject(item);
 				}

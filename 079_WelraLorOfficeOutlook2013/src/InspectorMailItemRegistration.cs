@@ -3,6 +3,7 @@ using System;
 using Microsoft.Office.Interop.Outlook;
 
 using BRANODEX.CompositeControls;
+using BRANODEX.ModelRegistratie;
 
 namespace WelraLor.Office.Outlook2013
 {
@@ -11,6 +12,13 @@ namespace WelraLor.Office.Outlook2013
         private bool _disposed;
 
         public Inspector Inspector { get; }
+
+        public InspectorMailItemRegistration(Entities dbContext, Inspector inspector)
+            : base(dbContext)
+        {
+            Inspector = inspector ?? throw new ArgumentNullException(nameof(inspector));
+            ((InspectorEvents_10_Event)Inspector).Close += Inspector_Close;
+        }
 
         /// <summary>
         /// Toon het taakvenster van de addInn
@@ -27,7 +35,7 @@ namespace WelraLor.Office.Outlook2013
             {
                 // Any failure while showing the pane is reported to the user, and then the
                 // registration is closed rather than left half initialised.
-                Show.Dialog.Error(LocalizationSource.Instance["ErrorMessage_InitializeRegistrationFailed"], ex.ToString(), true);
+                Show.Dialog.Error(LocalizationSource.Instance["ErrorMessage_InitializeRegistrationFailed"], ex.ToString(), true, null);
                 Close();
             }
         }
@@ -44,6 +52,17 @@ namespace WelraLor.Office.Outlook2013
         #endregion Eventhandling methods
 
         #region dispose
+
+        protected override void Dispose(bool disposing)
+        {
+            if (!_disposed && disposing)
+            {
+                ((InspectorEvents_10_Event)Inspector).Close -= Inspector_Close;
+            }
+
+            _disposed = true;
+            base.Dispose(disposing);
+        }
 
         /// <summary>
         /// The finalizer passes false, so only the cleanup allowed during finalization runs.

@@ -48,11 +48,11 @@ namespace WelraLor.Office.Outlook2013
             {
                 // Released in reverse order of acquisition: the property first, then the
                 // collection it came from.
-                if (mailItemUserProperty != null)
+                if (mailItemUserProperty != null && Marshal.IsComObject(mailItemUserProperty))
                 {
                     Marshal.ReleaseComObject(mailItemUserProperty);
                 }
-                if (mailItemUserProperties != null)
+                if (mailItemUserProperties != null && Marshal.IsComObject(mailItemUserProperties))
                 {
                     Marshal.ReleaseComObject(mailItemUserProperties);
                 }
@@ -113,11 +113,11 @@ namespace WelraLor.Office.Outlook2013
             }
             finally
             {
-                if (mailItemUserProperty != null)
+                if (mailItemUserProperty != null && Marshal.IsComObject(mailItemUserProperty))
                 {
                     Marshal.ReleaseComObject(mailItemUserProperty);
                 }
-                if (mailItemUserProperties != null)
+                if (mailItemUserProperties != null && Marshal.IsComObject(mailItemUserProperties))
                 {
                     Marshal.ReleaseComObject(mailItemUserProperties);
                 }
@@ -175,11 +175,11 @@ namespace WelraLor.Office.Outlook2013
             }
             finally
             {
-                if (mailItemUserProperty != null)
+                if (mailItemUserProperty != null && Marshal.IsComObject(mailItemUserProperty))
                 {
                     Marshal.ReleaseComObject(mailItemUserProperty);
                 }
-                if (mailItemUserProperties != null)
+                if (mailItemUserProperties != null && Marshal.IsComObject(mailItemUserProperties))
                 {
                     Marshal.ReleaseComObject(mailItemUserProperties);
                 }
@@ -232,11 +232,11 @@ namespace WelraLor.Office.Outlook2013
             }
             finally
             {
-                if (mailItemUserProperty != null)
+                if (mailItemUserProperty != null && Marshal.IsComObject(mailItemUserProperty))
                 {
                     Marshal.ReleaseComObject(mailItemUserProperty);
                 }
-                if (mailItemUserProperties != null)
+                if (mailItemUserProperties != null && Marshal.IsComObject(mailItemUserProperties))
                 {
                     Marshal.ReleaseComObject(mailItemUserProperties);
                 }
@@ -282,7 +282,7 @@ namespace WelraLor.Office.Outlook2013
             }
             finally
             {
-                if (recipients != null)
+                if (recipients != null && Marshal.IsComObject(recipients))
                 {
                     Marshal.ReleaseComObject(recipients);
                 }
@@ -398,15 +398,15 @@ namespace WelraLor.Office.Outlook2013
                 {
                     // These are released even on the early returns above, since the return happens
                     // inside the try.
-                    if (storeUser != null)
+                    if (storeUser != null && Marshal.IsComObject(storeUser))
                     {
                         Marshal.ReleaseComObject(storeUser);
                     }
-                    if (mailboxOwner != null)
+                    if (mailboxOwner != null && Marshal.IsComObject(mailboxOwner))
                     {
                         Marshal.ReleaseComObject(mailboxOwner);
                     }
-                    if (store != null)
+                    if (store != null && Marshal.IsComObject(store))
                     {
                         Marshal.ReleaseComObject(store);
                     }
@@ -414,7 +414,7 @@ namespace WelraLor.Office.Outlook2013
             }
 
             // The folder is released outside the try, after the store that was taken from it.
-            if (folder != null)
+            if (folder != null && Marshal.IsComObject(folder))
             {
                 Marshal.ReleaseComObject(folder);
             }
@@ -463,18 +463,18 @@ namespace WelraLor.Office.Outlook2013
                 }
                 finally
                 {
-                    if (storeUser != null)
+                    if (storeUser != null && Marshal.IsComObject(storeUser))
                     {
                         Marshal.ReleaseComObject(storeUser);
                     }
-                    if (store != null)
+                    if (store != null && Marshal.IsComObject(store))
                     {
                         Marshal.ReleaseComObject(store);
                     }
                 }
             }
 
-            if (folder != null)
+            if (folder != null && Marshal.IsComObject(folder))
             {
                 Marshal.ReleaseComObject(folder);
             }
@@ -527,7 +527,7 @@ namespace WelraLor.Office.Outlook2013
                         }
                         finally
                         {
-                            if (recipient != null)
+                            if (recipient != null && Marshal.IsComObject(recipient))
                             {
                                 Marshal.ReleaseComObject(recipient);
                             }
@@ -541,7 +541,7 @@ namespace WelraLor.Office.Outlook2013
             }
             finally
             {
-                if (recipients != null)
+                if (recipients != null && Marshal.IsComObject(recipients))
                 {
                     Marshal.ReleaseComObject(recipients);
                 }
@@ -592,11 +592,11 @@ namespace WelraLor.Office.Outlook2013
             }
             finally
             {
-                if (session != null)
+                if (session != null && Marshal.IsComObject(session))
                 {
                     Marshal.ReleaseComObject(session);
                 }
-                if (propertyAccessor != null)
+                if (propertyAccessor != null && Marshal.IsComObject(propertyAccessor))
                 {
                     Marshal.ReleaseComObject(propertyAccessor);
                 }
@@ -621,7 +621,7 @@ namespace WelraLor.Office.Outlook2013
                 return null;
             }
             string smtpAddress = recipient.GetSmtpAddress();
-            Marshal.ReleaseComObject(recipient);
+            if (Marshal.IsComObject(recipient)) Marshal.ReleaseComObject(recipient);
             return smtpAddress;
         }
 
@@ -660,11 +660,11 @@ namespace WelraLor.Office.Outlook2013
             }
             finally
             {
-                if (session != null)
+                if (session != null && Marshal.IsComObject(session))
                 {
                     Marshal.ReleaseComObject(session);
                 }
-                if (propertyAccessor != null)
+                if (propertyAccessor != null && Marshal.IsComObject(propertyAccessor))
                 {
                     Marshal.ReleaseComObject(propertyAccessor);
                 }
@@ -689,7 +689,7 @@ namespace WelraLor.Office.Outlook2013
                 return null;
             }
             string smtpAddress = recipient.GetSmtpAddress();
-            Marshal.ReleaseComObject(recipient);
+            if (Marshal.IsComObject(recipient)) Marshal.ReleaseComObject(recipient);
             return smtpAddress;
         }
 
@@ -728,11 +728,11 @@ namespace WelraLor.Office.Outlook2013
             }
             finally
             {
-                if (session != null)
+                if (session != null && Marshal.IsComObject(session))
                 {
                     Marshal.ReleaseComObject(session);
                 }
-                if (propertyAccessor != null)
+                if (propertyAccessor != null && Marshal.IsComObject(propertyAccessor))
                 {
                     Marshal.ReleaseComObject(propertyAccessor);
                 }
@@ -757,7 +757,7 @@ namespace WelraLor.Office.Outlook2013
                 return null;
             }
             string smtpAddress = recipient.GetSmtpAddress();
-            Marshal.ReleaseComObject(recipient);
+            if (Marshal.IsComObject(recipient)) Marshal.ReleaseComObject(recipient);
             return smtpAddress;
         }
 
@@ -796,11 +796,11 @@ namespace WelraLor.Office.Outlook2013
             }
             finally
             {
-                if (session != null)
+                if (session != null && Marshal.IsComObject(session))
                 {
                     Marshal.ReleaseComObject(session);
                 }
-                if (propertyAccessor != null)
+                if (propertyAccessor != null && Marshal.IsComObject(propertyAccessor))
                 {
                     Marshal.ReleaseComObject(propertyAccessor);
                 }
@@ -825,7 +825,7 @@ namespace WelraLor.Office.Outlook2013
                 return null;
             }
             string smtpAddress = recipient.GetSmtpAddress();
-            Marshal.ReleaseComObject(recipient);
+            if (Marshal.IsComObject(recipient)) Marshal.ReleaseComObject(recipient);
             return smtpAddress;
         }
 
@@ -849,7 +849,7 @@ namespace WelraLor.Office.Outlook2013
             {
                 return folder;
             }
-            if (parent != null)
+            if (parent != null && Marshal.IsComObject(parent))
             {
                 Marshal.ReleaseComObject(parent);
             }
@@ -991,11 +991,11 @@ namespace WelraLor.Office.Outlook2013
             }
             finally
             {
-                if (store != null)
+                if (store != null && Marshal.IsComObject(store))
                 {
                     Marshal.ReleaseComObject(store);
                 }
-                if (folder != null)
+                if (folder != null && Marshal.IsComObject(folder))
                 {
                     Marshal.ReleaseComObject(folder);
                 }

@@ -34,7 +34,7 @@ namespace WelraLor.Office.Outlook2013
             }
             finally
             {
-                if (propertyAccessor != null)
+                if (propertyAccessor != null && Marshal.IsComObject(propertyAccessor))
                 {
                     Marshal.ReleaseComObject(propertyAccessor);
                 }
@@ -75,7 +75,7 @@ namespace WelraLor.Office.Outlook2013
             }
             finally
             {
-                if (propertyAccessor != null)
+                if (propertyAccessor != null && Marshal.IsComObject(propertyAccessor))
                 {
                     Marshal.ReleaseComObject(propertyAccessor);
                 }

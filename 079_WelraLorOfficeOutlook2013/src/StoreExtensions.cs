@@ -59,8 +59,8 @@ namespace WelraLor.Office.Outlook2013
             finally
             {
                 // Release Managed Object
-                if (session != null) Marshal.ReleaseComObject(session);
-                if (propertyAccessor != null) Marshal.ReleaseComObject(propertyAccessor);
+                if (session != null && Marshal.IsComObject(session)) Marshal.ReleaseComObject(session);
+                if (propertyAccessor != null && Marshal.IsComObject(propertyAccessor)) Marshal.ReleaseComObject(propertyAccessor);
             }
 
             // Reached when there is no accessor, no entry id or no session, or when Outlook threw
@@ -137,8 +137,8 @@ namespace WelraLor.Office.Outlook2013
             finally
             {
                 // Release Managed Object
-                if (session != null) Marshal.ReleaseComObject(session);
-                if (propertyAccessor != null) Marshal.ReleaseComObject(propertyAccessor);
+                if (session != null && Marshal.IsComObject(session)) Marshal.ReleaseComObject(session);
+                if (propertyAccessor != null && Marshal.IsComObject(propertyAccessor)) Marshal.ReleaseComObject(propertyAccessor);
             }
 
             // Null when the user entry id is absent or empty, or when Outlook threw a
@@ -251,7 +251,7 @@ namespace WelraLor.Office.Outlook2013
                                                 // Each COM object is released at the level that
                                                 // obtained it, so nothing leaks when an inner call
                                                 // throws.
-                                                if (currentUser != null) Marshal.ReleaseComObject(currentUser);
+                                                if (currentUser != null && Marshal.IsComObject(currentUser)) Marshal.ReleaseComObject(currentUser);
                                             }
                                         }
                                     }
@@ -261,7 +261,7 @@ namespace WelraLor.Office.Outlook2013
                                     }
                                     finally
                                     {
-                                        if (deliveryStore != null) Marshal.ReleaseComObject(deliveryStore);
+                                        if (deliveryStore != null && Marshal.IsComObject(deliveryStore)) Marshal.ReleaseComObject(deliveryStore);
                                     }
                                 }
                             }
@@ -271,7 +271,7 @@ namespace WelraLor.Office.Outlook2013
                             }
                             finally
                             {
-                                if (account != null) Marshal.ReleaseComObject(account);
+                                if (account != null && Marshal.IsComObject(account)) Marshal.ReleaseComObject(account);
                             }
                         }
                     }
@@ -284,8 +284,8 @@ namespace WelraLor.Office.Outlook2013
             finally
             {
                 // Release Managed Object
-                if (accounts != null) Marshal.ReleaseComObject(accounts);
-                if (session != null) Marshal.ReleaseComObject(session);
+                if (accounts != null && Marshal.IsComObject(accounts)) Marshal.ReleaseComObject(accounts);
+                if (session != null && Marshal.IsComObject(session)) Marshal.ReleaseComObject(session);
             }
 
             smtpAddresses = smtpAddresses.Distinct(StringComparer.InvariantCultureIgnoreCase).ToList();
@@ -336,7 +336,7 @@ namespace WelraLor.Office.Outlook2013
             }
             finally
             {
-                if (folder != null) Marshal.ReleaseComObject(folder);
+                if (folder != null && Marshal.IsComObject(folder)) Marshal.ReleaseComObject(folder);
             }
 
             // Reached when GetDefaultFolder threw. The store then does not contain that default
@@ -390,7 +390,7 @@ namespace WelraLor.Office.Outlook2013
             }
             finally
             {
-                if (folder != null) Marshal.ReleaseComObject(folder);
+                if (folder != null && Marshal.IsComObject(folder)) Marshal.ReleaseComObject(folder);
             }
 
             // False when the default folder is absent or Outlook threw.

@@ -2,20 +2,12 @@ using Microsoft.Office.Tools.Ribbon;
 using System;
 using System.ComponentModel;
 using System.Runtime.InteropServices;
-using WelraLor.Office.Windows.Interop;
-using WelraLor.Office.Windows.Interop.Logger;
 using OutlookOriginal = Microsoft.Office.Interop.Outlook;
-using WelraLor.Configuration;
-using WelraLor.Office.Windows.Interop.PmDecisionTreeNodes;
-using WelraLor.Office.Windows.Interop.PmServices;
-using WelraLor.Windows.Interop.PmDecisionTreeNodes;
-using WelraLor.Windows.Interop.WpfControls;
+using BRANODEX.Configuration;
 using System.Windows;
 using BRANODEX.CompositeControls;
 using BRANODEX.File.Registration;
 using PmFile = BRANODEX.File.Registration;
-using PM.WCF.Client;
-using PM.WCF.Client.RegistrationService;
 using Microsoft.Office.Core;
 using System.Windows.Interop;
 
@@ -59,6 +51,44 @@ namespace WelraLor.Office.Outlook2013
         }
 
         #endregion InitializeLocalization
+
+        #region WelraLorOfficeRibbon_Load
+
+        // Each Outlook window has a ribbon of its own; Context is that window.
+        private void WelraLorOfficeRibbon_Load(object sender, RibbonUIEventArgs eventArgs)
+        {
+            try
+            {
+                this.InitializeLocalization();
+
+                var explorer = this.Context as OutlookOriginal.Explorer;
+                if (explorer != null)
+                {
+                    explorer.SelectionChange += this.Explorer_SelectionChange;
+                    explorer.FolderSwitch += this.Explorer_FolderSwitch;
+                    ((OutlookOriginal.ExplorerEvents_10_Event)explorer).Close += this.Window_Close;
+                    this.ValidateCanRegisterExplorerMailItem(explorer);
+                }
+
+                var inspector = this.Context as OutlookOriginal.Inspector;
+                if (inspector != null)
+                {
+                    ((OutlookOriginal.InspectorEvents_10_Event)inspector).Close += this.Window_Close;
+                    this.ValidateCanRegisterInspectorMailItem(inspector);
+                }
+            }
+            catch (Exception exception)
+            {
+                Show.Dialog.Error(LocalizationSource.Instance["ErrorMessage_UnexpectedException"], exception.ToString());
+            }
+        }
+
+        private void Window_Close()
+        {
+            this._windowClosing = true;
+        }
+
+        #endregion WelraLorOfficeRibbon_Load
 
         #region Events
 
@@ -411,7 +441,7 @@ namespace WelraLor.Office.Outlook2013
             }
             finally
             {
-                if (mailItem != null)
+                if (mailItem != null && Marshal.IsComObject(mailItem))
                 {
                     Marshal.ReleaseComObject(mailItem);
                 }

@@ -39,11 +39,11 @@ namespace WelraLor.Office.Word2013
 			{
 				// Each COM wrapper taken here is released on every exit path, including
 				// exceptions, so Word is not kept holding references.
-				if (documents != null)
+				if (documents != null && Marshal.IsComObject(documents))
 				{
 					Marshal.ReleaseComObject(documents);
 				}
-				if (document != null)
+				if (document != null && Marshal.IsComObject(document))
 				{
 					Marshal.ReleaseComObject(document);
 				}
@@ -79,7 +79,7 @@ namespace WelraLor.Office.Word2013
 			}
 			finally
 			{
-				if (documents != null)
+				if (documents != null && Marshal.IsComObject(documents))
 				{
 					Marshal.ReleaseComObject(documents);
 				}

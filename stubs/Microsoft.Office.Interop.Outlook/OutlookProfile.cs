@@ -234,12 +234,13 @@ namespace Microsoft.Office.Interop.Outlook
             return this;
         }
 
-        // The sender is the account's user; the mail goes to the Sent Items of the account's store and its
-        // inspector closes.
+        // The recipients are resolved; the sender is the account's user; the mail goes to the Sent Items of the
+        // account's store and its inspector closes.
         private void MoveToSentItems()
         {
             SentOn = DateTime.Now;
             if (session == null) return;
+            Recipients.ResolveAll();
             var account = SendUsingAccount ?? session.Accounts.FirstOrDefault();
             if (account != null)
             {
@@ -259,27 +260,22 @@ namespace Microsoft.Office.Interop.Outlook
     {
         private readonly UserProperties owner;
 
-        internal UserProperty(UserProperties owner, string name, OlUserPropertyType type)
+        internal UserProperty(UserProperties owner, string name)
         {
             this.owner = owner;
             Name = name;
-            Type = type;
         }
 
         public string Name { get; }
-
-        public OlUserPropertyType Type { get; }
 
         public object Value { get; set; }
 
         public void Delete() { owner.Remove(this); }
     }
 
-    public class UserProperties : IEnumerable
+    public class UserProperties
     {
         private readonly List<UserProperty> properties = new List<UserProperty>();
-
-        public int Count { get { return properties.Count; } }
 
         /// <summary>The property of that name (names ignore case), or null.</summary>
         public UserProperty Find(string Name, object Custom = null)
@@ -290,34 +286,24 @@ namespace Microsoft.Office.Interop.Outlook
         public UserProperty Add(string Name, OlUserPropertyType Type, object AddToFolderFields = null, object DisplayFormat = null)
         {
             if (Find(Name) != null) throw new COMException("A property with the name \"" + Name + "\" already exists.");
-            var property = new UserProperty(this, Name, Type);
+            var property = new UserProperty(this, Name);
             properties.Add(property);
             return property;
         }
 
         internal void Remove(UserProperty property) { properties.Remove(property); }
-
-        public IEnumerator GetEnumerator() { return properties.GetEnumerator(); }
     }
 
     public class Category
     {
-        internal Category(string name, OlCategoryColor color)
-        {
-            Name = name;
-            Color = color;
-        }
+        internal Category(string name) { Name = name; }
 
         public string Name { get; }
-
-        public OlCategoryColor Color { get; }
     }
 
     public class Categories : IEnumerable
     {
         private readonly List<Category> categories = new List<Category>();
-
-        public int Count { get { return categories.Count; } }
 
         /// <summary>By name (ignoring case; null when the list has no such category) or by position from 1.</summary>
         public Category this[object Index]
@@ -333,7 +319,7 @@ namespace Microsoft.Office.Interop.Outlook
         {
             string name = Convert.ToString(Name);
             if (this[name] != null) throw new COMException("A category with the name \"" + name + "\" already exists.");
-            var category = new Category(name, Color is OlCategoryColor ? (OlCategoryColor)Color : OlCategoryColor.olCategoryColorDarkOrange);
+            var category = new Category(name);
             categories.Add(category);
             return category;
         }
