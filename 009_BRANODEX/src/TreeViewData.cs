@@ -1,5 +1,6 @@
 using System;
 using System.Data;
+using System.Data.Odbc;
 using System.IO;
 using System.Linq;
 using System.Windows;
@@ -7,6 +8,7 @@ using System.Windows.Controls;
 using System.Windows.Data;
 using System.Windows.Input;
 using System.Windows.Media;
+using BRANODEX.Configuration;
 
 namespace BRANODEX
 {
@@ -40,7 +42,35 @@ namespace BRANODEX
             public object Data;
         }
 
+        /// <summary>The marker image of a node added with Add (the mailbox folders: orange at the top, green below).</summary>
+        public enum ImageStyles
+        {
+            PointedOrange,
+            PointedGreen
+        }
+
+        /// <summary>
+        /// The connection a relation dossier tree reads the registrations (tblDocs) with, and the user it reads them for.
+        /// </summary>
+        public class PMRecordCredentials
+        {
+            public string connection;
+            public string username;
+            public string password;
+        }
+
         private static readonly object Dummy = new object();
+
+        private PMRecordCredentials recordCredentials;
+
+        /// <summary>FillItem(zoekCode) shows the dossier only when the relation is a client that has not lapsed.</summary>
+        public bool bAlleenActieveKlanten;
+
+        /// <summary>Days back from today (0 or negative) of the files shown in a relation dossier tree; 0 shows all.</summary>
+        public int AantalDagenTerug;
+
+        /// <summary>Whether a relation dossier tree shows the files that have no registration (shown in italics).</summary>
+        public bool ShowUnregisteredDocs = true;
 
         public TreeView BaseTreeView { get; private set; }
 
@@ -68,6 +98,16 @@ namespace BRANODEX
             treeView.Items.Clear();
             if (!string.IsNullOrEmpty(rootPath))
                 FillTree(rootPath);
+        }
+
+        /// <summary>
+        /// With PMRecordCredentials a relation dossier tree, filled with FillItem(zoekCode), whose files are checked
+        /// against the registrations; with the NodeData of the nodes to come (or null) an empty tree for nodes added
+        /// with Add. (One object parameter, so that a call with null keeps meaning the rootPath constructor.)
+        /// </summary>
+        public TreeViewData(TreeView treeView, object credentialsOrNodeData) : this(treeView, (string)null)
+        {
+            recordCredentials = credentialsOrNodeData as PMRecordCredentials;
         }
 
         public TreeViewData(TreeView treeView)
@@ -128,8 +168,19 @@ namespace BRANODEX
                 }
                 if (!SeparateFoldersAndFiles)
                 {
+                    var registered = RegisteredFiles(path);
                     foreach (string file in Directory.GetFiles(path).Where(MatchesFilter).OrderBy(f => f, StringComparer.OrdinalIgnoreCase))
-                        item.Items.Add(CreateItem(Path.GetFileName(file), file, false));
+                    {
+                        if (recordCredentials != null && AantalDagenTerug != 0 && System.IO.File.GetLastWriteTime(file).Date < DateTime.Today.AddDays(AantalDagenTerug))
+                            continue;
+                        bool isRegistered = registered == null || registered.Contains(Path.GetFileName(file));
+                        if (!isRegistered && !ShowUnregisteredDocs)
+                            continue;
+                        TreeViewItem fileItem = CreateItem(Path.GetFileName(file), file, false);
+                        if (!isRegistered)
+                            fileItem.FontStyle = FontStyles.Italic;
+                        item.Items.Add(fileItem);
+                    }
                 }
             }
             catch (UnauthorizedAccessException)
@@ -138,6 +189,84 @@ namespace BRANODEX
             catch (IOException)
             {
             }
+        }
+
+        /// <summary>
+        /// The names of the files registered in a folder of the digital dossier (tblDocs.Pad holds the folder
+        /// without the dossier root); null when the tree has no registrations to check.
+        /// </summary>
+        private System.Collections.Generic.HashSet<string> RegisteredFiles(string folder)
+        {
+            if (recordCredentials == null)
+                return null;
+            var names = new System.Collections.Generic.HashSet<string>(StringComparer.OrdinalIgnoreCase);
+            using (OdbcConnection connection = new OdbcConnection(recordCredentials.connection))
+            using (OdbcCommand command = new OdbcCommand("SELECT Naam FROM tblDocs WHERE Pad = ?", connection))
+            {
+                command.Parameters.AddWithValue("Pad", new Miscelaneous().SStripFilePath(folder));
+                connection.Open();
+                using (OdbcDataReader reader = command.ExecuteReader())
+                {
+                    while (reader.Read())
+                        names.Add(reader[0].ToString());
+                }
+            }
+            return names;
+        }
+
+        /// <summary>
+        /// Shows the dossier of a relation, the folder of its search code in the digital dossier, as the root of the tree.
+        /// </summary>
+        public void FillItem(string zoekCode)
+        {
+            BaseTreeView.Items.Clear();
+            if (bAlleenActieveKlanten && recordCredentials != null)
+            {
+                using (OdbcConnection connection = new OdbcConnection(recordCredentials.connection))
+                using (OdbcCommand command = new OdbcCommand("SELECT COUNT(*) FROM tblNAW INNER JOIN Klanten ON tblNAW.RelatieID = Klanten.RelatieID WHERE tblNAW.ZoekCode = ? AND Klanten.Vervallen = 0", connection))
+                {
+                    command.Parameters.AddWithValue("ZoekCode", zoekCode);
+                    connection.Open();
+                    if (Convert.ToInt32(command.ExecuteScalar()) == 0)
+                        return;
+                }
+            }
+            FillTree(Path.Combine(ConfigService.Current.DigitaalDossier ?? "", zoekCode));
+        }
+
+        /// <summary>
+        /// Renames the file or folder of an item on disk and in the tree; with updateRegistration the registrations
+        /// (tblDocs) of a renamed file follow.
+        /// </summary>
+        public void Rename(TreeViewItem item, string newName, bool updateRegistration)
+        {
+            string oldPath = item.Tag.ToString();
+            string folder = Path.GetDirectoryName(oldPath);
+            string newPath = Path.Combine(folder, newName);
+            if (Directory.Exists(oldPath))
+                Directory.Move(oldPath, newPath);
+            else
+                System.IO.File.Move(oldPath, newPath);
+            item.Header = newName;
+            item.Tag = newPath;
+            if (updateRegistration && recordCredentials != null && System.IO.File.Exists(newPath))
+            {
+                using (OdbcConnection connection = new OdbcConnection(recordCredentials.connection))
+                using (OdbcCommand command = new OdbcCommand("UPDATE tblDocs SET Naam = ? WHERE Pad = ? AND Naam = ?", connection))
+                {
+                    command.Parameters.AddWithValue("NieuweNaam", newName);
+                    command.Parameters.AddWithValue("Pad", new Miscelaneous().SStripFilePath(folder));
+                    command.Parameters.AddWithValue("Naam", Path.GetFileName(oldPath));
+                    connection.Open();
+                    command.ExecuteNonQuery();
+                }
+            }
+        }
+
+        /// <summary>Whether there are files on the clipboard to paste.</summary>
+        public bool HasClipBoardItems()
+        {
+            return Clipboard.ContainsFileDropList();
         }
 
         public void ExpandItem(TreeViewItem item)
@@ -247,6 +376,29 @@ namespace BRANODEX
                 BaseTreeView.Items.Add(item);
             else
                 parent.Items.Add(item);
+            return item;
+        }
+
+        /// <summary>
+        /// Adds a node with a marker image; one with children gets the expand marker, its children are added when it is clicked.
+        /// </summary>
+        public TreeViewItem Add(TreeViewItem parent, NodeData data, ImageStyles image, bool hasChildren, string style)
+        {
+            TreeViewItem item = Add(parent, data, style);
+            FrameworkElementFactory marker = new FrameworkElementFactory(typeof(System.Windows.Shapes.Polygon));
+            marker.SetValue(System.Windows.Shapes.Polygon.PointsProperty, new PointCollection { new Point(0, 0), new Point(8, 4), new Point(0, 8) });
+            marker.SetValue(System.Windows.Shapes.Shape.FillProperty, image == ImageStyles.PointedOrange ? Brushes.Orange : Brushes.Green);
+            marker.SetValue(FrameworkElement.MarginProperty, new Thickness(0, 0, 4, 0));
+            marker.SetValue(FrameworkElement.VerticalAlignmentProperty, VerticalAlignment.Center);
+            FrameworkElementFactory text = new FrameworkElementFactory(typeof(TextBlock));
+            text.SetBinding(TextBlock.TextProperty, new Binding());
+            FrameworkElementFactory panel = new FrameworkElementFactory(typeof(StackPanel));
+            panel.SetValue(StackPanel.OrientationProperty, Orientation.Horizontal);
+            panel.AppendChild(marker);
+            panel.AppendChild(text);
+            item.HeaderTemplate = new DataTemplate { VisualTree = panel };
+            if (hasChildren)
+                item.Items.Add(Dummy);
             return item;
         }
 

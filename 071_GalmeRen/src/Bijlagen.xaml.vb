@@ -5,9 +5,6 @@ Imports BRANODEX
 Partial Public Class FolderStructureWindow
     Inherits Global.System.Windows.Window
 
-    Friend WithEvents PopupMappenNweStructuurWijzigen As Global.System.Windows.Controls.Primitives.Popup
-    Friend WithEvents txtMapNaamTab3 As Global.System.Windows.Controls.TextBox
-    Friend WithEvents tvGekozenStructuur As Global.System.Windows.Controls.TreeView
 
 #Region ">>>>>  Aanleg van een inhoudstafel  <<<<<"
 

@@ -1961,7 +1961,7 @@ Partial Public Class DigitalDossierWindow
             pub_sDigDosChanged = sNwePad
 
             ' Stored at user level.
-            BRANODEX.Configuration.ConfigService.Current.SetDossier(BRANODEX.Configuration.ConfigLevel.User, BRANODEX.Configuration.DossierType.Digitaal, priv_sDigDos)
+            BRANODEX.Configuration.ConfigService.Current.SetDossier(BRANODEX.Configuration.ConfigLevel.User, BRANODEX.Configuration.DossierType.DigitaalDossier, priv_sDigDos)
 
             'Wijzigen persoonlijk dossier als dat onderdeel uitmaakt van digitaal dossier
             If Not priv_sPersDos = "" Then

@@ -45,37 +45,6 @@ Partial Public Class FolderStructureWindow
     Private _database As DataBase
     Private PMTVDossier As TreeViewData
 
-    Friend WithEvents lvwKlanten As SortableListView
-    Friend WithEvents chkProspects As RadioButton
-    Friend WithEvents chkKlanten As RadioButton
-    Friend WithEvents chkLeveranciers As RadioButton
-    Friend WithEvents chkAdviseurs As RadioButton
-    Friend WithEvents ChamberOfCommerceRadio As RadioButton
-    Friend WithEvents UwvRadio As RadioButton
-    Friend WithEvents chkInspecties As RadioButton
-    Friend WithEvents chkOverige As RadioButton
-    Friend WithEvents optAlleTab2 As RadioButton
-    Friend WithEvents optAB As RadioButton
-    Friend WithEvents optCD As RadioButton
-    Friend WithEvents optEF As RadioButton
-    Friend WithEvents optGH As RadioButton
-    Friend WithEvents optIJ As RadioButton
-    Friend WithEvents optKL As RadioButton
-    Friend WithEvents optMN As RadioButton
-    Friend WithEvents optOP As RadioButton
-    Friend WithEvents optQRS As RadioButton
-    Friend WithEvents optTU As RadioButton
-    Friend WithEvents optVW As RadioButton
-    Friend WithEvents RangeXYZRadio As RadioButton
-    Friend WithEvents RangeDigitsRadio As RadioButton
-    Friend WithEvents tvOpslagLocatie As TreeView
-    Friend WithEvents NewYearRadio As RadioButton
-    Friend WithEvents optAlleSchemasTab1 As RadioButton
-    Friend WithEvents optSpecifiekSchemaTab1 As RadioButton
-    Friend WithEvents cmbSchemasTab1 As FilteredComboBox
-    Friend WithEvents optAlleTab1 As RadioButton
-    Friend WithEvents optKlantenTab1 As RadioButton
-    Friend WithEvents cmdUitvoerenJaarmappen As Button
 
 #End Region
 

@@ -37,55 +37,6 @@ Partial Public Class FolderStructureWindow : Inherits System.Windows.Window
     Public parentFormRelatieDossier As frmRelatieDossier = Nothing
     Private priv_iAantalFiles As Integer = 0
 
-    Friend WithEvents frmOnderhoud As FolderStructureWindow
-    Friend WithEvents LayoutRoot As System.Windows.Controls.Grid
-    Friend WithEvents PopupPreview As System.Windows.Controls.Primitives.Popup
-    Friend WithEvents lvwZoekResultaten As SortableWPFGridView.SortableListView
-    Friend WithEvents txtPopUpSelectieInfo As System.Windows.Controls.TextBlock
-    Friend WithEvents cmdUitvoeren As System.Windows.Controls.Button
-    Friend WithEvents txtPopUpActieType As System.Windows.Controls.TextBlock
-    Friend WithEvents cmdSelectAll As System.Windows.Controls.Button
-    Friend WithEvents cmdDeSelectAll As System.Windows.Controls.Button
-    Friend WithEvents PopupJaarWijzigen As System.Windows.Controls.Primitives.Popup
-    Friend WithEvents cmbJaarTab3 As System.Windows.Controls.ComboBox
-    Friend WithEvents lblVerantwoordelijkeInfo1 As System.Windows.Controls.TextBlock
-    Friend WithEvents cmdBevestigenMapWijzigenTab3 As System.Windows.Controls.Button
-    Friend WithEvents txtMapTypeTab3 As System.Windows.Controls.TextBlock
-    Friend WithEvents PopupFoldersWijzigen As System.Windows.Controls.Primitives.Popup
-    Friend WithEvents lblVerantwoordelijkeInfo2 As System.Windows.Controls.TextBlock
-    Friend WithEvents cmdBevestigenFolderWijzigen As System.Windows.Controls.Button
-    Friend WithEvents txtMapType As System.Windows.Controls.TextBlock
-    Friend WithEvents txtMapNaam As System.Windows.Controls.TextBox
-    Friend WithEvents tbCtrl As System.Windows.Controls.TabControl
-    Friend WithEvents txtPreview_Copy1 As System.Windows.Controls.TextBlock
-    Friend WithEvents cmdStatistics As System.Windows.Controls.Button
-    Friend WithEvents optJaarAanvullen As System.Windows.Controls.RadioButton
-    Friend WithEvents lvwJaarmappenLijst As System.Windows.Controls.ListView
-    Friend WithEvents txtCountRelaties As System.Windows.Controls.TextBlock
-    Friend WithEvents optJaarVerwijderen As System.Windows.Controls.RadioButton
-    Friend WithEvents txtCountRelaties_Copy As System.Windows.Controls.TextBlock
-    Friend WithEvents optLeveranciersTab1 As System.Windows.Controls.RadioButton
-    Friend WithEvents optAdviseursTab1 As System.Windows.Controls.RadioButton
-    Friend WithEvents optKvKsTab1 As System.Windows.Controls.RadioButton
-    Friend WithEvents optUWVsTab1 As System.Windows.Controls.RadioButton
-    Friend WithEvents optInspectiesTab1 As System.Windows.Controls.RadioButton
-    Friend WithEvents optOverigeTab1 As System.Windows.Controls.RadioButton
-    Friend WithEvents txtCountRelaties_Copy1 As System.Windows.Controls.TextBlock
-    Friend WithEvents txtJaarNieuw As System.Windows.Controls.TextBlock
-    Friend WithEvents txtJaarAanvullen As System.Windows.Controls.TextBlock
-    Friend WithEvents txtJaarVerwijderen As System.Windows.Controls.TextBlock
-    Friend WithEvents cmdUitvoerenGewijzigdeStructuur As System.Windows.Controls.Button
-    Friend WithEvents imgType As System.Windows.Controls.Image
-    Friend WithEvents optStructuurAdd As System.Windows.Controls.RadioButton
-    Friend WithEvents optStructuurDelete As System.Windows.Controls.RadioButton
-    Friend WithEvents tvSchemaVoorbeeld As System.Windows.Controls.TreeView
-    Friend WithEvents cmbSchemasTab3_1 As BRANODEX.Controls.FilteredComboBox
-    Friend WithEvents txtInstructieInfo_tvSchemaVoorbeeld As System.Windows.Controls.TextBlock
-    Friend WithEvents txtInstructieInfo_tvGekozenStructuur As System.Windows.Controls.TextBlock
-    Friend WithEvents optKlantenTab3 As System.Windows.Controls.RadioButton
-    Friend WithEvents optLeveranciersTab3 As System.Windows.Controls.RadioButton
-    Friend WithEvents optAdviseursTab3 As System.Windows.Controls.RadioButton
-    Friend WithEvents optKvKsTab3 As System.Windows.Controls.RadioButton
 
 #End Region
 

@@ -411,8 +411,8 @@ Partial Public Class frmRelatieDossier
     End Function
 
     Private Sub lvwRegistratiesCorrect_SelectionChanged(sender As Object, eventArgs As SelectionChangedEventArgs)
-        Dim sDocumentPad As String = lvwRegistratiesCorrect.SelectedDataRow()?.ValueOf(Of String)("DocumentPad", Nothing)
-        Dim sDocumentNaam As String = lvwRegistratiesCorrect.SelectedDataRow()?.ValueOf(Of String)("DocumentNaam", Nothing)
+        Dim sDocumentPad As String = lvwRegistratiesCorrect.SelectedDataRow()?.ValueOf(Of String)("DocumentPad", CType(Nothing, String))
+        Dim sDocumentNaam As String = lvwRegistratiesCorrect.SelectedDataRow()?.ValueOf(Of String)("DocumentNaam", CType(Nothing, String))
         Try
             'Selecteer bestand in Treeview
             Me.Cursor = Cursors.Wait
@@ -462,7 +462,7 @@ Partial Public Class frmRelatieDossier
 
         ' Delete and repair are only enabled when the file was not found in the folder. With no
         ' selection the value is Nothing, so both stay disabled.
-        If lvwRegistratiesCorrect.SelectedDataRow()?.ValueOf(Of String)("BestandGevondenInDossier", Nothing) = "Nee" Then
+        If lvwRegistratiesCorrect.SelectedDataRow()?.ValueOf(Of String)("BestandGevondenInDossier", CType(Nothing, String)) = "Nee" Then
             menuItemVerwijderen.IsEnabled = True
             menuItemRepareer.IsEnabled = True
         Else

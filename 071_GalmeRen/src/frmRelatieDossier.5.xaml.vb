@@ -233,11 +233,11 @@ Partial Public Class frmRelatieDossier
                 Case "MailToevoegen"
                     mnuItem.IsEnabled = False
                 Case "Mailverzenden"
-                    mnuItem.IsEnabled = isLeaf AndAlso If(Me.lvwRegistratiesCorrect.SelectedDataRow()?.ValueOf(Of String)("BestandGevondenInDossier", Nothing), "Ja") <> "DR"
+                    mnuItem.IsEnabled = isLeaf AndAlso If(Me.lvwRegistratiesCorrect.SelectedDataRow()?.ValueOf(Of String)("BestandGevondenInDossier", CType(Nothing, String)), "Ja") <> "DR"
                 Case "OpenInViewer"
                     mnuItem.IsEnabled = isLeaf
                 Case "OpenDigiRecord"
-                    mnuItem.IsEnabled = isLeaf AndAlso If(Me.lvwRegistratiesCorrect.SelectedDataRow()?.ValueOf(Of String)("BestandGevondenInDossier", Nothing), "Ja") = "DR" AndAlso Me.IsDigiRecordAuthenticated
+                    mnuItem.IsEnabled = isLeaf AndAlso If(Me.lvwRegistratiesCorrect.SelectedDataRow()?.ValueOf(Of String)("BestandGevondenInDossier", CType(Nothing, String)), "Ja") = "DR" AndAlso Me.IsDigiRecordAuthenticated
                 Case "OngeregistreerdBestandRegistreren"
                     ' A file with no matching registration has Doc_id 0, which is what enables the
                     ' registration entries.
@@ -245,16 +245,16 @@ Partial Public Class frmRelatieDossier
                 Case "OngeregistreerdBestandRegistrerenNaarDR"
                     mnuItem.IsEnabled = isLeaf AndAlso If(Me.lvwRegistratiesCorrect.SelectedDataRow()?.ValueOf(Of Integer)("Doc_id", 0), 0) = 0 AndAlso Me.IsDigiRecordAuthenticated
                 Case "GeregistreerdBestandOverzettenNaarDR"
-                    mnuItem.IsEnabled = isLeaf AndAlso If(Me.lvwRegistratiesCorrect.SelectedDataRow()?.ValueOf(Of Integer)("Doc_id", 0), 0) > 0 AndAlso If(Me.lvwRegistratiesCorrect.SelectedDataRow()?.ValueOf(Of String)("BestandGevondenInDossier", Nothing), "Ja") = "Ja" AndAlso Me.IsDigiRecordAuthenticated
+                    mnuItem.IsEnabled = isLeaf AndAlso If(Me.lvwRegistratiesCorrect.SelectedDataRow()?.ValueOf(Of Integer)("Doc_id", 0), 0) > 0 AndAlso If(Me.lvwRegistratiesCorrect.SelectedDataRow()?.ValueOf(Of String)("BestandGevondenInDossier", CType(Nothing, String)), "Ja") = "Ja" AndAlso Me.IsDigiRecordAuthenticated
                 Case "RenameFile"
-                    mnuItem.IsEnabled = isLeaf AndAlso If(Me.lvwRegistratiesCorrect.SelectedDataRow()?.ValueOf(Of String)("BestandGevondenInDossier", Nothing), "Ja") <> "DR"
+                    mnuItem.IsEnabled = isLeaf AndAlso If(Me.lvwRegistratiesCorrect.SelectedDataRow()?.ValueOf(Of String)("BestandGevondenInDossier", CType(Nothing, String)), "Ja") <> "DR"
                 Case "ConvertFile"
                     ' The extension is lowercased first, so Report.DOCX also qualifies.
-                    mnuItem.IsEnabled = isLeaf AndAlso IO.Path.GetExtension(header).ToLower() = ".docx" AndAlso If(Me.lvwRegistratiesCorrect.SelectedDataRow()?.ValueOf(Of String)("BestandGevondenInDossier", Nothing), "Ja") <> "DR"
+                    mnuItem.IsEnabled = isLeaf AndAlso IO.Path.GetExtension(header).ToLower() = ".docx" AndAlso If(Me.lvwRegistratiesCorrect.SelectedDataRow()?.ValueOf(Of String)("BestandGevondenInDossier", CType(Nothing, String)), "Ja") <> "DR"
                 Case "MetaGegevensWijzigen"
                     mnuItem.IsEnabled = isLeaf AndAlso If(Me.lvwRegistratiesCorrect.SelectedDataRow()?.ValueOf(Of Integer)("Doc_id", 0), 0) > 0
                 Case "mnuAfhandelen"
-                    mnuItem.IsEnabled = isLeaf AndAlso If(Me.lvwRegistratiesCorrect.SelectedDataRow()?.ValueOf(Of Integer)("Doc_id", 0), 0) > 0 AndAlso If(Me.lvwRegistratiesCorrect.SelectedDataRow()?.ValueOf(Of String)("Type", Nothing), "-") <> "-" AndAlso If(Me.lvwRegistratiesCorrect.SelectedDataRow()?.ValueOf(Of Boolean)("AfgehandeldJN", False), False) = False
+                    mnuItem.IsEnabled = isLeaf AndAlso If(Me.lvwRegistratiesCorrect.SelectedDataRow()?.ValueOf(Of Integer)("Doc_id", 0), 0) > 0 AndAlso If(Me.lvwRegistratiesCorrect.SelectedDataRow()?.ValueOf(Of String)("Type", CType(Nothing, String)), "-") <> "-" AndAlso If(Me.lvwRegistratiesCorrect.SelectedDataRow()?.ValueOf(Of Boolean)("AfgehandeldJN", False), False) = False
                 Case "mnuBatchbeheer"
                     ' This relies on priv_RightClickedItem. The right-button handler sets it
                     ' before the menu opens.
@@ -269,7 +269,7 @@ Partial Public Class frmRelatieDossier
 
                     mnuItem.IsEnabled = isLeaf AndAlso iCount > 0
                 Case "CopyFile"
-                    mnuItem.IsEnabled = isLeaf AndAlso If(Me.lvwRegistratiesCorrect.SelectedDataRow()?.ValueOf(Of String)("BestandGevondenInDossier", Nothing), "Ja") <> "DR"
+                    mnuItem.IsEnabled = isLeaf AndAlso If(Me.lvwRegistratiesCorrect.SelectedDataRow()?.ValueOf(Of String)("BestandGevondenInDossier", CType(Nothing, String)), "Ja") <> "DR"
                 Case "CutFile"
                     mnuItem.IsEnabled = isLeaf
                 Case "PasteFile"
@@ -277,7 +277,7 @@ Partial Public Class frmRelatieDossier
                 Case "DeleteFile"
                     ' Deleting needs administrator rights and is blocked for files directly under
                     ' a "Belastingen" folder and for rows marked "DR".
-                    mnuItem.IsEnabled = Me.bBeheerder AndAlso isLeaf AndAlso (TryCast(TryCast(item.Parent, TreeViewItem)?.Header, String) <> "Belastingen") AndAlso If(Me.lvwRegistratiesCorrect.SelectedDataRow()?.ValueOf(Of String)("BestandGevondenInDossier", Nothing), "Ja") <> "DR"
+                    mnuItem.IsEnabled = Me.bBeheerder AndAlso isLeaf AndAlso (TryCast(TryCast(item.Parent, TreeViewItem)?.Header, String) <> "Belastingen") AndAlso If(Me.lvwRegistratiesCorrect.SelectedDataRow()?.ValueOf(Of String)("BestandGevondenInDossier", CType(Nothing, String)), "Ja") <> "DR"
             End Select
         Next
 

@@ -16,9 +16,9 @@ Partial Public Class DocumentRegistrationOverview
         Try
             ' All three values are read from the currently selected row. Any exception from here
             ' on ends the handler through the outer Catch.
-            Dim iPostNummer As Integer = CInt(GetValueFromSelectedRow(GetSelectedDataRowFromListView(lvwOverzichtBestandsRegistraties), "PostNr"))
-            Dim lngDockey As Long = CLng(GetValueFromSelectedRow(GetSelectedDataRowFromListView(lvwOverzichtBestandsRegistraties), "Doc_id"))
-            Dim sType As String = GetValueFromSelectedRow(GetSelectedDataRowFromListView(lvwOverzichtBestandsRegistraties), "Type").ToString()
+            Dim iPostNummer As Integer = CInt(PMmisc.GetValueFromSelectedRow(PMmisc.GetSelectedDataRowFromListView(lvwOverzichtBestandsRegistraties), "PostNr"))
+            Dim lngDockey As Long = CLng(PMmisc.GetValueFromSelectedRow(PMmisc.GetSelectedDataRowFromListView(lvwOverzichtBestandsRegistraties), "Doc_id"))
+            Dim sType As String = PMmisc.GetValueFromSelectedRow(PMmisc.GetSelectedDataRowFromListView(lvwOverzichtBestandsRegistraties), "Type").ToString()
             Dim strSQL As String = ""
             ' Only the type "in", in any case, marks an incoming item as handled through Voldaan.
             ' Every other value, including an empty one, is treated as outgoing and sets Check.
@@ -27,14 +27,14 @@ Partial Public Class DocumentRegistrationOverview
             Else
                 strSQL = " UPDATE tblPostUitgaand SET [Check]=1 WHERE PostNummer=" & iPostNummer
             End If
-            ExecSQL(strSQL)
+            DatabaseHelper.ExecSQL(strSQL)
 
-            ' The row is refreshed only when ErrorCount is zero after the update. Otherwise the
+            ' The row is refreshed only when DatabaseHelper.ErrorCount is zero after the update. Otherwise the
             ' list keeps showing the old status.
-            If ErrorCount = 0 Then
+            If DatabaseHelper.ErrorCount = 0 Then
                 'Huidige regel opnieuw instellen
                 strSQL = priv_strSQLSELECT & priv_strSQLFROM & " AND tblDocs.Doc_id = " & lngDockey
-                Dim dr As DataRow = GetRecord(strSQL)
+                Dim dr As DataRow = DatabaseHelper.GetRecord(strSQL)
                 If dr IsNot Nothing Then
                     ' The DataTable filter compares Doc_id as a quoted literal. Every matching row
                     ' is overwritten, so duplicate rows of one document all receive the refreshed
@@ -83,7 +83,7 @@ Partial Public Class DocumentRegistrationOverview
 
     Private Sub mnuKlantGegevens_Click(sender As Object, e As RoutedEventArgs)
         Dim strZoekcode As String = ""
-        strZoekcode = GetValueFromSelectedRow(GetSelectedDataRowFromListView(lvwOverzichtBestandsRegistraties), "DossierZoekCode").ToString
+        strZoekcode = PMmisc.GetValueFromSelectedRow(PMmisc.GetSelectedDataRowFromListView(lvwOverzichtBestandsRegistraties), "DossierZoekCode").ToString
         ' Customer details are only requested for a non-empty DossierZoekCode.
         If strZoekcode <> "" Then
             getKlantGegevens(strZoekcode)
@@ -96,26 +96,26 @@ Partial Public Class DocumentRegistrationOverview
         ' The wait cursor is also set through Mouse.OverrideCursor, so it shows over every control
         ' while the layout is saved.
         System.Windows.Input.Mouse.OverrideCursor = Me.Cursor
-        WegschrijvenListViewCustomizedColumnOrder(My.Application.Info.AssemblyName, Me.Name, Me.lvwOverzichtBestandsRegistraties)
+        PMlvwCustomizeColumns.WegschrijvenListViewCustomizedColumnOrder(My.Application.Info.AssemblyName, Me.Name, Me.lvwOverzichtBestandsRegistraties)
         Me.Cursor = System.Windows.Input.Cursors.Arrow
         System.Windows.Input.Mouse.OverrideCursor = Nothing
     End Sub
 
     Private Sub mnuShowCustomizedIndex_Click(sender As Object, e As RoutedEventArgs)
 
-        OphalenListViewCustomizedColumnOrder(My.Application.Info.AssemblyName, Me.Name, Me.lvwOverzichtBestandsRegistraties)
+        PMlvwCustomizeColumns.OphalenListViewCustomizedColumnOrder(My.Application.Info.AssemblyName, Me.Name, Me.lvwOverzichtBestandsRegistraties)
     End Sub
 
     Private Sub mnuShowDefaultIndex_Click(sender As Object, e As RoutedEventArgs)
 
-        OphalenListViewDefaultColumnOrder(My.Application.Info.AssemblyName, Me.Name, Me.lvwOverzichtBestandsRegistraties)
+        PMlvwCustomizeColumns.OphalenListViewDefaultColumnOrder(My.Application.Info.AssemblyName, Me.Name, Me.lvwOverzichtBestandsRegistraties)
     End Sub
 
     Private Sub mnuCleanCustomizedIndexPersoneel_Click(sender As Object, e As RoutedEventArgs)
 
         ' The layouts are deleted only when the user answers Yes to the warning.
-        If msgBoxInfo("Waarschuwing: bij verwijdering van alle kolomindelingen wordt de applicatie gesloten. U dient deze daarna weer zelf op te starten." & Environment.NewLine & Environment.NewLine & "Weet u zeker, dat u de huidige kolomindelingen wilt verwijderen?", MessageBoxButton.YesNo, Me) = System.Windows.Forms.DialogResult.Yes Then
-            VerwijderenListViewColumnOrder(My.Application.Info.AssemblyName, Me.Name, Me.lvwOverzichtBestandsRegistraties, "ID")
+        If PMmisc.msgBoxInfo("Waarschuwing: bij verwijdering van alle kolomindelingen wordt de applicatie gesloten. U dient deze daarna weer zelf op te starten." & Environment.NewLine & Environment.NewLine & "Weet u zeker, dat u de huidige kolomindelingen wilt verwijderen?", MessageBoxButton.YesNo, Me) = System.Windows.Forms.DialogResult.Yes Then
+            PMlvwCustomizeColumns.VerwijderenListViewColumnOrder(My.Application.Info.AssemblyName, Me.Name, Me.lvwOverzichtBestandsRegistraties, "ID")
             ' The window is closed after the layouts are deleted, as the warning told the user it
             ' would be.
             Me.Close()
@@ -207,8 +207,8 @@ Partial Public Class DocumentRegistrationOverview
         frm.txtProcedureInfo.Text = "Zoeken naar documentregistraties"
         frm.txtMsg.Text = "Bezig met ophalen van selectiegegevens. Een ogenblik geduld s.v.p..."
         frm.Show()
-        ' DoEvents lets the progress window render before the queries below block the UI thread.
-        DoEvents()
+        ' PMmisc.DoEvents lets the progress window render before the queries below block the UI thread.
+        PMmisc.DoEvents()
 
         'Bepaal tijdvak aan de hand van radio buttons
         Dim dtVanDatum As DateTime

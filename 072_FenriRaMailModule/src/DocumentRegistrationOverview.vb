@@ -18,7 +18,6 @@ Partial Public Class DocumentRegistrationOverview
     ''' initializer and cannot be replaced afterwards.
     ''' </summary>
     Private ReadOnly PMdb As BRANODEX.DataBase
-    Private ReadOnly PMOnderhoud As clsBijwerkenDataBasePostModule
     Private ReadOnly PMfunctie As BRANODEX.Functies
     Private ReadOnly PMlvwCustomizeColumns As BRANODEX.clsCustomizeListViewColumnOrder
     Private ReadOnly ClsPMDocMakerGeneral As BRANODEX.File.DocMaker.ClsDocMakerGeneral
@@ -91,70 +90,5 @@ Partial Public Class DocumentRegistrationOverview
 
     Private priv_strWHEREtijdvak As String
 
-    Friend WithEvents optShowAfgelopen730dagen As RadioButton
-    Friend WithEvents optShowSpecDatum As RadioButton
-    Friend WithEvents optShowOnbeperkt As RadioButton
-    Friend WithEvents dpDatum As BRANODEX.DatePicker
-    Friend WithEvents txtInfoTekst_Copy9 As TextBlock
-    Friend WithEvents btnVolgende As Button
-    Friend WithEvents btnVorige As Button
-    Friend WithEvents txtInfoTekst_Copy10 As TextBlock
-    Friend WithEvents txtInfoTekst_Copy11 As TextBlock
-    Friend WithEvents cmbRegistrantAlle As BRANODEX.Controls.FilteredComboBox
-    Friend WithEvents optPostIn As RadioButton
-    Friend WithEvents txtInfoTekst_Copy12 As TextBlock
-    Friend WithEvents cmbOntvangerPostIn As BRANODEX.Controls.FilteredComboBox
-    Friend WithEvents optAlleCategorieen As RadioButton
-    Friend WithEvents optPostUit As RadioButton
-    Friend WithEvents txtInfoTekst_Copy15 As TextBlock
-    Friend WithEvents cmbVerzenderPostUit As BRANODEX.Controls.FilteredComboBox
-    Friend WithEvents txtInfoTekst_Copy18 As TextBlock
-    Friend WithEvents cmbVanPostIn As BRANODEX.Controls.FilteredComboBox
-    Friend WithEvents txtInfoTekst_Copy19 As TextBlock
-    Friend WithEvents cmbAanPostUit As BRANODEX.Controls.FilteredComboBox
-    Friend WithEvents optAlleIn As RadioButton
-    Friend WithEvents optAfgehandeldIn As RadioButton
-    Friend WithEvents optOnafgehandeldIn As RadioButton
-    Friend WithEvents imgCleanRegistrantAlle As Image
-    Friend WithEvents imgCleanOntvangerPostIn As Image
-    Friend WithEvents imgCleanVanPostIn As Image
-    Friend WithEvents imgCleanVerzenderPostUit As Image
-    Friend WithEvents imgCleanAanPostUit As Image
-    Friend WithEvents txtInfoTekst_Copy13 As TextBlock
-    Friend WithEvents cmbGekoppeldeRelatie As BRANODEX.Controls.FilteredComboBox
-    Friend WithEvents txtInfoTekst_Copy22 As TextBlock
-    Friend WithEvents cmbMailcode As BRANODEX.Controls.FilteredComboBox
-    Friend WithEvents txtInfoTekst_Copy23 As TextBlock
-    Friend WithEvents cmbCP As BRANODEX.Controls.FilteredComboBox
-    Friend WithEvents txtInfoTekst_Copy16 As TextBlock
-    Friend WithEvents txtInfoTekst_Copy17 As TextBlock
-    Friend WithEvents txtInfoTekst_Copy20 As TextBlock
-    Friend WithEvents txtInfoTekst_Copy21 As TextBlock
-    Friend WithEvents txtZoekTekst As TextBox
-    Friend WithEvents txtInfoTekst_Copy24 As TextBlock
-    Friend WithEvents optDocPostNr As RadioButton
-    Friend WithEvents optTrefwoord As RadioButton
-    Friend WithEvents optReferentie As RadioButton
-    Friend WithEvents optOnderwerp As RadioButton
-    Friend WithEvents optBestandsNaam As RadioButton
-    Friend WithEvents txtInfoTekst_Copy25 As TextBlock
-    Friend WithEvents optGekoppeldeRelatie As RadioButton
-    Friend WithEvents optGekoppeldeCP As RadioButton
-    Friend WithEvents optGekoppeldeMailcode As RadioButton
-    Friend WithEvents optAlleUit As RadioButton
-    Friend WithEvents optAfgehandeldUit As RadioButton
-    Friend WithEvents optOnafgehandeldUit As RadioButton
-    Friend WithEvents lvwOverzichtBestandsRegistraties As SortableWPFGridView.SortableListView
-    Friend WithEvents celOmschrijvingOverzichten As SortableWPFGridView.SortableGridViewColumn
-    Friend WithEvents cmdExcel As Button
-    Friend WithEvents imgWissel As Image
-    Friend WithEvents cmdZoekenTab1 As Button
-    Friend WithEvents lblZoekResultaat As TextBlock
-    Friend WithEvents chkDraaiLijst As CheckBox
-    Friend WithEvents cmdHelpBestandsoverzichten As Button
-    Friend WithEvents RegisterDocumentTabItem As TabItem
-    Friend WithEvents FileSystemLabel As Label
-    Friend WithEvents RegisterEmailTabItem As TabItem
-    Friend WithEvents lblMailBox As Label
 
 End Class

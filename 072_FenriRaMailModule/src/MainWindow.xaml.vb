@@ -41,11 +41,6 @@ Partial Public Class DocumentRegistrationOverview
     Private priv_sRootFolderOngeregistreerdeBestanden As String
     Private priv_sBedrijfsNaamOngeregistreerdeBestanden As String
 
-    Friend WithEvents FileSystemTreeView As TreeView
-    Friend WithEvents cmdRegisterButton As Button
-    Friend WithEvents DocumentRegistrationView As BRANODEX.File.Registration.DocumentRegistrationView
-    Friend WithEvents EmailTreeView As TreeView
-    Friend WithEvents lvwMails As SortableWPFGridView.SortableListView
 
 
 #Region "File system tree"
@@ -264,7 +259,7 @@ Partial Public Class DocumentRegistrationOverview
     ''' list.
     ''' </summary>
     Private Sub DeleteRecordFromListView(ByVal DocumentID As Integer)
-        Dim row As Data.DataRow
+        Dim row As System.Data.DataRow
         Dim rowArray() As DataRow = PMdtOverzicht.Select("ID=" & DocumentID & "")
         Try
             For Each row In rowArray

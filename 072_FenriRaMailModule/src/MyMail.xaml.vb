@@ -568,29 +568,6 @@ Partial Public Class DocumentRegistrationOverview
 
 #Region "Initialization"
 
-    Friend WithEvents frmMyMail As FlameMail.DocumentRegistrationOverview
-    Friend WithEvents LayoutRoot As System.Windows.Controls.Grid
-    Friend WithEvents mnuRegistratieinstellingen As System.Windows.Controls.MenuItem
-    Friend WithEvents mnuDocMakerinstellingen As System.Windows.Controls.MenuItem
-    Friend WithEvents PopupBestandVerwijderen As System.Windows.Controls.Primitives.Popup
-    Friend WithEvents txtTab1LabelID1 As System.Windows.Controls.TextBlock
-    Friend WithEvents cmdBevestigenVerwijderen As System.Windows.Controls.Button
-    Friend WithEvents imgExport100 As System.Windows.Controls.Image
-    Friend WithEvents optBestandBeperktVerwijderen As System.Windows.Controls.RadioButton
-    Friend WithEvents optBestandGeheelVerwijderen As System.Windows.Controls.RadioButton
-    Friend WithEvents txtTab2SelectieInfo_Copy4 As System.Windows.Controls.TextBlock
-    Friend WithEvents txtTab2SelectieInfo_Copy5 As System.Windows.Controls.TextBlock
-    Friend WithEvents MainTabControl As System.Windows.Controls.TabControl
-    Friend WithEvents RegisteredDocumentsTabItem As System.Windows.Controls.TabItem
-    Friend WithEvents scrollMain As System.Windows.Controls.ScrollViewer
-    Friend WithEvents grdScrollviewer As System.Windows.Controls.Grid
-    Friend WithEvents optShowVandaag As System.Windows.Controls.RadioButton
-    Friend WithEvents optShowDezeWeek As System.Windows.Controls.RadioButton
-    Friend WithEvents optShowDezeMaand As System.Windows.Controls.RadioButton
-    Friend WithEvents optShowAfgelopen31dagen As System.Windows.Controls.RadioButton
-    Friend WithEvents optShowAfgelopen90dagen As System.Windows.Controls.RadioButton
-    Friend WithEvents optShowDitJaar As System.Windows.Controls.RadioButton
-    Friend WithEvents optShowAfgelopen365dagen As System.Windows.Controls.RadioButton
 
 #End Region
 

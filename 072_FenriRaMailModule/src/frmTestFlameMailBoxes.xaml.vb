@@ -21,13 +21,13 @@ Partial Public Class DocumentRegistrationOverview
     ''' </summary>
     Private Sub VulRememberVariabelen()
         If cmbRegistrantAlle.SelectedIndex <> -1 Then
-            priv_sRememberRegistrantAlle = GetValueFromSelectedRow(GetSelectedDataRowFromCombo(cmbRegistrantAlle), "PersoneelsId").ToString
+            priv_sRememberRegistrantAlle = PMmisc.GetValueFromSelectedRow(PMmisc.GetSelectedDataRowFromCombo(cmbRegistrantAlle), "PersoneelsId").ToString
         Else
             priv_sRememberRegistrantAlle = ""
         End If
 
         If cmbOntvangerPostIn.SelectedIndex <> -1 Then
-            priv_sRememberOntvangerPostIn = GetValueFromSelectedRow(GetSelectedDataRowFromCombo(cmbOntvangerPostIn), "PersoneelsId").ToString
+            priv_sRememberOntvangerPostIn = PMmisc.GetValueFromSelectedRow(PMmisc.GetSelectedDataRowFromCombo(cmbOntvangerPostIn), "PersoneelsId").ToString
         Else
             priv_sRememberOntvangerPostIn = ""
         End If
@@ -35,37 +35,37 @@ Partial Public Class DocumentRegistrationOverview
         If cmbVanPostIn.SelectedIndex <> -1 Then
             ' The sender, addressee and linked-client combos remember Zoekcode here, but the query
             ' filters on the row's RelatieID.
-            priv_sRememberAfzenderPostIn = GetValueFromSelectedRow(GetSelectedDataRowFromCombo(cmbVanPostIn), "Zoekcode").ToString
+            priv_sRememberAfzenderPostIn = PMmisc.GetValueFromSelectedRow(PMmisc.GetSelectedDataRowFromCombo(cmbVanPostIn), "Zoekcode").ToString
         Else
             priv_sRememberAfzenderPostIn = ""
         End If
 
         If cmbVerzenderPostUit.SelectedIndex <> -1 Then
-            priv_sRememberVerzenderPostuit = GetValueFromSelectedRow(GetSelectedDataRowFromCombo(cmbVerzenderPostUit), "PersoneelsId").ToString
+            priv_sRememberVerzenderPostuit = PMmisc.GetValueFromSelectedRow(PMmisc.GetSelectedDataRowFromCombo(cmbVerzenderPostUit), "PersoneelsId").ToString
         Else
             priv_sRememberVerzenderPostuit = ""
         End If
 
         If cmbAanPostUit.SelectedIndex <> -1 Then
-            priv_sRememberGeadresseerdePostuit = GetValueFromSelectedRow(GetSelectedDataRowFromCombo(cmbAanPostUit), "Zoekcode").ToString
+            priv_sRememberGeadresseerdePostuit = PMmisc.GetValueFromSelectedRow(PMmisc.GetSelectedDataRowFromCombo(cmbAanPostUit), "Zoekcode").ToString
         Else
             priv_sRememberGeadresseerdePostuit = ""
         End If
 
         If cmbGekoppeldeRelatie.SelectedIndex <> -1 Then
-            priv_sRememberGekoppeldeRelatie = GetValueFromSelectedRow(GetSelectedDataRowFromCombo(cmbGekoppeldeRelatie), "Zoekcode").ToString
+            priv_sRememberGekoppeldeRelatie = PMmisc.GetValueFromSelectedRow(PMmisc.GetSelectedDataRowFromCombo(cmbGekoppeldeRelatie), "Zoekcode").ToString
         Else
             priv_sRememberGekoppeldeRelatie = ""
         End If
 
         If cmbCP.SelectedIndex <> -1 Then
-            priv_sRememberGekoppeldeCP = GetValueFromSelectedRow(GetSelectedDataRowFromCombo(cmbCP), "CPNaam").ToString
+            priv_sRememberGekoppeldeCP = PMmisc.GetValueFromSelectedRow(PMmisc.GetSelectedDataRowFromCombo(cmbCP), "CPNaam").ToString
         Else
             priv_sRememberGekoppeldeCP = ""
         End If
 
         If cmbMailcode.SelectedIndex <> -1 Then
-            priv_sRememberGekoppeldeMailcode = GetValueFromSelectedRow(GetSelectedDataRowFromCombo(cmbMailcode), "Omschrijving").ToString
+            priv_sRememberGekoppeldeMailcode = PMmisc.GetValueFromSelectedRow(PMmisc.GetSelectedDataRowFromCombo(cmbMailcode), "Omschrijving").ToString
         Else
             priv_sRememberGekoppeldeMailcode = ""
         End If
@@ -139,7 +139,7 @@ Partial Public Class DocumentRegistrationOverview
                priv_sRememberGekoppeldeCP = "" AndAlso
                priv_sRememberGekoppeldeMailcode = "" AndAlso
                txtZoekTekst.Text = "" Then
-                msgBoxInfo("Indien u géén of een zeer beperkte limiet aan de zoekperiode verbindt (tijdvak = 'onbeperkt' of langer dan 200 dagen terug) dient u een of meer filtercriteria in te voeren.", MessageBoxButton.OK, Me)
+                PMmisc.msgBoxInfo("Indien u géén of een zeer beperkte limiet aan de zoekperiode verbindt (tijdvak = 'onbeperkt' of langer dan 200 dagen terug) dient u een of meer filtercriteria in te voeren.", MessageBoxButton.OK, Me)
                 ' Leaves before the cursor and progress form are changed, so there is nothing to
                 ' restore.
                 Exit Sub
@@ -167,12 +167,12 @@ Partial Public Class DocumentRegistrationOverview
         frm.txtMsg.Text = "Bezig met vullen van de lijst. Een ogenblik geduld s.v.p..."
         frm.Show()
         ' Lets the progress form paint before the blocking query runs.
-        DoEvents()
+        PMmisc.DoEvents()
 
         If optAlleCategorieen.IsChecked Then
             If priv_sRememberRegistrantAlle <> "" Then
                 ' The check above uses PersoneelsId, but the filter value is the row's PersoonID.
-                strWhereClauseRegistrant = " AND (Registrant=" & CInt(GetValueFromSelectedRow(GetSelectedDataRowFromCombo(cmbRegistrantAlle), "PersoonID")) & ")"
+                strWhereClauseRegistrant = " AND (Registrant=" & CInt(PMmisc.GetValueFromSelectedRow(PMmisc.GetSelectedDataRowFromCombo(cmbRegistrantAlle), "PersoonID")) & ")"
             End If
         Else
             If optPostIn.IsChecked = True Then
@@ -180,7 +180,7 @@ Partial Public Class DocumentRegistrationOverview
                 strWhereClauseCategorie = " AND (PostNrIn Is Not Null)"
 
                 'ontvanger
-                Dim sOntvanger As String = GetValueFromSelectedRow(GetSelectedDataRowFromCombo(cmbOntvangerPostIn), "PersoneelsID").ToString
+                Dim sOntvanger As String = PMmisc.GetValueFromSelectedRow(PMmisc.GetSelectedDataRowFromCombo(cmbOntvangerPostIn), "PersoneelsID").ToString
                 If sOntvanger <> "" Then
                     ' Quotes are doubled so the value stays inside the SQL string literal.
                     strWhereClauseOntvangerPostIn = " AND (PostInBestemdVoor='" & sOntvanger.Replace("'", "''") & "')"
@@ -192,7 +192,7 @@ Partial Public Class DocumentRegistrationOverview
                 Try
                     ' If the value cannot be converted to Long, the Catch drops this filter and
                     ' the search goes on without it.
-                    Dim iAfzender As Long = GetValueFromSelectedRow(GetSelectedDataRowFromCombo(cmbVanPostIn), "RelatieID")
+                    Dim iAfzender As Long = PMmisc.GetValueFromSelectedRow(PMmisc.GetSelectedDataRowFromCombo(cmbVanPostIn), "RelatieID")
                     strWhereClauseAfzenderPostIn = " AND (PostInAfkomstigVanRelatieID=" & iAfzender & ")"
                 Catch ex As Exception
                     strWhereClauseAfzenderPostIn = ""
@@ -213,7 +213,7 @@ Partial Public Class DocumentRegistrationOverview
                 strWhereClauseCategorie = " AND (PostNrUit Is Not Null)"
 
                 'verzender
-                Dim sVerzender As String = GetValueFromSelectedRow(GetSelectedDataRowFromCombo(cmbVerzenderPostUit), "PersoneelsID").ToString
+                Dim sVerzender As String = PMmisc.GetValueFromSelectedRow(PMmisc.GetSelectedDataRowFromCombo(cmbVerzenderPostUit), "PersoneelsID").ToString
                 If sVerzender <> "" Then
                     strWhereClauseVerzenderPostuit = " AND (PostUitVerzondenDoorPersoneelsID='" & sVerzender.Replace("'", "''") & "')"
                 Else
@@ -222,7 +222,7 @@ Partial Public Class DocumentRegistrationOverview
 
                 'geadresseerd aan
                 Try
-                    Dim iAdressaat As Long = GetValueFromSelectedRow(GetSelectedDataRowFromCombo(cmbAanPostUit), "RelatieID")
+                    Dim iAdressaat As Long = PMmisc.GetValueFromSelectedRow(PMmisc.GetSelectedDataRowFromCombo(cmbAanPostUit), "RelatieID")
                     strWhereClauseGeadresseerdePostUit = " AND (PostUitVerzondenAanRelatieID=" & iAdressaat & ")"
                 Catch ex As Exception
                     strWhereClauseGeadresseerdePostUit = ""
@@ -239,7 +239,7 @@ Partial Public Class DocumentRegistrationOverview
             ElseIf optGekoppeldeRelatie.IsChecked Then
                 'gekoppelde relatie
                 Try
-                    Dim iRelation As Long = GetValueFromSelectedRow(GetSelectedDataRowFromCombo(cmbGekoppeldeRelatie), "RelatieID")
+                    Dim iRelation As Long = PMmisc.GetValueFromSelectedRow(PMmisc.GetSelectedDataRowFromCombo(cmbGekoppeldeRelatie), "RelatieID")
                     strWhereClauseGekoppeldeRelatie = " AND (tblDocs.Rel_id=" & iRelation & ")"
                 Catch ex As Exception
                     strWhereClauseGekoppeldeRelatie = ""
@@ -247,14 +247,14 @@ Partial Public Class DocumentRegistrationOverview
             ElseIf optGekoppeldeCP.IsChecked Then
                 'gekoppelde contactpersoon
                 Try
-                    Dim iCP As Long = GetValueFromSelectedRow(GetSelectedDataRowFromCombo(cmbCP), "CPID")
+                    Dim iCP As Long = PMmisc.GetValueFromSelectedRow(PMmisc.GetSelectedDataRowFromCombo(cmbCP), "CPID")
                     strWhereClauseGekoppeldeCP = " AND (tblDocs.GekoppeldeCPID=" & iCP & ")"
                 Catch ex As Exception
                     strWhereClauseGekoppeldeCP = ""
                 End Try
             ElseIf optGekoppeldeMailcode.IsChecked Then
                 'gekoppelde mailcode
-                Dim sMailcode As String = GetValueFromSelectedRow(GetSelectedDataRowFromCombo(cmbMailcode), "Mailcode").ToString
+                Dim sMailcode As String = PMmisc.GetValueFromSelectedRow(PMmisc.GetSelectedDataRowFromCombo(cmbMailcode), "Mailcode").ToString
                 If sMailcode <> "" Then
                     strWhereClauseGekoppeldeMailcode = " AND (tblDocs.GekoppeldeMailcode='" & sMailcode.Replace("'", "''") & "')"
                 Else
@@ -365,13 +365,13 @@ ExitSelectCommand:
 
     Private Sub SelectFileAndOpen()
 
-        Dim strOriginalPath = GetValueFromSelectedRow(GetSelectedDataRowFromListView(lvwOverzichtBestandsRegistraties), "DocumentPad").ToString
-        Dim strOriginalFilename = GetValueFromSelectedRow(GetSelectedDataRowFromListView(lvwOverzichtBestandsRegistraties), "DocumentNaam").ToString
+        Dim strOriginalPath = PMmisc.GetValueFromSelectedRow(PMmisc.GetSelectedDataRowFromListView(lvwOverzichtBestandsRegistraties), "DocumentPad").ToString
+        Dim strOriginalFilename = PMmisc.GetValueFromSelectedRow(PMmisc.GetSelectedDataRowFromListView(lvwOverzichtBestandsRegistraties), "DocumentNaam").ToString
         Dim iDocID As Integer = 0
 
         Try
             ' Without a readable Doc_id nothing is opened, not even the file path.
-            iDocID = GetValueFromSelectedRow(GetSelectedDataRowFromListView(lvwOverzichtBestandsRegistraties), "Doc_id")
+            iDocID = PMmisc.GetValueFromSelectedRow(PMmisc.GetSelectedDataRowFromListView(lvwOverzichtBestandsRegistraties), "Doc_id")
         Catch ex As Exception
             Exit Sub
         End Try
@@ -398,7 +398,7 @@ ExitSelectCommand:
         Try
             ' On failure iDocID stays 0; the lookup still runs with Doc_Id=0, but the check below
             ' stops it from opening anything.
-            iDocID = GetValueFromSelectedRow(GetSelectedDataRowFromListView(lvwOverzichtBestandsRegistraties), "Doc_id")
+            iDocID = PMmisc.GetValueFromSelectedRow(PMmisc.GetSelectedDataRowFromListView(lvwOverzichtBestandsRegistraties), "Doc_id")
         Catch ex As Exception
         End Try
 
@@ -416,7 +416,7 @@ ExitSelectCommand:
 
     Private Sub OpenLocatieInDossier(iRelatieID As Integer, sZoekcode As String, sBestandspad As String)
         Dim frmDV As New frmDossierview
-        app_iNumberOfOpenedWindows += 1
+        App.app_iNumberOfOpenedWindows += 1
 
         ' The header uses the company name looked up by RelatieID; the dossier itself gets only
         ' the zoekcode and path.

@@ -41,6 +41,11 @@ namespace Microsoft.Office.Interop.Excel
         xlThin = 2
     }
 
+    /// <summary>The class behind Application, which code may also create by this name.</summary>
+    public class ApplicationClass : Application
+    {
+    }
+
     [ProgId("Excel.Application")]
     public class Application
     {

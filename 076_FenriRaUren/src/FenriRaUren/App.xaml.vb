@@ -296,7 +296,7 @@ Partial Public Class App
 
         'msgbox = (geen module meegegeven)
         If (blnModule = False) Then
-            PMmisc.msgBoxError("De module kan niet worden gestart. Mogelijk probeert u de module buiten PM-Record om op te starten. Dit is niet toegestaan!", )
+            PMmisc.msgBoxError("De module kan niet worden gestart. Mogelijk probeert u de module buiten PM-Record om op te starten. Dit is niet toegestaan!", Nothing)
             ' Environment.Exit ends the process at once, so none of the later startup steps run.
             Environment.Exit(Environment.ExitCode)
         End If

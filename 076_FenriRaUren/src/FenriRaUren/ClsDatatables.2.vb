@@ -304,8 +304,8 @@ Partial Public Class ClsDatatables
         Dim sWerkcodeArtikelPrimaryKey As String = "Werkcode"
         Dim sWerkcodeArtikelSecondaryKey As String = "Artikelcode"
         ' If either choice is Niets, Nothing is returned with no message.
-        If oFRM.pub_enumRapportvoorkeurUrenArtikelenValue = ReportPreferenceWindow.RapportvoorkeurUrenArtikelen.Niets OrElse
-                oFRM.pub_enumRapportvoorkeurAantalOmzetValue = ReportPreferenceWindow.RapportvoorkeurAantalOmzet.Niets Then
+        If oFRM.pub_enumRapportvoorkeurUrenArtikelenValue = ReportPreferenceWindow.RapportvoorkeurUrenArtikelen.None OrElse
+                oFRM.pub_enumRapportvoorkeurAantalOmzetValue = ReportPreferenceWindow.RapportvoorkeurAantalOmzet.None Then
             dt = Nothing
             Return dt
         Else

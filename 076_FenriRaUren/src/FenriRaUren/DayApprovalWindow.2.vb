@@ -30,10 +30,6 @@ Partial Public Class DayApprovalWindow
 
     Friend WithEvents lvwDagStatussen As SortableWPFGridView.SortableListView
     Friend WithEvents chkTab1ToonWeekendJN As CheckBox
-    Friend WithEvents lvwDagen As SortableWPFGridView.SortableListView
-    Friend WithEvents FromDatePicker As BRANODEX.DatePicker
-    Friend WithEvents ToDatePicker As BRANODEX.DatePicker
-    Friend WithEvents txtAccorderingDagInfo As TextBlock
 
 #End Region 'Declaraties
 
@@ -289,7 +285,7 @@ Partial Public Class DayApprovalWindow
     End Sub
 
     ''' <summary>
-    ''' The list reloads only when the start date changes. ToDatePicker has no change handler.
+    ''' The list reloads when either date changes: both pickers call this handler.
     ''' </summary>
     Private Sub dpVan_SelectedDateChanged(sender As Object, e As SelectionChangedEventArgs)
         VulDagLijst()

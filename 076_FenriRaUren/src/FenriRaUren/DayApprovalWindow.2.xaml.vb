@@ -17,7 +17,6 @@ Partial Public Class DayApprovalWindow
 
     Private _approvalTable As DataTable
 
-    Friend WithEvents MainTabs As TabControl
 
 #Region "Tab 2"
 

@@ -7,9 +7,7 @@ Partial Public Class DayApprovalWindow
     Public PMdtAfdelingenDagaccorderingen As DataTable
     Private PMdtDagStatussenTab2 As DataTable
 
-    Friend WithEvents lvwDagStatus As Global.SortableWPFGridView.SortableListView
     Friend WithEvents chkTab2ToonWeekendJN As Global.System.Windows.Controls.CheckBox
-    Friend WithEvents chkToonAlleMedewerkersJN As Global.System.Windows.Controls.CheckBox
 
     Private Sub chkTab2ToonWeekendJN_Click(sender As Object, e As RoutedEventArgs)
 

@@ -20,11 +20,11 @@ Partial Public Class TimeRegistrationWindow
                 If priv_RegistratieTypeValue = RegistratieType.ArtikelRegel Then
                     GetGeselecteerdeArtikelPrijzen()
                 Else
-                    If CBool(GetValueFromSelectedRow(GetSelectedDataRowFromCombo(cmbKlant), "IsWerkcodeTariefDefault")) = True Then
+                    If CBool(PMmisc.GetValueFromSelectedRow(PMmisc.GetSelectedDataRowFromCombo(cmbKlant), "IsWerkcodeTariefDefault")) = True Then
                         chkTariefWerkcode.IsChecked = True
                         GetWerkcodesOfArtikelen()
                         'met het geselecteerde tariefcode key uit de tbl het juiste drukken
-                        SelecteerJuisteTariefcode(_database, _
+                        PMDTfiller.SelecteerJuisteTariefcode(_database, _
                                                   cmbKlant, _
                                                   cmbWerkcode, _
                                                   cmbTariefcode, _
@@ -40,7 +40,7 @@ Partial Public Class TimeRegistrationWindow
                         chkTariefPersoneel.IsChecked = True
                         GetWerkcodesOfArtikelen()
                         'met het geselecteerde tariefcode key uit de tbl het juiste drukken
-                        SelecteerJuisteTariefcode(_database, _
+                        PMDTfiller.SelecteerJuisteTariefcode(_database, _
                                                   cmbKlant, _
                                                   cmbWerkcode, _
                                                   cmbTariefcode, _
@@ -66,7 +66,7 @@ Partial Public Class TimeRegistrationWindow
                     ' Existing line: the stored rate code is read from the row selected in
                     ' lvwUren. If no row is selected the conversion throws, and the outer Catch
                     ' ends the handler without filling the company name, entity or appointment.
-                    Dim lID As Long = CLng(GetValueFromSelectedRow(GetSelectedDataRowFromListView(lvwUren), "ID"))
+                    Dim lID As Long = CLng(PMmisc.GetValueFromSelectedRow(PMmisc.GetSelectedDataRowFromListView(lvwUren), "ID"))
                     Dim sTariefcodeID As String = ""
                     Dim dr As DataRow()
                     dr = PMdturen.Select("ID=" & lID)
@@ -87,7 +87,7 @@ Partial Public Class TimeRegistrationWindow
 
                     'met het geselecteerde tariefcode key uit de tbl het juiste drukken
                     If chkTariefWerkcode.IsChecked = True Then
-                        SelecteerJuisteTariefcode(_database, _
+                        PMDTfiller.SelecteerJuisteTariefcode(_database, _
                                                   cmbKlant, _
                                                   cmbWerkcode, _
                                                   cmbTariefcode, _
@@ -100,7 +100,7 @@ Partial Public Class TimeRegistrationWindow
                                                   "Werkcode", _
                                                   sTariefcodeID)
                     ElseIf chkTariefPersoneel.IsChecked = True Then
-                        SelecteerJuisteTariefcode(_database, _
+                        PMDTfiller.SelecteerJuisteTariefcode(_database, _
                                                   cmbKlant, _
                                                   cmbWerkcode, _
                                                   cmbTariefcode, _
@@ -115,7 +115,7 @@ Partial Public Class TimeRegistrationWindow
                     Else
                         ' With neither the work code nor the person option checked, the line uses
                         ' its own rate ("Eigen").
-                        SelecteerJuisteTariefcode(_database, _
+                        PMDTfiller.SelecteerJuisteTariefcode(_database, _
                                                   cmbKlant, _
                                                   cmbWerkcode, _
                                                   cmbTariefcode, _
@@ -132,7 +132,7 @@ Partial Public Class TimeRegistrationWindow
             End If
 
             'Vullen van de bedrijfsnaam van de klant
-            sEmailKlant = GetValueFromSelectedRow(GetSelectedDataRowFromCombo(cmbKlant), "BedrijfsNaam")
+            sEmailKlant = PMmisc.GetValueFromSelectedRow(PMmisc.GetSelectedDataRowFromCombo(cmbKlant), "BedrijfsNaam")
             ' A Nothing value from the row also lands in the Else, so the text box gets "" rather
             ' than Nothing.
             If sEmailKlant <> "" Then
@@ -144,7 +144,7 @@ Partial Public Class TimeRegistrationWindow
             'Een koppeling naar de entiteit van deze klant
             If priv_bDefaultEntiteit_is_KlantJN = True Then
                 Dim iRelatieId As Integer
-                iRelatieId = CInt(GetValueFromSelectedRow(GetSelectedDataRowFromCombo(cmbKlant), "RelatieID"))
+                iRelatieId = CInt(PMmisc.GetValueFromSelectedRow(PMmisc.GetSelectedDataRowFromCombo(cmbKlant), "RelatieID"))
                 Dim iEntiteitId As Integer = CInt(_database.GetValue("Entiteit", "tblNAW", "RelatieID=" & iRelatieId))
                 ' 0 means the client has no linked entity, and the current choice is left alone. A
                 ' Nothing SelectedValue converts to 0, so any linked entity is then selected.
@@ -176,7 +176,7 @@ Partial Public Class TimeRegistrationWindow
         Dim sEmailEntiteit As String
 
         'Vullen van de omschrijving van de Entiteit
-        sEmailEntiteit = GetValueFromSelectedRow(GetSelectedDataRowFromCombo(cmbEntiteit), "Entiteit")
+        sEmailEntiteit = PMmisc.GetValueFromSelectedRow(PMmisc.GetSelectedDataRowFromCombo(cmbEntiteit), "Entiteit")
         If sEmailEntiteit <> "" Then
             txtEntiteitOmschrijving.Text = sEmailEntiteit
         Else
@@ -225,7 +225,7 @@ Partial Public Class TimeRegistrationWindow
         'niet geselecteerd, dus een ander formulier openen
         If priv_RegistratieTypeValue = RegistratieType.UrenDirectRegel Then
             ' Only direct hour lines pass the chosen date and whether work code validity applies.
-            Dim sGeselecteerdeDatum As String = sGetQueryDatumString(priv_dGekozenDatum)
+            Dim sGeselecteerdeDatum As String = PMfuncties.sGetQueryDatumString(priv_dGekozenDatum)
             KiesData.pub_sGeselecteerdeDatum = sGeselecteerdeDatum
             KiesData.pub_bDirect = True
             If chkTariefWerkcode.IsChecked = True Then
@@ -253,7 +253,7 @@ Partial Public Class TimeRegistrationWindow
 
     Private Sub cmbWerkcode_MouseMove(ByVal sender As System.Object, ByVal e As System.Windows.Input.MouseEventArgs)
         Dim sOmschrijving As String
-        sOmschrijving = GetValueFromSelectedRow(GetSelectedDataRowFromCombo(cmbWerkcode), "Omschrijving")
+        sOmschrijving = PMmisc.GetValueFromSelectedRow(PMmisc.GetSelectedDataRowFromCombo(cmbWerkcode), "Omschrijving")
 
         ' The tooltip is rebuilt on every mouse move, so it follows the current selection.
         cmbWerkcode.ToolTip = "Omschrijving: '" & sOmschrijving & "'"
@@ -267,7 +267,7 @@ Partial Public Class TimeRegistrationWindow
             ' changes.
             If Not chkTariefEigen.IsChecked.GetValueOrDefault() Then
                 If chkTariefWerkcode.IsChecked = True Then
-                    SelecteerJuisteTariefcode(_database, _
+                    PMDTfiller.SelecteerJuisteTariefcode(_database, _
                                               cmbKlant, _
                                               cmbWerkcode, _
                                               cmbTariefcode, _
@@ -280,7 +280,7 @@ Partial Public Class TimeRegistrationWindow
                                               "Werkcode", _
                                               "")
                 Else
-                    SelecteerJuisteTariefcode(_database, _
+                    PMDTfiller.SelecteerJuisteTariefcode(_database, _
                                               cmbKlant, _
                                               cmbWerkcode, _
                                               cmbTariefcode, _
@@ -296,7 +296,7 @@ Partial Public Class TimeRegistrationWindow
             End If
 
             Try
-                Dim decTempTariefcode As Decimal = CDec(GetValueFromSelectedRow(GetSelectedDataRowFromCombo(cmbTariefcode), "Uurtarief"))
+                Dim decTempTariefcode As Decimal = CDec(PMmisc.GetValueFromSelectedRow(PMmisc.GetSelectedDataRowFromCombo(cmbTariefcode), "Uurtarief"))
                 ' Empty or non-numeric hours, or a missing Uurtarief, clear the amount instead of
                 ' leaving an old one.
                 BerekenBedrag(CDec(txtUren.Text), decTempTariefcode, False)
@@ -313,7 +313,7 @@ Partial Public Class TimeRegistrationWindow
 
         ConfigureerSubsKnop(True)
         Dim sOmschrijving As String
-        sOmschrijving = GetValueFromSelectedRow(GetSelectedDataRowFromCombo(cmbWerkcode), "Omschrijving")
+        sOmschrijving = PMmisc.GetValueFromSelectedRow(PMmisc.GetSelectedDataRowFromCombo(cmbWerkcode), "Omschrijving")
         If sOmschrijving <> "" Then
             txtWerkcodeOmschrijving.Text = sOmschrijving
         Else
@@ -357,7 +357,7 @@ Partial Public Class TimeRegistrationWindow
     Private Sub cmbTariefcode_MouseMove(ByVal sender As System.Object, ByVal e As System.Windows.Input.MouseEventArgs)
         ' The rate tooltip is shown only when rates may be visible.
         If App.IsTarievenZichtbaarAllowed Then
-            Dim sUurtarief As String = GetValueFromSelectedRow(GetSelectedDataRowFromCombo(cmbTariefcode), "UurtariefDecimaal")
+            Dim sUurtarief As String = PMmisc.GetValueFromSelectedRow(PMmisc.GetSelectedDataRowFromCombo(cmbTariefcode), "UurtariefDecimaal")
 
             Try
                 cmbTariefcode.ToolTip = "Uurtarief = " & sUurtarief
@@ -369,7 +369,7 @@ Partial Public Class TimeRegistrationWindow
     Private Sub cmbTariefcode_SelectionChanged(ByVal sender As System.Object, ByVal e As System.Windows.Controls.SelectionChangedEventArgs)
         'tariefcode gekozen, maak een bedrag met Decimalen
         Try
-            Dim decTempTariefcode As Decimal = CDec(GetValueFromSelectedRow(GetSelectedDataRowFromCombo(cmbTariefcode), "Uurtarief"))
+            Dim decTempTariefcode As Decimal = CDec(PMmisc.GetValueFromSelectedRow(PMmisc.GetSelectedDataRowFromCombo(cmbTariefcode), "Uurtarief"))
             ' Hours are rounded to two decimals through a formatted string in the current culture,
             ' e.g. 1.333 becomes 1.33. cmbWerkcode_SelectionChanged passes txtUren unrounded.
             ' Empty or non-numeric hours throw, and no amount is set.
@@ -382,7 +382,7 @@ Partial Public Class TimeRegistrationWindow
     Private Sub cmbArtikelPrijs_SelectionChanged(ByVal sender As System.Object, ByVal e As System.Windows.Controls.SelectionChangedEventArgs)
         'Prijs gekozen, maak een bedrag met Decimalen
         Try
-            Dim decEenheidsPrijs As Decimal = CDec(GetValueFromSelectedRow(GetSelectedDataRowFromCombo(cmbArtikelPrijs), "Eenheidsprijs"))
+            Dim decEenheidsPrijs As Decimal = CDec(PMmisc.GetValueFromSelectedRow(PMmisc.GetSelectedDataRowFromCombo(cmbArtikelPrijs), "Eenheidsprijs"))
             Dim decUren As Decimal = CDec(String.Format("{0:#0.00}", Convert.ToDouble(txtUren.Text)))
             ' True marks an article unit price; the hourly rate handlers pass False.
             BerekenBedrag(decUren, decEenheidsPrijs, True)
@@ -391,7 +391,7 @@ Partial Public Class TimeRegistrationWindow
         End Try
     End Sub
     Private Sub chkTariefWerkcode_Click(ByVal sender As System.Object, ByVal e As System.Windows.RoutedEventArgs)
-        Dim sWerkcode As String = GetValueFromSelectedRow(GetSelectedDataRowFromCombo(cmbWerkcode), "Werkcode")
+        Dim sWerkcode As String = PMmisc.GetValueFromSelectedRow(PMmisc.GetSelectedDataRowFromCombo(cmbWerkcode), "Werkcode")
 
         GetWerkcodesOfArtikelen()
 
@@ -409,7 +409,7 @@ Partial Public Class TimeRegistrationWindow
                 'LET OP!!!
                 'Deze routine wordt ook tijdens zoeken aangeroepen, geen messagebox plaatsen!
 
-                SelecteerJuisteTariefcode(_database, _
+                PMDTfiller.SelecteerJuisteTariefcode(_database, _
                                                   cmbKlant, _
                                                   cmbWerkcode, _
                                                   cmbTariefcode, _
@@ -436,7 +436,7 @@ Partial Public Class TimeRegistrationWindow
                     Dim decTempTariefcode As Decimal = Nothing
 
                     Try
-                        decTempTariefcode = CDec(GetValueFromSelectedRow(GetSelectedDataRowFromCombo(cmbTariefcode), "Uurtarief"))
+                        decTempTariefcode = CDec(PMmisc.GetValueFromSelectedRow(PMmisc.GetSelectedDataRowFromCombo(cmbTariefcode), "Uurtarief"))
                     Catch ex As Exception
                     End Try
 
@@ -485,7 +485,7 @@ Partial Public Class TimeRegistrationWindow
     End Sub
     Private Sub txtColExtraOmschrijving_LostFocus(ByVal sender As Object, ByVal e As System.Windows.RoutedEventArgs)
         ' Reads from the selected row, which the GotFocus handler set to this row.
-        Dim sText As String = GetValueFromSelectedRow(GetSelectedDataRowFromListView(lvwUren), "ExtraOmschrijving").ToString
+        Dim sText As String = PMmisc.GetValueFromSelectedRow(PMmisc.GetSelectedDataRowFromListView(lvwUren), "ExtraOmschrijving").ToString
         txtExtraOmschrijving.Text = sText
         txtExtraOmschrijvingInPopUp.Text = sText
     End Sub
@@ -534,7 +534,7 @@ Partial Public Class TimeRegistrationWindow
     End Sub
 
     Private Sub chkAangevinkt_Click(ByVal sender As Object, ByVal e As System.Windows.RoutedEventArgs)
-        Dim sProviderID As String = GetValueFromSelectedRow(GetSelectedDataRowFromListView(lvwAfsprakenVandaag), "AfspraakID").ToString
+        Dim sProviderID As String = PMmisc.GetValueFromSelectedRow(PMmisc.GetSelectedDataRowFromListView(lvwAfsprakenVandaag), "AfspraakID").ToString
 
         ' Works like a radio group: only the row whose AfspraakID matches the selected appointment
         ' is flagged, and every other row is cleared.

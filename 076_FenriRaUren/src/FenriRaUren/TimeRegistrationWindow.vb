@@ -156,7 +156,7 @@ Partial Public Class TimeRegistrationWindow
         Dim Afgekeurd As Boolean = False
         ' If GeblokkeerdJN cannot be read or converted, the line is treated as not blocked.
         Try
-            Afgekeurd = CBool(GetValueFromSelectedRow(GetSelectedDataRowFromListView(lvwUren), "GeblokkeerdJN"))
+            Afgekeurd = CBool(PMmisc.GetValueFromSelectedRow(PMmisc.GetSelectedDataRowFromListView(lvwUren), "GeblokkeerdJN"))
         Catch ex As Exception
             Afgekeurd = False
         End Try
@@ -165,9 +165,9 @@ Partial Public Class TimeRegistrationWindow
             Afgekeurd = False
         End If
         Try
-            Dim iID As Long = CLng(GetValueFromSelectedRow(GetSelectedDataRowFromListView(lvwUren), "ID"))
-            Dim iMainOrSubOrRegular As Integer = CInt(GetValueFromSelectedRow(GetSelectedDataRowFromListView(lvwUren), "MainOrSubOrRegular"))
-            Dim sStatus As String = GetValueFromSelectedRow(GetSelectedDataRowFromListView(lvwUren), "Status").ToString
+            Dim iID As Long = CLng(PMmisc.GetValueFromSelectedRow(PMmisc.GetSelectedDataRowFromListView(lvwUren), "ID"))
+            Dim iMainOrSubOrRegular As Integer = CInt(PMmisc.GetValueFromSelectedRow(PMmisc.GetSelectedDataRowFromListView(lvwUren), "MainOrSubOrRegular"))
+            Dim sStatus As String = PMmisc.GetValueFromSelectedRow(PMmisc.GetSelectedDataRowFromListView(lvwUren), "Status").ToString
             Dim bIsHoofdOfSubregistratie As Boolean = False
 
             ' Only MainOrSubOrRegular 1 and 4 count as main or sub registration. These lines later
@@ -225,7 +225,7 @@ Partial Public Class TimeRegistrationWindow
             Wachtscherm.txtMsg.Text = "Bezig met verzamelen van gegevens..."
             Wachtscherm.Show()
             ' DoEvents lets the wait screen draw before the loading work blocks the UI thread.
-            DoEvents()
+            PMmisc.DoEvents()
 
             ' This is cleared before the tooltip check below, so that check always sees False and
             ' depends only on the text.
@@ -260,10 +260,10 @@ Partial Public Class TimeRegistrationWindow
 
             ShowTariefcodesOfArtikelprijzen()
 
-            dpDatum.SelectedDate = CDate(GetValueFromSelectedRow(GetSelectedDataRowFromListView(lvwUren), "Datum"))
+            dpDatum.SelectedDate = CDate(PMmisc.GetValueFromSelectedRow(PMmisc.GetSelectedDataRowFromListView(lvwUren), "Datum"))
             dpDatum.IsEnabled = True
 
-            dAantal = Convert.ToDecimal(GetValueFromSelectedRow(GetSelectedDataRowFromListView(lvwUren), "Aantal"))
+            dAantal = Convert.ToDecimal(PMmisc.GetValueFromSelectedRow(PMmisc.GetSelectedDataRowFromListView(lvwUren), "Aantal"))
             ' The quantity is shown with two decimals, for example 1.5 becomes "1.50" and 0.25
             ' stays "0.25".
             txtUren.Text = String.Format("{0:#0.00}", dAantal)
@@ -276,10 +276,10 @@ Partial Public Class TimeRegistrationWindow
                 chkStuks.IsEnabled = False
 
                 GetWerkcodesOfArtikelen()
-                cmbWerkcode.SelectedValue = GetValueFromSelectedRow(GetSelectedDataRowFromListView(lvwUren), "WerkcodeID").ToString
+                cmbWerkcode.SelectedValue = PMmisc.GetValueFromSelectedRow(PMmisc.GetSelectedDataRowFromListView(lvwUren), "WerkcodeID").ToString
                 'Ophalen van gegevens voor de geselecteerde regel
-                If GetValueFromSelectedRow(GetSelectedDataRowFromListView(lvwUren), "EntiteitID").ToString <> "" Then
-                    cmbEntiteit.SelectedValue = CLng(GetValueFromSelectedRow(GetSelectedDataRowFromListView(lvwUren), "EntiteitID"))
+                If PMmisc.GetValueFromSelectedRow(PMmisc.GetSelectedDataRowFromListView(lvwUren), "EntiteitID").ToString <> "" Then
+                    cmbEntiteit.SelectedValue = CLng(PMmisc.GetValueFromSelectedRow(PMmisc.GetSelectedDataRowFromListView(lvwUren), "EntiteitID"))
                 Else
                     cmbEntiteit.SelectedValue = priv_iDefaultEntiteitMedewerker
                 End If
@@ -305,9 +305,9 @@ Partial Public Class TimeRegistrationWindow
                     End If
                 Next
                 GetWerkcodesOfArtikelen()
-                cmbWerkcode.SelectedValue = GetValueFromSelectedRow(GetSelectedDataRowFromListView(lvwUren), "WerkcodeID").ToString
-                cmbTariefcode.SelectedValue = GetValueFromSelectedRow(GetSelectedDataRowFromListView(lvwUren), "TariefcodeID").ToString
-                dPrijs = CDec(GetValueFromSelectedRow(GetSelectedDataRowFromListView(lvwUren), "Eenheidsprijs"))
+                cmbWerkcode.SelectedValue = PMmisc.GetValueFromSelectedRow(PMmisc.GetSelectedDataRowFromListView(lvwUren), "WerkcodeID").ToString
+                cmbTariefcode.SelectedValue = PMmisc.GetValueFromSelectedRow(PMmisc.GetSelectedDataRowFromListView(lvwUren), "TariefcodeID").ToString
+                dPrijs = CDec(PMmisc.GetValueFromSelectedRow(PMmisc.GetSelectedDataRowFromListView(lvwUren), "Eenheidsprijs"))
                 BerekenBedrag(dAantal, dPrijs, False)
 
             ElseIf priv_RegistratieTypeValue = RegistratieType.ArtikelRegel Then
@@ -316,18 +316,18 @@ Partial Public Class TimeRegistrationWindow
                 chkStuks.IsEnabled = True
 
                 GetWerkcodesOfArtikelen()
-                cmbWerkcode.SelectedValue = GetValueFromSelectedRow(GetSelectedDataRowFromListView(lvwUren), "ArtikelCode").ToString
-                Dim dPrijs As Decimal = CDec(GetValueFromSelectedRow(GetSelectedDataRowFromListView(lvwUren), "Eenheidsprijs"))
+                cmbWerkcode.SelectedValue = PMmisc.GetValueFromSelectedRow(PMmisc.GetSelectedDataRowFromListView(lvwUren), "ArtikelCode").ToString
+                Dim dPrijs As Decimal = CDec(PMmisc.GetValueFromSelectedRow(PMmisc.GetSelectedDataRowFromListView(lvwUren), "Eenheidsprijs"))
                 BerekenBedrag(CDec(txtUren.Text), dPrijs, True)
 
             End If
 
             If priv_RegistratieTypeValue = RegistratieType.UrenDirectRegel Or priv_RegistratieTypeValue = RegistratieType.ArtikelRegel Then
                 'Ophalen van gegevens voor de geselecteerde regel
-                cmbKlant.SelectedValue = CLng(GetValueFromSelectedRow(GetSelectedDataRowFromListView(lvwUren), "RelatieID"))
+                cmbKlant.SelectedValue = CLng(PMmisc.GetValueFromSelectedRow(PMmisc.GetSelectedDataRowFromListView(lvwUren), "RelatieID"))
 
-                If GetValueFromSelectedRow(GetSelectedDataRowFromListView(lvwUren), "EntiteitID").ToString <> "" Then
-                    cmbEntiteit.SelectedValue = CLng(GetValueFromSelectedRow(GetSelectedDataRowFromListView(lvwUren), "EntiteitID"))
+                If PMmisc.GetValueFromSelectedRow(PMmisc.GetSelectedDataRowFromListView(lvwUren), "EntiteitID").ToString <> "" Then
+                    cmbEntiteit.SelectedValue = CLng(PMmisc.GetValueFromSelectedRow(PMmisc.GetSelectedDataRowFromListView(lvwUren), "EntiteitID"))
                 Else
                     If priv_bDefaultEntiteit_is_KlantJN = False Then
                         cmbEntiteit.SelectedValue = priv_iDefaultEntiteitMedewerker
@@ -338,13 +338,13 @@ Partial Public Class TimeRegistrationWindow
                     End If
                 End If
 
-                cmbJaarcode.Text = GetValueFromSelectedRow(GetSelectedDataRowFromListView(lvwUren), "Jaarcode").ToString
+                cmbJaarcode.Text = PMmisc.GetValueFromSelectedRow(PMmisc.GetSelectedDataRowFromListView(lvwUren), "Jaarcode").ToString
                 If priv_bIsUItgeslotenVanAfspraak = False Then
                     ' A missing or non-numeric AfspraakID makes CInt throw. The Catch is the path
                     ' for a line without an appointment.
                     Try
                         'Deze registratie is afkomstig uit een afspraak
-                        priv_iAfspraakID = CInt(GetValueFromSelectedRow(GetSelectedDataRowFromListView(lvwUren), "AfspraakID"))
+                        priv_iAfspraakID = CInt(PMmisc.GetValueFromSelectedRow(PMmisc.GetSelectedDataRowFromListView(lvwUren), "AfspraakID"))
                         txtAfspraakID.Text = priv_iAfspraakID.ToString
                         expAfsprakenVandaag.Visibility = Windows.Visibility.Visible
                         GetAfspraakID("lvwUren_SelectionChanged")
@@ -371,8 +371,8 @@ Partial Public Class TimeRegistrationWindow
                 ' be converted leaves the fields unchanged.
                 If priv_bBeginEnEindtijdOPnemenJN Then
                     Try
-                        txtVan.Text = String.Format("{0:HH:mm}", Convert.ToDateTime(GetValueFromSelectedRow(GetSelectedDataRowFromListView(lvwUren), "Starttijd")))
-                        txtTot.Text = String.Format("{0:HH:mm}", Convert.ToDateTime(GetValueFromSelectedRow(GetSelectedDataRowFromListView(lvwUren), "Eindtijd")))
+                        txtVan.Text = String.Format("{0:HH:mm}", Convert.ToDateTime(PMmisc.GetValueFromSelectedRow(PMmisc.GetSelectedDataRowFromListView(lvwUren), "Starttijd")))
+                        txtTot.Text = String.Format("{0:HH:mm}", Convert.ToDateTime(PMmisc.GetValueFromSelectedRow(PMmisc.GetSelectedDataRowFromListView(lvwUren), "Eindtijd")))
                     Catch ex As Exception
 
                     End Try
@@ -380,7 +380,7 @@ Partial Public Class TimeRegistrationWindow
 
             End If
 
-            txtExtraOmschrijving.Text = GetValueFromSelectedRow(GetSelectedDataRowFromListView(lvwUren), "Toelichting").ToString
+            txtExtraOmschrijving.Text = PMmisc.GetValueFromSelectedRow(PMmisc.GetSelectedDataRowFromListView(lvwUren), "Toelichting").ToString
             If txtExtraOmschrijving.Text <> "" And priv_bNieuweRegel = False Then
                 txtExtraOmschrijving.ToolTip = "Voeg opmerkingen of commentaar toe en sla op als metagegeven" & Environment.NewLine & Environment.NewLine & "Dubbelklik om in te zoomen"
             Else
@@ -398,7 +398,7 @@ Partial Public Class TimeRegistrationWindow
 
             'Bij alle typen regels
             Try
-                Dim iMijnAfdeling As Integer = CInt(GetValueFromSelectedRow(GetSelectedDataRowFromListView(lvwUren), "AfdelingID"))
+                Dim iMijnAfdeling As Integer = CInt(PMmisc.GetValueFromSelectedRow(PMmisc.GetSelectedDataRowFromListView(lvwUren), "AfdelingID"))
                 cmbAfdelingFunctie.SelectedValue = iMijnAfdeling
 
                 'Eerst de ingevoegde rij verwijderen
@@ -416,7 +416,7 @@ Partial Public Class TimeRegistrationWindow
                 ' If the line's department is not in the valid list, a temporary row is added so
                 ' the combo can still show the stored department, marked as invalid for this date.
                 If PMdtAfdelingen.Select("AfdelingID=" & iMijnAfdeling & "").Length = 0 Then
-                    Dim iMijnFunctie As Integer = CInt(GetValueFromSelectedRow(GetSelectedDataRowFromListView(lvwUren), "FunctieID"))
+                    Dim iMijnFunctie As Integer = CInt(PMmisc.GetValueFromSelectedRow(PMmisc.GetSelectedDataRowFromListView(lvwUren), "FunctieID"))
                     Dim sThisAfdeling As String = CStr(_database.GetValue("Afdeling", "tblAfdelingen", "AfdelingID=" & iMijnAfdeling & ""))
                     Dim sThisFunctie As String = CStr(_database.GetValue("Omschrijving", "tblFuncties", "FunctieID=" & iMijnFunctie & ""))
                     Dim sThisBD As String = String.Format("{0:dd-MM-yyyy}", _database.GetValue("BeginDatum", "tblPersoneelEigenFuncties", "PersoonID=" & pub_iPersoonId & " AND AfdelingID=" & iMijnAfdeling & ""))
@@ -481,8 +481,8 @@ Partial Public Class TimeRegistrationWindow
     Private Sub SelecteerHoofdRegistratie()
         Dim iMainID As Long = 0
         Try
-            iMainID = CLng(GetValueFromSelectedRow(GetSelectedDataRowFromListView(lvwUren), "BasisregistratieID"))
-            SelectDataRowInListView(lvwUren, "ID", iMainID.ToString)
+            iMainID = CLng(PMmisc.GetValueFromSelectedRow(PMmisc.GetSelectedDataRowFromListView(lvwUren), "BasisregistratieID"))
+            PMmisc.SelectDataRowInListView(lvwUren, "ID", iMainID.ToString)
             ' If no row is selected after the search, SelectedIndex is -1 and the indexer throws.
             ' The Catch then skips the selection of sub registrations as well.
             lvwUren.ScrollIntoView(lvwUren.Items(lvwUren.SelectedIndex))

@@ -1,8 +1,6 @@
 Namespace FenriRaUren
-<Microsoft.VisualBasic.CompilerServices.DesignerGenerated()>
 Partial Public Class TimeRegistrationWindow
     Inherits System.Windows.Window
-    Implements System.Windows.Markup.IComponentConnector, System.Windows.Markup.IStyleConnector
 
 #Region " Variabelen "
 

@@ -20,6 +20,10 @@ Partial Public Class TimeRegistrationWindow
     ''' Kind of line being entered.
     ''' </summary>
     Private Enum RegistratieType
+        RegistratieType_Undefined
+        Uren
+        UrenWerkcode
+        UrenIndirecteRegelBool
         UrenIndirectRegel
         UrenDirectRegel
         ArtikelRegel

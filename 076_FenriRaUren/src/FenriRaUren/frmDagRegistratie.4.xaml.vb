@@ -35,19 +35,6 @@ Partial Public Class TimeRegistrationWindow
     Friend WithEvents popupToelichting As System.Windows.Controls.Primitives.Popup
     Friend WithEvents txtExtraOmschrijvingInPopUp As System.Windows.Controls.TextBox
 
-    ''' <summary>
-    ''' Set before LoadComponent, so repeated InitializeComponent calls load the XAML only once. If
-    ''' loading throws, the flag stays True and a later call will not retry.
-    ''' </summary>
-    Private _contentLoaded As Boolean
-
-    Public Sub InitializeComponent()
-        If Not _contentLoaded Then
-            _contentLoaded = True
-            Dim resourceLocater As New Uri("/FenriRaUren;component/forms/frmdagregistratie.xaml", UriKind.Relative)
-            System.Windows.Application.LoadComponent(Me, resourceLocater)
-        End If
-    End Sub
 
 End Class
 End Namespace

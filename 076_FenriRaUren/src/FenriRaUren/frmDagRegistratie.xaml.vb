@@ -50,12 +50,12 @@ Partial Public Class TimeRegistrationWindow
     Private PMlvwCustomizeColumns As New BRANODEX.clsCustomizeListViewColumnOrder
 
     'DATATABLES:
-    Private _dataTable As New Data.DataTable
-    Private PMdturen As New Data.DataTable
-    Private PMdtAfspraken As New Data.DataTable
-    Private PMdtTariefCodes As New Data.DataTable
-    Private PMdtArtikelenOfWerkcodes As New Data.DataTable
-    Private PMdtAfdelingen As New Data.DataTable
+    Private _dataTable As New System.Data.DataTable
+    Private PMdturen As New System.Data.DataTable
+    Private PMdtAfspraken As New System.Data.DataTable
+    Private PMdtTariefCodes As New System.Data.DataTable
+    Private PMdtArtikelenOfWerkcodes As New System.Data.DataTable
+    Private PMdtAfdelingen As New System.Data.DataTable
     '------------------------------
     'Overige:
     '------------------------------

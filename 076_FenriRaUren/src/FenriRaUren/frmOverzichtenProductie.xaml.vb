@@ -11,7 +11,6 @@ Imports BRANODEX.Configuration
 Imports System.Windows
 
 Namespace FenriRaUren
-<Microsoft.VisualBasic.CompilerServices.DesignerGenerated()>
 Partial Public Class ProductionOverviewWindow
     Inherits System.Windows.Window
 
@@ -96,111 +95,6 @@ Partial Public Class ProductionOverviewWindow
 #End Region
 
 #Region "Controls"
-    Friend WithEvents frmOverzichtenProductie As ProductionOverviewWindow
-    Friend WithEvents LayoutRoot As System.Windows.Controls.Grid
-    Friend WithEvents PopupFoto As System.Windows.Controls.Primitives.Popup
-    Friend WithEvents imgPhotoLarge As System.Windows.Controls.Image
-    Friend WithEvents dHeader As BRANODEX.CompositeControls.DialogHeader
-    Friend WithEvents cmbJaarVan As BRANODEX.Controls.FilteredComboBox
-    Friend WithEvents cmbWeekVan As BRANODEX.Controls.FilteredComboBox
-    Friend WithEvents cmbJaarTot As BRANODEX.Controls.FilteredComboBox
-    Friend WithEvents cmbWeekTot As BRANODEX.Controls.FilteredComboBox
-    Friend WithEvents cmbKlantVan As BRANODEX.Controls.FilteredComboBox
-    Friend WithEvents cmbKlantTot As BRANODEX.Controls.FilteredComboBox
-    Friend WithEvents cmbDeclarant As BRANODEX.Controls.FilteredComboBox
-    Friend WithEvents cmbEntiteit As BRANODEX.Controls.FilteredComboBox
-    Friend WithEvents cmbPersoonFilter As BRANODEX.Controls.FilteredComboBox
-    Friend WithEvents cmbVerslagjaarVan As BRANODEX.Controls.FilteredComboBox
-    Friend WithEvents cmbVerslagjaarTot As BRANODEX.Controls.FilteredComboBox
-    Friend WithEvents cmbAfspraak As BRANODEX.Controls.FilteredComboBox
-    Friend WithEvents cmbArtikelcodeVan As BRANODEX.Controls.FilteredComboBox
-    Friend WithEvents cmbArtikelcodeTot As BRANODEX.Controls.FilteredComboBox
-    Friend WithEvents cmbWerkcodeVan As BRANODEX.Controls.FilteredComboBox
-    Friend WithEvents cmbWerkcodeTot As BRANODEX.Controls.FilteredComboBox
-    Friend WithEvents cmbWerkcodeCategorie As BRANODEX.Controls.FilteredComboBox
-    Friend WithEvents lblKlantVan As System.Windows.Controls.TextBlock
-    Friend WithEvents lblKlantTot As System.Windows.Controls.TextBlock
-    Friend WithEvents lblKlantReeks As System.Windows.Controls.TextBlock
-    Friend WithEvents lblVerslagJaarReeks As System.Windows.Controls.TextBlock
-    Friend WithEvents lblVerslagJaarVan As System.Windows.Controls.TextBlock
-    Friend WithEvents lblVerslagJaarTot As System.Windows.Controls.TextBlock
-    Friend WithEvents lblDeclarant As System.Windows.Controls.TextBlock
-    Friend WithEvents lblMedewerker As System.Windows.Controls.TextBlock
-    Friend WithEvents lblAfspraakNr As System.Windows.Controls.TextBlock
-    Friend WithEvents lblEntiteit1 As System.Windows.Controls.TextBlock
-    Friend WithEvents lblWerkcodeReeks As System.Windows.Controls.TextBlock
-    Friend WithEvents lblWerkcodeVan As System.Windows.Controls.TextBlock
-    Friend WithEvents lblWerkcodeTot As System.Windows.Controls.TextBlock
-    Friend WithEvents lblWerkcodeCategorie As System.Windows.Controls.TextBlock
-    Friend WithEvents optArtikelcode As System.Windows.Controls.RadioButton
-    Friend WithEvents optWerkcode As System.Windows.Controls.RadioButton
-    Friend WithEvents optWerkcodeCategorie As System.Windows.Controls.RadioButton
-    Friend WithEvents chkZoekcode As System.Windows.Controls.RadioButton
-    Friend WithEvents chkKlantNr As System.Windows.Controls.RadioButton
-    Friend WithEvents lblArtikelcodereeks As System.Windows.Controls.TextBlock
-    Friend WithEvents lblWerkcodeVan_Copy As System.Windows.Controls.TextBlock
-    Friend WithEvents lblWerkcodeTot_Copy As System.Windows.Controls.TextBlock
-    Friend WithEvents chkIncludeSubsJN As System.Windows.Controls.CheckBox
-    Friend WithEvents txtInfoTekst_Copy As System.Windows.Controls.TextBlock
-    Friend WithEvents txtInfoTekst_Copy1 As System.Windows.Controls.TextBlock
-    Friend WithEvents txtInfoTekst_Copy2 As System.Windows.Controls.TextBlock
-    Friend WithEvents btnVorige As System.Windows.Controls.Button
-    Friend WithEvents btnVolgende As System.Windows.Controls.Button
-    Friend WithEvents txtWeekInfo_Copy As System.Windows.Controls.TextBlock
-    Friend WithEvents grdWeekVan As System.Windows.Controls.Grid
-    Friend WithEvents wrapWeekVan As System.Windows.Controls.WrapPanel
-    Friend WithEvents chkWeekVan1 As System.Windows.Controls.CheckBox
-    Friend WithEvents chkWeekVan2 As System.Windows.Controls.CheckBox
-    Friend WithEvents chkWeekVan3 As System.Windows.Controls.CheckBox
-    Friend WithEvents chkWeekVan4 As System.Windows.Controls.CheckBox
-    Friend WithEvents chkWeekVan5 As System.Windows.Controls.CheckBox
-    Friend WithEvents chkWeekVan6 As System.Windows.Controls.CheckBox
-    Friend WithEvents chkWeekVan7 As System.Windows.Controls.CheckBox
-    Friend WithEvents txtInfoTekst_Copy6 As System.Windows.Controls.TextBlock
-    Friend WithEvents txtInfoTekst_Copy7 As System.Windows.Controls.TextBlock
-    Friend WithEvents txtInfoTekst_Copy8 As System.Windows.Controls.TextBlock
-    Friend WithEvents btnVorigeTM As System.Windows.Controls.Button
-    Friend WithEvents btnVolgendeTM As System.Windows.Controls.Button
-    Friend WithEvents grdWeekTot As System.Windows.Controls.Grid
-    Friend WithEvents wrapWeekTot As System.Windows.Controls.WrapPanel
-    Friend WithEvents chkWeekTot1 As System.Windows.Controls.CheckBox
-    Friend WithEvents chkWeekTot2 As System.Windows.Controls.CheckBox
-    Friend WithEvents chkWeekTot3 As System.Windows.Controls.CheckBox
-    Friend WithEvents chkWeekTot4 As System.Windows.Controls.CheckBox
-    Friend WithEvents chkWeekTot5 As System.Windows.Controls.CheckBox
-    Friend WithEvents chkWeekTot6 As System.Windows.Controls.CheckBox
-    Friend WithEvents chkWeekTot7 As System.Windows.Controls.CheckBox
-    Friend WithEvents txtDatumVan As System.Windows.Controls.TextBlock
-    Friend WithEvents txtDatumTot As System.Windows.Controls.TextBlock
-    Friend WithEvents txtInfoTekst_Copy3 As System.Windows.Controls.TextBlock
-    Friend WithEvents lblEntiteit1_Copy3 As System.Windows.Controls.TextBlock
-    Friend WithEvents cmdStartDatum As System.Windows.Controls.Button
-    Friend WithEvents lblEntiteit1_Copy As System.Windows.Controls.TextBlock
-    Friend WithEvents cmdEindDatum As System.Windows.Controls.Button
-    Friend WithEvents lblEntiteit1_Copy1 As System.Windows.Controls.TextBlock
-    Friend WithEvents cmdStartDatumHuidigeWeek As System.Windows.Controls.Button
-    Friend WithEvents txtWeekInfo_Copy3 As System.Windows.Controls.TextBlock
-    Friend WithEvents cmdFilterResetten As System.Windows.Controls.Button
-    Friend WithEvents tvRapporten As System.Windows.Controls.TreeView
-    Friend WithEvents DKArtU2 As System.Windows.Controls.TreeViewItem
-    Friend WithEvents DKArtU2_2 As System.Windows.Controls.TreeViewItem
-    Friend WithEvents tvItem_WeekproductieXLIncTarief As System.Windows.Controls.TreeViewItem
-    Friend WithEvents tvItem_ArtikelenIncTarief As System.Windows.Controls.TreeViewItem
-    Friend WithEvents itemArtikelenSubwerkcodes As System.Windows.Controls.TreeViewItem
-    Friend WithEvents tvItem_ArtikelenSubwerkcodesIncTarief As System.Windows.Controls.TreeViewItem
-    Friend WithEvents tvItem_TotaaloverzichtProductieIncTarief As System.Windows.Controls.TreeViewItem
-    Friend WithEvents tvItem_GrafiekOmzet As System.Windows.Controls.TreeViewItem
-    Friend WithEvents itemUrenSubartikelen As System.Windows.Controls.TreeViewItem
-    Friend WithEvents tvItem_DagproductieIncTarief As System.Windows.Controls.TreeViewItem
-    Friend WithEvents cmdVerversen As System.Windows.Controls.Button
-    Friend WithEvents lblInfo As System.Windows.Controls.TextBlock
-    Friend WithEvents expParticulierOfOrganisatie As System.Windows.Controls.Expander
-    Friend WithEvents imgOrganisaties As System.Windows.Controls.Image
-    Friend WithEvents chkKlantenOrganisaties As System.Windows.Controls.CheckBox
-    Friend WithEvents chkKLantenParticulieren As System.Windows.Controls.CheckBox
-    Friend WithEvents imgParticulieren As System.Windows.Controls.Image
-    Friend WithEvents cmbAfdeling As BRANODEX.Controls.FilteredComboBox
-    Friend WithEvents lblAfdeling As System.Windows.Controls.TextBlock
 #End Region
 
 #Region "Constructor"

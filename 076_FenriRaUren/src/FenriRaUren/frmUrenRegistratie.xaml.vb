@@ -730,7 +730,7 @@ Partial Public Class UrenRegistratieWindow
                 End If
             End If
 
-            Me.PMdtUren = New Data.DataTable
+            Me.PMdtUren = New System.Data.DataTable
 
             If chkToonToelichtingen.IsChecked = False Then
                 PMdtUren = PMDTfiller.dtGetWeekoverzicht(PMdb, priv_dBeginDatumWeek, priv_dEindDatumWeek, priv_iJaar, priv_iHuidigeWeek, sWhere, False, False)

@@ -13,7 +13,7 @@ Imports PM_LorraLin.dsDeclaratie
 Imports BRANODEX.Services.dsDeclaratie
 Imports BRANODEX.CompositeControls.dsTimesheet.dtWaarden
 
-Namespace PM_LorraLin
+Namespace FenriRaUren
 Partial Public Class ClsDatatables
 
     'Text=WKU1

@@ -5,7 +5,7 @@ Imports PM_LorraLin.clsfunctions
 Imports PM_LorraLin.ClsDatatables
 
 
-Namespace PM_LorraLin
+Namespace FenriRaUren
 Partial Public Class ClsDatatables
 
     Public Function dtLINQGetDagoverzichtArtikelen_DKArt2(ByVal dt As DataTable) As DataTable

@@ -5,7 +5,7 @@ Imports System.Windows.Media.Animation
 Imports System.Windows.Threading
 Imports Microsoft.Reporting.WinForms
 
-Namespace PM_LorraLin
+Namespace FenriRaUren
 Partial Public Class DayApprovalWindow
     Inherits Window
 

@@ -10,22 +10,10 @@ Imports System.Windows.Controls
 Imports Microsoft.Reporting.WinForms
 Imports PM.Extensions
 
-Namespace PM_LorraLin
+Namespace FenriRaUren
 Partial Public Class ProductionOverviewWindow
     Inherits System.Windows.Window
 
-    ''' <summary>
-    ''' Staff of the current department head, matched on PersoneelsId when the employee list is
-    ''' filtered.
-    ''' </summary>
-    Public PMdtPersoneelProductieoverzichten As DataTable
-    Public pub_bAfdelingshoofdProductieoverzichten As Boolean
-    Friend WithEvents cmbPersoonFilter As BRANODEX.Controls.FilteredComboBox
-    Friend WithEvents cmbVerslagjaarVan As BRANODEX.Controls.FilteredComboBox
-    Friend WithEvents cmbVerslagjaarTot As BRANODEX.Controls.FilteredComboBox
-    Friend WithEvents cmbAfspraak As BRANODEX.Controls.FilteredComboBox
-    Friend WithEvents cmbArtikelcodeVan As BRANODEX.Controls.FilteredComboBox
-    Friend WithEvents cmbArtikelcodeTot As BRANODEX.Controls.FilteredComboBox
 
     Private Sub VulMedewerkerLijstje()
         Try

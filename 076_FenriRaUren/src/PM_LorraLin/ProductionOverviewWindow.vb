@@ -1,4 +1,4 @@
-Namespace PM_LorraLin
+Namespace FenriRaUren
 Partial Public Class ProductionOverviewWindow
     Inherits System.Windows.Window
 

@@ -1,19 +1,8 @@
-Namespace PM_LorraLin
+Namespace FenriRaUren
 Partial Public Class ProductionOverviewWindow
   Inherits System.Windows.Window
 
-  Private PMdb As BRANODEX.DataBase
-  Private ReadOnly PMFuncties As BRANODEX.Functies
-  Private _productionData As DataTable
-  Private priv_sqlWHEREperiode As String
-  Private priv_KlantenTypeValue As KlantenType
 
-  Friend WithEvents cmbKlantVan As BRANODEX.Controls.FilteredComboBox
-  Friend WithEvents cmbKlantTot As BRANODEX.Controls.FilteredComboBox
-  Friend WithEvents cmbDeclarant As BRANODEX.Controls.FilteredComboBox
-  Friend WithEvents cmbEntiteit As BRANODEX.Controls.FilteredComboBox
-  Friend WithEvents chkKlantenOrganisaties As System.Windows.Controls.CheckBox
-  Friend WithEvents chkKLantenParticulieren As System.Windows.Controls.CheckBox
 
 
   ''' <summary>

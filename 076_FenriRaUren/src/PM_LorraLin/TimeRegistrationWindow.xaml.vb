@@ -2,7 +2,7 @@ Imports System.Windows
 Imports System.Windows.Controls
 Imports System.Windows.Input
 
-Namespace PM_LorraLin
+Namespace FenriRaUren
 Partial Public Class TimeRegistrationWindow
     Inherits Window
 

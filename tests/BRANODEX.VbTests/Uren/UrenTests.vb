@@ -1,0 +1,241 @@
+Imports System.Globalization
+Imports System.IO
+Imports System.Text
+Imports System.Threading
+Imports Microsoft.Reporting.WinForms
+Imports Xunit
+
+Namespace Uren
+
+    ''' <summary>
+    ''' The hours program's steps that run without a window: the week overview, day registration, approvals, planning,
+    ''' the overviews and their reports, tariff recalculation, the appointment check, the work-code picker and the scripts.
+    ''' The program runs in the Dutch culture (App.SetCulture), so the tests do too.
+    ''' </summary>
+    Public Class UrenTests
+        Implements IDisposable
+
+        Private ReadOnly oud As CultureInfo = Thread.CurrentThread.CurrentCulture
+        Private ReadOnly f As New FenriRaUren.ClsDatatables
+
+        Public Sub New()
+            Thread.CurrentThread.CurrentCulture = New CultureInfo("nl-NL")
+        End Sub
+
+        Public Sub Dispose() Implements IDisposable.Dispose
+            Thread.CurrentThread.CurrentCulture = oud
+        End Sub
+
+        Private Shared Function Control(naam As String) As Object
+            Return Activator.CreateInstance(Type.GetType("System.Windows.Controls." & naam & ", PresentationFramework"))
+        End Function
+
+        <Fact>
+        Public Sub WeekoverzichtTeltUrenPerDagEnSoortZonderArtikelen()
+            Dim regels As DataTable = Venster.Tabel("Jaar:i Jaarcode:i Week:i UrenJN:s Zoekcode:s AfspraakID:i KlantNr:s BedrijfsNaam:s PersoonID:i PersoonIDSort:s PersoneelsID:s MedewerkerNaam:s WerkcodeID:s Categorie:s TariefcodeID:s ArtikelID:s Omschrijving:s Toelichting:s Afdeling:s Eenheidsprijs:m Dag:s Aantal:m Datum:d",
+                {2024, 2023, 10, "True", "JANSEN", 0, "100", "Jansen BV", 7, "007", "JDV", "Jan", "ADM", "Adm", "T1", "-", "Administratie", "", "-", 80D, "Monday", 2D, New Date(2024, 3, 4)},
+                {2024, 2023, 10, "True", "JANSEN", 0, "100", "Jansen BV", 7, "007", "JDV", "Jan", "ADM", "Adm", "T1", "-", "Administratie", "", "-", 80D, "Wednesday", 1.5D, New Date(2024, 3, 6)},
+                {2024, 0, 10, "True", "-", 0, "-", "-", 7, "007", "JDV", "Jan", "OVERLEG", "Intern", "", "-", "Overleg", "", "-", 0D, "Tuesday", 1D, New Date(2024, 3, 5)},
+                {2024, 0, 10, "False", "JANSEN", 0, "100", "Jansen BV", 7, "007", "JDV", "Jan", "-", "-", "", "KM", "Kilometers", "", "-", 0.23D, "Thursday", 30D, New Date(2024, 3, 7)})
+
+            Dim week As DataTable = f.dtLINQGetWeekoverzichtArtikelenEnUren(f.dtVulVirtualPMdtWeek(regels, False))
+            Dim adm As DataRow = week.Select("WerkcodeID='ADM'").Single()
+            Assert.Equal({2D, 0D, 1.5D, 3.5D}, {adm("MaAantal"), adm("DiAantal"), adm("WoAantal"), adm("TotaalAantal")})
+            Assert.Equal(30D, week.Select("ArtikelID='KM'").Single()("DoAantal"))
+
+            Dim totalen As DataTable = f.dtLINQGetWeekTotalenUrenDirectIndirect(week)
+            Assert.Equal(3.5D, totalen.Select("UrenTekst='Totaal directe uren'").Single()("TotaalAantal"))
+            Assert.Equal(1D, totalen.Select("UrenTekst='Totaal indirecte uren'").Single()("DiAantal"))
+            Assert.Equal(4.5D, f.dtLINQGetWeekTotalenUrenAlles(week).Rows(0)("TotaalAantal"))
+            Assert.Equal(202405, New Venster("FenriRaUren.UrenRegistratieWindow").Roep("MaakJaarWeekNummer", 2024, 5))
+        End Sub
+
+        <Fact>
+        Public Sub DagregistratieSchoontKloktijdenOpEnToontUrenEnOmzet()
+            Dim v As New Venster("FenriRaUren.TimeRegistrationWindow")
+            Dim tijd As Object = v.Zet("txtVan")
+            Dim schoon = Function(invoer As String) As String
+                             tijd.Text = invoer
+                             v.Roep("OpschonenInvoerTijd", tijd)
+                             Return tijd.Text
+                         End Function
+            Assert.Equal({"09:05", "14:30", "07:00", "00:00", "08:00"}, {schoon("9.5"), schoon("14-3o"), schoon("7"), schoon("25"), schoon("8:75")})
+
+            Dim uren As Object = Control("TextBlock")
+            uren.Text = "7,5"
+            Assert.Equal("7 uur, 30 minuten", v.Roep("CountDagUrenAnaloog", uren))
+
+            Dim bedrag As Object = v.Zet("lblBedrag")
+            v.Zet("priv_bNieuweRegel", True)
+            Venster.ZetApp("IsTarievenZichtbaarAllowed", False)
+            v.Roep("BerekenBedrag", 2.5D, 80D, False)
+            Assert.Equal("omzet vlgs huidige invoer: 2,50 x € 80,00 = € 200,00", bedrag.Text)
+            Assert.Equal(1, CInt(bedrag.Visibility)) ' hidden without the right to see rates
+            v.Roep("BerekenBedrag", 0D, 80D, False)
+            Assert.Equal("", bedrag.Text)
+        End Sub
+
+        <Fact>
+        Public Sub SubwerkcodesWordenToegevoegdBijgewerktEnVerwijderd()
+            Dim v As New Venster("FenriRaUren.TimeRegistrationWindow", "CREATE TABLE tblDagregistraties (ID INTEGER PRIMARY KEY, Datum DATETIME, BasisregistratieID INT, RelatieID INT, EntiteitID INT, ArtikelID INT, WerkcodeID TEXT, AfspraakID INT, Eenheidsprijs REAL, Bedrag REAL, Aantal REAL, AantalAfgeboekt REAL, PersoonID INT, AfdelingID INT, FunctieID INT)",
+                                 "INSERT INTO tblDagregistraties (ID, BasisregistratieID, WerkcodeID, Aantal, EntiteitID) VALUES (11, 10, 'KOPIE', 1, 1), (12, 10, 'POST', 1, 1)")
+            v.AlsInstelling()
+            v.KenKolommen("tblDagregistraties", "ID:int", "Datum:datetime", "BasisregistratieID:int", "RelatieID:int", "EntiteitID:int", "ArtikelID:int", "WerkcodeID:varchar", "AfspraakID:int",
+                          "Eenheidsprijs:float", "Bedrag:float", "Aantal:float", "AantalAfgeboekt:float", "PersoonID:int", "AfdelingID:int", "FunctieID:int")
+            v.Zet("_database", v.Db)
+            v.Zet("PMfuncties", New BRANODEX.Functies)
+            v.Zet("PMdtSubs", Venster.Tabel("DagregistratieID:i SubType:i SubsID:s Aantal:m", {0, 4, "SCAN", 2D}, {11, 4, "KOPIE", 3D}, {12, 4, "POST", 0D}, {0, 4, "LEEG", 0D}))
+
+            v.Roep("SchrijfSubsNaarDB", 10, New Date(2024, 3, 4), 5, 7, 2)
+
+            Dim rijen As New DataTable
+            v.Db.GetData("SELECT WerkcodeID, BasisregistratieID, Aantal, RelatieID, PersoonID, EntiteitID FROM tblDagregistraties ORDER BY WerkcodeID", rijen)
+            Assert.Equal({"KOPIE 10 3   2", "SCAN 10 2 5 7 2"}, rijen.Rows.Cast(Of DataRow).Select(Function(r) String.Join(" ", r.ItemArray)))
+        End Sub
+
+        <Fact>
+        Public Sub ManagerAccordeertDeWeekEnMedewerkerZijnDag()
+            Dim v As New Venster("FenriRaUren.DayApprovalWindow", "CREATE TABLE tblDagaccorderingen (ID INTEGER PRIMARY KEY, Datum DATETIME, PersoonID INT, DatumPersoon DATETIME, DatumManager DATETIME, ManagerID INT)")
+            v.AlsInstelling()
+            v.KenKolommen("tblDagaccorderingen", "Datum:datetime", "PersoonID:int", "DatumPersoon:datetime", "DatumManager:datetime", "ManagerID:int")
+            v.Zet("_database", v.Db)
+            v.Zet("PMFuncties", New BRANODEX.Functies)
+            v.Zet("priv_dBeginDatumWeek", New Date(2024, 3, 4))
+            v.Zet("priv_dEindDatumWeek", New Date(2024, 3, 10))
+            Venster.ZetApp("PersoonID", 3)
+
+            v.Roep("SchrijfNaarDB", 1, 7, False, True, Date.MinValue, Date.MinValue)
+            v.Roep("SchrijfNaarDB", 1, 8, True, True, New Date(2024, 3, 6), Date.MinValue)
+
+            Dim rijen As New DataTable
+            v.Db.GetData("SELECT PersoonID, Datum, DatumPersoon, DatumManager, ManagerID FROM tblDagaccorderingen ORDER BY PersoonID, Datum", rijen)
+            Dim week = rijen.Select("PersoonID=7")
+            Assert.Equal(Enumerable.Range(4, 7).Select(Function(d) New Date(2024, 3, d)), week.Select(Function(r) CDate(r("Datum")).Date))
+            Assert.All(week, Sub(r) Assert.True(CInt(r("ManagerID")) = 3 AndAlso Not IsDBNull(r("DatumManager")) AndAlso IsDBNull(r("DatumPersoon"))))
+            Dim dag As DataRow = rijen.Select("PersoonID=8").Single()
+            Assert.True(CDate(dag("Datum")).Date = New Date(2024, 3, 6) AndAlso Not IsDBNull(dag("DatumPersoon")) AndAlso IsDBNull(dag("ManagerID")))
+        End Sub
+
+        <Fact>
+        Public Sub PlanurenTonenUrenEnMinuten()
+            Dim v As New Venster("FenriRaUren.PlanHoursEditWindow")
+            Dim tekst As Object = Control("TextBlock")
+            Dim invoer As Object = Control("TextBox")
+            Dim analoog = Function(uren As Double, dag As String) As String
+                              invoer.Text = dag
+                              v.Roep("CountUrenAnaloog", tekst, If(dag Is Nothing, Nothing, invoer), uren)
+                              Return tekst.Text
+                          End Function
+            Assert.Equal({"7 u, 45 m", "-1 u, 30 m", "8 u, 0 m", "2 u, 59 m", "-"}, {analoog(7.75, Nothing), analoog(-1.5, Nothing), analoog(0, "8"), analoog(0, "2,99"), analoog(0, "x")})
+        End Sub
+
+        <Fact>
+        Public Sub KlantoverzichtMiddeltContracturenEnTeltTarief()
+            Dim uren As DataTable = Venster.Tabel("Type:s Jaar:i Week:i WeekSort:s Jaarcode:i Van:d TM:d WerkcodeID:s Omschrijving:s Zoekcode:s KlantNr:s BedrijfsNaam:s MedewerkerNaam:s PersoneelsID:s Ma:m Di:m Woe:m Don:m Vrij:m Zat:m Zo:m UrenDirectAantal:m UrenIndirectAantal:m UrenAantal:m Eenheidsprijs:m",
+                {"DirecteUren", 2024, 10, "202410", 2023, New Date(2024, 3, 4), New Date(2024, 3, 10), "ADM", "Adm", "JANSEN", "100", "Jansen BV", "Jan", "JDV", 8D, 8D, 8D, 8D, 8D, 0D, 0D, 2D, 0D, 2D, 50D},
+                {"DirecteUren", 2024, 10, "202410", 2023, New Date(2024, 3, 4), New Date(2024, 3, 10), "ADM", "Adm", "JANSEN", "100", "Jansen BV", "Jan", "JDV", 8D, 8D, 8D, 8D, 8D, 0D, 0D, 3D, 0D, 3D, 60.5D},
+                {"IndirecteUren", 2024, 10, "202410", DBNull.Value, New Date(2024, 3, 4), New Date(2024, 3, 10), "OVERLEG", "Overleg", "-", "-", "-", "Jan", "JDV", 8D, 8D, 8D, 8D, 8D, 0D, 0D, 0D, 4D, 4D, 0D})
+
+            Dim klant As DataRow = f.dtLINQGetWeekoverzichtUren_WKU1_WKU3_WKU4(uren).Rows.Cast(Of DataRow).Single()
+            Assert.Equal({"ADM", "40", "5", "281,5"}, {klant("Werkcode"), klant("ContractUren").ToString, klant("UrenDirect").ToString, klant("Tarief").ToString})
+            Dim indirect As DataRow = f.dtLINQGetWeekoverzichtUren_WPU5_WPU6(uren).Rows.Cast(Of DataRow).Single()
+            Assert.Equal({"OVERLEG", "4"}, {indirect("Werkcode"), indirect("UrenIndirect").ToString})
+        End Sub
+
+        <Theory>
+        <InlineData("FenriRaUren.rptUrenOptieK1", "dsUren_tblUrenOverzicht", "Jaar|Week|Zoekcode|Werkcode|ContractUren|Tarief")>
+        <InlineData("FenriRaUren.rptUrenPlanningVsUren", "dsUrenPlanning_tblVergelijkingPlanVsGerealiseerd", "Jaar|Week|PersoneelsID|UrenMa|PlanUrenMa")>
+        <InlineData("PM_LorraLin.rptDagstaatTijdlijnen", "dsUren_tblDagRegistratiesTijdlijnen", "Starttijd|Eindtijd|Uren|Zoekcode|Werkcode")>
+        Public Sub RapportToontDeRegelsEnDeSelectie(rapport As String, bron As String, kolommen As String)
+            Dim dt As New DataTable
+            For Each kolom As String In kolommen.Split("|"c)
+                dt.Columns.Add(kolom)
+            Next
+            dt.Rows.Add(dt.Columns.Cast(Of DataColumn).Select(Function(c) "w-" & c.ColumnName).ToArray())
+            Dim report As New LocalReport
+            report.LoadReportDefinition(GetType(FenriRaUren.App).Assembly.GetManifestResourceStream(rapport & ".rdlc"))
+            report.DataSources.Add(New ReportDataSource(bron, dt))
+            ' The parameters clsFuncties and clsMaakDagRapportTijdlijnen set.
+            report.SetParameters({New ReportParameter("Titel", "Uren"), New ReportParameter("Aanmaakdatum", "01-03-2024"),
+                                  New ReportParameter("UserID", "JDV"), New ReportParameter("CriteriaString", "- week 10")})
+
+            Dim tekst As String = Encoding.UTF8.GetString(report.Render("PDF", Nothing, Nothing, Nothing, Nothing, Nothing, Nothing))
+
+            Assert.All(kolommen.Split("|"c), Sub(k) Assert.Contains("w-" & k, tekst))
+            Assert.Contains("CriteriaString: - week 10", tekst)
+        End Sub
+
+        <Fact>
+        Public Sub HerberekeningKiestKlanttariefNaarVoorkeurPersoonOfWerkcode()
+            Dim v As New Venster("FenriRaUren.TariffRecalcWindow",
+                                 "CREATE TABLE tblKlantPersoneelstarieven (RelatieID INT, TariefgroepID INT, PersoneelslidID INT, WerkcodeID TEXT, TariefcodeID TEXT)",
+                                 "CREATE TABLE tblKlantWerkcodetarieven (RelatieID INT, TariefgroepID INT, PersoneelslidID INT, WerkcodeID TEXT, TariefcodeID TEXT)",
+                                 "CREATE TABLE Klanten (RelatieID INT, TariefgroepID INT)",
+                                 "INSERT INTO Klanten VALUES (5, 0), (6, 2)",
+                                 "INSERT INTO tblKlantPersoneelstarieven VALUES (5, NULL, 7, 'ADM', 'P-ADM'), (NULL, 2, 7, NULL, 'P-GROEP')",
+                                 "INSERT INTO tblKlantWerkcodetarieven VALUES (5, NULL, NULL, 'ADM', 'W-ADM'), (5, NULL, NULL, 'O''B', 'W-OB')")
+            v.Zet("PMdb", v.Db)
+            Dim code = Function(relatie As Integer, werkcode As String, voorkeur As String) CStr(v.Roep("GetJuisteTariefcode", relatie, werkcode, New Date(2024, 3, 4), 7, voorkeur))
+
+            Assert.Equal("P-ADM", code(5, "ADM", "Persoon"))
+            Assert.Equal("W-ADM", code(5, "ADM", "Werkcode"))
+            Assert.Equal("W-OB", code(5, "O'B", "Persoon"))
+            Assert.Equal("P-GROEP", code(6, "ADM", "Werkcode"))
+        End Sub
+
+        <Fact>
+        Public Sub AfspraakcontroleTeltDeOvereenkomendeAfspraakgegevens()
+            Dim v As New Venster("FenriRaUren.AppointmentControlWindow",
+                                 "CREATE TABLE tblFactuurafspraken (ID INT, Naam TEXT, IsArtikel INT, RelatieID INT, Jaarcode INT, Startdatum TEXT, Einddatum TEXT, EntiteitID INT)",
+                                 "CREATE TABLE tblFactuurafspraakregels (AfspraakID INT, PersoneelslidID INT, ArtikelID INT, WerkcodeID TEXT)",
+                                 "CREATE TABLE tblPersoneelEigen (PersoonID INT, PersoneelsId TEXT)", "CREATE TABLE tblArtikelen (ID INT, Code TEXT)", "CREATE TABLE tblEntiteiten (ID INT, Entiteit TEXT)",
+                                 "INSERT INTO tblFactuurafspraken VALUES (9, 'Jaarwerk', 0, 5, 2023, '1-1-2024', NULL, 1)",
+                                 "INSERT INTO tblFactuurafspraakregels VALUES (9, 7, 0, 'ADM')", "INSERT INTO tblPersoneelEigen VALUES (7, 'JDV')")
+            v.AlsInstelling()
+            v.Zet("PMdb", v.Db)
+            v.Zet("PMFuncties", New BRANODEX.Functies)
+            v.Zet("PMDTfiller", f)
+            Dim rijen As DataTable = Venster.Tabel("RelatieID:i FactuurAfspraakID:i PersoonID:i JaarcodeInReg:i WerkcodeInReg:s ArtikelID:i Datum:d MedewInAfspraak:s JaarcodeInAfspraak:s WerkcodeInAfspraak:s ArtikelcodeInAfspraak:s AantalMatches:i",
+                {5, 9, 7, 2023, "ADM", DBNull.Value, New Date(2024, 3, 4), "", "", "", "", 0},
+                {5, 9, 8, 2023, "ADM", DBNull.Value, New Date(2024, 3, 4), "", "", "", "", 0})
+
+            Dim passend As DataRow = v.Roep("drUpdateRow", rijen.Rows(0))
+            Assert.Equal({"JDV", "2023", "ADM", "3"}, {passend("MedewInAfspraak"), passend("JaarcodeInAfspraak"), passend("WerkcodeInAfspraak"), passend("AantalMatches").ToString})
+            Assert.Equal(0, CInt(CType(v.Roep("drUpdateRow", rijen.Rows(1)), DataRow)("AantalMatches")))
+        End Sub
+
+        <Fact>
+        Public Sub WerkcodekiezerToontActieveIndirecteWerkcodesEnZoektLetterlijk()
+            Dim v As New Venster("PM_LorraLin.WerkcodeSelectionWindow",
+                                 "CREATE TABLE tblWerkcodes (Werkcode TEXT, Omschrijving TEXT, WerkcodegroepID INT, ActiefJN INT, Indirect INT, Direct INT)",
+                                 "CREATE TABLE tblWerkcodeArtikelen (WerkcodeID TEXT)", "CREATE TABLE tblArtikelWerkcodes (WerkcodeID TEXT)", "CREATE TABLE tblWerkcodegroepen (ID INT, Naam TEXT)",
+                                 "INSERT INTO tblWerkcodes VALUES ('OVERLEG', 'Overleg 50%', 1, 1, 1, 0), ('OUD', 'Oud', 1, 0, 1, 0), ('ADM', 'Administratie', 1, 1, 0, 1), ('OPL', 'Opleiding', 1, 1, 1, 0), ('KM', 'Km', 1, 1, 1, 0)",
+                                 "INSERT INTO tblWerkcodeArtikelen VALUES ('OPL')", "INSERT INTO tblArtikelWerkcodes VALUES ('KM')", "INSERT INTO tblWerkcodegroepen VALUES (1, 'Intern')")
+            v.Zet("PMdb", v.Db)
+            v.Zet("PMDTfiller", f)
+            v.Zet("pub_sGeselecteerdeDatum", "4-3-2024")
+
+            v.Roep("VulDataTableWerkcodes")
+            Dim codes As DataTable = CType(v.W.GetType().GetField("PMdtWerkcodes", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(v.W), DataTable)
+            Assert.Equal({"OPL|2", "OVERLEG|1"}, codes.Rows.Cast(Of DataRow).Select(Function(r) r("Werkcode") & "|" & r("HasSubs")))
+            Dim zoek = Function(tekst As String) codes.Select("Omschrijving LIKE '%" & CStr(v.Roep("EscapeLikeValue", tekst)) & "%'").Length
+            Assert.Equal({1, 0, 2}, {zoek("50%"), zoek("5%"), zoek("O")})
+        End Sub
+
+        <Fact>
+        Public Sub ScriptGeeftFunctieperiodesZonderAfdelingDeAfdelingAlgemeen()
+            Dim v As New Venster("FenriRaUren.clsOnderhoud",
+                                 "CREATE TABLE tblAfdelingen (AfdelingID INTEGER PRIMARY KEY, Afdeling TEXT)", "CREATE TABLE tblPersoneelEigenFuncties (PersoonID INT, AfdelingID INT)",
+                                 "INSERT INTO tblAfdelingen (Afdeling) VALUES ('Verkoop')", "INSERT INTO tblPersoneelEigenFuncties VALUES (7, NULL), (8, 1), (9, NULL)")
+            v.Roep("AanpassenDB_v10_DefaultAfdelingOpvoeren", v.Db)
+            v.Roep("AanpassenDB_v10_DefaultAfdelingOpvoeren", v.Db)
+
+            Dim rijen As New DataTable
+            v.Db.GetData("SELECT PersoonID, Afdeling FROM tblPersoneelEigenFuncties f JOIN tblAfdelingen a ON a.AfdelingID = f.AfdelingID ORDER BY PersoonID", rijen)
+            Assert.Equal({"7 Algemeen", "8 Verkoop", "9 Algemeen"}, rijen.Rows.Cast(Of DataRow).Select(Function(r) r(0) & " " & r(1)))
+            Assert.Equal(2, v.Db.GetCount("tblAfdelingen"))
+        End Sub
+
+    End Class
+
+End Namespace
