@@ -124,6 +124,10 @@ Kies Nee of Annuleren als u op het huidige scherm wilt blijven.";
             LogoutPmOnlineCommand = new RelayCommand(execute => BRANODEX.Online.ApiAccess.Logout());
             NavigateKlantenBeheerCommand = new RelayCommand(execute => Navigate(typeof(KlantenBeheerViewModel)), canExecute => AuthorizationService.Current.HeeftToegang(AutorisatieObjectID.KlantenBeheer));
             NavigateRollenBeheerCommand = new RelayCommand(execute => Navigate(typeof(RollenBeheerViewModel)), canExecute => AuthorizationService.Current.HeeftToegang(AutorisatieObjectID.Systeembeheer));
+            // The parameter is the relation or person selected in a list of the screen.
+            NavigateRelatieCommand = new RelayCommand(param => NavigateRelatie(param as Relatie), param => param is Relatie);
+            NavigateRelatiekaartCommand = new RelayCommand(param => NavigateRelatiekaart(param as Relatie), param => param is Relatie);
+            NavigatePersoonCommand = new RelayCommand(param => NavigatePersoon(param as Persoon), param => param is Persoon);
             base.Activate();
             LoadToolBarMenuItems();
             _canRefresh = true;
@@ -181,6 +185,9 @@ Kies Nee of Annuleren als u op het huidige scherm wilt blijven.";
         public ICommand LogoutPmOnlineCommand { get; private set; }
         public ICommand NavigateKlantenBeheerCommand { get; protected set; }
         public ICommand NavigateRollenBeheerCommand { get; protected set; }
+        public ICommand NavigateRelatieCommand { get; private set; }
+        public ICommand NavigateRelatiekaartCommand { get; private set; }
+        public ICommand NavigatePersoonCommand { get; private set; }
 
         public ICommand ValidationErrorsCommand { get; private set; }
         public ICommand NavigatePortaalCommand { get; private set; }
