@@ -5,6 +5,8 @@ namespace System.Windows
 {
     public class Application
     {
+        public static Application Current { get; }
+        public Window MainWindow { get; set; }
     }
 }
 

@@ -22,7 +22,7 @@ Partial Public Class BalanceSheetNotesWindow
     Private Sub ImportRecordToelichtingenBalansWenv(bImportBalansvelden As Boolean, bImportWenvvelden As Boolean, Optional bLeegmakenBijGeenBedrag As Boolean = False)
         If pub_iRelatieID = 0 Then Exit Sub
 
-        Dim sSql As String = HaalSqlImportRecordToelichtingenBalansWenv(CInt(pub_iRelatieID))
+        Dim sSql As String = PMfuncties.HaalSqlImportRecordToelichtingenBalansWenv(CInt(pub_iRelatieID))
 
         Dim tempReader As OdbcDataReader = PMdb.GetReader(sSql)
 
@@ -418,7 +418,7 @@ Partial Public Class BalanceSheetNotesWindow
             bOnzekerheidContinuiteitIsJa = CBool(PMdb.GetValue("chkOnzekerheidContinuiteit", "tblPMReport", "RelatieID=" & pub_iRelatieID, False))
         Catch ex As Exception
         End Try
-        Dim sSql As String = HaalSqlImportRecordToelichtingenAlgemeen(CInt(pub_iRelatieID))
+        Dim sSql As String = PMfuncties.HaalSqlImportRecordToelichtingenAlgemeen(CInt(pub_iRelatieID))
         Dim tempReader As OdbcDataReader = PMdb.GetReader(sSql)
         '-------------------------------------------------
 
@@ -484,7 +484,7 @@ Partial Public Class BalanceSheetNotesWindow
 
         If pub_iRelatieID = 0 Then Exit Sub
 
-        Me.txtContingentLiabilitiesDisclosure.Text = HaalNibovOfStatutaireBepalingen(PMdb, CInt(pub_iRelatieID), False)
+        Me.txtContingentLiabilitiesDisclosure.Text = PMfuncties.HaalNibovOfStatutaireBepalingen(PMdb, CInt(pub_iRelatieID), False)
 
         ImportDeelnemingen()
     End Sub
@@ -496,7 +496,7 @@ Partial Public Class BalanceSheetNotesWindow
     Private Sub ImportDeelnemingen()
         If pub_iRelatieID = 0 Then Exit Sub
 
-        Dim sSql As String = HaalSqlImportDeelnemingen(CInt(pub_iRelatieID))
+        Dim sSql As String = PMfuncties.HaalSqlImportDeelnemingen(CInt(pub_iRelatieID))
         Dim dt As New DataTable
         PMdb.GetData(sSql, dt)
 

@@ -334,7 +334,7 @@ Partial Public Class BalanceSheetNotesWindow
                         'hier is dValue>=0!! (=negatieve subcode)
                         Try
                             dValue += PMacc.GetSaldo(iAdmID, iJaar, iPeriode, {str}, aTeAftrekkenSubcodes,
-                                                                    BRANODEX.Accountancy.RBE.rbeNone, bTordeLixGrondslagFiscaal, 0, iSoortTelling, True)
+                                                                    BRANODEX.Accountancy.RBE.Real, bTordeLixGrondslagFiscaal, 0, iSoortTelling, True)
                             ' Only these subcodes are summed with the mapped SoortTelling; all
                             ' others use SoortTelling.Geen. A listed subcode counts as having data
                             ' when the running total is non-zero, not when its own amount is, so
@@ -349,7 +349,7 @@ Partial Public Class BalanceSheetNotesWindow
                     Case Else
                         Try
                             dValue += PMacc.GetSaldo(iAdmID, iJaar, iPeriode, {str}, aTeAftrekkenSubcodes,
-                                                                    BRANODEX.Accountancy.RBE.rbeNone, bTordeLixGrondslagFiscaal, 0, BRANODEX.Accountancy.SoortTelling.Geen, True)
+                                                                    BRANODEX.Accountancy.RBE.Real, bTordeLixGrondslagFiscaal, 0, BRANODEX.Accountancy.SoortTelling.NVT, True)
                             ' Outside the listed subcodes, any call that does not throw counts as
                             ' data, even when it returns zero.
                             iTelSubCodesMetData += 1
@@ -372,8 +372,8 @@ Partial Public Class BalanceSheetNotesWindow
             Try
                 ' Without a SoortTelling all subcodes go in one call, and any failure gives an
                 ' empty field instead of 0.
-                dValue = PMacc.GetSaldo(iAdmID, iJaar, iPeriode, aTeTellenSubcodes, aTeAftrekkenSubcodes, BRANODEX.Accountancy.RBE.rbeNone,
-                                        bTordeLixGrondslagFiscaal, 0, BRANODEX.Accountancy.SoortTelling.Geen, False)
+                dValue = PMacc.GetSaldo(iAdmID, iJaar, iPeriode, aTeTellenSubcodes, aTeAftrekkenSubcodes, BRANODEX.Accountancy.RBE.Real,
+                                        bTordeLixGrondslagFiscaal, 0, BRANODEX.Accountancy.SoortTelling.NVT, False)
                 sValue = Format(dValue * iOmrekenfactor, "0")
             Catch ex As Accountancy.NoDataException
                 sValue = ""

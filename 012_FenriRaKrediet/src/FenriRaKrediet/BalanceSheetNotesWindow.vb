@@ -161,7 +161,7 @@ Partial Public Class BalanceSheetNotesWindow
     ''' <summary>
     ''' Hierin worden de grids opgeslagen die afsluitbaar/activeerbaar moeten worden (na invoeren eerste item). Er zijn 3 typen met verschillende waardes voor activerende listviews: 0 voor GetOtWFormEvaluationParameters/ OperationSpecification/ DividensHoofding, GetBalanceSheetEvaluationParameters en GetGeneralInformation, 1 voor listviews met bancairgebruik en 2 voor listviews met bancairoveig.
     ''' </summary>
-    Dim grdToEnable As List(Of System.Windows.Controls.Grid) = Nothing
+    Dim grdToEnable As System.Windows.Controls.Grid = Nothing
     ''' <summary>
     ''' Dit zijn titels die o.a. in de te plaatsen vraagtekens worden geplaatst.
     ''' </summary>
@@ -248,7 +248,6 @@ Partial Public Class BalanceSheetNotesWindow
 #End Region
 
 #Region "Properties"
-    Public Event PropertyChanged As System.ComponentModel.PropertyChangedEventHandler Implements System.ComponentModel.INotifyPropertyChanged.PropertyChanged
 
     Private _HasStatus500 As Boolean
     Public Property HasStatus500 As Boolean

@@ -3723,6 +3723,10 @@ Partial Public Class DataSetKredietrapportage2017
             Me.columnInterestRateReceivablesIndicator = New Global.System.Data.DataColumn("InterestRateReceivablesIndicator", GetType(Boolean), Nothing, Global.System.Data.MappingType.Element)
             MyBase.Columns.Add(Me.columnInterestRateReceivablesIndicator)
             Me.columnIsVorigePeriode.DefaultValue = CType(false,Boolean)
+            MyBase.Columns.Add(New Global.System.Data.DataColumn("NameCounterpartyReceivables", GetType(String), Nothing, Global.System.Data.MappingType.Element))
+            MyBase.Columns.Add(New Global.System.Data.DataColumn("RedemptionYearlyReceivables", GetType(String), Nothing, Global.System.Data.MappingType.Element) With {.DefaultValue = "0"})
+            MyBase.Columns.Add(New Global.System.Data.DataColumn("SubordinationReceivablesIndicator", GetType(Boolean), Nothing, Global.System.Data.MappingType.Element) With {.DefaultValue = False})
+            MyBase.Columns.Add(New Global.System.Data.DataColumn("SecurityReceivables", GetType(Boolean), Nothing, Global.System.Data.MappingType.Element) With {.DefaultValue = False})
         End Sub
 
         Public Function NewvirtualPMdtToelichtingBalansBancairVorderingenMeervoudigRow() As virtualPMdtToelichtingBalansBancairVorderingenMeervoudigRow
@@ -4065,6 +4069,7 @@ Partial Public Class DataSetKredietrapportage2017
             Me.columnOriginalMaturityInMonthsBorrowingArrangements.DefaultValue = CType("0",String)
             Me.columnNominalCreditLimit.DefaultValue = CType("0",String)
             Me.columnAdditionalCreditLimit.DefaultValue = CType("0",String)
+            MyBase.Columns.Add(New Global.System.Data.DataColumn("FamilyFriendsOthersSubordinatedLoansIndicator", GetType(Boolean), Nothing, Global.System.Data.MappingType.Element) With {.DefaultValue = False})
         End Sub
 
         Public Function NewvirtualPMdtToelichtingBalansBancairVerplichtingenMeervoudigRow() As virtualPMdtToelichtingBalansBancairVerplichtingenMeervoudigRow
@@ -5193,6 +5198,9 @@ Partial Public Class DataSetKredietrapportage2017
             Me.columnDirectorType = New Global.System.Data.DataColumn("DirectorType", GetType(String), Nothing, Global.System.Data.MappingType.Element)
             MyBase.Columns.Add(Me.columnDirectorType)
             Me.columnIsVorigePeriode.DefaultValue = CType(false,Boolean)
+            MyBase.Columns.Add(New Global.System.Data.DataColumn("HighestEducation", GetType(String), Nothing, Global.System.Data.MappingType.Element))
+            MyBase.Columns.Add(New Global.System.Data.DataColumn("RelevantWorkExperience", GetType(String), Nothing, Global.System.Data.MappingType.Element))
+            MyBase.Columns.Add(New Global.System.Data.DataColumn("SpecificationAndOtherRelevantEducation", GetType(String), Nothing, Global.System.Data.MappingType.Element))
         End Sub
 
         Public Function NewvirtualPMdtOverigeToelichtingenMeervoudigRow() As virtualPMdtOverigeToelichtingenMeervoudigRow

@@ -14,7 +14,6 @@ Partial Public Class BalanceSheetNotesWindow
 
     Private PMdb As DataBase
 
-    Private iRapportageJaar As Integer
 
     Private currentListView As ListView
     Private currentDataTable As DataTable

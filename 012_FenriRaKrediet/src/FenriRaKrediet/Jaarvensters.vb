@@ -12,5 +12,4 @@ Partial Public Class CreditReportWindow3 : Inherits Window : End Class
 Partial Public Class CreditReportWindow2 : Inherits Window : End Class
 Partial Public Class BalanceSheetNotesWindow2 : Inherits Window : End Class
 Partial Public Class CreditReportWindow : Inherits Window : End Class
-Partial Public Class BalanceSheetNotesWindow : Inherits Window : End Class
 End Namespace

@@ -15,7 +15,7 @@ Partial Public Class BalanceSheetNotesWindow
 
 #End Region
 
-    Friend WithEvents pmWindowHeader As BRANODEX.CompositeControls.WindowHeader
+    Friend WithEvents pmWindowHeader As BRANODEX.WindowHeader
     Friend WithEvents scrAlgemeen As System.Windows.Controls.ScrollViewer
     Friend WithEvents scrWenv As System.Windows.Controls.ScrollViewer
     Friend WithEvents cmdToelichtingWenvVervers As System.Windows.Controls.Button
@@ -609,15 +609,15 @@ Partial Public Class BalanceSheetNotesWindow
 
             sToolTipBase &= Environment.NewLine & "Telling: "
             ' an unknown counting kind leaves "Telling:" without text.
-            If iSoortTelling = BRANODEX.Accountancy.SoortTelling.Normaal Then
+            If iSoortTelling = BRANODEX.Accountancy.SoortTelling.NVT Then
                 sToolTipBase &= "normaal"
-            ElseIf iSoortTelling = BRANODEX.Accountancy.SoortTelling.debetBedragen Then
+            ElseIf iSoortTelling = BRANODEX.Accountancy.SoortTelling.PositiefIndividueel Then
                 sToolTipBase &= "afwijkend, alleen subcodes met debet bedragen"
-            ElseIf iSoortTelling = BRANODEX.Accountancy.SoortTelling.debetGroepen Then
+            ElseIf iSoortTelling = BRANODEX.Accountancy.SoortTelling.PositiefGroep Then
                 sToolTipBase &= "afwijkend, bevat subcodegroep die als geheel debet is"
-            ElseIf iSoortTelling = BRANODEX.Accountancy.SoortTelling.creditBedragen Then
+            ElseIf iSoortTelling = BRANODEX.Accountancy.SoortTelling.NegatiefIndividueel Then
                 sToolTipBase &= "afwijkend, alleen subcodes met credit bedragen"
-            ElseIf iSoortTelling = BRANODEX.Accountancy.SoortTelling.creditGroepen Then
+            ElseIf iSoortTelling = BRANODEX.Accountancy.SoortTelling.NegatiefGroep Then
                 sToolTipBase &= "afwijkend, bevat subcodegroep die als geheel credit is"
             End If
         End If
