@@ -41,7 +41,7 @@ Partial Public Class AuditPlanWindow
                         tabDocumentatie.IsEnabled = False
                         txtGeselecteerdeInstructie.Text = "Instructie: " & sItemHeader
 
-                        Call DoEvents()
+                        Call PMmisc.DoEvents()
                         Call CleanTabs()
 
                         ' The ID starts after the "n - " prefix, e.g. tag "4 - 123" gives 123. A
@@ -68,7 +68,7 @@ Partial Public Class AuditPlanWindow
                         ' that note.
                         If pub_iAantekeningsID <> 0 Then
                             tbCtrl.SelectedIndex = 1
-                            Call SelectDataRowInListView(lvwAantekeningen, "ID", pub_iAantekeningsID.ToString)
+                            Call PMmisc.SelectDataRowInListView(lvwAantekeningen, "ID", pub_iAantekeningsID.ToString)
                             lvwAantekeningen.ScrollIntoView(lvwAantekeningen.Items(lvwAantekeningen.SelectedIndex))
                             ' Reset so the jump happens once and not on every later selection.
                             pub_iAantekeningsID = Nothing
@@ -201,7 +201,7 @@ Partial Public Class AuditPlanWindow
             ' reset after End Try covers the normal path.
             Cursor = Cursors.Arrow
             Mouse.OverrideCursor = Nothing
-            msgBoxError("Fout bij het openen van TordeLix." & Environment.NewLine & Environment.NewLine & ".NET foutmelding: " & ex.Message, ex.Message, CType(Me, Window))
+            PMmisc.msgBoxError("Fout bij het openen van TordeLix." & Environment.NewLine & Environment.NewLine & ".NET foutmelding: " & ex.Message, ex.Message, CType(Me, Window))
 
         End Try
 
@@ -282,7 +282,7 @@ Partial Public Class AuditPlanWindow
                         Dim sItemHeader As String = tvI03.Header.ToString
                         msg.txtMsg.Text = "Bezig met afronden van instructie " & sItemHeader
                         msg.Show()
-                        Call DoEvents()
+                        Call PMmisc.DoEvents()
                         If sAfrondingsType = "Uitvoering" Then
                             Call OpslaanAfronding(tel + 1, enWerkInstructieID, "UitvoerAfgerond", True, "UitgevoerdDoor", "UitgevoerdOp", "Uitgevoerd", txtUitvoeringDoor, txtUitvoeringsDatum, Date.Today, chkUitvoeringAfgerond, tvI03)
                         ElseIf sAfrondingsType = "Controle" Then
@@ -303,7 +303,7 @@ Partial Public Class AuditPlanWindow
                                 Dim sItemHeader As String = tvI03.Header.ToString
                                 msg.txtMsg.Text = "Bezig met afronden van instructie " & sItemHeader
                                 msg.Show()
-                                Call DoEvents()
+                                Call PMmisc.DoEvents()
                                 If sAfrondingsType = "Uitvoering" Then
                                     Call OpslaanAfronding(tel + 1, enWerkInstructieID, "UitvoerAfgerond", True, "UitgevoerdDoor", "UitgevoerdOp", "Uitgevoerd", txtUitvoeringDoor, txtUitvoeringsDatum, Date.Today, chkUitvoeringAfgerond, tvI03)
                                 ElseIf sAfrondingsType = "Controle" Then
@@ -331,7 +331,7 @@ Partial Public Class AuditPlanWindow
                                                 Dim sItemHeader As String = tvI04.Header.ToString
                                                 msg.txtMsg.Text = "Bezig met afronden van instructie " & sItemHeader
                                                 msg.Show()
-                                                Call DoEvents()
+                                                Call PMmisc.DoEvents()
                                                 If sAfrondingsType = "Uitvoering" Then
                                                     Call OpslaanAfronding(tel + 1, enWerkInstructieID, "UitvoerAfgerond", True, "UitgevoerdDoor", "UitgevoerdOp", "Uitgevoerd", txtUitvoeringDoor, txtUitvoeringsDatum, Date.Today, chkUitvoeringAfgerond, tvI04)
                                                 ElseIf sAfrondingsType = "Controle" Then
@@ -484,11 +484,11 @@ Partial Public Class AuditPlanWindow
     Private Sub cmbInstructieIDs_SelectionChanged(sender As Object, e As SelectionChangedEventArgs)
 
         Try
-            Dim i As Long = CLng(GetValueFromSelectedRow(GetSelectedDataRowFromCombo(cmbInstructieIDs), "ID"))
+            Dim i As Long = CLng(PMmisc.GetValueFromSelectedRow(PMmisc.GetSelectedDataRowFromCombo(cmbInstructieIDs), "ID"))
             PopupZoeken.IsOpen = False
             ' The key must match the tree tag format exactly, "4 - " followed by the ID.
             Dim sInstructieGevonden As String = "4 - " & i.ToString
-            Dim prevTVI As TreeViewItem = FindTreeViewItem(tvWerkinstructiesKlant, sInstructieGevonden, True)
+            Dim prevTVI As TreeViewItem = PMtvRubrieken.FindTreeViewItem(tvWerkinstructiesKlant, sInstructieGevonden, True)
             prevTVI.IsSelected = True
             ' The parent is scrolled first, then the item itself, so the instruction ends up
             ' visible.

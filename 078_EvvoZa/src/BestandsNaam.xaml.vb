@@ -16,94 +16,9 @@ Partial Public Class AuditPlanWindow
     Implements System.ComponentModel.INotifyPropertyChanged, System.Windows.Markup.IComponentConnector, System.Windows.Markup.IStyleConnector
 
     '''<summary>
-    '''frmAuditPlan-naamgebieding.
-    '''</summary>
-    Friend WithEvents frmAuditPlan As EvvoZa.AuditPlanWindow
-
-    '''<summary>
-    '''LayoutRoot-naamgebieding.
-    '''</summary>
-    Friend WithEvents LayoutRoot As System.Windows.Controls.Grid
-
-    '''<summary>
-    '''PopupDatePicker-naamgebieding.
-    '''</summary>
-    Friend WithEvents PopupDatePicker As System.Windows.Controls.Primitives.Popup
-
-    '''<summary>
-    '''dpDatum-naamgebieding.
-    '''</summary>
-    Friend WithEvents dpDatum As BRANODEX.DatePicker
-
-    '''<summary>
-    '''PopupBestandKoppelenAanAndereSubrubriek-naamgebieding.
-    '''</summary>
-    Friend WithEvents PopupBestandKoppelenAanAndereSubrubriek As System.Windows.Controls.Primitives.Popup
-
-    '''<summary>
-    '''txtTab1LabelID3-naamgebieding.
-    '''</summary>
-    Friend WithEvents txtTab1LabelID3 As System.Windows.Controls.TextBlock
-
-    '''<summary>
-    '''cmdHerkoppelen-naamgebieding.
-    '''</summary>
-    Friend WithEvents cmdHerkoppelen As System.Windows.Controls.Button
-
-    '''<summary>
-    '''cmbSubrubrieken-naamgebieding.
-    '''</summary>
-    Friend WithEvents cmbSubrubrieken As BRANODEX.Controls.FilteredComboBox
-
-    '''<summary>
     '''txtInfoTekst_Copy3-naamgebieding.
     '''</summary>
     Friend WithEvents txtInfoTekst_Copy3 As System.Windows.Controls.TextBlock
-
-    '''<summary>
-    '''PopupZoeken-naamgebieding.
-    '''</summary>
-    Friend WithEvents PopupZoeken As System.Windows.Controls.Primitives.Popup
-
-    '''<summary>
-    '''txtTab1LabelID2-naamgebieding.
-    '''</summary>
-    Friend WithEvents txtTab1LabelID2 As System.Windows.Controls.TextBlock
-
-    '''<summary>
-    '''txtZoekTekst-naamgebieding.
-    '''</summary>
-    Friend WithEvents txtZoekTekst As System.Windows.Controls.TextBox
-
-    '''<summary>
-    '''optInstructieID-naamgebieding.
-    '''</summary>
-    Friend WithEvents optInstructieID As System.Windows.Controls.RadioButton
-
-    '''<summary>
-    '''optInstructieTekst-naamgebieding.
-    '''</summary>
-    Friend WithEvents optInstructieTekst As System.Windows.Controls.RadioButton
-
-    '''<summary>
-    '''cmdZoeken-naamgebieding.
-    '''</summary>
-    Friend WithEvents cmdZoeken As System.Windows.Controls.Button
-
-    '''<summary>
-    '''btnVorige-naamgebieding.
-    '''</summary>
-    Friend WithEvents btnVorige As System.Windows.Controls.Button
-
-    '''<summary>
-    '''btnVolgende-naamgebieding.
-    '''</summary>
-    Friend WithEvents btnVolgende As System.Windows.Controls.Button
-
-    '''<summary>
-    '''cmbInstructieIDs-naamgebieding.
-    '''</summary>
-    Friend WithEvents cmbInstructieIDs As BRANODEX.Controls.FilteredComboBox
 
     '''<summary>
     '''txtInfoTekst_Copy16-naamgebieding.
@@ -114,26 +29,6 @@ Partial Public Class AuditPlanWindow
     '''txtInfoTekst_Copy20-naamgebieding.
     '''</summary>
     Friend WithEvents txtInfoTekst_Copy20 As System.Windows.Controls.TextBlock
-
-    '''<summary>
-    '''PopUpMetaData-naamgebieding.
-    '''</summary>
-    Friend WithEvents PopUpMetaData As System.Windows.Controls.Primitives.Popup
-
-    '''<summary>
-    '''lblOpmerkingen-naamgebieding.
-    '''</summary>
-    Friend WithEvents lblOpmerkingen As System.Windows.Controls.TextBlock
-
-    '''<summary>
-    '''lblBestandsNaam-naamgebieding.
-    '''</summary>
-    Friend WithEvents lblBestandsNaam As System.Windows.Controls.TextBlock
-
-    '''<summary>
-    '''lblDatum_Copy-naamgebieding.
-    '''</summary>
-    Friend WithEvents lblDatum_Copy As System.Windows.Controls.TextBlock
 
 
     Private Sub cmdHerkoppelen_Click(ByVal sender As Object, ByVal e As System.Windows.RoutedEventArgs)

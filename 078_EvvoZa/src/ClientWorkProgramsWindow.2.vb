@@ -6,12 +6,6 @@ Imports System.Data
 Partial Public Class ClientWorkProgramsWindow
     Inherits Window
 
-    Friend WithEvents optUitvoerdersInstructie As RadioButton
-    Friend WithEvents optControleursInstructie As RadioButton
-    Friend WithEvents optAfwikkelaarsInstructie As RadioButton
-    Friend WithEvents lvwInstructieVerantwoordelijken As SortableWPFGridView.SortableListView
-    Friend WithEvents cmbNieuweInstructieVerantwoordelijke As BRANODEX.Controls.FilteredComboBox
-    Friend WithEvents tvWerkinstructiesKlant As TreeView
 
     Private Sub cmbNieuweWPVerantwoordelijke_SelectionChanged(sender As Object, e As SelectionChangedEventArgs)
 

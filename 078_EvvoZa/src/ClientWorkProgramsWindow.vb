@@ -13,25 +13,13 @@ Partial Public Class ClientWorkProgramsWindow
     'Membervariabelen voor koppelen met formulier met openstaande WP's voor een bepaalde medewerker
 
     'Naam verantwoordelijke
-    Friend WithEvents cmbNieuweWPVerantwoordelijke As BRANODEX.Controls.FilteredComboBox
 
     'Popup
-    Friend WithEvents PopupWPVerantwoordelijkenToevoegen As System.Windows.Controls.Primitives.Popup
-    Friend WithEvents cmbNieuweWPVerantwoordelijkenToevoegen As BRANODEX.Controls.FilteredComboBox
 
-    Friend WithEvents PopupWPVerantwoordelijkenVerwijderen As System.Windows.Controls.Primitives.Popup
-    Friend WithEvents cmbJarenWPVerantwoordelijkenVerwijderen As BRANODEX.Controls.FilteredComboBox
-    Friend WithEvents cmbWPVerantwoordelijkenVerwijderen As BRANODEX.Controls.FilteredComboBox
 
     'Listview sub controls
-    Friend WithEvents lvwWPklanten As SortableWPFGridView.SortableListView
-    Friend WithEvents cmbJaren As BRANODEX.Controls.FilteredComboBox
-    Friend WithEvents optUitvoerders As System.Windows.Controls.RadioButton
-    Friend WithEvents optControleurs As System.Windows.Controls.RadioButton
-    Friend WithEvents optAfwikkelaars As System.Windows.Controls.RadioButton
 
     'Lijst met verantwoordelijken
-    Friend WithEvents lvwVerantwoordelijken As SortableWPFGridView.SortableListView
 
 #Region "Verantwoordelijken"
     '=============================================================

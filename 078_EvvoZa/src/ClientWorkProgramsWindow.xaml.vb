@@ -203,11 +203,12 @@ Partial Public Class ClientWorkProgramsWindow
     Me.Cursor = Cursors.Wait : Mouse.OverrideCursor = Me.Cursor
     Me.Opacity = 0.8
 
-    Dim poFormVerantwoordelijkheden As New ResponsibilitiesWindow
-    poFormVerantwoordelijkheden.parentFormKlantenWerkprogrammas = Me
+    Dim poFormVerantwoordelijkheden As New ObviTra.ResponsibilitiesWindow
     poFormVerantwoordelijkheden.Owner = Me
     Me.ShowInTaskbar = False
     poFormVerantwoordelijkheden.ShowDialog()
+    ' 073's window restores only its own caller (the personnel card); this window restores itself.
+    Me.ShowInTaskbar = True : Me.Opacity = 1
 
     Me.Cursor = Cursors.Arrow : Mouse.OverrideCursor = Nothing
   End Sub

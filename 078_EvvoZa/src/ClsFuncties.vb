@@ -59,7 +59,7 @@ Public Class ClsFuncties
     ''' inside of longer words. Rules padded with spaces only match words in mid-text, never at the
     ''' very start or end.
     ''' </summary>
-    Public Function AP_ASCIIconversie(ByVal sOrigineleWaarde As String, b_ASCIIcheck As Boolean) As String
+    Public Function AP_ASCIIconversie(ByVal sOrigineleWaarde As String, Optional b_ASCIIcheck As Boolean = True) As String
 
         'conversie van woorden met fouten
         sOrigineleWaarde = sOrigineleWaarde.Replace("beindig", "beëindig")
@@ -263,7 +263,7 @@ Public Class ClsFuncties
         Return sOrigineleWaarde
 
     End Function
-    Friend WithEvents tblRubriekenBindingSource As BindingSource
+    Friend WithEvents tblRubriekenBindingSource As System.Windows.Forms.BindingSource
 
 
     Public Sub GenereerUrenRapportInFrmReport(ByVal PMdbCloneConn1 As BRANODEX.DataBase, ByVal sDataTableName As String, ByVal sReportDataSourceName As String, ByVal sReportName As String, ByVal sParameterTitel As String, ByVal sCriteriaString As String, Optional strSQL As String = "", Optional dt As DataTable = Nothing)

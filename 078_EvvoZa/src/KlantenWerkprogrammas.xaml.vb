@@ -34,57 +34,21 @@ Partial Public Class ClientWorkProgramsWindow
     Private priv_sJaarNu As String = (System.DateTime.Now.Year + 0).ToString
     Private priv_sJaarPlus1 As String = (System.DateTime.Now.Year + 1).ToString
 
-    Friend WithEvents frmKlantenWerkprogrammas As ClientWorkProgramsWindow
     Friend WithEvents LayoutRoot As System.Windows.Controls.Grid
-    Friend WithEvents mnuAPselecties As BRANODEX.Controls.IconButton
-    Friend WithEvents mnuVerantwoordelijkheden As BRANODEX.Controls.IconButton
-    Friend WithEvents PopupInstructieVerantwoordelijkeWijzigen As System.Windows.Controls.Primitives.Popup
-    Friend WithEvents txtInfoInstructieID As System.Windows.Controls.TextBlock
     Friend WithEvents wrapVerantwoordelijken_Copy As System.Windows.Controls.WrapPanel
     Friend WithEvents wrapWPVerantwoordelijkenToevoegen As System.Windows.Controls.WrapPanel
-    Friend WithEvents optUitvoerdersWPVerantwoordelijkenToevoegen As System.Windows.Controls.RadioButton
-    Friend WithEvents optControleursWPVerantwoordelijkenToevoegen As System.Windows.Controls.RadioButton
-    Friend WithEvents optAfwikkelaarsWPVerantwoordelijkenToevoegen As System.Windows.Controls.RadioButton
-    Friend WithEvents cmbJarenWPVerantwoordelijkenToevoegen As BRANODEX.Controls.FilteredComboBox
-    Friend WithEvents cmdBevestigenVerantwoordelijkeMultipleKlantenToevoegen As System.Windows.Controls.Button
     Friend WithEvents wrapWPVerantwoordelijkenVerwijderen As System.Windows.Controls.WrapPanel
-    Friend WithEvents optUitvoerdersWPVerantwoordelijkenVerwijderen As System.Windows.Controls.RadioButton
-    Friend WithEvents optControleursWPVerantwoordelijkenVerwijderen As System.Windows.Controls.RadioButton
-    Friend WithEvents optAfwikkelaarsWPVerantwoordelijkenVerwijderen As System.Windows.Controls.RadioButton
-    Friend WithEvents cmdBevestigenVerantwoordelijkeMultipleKlantenVerwijderen As System.Windows.Controls.Button
-    Friend WithEvents PopupKopierenAlleKlantenWPs As System.Windows.Controls.Primitives.Popup
     Friend WithEvents txtTab2SelectieInfo_Copy As System.Windows.Controls.TextBlock
-    Friend WithEvents cmbKopieerAlleJarenNaar As BRANODEX.Controls.FilteredComboBox
-    Friend WithEvents cmdBevestigenAlleJarenKopieren As System.Windows.Controls.Button
     Friend WithEvents txtTab2SelectieInfo_Copy3 As System.Windows.Controls.TextBlock
-    Friend WithEvents PopupKlanten As System.Windows.Controls.Primitives.Popup
-    Friend WithEvents cmbNieuweKlant As BRANODEX.Controls.FilteredComboBox
-    Friend WithEvents cmbNieuwJaar As BRANODEX.Controls.FilteredComboBox
     Friend WithEvents lblKlantenNietInVoortgang_Copy1 As System.Windows.Controls.TextBlock
-    Friend WithEvents cmdBevestigenNieuweKlant As System.Windows.Controls.Button
     Friend WithEvents lblKlantenNietInVoortgang As System.Windows.Controls.TextBlock
-    Friend WithEvents PopupInstructieWijzigen As System.Windows.Controls.Primitives.Popup
     Friend WithEvents txtTab1LabelID As System.Windows.Controls.TextBlock
-    Friend WithEvents txtInstructieID As System.Windows.Controls.TextBox
-    Friend WithEvents cmdInstructieWijzigingToevoegen As System.Windows.Controls.Button
-    Friend WithEvents txtInstructieOmschrijving As System.Windows.Controls.TextBox
     Friend WithEvents txtTab1LabelOmschrijving As System.Windows.Controls.TextBlock
     Friend WithEvents PopupVoegToeVanWerkprogramma As System.Windows.Controls.Primitives.Popup
     Friend WithEvents txtTab1LabelID1 As System.Windows.Controls.TextBlock
-    Friend WithEvents tvWerkprogramma As System.Windows.Controls.TreeView
     Friend WithEvents txtTab1LabelID3_Copy1 As System.Windows.Controls.TextBlock
-    Friend WithEvents cmbWerkprogramma As BRANODEX.Controls.FilteredComboBox
-    Friend WithEvents lblKlant As System.Windows.Controls.TextBlock
     Friend WithEvents wrapVerantwoordelijken As System.Windows.Controls.WrapPanel
     Friend WithEvents txtInfoTekst_Copy8 As System.Windows.Controls.TextBlock
-    Friend WithEvents cmbKlantenKiezer As BRANODEX.Controls.FilteredComboBox
-    Friend WithEvents chkBBfilter As System.Windows.Controls.CheckBox
-    Friend WithEvents imgBBfilterinfo As System.Windows.Controls.Image
-    Friend WithEvents popupInfo As System.Windows.Controls.Primitives.Popup
-    Friend WithEvents cmdSelectAll As System.Windows.Controls.Button
-    Friend WithEvents cmdDeSelectAll As System.Windows.Controls.Button
-    Friend WithEvents txtAantalAangevinkt As System.Windows.Controls.TextBlock
-    Friend WithEvents chkToonInactieveKlanten As System.Windows.Controls.CheckBox
 
     Public Sub New()
 

@@ -6,19 +6,8 @@ Partial Public Class RubriekenBeheerWindow
     Inherits Window
 
     ' tab 2
-    Friend WithEvents PopupTab2ImportWebService As Controls.Primitives.Popup
-    Friend WithEvents lvwZWebFiles As ListView
-    Friend WithEvents PopupTab2Import As Controls.Primitives.Popup
-    Friend WithEvents txtTab2ImportOpslaan As TextBox
-    Friend WithEvents PopupTab2ImportSelectie As Controls.Primitives.Popup
-    Friend WithEvents cmdTab2Importeer As Button
-    Friend WithEvents cmbImportRubriek As BRANODEX.Controls.FilteredComboBox
-    Friend WithEvents cmbImportSubrubriek As BRANODEX.Controls.FilteredComboBox
-    Friend WithEvents txtImportInfo As TextBlock
     ' tab 1
     ' tab 2
-    Friend WithEvents tvRubriekenImportPreview As TreeView
-    Friend WithEvents txtPreview As TextBlock
 
 #Region "GEDEELTE 2"
 
@@ -59,7 +48,7 @@ Partial Public Class RubriekenBeheerWindow
 
         Try
             ' XML ophalen op basis van bestandsnaam
-            With New nl.welralor.licentieservice.Service
+            With New BRANODEX.File.DocMaker.nl.welralor.licentieservice.Service
                 dtWebRubrieken = .GetWebXML("XMLRecord\Rubrieken", sTask)
                 .Dispose()
             End With

@@ -446,7 +446,7 @@ Partial Public Class RubriekenBeheerWindow
 
         Try
 
-            Dim WS As New nl.welralor.licentieservice.Service
+            Dim WS As New BRANODEX.File.DocMaker.nl.welralor.licentieservice.Service
             Dim oDataset As DataTable = WS.GetWebXML("XMLRecord\Rubrieken", "Inhoud.xml")
             WS.Dispose()
 

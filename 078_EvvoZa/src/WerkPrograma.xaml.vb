@@ -61,18 +61,6 @@ Partial Public Class AuditPlanWindow
     Private _isDigiRecordEnabled As Boolean
     Private _isDigiRecordAuthenticated As Boolean
 
-    Friend WithEvents mnuHideAPDocs As System.Windows.Controls.MenuItem
-    Friend WithEvents chkHideAPDocs As System.Windows.Controls.CheckBox
-    Friend WithEvents tbCtrlMain As System.Windows.Controls.TabControl
-    Friend WithEvents chkUitvoeringAfgerond As System.Windows.Controls.CheckBox
-    Friend WithEvents chkControleAfgerond As System.Windows.Controls.CheckBox
-    Friend WithEvents chkAfwikkelingAfgerond As System.Windows.Controls.CheckBox
-    Friend WithEvents chkAlleAantekeningenWP As System.Windows.Controls.CheckBox
-    Friend WithEvents tabDocumentatie As System.Windows.Controls.TabItem
-    Friend WithEvents chkAlleDocumentatieWP As System.Windows.Controls.CheckBox
-    Friend WithEvents chkWPGeaccordeerdJN As System.Windows.Controls.CheckBox
-    Friend WithEvents usrCtrlJaarekeningForms As AnnualSettlementFormsControl
-    Friend WithEvents txtKlantverantwoordelijken As System.Windows.Controls.TextBlock
 
     Public Event PropertyChanged As PropertyChangedEventHandler Implements INotifyPropertyChanged.PropertyChanged
 

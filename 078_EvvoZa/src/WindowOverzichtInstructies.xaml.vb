@@ -291,7 +291,7 @@ Partial Public Class AuditPlanWindow
 					' 01-04 disables both buttons so the date can be neither confirmed nor reset
 					' until another date is picked.
 					If dtGeplandeDatum < dtNieuweDatum Then
-                        msgBoxInfo($"De door u ingevoerde wekkerdatum ligt verder in de tijd dan de algemene deadline voor dit werkprogramma! Kies een andere datum s.v.p.", MessageBoxButton.OK, Me)
+                        PMmisc.msgBoxInfo($"De door u ingevoerde wekkerdatum ligt verder in de tijd dan de algemene deadline voor dit werkprogramma! Kies een andere datum s.v.p.", MessageBoxButton.OK, Me)
                         cmd.IsEnabled = False
 						cmd2.IsEnabled = False
 					Else
@@ -347,7 +347,7 @@ Partial Public Class AuditPlanWindow
 		' dDeadlineOverall stays Date.MinValue and every date passes. Example: reminders 10-03,
 		' 01-04 and 15-04 give 15-04, so 14-04 is rejected and 15-04 accepted.
 		If dDate < dDeadlineOverall Then
-			msgBoxInfo($"De door u ingevoerde deadline ligt vroeger in de tijd dan een of meer van de instructie-wekkers in het werkprogramma! " &
+			PMmisc.msgBoxInfo($"De door u ingevoerde deadline ligt vroeger in de tijd dan een of meer van de instructie-wekkers in het werkprogramma! " &
 					   $"De laatste instructie-wekker heeft de datum: {dDeadlineOverall.ToShortDateString}. " &
 					   $"Kies een andere datum s.v.p.", MessageBoxButton.OK, Nothing)
 			Return False
@@ -448,7 +448,7 @@ Partial Public Class AuditPlanWindow
 		End If
 		' Each edit starts with a header naming the user and the current time above the existing
 		' text, so the newest entries come first. The caret is then put just after the header.
-		Dim stxt As String = "Door " & PersoneelsID & " d.d. " & DateTime.Now.ToString() & ": "
+		Dim stxt As String = "Door " & App.PersoneelsID & " d.d. " & DateTime.Now.ToString() & ": "
 		Dim iCurs As Integer = (stxt.Length) + 1
 		txtUitvoeringCommentaar.Text = stxt & System.Environment.NewLine & System.Environment.NewLine &
 			System.Environment.NewLine & txtUitvoeringCommentaar.Text
@@ -473,7 +473,7 @@ Partial Public Class AuditPlanWindow
 		If txtControleCommentaar.Text = "Commentaar bij controle..." Then
 			txtControleCommentaar.Text = ""
 		End If
-		Dim stxt As String = "Door " & PersoneelsID & " d.d. " & DateTime.Now.ToString() & ":"
+		Dim stxt As String = "Door " & App.PersoneelsID & " d.d. " & DateTime.Now.ToString() & ":"
 		Dim iCurs As Integer = (stxt.Length) + 1
 		txtControleCommentaar.Text = stxt & System.Environment.NewLine & System.Environment.NewLine &
 			System.Environment.NewLine & txtControleCommentaar.Text
@@ -494,7 +494,7 @@ Partial Public Class AuditPlanWindow
 		If txtAfwikkelingCommentaar.Text = "Commentaar bij afwikkeling..." Then
 			txtAfwikkelingCommentaar.Text = ""
 		End If
-		Dim stxt As String = "Door " & PersoneelsID & " d.d. " & DateTime.Now.ToString() & ":"
+		Dim stxt As String = "Door " & App.PersoneelsID & " d.d. " & DateTime.Now.ToString() & ":"
 		Dim iCurs As Integer = (stxt.Length) + 1
 		txtAfwikkelingCommentaar.Text = stxt & System.Environment.NewLine & System.Environment.NewLine &
 			System.Environment.NewLine & txtAfwikkelingCommentaar.Text

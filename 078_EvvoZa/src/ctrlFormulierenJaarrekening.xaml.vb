@@ -215,7 +215,7 @@ Partial Public Class AnnualSettlementFormsControl
     Private Sub cmbFormulierType_SelectionChanged(sender As System.Object, e As System.Windows.Controls.SelectionChangedEventArgs)
         ' Also called from code with Nothing arguments; it always reads the combo's current
         ' selection.
-        Dim recView As DataRowView = PMmisc.GetSelectedDataRowFromCombo(cmbFormulierType)
+        Dim recView As DataRow = PMmisc.GetSelectedDataRowFromCombo(cmbFormulierType)
         Dim sFormulierNaam As String = PMmisc.GetValueFromSelectedRow(recView, "FormulierOmschrijving").ToString()
         Dim sFormulierToelichting As String = PMmisc.GetValueFromSelectedRow(recView, "Toelichting").ToString()
         Dim iFormulierID As Integer = CType(PMmisc.GetValueFromSelectedRow(recView, "ID"), Integer)
@@ -414,7 +414,7 @@ Partial Public Class AnnualSettlementFormsControl
                         Exit Sub
                     Else
 
-                        Dim DossierView As New BRANODEX.File.DocMaker.frmDossierview
+                        Dim DossierView As New frmDossierview
                         Dim sRelatieNaam As String = Convert.ToString(PMdb.GetValue("BedrijfsNaam", "tblNAW", "RelatieID=" & pub_iRelatieID & ""))
                         DossierView.pub_sDialogHeader = "Dossier van " & sRelatieNaam
                         DossierView.pub_sDoorgegevenZoekcode = pub_sZoekCode
@@ -960,7 +960,7 @@ Partial Public Class AnnualSettlementFormsControl
                 Exit Sub
             Else
                 ' Bestaand bestand toevoegen
-                Dim DossierView As New BRANODEX.File.DocMaker.frmDossierview
+                Dim DossierView As New frmDossierview
 
                 Dim sRelatieNaam As String = Convert.ToString(PMdb.GetValue("BedrijfsNaam", "tblNAW", "RelatieID=" & pub_iRelatieID & ""))
                 DossierView.pub_sDialogHeader = "Dossier van " & sRelatieNaam
@@ -1454,6 +1454,42 @@ RestOppeleiding:
             ' table.
             PMdtFormulieren.AcceptChanges()
         Next
+    End Sub
+
+    ''' <summary>
+    ''' Puts the settlement list of the chosen form in a new Excel sheet: the form name, on request the
+    ''' relation's and the contact person's details, then each work item with its remarks and state.
+    ''' </summary>
+    Private Sub AfwikkellijstNaarXL()
+        Dim xlBook As New Microsoft.Office.Interop.Excel.Application
+        Dim sh1 As Microsoft.Office.Interop.Excel.Worksheet = xlBook.Workbooks.Add.Sheets(1)
+        Dim iRij As Integer = 1
+        sh1.Cells(iRij, 1) = PMmisc.GetValueFromSelectedRow(PMmisc.GetSelectedDataRowFromCombo(cmbFormulierType), "FormulierOmschrijving").ToString & " " & pub_iSelectieJaar
+        sh1.Cells(iRij, 1).Font.Bold = True
+        If chkRelatiegegevensOvernemen.IsChecked = True Then
+            iRij += 1
+            sh1.Cells(iRij, 1) = pub_sZoekCode
+            sh1.Cells(iRij, 2) = Convert.ToString(PMdb.GetValue("BedrijfsNaam", "tblNAW", "RelatieID=" & pub_iRelatieID))
+        End If
+        If chkCPgegevensOvernemen.IsChecked = True AndAlso cmbCPID.SelectedItem IsNot Nothing Then
+            iRij += 1
+            sh1.Cells(iRij, 1) = "Contactpersoon"
+            sh1.Cells(iRij, 2) = CType(cmbCPID.SelectedItem, DataRowView)("VolledigeNaam").ToString
+        End If
+        iRij += 2
+        Dim sKolommen() As String = {"Werkzaamheid", "Opmerkingen", "NVT", "Aantal", "Afgerond"}
+        For iKolom As Integer = 0 To sKolommen.Length - 1
+            sh1.Cells(iRij, iKolom + 1) = sKolommen(iKolom)
+            sh1.Cells(iRij, iKolom + 1).Font.Bold = True
+        Next
+        For Each drv As DataRowView In PMdtDataGrid.DefaultView
+            iRij += 1
+            For iKolom As Integer = 0 To sKolommen.Length - 1
+                sh1.Cells(iRij, iKolom + 1) = If(IsDBNull(drv(sKolommen(iKolom))), "", drv(sKolommen(iKolom)))
+            Next
+        Next
+        sh1.Columns.AutoFit()
+        xlBook.Visible = True
     End Sub
 
 #Region " Deprecated "

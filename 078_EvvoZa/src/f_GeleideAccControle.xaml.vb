@@ -31,7 +31,7 @@ Partial Public Class AuditPlanWindow
             'Check is voor deze klant überhaupt een WP is vastgelegd    
             strSQL = " SELECT tblGeleideAccControle.Jaar FROM tblGeleideAccControle INNER JOIN tblGeleideAccContrRubrieken ON tblGeleideAccControle.ID = tblGeleideAccContrRubrieken.ID WHERE RelatieID=" & CStr(App.args_iRelatieID) & ""
 
-            Dim dtResult As DataTable = New Data.DataTable
+            Dim dtResult As DataTable = New DataTable
             _database.GetData(strSQL, dtResult)
 
             If dtResult.Rows.Count <> 0 Then
@@ -44,7 +44,7 @@ Partial Public Class AuditPlanWindow
         Dim dtWPcodes As DataTable
         strSQL = " SELECT Code FROM tblWerkprogrammaCodes"
 
-        dtWPcodes = New Data.DataTable
+        dtWPcodes = New DataTable
         _database.GetData(strSQL, dtWPcodes)
 
         ' bGeenKlantWP is True only when tblWerkprogrammaCodes has at least one row. The client

@@ -12,14 +12,6 @@ Partial Public Class RubriekenBeheerWindow
 	Private PMdb2 As BRANODEX.DataBase
 	Public frmBB As BBLeadSheetsWindow
 
-	Friend WithEvents tvInstructies As System.Windows.Controls.TreeView
-	Friend WithEvents PopupTab1Zoeken As System.Windows.Controls.Primitives.Popup
-	Friend WithEvents lvwZoekResultaten As SortableWPFGridView.SortableListView
-	Friend WithEvents txtZoekTekst As System.Windows.Controls.TextBox
-	Friend WithEvents PopupTab1Wijzigen As System.Windows.Controls.Primitives.Popup
-	Friend WithEvents txtTab1ID As System.Windows.Controls.TextBox
-	Friend WithEvents txtTab1Omschrijving As System.Windows.Controls.TextBox
-	Friend WithEvents tvRubrieken As System.Windows.Controls.TreeView
 
 	'--------------------------------------------------------------------------------
 	'PROCEDURE TAB3: RUBRIEKENBEHEER
@@ -56,7 +48,7 @@ Partial Public Class RubriekenBeheerWindow
 			If strNieuwItemID = "" Or strNieuwItemOmschrijving = "" Then
 				'Geef een melding dat beide velden gevuld moeten worden
 				PMmisc.msgBoxError("In Rubriekenbeheer dient u op elk niveau zowel een ID-aanduiding als een omschrijving in te voeren!" & Environment.NewLine & Environment.NewLine & _
-					"Uw wijziging(en) worden niet opgeslagen. Probeert u het opnieuw." & Environment.NewLine & Environment.NewLine, , Me)
+					"Uw wijziging(en) worden niet opgeslagen. Probeert u het opnieuw." & Environment.NewLine & Environment.NewLine, "", Me)
 				GoTo ExitSub   'Verlaat de subprocedure wanneer velden nog leeg zijn
 			End If
 
@@ -303,13 +295,13 @@ ExitSub:
 				If strNieuwItemID = "" Or strNieuwItemOmschrijving = "" Then
 					'Geef een melding dat beide velden gevuld moeten worden
 					PMmisc.msgBoxError("In Rubriekenbeheer dient u op elk niveau zowel een ID-aanduiding als een omschrijving in te voeren!" & Environment.NewLine & Environment.NewLine & _
-							 "Uw wijziging(en) worden niet opgeslagen. Probeert u het opnieuw." & Environment.NewLine & Environment.NewLine, , Me)
+							 "Uw wijziging(en) worden niet opgeslagen. Probeert u het opnieuw." & Environment.NewLine & Environment.NewLine, "", Me)
 					GoTo ExitSub
 				End If
 			Else
 				If strNieuwItemID = "" Then
 					PMmisc.msgBoxError("Een rubriekssjabloon dient altijd een naam te hebben!" & Environment.NewLine & Environment.NewLine & _
-							 "Uw wijziging(en) worden niet opgeslagen. Probeert u het opnieuw." & Environment.NewLine & Environment.NewLine, , Me)
+							 "Uw wijziging(en) worden niet opgeslagen. Probeert u het opnieuw." & Environment.NewLine & Environment.NewLine, "", Me)
 					GoTo ExitSub
 				End If
 			End If
@@ -425,10 +417,6 @@ ExitSub:
 		Me.Cursor = System.Windows.Input.Cursors.Arrow
 		Mouse.OverrideCursor = Nothing
 	End Sub
-
-	Private Shared Function SqlTekst(ByVal waarde As String) As String
-		Return If(waarde, "").Replace("'", "''")
-	End Function
 
 	Private Sub VerwijderItemsUit_tvInstructies(ByVal strSQL As String)
 		'Opmerking: er is geen theoretisch risico van een oneindige lus: de instructieboom bevat geen cyclische termen als gevolg van de ingebakken approach.

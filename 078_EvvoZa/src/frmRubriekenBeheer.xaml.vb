@@ -10,7 +10,6 @@ Imports System.Text.RegularExpressions
 Imports System.Threading.Thread
 Imports BRANODEX.Controls
 
-<Microsoft.VisualBasic.CompilerServices.DesignerGenerated()>
 Partial Public Class RubriekenBeheerWindow
     Inherits System.Windows.Window
 
@@ -28,50 +27,6 @@ Partial Public Class RubriekenBeheerWindow
     Public parentFormSelecties As SelectiesWindow = Nothing
     Private objRegex As Regex
 
-    Friend WithEvents frmRubriekenBeheer As RubriekenBeheerWindow
-    Friend WithEvents LayoutRoot As System.Windows.Controls.Grid
-    Friend WithEvents mnuRapportRubrieken As System.Windows.Controls.MenuItem
-    Friend WithEvents mnuRapportWPSjablonen As System.Windows.Controls.MenuItem
-    Friend WithEvents PopupWerkprogramma As System.Windows.Controls.Primitives.Popup
-    Friend WithEvents txtInfoLabel As System.Windows.Controls.TextBlock
-    Friend WithEvents cmdNieuwWerkprogrammaOpslaan As System.Windows.Controls.Button
-    Friend WithEvents txtNaamWerkprogramma As System.Windows.Controls.TextBox
-    Friend WithEvents txtWerkprogrammaOmschrijving As System.Windows.Controls.TextBox
-    Friend WithEvents txtTab1LabelOmschrijving_Copy As System.Windows.Controls.TextBlock
-    Friend WithEvents txtTab1LabelID3 As System.Windows.Controls.TextBlock
-    Friend WithEvents cmdTab2DownloadWebSchema As System.Windows.Controls.Button
-    Friend WithEvents imgExport2 As System.Windows.Controls.Image
-    Friend WithEvents txtTab1LabelID3_Copy As System.Windows.Controls.TextBlock
-    Friend WithEvents txtTab1LabelID2 As System.Windows.Controls.TextBlock
-    Friend WithEvents cmdTab2ImportOpslaan As System.Windows.Controls.Button
-    Friend WithEvents txtTab1LabelID4 As System.Windows.Controls.TextBlock
-    Friend WithEvents txtTab1LabelID4_Copy As System.Windows.Controls.TextBlock
-    Friend WithEvents txtTab1LabelID4_Copy1 As System.Windows.Controls.TextBlock
-    Friend WithEvents txtTab2SelectieInfo_Copy As System.Windows.Controls.TextBlock
-    Friend WithEvents cmdVinden As System.Windows.Controls.Button
-    Friend WithEvents txtTab1LabelID1 As System.Windows.Controls.TextBlock
-    Friend WithEvents cmdTab1Export As System.Windows.Controls.Button
-    Friend WithEvents txtTab1LabelID As System.Windows.Controls.TextBlock
-    Friend WithEvents cmdTab1WijzigingToevoegen As System.Windows.Controls.Button
-    Friend WithEvents txtTab1LabelOmschrijving As System.Windows.Controls.TextBlock
-    Friend WithEvents cmdZoeken As System.Windows.Controls.Button
-    Friend WithEvents cmdBBleadsheets As System.Windows.Controls.Button
-    Friend WithEvents cmdRapportRubrieken As System.Windows.Controls.Button
-    Friend WithEvents txtPreview_Copy As System.Windows.Controls.TextBlock
-    Friend WithEvents cmdInhoudXML As System.Windows.Controls.Button
-    Friend WithEvents cmdExcel As System.Windows.Controls.Button
-    Friend WithEvents cmdXML As System.Windows.Controls.Button
-    Friend WithEvents expImporteerFuncties As System.Windows.Controls.Expander
-    Friend WithEvents cmdImportWeb As System.Windows.Controls.Button
-    Friend WithEvents cmdImportXML As System.Windows.Controls.Button
-    Friend WithEvents cmdImportExcel As System.Windows.Controls.Button
-    Friend WithEvents txtTab2SelectieInfo_Copy4 As System.Windows.Controls.TextBlock
-    Friend WithEvents txtTab2SelectieInfo_Copy5 As System.Windows.Controls.TextBlock
-    Friend WithEvents cmdRapportWPSjablonen As System.Windows.Controls.Button
-    Friend WithEvents expSchemaFuncties As System.Windows.Controls.Expander
-    Friend WithEvents cmdNieuwWerkprogramma As System.Windows.Controls.Button
-    Friend WithEvents cmdVerwijderenWerkprogramma As System.Windows.Controls.Button
-    Friend WithEvents cmdWerkprogrammaOmschrijving As System.Windows.Controls.Button
 
     Public Sub New()
         InitializeComponent()

@@ -13,14 +13,6 @@ Imports PM.Functies
 Partial Public Class RubriekenBeheerWindow
     Inherits System.Windows.Window
 
-    Friend WithEvents cmbImportSchema As BRANODEX.Controls.FilteredComboBox
-    Friend WithEvents PopupTab1Export As System.Windows.Controls.Primitives.Popup
-    Friend WithEvents cmbExportSchemakeuze As BRANODEX.Controls.FilteredComboBox
-    Friend WithEvents tbCtrl As System.Windows.Controls.TabControl
-    Friend WithEvents expExporteerFuncties As System.Windows.Controls.Expander
-    Friend WithEvents cmbRubriekenschema As BRANODEX.Controls.FilteredComboBox
-    Friend WithEvents cmbWerkprogramma As BRANODEX.Controls.FilteredComboBox
-    Friend WithEvents cmdVerversen As System.Windows.Controls.Button
 
 #Region "Private beheer van bestanden (tab 1)"
 

@@ -29,6 +29,10 @@ namespace System.Windows
         {
             return false;
         }
+
+        protected virtual void OnLostKeyboardFocus(Input.KeyboardFocusChangedEventArgs e)
+        {
+        }
     }
 }
 
@@ -46,11 +50,16 @@ namespace System.Windows.Input
     {
     }
 
+    public class KeyboardFocusChangedEventArgs : RoutedEventArgs
+    {
+    }
+
     public delegate void KeyEventHandler(object sender, KeyEventArgs e);
 
     public static class Cursors
     {
         public static Cursor Wait { get; } = new Cursor();
+        public static Cursor Arrow { get; } = new Cursor();
     }
 
     public static class Mouse

@@ -11,6 +11,10 @@ namespace System.Windows
     {
         public string Name { get; set; } = "";
         public object ToolTip { get; set; }
+        public object DataContext { get; set; }
+        public Input.Cursor Cursor { get; set; }
+
+        public virtual void OnApplyTemplate() { }
     }
 }
 
@@ -75,7 +79,10 @@ namespace System.Windows.Controls
     }
 
     public partial class ListView : ListBox { }
-    public partial class ComboBox : Primitives.Selector { }
+    public partial class ComboBox : Primitives.Selector
+    {
+        protected virtual void OnDropDownClosed(EventArgs e) { }
+    }
 }
 
 namespace System.Windows.Data

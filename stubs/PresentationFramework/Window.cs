@@ -4,7 +4,12 @@
 
 namespace System.Windows
 {
-    public class Window
+    public class Window : Controls.ContentControl
     {
+        /// <summary>Nothing is shown: hiding only keeps the state the code reads back.</summary>
+        public void Hide()
+        {
+            Visibility = Visibility.Hidden;
+        }
     }
 }

@@ -27,7 +27,7 @@ Partial Public Class CreditReportWindow2
             Exit Sub
         Else
 
-            Dim sSqlToelichtingen As String = HaalSqlImportRecordToelichtingenBalansWenv(CType(pub_iRelatieID, Integer))
+            Dim sSqlToelichtingen As String = PMfuncties.HaalSqlImportRecordToelichtingenBalansWenv(CType(pub_iRelatieID, Integer))
             Dim dataReaderToelichtingen As OdbcDataReader = _database.GetReader(sSqlToelichtingen)
 
             ' The accumulator strings are declared outside the loop, so they collect text across
@@ -500,7 +500,7 @@ Partial Public Class CreditReportWindow2
             Catch ex As Exception
             End Try
 
-            Dim sSqlToelichtingen As String = HaalSqlImportRecordToelichtingenAlgemeen(CType(pub_iRelatieID, Integer))
+            Dim sSqlToelichtingen As String = PMfuncties.HaalSqlImportRecordToelichtingenAlgemeen(CType(pub_iRelatieID, Integer))
             Dim dataReaderToelichtingen As OdbcDataReader = _database.GetReader(sSqlToelichtingen)
             Dim sTekst As String = ""
 
@@ -565,7 +565,7 @@ Partial Public Class CreditReportWindow2
         Else
             ' The contingent liabilities disclosure is replaced on every call. The participating
             ' interests are then appended.
-            txtContingentLiabilitiesDisclosure.Text = HaalNibovOfStatutaireBepalingen(_database, CType(pub_iRelatieID, Integer), False)
+            txtContingentLiabilitiesDisclosure.Text = PMfuncties.HaalNibovOfStatutaireBepalingen(_database, CType(pub_iRelatieID, Integer), False)
             'Contingent liabilities: er kan uit het Nibov én uit de notules tekst komen
             ImportDeelnemingen()
         End If
@@ -586,7 +586,7 @@ Partial Public Class CreditReportWindow2
             Dim sSql As String = ""
 
 
-            sSql = HaalSqlImportDeelnemingen(CType(pub_iRelatieID, Integer))
+            sSql = PMfuncties.HaalSqlImportDeelnemingen(CType(pub_iRelatieID, Integer))
             Dim dtDeelnemingen As New DataTable
             _database.GetData(sSql, dtDeelnemingen)
             ' With no participating interests stored, no rows are added.

@@ -396,7 +396,7 @@ Partial Public Class CreditReportWindow3
             ' Keeps the popup open while the message box takes focus, so the user's choices are
             ' still there afterwards.
             PopupNieuw.StaysOpen = True
-            msgBoxInfo(strMsgExtra, MessageBoxButton.OK, Me)
+            PMmisc.msgBoxInfo(strMsgExtra, MessageBoxButton.OK, Me)
             PopupNieuw.StaysOpen = False
             Exit Sub
         End If
@@ -482,7 +482,7 @@ Partial Public Class CreditReportWindow3
 
             If Not strWaarschuwing = "" Then
                 strWaarschuwing = strWaarschuwing & Environment.NewLine & Environment.NewLine & "Wilt u de financiële gegevens opnieuw inlezen?"
-                If Question(strWaarschuwing, MessageBoxButton.YesNo, Me) = MessageBoxResult.Yes Then
+                If PMmisc.Question(strWaarschuwing, MessageBoxButton.YesNo, Me) = MessageBoxResult.Yes Then
                     'dan data uit de indelingsstaat overlezen
                     ImportRecordEnOfTordeLix(True)
                     ' The import replaces the rest of this handler.
@@ -507,7 +507,7 @@ Partial Public Class CreditReportWindow3
                 params.Add("VorigePeriodeOpnemen", True)
                 params.Add("Gecontroleerd", False)
                 params.Add("Verzonden", False)
-                params.Add("ApplicatieVersie", HaalAssemblyVersie)
+                params.Add("ApplicatieVersie", PMfuncties.HaalAssemblyVersie)
 
                 Dim lngKlantID As Long = _pmDatabase.InsertRecord("tblXbrlRapportage", params)
 

@@ -259,7 +259,7 @@ Partial Public Class CreditReportWindow3
 				' Lets the Hide take effect so the window is gone before the error message
 				' appears.
 				PMmisc.DoEvents()  ' Hierdoor wordt de Hide sub uitgevoerd en verdwijnt het venster van het scherm.
-				PMmisc.msgBoxError("SBR Kredietrapportage heeft niet de juiste opstartparameters meegekregen!" & System.Environment.NewLine & System.Environment.NewLine & "Het programma kan niet worden geopend.", , Me)
+				PMmisc.msgBoxError("SBR Kredietrapportage heeft niet de juiste opstartparameters meegekregen!" & System.Environment.NewLine & System.Environment.NewLine & "Het programma kan niet worden geopend.", "", Me)
 				Environment.Exit(Environment.ExitCode)
 			End Try
 		Else

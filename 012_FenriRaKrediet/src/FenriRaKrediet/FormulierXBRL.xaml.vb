@@ -122,7 +122,7 @@ Partial Public Class CreditReportWindow3
             Try
                 ' When nothing is selected the exception is swallowed and sGUID stays empty, which
                 ' disables the delete item.
-                sGUID = GetValueFromSelectedRow(GetSelectedDataRowFromListView(currentListView), "GUID").ToString
+                sGUID = PMmisc.GetValueFromSelectedRow(PMmisc.GetSelectedDataRowFromListView(currentListView), "GUID").ToString
             Catch ex As Exception
 
             End Try
@@ -145,7 +145,7 @@ Partial Public Class CreditReportWindow3
         Try
             ' The new GUID is used to find and select the new row. If selecting or scrolling
             ' fails, the row stays added anyway.
-            SelectDataRowInListView(currentListView, "GUID", sGUID)
+            PMmisc.SelectDataRowInListView(currentListView, "GUID", sGUID)
             currentListView.ScrollIntoView(currentListView.Items(currentListView.SelectedIndex))
         Catch ex As Exception
 
@@ -154,7 +154,7 @@ Partial Public Class CreditReportWindow3
     Private Sub mnuVerwijderen_Click(ByVal sender As System.Object, ByVal e As System.Windows.RoutedEventArgs)
         Dim mnuVerwijderen As MenuItem = CType(sender, MenuItem)
         Try
-            Dim sGUID As String = GetValueFromSelectedRow(GetSelectedDataRowFromListView(currentListView), "GUID")
+            Dim sGUID As String = PMmisc.GetValueFromSelectedRow(PMmisc.GetSelectedDataRowFromListView(currentListView), "GUID")
             If sGUID <> "" Then
                 ' Every row with this GUID is deleted, across all tuples and periods in the table.
                 Dim dr() As DataRow = currentDataTable.Select("GUID='" & sGUID & "'")
@@ -174,7 +174,7 @@ Partial Public Class CreditReportWindow3
         If iActieveRapportage = 0 Then Exit Sub
         Dim bHeeftCoControle3 As Boolean = Controleren()
         If bHeeftCoControle3 Then
-            Information("De rapportage is gecontroleerd en goed bevonden. U kunt de rapportage nu eventueel verzenden middels de knop 'Verzenden'." & Environment.NewLine & Environment.NewLine & "Indien u toch nog wijzigingen wilt aanbrengen, dient u het betreffende tabblad vrij te geven middels de rechtermuisknop.", Me)
+            PMmisc.Information("De rapportage is gecontroleerd en goed bevonden. U kunt de rapportage nu eventueel verzenden middels de knop 'Verzenden'." & Environment.NewLine & Environment.NewLine & "Indien u toch nog wijzigingen wilt aanbrengen, dient u het betreffende tabblad vrij te geven middels de rechtermuisknop.", Me)
         End If
     End Sub
     Private Function Controleren() As Boolean
@@ -188,13 +188,13 @@ Partial Public Class CreditReportWindow3
             ' Row 0 of the balance table holds the current period and row 1 the previous one, so
             ' fewer than two rows means there is no previous-period data.
             If virtualPMdtBalans.Rows.Count < 2 Then
-                Information("U heeft aangegeven dat u gegevens van de vorige periode wilt opnemen in deze rapportage. Van de " & sBalans.ToLower & " zijn echter nog geen gegevens bekend van de vorige periode." & Environment.NewLine & Environment.NewLine & "Wijzig dit eerst alvorens u verder kunt.", Me)
+                PMmisc.Information("U heeft aangegeven dat u gegevens van de vorige periode wilt opnemen in deze rapportage. Van de " & sBalans.ToLower & " zijn echter nog geen gegevens bekend van de vorige periode." & Environment.NewLine & Environment.NewLine & "Wijzig dit eerst alvorens u verder kunt.", Me)
                 tabBalans.Focus()
                 Controleren = False
                 Exit Function
             End If
             If bKeuzesGewijzigdMaarVorigePeriodeNogNiet Then
-                Information("U heeft tussentijds mogelijk de rechtsvorm, het type jaarrekening of het type grondslag gewijzigd, maar u bent daarna nog niet in de vorige periode geweest. Dit is echter wel noodzakelijk om tot een juiste rapportage te komen." & Environment.NewLine & Environment.NewLine & "Ga eerst naar de vorige periode alvorens u verder kunt.", Me)
+                PMmisc.Information("U heeft tussentijds mogelijk de rechtsvorm, het type jaarrekening of het type grondslag gewijzigd, maar u bent daarna nog niet in de vorige periode geweest. Dit is echter wel noodzakelijk om tot een juiste rapportage te komen." & Environment.NewLine & Environment.NewLine & "Ga eerst naar de vorige periode alvorens u verder kunt.", Me)
                 tabBalans.Focus()
                 Controleren = False
                 Exit Function
@@ -220,7 +220,7 @@ Partial Public Class CreditReportWindow3
                 Dim sPad As String = Path.GetDirectoryName([Assembly].GetExecutingAssembly.Location)
                 Dim sVolledigPadSBRManager As String = sPad & "\" & sBestandsnaamSBRManager
                 If Not IO.File.Exists(sVolledigPadSBRManager) Then
-                    Information("Het programma " & sBestandsnaamSBRManager & " kan niet worden gevonden in de map '" & sPad & "'." & Environment.NewLine & Environment.NewLine & "U kunt het programma installeren via BRANODEX-UpdateManager.", Me)
+                    PMmisc.Information("Het programma " & sBestandsnaamSBRManager & " kan niet worden gevonden in de map '" & sPad & "'." & Environment.NewLine & Environment.NewLine & "U kunt het programma installeren via BRANODEX-UpdateManager.", Me)
                     Exit Sub
                 End If
                 'Haal de ingevulde Semansys-informatie op
@@ -229,7 +229,7 @@ Partial Public Class CreditReportWindow3
                     Dim sPadTemp As String
                     sPadTemp = Path.GetTempPath
                     sVolledigPadSemansysMapXML = sPadTemp & "\" & "BRANODEX-Map.xml"
-                    Dim istream As Stream = HaalStreamMapXML(iRapportageJaar)
+                    Dim istream As Stream = PMfuncties.HaalStreamMapXML(iRapportageJaar)
                     Dim oFile As New FileStream(sVolledigPadSemansysMapXML, FileMode.Create)
                     ' The stream is copied byte by byte, Length times. Any exception is swallowed,
                     ' and the File.Exists check below decides whether to continue.
@@ -242,7 +242,7 @@ Partial Public Class CreditReportWindow3
                 End Try
 
                 If Not IO.File.Exists(sVolledigPadSemansysMapXML) Then
-                    Information("Het tijdelijke bestand '" & sVolledigPadSemansysMapXML & "' kan niet worden gevonden." & Environment.NewLine & Environment.NewLine & "Neem contact op met de afdeling Helpdesk.", Me)
+                    PMmisc.Information("Het tijdelijke bestand '" & sVolledigPadSemansysMapXML & "' kan niet worden gevonden." & Environment.NewLine & Environment.NewLine & "Neem contact op met de afdeling Helpdesk.", Me)
                     Exit Sub
                 End If
 
@@ -250,7 +250,7 @@ Partial Public Class CreditReportWindow3
                 Dim bIsGelukt As Boolean
                 bIsGelukt = MaakExportXml()
                 If Not bIsGelukt Then
-                    Information("Het aanmaken van de xml databestanden is niet gelukt." & Environment.NewLine & Environment.NewLine & "Neem eventueel contact op met de afdeling Helpdesk.", Me)
+                    PMmisc.Information("Het aanmaken van de xml databestanden is niet gelukt." & Environment.NewLine & Environment.NewLine & "Neem eventueel contact op met de afdeling Helpdesk.", Me)
                     Exit Sub
                 End If
                 Dim sXbrlKlantData As String = XbrlKlantDataGenerate()
@@ -332,7 +332,7 @@ Partial Public Class CreditReportWindow3
                 End Try
 
                 Mouse.OverrideCursor = Nothing
-                If sMsg <> "" Then Information(sMsg, Me)
+                If sMsg <> "" Then PMmisc.Information(sMsg, Me)
 
             End If
         End If
@@ -400,7 +400,7 @@ Partial Public Class CreditReportWindow3
         frm.Show()
         ' DoEvents lets the progress window and the focused tab repaint while the checks run on
         ' the UI thread.
-        DoEvents()
+        PMmisc.DoEvents()
 
         ' Tabs are checked in a fixed order, and checking stops at the first tab with errors,
         ' which keeps focus. A tab that passes has its grid disabled, so the next run skips it and
@@ -408,7 +408,7 @@ Partial Public Class CreditReportWindow3
         If grdAlgemeen.IsEnabled Then
             frm.txtMsg.Text = "Controleren data " & sAlgemeen.ToLower() & "..."
             tabAlgemeen.Focus()
-            DoEvents()
+            PMmisc.DoEvents()
             ' The counter is reset for each tab, so the error numbering starts again per tab.
             iTellerCheckData = 0
             CheckDataEnkelvoudig(virtualPMdtAlgemeen, sAlgemeen)
@@ -422,7 +422,7 @@ Partial Public Class CreditReportWindow3
             End If
 
             CheckDataConsistentie(sAlgemeen)
-            DoEvents()
+            PMmisc.DoEvents()
             If Not sTekstCheckData = "" Then
                 GoTo LaatsteStap
             Else
@@ -433,14 +433,14 @@ Partial Public Class CreditReportWindow3
         If grdBalans.IsEnabled Then
             frm.txtMsg.Text = "Controleren data " & sBalans.ToLower & "..."
             tabBalans.Focus()
-            DoEvents()
+            PMmisc.DoEvents()
             iTellerCheckData = 0
             CheckDataEnkelvoudig(virtualPMdtBalans, sBalans)
             If bVorigePeriodeOpnemen Then
                 CheckDataEnkelvoudig(virtualPMdtBalans, sBalans, True)
             End If
             CheckDataConsistentie(sBalans)
-            DoEvents()
+            PMmisc.DoEvents()
             If Not sTekstCheckData = "" Then
                 GoTo LaatsteStap
             Else
@@ -453,14 +453,14 @@ Partial Public Class CreditReportWindow3
         If grdWenv.IsEnabled Then
             frm.txtMsg.Text = "Controleren data " & sWenv.ToLower & "..."
             tabWenv.Focus()
-            DoEvents()
+            PMmisc.DoEvents()
             iTellerCheckData = 0
             CheckDataEnkelvoudig(virtualPMdtWenv, sWenv)
             If bVorigePeriodeOpnemen Then
                 CheckDataEnkelvoudig(virtualPMdtWenv, sWenv, True)
             End If
             CheckDataConsistentie(sWenv)
-            DoEvents()
+            PMmisc.DoEvents()
             If Not sTekstCheckData = "" Then
                 GoTo LaatsteStap
             Else
@@ -471,12 +471,12 @@ Partial Public Class CreditReportWindow3
         If grdGrondslagen.IsEnabled Then
             frm.txtMsg.Text = "Controleren data " & sGrondslagen.ToLower & "..."
             tabGrondslagen.Focus()
-            DoEvents()
+            PMmisc.DoEvents()
             iTellerCheckData = 0
             CheckDataEnkelvoudig(virtualPMdtGrondslagen, sGrondslagen)
             CheckDataMeervoudig(virtualPMdtGrondslagenMeervoudig, sGrondslagen)
             CheckDataConsistentie(sGrondslagen)
-            DoEvents()
+            PMmisc.DoEvents()
             If Not sTekstCheckData = "" Then
                 GoTo LaatsteStap
             Else
@@ -487,7 +487,7 @@ Partial Public Class CreditReportWindow3
         If grdToelichtingBalans.IsEnabled Then
             frm.txtMsg.Text = "Controleren data " & sToelichtingBalans.ToLower & "..."
             tabToelichtingBalans.Focus()
-            DoEvents()
+            PMmisc.DoEvents()
             iTellerCheckData = 0
             CheckDataEnkelvoudig(virtualPMdtToelichtingBalans, sToelichtingBalans)
             CheckDataMeervoudig(virtualPMdtToelichtingBalansMeervoudig, sToelichtingBalans)
@@ -503,7 +503,7 @@ Partial Public Class CreditReportWindow3
             End If
 
             CheckDataConsistentie(sToelichtingBalans)
-            DoEvents()
+            PMmisc.DoEvents()
             If Not sTekstCheckData = "" Then
                 GoTo LaatsteStap
             Else
@@ -514,7 +514,7 @@ Partial Public Class CreditReportWindow3
         If grdToelichtingWenv.IsEnabled Then
             frm.txtMsg.Text = "Controleren data " & sToelichtingWenv.ToLower & "..."
             tabToelichtingWenv.Focus()
-            DoEvents()
+            PMmisc.DoEvents()
             iTellerCheckData = 0
             CheckDataEnkelvoudig(virtualPMdtToelichtingWenv, sToelichtingWenv)
             CheckDataMeervoudig(virtualPMdtToelichtingWenvMeervoudig, sToelichtingWenv)
@@ -522,7 +522,7 @@ Partial Public Class CreditReportWindow3
                 CheckDataEnkelvoudig(virtualPMdtToelichtingWenv, sToelichtingWenv, True)
             End If
             CheckDataConsistentie(sToelichtingWenv)
-            DoEvents()
+            PMmisc.DoEvents()
             If Not sTekstCheckData = "" Then
                 GoTo LaatsteStap
             Else
@@ -533,12 +533,12 @@ Partial Public Class CreditReportWindow3
         If grdOverigeToelichtingen.IsEnabled Then
             frm.txtMsg.Text = "Controleren data " & sOverigeToelichtingen.ToLower & "..."
             tabOverigeToelichtingen.Focus()
-            DoEvents()
+            PMmisc.DoEvents()
             iTellerCheckData = 0
             CheckDataEnkelvoudig(virtualPMdtOverigeToelichtingen, sOverigeToelichtingen)
             CheckDataMeervoudig(virtualPMdtOverigeToelichtingenMeervoudig, sOverigeToelichtingen)
             CheckDataConsistentie(sOverigeToelichtingen)
-            DoEvents()
+            PMmisc.DoEvents()
             If Not sTekstCheckData = "" Then
                 GoTo LaatsteStap
             Else
@@ -549,11 +549,11 @@ Partial Public Class CreditReportWindow3
         If grdOverigeGegevens.IsEnabled Then
             frm.txtMsg.Text = "Controleren data " & sOverigeGegevens.ToLower & "..."
             tabOverigeGegevens.Focus()
-            DoEvents()
+            PMmisc.DoEvents()
             iTellerCheckData = 0
             CheckDataEnkelvoudig(virtualPMdtOverigeGegevens, sOverigeGegevens)
             CheckDataConsistentie(sOverigeGegevens)
-            DoEvents()
+            PMmisc.DoEvents()
             If Not sTekstCheckData = "" Then
                 GoTo LaatsteStap
             Else
@@ -569,7 +569,7 @@ Partial Public Class CreditReportWindow3
         chkVorigePeriodeOpnemen.IsEnabled = False
 
 LaatsteStap:
-        DoEvents()
+        PMmisc.DoEvents()
         frm.Close()
         Mouse.OverrideCursor = Nothing
         'Toon alle fouten in 1 messagebox indien aanwezig
@@ -588,7 +588,7 @@ LaatsteStap:
             Catch ex As Exception
 
             End Try
-            Information(sTekstCheckData, Me)
+            PMmisc.Information(sTekstCheckData, Me)
         End If
         Return bIsOK
     End Function

@@ -8,8 +8,6 @@ Partial Public Class BalanceSheetNotesWindow4 : Inherits Window : End Class
 Partial Public Class AnnualReportWindow : Inherits Window : End Class
 Partial Public Class CreditReportWindow4 : Inherits Window : End Class
 Partial Public Class BalanceSheetNotesWindow3 : Inherits Window : End Class
-Partial Public Class CreditReportWindow3 : Inherits Window : End Class
-Partial Public Class CreditReportWindow2 : Inherits Window : End Class
 Partial Public Class BalanceSheetNotesWindow2 : Inherits Window : End Class
 Partial Public Class CreditReportWindow : Inherits Window : End Class
 End Namespace

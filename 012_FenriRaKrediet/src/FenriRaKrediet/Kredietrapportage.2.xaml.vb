@@ -574,15 +574,15 @@ Partial Public Class CreditReportWindow3
             'En de telling
             sTip += Environment.NewLine & "Telling: "
             ' A counting kind not listed here leaves "Telling:" without text.
-            If iSoortTelling = Accountancy.SoortTelling.NormaalAlleSubcodesMegenemen Then
+            If iSoortTelling = Accountancy.SoortTelling.NVT Then
                 sTip += "normaal"
-            ElseIf iSoortTelling = Accountancy.SoortTelling.AfwijkendAlleenSubcodesMetDebetBedragenTellen Then
+            ElseIf iSoortTelling = Accountancy.SoortTelling.PositiefIndividueel Then
                 sTip += "afwijkend, alleen subcodes met debet bedragen"
-            ElseIf iSoortTelling = Accountancy.SoortTelling.AfwijkendAlleenSubcodesMetDebetBedragenTellenBijGegevenSubcodegroep Then
+            ElseIf iSoortTelling = Accountancy.SoortTelling.PositiefGroep Then
                 sTip += "afwijkend, bevat subcodegroep die als geheel debet is"
-            ElseIf iSoortTelling = Accountancy.SoortTelling.AfwijkendAlleenSubcodesMetCreditBedragenTellen Then
+            ElseIf iSoortTelling = Accountancy.SoortTelling.NegatiefIndividueel Then
                 sTip += "afwijkend, alleen subcodes met credit bedragen"
-            ElseIf iSoortTelling = Accountancy.SoortTelling.AfwijkendAlleenSubcodesMetCreditBedragenTellenBijGegevenSubcodegroep Then
+            ElseIf iSoortTelling = Accountancy.SoortTelling.NegatiefGroep Then
                 sTip += "afwijkend, bevat subcodegroep die als geheel credit is"
             End If
         End If

@@ -35,12 +35,6 @@ Partial Public Class CreditReportWindow2
 	Private iTordeLixJaarVorig As Integer
 	Private iTordeLixPeriodeVorig As Integer
 
-	Private virtualPMdtAlgemeen As DataTable
-	Private virtualPMdtToelichtingBalansMeervoudig As DataTable
-	Private virtualPMdtToelichtingBalansBancairRegistergoederenMeervoudig As DataTable
-	Private virtualPMdtToelichtingBalansBancairVorderingenMeervoudig As DataTable
-	Private virtualPMdtToelichtingBalansBancairVerplichtingenMeervoudig As DataTable
-	Private virtualPMdtOverigeToelichtingenMeervoudig As DataTable
 
 	Private currentID As String
 	Private currentDataTable As DataTable

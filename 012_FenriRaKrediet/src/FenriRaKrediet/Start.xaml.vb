@@ -1,5 +1,4 @@
 Namespace FenriRaKrediet
-<Microsoft.VisualBasic.CompilerServices.DesignerGenerated()>
 Partial Public Class CreditReportWindow2
     Inherits System.Windows.Window
     Implements System.ComponentModel.INotifyPropertyChanged
@@ -221,7 +220,7 @@ Partial Public Class CreditReportWindow2
     ''' </summary>
     Friend WithEvents frmKrediet2014 As FenriRaKrediet.CreditReportWindow2
     Friend WithEvents LayoutRoot As System.Windows.Controls.Grid
-    Friend WithEvents pmWindowHeader As BRANODEX.CompositeControls.WindowHeader
+    Friend WithEvents pmWindowHeader As BRANODEX.WindowHeader
     Friend WithEvents mnuOpslaan As System.Windows.Controls.MenuItem
     Friend WithEvents mnuRapportageVerwijderen As System.Windows.Controls.MenuItem
     Friend WithEvents mnuRapportageTordeLix As System.Windows.Controls.MenuItem

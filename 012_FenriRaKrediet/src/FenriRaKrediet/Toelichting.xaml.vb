@@ -18,12 +18,7 @@ Namespace FenriRaKrediet
 
     #Region "Variables"
 
-        Private virtualPMdtOverigeGegevens As DataTable
 
-        Private sToelichtingBalansBancairRegistergoederenMeervoudigID As String
-        Private sToelichtingBalansBancairVorderingenMeervoudigID As String
-        Private sToelichtingBalansBancairVerplichtingenMeervoudigID As String
-        Private sOverigeToelichtingenMeervoudigID As String
 
 
     #End Region 'Variables

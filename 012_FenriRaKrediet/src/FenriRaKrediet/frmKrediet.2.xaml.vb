@@ -11,7 +11,6 @@ Partial Public Class CreditReportWindow2
     Inherits Window
     Implements INotifyPropertyChanged
 
-    Public Shadows Event PropertyChanged As PropertyChangedEventHandler Implements INotifyPropertyChanged.PropertyChanged
 
     Public Property HasStatus500 As Boolean
         Get

@@ -35,7 +35,7 @@ Namespace FenriRaKrediet
         '''<summary>
         '''pmWindowHeader Control.
         '''</summary>
-        Friend WithEvents pmWindowHeader As Global.BRANODEX.CompositeControls.WindowHeader
+        Friend WithEvents pmWindowHeader As Global.BRANODEX.WindowHeader
 
         '''<summary>
         '''mnuOpslaan Control.

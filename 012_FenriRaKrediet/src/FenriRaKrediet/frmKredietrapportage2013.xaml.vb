@@ -125,14 +125,14 @@ Partial Public Class CreditReportWindow3
                     Case "20410", "20420", "20510", "20910", "20920", "20930", "20940", "20950", "20960", "300370", "20370"
                         'Individuele posten accepteren alleen als mandatoir element
                         Try
-                            dblSaldo += PMacc.GetSaldo(iRelatieID, iJaar, iPeriode, {sSubcode}, arSubcodesAf, BRANODEX.Accountancy.RBE.Balans, bTordeLixGrondslagFiscaal, 0, iSoortTelling, True)
+                            dblSaldo += PMacc.GetSaldo(iRelatieID, iJaar, iPeriode, {sSubcode}, arSubcodesAf, BRANODEX.Accountancy.RBE.Real, bTordeLixGrondslagFiscaal, 0, iSoortTelling, True)
                             iCount += 1
                         Catch ex As BRANODEX.Accountancy.NoDataException
                         Catch ex As Exception
                         End Try
                     Case Else
                         Try
-                            dblSaldo += PMacc.GetSaldo(iRelatieID, iJaar, iPeriode, {sSubcode}, arSubcodesAf, BRANODEX.Accountancy.RBE.Balans, bTordeLixGrondslagFiscaal, 0, 0, True)
+                            dblSaldo += PMacc.GetSaldo(iRelatieID, iJaar, iPeriode, {sSubcode}, arSubcodesAf, BRANODEX.Accountancy.RBE.Real, bTordeLixGrondslagFiscaal, 0, 0, True)
                             iCount += 1
                         Catch ex As BRANODEX.Accountancy.NoDataException
                         Catch ex As Exception
@@ -152,7 +152,7 @@ Partial Public Class CreditReportWindow3
         Else
 
             Try
-                dblSaldo = PMacc.GetSaldo(iRelatieID, iJaar, iPeriode, arSubcodes, arSubcodesAf, BRANODEX.Accountancy.RBE.Balans, bTordeLixGrondslagFiscaal, 0, 0, False)
+                dblSaldo = PMacc.GetSaldo(iRelatieID, iJaar, iPeriode, arSubcodes, arSubcodesAf, BRANODEX.Accountancy.RBE.Real, bTordeLixGrondslagFiscaal, 0, 0, False)
                 strSaldo = Format(dblSaldo * iOmrekenfactor, "0")
             Catch ex As BRANODEX.Accountancy.NoDataException
                 strSaldo = ""

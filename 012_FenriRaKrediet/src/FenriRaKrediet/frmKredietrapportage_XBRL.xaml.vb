@@ -597,15 +597,15 @@ Partial Public Class CreditReportWindow2
             sBeschrijving &= Environment.NewLine & "Grondslag: "
             If bTordeLixGrondslagFiscaal Then sBeschrijving &= "fiscaal" Else sBeschrijving &= "commercieel"
             sBeschrijving &= Environment.NewLine & "Telling: "
-            If iSoortTelling = SoortTelling.SOORTTELLING_NORMAAL Then
+            If iSoortTelling = SoortTelling.NVT Then
                 sBeschrijving &= "normaal"
-            ElseIf iSoortTelling = SoortTelling.SOORTTELLING_AFWIJKEND_DEBET Then
+            ElseIf iSoortTelling = SoortTelling.PositiefIndividueel Then
                 sBeschrijving &= "afwijkend, alleen subcodes met debet bedragen"
-            ElseIf iSoortTelling = SoortTelling.SOORTTELLING_AFWIJKEND_NEGATIEF Then
+            ElseIf iSoortTelling = SoortTelling.PositiefGroep Then
                 sBeschrijving &= "afwijkend, bevat subcodegroep die als geheel debet is"
-            ElseIf iSoortTelling = SoortTelling.SOORTTELLING_AFWIJKEND_CREDIT Then
+            ElseIf iSoortTelling = SoortTelling.NegatiefIndividueel Then
                 sBeschrijving &= "afwijkend, alleen subcodes met credit bedragen"
-            ElseIf iSoortTelling = SoortTelling.SOORTTELLING_AFWIJKEND_POSITIEF Then
+            ElseIf iSoortTelling = SoortTelling.NegatiefGroep Then
                 sBeschrijving &= "afwijkend, bevat subcodegroep die als geheel credit is"
             End If
         End If

@@ -12,8 +12,6 @@ Partial Public Class CreditReportWindow2
     Inherits Window
     Implements INotifyPropertyChanged
 
-    Private virtualPMdtToelichtingWenvMeervoudig As DataTable
-    Private sToelichtingWenvMeervoudigID As String
 
     ''' <summary>
     ''' Copies each of last year's current-period rows for the given IDs into one or both target

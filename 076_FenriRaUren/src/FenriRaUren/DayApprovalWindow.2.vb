@@ -28,9 +28,6 @@ Partial Public Class DayApprovalWindow
     ''' </summary>
     Private priv_dBeginDatumWeek, priv_dEindDatumWeek As Date
 
-    Friend WithEvents lvwDagStatussen As SortableWPFGridView.SortableListView
-    Friend WithEvents chkTab1ToonWeekendJN As CheckBox
-
 #End Region 'Declaraties
 
 #Region "TAB1 (Accorderingen)"

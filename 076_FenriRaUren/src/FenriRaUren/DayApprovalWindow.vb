@@ -6,9 +6,6 @@ Namespace FenriRaUren
 Partial Public Class DayApprovalWindow
     Inherits System.Windows.Window
 
-    Friend WithEvents cmbJaar As BRANODEX.Controls.FilteredComboBox
-    Friend WithEvents WeekComboBox As BRANODEX.Controls.FilteredComboBox
-
     Private sLaatsteWeek As String
 #Region "Week-keuze"
 

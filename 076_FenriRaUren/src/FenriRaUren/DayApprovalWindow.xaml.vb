@@ -7,8 +7,6 @@ Partial Public Class DayApprovalWindow
     Public PMdtAfdelingenDagaccorderingen As DataTable
     Private PMdtDagStatussenTab2 As DataTable
 
-    Friend WithEvents chkTab2ToonWeekendJN As Global.System.Windows.Controls.CheckBox
-
     Private Sub chkTab2ToonWeekendJN_Click(sender As Object, e As RoutedEventArgs)
 
         If Me.chkTab2ToonWeekendJN.IsChecked = True Then

@@ -8,25 +8,6 @@ Namespace FenriRaUren
 Partial Public Class TimeRegistrationWindow
     Inherits Window
 
-    Friend WithEvents PopupSubs As Primitives.Popup
-    Friend WithEvents lblSubs As TextBlock
-    Friend WithEvents lvwSubs As SortableWPFGridView.SortableListView
-    Friend WithEvents cmbKlant As BRANODEX.Controls.FilteredComboBox
-    Friend WithEvents cmbWerkcode As BRANODEX.Controls.FilteredComboBox
-    Friend WithEvents cmbJaarcode As BRANODEX.Controls.FilteredComboBox
-    Friend WithEvents txtUren As TextBox
-    Friend WithEvents cmbTariefcode As BRANODEX.Controls.FilteredComboBox
-    Friend WithEvents cmbArtikelPrijs As BRANODEX.Controls.FilteredComboBox
-    Friend WithEvents imgSubs As Image
-    Friend WithEvents cmbEntiteit As BRANODEX.Controls.FilteredComboBox
-    Friend WithEvents txtMaGeregistreerdeUren As TextBlock
-    Friend WithEvents txtDiGeregistreerdeUren As TextBlock
-    Friend WithEvents txtWoGeregistreerdeUren As TextBlock
-    Friend WithEvents txtDoGeregistreerdeUren As TextBlock
-    Friend WithEvents txtVrGeregistreerdeUren As TextBlock
-    Friend WithEvents txtZaGeregistreerdeUren As TextBlock
-    Friend WithEvents txtZoGeregistreerdeUren As TextBlock
-
 #Region "Privates"
     'Global Screen Objects
     Private PMdtAfsprakenMatches As DataTable

@@ -10,32 +10,6 @@ Namespace FenriRaUren
 Partial Public Class DayApprovalWindow
     Inherits Window
 
-    Friend WithEvents frmBeheerDagaccorderingen As DayApprovalWindow
-    Friend WithEvents LayoutRoot As System.Windows.Controls.Grid
-    Friend WithEvents dHeader As BRANODEX.CompositeControls.DialogHeader
-    Friend WithEvents txtAccorderingWeekInfo As System.Windows.Controls.TextBlock
-    Friend WithEvents txtInfoTekst_Copy As System.Windows.Controls.TextBlock
-    Friend WithEvents txtInfoTekst_Copy1 As System.Windows.Controls.TextBlock
-    Friend WithEvents txtPeriode As System.Windows.Controls.TextBlock
-    Friend WithEvents btnVorige As System.Windows.Controls.Button
-    Friend WithEvents btnVolgende As System.Windows.Controls.Button
-    Friend WithEvents cmdTerugNaarHuidigeWeek As System.Windows.Controls.Button
-    Friend WithEvents expLegenda As System.Windows.Controls.Expander
-    Friend WithEvents txtWeekInfo_Copy1 As System.Windows.Controls.TextBlock
-    Friend WithEvents txtInfoTekst_Copy4 As System.Windows.Controls.TextBlock
-    Friend WithEvents txtInfoTekst_Copy5 As System.Windows.Controls.TextBlock
-    Friend WithEvents txtInfoTekst_Copy6 As System.Windows.Controls.TextBlock
-    Friend WithEvents txtInfoTekst_Copy7 As System.Windows.Controls.TextBlock
-    Friend WithEvents txtInfoTekst_Copy8 As System.Windows.Controls.TextBlock
-    Friend WithEvents txtWeekInfo_Copy As System.Windows.Controls.TextBlock
-    Friend WithEvents txtInfoTekst_Copy2 As System.Windows.Controls.TextBlock
-    Friend WithEvents txtInfoTekst_Copy3 As System.Windows.Controls.TextBlock
-    Friend WithEvents cmdAccordeerPeriode As System.Windows.Controls.Button
-    Friend WithEvents cmbAfdeling As BRANODEX.Controls.FilteredComboBox
-    Friend WithEvents lblAfdeling As System.Windows.Controls.TextBlock
-    Friend WithEvents txtAutorisatie As System.Windows.Controls.TextBlock
-
-
     ''' <summary>
     ''' Column widths follow the window's width, not the list's width, so they scale with every
     ''' resize. The column indexes are fixed to the XAML column order: adding, removing or

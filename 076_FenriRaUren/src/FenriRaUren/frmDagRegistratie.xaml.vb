@@ -12,16 +12,6 @@ Partial Public Class TimeRegistrationWindow
     '----------------------------------------------------------------------
     'BESTURINGSELEMENTEN:
     '----------------------------------------------------------------------
-    Friend WithEvents frmDagRegistratie As TimeRegistrationWindow
-    Friend WithEvents LayoutRoot As System.Windows.Controls.Grid
-    Friend WithEvents cmbAfdelingFunctie As BRANODEX.Controls.FilteredComboBox
-    Friend WithEvents lblAfdelingFunctie As System.Windows.Controls.TextBlock
-    Friend WithEvents cmdRapport As System.Windows.Controls.Button
-    Friend WithEvents lvwUren As SortableWPFGridView.SortableListView
-    Friend WithEvents imgPersoneel As System.Windows.Controls.Image
-    Friend WithEvents _newGrid As System.Windows.Controls.Grid
-    Friend WithEvents expAfsprakenVandaag As System.Windows.Controls.Expander
-
     '----------------------------------------------------------------------
     'COMMANDS:
     '----------------------------------------------------------------------

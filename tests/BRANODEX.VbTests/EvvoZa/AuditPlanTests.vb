@@ -1,0 +1,146 @@
+Imports Microsoft.Reporting.WinForms
+Imports Xunit
+
+Namespace EvvoZaTests
+
+    ''' <summary>The audit plan (078): work programmes per client, selections, rubric schemas, forms, reports and upkeep.</summary>
+    Public Class AuditPlanTests
+
+        <Fact>
+        Public Sub GebruikersstatusVolgtDeZwaarsteVerantwoordelijkheid()
+            Dim v As New Venster("ClsFuncties", "CREATE TABLE Verantwoordelijken (PersoonID INT, Code TEXT)",
+                                 "INSERT INTO Verantwoordelijken VALUES (1,'UV'),(2,'UV'),(2,'MV'),(3,'ACN'),(3,'CT'),(4,'XX')")
+            Assert.Equal({"UV", "AW", "ACN", "", ""}, {1, 2, 3, 4, 5}.Select(Function(p) CStr(v.Roep("BepaalGebruikersStatus", v.Db, p))).ToArray())
+        End Sub
+
+        <Fact>
+        Public Sub AantekeningenVanDeInstructieNieuwsteEerst()
+            Dim v As New Venster("AuditPlanWindow",
+                "CREATE TABLE tblAandachtspunten (Aand_id INT, GekoppeldeInstructieID INT, Voltooid INT, TypeID INT, Notitie TEXT, Datum TEXT, Door1 INT, Reactie TEXT, Datum2 TEXT, Door2 INT)",
+                "INSERT INTO tblAandachtspunten VALUES (1,5,1,1,'oud','2024-01-10',3,NULL,NULL,NULL),(2,5,0,1,'nieuw','2024-03-01',3,'ok','2024-03-02',3),(3,6,0,1,'ander','2024-02-01',3,NULL,NULL,NULL)",
+                "CREATE TABLE tblAandachtspuntenTypen (ID INT, Type TEXT)", "INSERT INTO tblAandachtspuntenTypen VALUES (1,'Bezwaar')",
+                "CREATE TABLE tblPersoneelEigen (PersoonID INT, PersoneelsId TEXT, NaamPersoneel TEXT)", "INSERT INTO tblPersoneelEigen VALUES (3,'JB','J. Bos')",
+                "CREATE TABLE tblGeleideAccContrRubrieken (IDRubr INT, SubSubRubriekId TEXT)", "INSERT INTO tblGeleideAccContrRubrieken VALUES (5,'A.1'),(6,'A.2')")
+            v.Roep("VulAantekeningenLijst", 5L)
+            Dim lijst As DataView = CType(v("_lvwAantekeningen").DataContext, DataView)
+            Assert.Equal({"2|-|A.1|Bezwaar|nieuw|JB|J. Bos", "1|x|A.1|Bezwaar|oud|JB|"},
+                         lijst.Cast(Of DataRowView).Select(Function(r) String.Join("|", {r("ID"), r("Voltooid"), r("InstructieID"), r("Soort"), r("Aantekening"), r("DoorAantekening"), r("DoorReactie")})).ToArray())
+            Assert.Equal("2 aantekeningen in getoonde instructie", v("_txtAantekeningenInfo").Text)
+        End Sub
+
+        <Fact>
+        Public Sub VerantwoordelijkeVanKlantwerkprogrammaEnBBFilter()
+            Dim v As New Venster("ClientWorkProgramsWindow",
+                "CREATE TABLE tblGeleideAccControleVerantwoordelijken (WPID INT, PersoonID INT, Type TEXT, InstructieID INT DEFAULT 0)",
+                "INSERT INTO tblGeleideAccControleVerantwoordelijken VALUES (10,3,'Uitvoerder',7)",
+                "CREATE TABLE tblRubrieken (SubRubriekID TEXT, BBLeadSheetJN INT)", "INSERT INTO tblRubrieken VALUES ('A',0),('B',1)",
+                "CREATE TABLE bb_bridge (CompanyID INT, BridgeCode TEXT)", "INSERT INTO bb_bridge VALUES (1,'X'),(2,'Y')",
+                "CREATE TABLE bb_LeadsheetSubCodes (LeadsheetCode TEXT, SubCode TEXT)", "INSERT INTO bb_LeadsheetSubCodes VALUES ('B','Y')")
+            v.Roep("UitvoerenQueryVerantwoordelijkeToevoegen", 10, 3, "Uitvoerder")
+            v.Roep("UitvoerenQueryVerantwoordelijkeVerwijderen", 10, 3, "Controleur")
+            Assert.Equal(2, v.Waarden("SELECT * FROM tblGeleideAccControleVerantwoordelijken").Length)
+            v.Roep("UitvoerenQueryVerantwoordelijkeVerwijderen", 10, 3, "Uitvoerder")
+            Assert.Equal({"10|3|Uitvoerder|7"}, v.Waarden("SELECT * FROM tblGeleideAccControleVerantwoordelijken"))
+            ' Alleen een BB-instructie valt weg, en alleen bij een klant met BB-codes waarvan geen enkele bij de leadsheet hoort.
+            Assert.Equal({False, True, False, False}, {"A|1", "B|1", "B|2", "B|3"}.Select(Function(s) CBool(v.Roep("bApplyBBLeadsheetFilterJN", s.Split("|"c)(0), CInt(s.Split("|"c)(1))))).ToArray())
+        End Sub
+
+        <Fact>
+        Public Sub SelectiesVolgenDeVerantwoordelijkheidsstatus()
+            Dim opties = {"chkAlles", "chkUitvoerderIkke", "chkUitvoerderAnder", "chkControleurIkke", "chkControleurAnder", "chkAfwikkelaarIkke", "chkAfwikkelaarAnder"}
+            For Each status As String In {"CT", "AW"}
+                Dim v As New Venster("SelectiesWindow")
+                v("priv_GebruikerStatus") = status
+                v("bBeheerder") = True
+                For Each o As String In opties
+                    v("_" & o).IsEnabled = True
+                Next
+                v.Roep("ConfigureerVensterOpBasisVanStatus")
+                Assert.True(v(If(status = "CT", "_chkControleurIkke", "_chkAfwikkelaarIkke")).IsChecked)
+                Assert.Equal(If(status = "CT", "0111000", "0111110"), String.Concat(opties.Select(Function(o) If(v("_" & o).IsEnabled, "1", "0"))))
+            Next
+        End Sub
+
+        <Fact>
+        Public Sub GeimporteerdeRubriekteksten()
+            Dim f As New Global.EvvoZa.ClsFuncties
+            Assert.Equal("De cliënt beëindigt 1", f.AP_ASCIIconversie("De client beindigt@1"))
+            Assert.Equal("a@b", f.AP_ASCIIconversie("a@b", False))
+            Assert.Equal("volgt:" & Environment.NewLine & "a) x", f.AP_OpsommingCarrierReturn("volgt:a) x"))
+        End Sub
+
+        <Fact>
+        Public Sub WerkprogrammaSjabloonNaarKlantZonderDubbeleInstructies()
+            Dim v As New Venster("InstructiesNaarKlantenreeksWindow",
+                "CREATE TABLE tblGeleideAccControle (ID INT, Jaar INT, RelatieID INT)", "INSERT INTO tblGeleideAccControle VALUES (40,2024,7)",
+                "CREATE TABLE tblWerkprogramma (Code TEXT, Rubriek INT)", "INSERT INTO tblWerkprogramma VALUES ('WP1',1),('WP1',2),('WP2',3)",
+                "CREATE TABLE tblRubrieken (ID INT, RubriekSjabloon TEXT, RubriekID TEXT, RubriekOmschrijving TEXT, SubRubriekID TEXT, SubRubriekOmschrijving TEXT, SubSubRubriekID TEXT, SubSubOmschrijving TEXT)",
+                "INSERT INTO tblRubrieken VALUES (1,'S','R1','Rubriek',' L1 ','Lead','I1','Cliënt''s dossier'),(2,'S','R1','Rubriek','L1','Lead','I2','Tweede'),(3,'S','R2','Ander','L2','Lead','I3','Derde')",
+                "CREATE TABLE tblGeleideAccContrRubrieken (IDRubr INTEGER PRIMARY KEY, ID INT, RubriekID INT, Instructie TEXT, HoofdRubriekId TEXT, SubRubriekId TEXT, SubSubRubriekId TEXT, HoofdRubriekOmschrijving TEXT, SubRubriekOmschrijving TEXT, SubSubRubriekOmschrijving TEXT, RubriekSjabloon TEXT)",
+                "INSERT INTO tblGeleideAccContrRubrieken (ID, RubriekID) VALUES (40,2)")
+            v.Roep("SjabloonToevoegenAanAuditPlan", "WP1", 7, "KL7", 2024)
+            Assert.Equal({"2|||", "1|Cliënt's dossier|L1|I1"}, v.Waarden("SELECT RubriekID, Instructie, SubRubriekId, SubSubRubriekId FROM tblGeleideAccContrRubrieken WHERE ID=40 ORDER BY IDRubr"))
+            Assert.Contains("Er is/zijn 1 instructie(s) toegevoegd aan het werkprogramma van KL7. Er is/zijn 1 instructie(s) aangetroffen", CStr(v("sResultaatText")))
+        End Sub
+
+        <Fact>
+        Public Sub WekkerdatumOpslaanEnHerstellen()
+            Dim v As New Venster("AuditPlanWindow", "CREATE TABLE tblGeleideAccContrRubrieken (IDRubr INT, UitgevoerdDeadline TEXT)", "INSERT INTO tblGeleideAccContrRubrieken VALUES (9,'2024-05-01'),(8,'2024-05-01')")
+            v.KenTabel("tblGeleideAccContrRubrieken", "UitgevoerdDeadline:datetime", "IDRubr:int")
+            Dim knoppen = {v("_cmdBevestigDeadlineUitgevoerd"), v("_cmdResetDeadlineUitgevoerd")}
+            knoppen(0).IsEnabled = True : knoppen(1).IsEnabled = True
+            Dim dt As New DataTable
+            dt.Columns.Add("IDRubr", GetType(Integer)) : dt.Columns.Add("UitgevoerdDeadline", GetType(Date))
+            dt.Rows.Add(9, #5/1/2024#) : dt.AcceptChanges()
+            dt.Rows(0)("UitgevoerdDeadline") = DBNull.Value
+            v.Roep("OpslaanDeadlines", dt, "tblGeleideAccContrRubrieken", "IDRubr", "UitgevoerdDeadline", knoppen(0), knoppen(1))
+            Assert.Equal({"9|", "8|2024-05-01"}, v.Waarden("SELECT IDRubr, UitgevoerdDeadline FROM tblGeleideAccContrRubrieken"))
+            Assert.False(knoppen(0).IsEnabled Or knoppen(1).IsEnabled)
+            dt.AcceptChanges()
+            dt.Rows(0)("UitgevoerdDeadline") = #6/15/2024#
+            v.Roep("ResetDeadlines", dt, "UitgevoerdDeadline", knoppen(0), knoppen(1))
+            Assert.Equal(DBNull.Value, dt.Rows(0)("UitgevoerdDeadline"))
+        End Sub
+
+        <Fact>
+        Public Sub AfwikkellijstAantalEnHeropenen()
+            Dim v As New Venster("AnnualSettlementFormsControl")
+            Assert.Equal({3, 0, 0}, {v.Roep("WijzigAantal", "+", 2), v.Roep("WijzigAantal", "-", 1), v.Roep("WijzigAantal", "-", 0)}.Cast(Of Integer).ToArray())
+            Dim dt As New DataTable
+            dt.Columns.Add("DatumGereed", GetType(Date))
+            dt.Rows.Add(DBNull.Value) : dt.Rows.Add(Date.Today.AddDays(-64))
+            Assert.True(CBool(v.Roep("CheckDeblokkadeMogelijkJN", dt.Rows(0))) And CBool(v.Roep("CheckDeblokkadeMogelijkJN", dt.Rows(1))))
+        End Sub
+
+        <Fact>
+        Public Sub RapportenTonenDeGegevensVanHunDataset()
+            For Each rapport As String In {"rptRubrieken|tblRubrieken|SubSubOmschrijving", "rptWerkprogrammas|tblWerkprogramma|SubSubOmschrijving", "rptInstructies|tblWerkprogramma|SubSubOmschrijving",
+                                           "rptCheckList|tblWerkprogramma|SubSubOmschrijving", "rptAantekeningen_NoGroup|tblAantekeningen|Aantekening", "rptAantekeningen_InstructieGroup|tblAantekeningen|Aantekening"}
+                Dim deel() As String = rapport.Split("|"c)
+                Dim dt As New DataTable(deel(1))
+                dt.Columns.Add(deel(2)) : dt.Rows.Add("Kas tellen")
+                Dim report As New LocalReport()
+                report.LoadReportDefinition(GetType(Global.EvvoZa.App).Assembly.GetManifestResourceStream("EvvoZa." & deel(0) & ".rdlc"))
+                report.DataSources.Add(New ReportDataSource("dsRubrieken_" & deel(1), dt.DefaultView))
+                report.SetParameters({"Titel", "Aanmaakdatum", "UserID", "CriteriaString", "ParamLanguage"}.Select(Function(p) New ReportParameter(p, p & "!")))
+                Dim tekst As String = Text.Encoding.UTF8.GetString(report.Render("PDF", Nothing, Nothing, Nothing, Nothing, Nothing, Nothing))
+                Assert.Contains("Kas tellen", tekst)
+                Assert.Contains("Titel: Titel!", tekst)
+            Next
+        End Sub
+
+        <Fact>
+        Public Sub OnderhoudRuimtLegeAfwikkelgegevensOp()
+            Dim v As New Venster("clsOnderhoud", "CREATE TABLE tblGeleideJR (ID INT, RelatieID INT)", "INSERT INTO tblGeleideJR VALUES (1,7),(2,NULL)",
+                "CREATE TABLE tblGeleideJRData (ID INT, GeleideJRID INT, JN INT, NVT INT, Opmerkingen TEXT, DocID INT, DatumDeadline TEXT, DatumGereed TEXT)",
+                "INSERT INTO tblGeleideJRData VALUES (1,2,1,1,'x',NULL,NULL,NULL),(2,1,NULL,0,'',0,NULL,NULL),(3,1,NULL,0,'let op',NULL,NULL,NULL),(4,1,NULL,NULL,'',NULL,NULL,NULL)",
+                "CREATE TABLE tblGeleideJRFormulierenInhoud (ID INT, VolgordeNr INT)", "INSERT INTO tblGeleideJRFormulierenInhoud VALUES (1,NULL),(2,5)")
+            v.Roep("WeggooienVervuiling_tbv_APJaarafwikkelingsRapportagesNieuweStijl_v10", v.Db)
+            Assert.Equal({"1"}, v.Waarden("SELECT ID FROM tblGeleideJR"))
+            Assert.Equal({"3|1", "4|"}, v.Waarden("SELECT ID, NVT FROM tblGeleideJRData ORDER BY ID"))
+            Assert.Equal({"2"}, v.Waarden("SELECT ID FROM tblGeleideJRFormulierenInhoud"))
+        End Sub
+
+    End Class
+
+End Namespace
