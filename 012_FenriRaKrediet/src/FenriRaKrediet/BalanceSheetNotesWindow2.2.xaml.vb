@@ -184,7 +184,7 @@ Partial Public Class BalanceSheetNotesWindow2
         ' and keeps any earlier text.
         If Not pub_iRelatieID = Nothing Then
 
-            sTooltip = HaalToopTipAandelenkapitaal(_database, pub_iRelatieID, bVorigePeriode)
+            sTooltip = PMfuncties.HaalToopTipAandelenkapitaal(_database, pub_iRelatieID, bVorigePeriode)
 
             If Not sTooltip = "" Then
                 ' The prefix names the period, so the tooltip shows which period's share capital
@@ -280,7 +280,7 @@ Partial Public Class BalanceSheetNotesWindow2
         currentTextBox = DirectCast(sender, TextBox)
 
         ' This section is checked against its grid rather than a popup.
-        result = CheckDataIndividueleTextBox(virtualPMdtToelichtingWenv, grdToelichtingWenv, Nothing, Nothing)
+        CheckDataIndividueleTextBox(virtualPMdtToelichtingWenv, grdToelichtingWenv, Nothing, Nothing)
 
     End Sub
 #End Region
@@ -296,7 +296,7 @@ Partial Public Class BalanceSheetNotesWindow2
         currentID = pID
         currentTextBox = DirectCast(sender, TextBox)
 
-        result = CheckDataIndividueleTextBox(virtualPMdtToelichtingWenvMeervoudig, Nothing, Nothing, lvwToelichtingWenvActiviteiten)
+        CheckDataIndividueleTextBox(virtualPMdtToelichtingWenvMeervoudig, Nothing, Nothing, lvwToelichtingWenvActiviteiten)
 
     End Sub
     Private Sub txtTurnoverOperationVorigePeriode_LostFocus(sender As Object, e As RoutedEventArgs)
@@ -308,7 +308,7 @@ Partial Public Class BalanceSheetNotesWindow2
 
         ' The previous-period field passes the previous-period popup and list view. The
         ' current-period handler passes only its list view.
-        result = CheckDataIndividueleTextBox(virtualPMdtToelichtingWenvMeervoudig, Nothing, PopupVorigePeriode, lvwToelichtingWenvActiviteitenVorigePeriode)
+        CheckDataIndividueleTextBox(virtualPMdtToelichtingWenvMeervoudig, Nothing, PopupVorigePeriode, lvwToelichtingWenvActiviteitenVorigePeriode)
 
     End Sub
 
@@ -516,7 +516,7 @@ Partial Public Class BalanceSheetNotesWindow2
 
         currentTextBox = DirectCast(sender, TextBox)
 
-        result = CheckDataIndividueleTextBox(virtualPMdtOverigeToelichtingen, grdOverigeToelichtingen, Nothing, Nothing)
+        CheckDataIndividueleTextBox(virtualPMdtOverigeToelichtingen, grdOverigeToelichtingen, Nothing, Nothing)
     End Sub
     Private Sub cmdManagingSupervisoryDirectorsSpecification_Click(sender As Object, e As RoutedEventArgs)
         Dim oButton As Button

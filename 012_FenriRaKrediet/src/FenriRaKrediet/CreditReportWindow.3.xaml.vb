@@ -150,7 +150,7 @@ Partial Public Class CreditReportWindow
 			End If
 		End If
 
-		Dim aProcessStartInfo As Diagnostics.Process = New Diagnostics.Process
+		Dim aProcessStartInfo As System.Diagnostics.Process = New System.Diagnostics.Process
 		aProcessStartInfo.StartInfo.FileName = sVolledigPad
 		' Every argument is quoted with ZetChr34. The -m argument is always passed as an empty
 		' quoted string.

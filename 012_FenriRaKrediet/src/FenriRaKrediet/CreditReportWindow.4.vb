@@ -16,7 +16,7 @@ Partial Public Class CreditReportWindow
 
     Private Sub InlezenDataOpFormulierUitDataTables()
         Mouse.OverrideCursor = Cursors.Wait
-        Dim frm = New FenriRaKrediet.frmMsgBox
+        Dim frm = New PM_CalnoTec.frmMsgBox
         frm.txtMsg.Text = "Ophalen van data..."
         frm.txtProcedureInfo.Text = "De applicatie haalt alle data op van de geselecteerde rapportage. Een ogenblik geduld s.v.p."
         frm.Show()
@@ -91,7 +91,7 @@ Partial Public Class CreditReportWindow
 
     Private Sub OpslaanDataVanFormulierInDataTables()
         Mouse.OverrideCursor = Cursors.Wait
-        Dim frm = New FenriRaKrediet.frmMsgBox
+        Dim frm = New PM_CalnoTec.frmMsgBox
         frm.txtMsg.Text = "Opslaan van data..."
         frm.txtProcedureInfo.Text = "De applicatie slaat alle data op van de betreffende rapportage. Een ogenblik geduld s.v.p."
         frm.Show()

@@ -34,7 +34,7 @@ Partial Public Class CreditReportWindow
             "De applicatie maakt databestanden aan op basis van de xbrl specificaties van de Banken taxonomie. Een ogenblik geduld s.v.p."
         myMsg.Show()
         ' Lets the message window paint before the long synchronous build starts.
-        DoEvents()
+        PMmisc.DoEvents()
 
         Try
             'XBRL bestand samenstellen
@@ -377,7 +377,7 @@ Partial Public Class CreditReportWindow
 
                         If dt.TableName = virtualPMdtAlgemeen.TableName Then
                             ' Voor DT algemeen: Sid ophalen in functie van taxonomie-code
-                            sID = HaalEnkelvoudigeTupleID(sTaxonomieCode)
+                            sID = PMfuncties.HaalEnkelvoudigeTupleID(sTaxonomieCode)
                         End If
                         ' A new tuple element starts whenever the tuple ID changes. A field
                         ' without an ID closes any open tuple, so it lands directly under the
@@ -393,7 +393,7 @@ Partial Public Class CreditReportWindow
                             If xeTuple Is Nothing Then
                                 ' A tuple element is named prefix_ID and is created once per run
                                 ' of fields sharing that ID.
-                                sTupleElement = HaalPrefixVanElement(sID) & "_" & sID
+                                sTupleElement = PMfuncties.HaalPrefixVanElement(sID) & "_" & sID
                                 xeTuple = adt.MaakAcceptTupleDataElement(parent, sTupleElement)
                             End If
                         End If
@@ -405,14 +405,14 @@ Partial Public Class CreditReportWindow
                         ' The prefix is taken from the code before HaalJuisteTaxonomieCode remaps
                         ' it. The element name is therefore the original code's prefix joined to
                         ' the mapped code.
-                        Dim sPrefixElement As String = HaalPrefixVanElement(sTaxonomieCode)
+                        Dim sPrefixElement As String = PMfuncties.HaalPrefixVanElement(sTaxonomieCode)
 
                         ' Code and value mapping applies only to the Algemeen and
                         ' ToelichtingBalansMeervoudig tables. Other tables write the column name
                         ' and value unchanged.
                         If dt.TableName = virtualPMdtAlgemeen.TableName OrElse dt.TableName = virtualPMdtToelichtingBalansMeervoudig.TableName Then
-                            sTaxonomieCode = HaalJuisteTaxonomieCode(sTaxonomieCode)
-                            sVeldinhoud = HaalJuisteTaxonomieWaarde(sTaxonomieCode, sVeldinhoud, iRapportageJaar)
+                            sTaxonomieCode = PMfuncties.HaalJuisteTaxonomieCode(sTaxonomieCode)
+                            sVeldinhoud = PMfuncties.HaalJuisteTaxonomieWaarde(sTaxonomieCode, sVeldinhoud, iRapportageJaar)
                         End If
                         sTupleElement = sPrefixElement & "_" & sTaxonomieCode
 
@@ -439,15 +439,15 @@ Partial Public Class CreditReportWindow
         If sCode = "" Or sWaarde = "" Then Exit Sub
         ' Same order as in MaakXmlRow: the prefix comes from the code as passed, before the code
         ' is remapped.
-        Dim sPrefixElement As String = HaalPrefixVanElement(sCode)
-        sCode = HaalJuisteTaxonomieCode(sCode)
-        sWaarde = HaalJuisteTaxonomieWaarde(sCode, sWaarde, iRapportageJaar)
+        Dim sPrefixElement As String = PMfuncties.HaalPrefixVanElement(sCode)
+        sCode = PMfuncties.HaalJuisteTaxonomieCode(sCode)
+        sWaarde = PMfuncties.HaalJuisteTaxonomieWaarde(sCode, sWaarde, iRapportageJaar)
         Dim sElementNaam As String = sPrefixElement & "_" & sCode
         adt.MaakAcceptDataElement(parent, sElementNaam, sWaarde, sDefaultValue)
     End Sub
 
     Private Function MaakXmlIndividueelTupleElement(ByRef adt As AcceptDataTransport, parent As XmlElement, sID As String) As XmlElement
-        Dim sPrefixElement As String = HaalPrefixVanElement(sID)
+        Dim sPrefixElement As String = PMfuncties.HaalPrefixVanElement(sID)
         ' Uses the same prefix_ID naming as the tuples built in MaakXmlRow.
         Dim sElementNaam As String = sPrefixElement & "_" & sID
         Return adt.MaakAcceptTupleDataElement(parent, sElementNaam)

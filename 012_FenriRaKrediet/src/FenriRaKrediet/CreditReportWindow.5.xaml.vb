@@ -39,7 +39,7 @@ Partial Class CreditReportWindow
                                         "de xbrl specificaties van de Banken taxonomie. " &
                                         "Een ogenblik geduld s.v.p."
         frmInfo.Show()
-        DoEvents()
+        PMmisc.DoEvents()
 
         Try
             Dim iJaartal = 2013
@@ -116,7 +116,7 @@ Partial Class CreditReportWindow
                 'afhankelijk van de gebruikte encoding zijn er verschillende methodes om het bestand te schrijven.
                 'bron: http://www.cambiaresearch.com/articles/34/write-an-xml-file-to-disk-in-utf8-or-utf16
                 File.WriteAllText(sFullPathInstances, sXbrlInstancedoc)
-                Information("Instance '" & sInstanceFileName & ".xbrl' opgeslagen in de map '" & sMap & "'.", Me)
+                PMmisc.Information("Instance '" & sInstanceFileName & ".xbrl' opgeslagen in de map '" & sMap & "'.", Me)
             End If
         Catch ex As Exception
             frmInfo.Close()
@@ -167,7 +167,7 @@ Partial Class CreditReportWindow
         If sTekstCheckData <> "" Then
             sTekstCheckData = "De volgende velden / waarden voldoen niet aan de juiste specificaties:" & Environment.NewLine & sTekstCheckData &
                               Environment.NewLine & Environment.NewLine & "Wijzig eerst de waarden alvorens u de export kunt afronden."
-            Information(sTekstCheckData, Me)
+            PMmisc.Information(sTekstCheckData, Me)
             Return False
         End If
         Return True

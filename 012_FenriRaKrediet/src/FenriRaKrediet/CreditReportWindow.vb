@@ -21,7 +21,7 @@ Partial Public Class CreditReportWindow
     Private grdToEnable As Grid
 #End Region
 
-    Friend WithEvents pmWindowHeader As BRANODEX.CompositeControls.WindowHeader
+    Friend WithEvents pmWindowHeader As BRANODEX.WindowHeader
     Friend WithEvents tabAlgemeen As System.Windows.Controls.TabItem
     Friend WithEvents scrAlgemeen As System.Windows.Controls.ScrollViewer
     Friend WithEvents grdAlgemeen As System.Windows.Controls.Grid
@@ -649,15 +649,15 @@ Partial Public Class CreditReportWindow
 
             sToonItem &= Environment.NewLine & "Telling: "
             ' An unlisted SoortTelling leaves "Telling: " with no text after it.
-            If iSoortTelling = BRANODEX.Accountancy.SoortTelling.Normaal Then
+            If iSoortTelling = BRANODEX.Accountancy.SoortTelling.NVT Then
                 sToonItem &= "normaal"
-            ElseIf iSoortTelling = BRANODEX.Accountancy.SoortTelling.Afwijkend1 Then
+            ElseIf iSoortTelling = BRANODEX.Accountancy.SoortTelling.PositiefIndividueel Then
                 sToonItem &= "afwijkend, alleen subcodes met debet bedragen"
-            ElseIf iSoortTelling = BRANODEX.Accountancy.SoortTelling.Afwijkend3 Then
+            ElseIf iSoortTelling = BRANODEX.Accountancy.SoortTelling.PositiefGroep Then
                 sToonItem &= "afwijkend, bevat subcodegroep die als geheel debet is"
-            ElseIf iSoortTelling = BRANODEX.Accountancy.SoortTelling.Afwijkend2 Then
+            ElseIf iSoortTelling = BRANODEX.Accountancy.SoortTelling.NegatiefIndividueel Then
                 sToonItem &= "afwijkend, alleen subcodes met credit bedragen"
-            ElseIf iSoortTelling = BRANODEX.Accountancy.SoortTelling.Afwijkend4 Then
+            ElseIf iSoortTelling = BRANODEX.Accountancy.SoortTelling.NegatiefGroep Then
                 sToonItem &= "afwijkend, bevat subcodegroep die als geheel credit is"
             End If
         End If

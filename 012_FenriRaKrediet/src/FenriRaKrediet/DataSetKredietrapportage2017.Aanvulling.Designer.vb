@@ -3424,7 +3424,7 @@ Partial Public Class DataSetKredietrapportage2017
             Me.Rows.Add(row)
         End Sub
 
-        Public Overloads Function AddvirtualPMdtToelichtingBalansBancairRegistergoederenMeervoudigRow(ByVal ID As String, ByVal GUID As String, ByVal IsVorigePeriode As String, ByVal RegistryNumberRegisterBoundGood As String, ByVal PurchaseValueRegisterBoundGood As String, ByVal PurchaseYearRegisterBoundGood As String, ByVal BalanceSheetValueRegisterBoundGood As String, ByVal AmortisationMethodRegisterBoundGood As String, ByVal ValuePurposesValuationOfImmovablePropertyActRegisterBoundGood As String, ByVal BuildingIndicator As String, ByVal DateOfAdoptionForValueOfImmovablePropertyActRegisterBoundGood As String) As virtualPMdtToelichtingBalansBancairRegistergoederenMeervoudigRow
+        Public Overloads Function AddvirtualPMdtToelichtingBalansBancairRegistergoederenMeervoudigRow(ByVal ID As String, ByVal GUID As String, ByVal IsVorigePeriode As Boolean, ByVal RegistryNumberRegisterBoundGood As String, ByVal PurchaseValueRegisterBoundGood As String, ByVal PurchaseYearRegisterBoundGood As String, ByVal BalanceSheetValueRegisterBoundGood As String, ByVal AmortisationMethodRegisterBoundGood As String, ByVal ValuePurposesValuationOfImmovablePropertyActRegisterBoundGood As String, ByVal BuildingIndicator As String, ByVal DateOfAdoptionForValueOfImmovablePropertyActRegisterBoundGood As String) As virtualPMdtToelichtingBalansBancairRegistergoederenMeervoudigRow
             Dim rowvirtualPMdtToelichtingBalansBancairRegistergoederenMeervoudigRow As virtualPMdtToelichtingBalansBancairRegistergoederenMeervoudigRow = CType(Me.NewRow,virtualPMdtToelichtingBalansBancairRegistergoederenMeervoudigRow)
             Dim columnValuesArray() As Object = New Object() {ID, GUID, IsVorigePeriode, RegistryNumberRegisterBoundGood, PurchaseValueRegisterBoundGood, PurchaseYearRegisterBoundGood, BalanceSheetValueRegisterBoundGood, AmortisationMethodRegisterBoundGood, ValuePurposesValuationOfImmovablePropertyActRegisterBoundGood, BuildingIndicator, DateOfAdoptionForValueOfImmovablePropertyActRegisterBoundGood}
             rowvirtualPMdtToelichtingBalansBancairRegistergoederenMeervoudigRow.ItemArray = columnValuesArray
@@ -3461,7 +3461,7 @@ Partial Public Class DataSetKredietrapportage2017
             MyBase.Columns.Add(Me.columnID)
             Me.columnGUID = New Global.System.Data.DataColumn("GUID", GetType(String), Nothing, Global.System.Data.MappingType.Element)
             MyBase.Columns.Add(Me.columnGUID)
-            Me.columnIsVorigePeriode = New Global.System.Data.DataColumn("IsVorigePeriode", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            Me.columnIsVorigePeriode = New Global.System.Data.DataColumn("IsVorigePeriode", GetType(Boolean), Nothing, Global.System.Data.MappingType.Element)
             MyBase.Columns.Add(Me.columnIsVorigePeriode)
             Me.columnRegistryNumberRegisterBoundGood = New Global.System.Data.DataColumn("RegistryNumberRegisterBoundGood", GetType(String), Nothing, Global.System.Data.MappingType.Element)
             MyBase.Columns.Add(Me.columnRegistryNumberRegisterBoundGood)

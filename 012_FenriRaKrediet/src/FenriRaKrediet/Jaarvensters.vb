@@ -8,6 +8,4 @@ Partial Public Class BalanceSheetNotesWindow4 : Inherits Window : End Class
 Partial Public Class AnnualReportWindow : Inherits Window : End Class
 Partial Public Class CreditReportWindow4 : Inherits Window : End Class
 Partial Public Class BalanceSheetNotesWindow3 : Inherits Window : End Class
-Partial Public Class BalanceSheetNotesWindow2 : Inherits Window : End Class
-Partial Public Class CreditReportWindow : Inherits Window : End Class
 End Namespace

@@ -135,21 +135,21 @@ Partial Public Class BalanceSheetNotesWindow2
     ''' Field initializers run in declaration order, so these lines must stay below PMdsXbrl. Moved
     ''' above it, they would read a field that is still Nothing and fail during construction.
     ''' </summary>
-    Dim virtualPMdtKrediet As dtKrediet = PMdsXbrl.virtualPMdtKrediet
-    Dim virtualPMdtAlgemeen As dtAlgemeen = PMdsXbrl.virtualPMdtAlgemeen
-    Dim virtualPMdtBalans As dtBalans = PMdsXbrl.virtualPMdtBalans
-    Dim virtualPMdtWenv As dtWenv = PMdsXbrl.virtualPMdtWenv
-    Dim virtualPMdtGrondslagen As dtGrondslagen = PMdsXbrl.virtualPMdtGrondslagen
-    Dim virtualPMdtToelichtingBalans As dtToelichtingBalans = PMdsXbrl.virtualPMdtToelichtingBalans
-    Dim virtualPMdtToelichtingWenv As dtToelichtingWenv = PMdsXbrl.virtualPMdtToelichtingWenv
-    Dim virtualPMdtOverigeToelichtingen As dtOverigeToelichtingen = PMdsXbrl.virtualPMdtOverigeToelichtingen
-    Dim virtualPMdtOverigeGegevens As dtOverigeGegevens = PMdsXbrl.virtualPMdtOverigeGegevens
-    Dim virtualPMdtToelichtingBalansMeervoudig As dtToelichtingBalansMeervoudig = PMdsXbrl.virtualPMdtToelichtingBalansMeervoudig
-    Dim virtualPMdtToelichtingBalansBancairRegistergoederenMeervoudig As dtToelichtingBalansBancairRegistergoederenMeervoudig = PMdsXbrl.virtualPMdtToelichtingBalansBancairRegistergoederenMeervoudig
-    Dim virtualPMdtToelichtingBalansBancairVorderingenMeervoudig As dtToelichtingBalansBancairVorderingenMeervoudig = PMdsXbrl.virtualPMdtToelichtingBalansBancairVorderingenMeervoudig
-    Dim virtualPMdtToelichtingBalansBancairVerplichtingenMeervoudig As dtToelichtingBalansBancairVerplichtingenMeervoudig = PMdsXbrl.virtualPMdtToelichtingBalansBancairVerplichtingenMeervoudig
-    Dim virtualPMdtToelichtingWenvMeervoudig As dtToelichtingWenvMeervoudig = PMdsXbrl.virtualPMdtToelichtingWenvMeervoudig
-    Dim virtualPMdtOverigeToelichtingenMeervoudig As dtOverigeToelichtingenMeervoudig = PMdsXbrl.virtualPMdtOverigeToelichtingenMeervoudig
+    Dim virtualPMdtKrediet As DataSetKredietrapportage2015.virtualPMdtKredietDataTable = PMdsXbrl.virtualPMdtKrediet
+    Dim virtualPMdtAlgemeen As DataSetKredietrapportage2015.virtualPMdtAlgemeenDataTable = PMdsXbrl.virtualPMdtAlgemeen
+    Dim virtualPMdtBalans As DataSetKredietrapportage2015.virtualPMdtBalansDataTable = PMdsXbrl.virtualPMdtBalans
+    Dim virtualPMdtWenv As DataSetKredietrapportage2015.virtualPMdtWenvDataTable = PMdsXbrl.virtualPMdtWenv
+    Dim virtualPMdtGrondslagen As DataSetKredietrapportage2015.virtualPMdtGrondslagenDataTable = PMdsXbrl.virtualPMdtGrondslagen
+    Dim virtualPMdtToelichtingBalans As DataSetKredietrapportage2015.virtualPMdtToelichtingBalansDataTable = PMdsXbrl.virtualPMdtToelichtingBalans
+    Dim virtualPMdtToelichtingWenv As DataSetKredietrapportage2015.virtualPMdtToelichtingWenvDataTable = PMdsXbrl.virtualPMdtToelichtingWenv
+    Dim virtualPMdtOverigeToelichtingen As DataSetKredietrapportage2015.virtualPMdtOverigeToelichtingenDataTable = PMdsXbrl.virtualPMdtOverigeToelichtingen
+    Dim virtualPMdtOverigeGegevens As DataSetKredietrapportage2015.virtualPMdtOverigeGegevensDataTable = PMdsXbrl.virtualPMdtOverigeGegevens
+    Dim virtualPMdtToelichtingBalansMeervoudig As DataSetKredietrapportage2015.virtualPMdtToelichtingBalansMeervoudigDataTable = PMdsXbrl.virtualPMdtToelichtingBalansMeervoudig
+    Dim virtualPMdtToelichtingBalansBancairRegistergoederenMeervoudig As DataSetKredietrapportage2015.virtualPMdtToelichtingBalansBancairRegistergoederenMeervoudigDataTable = PMdsXbrl.virtualPMdtToelichtingBalansBancairRegistergoederenMeervoudig
+    Dim virtualPMdtToelichtingBalansBancairVorderingenMeervoudig As DataSetKredietrapportage2015.virtualPMdtToelichtingBalansBancairVorderingenMeervoudigDataTable = PMdsXbrl.virtualPMdtToelichtingBalansBancairVorderingenMeervoudig
+    Dim virtualPMdtToelichtingBalansBancairVerplichtingenMeervoudig As DataSetKredietrapportage2015.virtualPMdtToelichtingBalansBancairVerplichtingenMeervoudigDataTable = PMdsXbrl.virtualPMdtToelichtingBalansBancairVerplichtingenMeervoudig
+    Dim virtualPMdtToelichtingWenvMeervoudig As DataSetKredietrapportage2015.virtualPMdtToelichtingWenvMeervoudigDataTable = PMdsXbrl.virtualPMdtToelichtingWenvMeervoudig
+    Dim virtualPMdtOverigeToelichtingenMeervoudig As DataSetKredietrapportage2015.virtualPMdtOverigeToelichtingenMeervoudigDataTable = PMdsXbrl.virtualPMdtOverigeToelichtingenMeervoudig
 
     Dim sToelichtingBalansMeervoudigID As String = ""
     Dim sToelichtingBalansBancairRegistergoederenMeervoudigID As String = ""
@@ -218,7 +218,7 @@ Partial Public Class BalanceSheetNotesWindow2
         'Initializatie
         _database = New BRANODEX.DataBase(BRANODEX.Configuration.ConfigService.Current.OdbcConnectionString)
         PMfuncties = New clsFuncties(iRapportageJaar)
-        pub_iPersoonID = Services.Application.PersoonID
+        pub_iPersoonID = Application.PersoonID
 
         'Toelichting Grootste respecificatie en Activiteiten
         'Noodzakelijk omdat deze items niet in de respectievelijke klassen zijn opgenomen, welke om performancereden een beperkt aantal properties van Toelichting bevatten. Dit voorkomt ook compilerwaarschuwingen.
@@ -285,10 +285,10 @@ Partial Public Class BalanceSheetNotesWindow2
 
     Private Sub frmKrediet_ContentRendered(sender As Object, e As EventArgs)
         ' Any nonzero ID converts to True, so a relation passed at startup skips the picker.
-        If Services.Application.args_iRelatieID Then
+        If Application.args_iRelatieID Then
             Try                                 'Als alle opstartparameters zijn opgegeven
 
-                pub_iRelatieID = Services.Application.args_iRelatieID
+                pub_iRelatieID = Application.args_iRelatieID
                 '...probeer de klantnaam te bepalen
                 pub_sBedrijfsNaam = _database.GetValue("BedrijfsNaam", "tblNAW", "RelatieID=" & pub_iRelatieID & "").ToString
                 pub_GebruikerPersoonID = pub_iPersoonID
@@ -475,11 +475,11 @@ Partial Public Class BalanceSheetNotesWindow2
 
         ' Only on the first run without a startup relation does cancelling close the window. After
         ' one choice, args_iRelatieID is set and later cancels leave the window open.
-        If Services.Application.args_iRelatieID = 0 Then            'Afsluiten relatie-picker
+        If Application.args_iRelatieID = 0 Then            'Afsluiten relatie-picker
             If pickRelatie.pubLngRelatieID = 0 Then
                 Close()
             Else
-                Services.Application.args_iRelatieID = pickRelatie.pubLngRelatieID         'Relatie-picker in ieder geval één keer geopend
+                Application.args_iRelatieID = pickRelatie.pubLngRelatieID         'Relatie-picker in ieder geval één keer geopend
             End If
         End If
 

@@ -148,9 +148,9 @@ Partial Public Class CreditReportWindow
 
     Private Sub chkVorigePeriodeOpnemen_Click(sender As Object, e As RoutedEventArgs)
         'vorige periode juist wel of niet opnemen terwijl we al in de vorige periode aan het werken zijn?
-        If iActieveRapportage <> enumRapportages.PMkrediet_rap1 Then
-            ' IsChecked.Value assumes the box is never indeterminate. While the active report is
-            ' PMkrediet_rap1 the flag is left unchanged.
+        If iActieveRapportage <> 0 Then
+            ' IsChecked.Value assumes the box is never indeterminate. While no report is active the
+            ' flag is left unchanged.
             bVorigePeriodeOpnemen = chkVorigePeriodeOpnemen.IsChecked.Value
         End If
     End Sub

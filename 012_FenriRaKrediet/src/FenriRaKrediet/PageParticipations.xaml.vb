@@ -178,7 +178,7 @@ Partial Public Class CreditReportWindow
         ' For a numeric relation ID, comparing with Nothing means comparing with zero. With no
         ' relation the tooltip keeps whatever it held before.
         If Not pub_iRelatieID = Nothing Then
-            Dim sToolTip As String = HaalToopTipAandelenkapitaal(PMdb, pub_iRelatieID, bVorigePeriode)
+            Dim sToolTip As String = PMfuncties.HaalToopTipAandelenkapitaal(PMdb, pub_iRelatieID, bVorigePeriode)
             If Not sToolTip = "" Then
                 ' The label names the period chosen by bVorigePeriode, so the tooltip shows which
                 ' period's share capital the text belongs to.

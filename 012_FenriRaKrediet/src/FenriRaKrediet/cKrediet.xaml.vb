@@ -21,7 +21,7 @@ Partial Public Class BalanceSheetNotesWindow2
 
 #Region "Controls"
 
-    Friend WithEvents pmWindowHeader As BRANODEX.CompositeControls.WindowHeader
+    Friend WithEvents pmWindowHeader As BRANODEX.WindowHeader
     Friend WithEvents tabAlgemeen As TabItem
     Friend WithEvents scrAlgemeen As ScrollViewer
     Friend WithEvents grdAlgemeen As Grid
@@ -614,15 +614,15 @@ Partial Public Class BalanceSheetNotesWindow2
             End If
             sTekst += Environment.NewLine & "Telling: "
             ' A SoortTelling value not listed here leaves "Telling: " without text.
-            If iSoortTelling = BRANODEX.Accountancy.SoortTelling.Maximaal Then
+            If iSoortTelling = BRANODEX.Accountancy.SoortTelling.NVT Then
                 sTekst += "normaal"
-            ElseIf iSoortTelling = BRANODEX.Accountancy.SoortTelling.Beperkt_alleen_debet Then
+            ElseIf iSoortTelling = BRANODEX.Accountancy.SoortTelling.PositiefIndividueel Then
                 sTekst += "afwijkend, alleen subcodes met debet bedragen"
-            ElseIf iSoortTelling = BRANODEX.Accountancy.SoortTelling.Beperkt_subcodegroepen_als_geheel_debet Then
+            ElseIf iSoortTelling = BRANODEX.Accountancy.SoortTelling.PositiefGroep Then
                 sTekst += "afwijkend, bevat subcodegroep die als geheel debet is"
-            ElseIf iSoortTelling = BRANODEX.Accountancy.SoortTelling.Beperkt_alleen_credit Then
+            ElseIf iSoortTelling = BRANODEX.Accountancy.SoortTelling.NegatiefIndividueel Then
                 sTekst += "afwijkend, alleen subcodes met credit bedragen"
-            ElseIf iSoortTelling = BRANODEX.Accountancy.SoortTelling.Beperkt_subcodegroepen_als_geheel_credit Then
+            ElseIf iSoortTelling = BRANODEX.Accountancy.SoortTelling.NegatiefGroep Then
                 sTekst += "afwijkend, bevat subcodegroep die als geheel credit is"
             End If
 

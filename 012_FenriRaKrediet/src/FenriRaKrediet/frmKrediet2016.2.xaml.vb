@@ -20,8 +20,9 @@ Partial Public Class CreditReportWindow : Inherits System.Windows.Window
             Return
         End If
         _contentLoaded = true
-        Dim resourceLocater As System.Uri = New System.Uri("/PM-CalnoTec;component/frmkrediet2016.xaml", System.UriKind.Relative)
+        Dim resourceLocater As System.Uri = New System.Uri("/BRANODEX-CalnoTec;component/fenrirakrediet/frmkrediet2016.xaml", System.UriKind.Relative)
         System.Windows.Application.LoadComponent(Me, resourceLocater)
+        VeldenVerbinden()
     End Sub
 
 End Class

@@ -13,7 +13,7 @@ Partial Public Class CreditReportWindow
 
 #Region " Declaraties "
 
-    Public PMmisc As BRANODEX.Miscelaneous = New Miscelaneous
+    Public PMmisc As BRANODEX.Miscelaneous = New BRANODEX.Miscelaneous
 
     Public pub_iRelatieID As Long = 0
     Public pub_sBedrijfsNaam As String = ""
@@ -126,7 +126,6 @@ Partial Public Class CreditReportWindow
     Dim dScrollOverigeToelichtingen As Double = 0
     Dim dScrollOverigeGegevens As Double = 0
 
-    Public Event PropertyChanged As System.ComponentModel.PropertyChangedEventHandler Implements System.ComponentModel.INotifyPropertyChanged.PropertyChanged
 
     Public Property HasStatus500 As Boolean
         Get
@@ -617,7 +616,7 @@ Partial Public Class CreditReportWindow
                     "U kunt deze handeling achteraf niet meer ongedaan maken." & Environment.NewLine & Environment.NewLine & _
                     "Weet u zeker dat u door wilt gaan?", MessageBoxButton.YesNo, Me) = System.Windows.Forms.DialogResult.No Then
             Else
-                Mouse.OverrideCursor = Cursors.Wait
+                Mouse.OverrideCursor = Input.Cursors.Wait
                 Try
                     'Verwijderen huidig kredietrapportage
                     Dim htWhere As New Hashtable

@@ -1,0 +1,102 @@
+Imports FenriRaKrediet
+Imports Xunit
+
+Namespace Krediet.Vensters2015en2016
+
+    ''' <summary>The credit reports of 2015 (BalanceSheetNotesWindow2) and 2016 (CreditReportWindow), each through its own code.</summary>
+    Public Class Kredietrapportage2015en2016Tests
+
+        Private Shared Function Venster(naam As String, jaar As Integer) As Jaarvenster
+            Dim v As New Jaarvenster(naam, jaar)
+            Dim el = CType(v.Lees("PMfuncties"), clsFuncties).PMdtElementen
+            For Each k In {"RechtsvormID", "GrondslagTypeID"}
+                If Not el.Columns.Contains(k) Then el.Columns.Add(k)
+            Next
+            el.Rows.Add("Goodwill", Nothing, Nothing, "bd-i") : el.Rows.Add("PayablesOtherPartiesSpecification", Nothing, Nothing, "bd-t")
+            el.Rows.Add("NameCounterpartyPayables", Nothing, Nothing, "bd-i")
+            el.Rows.Add("EquityBusinessNaturalPersons", Nothing, Nothing, "bd-i").Item("RechtsvormID") = "N"
+            Return v
+        End Function
+
+        ''' <summary>
+        ''' The XBRL data for the banks of the taxonomy year: the balance sheet elements with their prefix (not those of
+        ''' another legal form), a bank specification as a tuple, and the client data that SBR Manager gets with it.
+        ''' </summary>
+        <Theory>
+        <InlineData("BalanceSheetNotesWindow2", 2015)>
+        <InlineData("CreditReportWindow", 2016)>
+        Public Sub XbrlVanDeRapportage(naam As String, jaar As Integer)
+            Dim v = Venster(naam, jaar)
+            v.Zet("sActieveRechtsvorm", "Besloten vennootschap") : v.Zet("sActieveGrondslagType", "Commercieel") : v.Zet("sActieveJaarrekeningType", "Enkelvoudig")
+            v.Rij("Balans")("Goodwill") = "100" : v.Rij("Balans")("EquityBusinessNaturalPersons") = "50"
+            Dim sch = CType(v.Lees("virtualPMdtToelichtingBalansBancairVerplichtingenMeervoudig"), DataTable)
+            sch.Rows.Add("PayablesOtherPartiesSpecification", "g1", False, "NL01", "900", "Bank Noord")
+            Dim adt As New AcceptDataTransport(AcceptDataTransport.UitvragendePartijen.Banken, jaar, AcceptDataTransport.BasisOfPreparationMember.CommercialMember, AcceptDataTransport.FinancialStatementsTypeMember.SeparateMember)
+            adt.MaakAcceptDoc()
+            Dim groep = adt.MaakXmlDataGroupScenario(adt.MaakAcceptCommonDataGroup(New Date(jaar, 1, 1), New Date(jaar, 12, 31), True), True, True, AcceptDataTransport.EquityComponentsMember.EquityMember)
+            v.Roep("MaakXmlEnkelvoudig", adt, groep, v.Lees("virtualPMdtBalans"), "Balans", False)
+            v.Roep("MaakXmlMeervoudig", adt, groep, sch, "", "", False, False)
+
+            Dim xml = adt.AcceptDoc.OuterXml
+            Assert.Contains("<dbarc:elementId>bd-i_Goodwill</dbarc:elementId><dbarc:elementValue>100</dbarc:elementValue>", xml)
+            Assert.DoesNotContain("EquityBusinessNaturalPersons", xml)
+            Assert.Matches("bd-t_PayablesOtherPartiesSpecification.*bd-i_NameCounterpartyPayables</dbarc:elementId><dbarc:elementValue>Bank Noord<", xml)
+
+            Dim alg = v.Rij("Algemeen") : v.Rij("Krediet")
+            alg("venjbw2i_ChamberOfCommerceRegistrationNumber") = "12345678" : alg("venjbw2i_LegalEntityName") = "Jansen BV" : alg("StreetNameNL") = "Dorpsstraat"
+            alg("StartDateForFinancialPeriod") = New Date(jaar, 1, 1) : alg("EndDateForFinancialPeriod") = New Date(jaar, 12, 31)
+            Assert.Equal("KvKBedrijf=12345678|SbicodeBedrijf=|NaamBedrijf=Jansen BV|AdresBedrijf=Dorpsstraat|HuisnummerBedrijf=|ToevoegingBedrijf=|PostcodeBedrijf=|" &
+                         "PlaatsBedrijf=|LandBedrijf=|Verslagjaar=" & jaar & "|PeriodeStartDatum=" & jaar & "-01-01|PeriodeEindDatum=" & jaar & "-12-31|AanleverDatum=" & Today.ToString("yyyy-MM-dd") & "|",
+                         v.Roep("XbrlKlantDataGenerate"))
+        End Sub
+
+        ''' <summary>A report is saved as its DataSet's XML in tblXbrlRapportage and opened again from there.</summary>
+        <Theory>
+        <InlineData("BalanceSheetNotesWindow2", 2015, "_database")>
+        <InlineData("CreditReportWindow", 2016, "PMdb")>
+        Public Sub RapportageOpslaanEnOpenen(naam As String, jaar As Integer, db As String)
+            Dim v = Venster(naam, jaar)
+            v.Db(db)
+            v.Rij("Balans")("Goodwill") = "125000" : v.Zet("bVorigePeriodeOpnemen", True)
+            v.Roep("OpslaanDataXML", 7)
+
+            Dim geopend = Venster(naam, jaar)
+            geopend.Zet(db, v.Lees(db))
+            Assert.True(CBool(geopend.Roep("InlezenDataXML", 7)))
+            Assert.Equal("125000", geopend.Rij("Balans")("Goodwill"))
+            Assert.True(CBool(CType(v.Lees(db), BRANODEX.DataBase).GetValue("VorigePeriodeOpnemen", "tblXbrlRapportage", "RapportID=7")))
+        End Sub
+
+        ''' <summary>The check before sending: each value of the report against the data type of its element.</summary>
+        <Theory>
+        <InlineData("BalanceSheetNotesWindow2", 2015)>
+        <InlineData("CreditReportWindow", 2016)>
+        Public Sub WaardenTegenHunDatatype(naam As String, jaar As Integer)
+            Dim v = Venster(naam, jaar)
+            Dim goodwill = CType(v.Lees("PMfuncties"), clsFuncties).PMdtElementen.Select("ID='Goodwill'")(0)
+            goodwill("DataType") = "nonNegativeMonetaryNoDecimals" : goodwill("Omschrijving") = "Goodwill"
+            v.Zet("sActieveRechtsvorm", "Besloten vennootschap") : v.Zet("sActieveGrondslagType", "Commercieel") : v.Zet("sActieveJaarrekeningType", "Enkelvoudig")
+            v.Rij("Balans")("Goodwill") = "-5" : v.Rij("Balans")("Land") = "-5"
+            v.Roep("CheckDataEnkelvoudig", v.Lees("virtualPMdtBalans"), "Balans", False)
+            Assert.Equal(Environment.NewLine & "Balans" & Environment.NewLine & "Goodwill | -5 | nonNegativeMonetaryNoDecimals", v.Lees("sTekstCheckData"))
+        End Sub
+
+        ''' <summary>Before the Symbid export: the KvK number and a period that does not run backwards are required, and the balance sheet must balance.</summary>
+        <Theory>
+        <InlineData("BalanceSheetNotesWindow2", 2015)>
+        <InlineData("CreditReportWindow", 2016)>
+        Public Sub SymbidExportWordtGecontroleerd(naam As String, jaar As Integer)
+            Dim v = Venster(naam, jaar)
+            v.Rij("Algemeen")("StartDateForFinancialPeriod") = New Date(jaar, 12, 31) : v.Rij("Algemeen")("EndDateForFinancialPeriod") = New Date(jaar, 1, 1)
+            v.Rij("Balans")("Assets") = "100" : v.Rij("Balans")("EquityAndLiabilities") = "90"
+            v.Roep("CheckDataConsistentieSymbid", "Algemene gegevens")
+            v.Roep("CheckDataConsistentieSymbid", "Balans")
+            Dim tekst = CStr(v.Lees("sTekstCheckData"))
+            Assert.Contains("Het Kvk-nummer ontbreekt. Dit is een verplicht veld.", tekst)
+            Assert.Contains("De begindatum van de rapportage (31-12-" & jaar & ") mag niet voorbij de einddatum (01-01-" & jaar & ") liggen.", tekst)
+            Assert.Contains("Huidige periode - Totaal tallano moet gelijk zijn aan totaal passiva (100<>90)", tekst)
+        End Sub
+
+    End Class
+
+End Namespace
