@@ -58,7 +58,7 @@ Partial Public Class BalanceSheetNotesWindow4
                     Case "20410", "20420", "20510", "20910", "20920", "20930", "20940", "20950", "20960", "300370", "20370"
                         Try
                             'Van deze grootboekrekeningen 'SoortTelling' toepassen op detailniveau.
-                            dSaldo += PMacc.GetSaldo(iRelatieID, iJaar, iPeriode, {Subcode}, arrSubcodesAftrekken, RBE.Balans, True, 0, iSoortTelling, True)
+                            dSaldo += PMacc.GetSaldo(iRelatieID, iJaar, iPeriode, {Subcode}, arrSubcodesAftrekken, RBE.Real, True, 0, iSoortTelling, True)
                             ' Counts only subcodes whose call succeeded. A failing subcode is
                             ' skipped, so the sum covers the rest.
                             iTeller += 1
@@ -69,7 +69,7 @@ Partial Public Class BalanceSheetNotesWindow4
                         End Try
                     Case Else
                         Try
-                            dSaldo += PMacc.GetSaldo(iRelatieID, iJaar, iPeriode, {Subcode}, arrSubcodesAftrekken, RBE.Balans, True, 0, Nothing, True)
+                            dSaldo += PMacc.GetSaldo(iRelatieID, iJaar, iPeriode, {Subcode}, arrSubcodesAftrekken, RBE.Real, True, 0, Nothing, True)
                             iTeller += 1
                         Catch ne As NoDataException
                             'Doe niets
@@ -90,7 +90,7 @@ Partial Public Class BalanceSheetNotesWindow4
         Else
             Try
                 'Alle grootboekrekeningen centraal bij elkaar. Er wordt hier geen onderscheid gemaakt op detailniveau.
-                dSaldo = PMacc.GetSaldo(iRelatieID, iJaar, iPeriode, arrSubcodes, arrSubcodesAftrekken, RBE.Balans, True, 0, Nothing, False)
+                dSaldo = PMacc.GetSaldo(iRelatieID, iJaar, iPeriode, arrSubcodes, arrSubcodesAftrekken, RBE.Real, True, 0, Nothing, False)
                 sSaldo = Format(dSaldo * iOmrekenfactor, "0")
             Catch ne As NoDataException
                 sSaldo = ""

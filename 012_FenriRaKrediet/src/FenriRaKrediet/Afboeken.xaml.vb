@@ -179,15 +179,15 @@ Partial Public Class CreditReportWindow4
 			End If
 			sToolTipText = sToolTipText & Environment.NewLine & "Telling: "
 			' A SoortTelling value not listed here leaves the text ending in "Telling: ".
-			If iSoortTelling = BRANODEX.Accountancy.SoortTelling.Normaal Then
+			If iSoortTelling = BRANODEX.Accountancy.SoortTelling.NVT Then
 				sToolTipText = sToolTipText & "normaal"
-			ElseIf iSoortTelling = BRANODEX.Accountancy.SoortTelling.AfwijkendAlleenDebetSaldos Then
+			ElseIf iSoortTelling = BRANODEX.Accountancy.SoortTelling.PositiefIndividueel Then
 				sToolTipText = sToolTipText & "afwijkend, alleen subcodes met debet bedragen"
-			ElseIf iSoortTelling = BRANODEX.Accountancy.SoortTelling.AfwijkendDebetGroep Then
+			ElseIf iSoortTelling = BRANODEX.Accountancy.SoortTelling.PositiefGroep Then
 				sToolTipText = sToolTipText & "afwijkend, bevat subcodegroep die als geheel debet is"
-			ElseIf iSoortTelling = BRANODEX.Accountancy.SoortTelling.AfwijkendAlleenCreditSaldos Then
+			ElseIf iSoortTelling = BRANODEX.Accountancy.SoortTelling.NegatiefIndividueel Then
 				sToolTipText = sToolTipText & "afwijkend, alleen subcodes met credit bedragen"
-			ElseIf iSoortTelling = BRANODEX.Accountancy.SoortTelling.AfwijkendCreditGroep Then
+			ElseIf iSoortTelling = BRANODEX.Accountancy.SoortTelling.NegatiefGroep Then
 				sToolTipText = sToolTipText & "afwijkend, bevat subcodegroep die als geheel credit is"
 			End If
 		End If

@@ -137,12 +137,12 @@ Partial Public Class AnnualReportWindow
         frmMsg.Show()
         ' DoEvents lets the message window repaint before the long-running imports block the UI
         ' thread.
-        DoEvents()
+        PMmisc.DoEvents()
 
         If Not bAlleenTordeLix Then
 
             frmMsg.txtMsg.Text = "Importeren van vaste gegevens..."
-            DoEvents()
+            PMmisc.DoEvents()
             ImportRecordAlgemeen()
             ImportRecordGrondslagen()
             ImportRecordToelichtingBalans()
@@ -157,7 +157,7 @@ Partial Public Class AnnualReportWindow
         If (Not bVorigePeriode And iTordeLixJaar <> 0 And iTordeLixPeriode <> 0) Or (bVorigePeriode And iTordeLixJaarVorig <> 0 And iTordeLixPeriodeVorig <> 0) Then
             '***Laatste balance-jaar en -periode
             frmMsg.txtMsg.Text = "Importeren van financiële gegevens..."
-            DoEvents()
+            PMmisc.DoEvents()
             ' The check flag is reset and both grids re-enabled before new figures are loaded.
             bGecontroleerd = False : grdBalans.IsEnabled = True : grdWenv.IsEnabled = True
             ImportTordeLixBalansWenV()

@@ -22,7 +22,7 @@ Partial Public Class AnnualReportWindow
         Dim sSaldoGewensteTordeLixElement As String = HaalSaldoUitTordeLixElement(sCodeTordeLixElement)
         ' With no saldo or no detail rows, no dialog is shown.
         If sSaldoGewensteTordeLixElement = "" Then Exit Sub
-        If dtDetails Is Nothing OrElse dtDetails.Rows.Count = 0 Then Exit Sub
+        If PMacc.dtDetails Is Nothing OrElse PMacc.dtDetails.Rows.Count = 0 Then Exit Sub
 
         Dim myPopup As Popup = HaalParentPopup(myTextBox)
         Dim positionMouse As Point = Me.PointToScreen(Mouse.GetPosition(Me))
@@ -31,13 +31,13 @@ Partial Public Class AnnualReportWindow
         dlg.Left = positionMouse.X - 795
         dlg.Top = positionMouse.Y - 300
         ' The dialog binds to a copy, so it never shares dtDetails with this window.
-        Dim dt As DataTable = dtDetails.Copy
+        Dim dt As DataTable = PMacc.dtDetails.Copy
         dlg.lvwZoomTordeLix.DataContext = dt
 
         Dim sKlant As String = ""
         ' If no customer row can be read, the title is shown without " van ...".
         Try
-            sKlant = GetValueFromSelectedRow(GetSelectedDataRowFromListView(lvwKlanten), "BedrijfsNaam").ToString
+            sKlant = PMmisc.GetValueFromSelectedRow(PMmisc.GetSelectedDataRowFromListView(lvwKlanten), "BedrijfsNaam").ToString
         Catch ex As Exception
         End Try
 
@@ -164,15 +164,15 @@ Partial Public Class AnnualReportWindow
         sTooltip &= Environment.NewLine & "Telling: "
         ' A SoortTelling value not listed here leaves "Telling: " with nothing after it.
         Select Case iSoortTelling
-            Case SoortTelling.Standaard
+            Case SoortTelling.NVT
                 sTooltip &= "normaal"
-            Case SoortTelling.DebetAfwijkend
+            Case SoortTelling.PositiefIndividueel
                 sTooltip &= "afwijkend, alleen subcodes met debet bedragen"
-            Case SoortTelling.DebetAlgeheelAfwijkend
+            Case SoortTelling.PositiefGroep
                 sTooltip &= "afwijkend, bevat subcodegroep die als geheel debet is"
-            Case SoortTelling.CreditAfwijkend
+            Case SoortTelling.NegatiefIndividueel
                 sTooltip &= "afwijkend, alleen subcodes met credit bedragen"
-            Case SoortTelling.CreditAlgeheelAfwijkend
+            Case SoortTelling.NegatiefGroep
                 sTooltip &= "afwijkend, bevat subcodegroep die als geheel credit is"
         End Select
 
@@ -303,7 +303,7 @@ EarlyExit:
         Dim myControl As Object
         ' Only elements that carry a RechtsvormID are touched. Of those, only ElementType "E" is
         ' handled.
-        For Each datIntern As DataRow In PMdtElementen.Select("RechtsvormID<>''")
+        For Each datIntern As DataRow In PMfuncties.PMdtElementen.Select("RechtsvormID<>''")
             sCode = datIntern.Item("ID").ToString
             If datIntern.Item("ElementType").ToString = "E" Then
                 Try
@@ -404,7 +404,7 @@ EarlyExit:
                 Return False
         End Select
 
-        Dim drnElementen() As DataRow = PMdtElementen.Select("RechtsvormID='" & sRechtsvormID & "'")
+        Dim drnElementen() As DataRow = PMfuncties.PMdtElementen.Select("RechtsvormID='" & sRechtsvormID & "'")
         For Each datIntern As DataRow In drnElementen
             If datIntern.Item("ID").ToString = sCode Then Return False
         Next

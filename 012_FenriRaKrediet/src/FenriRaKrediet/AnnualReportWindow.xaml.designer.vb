@@ -54,9 +54,9 @@ Partial Public Class AnnualReportWindow
 
     Friend WithEvents txtStatutoryNameEntity As Controls.TextBox
 
-    Friend WithEvents txtDateEstablishmentEntity As Global.PM.DatePicker
+    Friend WithEvents txtDateEstablishmentEntity As Global.BRANODEX.DatePicker
 
-    Friend WithEvents txtDateChangeRegulationsEntity As Global.PM.DatePicker
+    Friend WithEvents txtDateChangeRegulationsEntity As Global.BRANODEX.DatePicker
 
     Friend WithEvents cmbLegalForm As Controls.ComboBox
 

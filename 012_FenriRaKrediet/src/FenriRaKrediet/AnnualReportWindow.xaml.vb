@@ -10,7 +10,6 @@ Partial Public Class AnnualReportWindow
 
 #Region " Members "
     Private sPersoneelsID As String
-    Private sBestandsnaamSBRManager As String
 #End Region
 
 #Region " Controls "

@@ -175,7 +175,7 @@ Partial Public Class BalanceSheetNotesWindow3
     ''' field stops every method that handles its events from compiling.
     ''' </summary>
     Friend WithEvents LayoutRoot As Grid
-    Friend WithEvents pmWindowHeader As BRANODEX.CompositeControls.WindowHeader
+    Friend WithEvents pmWindowHeader As BRANODEX.WindowHeader
     Friend WithEvents mnuOpslaan As MenuItem
     Friend WithEvents mnuRapportageVerwijderen As MenuItem
     Friend WithEvents mnuRapportageTordeLix As MenuItem

@@ -178,7 +178,7 @@ Partial Public Class CreditReportWindow4
             ' The text box holds the Naam column value. It is looked up here to find the Alpha3
             ' code the picker starts on. Single quotes are doubled so the name fits inside the
             ' quoted literal of the Select filter.
-            For Each myRow In PMdtLandCodes.Select("Naam='" & CountryAlpha3.Replace("'", "''") & "'")
+            For Each myRow In PMfuncties.PMdtLandCodes.Select("Naam='" & CountryAlpha3.Replace("'", "''") & "'")
                 ' DataTable.Select compares strings case-insensitively unless CaseSensitive is
                 ' set, so this exact comparison keeps only the row whose Naam matches letter for
                 ' letter. If none matches, the picker starts with an empty code.
@@ -194,8 +194,8 @@ Partial Public Class CreditReportWindow4
         Dim vensterLandenlijst As New LandcodePicker(CountryName) With {.Left = myAbsolutePosition.X + 20, .Top = myAbsolutePosition.Y - 180}
         ' The filter stays on PMdtLandCodes.DefaultView after the picker closes, so anything else
         ' reading that view also sees only Type=1 rows.
-        PMdtLandCodes.DefaultView.RowFilter = "Type=1"
-        vensterLandenlijst.lvwLandcodes.DataContext = PMdtLandCodes
+        PMfuncties.PMdtLandCodes.DefaultView.RowFilter = "Type=1"
+        vensterLandenlijst.lvwLandcodes.DataContext = PMfuncties.PMdtLandCodes
         ' This window is dimmed while the modal picker is open. ShowDialog blocks until the picker
         ' closes, and then the opacity is restored.
         Me.Opacity = 0.8
@@ -207,7 +207,7 @@ Partial Public Class CreditReportWindow4
         ' without a Type=1 row, clears it.
         If CountryName <> "Annuleren" Then
             If CountryName <> "" Then
-                For Each myRow In PMdtLandCodes.Select("Type=1")
+                For Each myRow In PMfuncties.PMdtLandCodes.Select("Type=1")
                     If myRow.Item("Alpha3").ToString = CountryName Then
                         CountryAlpha3 = myRow.Item("Naam").ToString
                         Exit For
@@ -434,7 +434,7 @@ Partial Public Class CreditReportWindow4
         Else
             scrGrondslagen.ScrollToEnd()
         End If
-        DoEvents()
+        PMmisc.DoEvents()
         If Not (myTextBox Is Nothing) Then
             Try
                 ' Focus comes last, after expanding and scrolling. Select(0, 0) puts the caret at
@@ -562,7 +562,7 @@ Partial Public Class CreditReportWindow4
         Else
             scrToelichtingBalans.ScrollToEnd()
         End If
-        DoEvents()
+        PMmisc.DoEvents()
         If Not (myTextBox Is Nothing) Then
             Try
                 myTextBox.Focus()

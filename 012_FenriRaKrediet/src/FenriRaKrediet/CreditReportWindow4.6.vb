@@ -11,23 +11,6 @@ Namespace FenriRaKrediet
 Partial Public Class CreditReportWindow4
     Inherits System.Windows.Window
 
-    'Initialiseer globale varibelen
-    ''' <summary>
-    ''' Each balance disclosure table has a VorigePeriode twin for the previous period.
-    ''' ShowJuistePopup chooses between them with bVorigePeriode.
-    ''' </summary>
-    Private virtualPMdtToelichtingWenv As DataTable
-    Private virtualPMdtOverigeToelichtingen As DataTable
-    Private virtualPMdtOverigeGegevens As DataTable
-    Private virtualPMdtToelichtingBalansMeervoudig As DataTable
-    Private virtualPMdtToelichtingBalansBancairRegistergoederenMeervoudig As DataTable
-    Private virtualPMdtToelichtingBalansBancairVorderingenMeervoudig As DataTable
-    Private virtualPMdtToelichtingBalansBancairVerplichtingenMeervoudig As DataTable
-    Private virtualPMdtOverigeToelichtingenMeervoudig As DataTable
-    Private virtualPMdtToelichtingBalansMeervoudigVorigePeriode As DataTable
-    Private virtualPMdtToelichtingBalansBancairRegistergoederenMeervoudigVorigePeriode As DataTable
-    Private virtualPMdtToelichtingBalansBancairVorderingenMeervoudigVorigePeriode As DataTable
-    Private virtualPMdtToelichtingBalansBancairVerplichtingenMeervoudigVorigePeriode As DataTable
     Private currentListView As ListView
     Private currentDataTable As DataTable
     Private currentTextBox As TextBox

@@ -9,15 +9,6 @@ Partial Public Class CreditReportWindow4
 #Region "Declarations"
 
     Private _database As BRANODEX.DataBase
-    Private virtualPMdtKrediet As DataTable
-    Private virtualPMdtAlgemeen As DataTable
-    Private virtualPMdtToelichtingBalansMeervoudig As DataTable
-    Private virtualPMdtToelichtingBalansBancairRegistergoederenMeervoudig As DataTable
-    Private virtualPMdtToelichtingBalansBancairVorderingenMeervoudig As DataTable
-    Private virtualPMdtToelichtingBalansBancairVerplichtingenMeervoudig As DataTable
-    Private virtualPMdtToelichtingBalansBancairRegistergoederenMeervoudigVorigePeriode As DataTable
-    Private virtualPMdtToelichtingBalansBancairVorderingenMeervoudigVorigePeriode As DataTable
-    Private virtualPMdtToelichtingBalansBancairVerplichtingenMeervoudigVorigePeriode As DataTable
 
 #End Region ' Declarations
 

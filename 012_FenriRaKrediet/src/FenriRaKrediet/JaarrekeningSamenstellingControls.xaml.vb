@@ -143,7 +143,7 @@ Partial Public Class BalanceSheetNotesWindow3
         ' Without a relation the tooltip is left as it was, which may be the tooltip of an earlier
         ' relation.
         If pub_iRelatieID <> 0 Then
-            Dim sToopTipAandelenkapitaal As String = HaalToopTipAandelenkapitaal(_dataBase, CInt(pub_iRelatieID), bVorigePeriode)
+            Dim sToopTipAandelenkapitaal As String = PMfuncties.HaalToopTipAandelenkapitaal(_dataBase, CInt(pub_iRelatieID), bVorigePeriode)
             If sToopTipAandelenkapitaal <> "" Then
                 sToopTipAandelenkapitaal = "Aandelenkapitaal (" + IIf(bVorigePeriode, "vorige periode", "huidige periode") + ") in BRANODEX-Record:" + sToopTipAandelenkapitaal
                 grdPopupToelichtingBalansAandelenkapitaal.ToolTip = sToopTipAandelenkapitaal

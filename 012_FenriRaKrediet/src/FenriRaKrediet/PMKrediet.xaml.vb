@@ -7,7 +7,7 @@ Partial Public Class CreditReportWindow4
 
     Friend WithEvents frmKrediet2011 As CreditReportWindow4
     Friend WithEvents LayoutRoot As System.Windows.Controls.Grid
-    Friend WithEvents pmWindowHeader As Global.BRANODEX.CompositeControls.WindowHeader
+    Friend WithEvents pmWindowHeader As Global.BRANODEX.WindowHeader
     Friend WithEvents mnuOpslaan As System.Windows.Controls.MenuItem
     Friend WithEvents mnuTordeLixPeriode As System.Windows.Controls.MenuItem
     Friend WithEvents mnuKredietrapportage2017 As System.Windows.Controls.MenuItem
@@ -40,8 +40,8 @@ Partial Public Class CreditReportWindow4
     Friend WithEvents grdAlgemeen As System.Windows.Controls.Grid
     Friend WithEvents txtNamebusiness As System.Windows.Controls.TextBox
     Friend WithEvents txtStatutoryNameEntity As System.Windows.Controls.TextBox
-    Friend WithEvents txtDateEstablishmentEntity As Global.PM.DatePicker
-    Friend WithEvents txtDateChangeRegulationsEntity As Global.PM.DatePicker
+    Friend WithEvents txtDateEstablishmentEntity As Global.BRANODEX.DatePicker
+    Friend WithEvents txtDateChangeRegulationsEntity As Global.BRANODEX.DatePicker
     Friend WithEvents cmbLegalForm As System.Windows.Controls.ComboBox
     Friend WithEvents txtAlgemeenKvknummer As System.Windows.Controls.TextBox
     Friend WithEvents chkAlgemeenVestigingsAdres As System.Windows.Controls.RadioButton

@@ -40,7 +40,7 @@ Partial Public Class AnnualReportWindow
             ' the period in the same popup.
             PopupNieuw.StaysOpen = True
 
-            msgBoxInfo(sBoodschapPeriodeGegroken, MessageBoxButton.OK, Me)
+            PMmisc.msgBoxInfo(sBoodschapPeriodeGegroken, MessageBoxButton.OK, Me)
             PopupNieuw.StaysOpen = False
             Exit Sub
         End If
@@ -100,7 +100,7 @@ Partial Public Class AnnualReportWindow
             End If
 
             If sBoodschapBalanceGewijzigd <> "" Then
-                If Question(sBoodschapBalanceGewijzigd, MessageBoxButton.YesNo, Me) = MessageBoxResult.Yes Then
+                If PMmisc.Question(sBoodschapBalanceGewijzigd, MessageBoxButton.YesNo, Me) = MessageBoxResult.Yes Then
                     ImportRecordEnOfTordeLix(True)
                 End If
             End If
@@ -113,7 +113,7 @@ Partial Public Class AnnualReportWindow
         Try
             ' Any failure to read the selected row leaves iRelatieID at 0, which the check below
             ' treats as no client chosen.
-            iRelatieID = GetValueFromSelectedRow(GetSelectedDataRowFromCombo(cmbPopupNieuwKlant), "RelatieID")
+            iRelatieID = PMmisc.GetValueFromSelectedRow(PMmisc.GetSelectedDataRowFromCombo(cmbPopupNieuwKlant), "RelatieID")
         Catch ex As Exception
         End Try
 
@@ -122,7 +122,7 @@ Partial Public Class AnnualReportWindow
                                                        "Kies eerst een klant en probeert u het daarna opnieuw."
             PopupNieuw.StaysOpen = True
 
-            msgBoxInfo(sBoodschapGeenKlantGekozen, MessageBoxButton.OK, Me)
+            PMmisc.msgBoxInfo(sBoodschapGeenKlantGekozen, MessageBoxButton.OK, Me)
 
             cmbPopupNieuwKlant.Focus()
             ' Opening the dropdown shows the client list straight away, so the user can choose
@@ -163,7 +163,7 @@ Partial Public Class AnnualReportWindow
             Try
                 ' The list is refilled first so the new record can be found. If no row matches,
                 ' SelectedIndex is -1, Items.Item throws and the catch skips scrolling.
-                SelectDataRowInListView(lvwKlanten, "RapportID", iRapportageID)
+                PMmisc.SelectDataRowInListView(lvwKlanten, "RapportID", iRapportageID)
                 lvwKlanten.ScrollIntoView(lvwKlanten.Items.Item(lvwKlanten.SelectedIndex))
             Catch ex As Exception
 
@@ -252,7 +252,7 @@ Partial Public Class AnnualReportWindow
         cmbPopupNieuwKlantJaarHuidig.Items.Clear()
         cmbPopupNieuwKlantJaarVorig.Items.Clear()
 
-        Dim strSQL As String = HaalSqlVulComboosTordeLixJaren(iRelatieID)
+        Dim strSQL As String = PMfuncties.HaalSqlVulComboosTordeLixJaren(iRelatieID)
         Dim dtTordeLixJaren As New DataTable
         PMdb.GetData(strSQL, dtTordeLixJaren)
 
@@ -291,7 +291,7 @@ Partial Public Class AnnualReportWindow
     ''' </summary>
     Private Sub VulComboTordeLixPeriode(iRelatieID As Integer, iJaar As Integer, cmb As ComboBox)
         cmb.Items.Clear()
-        Dim strSQL As String = HaalSqlVulComboTordeLixPeriode(iRelatieID, iJaar)
+        Dim strSQL As String = PMfuncties.HaalSqlVulComboTordeLixPeriode(iRelatieID, iJaar)
         Dim dtTordeLixPeriodes As New DataTable
         PMdb.GetData(strSQL, dtTordeLixPeriodes)
 
@@ -328,7 +328,7 @@ Partial Public Class AnnualReportWindow
         ' There is no warning when no legal form has been chosen yet. The flag is set only after
         ' the user answers Yes.
         If cmbLegalForm.Text <> "" Then
-            If Question("Het wijzigen van de rechtsvorm heeft gevolgen voor de inhoud van sommige velden. Velden die niet relevant zijn voor de te kiezen rechtsvorm zullen automatisch worden leeggemaakt." & Environment.NewLine & Environment.NewLine &
+            If PMmisc.Question("Het wijzigen van de rechtsvorm heeft gevolgen voor de inhoud van sommige velden. Velden die niet relevant zijn voor de te kiezen rechtsvorm zullen automatisch worden leeggemaakt." & Environment.NewLine & Environment.NewLine &
                  "Wijzig de rechtsvorm alleen als u zeker weet dat dit noodzakelijk is." & Environment.NewLine & Environment.NewLine &
                  "Wilt u doorgaan?", MessageBoxButton.YesNo, Me) = MessageBoxResult.Yes Then
                 Try

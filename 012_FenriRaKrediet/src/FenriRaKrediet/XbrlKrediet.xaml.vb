@@ -101,7 +101,7 @@ Partial Public Class BalanceSheetNotesWindow3
             Try
                 ' All subcodes go in one call here. Any failure, with or without data, blanks the
                 ' field instead of showing 0.
-                dSaldo = PMacc.GetSaldo(iRelatieID, iJaar, iPeriode, arSubcodes, arSubcodesAf, BRANODEX.Accountancy.RBE.F, bTordeLixGrondslagFiscaal, 0, Nothing, False)
+                dSaldo = PMacc.GetSaldo(iRelatieID, iJaar, iPeriode, arSubcodes, arSubcodesAf, BRANODEX.Accountancy.RBE.Real, bTordeLixGrondslagFiscaal, 0, Nothing, False)
                 ' The factor is applied before rounding to whole units: a balance of 1234.6 with
                 ' factor -1 gives "-1235".
                 sSaldo = Format(dSaldo * iOmrekenfactor, "0")
@@ -128,7 +128,7 @@ Partial Public Class BalanceSheetNotesWindow3
                     Case "20410", "20420", "20510", "20910", "20920", "20930", "20940", "20950", "20960", "300370", "20370"
                         'code voor balansmutaties
                         Try
-                            dSaldo += PMacc.GetSaldo(iRelatieID, iJaar, iPeriode, {sSubcode}, arSubcodesAf, BRANODEX.Accountancy.RBE.F, bTordeLixGrondslagFiscaal, 0, iSoortTelling, True)
+                            dSaldo += PMacc.GetSaldo(iRelatieID, iJaar, iPeriode, {sSubcode}, arSubcodesAf, BRANODEX.Accountancy.RBE.Real, bTordeLixGrondslagFiscaal, 0, iSoortTelling, True)
                             iCount += 1
                         Catch ex1 As BRANODEX.Accountancy.NoDataException
                         Catch ex As Exception
@@ -136,7 +136,7 @@ Partial Public Class BalanceSheetNotesWindow3
                     Case Else
                         'code voor resultaatposten
                         Try
-                            dSaldo += PMacc.GetSaldo(iRelatieID, iJaar, iPeriode, {sSubcode}, arSubcodesAf, BRANODEX.Accountancy.RBE.F, bTordeLixGrondslagFiscaal, 0, Nothing, True)
+                            dSaldo += PMacc.GetSaldo(iRelatieID, iJaar, iPeriode, {sSubcode}, arSubcodesAf, BRANODEX.Accountancy.RBE.Real, bTordeLixGrondslagFiscaal, 0, Nothing, True)
                             iCount += 1
                         Catch ex1 As BRANODEX.Accountancy.NoDataException
                         Catch ex As Exception

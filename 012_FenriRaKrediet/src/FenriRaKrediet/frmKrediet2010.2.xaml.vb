@@ -21,7 +21,7 @@ Partial Public Class AnnualReportWindow
 
     Friend WithEvents LayoutRoot As System.Windows.Controls.Grid
 
-    Friend WithEvents pmWindowHeader As BRANODEX.CompositeControls.WindowHeader
+    Friend WithEvents pmWindowHeader As BRANODEX.WindowHeader
 
     Friend WithEvents mnuOpslaan As System.Windows.Controls.MenuItem
 
@@ -57,7 +57,7 @@ Partial Public Class AnnualReportWindow
         frmMsgBox.txtMsg.Text = "Genereren van xml databestanden..."
         frmMsgBox.txtProcedureInfo.Text = "De applicatie maakt databestanden aan op basis van de xbrl specificaties van de Banken taxonomie. Een ogenblik geduld s.v.p."
         frmMsgBox.Show()
-        DoEvents()
+        PMmisc.DoEvents()
         Try
             '------------------------------------------------------------------------------------
             Dim doc As New XmlDocument()
@@ -279,9 +279,9 @@ Partial Public Class AnnualReportWindow
                     sWaarde = sWaarde.Replace(Chr(146), "'"c)
                     'Als het waarde een datum bevat, dan verplicht, en alleen, de volgende xbrl datumformaat opnemen...
                     Dim dt2 As Date
-                    ' This runs on every remaining value, not only on date columns. Any text the
-                    ' current culture parses as a date is rewritten with sXbrlDatum.
-                    If Date.TryParse(sWaarde, dt2) = True Then
+                    ' Text of a column without a number type that the current culture parses as a
+                    ' date is rewritten with sXbrlDatum.
+                    If sDecimals = "" AndAlso Date.TryParse(sWaarde, dt2) = True Then
                         sWaarde = Format(dt2, sXbrlDatum)
                     End If
                     '---
@@ -349,7 +349,7 @@ Partial Public Class AnnualReportWindow
         sWaarde = sWaarde.Replace("€", "EUR")
         'Als het waarde een datum bevat, dan verplicht, en alleen, de volgende xbrl datumformaat opnemen...
         Dim dt As Date
-        If Date.TryParse(sWaarde, dt) = True Then
+        If sDecimals = "" AndAlso Date.TryParse(sWaarde, dt) = True Then
             sWaarde = Format(dt, sXbrlDatum)
         End If
         '---

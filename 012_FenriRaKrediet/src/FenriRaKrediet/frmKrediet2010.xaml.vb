@@ -542,7 +542,7 @@ Partial Public Class AnnualReportWindow
                     sPeriode = " -j " & iRapportageJaar.ToString()
                 End If
 
-                Dim sUser As String = " -u " & BRANODEX.Application.PersoonID.ToString()
+                Dim sUser As String = " -u " & Application.PersoonID.ToString()
 
                 'Klant selecteren die op dit jaar voorkomt
                 oP.StartInfo.Arguments = "-r " & iActieveRelatieID.ToString & sUser & sPeriode

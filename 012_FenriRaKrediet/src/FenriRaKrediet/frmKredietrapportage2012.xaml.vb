@@ -14,9 +14,6 @@ Partial Public Class BalanceSheetNotesWindow3
     Inherits System.Windows.Window
 
 #Region "Global variables"
-    Private pub_iRelatieID&
-    Private iRapportageJaar%, iActieveRapportage%
-    Private iTordeLixJaar%, iTordeLixPeriode%, iTordeLixJaarVorig%, iTordeLixPeriodeVorig%
 #End Region
 
 #Region "Events"
@@ -527,11 +524,11 @@ Partial Public Class BalanceSheetNotesWindow3
             sToolTip &= vbCrLf & "Telling: "
             ' Each counting type adds its own text. A type not listed here leaves "Telling:"
             ' empty.
-            If iSoortTelling = BRANODEX.Accountancy.SoortTelling.Normaal Then sToolTip &= "normaal"
-            If iSoortTelling = BRANODEX.Accountancy.SoortTelling.AfwijkendDebet1 Then sToolTip &= "afwijkend, alleen subcodes met debet bedragen"
-            If iSoortTelling = BRANODEX.Accountancy.SoortTelling.AfwijkendDebet2 Then sToolTip &= "afwijkend, bevat subcodegroep die als geheel debet is"
-            If iSoortTelling = BRANODEX.Accountancy.SoortTelling.AfwijkendCredit1 Then sToolTip &= "afwijkend, alleen subcodes met credit bedragen"
-            If iSoortTelling = BRANODEX.Accountancy.SoortTelling.AfwijkendCredit2 Then sToolTip &= "afwijkend, bevat subcodegroep die als geheel credit is"
+            If iSoortTelling = BRANODEX.Accountancy.SoortTelling.NVT Then sToolTip &= "normaal"
+            If iSoortTelling = BRANODEX.Accountancy.SoortTelling.PositiefIndividueel Then sToolTip &= "afwijkend, alleen subcodes met debet bedragen"
+            If iSoortTelling = BRANODEX.Accountancy.SoortTelling.PositiefGroep Then sToolTip &= "afwijkend, bevat subcodegroep die als geheel debet is"
+            If iSoortTelling = BRANODEX.Accountancy.SoortTelling.NegatiefIndividueel Then sToolTip &= "afwijkend, alleen subcodes met credit bedragen"
+            If iSoortTelling = BRANODEX.Accountancy.SoortTelling.NegatiefGroep Then sToolTip &= "afwijkend, bevat subcodegroep die als geheel credit is"
         End If
 
         sToolTipTordeLixElement = sToolTip

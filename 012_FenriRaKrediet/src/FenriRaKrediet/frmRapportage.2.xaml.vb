@@ -116,7 +116,7 @@ Partial Public Class AnnualReportWindow
             Dim iSelectedRapportId As Integer = 0
 
             Try
-                iSelectedRapportId = CInt(GetValueFromSelectedRow(GetSelectedDataRowFromListView(lvwKlanten), "RapportID"))
+                iSelectedRapportId = CInt(PMmisc.GetValueFromSelectedRow(PMmisc.GetSelectedDataRowFromListView(lvwKlanten), "RapportID"))
             Catch ex As Exception
 
             End Try
@@ -141,8 +141,8 @@ Partial Public Class AnnualReportWindow
 
                 ' The new id is set first because every later step keys on it. Any exception in
                 ' this block is swallowed and leaves the form partly loaded.
-                iActieveRapportage = CInt(GetValueFromSelectedRow(GetSelectedDataRowFromListView(lvwKlanten), "RapportID"))
-                iActieveRelatieID = CInt(GetValueFromSelectedRow(GetSelectedDataRowFromListView(lvwKlanten), "RelatieID"))
+                iActieveRapportage = CInt(PMmisc.GetValueFromSelectedRow(PMmisc.GetSelectedDataRowFromListView(lvwKlanten), "RapportID"))
+                iActieveRelatieID = CInt(PMmisc.GetValueFromSelectedRow(PMmisc.GetSelectedDataRowFromListView(lvwKlanten), "RelatieID"))
 
                 bVorigePeriodeOpnemen = CBool(PMdb.GetValue("VorigePeriodeOpnemen", "tblXbrlRapportage", "RapportID=" & iActieveRapportage, True))
                 bGecontroleerd = CBool(PMdb.GetValue("Gecontroleerd", "tblXbrlRapportage", "RapportID=" & iActieveRapportage, False))
@@ -187,8 +187,8 @@ Partial Public Class AnnualReportWindow
                 Try
                     ' A missing name or client number only blanks the header. It does not abort
                     ' the load.
-                    Dim sBedrijfsnaam As String = GetValueFromSelectedRow(GetSelectedDataRowFromListView(lvwKlanten), "BedrijfsNaam").ToString
-                    Dim sKlantnummer As String = GetValueFromSelectedRow(GetSelectedDataRowFromListView(lvwKlanten), "KlantNr").ToString
+                    Dim sBedrijfsnaam As String = PMmisc.GetValueFromSelectedRow(PMmisc.GetSelectedDataRowFromListView(lvwKlanten), "BedrijfsNaam").ToString
+                    Dim sKlantnummer As String = PMmisc.GetValueFromSelectedRow(PMmisc.GetSelectedDataRowFromListView(lvwKlanten), "KlantNr").ToString
 
                     txtInfoBedrijf.Text = sBedrijfsnaam
                     pmWindowHeader.SubTitle = sBedrijfsnaam & " - " & sKlantnummer
@@ -228,7 +228,7 @@ Partial Public Class AnnualReportWindow
         Try
 
             If Not bDatabase Then
-                bRet = CBool(GetValueFromSelectedRow(GetSelectedDataRowFromListView(lvwKlanten), "Verzonden"))
+                bRet = CBool(PMmisc.GetValueFromSelectedRow(PMmisc.GetSelectedDataRowFromListView(lvwKlanten), "Verzonden"))
             Else
                 bRet = CBool(PMdb.GetValue("Verzonden", "tblXbrlRapportage", "RapportID=" & iActieveRapportage, True))
             End If
@@ -295,7 +295,7 @@ Partial Public Class AnnualReportWindow
             InlezenDataXML = False
         End If
 
-        DoEvents()
+        PMmisc.DoEvents()
         Mouse.OverrideCursor = Nothing
     End Function
 
@@ -360,45 +360,45 @@ Partial Public Class AnnualReportWindow
         msg.txtMsg.Text = "Ophalen van data..."
         msg.txtProcedureInfo.Text = "De applicatie haalt alle data op van de geselecteerde rapportage. Een ogenblik geduld s.v.p."
         msg.Show()
-        DoEvents()
+        PMmisc.DoEvents()
 
         ' Every call below passes False as the last argument, so loading never rebuilds
         ' TordeLix from this method.
         DataAfhandelingKrediet(False)                                                                                                                               ' Basiskrediet gegevens (TordeLix)
 
-        DoEvents()
+        PMmisc.DoEvents()
         msg.txtMsg.Text = "Ophalen data " & sAlgemeen.ToLower & "..."
-        DoEvents()
+        PMmisc.DoEvents()
         DataAfhandelingEnkelvoudigeTabBladen(False, virtualPMdtAlgemeen, grdAlgemeen, False, False)                                                                 ' Algemeen
         DataAfhandelingEnkelvoudigeTabBladen(False, virtualPMdtAlgemeen, grdPopupAlgemeenJaarverslag, False, False)                                                 ' Algemeen Popups
 
-        DoEvents()
+        PMmisc.DoEvents()
         msg.txtMsg.Text = "Ophalen data " & sBalans.ToLower & "..."
-        DoEvents()
+        PMmisc.DoEvents()
         DataAfhandelingEnkelvoudigeTabBladen(False, virtualPMdtBalans, grdBalans, False, False)                                                                     ' Balans
 
-        DoEvents()
+        PMmisc.DoEvents()
         msg.txtMsg.Text = "Ophalen data " & sWenv.ToLower & "..."
-        DoEvents()
+        PMmisc.DoEvents()
         DataAfhandelingEnkelvoudigeTabBladen(False, virtualPMdtWenv, grdWenv, False, False)                                                                         ' WENV
 
-        DoEvents()
+        PMmisc.DoEvents()
         msg.txtMsg.Text = "Ophalen data " & sGrondslagen.ToLower & "..."
-        DoEvents()
+        PMmisc.DoEvents()
         DataAfhandelingExpanderTabBladen(False, virtualPMdtGrondslagen, stpGrondslagen)                                                                             ' Grondslagen
 
-        DoEvents()
+        PMmisc.DoEvents()
         msg.txtMsg.Text = "Ophalen data " & sToelichtingBalans.ToLower & "..."
-        DoEvents()
+        PMmisc.DoEvents()
         DataAfhandelingExpanderTabBladen(False, virtualPMdtToelichtingBalans, stpToelichtingBalans)
         DataAfhandelingEnkelvoudigeTabBladen(False, virtualPMdtToelichtingBalans, grdPopupToelichtingBalansOverigeEffecten, False, False)
         DataAfhandelingEnkelvoudigeTabBladen(False, virtualPMdtToelichtingBalans, grdPopupToelichtingBalansHandelsvorderingen, False, False)
         DataAfhandelingEnkelvoudigeTabBladen(False, virtualPMdtToelichtingBalans, grdPopupToelichtingBalansAandelenkapitaal, False, False)
         DataAfhandelingEnkelvoudigeTabBladen(False, virtualPMdtToelichtingBalans, grdPopupToelichtingBalansHandelscrediteuren, False, False)
 
-        DoEvents()
+        PMmisc.DoEvents()
         msg.txtMsg.Text = "Ophalen data " & sToelichtingWenv.ToLower & "..."
-        DoEvents()
+        PMmisc.DoEvents()
         DataAfhandelingExpanderTabBladen(False, virtualPMdtToelichtingWenv, stpToelichtingWenv)
         DataAfhandelingEnkelvoudigeTabBladen(False, virtualPMdtToelichtingWenv, grdPopupToelichtingWenVOverigeBedrijfsopbrengsten, False, False)
         DataAfhandelingEnkelvoudigeTabBladen(False, virtualPMdtToelichtingWenv, grdPopupToelichtingWenVKostenUitbesteedWerk, False, False)
@@ -411,18 +411,18 @@ Partial Public Class AnnualReportWindow
         DataAfhandelingEnkelvoudigeTabBladen(False, virtualPMdtToelichtingWenv, grdPopupToelichtingWenVAandeelResultaatDeelnemingen, False, False)
 
 
-        DoEvents()
+        PMmisc.DoEvents()
         msg.txtMsg.Text = "Ophalen data " & sOverigeToelichtingen.ToLower & "..."
-        DoEvents()
+        PMmisc.DoEvents()
         DataAfhandelingEnkelvoudigeTabBladen(False, virtualPMdtOverigeToelichtingen, grdOverigeToelichtingen, False, False)
 
-        DoEvents()
+        PMmisc.DoEvents()
         msg.txtMsg.Text = "Ophalen data " & sOverigeGegevens.ToLower & "..."
-        DoEvents()
+        PMmisc.DoEvents()
         DataAfhandelingEnkelvoudigeTabBladen(False, virtualPMdtOverigeGegevens, grdOverigeGegevens, False, False)
         DataAfhandelingEnkelvoudigeTabBladen(False, virtualPMdtOverigeGegevens, grdPopupOverigeGegevensVerklaring, False, False)
 
-        DoEvents()
+        PMmisc.DoEvents()
         msg.Close()
         Mouse.OverrideCursor = Nothing
 
@@ -441,7 +441,7 @@ Partial Public Class AnnualReportWindow
         msg.txtMsg.Text = "Opslaan van data..."
         msg.txtProcedureInfo.Text = "De applicatie slaat alle data op van de betreffende rapportage. Een ogenblik geduld s.v.p."
         msg.Show()
-        DoEvents()
+        PMmisc.DoEvents()
 
         DataAfhandelingKrediet(True)                                                                                                                                ' Basiskrediet gegevens (TordeLix)
 
@@ -498,7 +498,7 @@ Partial Public Class AnnualReportWindow
         DataAfhandelingEnkelvoudigeTabBladen(True, virtualPMdtOverigeGegevens, grdOverigeGegevens, False, False)                                                    ' Overige gegevens
         DataAfhandelingEnkelvoudigeTabBladen(True, virtualPMdtOverigeGegevens, grdPopupOverigeGegevensVerklaring, False, False)
 
-        DoEvents()
+        PMmisc.DoEvents()
         msg.Close()
         Mouse.OverrideCursor = Nothing
 

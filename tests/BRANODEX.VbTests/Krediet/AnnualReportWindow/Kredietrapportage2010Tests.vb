@@ -1,0 +1,75 @@
+Imports System.Xml
+Imports BRANODEX.VbTests.Krediet.Jaar2009
+Imports Xunit
+
+Namespace Krediet.Jaar2010
+
+    ''' <summary>The credit report of 2010 (AnnualReportWindow), where its path differs from the other years.</summary>
+    Public Class Kredietrapportage2010Tests
+
+        ''' <summary>
+        ''' The 2010 XBRL data file (DataBridge): the address of the chosen kind only, and a previous-period group with
+        ''' single elements (amounts with a decimal point, not read as dates) and, of the directors' specifications,
+        ''' those of the legal form.
+        ''' </summary>
+        <Fact>
+        Public Sub XbrlDataBridgeMetVorigePeriode()
+            Using v As New JaarVenster("AnnualReportWindow", 2010)
+                v.Zet("sActieveRechtsvorm", "Besloten vennootschap")
+                Dim k = v.Rij("Krediet") : k("AlgemeenBuitenlandsAdres") = True : k("AlgemeenKvknummer") = "12345678"
+                Dim alg = v.Rij("Algemeen") : alg("StreetNameNL") = "Dorpsstraat" : alg("StreetNameAbroad") = "Hauptstrasse"
+                alg("StartDateForFinancialPeriod") = "01-01-2010" : alg("EndDateForFinancialPeriod") = "31-12-2010"
+                Dim leiding = v.Ds.Tables("virtualPMdtOverigeToelichtingenMeervoudig")
+                JaarVenster.NieuweRij(leiding, "ID=ManagingDirectorsSpecification", "GUID=g1", "IsVorigePeriode=False", "ManagingDirectorName=Jansen")
+                JaarVenster.NieuweRij(leiding, "ID=PartnersSpecification", "GUID=g2", "IsVorigePeriode=False", "PartnerName=Pietersen")
+
+                Dim doc As New XmlDocument
+                v.Roep("MaakXmlDeclaration", doc)
+                Dim bron = v.Roep("MaakXmlDatasource", doc, v.Roep("MaakXmlRoot", doc))
+                v.Roep("MaakXmlEnkelvoudig", doc, v.Roep("MaakXmlDataGroup", doc, bron, False), v.Ds.Tables("virtualPMdtAlgemeen"), "Algemeen")
+                Dim vorig = v.Roep("MaakXmlDataGroup", doc, bron, True)
+                v.Roep("MaakXmlRowIndividueelElement", doc, vorig, "LegalForm", "Besloten vennootschap", "")
+                v.Roep("MaakXmlRowIndividueelElement", doc, vorig, "SBICode", "", "")
+                v.Roep("MaakXmlRowIndividueelElement", doc, vorig, "AverageNumberEmployees", "5,10", "0,00")
+                v.Roep("MaakXmlMeervoudig", doc, vorig, leiding, "Overige toelichtingen", "ID='ManagingDirectorsSpecification'")
+
+                Dim xml = doc.OuterXml
+                Assert.Contains("<dbsx:AccountValue>Hauptstrasse</dbsx:AccountValue>", xml)
+                Assert.DoesNotContain("Dorpsstraat", xml)
+                Assert.Contains("<!--  Datagroup for 2009  --><dbsx:DataGroup><common:PeriodStart>2009-01-01</common:PeriodStart><common:PeriodEnd>2009-12-31</common:PeriodEnd>", xml)
+                Assert.Contains("<dbsx:AccountCode>LegalForm</dbsx:AccountCode><dbsx:AccountName>LegalForm</dbsx:AccountName><dbsx:AccountValue>Besloten vennootschap</dbsx:AccountValue></dbsx:DataRow>", xml)
+                Assert.DoesNotContain("SBICode", xml)
+                Assert.Contains("<dbsx:AccountValue>5.10</dbsx:AccountValue><common:RoundingMethod><common:Decimals>2</common:Decimals>", xml)
+                Assert.Contains("ManagingDirectorName</dbsx:AccountName><dbsx:AccountValue>Jansen</dbsx:AccountValue><dbsx:Finalize />", xml)
+                Assert.DoesNotContain("Pietersen", xml)
+            End Using
+        End Sub
+
+        ''' <summary>
+        ''' The checks of the general data of 2010: an SBI code of 5 or 6 characters, and an adoption date by the general
+        ''' meeting after the end of the period.
+        ''' </summary>
+        <Fact>
+        Public Sub ControleAlgemeneGegevens()
+            Using v As New JaarVenster("AnnualReportWindow", 2010)
+                v.Rij("Krediet")("AlgemeenKvknummer") = "12345678"
+                Dim alg = v.Rij("Algemeen") : alg("SBICode") = "1234" : alg("StartDateForFinancialPeriod") = "01-01-2010"
+                alg("EndDateForFinancialPeriod") = "31-12-2010" : alg("DocumentAdoptionDate") = "31-12-2010"
+                v.Roep("CheckDataConsistentie", "Algemene gegevens")
+                Dim tekst = CStr(v.Lees("sTekstCheckData"))
+                Assert.Contains("De overwegende SBI code is een verplicht veld en dient uit minimaal 5 en maximaal 6 tekens te bestaan.", tekst)
+                Assert.Contains("De datum van vaststelling door de AVA (31-12-2010) dient na de einddatum van de rapportage (31-12-2010) te liggen.", tekst)
+                Assert.DoesNotContain("Kvk", tekst)
+                Assert.DoesNotContain("begindatum", tekst)
+
+                v.Zet("sTekstCheckData", "") : v.Zet("iTellerCheckData", 0)
+                alg("SBICode") = "12345" : alg("DocumentAdoptionDate") = "01-03-2011"
+                v.Roep("CheckDataConsistentie", "Algemene gegevens")
+                Assert.DoesNotContain("SBI", CStr(v.Lees("sTekstCheckData")))
+                Assert.DoesNotContain("AVA", CStr(v.Lees("sTekstCheckData")))
+            End Using
+        End Sub
+
+    End Class
+
+End Namespace
