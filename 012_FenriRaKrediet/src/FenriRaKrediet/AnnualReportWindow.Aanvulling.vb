@@ -688,8 +688,8 @@ Partial Public Class AnnualReportWindow
 
                 ' The trimmed name is written back into the row, so leading and trailing spaces
                 ' are removed for good rather than only ignored in the comparison.
-                dr("nlcd_FamilyName") = dr("nlcd_FamilyName").ToString.Trim
-                sFamilyNameEquity = dr("nlcd_FamilyName").ToString
+                dr("bank_PartnerName") = dr("bank_PartnerName").ToString.Trim
+                sFamilyNameEquity = dr("bank_PartnerName").ToString
 
                 For Each drpersonnalCircumstances As DataRow In virtualPMdtOverigeToelichtingenMeervoudig.Select("ID='" & sIDpersonnalCircumstances & "'")
                     drpersonnalCircumstances("FamilyName") = drpersonnalCircumstances("FamilyName").ToString.Trim
@@ -718,8 +718,8 @@ Partial Public Class AnnualReportWindow
 
                 For Each dr As DataRow In pmDatatabletje.Select("ID='" & sIDEquity & "'")
 
-                    dr("nlcd_FamilyName") = dr("nlcd_FamilyName").ToString.Trim
-                    sFamilyNameEquity = dr("nlcd_FamilyName").ToString
+                    dr("bank_PartnerName") = dr("bank_PartnerName").ToString.Trim
+                    sFamilyNameEquity = dr("bank_PartnerName").ToString
 
                     If sFamilyNameEquity = sFamilyNamepersonnalCircumstances Then
                         drBestaatAl = True
@@ -735,7 +735,7 @@ Partial Public Class AnnualReportWindow
 
                     dr.Item("ID") = sIDEquity
                     dr.Item("GUID") = sGui
-                    dr.Item("nlcd_FamilyName") = sFamilyNamepersonnalCircumstances
+                    dr.Item("bank_PartnerName") = sFamilyNamepersonnalCircumstances
 
                     pmDatatabletje.Rows.Add(dr)
 

@@ -4816,11 +4816,17 @@ Partial Public Class DataSetKredietrapportage2009
 
         Private columnGUID As Global.System.Data.DataColumn
 
-        Private columnIsVorigePeriode As Global.System.Data.DataColumn
-
         Private columnIdentificationNumberReceivables As Global.System.Data.DataColumn
 
         Private columnBalanceSheetValueReceivables As Global.System.Data.DataColumn
+
+        Private columnRedemptionYearlyReceivables As Global.System.Data.DataColumn
+
+        Private columnInterestRateYearlyReceivables As Global.System.Data.DataColumn
+
+        Private columnIndicationSubordinationReceivables As Global.System.Data.DataColumn
+
+        Private columnSecurityReceivables As Global.System.Data.DataColumn
 
         Public Sub New()
             MyBase.New
@@ -4863,12 +4869,6 @@ Partial Public Class DataSetKredietrapportage2009
             End Get
         End Property
 
-        Public ReadOnly Property IsVorigePeriodeColumn() As Global.System.Data.DataColumn
-            Get
-                Return Me.columnIsVorigePeriode
-            End Get
-        End Property
-
         Public ReadOnly Property IdentificationNumberReceivablesColumn() As Global.System.Data.DataColumn
             Get
                 Return Me.columnIdentificationNumberReceivables
@@ -4878,6 +4878,30 @@ Partial Public Class DataSetKredietrapportage2009
         Public ReadOnly Property BalanceSheetValueReceivablesColumn() As Global.System.Data.DataColumn
             Get
                 Return Me.columnBalanceSheetValueReceivables
+            End Get
+        End Property
+
+        Public ReadOnly Property RedemptionYearlyReceivablesColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnRedemptionYearlyReceivables
+            End Get
+        End Property
+
+        Public ReadOnly Property InterestRateYearlyReceivablesColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnInterestRateYearlyReceivables
+            End Get
+        End Property
+
+        Public ReadOnly Property IndicationSubordinationReceivablesColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnIndicationSubordinationReceivables
+            End Get
+        End Property
+
+        Public ReadOnly Property SecurityReceivablesColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnSecurityReceivables
             End Get
         End Property
 
@@ -4906,9 +4930,9 @@ Partial Public Class DataSetKredietrapportage2009
             Me.Rows.Add(row)
         End Sub
 
-        Public Overloads Function AddvirtualPMdtToelichtingBalansBancairVorderingenMeervoudigRow(ByVal ID As String, ByVal GUID As String, ByVal IsVorigePeriode As Boolean, ByVal IdentificationNumberReceivables As String, ByVal BalanceSheetValueReceivables As String) As virtualPMdtToelichtingBalansBancairVorderingenMeervoudigRow
+        Public Overloads Function AddvirtualPMdtToelichtingBalansBancairVorderingenMeervoudigRow(ByVal ID As String, ByVal GUID As String, ByVal IdentificationNumberReceivables As String, ByVal BalanceSheetValueReceivables As String, ByVal RedemptionYearlyReceivables As String, ByVal InterestRateYearlyReceivables As String, ByVal IndicationSubordinationReceivables As Boolean, ByVal SecurityReceivables As Boolean) As virtualPMdtToelichtingBalansBancairVorderingenMeervoudigRow
             Dim rowvirtualPMdtToelichtingBalansBancairVorderingenMeervoudigRow As virtualPMdtToelichtingBalansBancairVorderingenMeervoudigRow = CType(Me.NewRow,virtualPMdtToelichtingBalansBancairVorderingenMeervoudigRow)
-            Dim columnValuesArray() As Object = New Object() {ID, GUID, IsVorigePeriode, IdentificationNumberReceivables, BalanceSheetValueReceivables}
+            Dim columnValuesArray() As Object = New Object() {ID, GUID, IdentificationNumberReceivables, BalanceSheetValueReceivables, RedemptionYearlyReceivables, InterestRateYearlyReceivables, IndicationSubordinationReceivables, SecurityReceivables}
             rowvirtualPMdtToelichtingBalansBancairVorderingenMeervoudigRow.ItemArray = columnValuesArray
             Me.Rows.Add(rowvirtualPMdtToelichtingBalansBancairVorderingenMeervoudigRow)
             Return rowvirtualPMdtToelichtingBalansBancairVorderingenMeervoudigRow
@@ -4927,9 +4951,12 @@ Partial Public Class DataSetKredietrapportage2009
         Friend Sub InitVars()
             Me.columnID = MyBase.Columns("ID")
             Me.columnGUID = MyBase.Columns("GUID")
-            Me.columnIsVorigePeriode = MyBase.Columns("IsVorigePeriode")
             Me.columnIdentificationNumberReceivables = MyBase.Columns("IdentificationNumberReceivables")
             Me.columnBalanceSheetValueReceivables = MyBase.Columns("BalanceSheetValueReceivables")
+            Me.columnRedemptionYearlyReceivables = MyBase.Columns("RedemptionYearlyReceivables")
+            Me.columnInterestRateYearlyReceivables = MyBase.Columns("InterestRateYearlyReceivables")
+            Me.columnIndicationSubordinationReceivables = MyBase.Columns("IndicationSubordinationReceivables")
+            Me.columnSecurityReceivables = MyBase.Columns("SecurityReceivables")
         End Sub
 
         Private Sub InitClass()
@@ -4937,13 +4964,23 @@ Partial Public Class DataSetKredietrapportage2009
             MyBase.Columns.Add(Me.columnID)
             Me.columnGUID = New Global.System.Data.DataColumn("GUID", GetType(String), Nothing, Global.System.Data.MappingType.Element)
             MyBase.Columns.Add(Me.columnGUID)
-            Me.columnIsVorigePeriode = New Global.System.Data.DataColumn("IsVorigePeriode", GetType(Boolean), Nothing, Global.System.Data.MappingType.Element)
-            MyBase.Columns.Add(Me.columnIsVorigePeriode)
             Me.columnIdentificationNumberReceivables = New Global.System.Data.DataColumn("IdentificationNumberReceivables", GetType(String), Nothing, Global.System.Data.MappingType.Element)
             MyBase.Columns.Add(Me.columnIdentificationNumberReceivables)
             Me.columnBalanceSheetValueReceivables = New Global.System.Data.DataColumn("BalanceSheetValueReceivables", GetType(String), Nothing, Global.System.Data.MappingType.Element)
             MyBase.Columns.Add(Me.columnBalanceSheetValueReceivables)
-            Me.columnIsVorigePeriode.DefaultValue = CType(false,Boolean)
+            Me.columnRedemptionYearlyReceivables = New Global.System.Data.DataColumn("RedemptionYearlyReceivables", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnRedemptionYearlyReceivables)
+            Me.columnInterestRateYearlyReceivables = New Global.System.Data.DataColumn("InterestRateYearlyReceivables", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnInterestRateYearlyReceivables)
+            Me.columnIndicationSubordinationReceivables = New Global.System.Data.DataColumn("IndicationSubordinationReceivables", GetType(Boolean), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnIndicationSubordinationReceivables)
+            Me.columnSecurityReceivables = New Global.System.Data.DataColumn("SecurityReceivables", GetType(Boolean), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnSecurityReceivables)
+            Me.columnBalanceSheetValueReceivables.DefaultValue = CType("0",String)
+            Me.columnRedemptionYearlyReceivables.DefaultValue = CType("0",String)
+            Me.columnInterestRateYearlyReceivables.DefaultValue = CType("0,00",String)
+            Me.columnIndicationSubordinationReceivables.DefaultValue = CType(false,Boolean)
+            Me.columnSecurityReceivables.DefaultValue = CType(false,Boolean)
         End Sub
 
         Public Function NewvirtualPMdtToelichtingBalansBancairVorderingenMeervoudigRow() As virtualPMdtToelichtingBalansBancairVorderingenMeervoudigRow
@@ -5038,25 +5075,21 @@ Partial Public Class DataSetKredietrapportage2009
 
         Private columnGUID As Global.System.Data.DataColumn
 
-        Private columnIsVorigePeriode As Global.System.Data.DataColumn
-
         Private columnIdentificationNumberPayables As Global.System.Data.DataColumn
+
+        Private columnParty As Global.System.Data.DataColumn
 
         Private columnBalanceSheetValuePayables As Global.System.Data.DataColumn
 
-        Private columnNameCounterpartyPayables As Global.System.Data.DataColumn
-
         Private columnRedemptionYearlyPayables As Global.System.Data.DataColumn
 
-        Private columnInterestRatePayablesIndicator As Global.System.Data.DataColumn
+        Private columnInterestRateYearlyPayables As Global.System.Data.DataColumn
 
-        Private columnInterestRateYearlyPayablesPercentage As Global.System.Data.DataColumn
+        Private columnIndicationSubordinationPayables As Global.System.Data.DataColumn
 
         Private columnSecurityPayables As Global.System.Data.DataColumn
 
         Private columnCapitalSumBorrowingArrangements As Global.System.Data.DataColumn
-
-        Private columnFixedMaturityPayablesIndicator As Global.System.Data.DataColumn
 
         Private columnOriginalMaturityInMonthsBorrowingArrangements As Global.System.Data.DataColumn
 
@@ -5105,15 +5138,15 @@ Partial Public Class DataSetKredietrapportage2009
             End Get
         End Property
 
-        Public ReadOnly Property IsVorigePeriodeColumn() As Global.System.Data.DataColumn
-            Get
-                Return Me.columnIsVorigePeriode
-            End Get
-        End Property
-
         Public ReadOnly Property IdentificationNumberPayablesColumn() As Global.System.Data.DataColumn
             Get
                 Return Me.columnIdentificationNumberPayables
+            End Get
+        End Property
+
+        Public ReadOnly Property PartyColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnParty
             End Get
         End Property
 
@@ -5123,27 +5156,21 @@ Partial Public Class DataSetKredietrapportage2009
             End Get
         End Property
 
-        Public ReadOnly Property NameCounterpartyPayablesColumn() As Global.System.Data.DataColumn
-            Get
-                Return Me.columnNameCounterpartyPayables
-            End Get
-        End Property
-
         Public ReadOnly Property RedemptionYearlyPayablesColumn() As Global.System.Data.DataColumn
             Get
                 Return Me.columnRedemptionYearlyPayables
             End Get
         End Property
 
-        Public ReadOnly Property InterestRatePayablesIndicatorColumn() As Global.System.Data.DataColumn
+        Public ReadOnly Property InterestRateYearlyPayablesColumn() As Global.System.Data.DataColumn
             Get
-                Return Me.columnInterestRatePayablesIndicator
+                Return Me.columnInterestRateYearlyPayables
             End Get
         End Property
 
-        Public ReadOnly Property InterestRateYearlyPayablesPercentageColumn() As Global.System.Data.DataColumn
+        Public ReadOnly Property IndicationSubordinationPayablesColumn() As Global.System.Data.DataColumn
             Get
-                Return Me.columnInterestRateYearlyPayablesPercentage
+                Return Me.columnIndicationSubordinationPayables
             End Get
         End Property
 
@@ -5156,12 +5183,6 @@ Partial Public Class DataSetKredietrapportage2009
         Public ReadOnly Property CapitalSumBorrowingArrangementsColumn() As Global.System.Data.DataColumn
             Get
                 Return Me.columnCapitalSumBorrowingArrangements
-            End Get
-        End Property
-
-        Public ReadOnly Property FixedMaturityPayablesIndicatorColumn() As Global.System.Data.DataColumn
-            Get
-                Return Me.columnFixedMaturityPayablesIndicator
             End Get
         End Property
 
@@ -5208,9 +5229,9 @@ Partial Public Class DataSetKredietrapportage2009
             Me.Rows.Add(row)
         End Sub
 
-        Public Overloads Function AddvirtualPMdtToelichtingBalansBancairVerplichtingenMeervoudigRow(ByVal ID As String, ByVal GUID As String, ByVal IsVorigePeriode As Boolean, ByVal IdentificationNumberPayables As String, ByVal BalanceSheetValuePayables As String, ByVal NameCounterpartyPayables As String, ByVal RedemptionYearlyPayables As String, ByVal InterestRatePayablesIndicator As Boolean, ByVal InterestRateYearlyPayablesPercentage As String, ByVal SecurityPayables As Boolean, ByVal CapitalSumBorrowingArrangements As String, ByVal FixedMaturityPayablesIndicator As Boolean, ByVal OriginalMaturityInMonthsBorrowingArrangements As String, ByVal NominalCreditLimit As String, ByVal AdditionalCreditLimit As String) As virtualPMdtToelichtingBalansBancairVerplichtingenMeervoudigRow
+        Public Overloads Function AddvirtualPMdtToelichtingBalansBancairVerplichtingenMeervoudigRow(ByVal ID As String, ByVal GUID As String, ByVal IdentificationNumberPayables As String, ByVal Party As String, ByVal BalanceSheetValuePayables As String, ByVal RedemptionYearlyPayables As String, ByVal InterestRateYearlyPayables As String, ByVal IndicationSubordinationPayables As Boolean, ByVal SecurityPayables As Boolean, ByVal CapitalSumBorrowingArrangements As String, ByVal OriginalMaturityInMonthsBorrowingArrangements As String, ByVal NominalCreditLimit As String, ByVal AdditionalCreditLimit As String) As virtualPMdtToelichtingBalansBancairVerplichtingenMeervoudigRow
             Dim rowvirtualPMdtToelichtingBalansBancairVerplichtingenMeervoudigRow As virtualPMdtToelichtingBalansBancairVerplichtingenMeervoudigRow = CType(Me.NewRow,virtualPMdtToelichtingBalansBancairVerplichtingenMeervoudigRow)
-            Dim columnValuesArray() As Object = New Object() {ID, GUID, IsVorigePeriode, IdentificationNumberPayables, BalanceSheetValuePayables, NameCounterpartyPayables, RedemptionYearlyPayables, InterestRatePayablesIndicator, InterestRateYearlyPayablesPercentage, SecurityPayables, CapitalSumBorrowingArrangements, FixedMaturityPayablesIndicator, OriginalMaturityInMonthsBorrowingArrangements, NominalCreditLimit, AdditionalCreditLimit}
+            Dim columnValuesArray() As Object = New Object() {ID, GUID, IdentificationNumberPayables, Party, BalanceSheetValuePayables, RedemptionYearlyPayables, InterestRateYearlyPayables, IndicationSubordinationPayables, SecurityPayables, CapitalSumBorrowingArrangements, OriginalMaturityInMonthsBorrowingArrangements, NominalCreditLimit, AdditionalCreditLimit}
             rowvirtualPMdtToelichtingBalansBancairVerplichtingenMeervoudigRow.ItemArray = columnValuesArray
             Me.Rows.Add(rowvirtualPMdtToelichtingBalansBancairVerplichtingenMeervoudigRow)
             Return rowvirtualPMdtToelichtingBalansBancairVerplichtingenMeervoudigRow
@@ -5229,16 +5250,14 @@ Partial Public Class DataSetKredietrapportage2009
         Friend Sub InitVars()
             Me.columnID = MyBase.Columns("ID")
             Me.columnGUID = MyBase.Columns("GUID")
-            Me.columnIsVorigePeriode = MyBase.Columns("IsVorigePeriode")
             Me.columnIdentificationNumberPayables = MyBase.Columns("IdentificationNumberPayables")
+            Me.columnParty = MyBase.Columns("Party")
             Me.columnBalanceSheetValuePayables = MyBase.Columns("BalanceSheetValuePayables")
-            Me.columnNameCounterpartyPayables = MyBase.Columns("NameCounterpartyPayables")
             Me.columnRedemptionYearlyPayables = MyBase.Columns("RedemptionYearlyPayables")
-            Me.columnInterestRatePayablesIndicator = MyBase.Columns("InterestRatePayablesIndicator")
-            Me.columnInterestRateYearlyPayablesPercentage = MyBase.Columns("InterestRateYearlyPayablesPercentage")
+            Me.columnInterestRateYearlyPayables = MyBase.Columns("InterestRateYearlyPayables")
+            Me.columnIndicationSubordinationPayables = MyBase.Columns("IndicationSubordinationPayables")
             Me.columnSecurityPayables = MyBase.Columns("SecurityPayables")
             Me.columnCapitalSumBorrowingArrangements = MyBase.Columns("CapitalSumBorrowingArrangements")
-            Me.columnFixedMaturityPayablesIndicator = MyBase.Columns("FixedMaturityPayablesIndicator")
             Me.columnOriginalMaturityInMonthsBorrowingArrangements = MyBase.Columns("OriginalMaturityInMonthsBorrowingArrangements")
             Me.columnNominalCreditLimit = MyBase.Columns("NominalCreditLimit")
             Me.columnAdditionalCreditLimit = MyBase.Columns("AdditionalCreditLimit")
@@ -5249,43 +5268,37 @@ Partial Public Class DataSetKredietrapportage2009
             MyBase.Columns.Add(Me.columnID)
             Me.columnGUID = New Global.System.Data.DataColumn("GUID", GetType(String), Nothing, Global.System.Data.MappingType.Element)
             MyBase.Columns.Add(Me.columnGUID)
-            Me.columnIsVorigePeriode = New Global.System.Data.DataColumn("IsVorigePeriode", GetType(Boolean), Nothing, Global.System.Data.MappingType.Element)
-            MyBase.Columns.Add(Me.columnIsVorigePeriode)
             Me.columnIdentificationNumberPayables = New Global.System.Data.DataColumn("IdentificationNumberPayables", GetType(String), Nothing, Global.System.Data.MappingType.Element)
             MyBase.Columns.Add(Me.columnIdentificationNumberPayables)
+            Me.columnParty = New Global.System.Data.DataColumn("Party", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnParty)
             Me.columnBalanceSheetValuePayables = New Global.System.Data.DataColumn("BalanceSheetValuePayables", GetType(String), Nothing, Global.System.Data.MappingType.Element)
             MyBase.Columns.Add(Me.columnBalanceSheetValuePayables)
-            Me.columnNameCounterpartyPayables = New Global.System.Data.DataColumn("NameCounterpartyPayables", GetType(String), Nothing, Global.System.Data.MappingType.Element)
-            MyBase.Columns.Add(Me.columnNameCounterpartyPayables)
             Me.columnRedemptionYearlyPayables = New Global.System.Data.DataColumn("RedemptionYearlyPayables", GetType(String), Nothing, Global.System.Data.MappingType.Element)
             MyBase.Columns.Add(Me.columnRedemptionYearlyPayables)
-            Me.columnInterestRatePayablesIndicator = New Global.System.Data.DataColumn("InterestRatePayablesIndicator", GetType(Boolean), Nothing, Global.System.Data.MappingType.Element)
-            MyBase.Columns.Add(Me.columnInterestRatePayablesIndicator)
-            Me.columnInterestRateYearlyPayablesPercentage = New Global.System.Data.DataColumn("InterestRateYearlyPayablesPercentage", GetType(String), Nothing, Global.System.Data.MappingType.Element)
-            MyBase.Columns.Add(Me.columnInterestRateYearlyPayablesPercentage)
+            Me.columnInterestRateYearlyPayables = New Global.System.Data.DataColumn("InterestRateYearlyPayables", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnInterestRateYearlyPayables)
+            Me.columnIndicationSubordinationPayables = New Global.System.Data.DataColumn("IndicationSubordinationPayables", GetType(Boolean), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnIndicationSubordinationPayables)
             Me.columnSecurityPayables = New Global.System.Data.DataColumn("SecurityPayables", GetType(Boolean), Nothing, Global.System.Data.MappingType.Element)
             MyBase.Columns.Add(Me.columnSecurityPayables)
             Me.columnCapitalSumBorrowingArrangements = New Global.System.Data.DataColumn("CapitalSumBorrowingArrangements", GetType(String), Nothing, Global.System.Data.MappingType.Element)
             MyBase.Columns.Add(Me.columnCapitalSumBorrowingArrangements)
-            Me.columnFixedMaturityPayablesIndicator = New Global.System.Data.DataColumn("FixedMaturityPayablesIndicator", GetType(Boolean), Nothing, Global.System.Data.MappingType.Element)
-            MyBase.Columns.Add(Me.columnFixedMaturityPayablesIndicator)
             Me.columnOriginalMaturityInMonthsBorrowingArrangements = New Global.System.Data.DataColumn("OriginalMaturityInMonthsBorrowingArrangements", GetType(String), Nothing, Global.System.Data.MappingType.Element)
             MyBase.Columns.Add(Me.columnOriginalMaturityInMonthsBorrowingArrangements)
             Me.columnNominalCreditLimit = New Global.System.Data.DataColumn("NominalCreditLimit", GetType(String), Nothing, Global.System.Data.MappingType.Element)
             MyBase.Columns.Add(Me.columnNominalCreditLimit)
             Me.columnAdditionalCreditLimit = New Global.System.Data.DataColumn("AdditionalCreditLimit", GetType(String), Nothing, Global.System.Data.MappingType.Element)
             MyBase.Columns.Add(Me.columnAdditionalCreditLimit)
-            Me.columnIsVorigePeriode.DefaultValue = CType(false,Boolean)
             Me.columnBalanceSheetValuePayables.DefaultValue = CType("0",String)
             Me.columnRedemptionYearlyPayables.DefaultValue = CType("0",String)
-            Me.columnInterestRatePayablesIndicator.DefaultValue = CType(true,Boolean)
-            Me.columnInterestRateYearlyPayablesPercentage.DefaultValue = CType("0,00",String)
             Me.columnSecurityPayables.DefaultValue = CType(false,Boolean)
             Me.columnCapitalSumBorrowingArrangements.DefaultValue = CType("0",String)
-            Me.columnFixedMaturityPayablesIndicator.DefaultValue = CType(true,Boolean)
             Me.columnOriginalMaturityInMonthsBorrowingArrangements.DefaultValue = CType("0",String)
             Me.columnNominalCreditLimit.DefaultValue = CType("0",String)
             Me.columnAdditionalCreditLimit.DefaultValue = CType("0",String)
+            Me.columnInterestRateYearlyPayables.DefaultValue = CType("0,00",String)
+            Me.columnIndicationSubordinationPayables.DefaultValue = CType(false,Boolean)
         End Sub
 
         Public Function NewvirtualPMdtToelichtingBalansBancairVerplichtingenMeervoudigRow() As virtualPMdtToelichtingBalansBancairVerplichtingenMeervoudigRow
@@ -6007,6 +6020,8 @@ Partial Public Class DataSetKredietrapportage2009
 
         Private columnRemunerationManagingSupervisoryDirectorsExemptionDescription As Global.System.Data.DataColumn
 
+        Private columnDateOfAdoptionForIssueOfFinancialStatements As Global.System.Data.DataColumn
+
         Public Sub New()
             MyBase.New
             Me.TableName = "virtualPMdtOverigeToelichtingen"
@@ -6108,6 +6123,12 @@ Partial Public Class DataSetKredietrapportage2009
             End Get
         End Property
 
+        Public ReadOnly Property DateOfAdoptionForIssueOfFinancialStatementsColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnDateOfAdoptionForIssueOfFinancialStatements
+            End Get
+        End Property
+
         <Global.System.ComponentModel.Browsable(false)>  _
         Public ReadOnly Property Count() As Integer
             Get
@@ -6133,9 +6154,9 @@ Partial Public Class DataSetKredietrapportage2009
             Me.Rows.Add(row)
         End Sub
 
-        Public Overloads Function AddvirtualPMdtOverigeToelichtingenRow(ByVal LoansAdvancesGuaranteesOnBehalfOfDirectorsDisclosure As String, ByVal AverageNumberEmployeesDisclosure As String, ByVal AverageNumberEmployees As String, ByVal AverageNumberEmployeesNetherlands As String, ByVal AverageNumberEmployeesAbroad As String, ByVal NumberOfManagingDirectorsInFTEs As String, ByVal NumberOfSupervisoryDirectorsInFTEs As String, ByVal NumberOfBusinessPartnersInFTEs As String, ByVal DeviationsRegulationsBasedTrueAndFairViewDisclosure As String, ByVal RemunerationManagingDirectorsCurrentFormer As String, ByVal RemunerationSupervisoryDirectorsCurrentFormer As String, ByVal RemunerationManagingSupervisoryDirectorsExemptionDescription As String) As virtualPMdtOverigeToelichtingenRow
+        Public Overloads Function AddvirtualPMdtOverigeToelichtingenRow(ByVal LoansAdvancesGuaranteesOnBehalfOfDirectorsDisclosure As String, ByVal AverageNumberEmployeesDisclosure As String, ByVal AverageNumberEmployees As String, ByVal AverageNumberEmployeesNetherlands As String, ByVal AverageNumberEmployeesAbroad As String, ByVal NumberOfManagingDirectorsInFTEs As String, ByVal NumberOfSupervisoryDirectorsInFTEs As String, ByVal NumberOfBusinessPartnersInFTEs As String, ByVal DeviationsRegulationsBasedTrueAndFairViewDisclosure As String, ByVal RemunerationManagingDirectorsCurrentFormer As String, ByVal RemunerationSupervisoryDirectorsCurrentFormer As String, ByVal RemunerationManagingSupervisoryDirectorsExemptionDescription As String, ByVal DateOfAdoptionForIssueOfFinancialStatements As String) As virtualPMdtOverigeToelichtingenRow
             Dim rowvirtualPMdtOverigeToelichtingenRow As virtualPMdtOverigeToelichtingenRow = CType(Me.NewRow,virtualPMdtOverigeToelichtingenRow)
-            Dim columnValuesArray() As Object = New Object() {LoansAdvancesGuaranteesOnBehalfOfDirectorsDisclosure, AverageNumberEmployeesDisclosure, AverageNumberEmployees, AverageNumberEmployeesNetherlands, AverageNumberEmployeesAbroad, NumberOfManagingDirectorsInFTEs, NumberOfSupervisoryDirectorsInFTEs, NumberOfBusinessPartnersInFTEs, DeviationsRegulationsBasedTrueAndFairViewDisclosure, RemunerationManagingDirectorsCurrentFormer, RemunerationSupervisoryDirectorsCurrentFormer, RemunerationManagingSupervisoryDirectorsExemptionDescription}
+            Dim columnValuesArray() As Object = New Object() {LoansAdvancesGuaranteesOnBehalfOfDirectorsDisclosure, AverageNumberEmployeesDisclosure, AverageNumberEmployees, AverageNumberEmployeesNetherlands, AverageNumberEmployeesAbroad, NumberOfManagingDirectorsInFTEs, NumberOfSupervisoryDirectorsInFTEs, NumberOfBusinessPartnersInFTEs, DeviationsRegulationsBasedTrueAndFairViewDisclosure, RemunerationManagingDirectorsCurrentFormer, RemunerationSupervisoryDirectorsCurrentFormer, RemunerationManagingSupervisoryDirectorsExemptionDescription, DateOfAdoptionForIssueOfFinancialStatements}
             rowvirtualPMdtOverigeToelichtingenRow.ItemArray = columnValuesArray
             Me.Rows.Add(rowvirtualPMdtOverigeToelichtingenRow)
             Return rowvirtualPMdtOverigeToelichtingenRow
@@ -6164,6 +6185,7 @@ Partial Public Class DataSetKredietrapportage2009
             Me.columnRemunerationManagingDirectorsCurrentFormer = MyBase.Columns("RemunerationManagingDirectorsCurrentFormer")
             Me.columnRemunerationSupervisoryDirectorsCurrentFormer = MyBase.Columns("RemunerationSupervisoryDirectorsCurrentFormer")
             Me.columnRemunerationManagingSupervisoryDirectorsExemptionDescription = MyBase.Columns("RemunerationManagingSupervisoryDirectorsExemptionDescription")
+            Me.columnDateOfAdoptionForIssueOfFinancialStatements = MyBase.Columns("DateOfAdoptionForIssueOfFinancialStatements")
         End Sub
 
         Private Sub InitClass()
@@ -6191,6 +6213,8 @@ Partial Public Class DataSetKredietrapportage2009
             MyBase.Columns.Add(Me.columnRemunerationSupervisoryDirectorsCurrentFormer)
             Me.columnRemunerationManagingSupervisoryDirectorsExemptionDescription = New Global.System.Data.DataColumn("RemunerationManagingSupervisoryDirectorsExemptionDescription", GetType(String), Nothing, Global.System.Data.MappingType.Element)
             MyBase.Columns.Add(Me.columnRemunerationManagingSupervisoryDirectorsExemptionDescription)
+            Me.columnDateOfAdoptionForIssueOfFinancialStatements = New Global.System.Data.DataColumn("DateOfAdoptionForIssueOfFinancialStatements", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnDateOfAdoptionForIssueOfFinancialStatements)
         End Sub
 
         Public Function NewvirtualPMdtOverigeToelichtingenRow() As virtualPMdtOverigeToelichtingenRow
@@ -6285,15 +6309,17 @@ Partial Public Class DataSetKredietrapportage2009
 
         Private columnGUID As Global.System.Data.DataColumn
 
-        Private columnIsVorigePeriode As Global.System.Data.DataColumn
+        Private columnNumberEmployeesAverageOverPeriodNameSegment As Global.System.Data.DataColumn
+
+        Private columnNumberEmployeesAverageOverPeriodBySegment As Global.System.Data.DataColumn
 
         Private columnNameDirector As Global.System.Data.DataColumn
-
-        Private columnNamePartner As Global.System.Data.DataColumn
 
         Private columnIdentificationNumberDirector As Global.System.Data.DataColumn
 
         Private columnDateOfBirthDirector As Global.System.Data.DataColumn
+
+        Private columnNamePartner As Global.System.Data.DataColumn
 
         Private columnIdentificationNumberPartner As Global.System.Data.DataColumn
 
@@ -6344,21 +6370,21 @@ Partial Public Class DataSetKredietrapportage2009
             End Get
         End Property
 
-        Public ReadOnly Property IsVorigePeriodeColumn() As Global.System.Data.DataColumn
+        Public ReadOnly Property NumberEmployeesAverageOverPeriodNameSegmentColumn() As Global.System.Data.DataColumn
             Get
-                Return Me.columnIsVorigePeriode
+                Return Me.columnNumberEmployeesAverageOverPeriodNameSegment
+            End Get
+        End Property
+
+        Public ReadOnly Property NumberEmployeesAverageOverPeriodBySegmentColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnNumberEmployeesAverageOverPeriodBySegment
             End Get
         End Property
 
         Public ReadOnly Property NameDirectorColumn() As Global.System.Data.DataColumn
             Get
                 Return Me.columnNameDirector
-            End Get
-        End Property
-
-        Public ReadOnly Property NamePartnerColumn() As Global.System.Data.DataColumn
-            Get
-                Return Me.columnNamePartner
             End Get
         End Property
 
@@ -6371,6 +6397,12 @@ Partial Public Class DataSetKredietrapportage2009
         Public ReadOnly Property DateOfBirthDirectorColumn() As Global.System.Data.DataColumn
             Get
                 Return Me.columnDateOfBirthDirector
+            End Get
+        End Property
+
+        Public ReadOnly Property NamePartnerColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnNamePartner
             End Get
         End Property
 
@@ -6423,9 +6455,9 @@ Partial Public Class DataSetKredietrapportage2009
             Me.Rows.Add(row)
         End Sub
 
-        Public Overloads Function AddvirtualPMdtOverigeToelichtingenMeervoudigRow(ByVal ID As String, ByVal GUID As String, ByVal IsVorigePeriode As Boolean, ByVal NameDirector As String, ByVal NamePartner As String, ByVal IdentificationNumberDirector As String, ByVal DateOfBirthDirector As Date, ByVal IdentificationNumberPartner As String, ByVal DateOfBirthPartner As Date, ByVal NameSupervisoryDirector As String, ByVal DateOfBirthSupervisorDirector As Date) As virtualPMdtOverigeToelichtingenMeervoudigRow
+        Public Overloads Function AddvirtualPMdtOverigeToelichtingenMeervoudigRow(ByVal ID As String, ByVal GUID As String, ByVal NumberEmployeesAverageOverPeriodNameSegment As String, ByVal NumberEmployeesAverageOverPeriodBySegment As String, ByVal NameDirector As String, ByVal IdentificationNumberDirector As String, ByVal DateOfBirthDirector As Date, ByVal NamePartner As String, ByVal IdentificationNumberPartner As String, ByVal DateOfBirthPartner As Date, ByVal NameSupervisoryDirector As String, ByVal DateOfBirthSupervisorDirector As Date) As virtualPMdtOverigeToelichtingenMeervoudigRow
             Dim rowvirtualPMdtOverigeToelichtingenMeervoudigRow As virtualPMdtOverigeToelichtingenMeervoudigRow = CType(Me.NewRow,virtualPMdtOverigeToelichtingenMeervoudigRow)
-            Dim columnValuesArray() As Object = New Object() {ID, GUID, IsVorigePeriode, NameDirector, NamePartner, IdentificationNumberDirector, DateOfBirthDirector, IdentificationNumberPartner, DateOfBirthPartner, NameSupervisoryDirector, DateOfBirthSupervisorDirector}
+            Dim columnValuesArray() As Object = New Object() {ID, GUID, NumberEmployeesAverageOverPeriodNameSegment, NumberEmployeesAverageOverPeriodBySegment, NameDirector, IdentificationNumberDirector, DateOfBirthDirector, NamePartner, IdentificationNumberPartner, DateOfBirthPartner, NameSupervisoryDirector, DateOfBirthSupervisorDirector}
             rowvirtualPMdtOverigeToelichtingenMeervoudigRow.ItemArray = columnValuesArray
             Me.Rows.Add(rowvirtualPMdtOverigeToelichtingenMeervoudigRow)
             Return rowvirtualPMdtOverigeToelichtingenMeervoudigRow
@@ -6444,11 +6476,12 @@ Partial Public Class DataSetKredietrapportage2009
         Friend Sub InitVars()
             Me.columnID = MyBase.Columns("ID")
             Me.columnGUID = MyBase.Columns("GUID")
-            Me.columnIsVorigePeriode = MyBase.Columns("IsVorigePeriode")
+            Me.columnNumberEmployeesAverageOverPeriodNameSegment = MyBase.Columns("NumberEmployeesAverageOverPeriodNameSegment")
+            Me.columnNumberEmployeesAverageOverPeriodBySegment = MyBase.Columns("NumberEmployeesAverageOverPeriodBySegment")
             Me.columnNameDirector = MyBase.Columns("NameDirector")
-            Me.columnNamePartner = MyBase.Columns("NamePartner")
             Me.columnIdentificationNumberDirector = MyBase.Columns("IdentificationNumberDirector")
             Me.columnDateOfBirthDirector = MyBase.Columns("DateOfBirthDirector")
+            Me.columnNamePartner = MyBase.Columns("NamePartner")
             Me.columnIdentificationNumberPartner = MyBase.Columns("IdentificationNumberPartner")
             Me.columnDateOfBirthPartner = MyBase.Columns("DateOfBirthPartner")
             Me.columnNameSupervisoryDirector = MyBase.Columns("NameSupervisoryDirector")
@@ -6460,16 +6493,18 @@ Partial Public Class DataSetKredietrapportage2009
             MyBase.Columns.Add(Me.columnID)
             Me.columnGUID = New Global.System.Data.DataColumn("GUID", GetType(String), Nothing, Global.System.Data.MappingType.Element)
             MyBase.Columns.Add(Me.columnGUID)
-            Me.columnIsVorigePeriode = New Global.System.Data.DataColumn("IsVorigePeriode", GetType(Boolean), Nothing, Global.System.Data.MappingType.Element)
-            MyBase.Columns.Add(Me.columnIsVorigePeriode)
+            Me.columnNumberEmployeesAverageOverPeriodNameSegment = New Global.System.Data.DataColumn("NumberEmployeesAverageOverPeriodNameSegment", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnNumberEmployeesAverageOverPeriodNameSegment)
+            Me.columnNumberEmployeesAverageOverPeriodBySegment = New Global.System.Data.DataColumn("NumberEmployeesAverageOverPeriodBySegment", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnNumberEmployeesAverageOverPeriodBySegment)
             Me.columnNameDirector = New Global.System.Data.DataColumn("NameDirector", GetType(String), Nothing, Global.System.Data.MappingType.Element)
             MyBase.Columns.Add(Me.columnNameDirector)
-            Me.columnNamePartner = New Global.System.Data.DataColumn("NamePartner", GetType(String), Nothing, Global.System.Data.MappingType.Element)
-            MyBase.Columns.Add(Me.columnNamePartner)
             Me.columnIdentificationNumberDirector = New Global.System.Data.DataColumn("IdentificationNumberDirector", GetType(String), Nothing, Global.System.Data.MappingType.Element)
             MyBase.Columns.Add(Me.columnIdentificationNumberDirector)
             Me.columnDateOfBirthDirector = New Global.System.Data.DataColumn("DateOfBirthDirector", GetType(Date), Nothing, Global.System.Data.MappingType.Element)
             MyBase.Columns.Add(Me.columnDateOfBirthDirector)
+            Me.columnNamePartner = New Global.System.Data.DataColumn("NamePartner", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnNamePartner)
             Me.columnIdentificationNumberPartner = New Global.System.Data.DataColumn("IdentificationNumberPartner", GetType(String), Nothing, Global.System.Data.MappingType.Element)
             MyBase.Columns.Add(Me.columnIdentificationNumberPartner)
             Me.columnDateOfBirthPartner = New Global.System.Data.DataColumn("DateOfBirthPartner", GetType(Date), Nothing, Global.System.Data.MappingType.Element)
@@ -6478,7 +6513,7 @@ Partial Public Class DataSetKredietrapportage2009
             MyBase.Columns.Add(Me.columnNameSupervisoryDirector)
             Me.columnDateOfBirthSupervisorDirector = New Global.System.Data.DataColumn("DateOfBirthSupervisorDirector", GetType(Date), Nothing, Global.System.Data.MappingType.Element)
             MyBase.Columns.Add(Me.columnDateOfBirthSupervisorDirector)
-            Me.columnIsVorigePeriode.DefaultValue = CType(false,Boolean)
+            Me.columnNumberEmployeesAverageOverPeriodBySegment.DefaultValue = CType("0,00",String)
         End Sub
 
         Public Function NewvirtualPMdtOverigeToelichtingenMeervoudigRow() As virtualPMdtOverigeToelichtingenMeervoudigRow
@@ -6860,7 +6895,17 @@ Partial Public Class DataSetKredietrapportage2009
 
         Private columnGUID As Global.System.Data.DataColumn
 
-        Private columnIsVorigePeriode As Global.System.Data.DataColumn
+        Private columnSpecialProvisionsArticlesAssociationGoverningControlStructureName As Global.System.Data.DataColumn
+
+        Private columnSpecialProvisionsArticlesAssociationGoverningControlStructureNature As Global.System.Data.DataColumn
+
+        Private columnNameDirectorsLegalEntitiesWhichHoldSharesWhichSpecialProvisionsArticlesAssociationGoverningControlStructureEmbodied As Global.System.Data.DataColumn
+
+        Private columnPercentageOfShares As Global.System.Data.DataColumn
+
+        Private columnSubsidiariesTradeNameDifferent As Global.System.Data.DataColumn
+
+        Private columnSubsidiariesCountry As Global.System.Data.DataColumn
 
         Public Sub New()
             MyBase.New
@@ -6903,9 +6948,39 @@ Partial Public Class DataSetKredietrapportage2009
             End Get
         End Property
 
-        Public ReadOnly Property IsVorigePeriodeColumn() As Global.System.Data.DataColumn
+        Public ReadOnly Property SpecialProvisionsArticlesAssociationGoverningControlStructureNameColumn() As Global.System.Data.DataColumn
             Get
-                Return Me.columnIsVorigePeriode
+                Return Me.columnSpecialProvisionsArticlesAssociationGoverningControlStructureName
+            End Get
+        End Property
+
+        Public ReadOnly Property SpecialProvisionsArticlesAssociationGoverningControlStructureNatureColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnSpecialProvisionsArticlesAssociationGoverningControlStructureNature
+            End Get
+        End Property
+
+        Public ReadOnly Property NameDirectorsLegalEntitiesWhichHoldSharesWhichSpecialProvisionsArticlesAssociationGoverningControlStructureEmbodiedColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnNameDirectorsLegalEntitiesWhichHoldSharesWhichSpecialProvisionsArticlesAssociationGoverningControlStructureEmbodied
+            End Get
+        End Property
+
+        Public ReadOnly Property PercentageOfSharesColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnPercentageOfShares
+            End Get
+        End Property
+
+        Public ReadOnly Property SubsidiariesTradeNameDifferentColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnSubsidiariesTradeNameDifferent
+            End Get
+        End Property
+
+        Public ReadOnly Property SubsidiariesCountryColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnSubsidiariesCountry
             End Get
         End Property
 
@@ -6934,9 +7009,9 @@ Partial Public Class DataSetKredietrapportage2009
             Me.Rows.Add(row)
         End Sub
 
-        Public Overloads Function AddvirtualPMdtOverigeGegevensMeervoudigRow(ByVal ID As String, ByVal GUID As String, ByVal IsVorigePeriode As Boolean) As virtualPMdtOverigeGegevensMeervoudigRow
+        Public Overloads Function AddvirtualPMdtOverigeGegevensMeervoudigRow(ByVal ID As String, ByVal GUID As String, ByVal SpecialProvisionsArticlesAssociationGoverningControlStructureName As String, ByVal SpecialProvisionsArticlesAssociationGoverningControlStructureNature As String, ByVal NameDirectorsLegalEntitiesWhichHoldSharesWhichSpecialProvisionsArticlesAssociationGoverningControlStructureEmbodied As String, ByVal PercentageOfShares As String, ByVal SubsidiariesTradeNameDifferent As String, ByVal SubsidiariesCountry As String) As virtualPMdtOverigeGegevensMeervoudigRow
             Dim rowvirtualPMdtOverigeGegevensMeervoudigRow As virtualPMdtOverigeGegevensMeervoudigRow = CType(Me.NewRow,virtualPMdtOverigeGegevensMeervoudigRow)
-            Dim columnValuesArray() As Object = New Object() {ID, GUID, IsVorigePeriode}
+            Dim columnValuesArray() As Object = New Object() {ID, GUID, SpecialProvisionsArticlesAssociationGoverningControlStructureName, SpecialProvisionsArticlesAssociationGoverningControlStructureNature, NameDirectorsLegalEntitiesWhichHoldSharesWhichSpecialProvisionsArticlesAssociationGoverningControlStructureEmbodied, PercentageOfShares, SubsidiariesTradeNameDifferent, SubsidiariesCountry}
             rowvirtualPMdtOverigeGegevensMeervoudigRow.ItemArray = columnValuesArray
             Me.Rows.Add(rowvirtualPMdtOverigeGegevensMeervoudigRow)
             Return rowvirtualPMdtOverigeGegevensMeervoudigRow
@@ -6955,7 +7030,12 @@ Partial Public Class DataSetKredietrapportage2009
         Friend Sub InitVars()
             Me.columnID = MyBase.Columns("ID")
             Me.columnGUID = MyBase.Columns("GUID")
-            Me.columnIsVorigePeriode = MyBase.Columns("IsVorigePeriode")
+            Me.columnSpecialProvisionsArticlesAssociationGoverningControlStructureName = MyBase.Columns("SpecialProvisionsArticlesAssociationGoverningControlStructureName")
+            Me.columnSpecialProvisionsArticlesAssociationGoverningControlStructureNature = MyBase.Columns("SpecialProvisionsArticlesAssociationGoverningControlStructureNature")
+            Me.columnNameDirectorsLegalEntitiesWhichHoldSharesWhichSpecialProvisionsArticlesAssociationGoverningControlStructureEmbodied = MyBase.Columns("NameDirectorsLegalEntitiesWhichHoldSharesWhichSpecialProvisionsArticlesAssociationGoverningControlStructureEmbodied")
+            Me.columnPercentageOfShares = MyBase.Columns("PercentageOfShares")
+            Me.columnSubsidiariesTradeNameDifferent = MyBase.Columns("SubsidiariesTradeNameDifferent")
+            Me.columnSubsidiariesCountry = MyBase.Columns("SubsidiariesCountry")
         End Sub
 
         Private Sub InitClass()
@@ -6963,9 +7043,19 @@ Partial Public Class DataSetKredietrapportage2009
             MyBase.Columns.Add(Me.columnID)
             Me.columnGUID = New Global.System.Data.DataColumn("GUID", GetType(String), Nothing, Global.System.Data.MappingType.Element)
             MyBase.Columns.Add(Me.columnGUID)
-            Me.columnIsVorigePeriode = New Global.System.Data.DataColumn("IsVorigePeriode", GetType(Boolean), Nothing, Global.System.Data.MappingType.Element)
-            MyBase.Columns.Add(Me.columnIsVorigePeriode)
-            Me.columnIsVorigePeriode.DefaultValue = CType(false,Boolean)
+            Me.columnSpecialProvisionsArticlesAssociationGoverningControlStructureName = New Global.System.Data.DataColumn("SpecialProvisionsArticlesAssociationGoverningControlStructureName", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnSpecialProvisionsArticlesAssociationGoverningControlStructureName)
+            Me.columnSpecialProvisionsArticlesAssociationGoverningControlStructureNature = New Global.System.Data.DataColumn("SpecialProvisionsArticlesAssociationGoverningControlStructureNature", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnSpecialProvisionsArticlesAssociationGoverningControlStructureNature)
+            Me.columnNameDirectorsLegalEntitiesWhichHoldSharesWhichSpecialProvisionsArticlesAssociationGoverningControlStructureEmbodied = New Global.System.Data.DataColumn("NameDirectorsLegalEntitiesWhichHoldSharesWhichSpecialProvisionsArticlesAssociationGoverningControlStructureEmbodied", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnNameDirectorsLegalEntitiesWhichHoldSharesWhichSpecialProvisionsArticlesAssociationGoverningControlStructureEmbodied)
+            Me.columnPercentageOfShares = New Global.System.Data.DataColumn("PercentageOfShares", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnPercentageOfShares)
+            Me.columnSubsidiariesTradeNameDifferent = New Global.System.Data.DataColumn("SubsidiariesTradeNameDifferent", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnSubsidiariesTradeNameDifferent)
+            Me.columnSubsidiariesCountry = New Global.System.Data.DataColumn("SubsidiariesCountry", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnSubsidiariesCountry)
+            Me.columnPercentageOfShares.DefaultValue = CType("0,00",String)
         End Sub
 
         Public Function NewvirtualPMdtOverigeGegevensMeervoudigRow() As virtualPMdtOverigeGegevensMeervoudigRow
@@ -7328,7 +7418,17 @@ Partial Public Class DataSetKredietrapportage2009
 
         Private columnGUID As Global.System.Data.DataColumn
 
-        Private columnIsVorigePeriode As Global.System.Data.DataColumn
+        Private columnIdentificationNumberReceivables As Global.System.Data.DataColumn
+
+        Private columnBalanceSheetValueReceivables As Global.System.Data.DataColumn
+
+        Private columnRedemptionYearlyReceivables As Global.System.Data.DataColumn
+
+        Private columnInterestRateYearlyReceivables As Global.System.Data.DataColumn
+
+        Private columnIndicationSubordinationReceivables As Global.System.Data.DataColumn
+
+        Private columnSecurityReceivables As Global.System.Data.DataColumn
 
         Public Sub New()
             MyBase.New
@@ -7371,9 +7471,39 @@ Partial Public Class DataSetKredietrapportage2009
             End Get
         End Property
 
-        Public ReadOnly Property IsVorigePeriodeColumn() As Global.System.Data.DataColumn
+        Public ReadOnly Property IdentificationNumberReceivablesColumn() As Global.System.Data.DataColumn
             Get
-                Return Me.columnIsVorigePeriode
+                Return Me.columnIdentificationNumberReceivables
+            End Get
+        End Property
+
+        Public ReadOnly Property BalanceSheetValueReceivablesColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnBalanceSheetValueReceivables
+            End Get
+        End Property
+
+        Public ReadOnly Property RedemptionYearlyReceivablesColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnRedemptionYearlyReceivables
+            End Get
+        End Property
+
+        Public ReadOnly Property InterestRateYearlyReceivablesColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnInterestRateYearlyReceivables
+            End Get
+        End Property
+
+        Public ReadOnly Property IndicationSubordinationReceivablesColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnIndicationSubordinationReceivables
+            End Get
+        End Property
+
+        Public ReadOnly Property SecurityReceivablesColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnSecurityReceivables
             End Get
         End Property
 
@@ -7402,9 +7532,9 @@ Partial Public Class DataSetKredietrapportage2009
             Me.Rows.Add(row)
         End Sub
 
-        Public Overloads Function AddvirtualPMdtToelichtingBalansBancairVorderingenMeervoudigVorigePeriodeRow(ByVal ID As String, ByVal GUID As String, ByVal IsVorigePeriode As Boolean) As virtualPMdtToelichtingBalansBancairVorderingenMeervoudigVorigePeriodeRow
+        Public Overloads Function AddvirtualPMdtToelichtingBalansBancairVorderingenMeervoudigVorigePeriodeRow(ByVal ID As String, ByVal GUID As String, ByVal IdentificationNumberReceivables As String, ByVal BalanceSheetValueReceivables As String, ByVal RedemptionYearlyReceivables As String, ByVal InterestRateYearlyReceivables As String, ByVal IndicationSubordinationReceivables As Boolean, ByVal SecurityReceivables As Boolean) As virtualPMdtToelichtingBalansBancairVorderingenMeervoudigVorigePeriodeRow
             Dim rowvirtualPMdtToelichtingBalansBancairVorderingenMeervoudigVorigePeriodeRow As virtualPMdtToelichtingBalansBancairVorderingenMeervoudigVorigePeriodeRow = CType(Me.NewRow,virtualPMdtToelichtingBalansBancairVorderingenMeervoudigVorigePeriodeRow)
-            Dim columnValuesArray() As Object = New Object() {ID, GUID, IsVorigePeriode}
+            Dim columnValuesArray() As Object = New Object() {ID, GUID, IdentificationNumberReceivables, BalanceSheetValueReceivables, RedemptionYearlyReceivables, InterestRateYearlyReceivables, IndicationSubordinationReceivables, SecurityReceivables}
             rowvirtualPMdtToelichtingBalansBancairVorderingenMeervoudigVorigePeriodeRow.ItemArray = columnValuesArray
             Me.Rows.Add(rowvirtualPMdtToelichtingBalansBancairVorderingenMeervoudigVorigePeriodeRow)
             Return rowvirtualPMdtToelichtingBalansBancairVorderingenMeervoudigVorigePeriodeRow
@@ -7423,7 +7553,12 @@ Partial Public Class DataSetKredietrapportage2009
         Friend Sub InitVars()
             Me.columnID = MyBase.Columns("ID")
             Me.columnGUID = MyBase.Columns("GUID")
-            Me.columnIsVorigePeriode = MyBase.Columns("IsVorigePeriode")
+            Me.columnIdentificationNumberReceivables = MyBase.Columns("IdentificationNumberReceivables")
+            Me.columnBalanceSheetValueReceivables = MyBase.Columns("BalanceSheetValueReceivables")
+            Me.columnRedemptionYearlyReceivables = MyBase.Columns("RedemptionYearlyReceivables")
+            Me.columnInterestRateYearlyReceivables = MyBase.Columns("InterestRateYearlyReceivables")
+            Me.columnIndicationSubordinationReceivables = MyBase.Columns("IndicationSubordinationReceivables")
+            Me.columnSecurityReceivables = MyBase.Columns("SecurityReceivables")
         End Sub
 
         Private Sub InitClass()
@@ -7431,9 +7566,23 @@ Partial Public Class DataSetKredietrapportage2009
             MyBase.Columns.Add(Me.columnID)
             Me.columnGUID = New Global.System.Data.DataColumn("GUID", GetType(String), Nothing, Global.System.Data.MappingType.Element)
             MyBase.Columns.Add(Me.columnGUID)
-            Me.columnIsVorigePeriode = New Global.System.Data.DataColumn("IsVorigePeriode", GetType(Boolean), Nothing, Global.System.Data.MappingType.Element)
-            MyBase.Columns.Add(Me.columnIsVorigePeriode)
-            Me.columnIsVorigePeriode.DefaultValue = CType(false,Boolean)
+            Me.columnIdentificationNumberReceivables = New Global.System.Data.DataColumn("IdentificationNumberReceivables", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnIdentificationNumberReceivables)
+            Me.columnBalanceSheetValueReceivables = New Global.System.Data.DataColumn("BalanceSheetValueReceivables", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnBalanceSheetValueReceivables)
+            Me.columnRedemptionYearlyReceivables = New Global.System.Data.DataColumn("RedemptionYearlyReceivables", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnRedemptionYearlyReceivables)
+            Me.columnInterestRateYearlyReceivables = New Global.System.Data.DataColumn("InterestRateYearlyReceivables", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnInterestRateYearlyReceivables)
+            Me.columnIndicationSubordinationReceivables = New Global.System.Data.DataColumn("IndicationSubordinationReceivables", GetType(Boolean), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnIndicationSubordinationReceivables)
+            Me.columnSecurityReceivables = New Global.System.Data.DataColumn("SecurityReceivables", GetType(Boolean), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnSecurityReceivables)
+            Me.columnBalanceSheetValueReceivables.DefaultValue = CType("0",String)
+            Me.columnRedemptionYearlyReceivables.DefaultValue = CType("0",String)
+            Me.columnInterestRateYearlyReceivables.DefaultValue = CType("0,00",String)
+            Me.columnIndicationSubordinationReceivables.DefaultValue = CType(false,Boolean)
+            Me.columnSecurityReceivables.DefaultValue = CType(false,Boolean)
         End Sub
 
         Public Function NewvirtualPMdtToelichtingBalansBancairVorderingenMeervoudigVorigePeriodeRow() As virtualPMdtToelichtingBalansBancairVorderingenMeervoudigVorigePeriodeRow
@@ -7530,13 +7679,15 @@ Partial Public Class DataSetKredietrapportage2009
 
         Private columnIdentificationNumberPayables As Global.System.Data.DataColumn
 
-        Private columnBalanceSheetValuePayables As Global.System.Data.DataColumn
+        Private columnParty As Global.System.Data.DataColumn
 
-        Private columnNamePayables As Global.System.Data.DataColumn
+        Private columnBalanceSheetValuePayables As Global.System.Data.DataColumn
 
         Private columnRedemptionYearlyPayables As Global.System.Data.DataColumn
 
-        Private columnInterestRateYearlyPayablesPercentage As Global.System.Data.DataColumn
+        Private columnInterestRateYearlyPayables As Global.System.Data.DataColumn
+
+        Private columnIndicationSubordinationPayables As Global.System.Data.DataColumn
 
         Private columnSecurityPayables As Global.System.Data.DataColumn
 
@@ -7547,8 +7698,6 @@ Partial Public Class DataSetKredietrapportage2009
         Private columnNominalCreditLimit As Global.System.Data.DataColumn
 
         Private columnAdditionalCreditLimit As Global.System.Data.DataColumn
-
-        Private columnIdentificationNumberBankOverdrafts As Global.System.Data.DataColumn
 
         Public Sub New()
             MyBase.New
@@ -7597,15 +7746,15 @@ Partial Public Class DataSetKredietrapportage2009
             End Get
         End Property
 
-        Public ReadOnly Property BalanceSheetValuePayablesColumn() As Global.System.Data.DataColumn
+        Public ReadOnly Property PartyColumn() As Global.System.Data.DataColumn
             Get
-                Return Me.columnBalanceSheetValuePayables
+                Return Me.columnParty
             End Get
         End Property
 
-        Public ReadOnly Property NamePayablesColumn() As Global.System.Data.DataColumn
+        Public ReadOnly Property BalanceSheetValuePayablesColumn() As Global.System.Data.DataColumn
             Get
-                Return Me.columnNamePayables
+                Return Me.columnBalanceSheetValuePayables
             End Get
         End Property
 
@@ -7615,9 +7764,15 @@ Partial Public Class DataSetKredietrapportage2009
             End Get
         End Property
 
-        Public ReadOnly Property InterestRateYearlyPayablesPercentageColumn() As Global.System.Data.DataColumn
+        Public ReadOnly Property InterestRateYearlyPayablesColumn() As Global.System.Data.DataColumn
             Get
-                Return Me.columnInterestRateYearlyPayablesPercentage
+                Return Me.columnInterestRateYearlyPayables
+            End Get
+        End Property
+
+        Public ReadOnly Property IndicationSubordinationPayablesColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnIndicationSubordinationPayables
             End Get
         End Property
 
@@ -7651,12 +7806,6 @@ Partial Public Class DataSetKredietrapportage2009
             End Get
         End Property
 
-        Public ReadOnly Property IdentificationNumberBankOverdraftsColumn() As Global.System.Data.DataColumn
-            Get
-                Return Me.columnIdentificationNumberBankOverdrafts
-            End Get
-        End Property
-
         <Global.System.ComponentModel.Browsable(false)>  _
         Public ReadOnly Property Count() As Integer
             Get
@@ -7682,9 +7831,9 @@ Partial Public Class DataSetKredietrapportage2009
             Me.Rows.Add(row)
         End Sub
 
-        Public Overloads Function AddvirtualPMdtToelichtingBalansBancairVerplichtingenMeervoudigVorigePeriodeRow(ByVal ID As String, ByVal GUID As String, ByVal IdentificationNumberPayables As String, ByVal BalanceSheetValuePayables As String, ByVal NamePayables As String, ByVal RedemptionYearlyPayables As String, ByVal InterestRateYearlyPayablesPercentage As String, ByVal SecurityPayables As Boolean, ByVal CapitalSumBorrowingArrangements As String, ByVal OriginalMaturityInMonthsBorrowingArrangements As String, ByVal NominalCreditLimit As String, ByVal AdditionalCreditLimit As String, ByVal IdentificationNumberBankOverdrafts As String) As virtualPMdtToelichtingBalansBancairVerplichtingenMeervoudigVorigePeriodeRow
+        Public Overloads Function AddvirtualPMdtToelichtingBalansBancairVerplichtingenMeervoudigVorigePeriodeRow(ByVal ID As String, ByVal GUID As String, ByVal IdentificationNumberPayables As String, ByVal Party As String, ByVal BalanceSheetValuePayables As String, ByVal RedemptionYearlyPayables As String, ByVal InterestRateYearlyPayables As String, ByVal IndicationSubordinationPayables As Boolean, ByVal SecurityPayables As Boolean, ByVal CapitalSumBorrowingArrangements As String, ByVal OriginalMaturityInMonthsBorrowingArrangements As String, ByVal NominalCreditLimit As String, ByVal AdditionalCreditLimit As String) As virtualPMdtToelichtingBalansBancairVerplichtingenMeervoudigVorigePeriodeRow
             Dim rowvirtualPMdtToelichtingBalansBancairVerplichtingenMeervoudigVorigePeriodeRow As virtualPMdtToelichtingBalansBancairVerplichtingenMeervoudigVorigePeriodeRow = CType(Me.NewRow,virtualPMdtToelichtingBalansBancairVerplichtingenMeervoudigVorigePeriodeRow)
-            Dim columnValuesArray() As Object = New Object() {ID, GUID, IdentificationNumberPayables, BalanceSheetValuePayables, NamePayables, RedemptionYearlyPayables, InterestRateYearlyPayablesPercentage, SecurityPayables, CapitalSumBorrowingArrangements, OriginalMaturityInMonthsBorrowingArrangements, NominalCreditLimit, AdditionalCreditLimit, IdentificationNumberBankOverdrafts}
+            Dim columnValuesArray() As Object = New Object() {ID, GUID, IdentificationNumberPayables, Party, BalanceSheetValuePayables, RedemptionYearlyPayables, InterestRateYearlyPayables, IndicationSubordinationPayables, SecurityPayables, CapitalSumBorrowingArrangements, OriginalMaturityInMonthsBorrowingArrangements, NominalCreditLimit, AdditionalCreditLimit}
             rowvirtualPMdtToelichtingBalansBancairVerplichtingenMeervoudigVorigePeriodeRow.ItemArray = columnValuesArray
             Me.Rows.Add(rowvirtualPMdtToelichtingBalansBancairVerplichtingenMeervoudigVorigePeriodeRow)
             Return rowvirtualPMdtToelichtingBalansBancairVerplichtingenMeervoudigVorigePeriodeRow
@@ -7704,16 +7853,16 @@ Partial Public Class DataSetKredietrapportage2009
             Me.columnID = MyBase.Columns("ID")
             Me.columnGUID = MyBase.Columns("GUID")
             Me.columnIdentificationNumberPayables = MyBase.Columns("IdentificationNumberPayables")
+            Me.columnParty = MyBase.Columns("Party")
             Me.columnBalanceSheetValuePayables = MyBase.Columns("BalanceSheetValuePayables")
-            Me.columnNamePayables = MyBase.Columns("NamePayables")
             Me.columnRedemptionYearlyPayables = MyBase.Columns("RedemptionYearlyPayables")
-            Me.columnInterestRateYearlyPayablesPercentage = MyBase.Columns("InterestRateYearlyPayablesPercentage")
+            Me.columnInterestRateYearlyPayables = MyBase.Columns("InterestRateYearlyPayables")
+            Me.columnIndicationSubordinationPayables = MyBase.Columns("IndicationSubordinationPayables")
             Me.columnSecurityPayables = MyBase.Columns("SecurityPayables")
             Me.columnCapitalSumBorrowingArrangements = MyBase.Columns("CapitalSumBorrowingArrangements")
             Me.columnOriginalMaturityInMonthsBorrowingArrangements = MyBase.Columns("OriginalMaturityInMonthsBorrowingArrangements")
             Me.columnNominalCreditLimit = MyBase.Columns("NominalCreditLimit")
             Me.columnAdditionalCreditLimit = MyBase.Columns("AdditionalCreditLimit")
-            Me.columnIdentificationNumberBankOverdrafts = MyBase.Columns("IdentificationNumberBankOverdrafts")
         End Sub
 
         Private Sub InitClass()
@@ -7723,14 +7872,16 @@ Partial Public Class DataSetKredietrapportage2009
             MyBase.Columns.Add(Me.columnGUID)
             Me.columnIdentificationNumberPayables = New Global.System.Data.DataColumn("IdentificationNumberPayables", GetType(String), Nothing, Global.System.Data.MappingType.Element)
             MyBase.Columns.Add(Me.columnIdentificationNumberPayables)
+            Me.columnParty = New Global.System.Data.DataColumn("Party", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnParty)
             Me.columnBalanceSheetValuePayables = New Global.System.Data.DataColumn("BalanceSheetValuePayables", GetType(String), Nothing, Global.System.Data.MappingType.Element)
             MyBase.Columns.Add(Me.columnBalanceSheetValuePayables)
-            Me.columnNamePayables = New Global.System.Data.DataColumn("NamePayables", GetType(String), Nothing, Global.System.Data.MappingType.Element)
-            MyBase.Columns.Add(Me.columnNamePayables)
             Me.columnRedemptionYearlyPayables = New Global.System.Data.DataColumn("RedemptionYearlyPayables", GetType(String), Nothing, Global.System.Data.MappingType.Element)
             MyBase.Columns.Add(Me.columnRedemptionYearlyPayables)
-            Me.columnInterestRateYearlyPayablesPercentage = New Global.System.Data.DataColumn("InterestRateYearlyPayablesPercentage", GetType(String), Nothing, Global.System.Data.MappingType.Element)
-            MyBase.Columns.Add(Me.columnInterestRateYearlyPayablesPercentage)
+            Me.columnInterestRateYearlyPayables = New Global.System.Data.DataColumn("InterestRateYearlyPayables", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnInterestRateYearlyPayables)
+            Me.columnIndicationSubordinationPayables = New Global.System.Data.DataColumn("IndicationSubordinationPayables", GetType(Boolean), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnIndicationSubordinationPayables)
             Me.columnSecurityPayables = New Global.System.Data.DataColumn("SecurityPayables", GetType(Boolean), Nothing, Global.System.Data.MappingType.Element)
             MyBase.Columns.Add(Me.columnSecurityPayables)
             Me.columnCapitalSumBorrowingArrangements = New Global.System.Data.DataColumn("CapitalSumBorrowingArrangements", GetType(String), Nothing, Global.System.Data.MappingType.Element)
@@ -7741,16 +7892,15 @@ Partial Public Class DataSetKredietrapportage2009
             MyBase.Columns.Add(Me.columnNominalCreditLimit)
             Me.columnAdditionalCreditLimit = New Global.System.Data.DataColumn("AdditionalCreditLimit", GetType(String), Nothing, Global.System.Data.MappingType.Element)
             MyBase.Columns.Add(Me.columnAdditionalCreditLimit)
-            Me.columnIdentificationNumberBankOverdrafts = New Global.System.Data.DataColumn("IdentificationNumberBankOverdrafts", GetType(String), Nothing, Global.System.Data.MappingType.Element)
-            MyBase.Columns.Add(Me.columnIdentificationNumberBankOverdrafts)
             Me.columnBalanceSheetValuePayables.DefaultValue = CType("0",String)
             Me.columnRedemptionYearlyPayables.DefaultValue = CType("0",String)
-            Me.columnInterestRateYearlyPayablesPercentage.DefaultValue = CType("0,00",String)
             Me.columnSecurityPayables.DefaultValue = CType(false,Boolean)
             Me.columnCapitalSumBorrowingArrangements.DefaultValue = CType("0",String)
             Me.columnOriginalMaturityInMonthsBorrowingArrangements.DefaultValue = CType("0",String)
             Me.columnNominalCreditLimit.DefaultValue = CType("0",String)
             Me.columnAdditionalCreditLimit.DefaultValue = CType("0",String)
+            Me.columnInterestRateYearlyPayables.DefaultValue = CType("0,00",String)
+            Me.columnIndicationSubordinationPayables.DefaultValue = CType(false,Boolean)
         End Sub
 
         Public Function NewvirtualPMdtToelichtingBalansBancairVerplichtingenMeervoudigVorigePeriodeRow() As virtualPMdtToelichtingBalansBancairVerplichtingenMeervoudigVorigePeriodeRow

@@ -3707,11 +3707,19 @@ Partial Public Class DataSetKredietrapportage2010
 
         Private columnGUID As Global.System.Data.DataColumn
 
-        Private columnIsVorigePeriode As Global.System.Data.DataColumn
-
         Private columnIdentificationNumberReceivables As Global.System.Data.DataColumn
 
         Private columnBalanceSheetValueReceivables As Global.System.Data.DataColumn
+
+        Private columnNameReceivables As Global.System.Data.DataColumn
+
+        Private columnRedemptionYearlyReceivables As Global.System.Data.DataColumn
+
+        Private columnInterestRateYearlyReceivablesPercentage As Global.System.Data.DataColumn
+
+        Private columnIndicationSubordinationReceivables As Global.System.Data.DataColumn
+
+        Private columnSecurityReceivables As Global.System.Data.DataColumn
 
         Public Sub New()
             MyBase.New
@@ -3754,12 +3762,6 @@ Partial Public Class DataSetKredietrapportage2010
             End Get
         End Property
 
-        Public ReadOnly Property IsVorigePeriodeColumn() As Global.System.Data.DataColumn
-            Get
-                Return Me.columnIsVorigePeriode
-            End Get
-        End Property
-
         Public ReadOnly Property IdentificationNumberReceivablesColumn() As Global.System.Data.DataColumn
             Get
                 Return Me.columnIdentificationNumberReceivables
@@ -3769,6 +3771,36 @@ Partial Public Class DataSetKredietrapportage2010
         Public ReadOnly Property BalanceSheetValueReceivablesColumn() As Global.System.Data.DataColumn
             Get
                 Return Me.columnBalanceSheetValueReceivables
+            End Get
+        End Property
+
+        Public ReadOnly Property NameReceivablesColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnNameReceivables
+            End Get
+        End Property
+
+        Public ReadOnly Property RedemptionYearlyReceivablesColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnRedemptionYearlyReceivables
+            End Get
+        End Property
+
+        Public ReadOnly Property InterestRateYearlyReceivablesPercentageColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnInterestRateYearlyReceivablesPercentage
+            End Get
+        End Property
+
+        Public ReadOnly Property IndicationSubordinationReceivablesColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnIndicationSubordinationReceivables
+            End Get
+        End Property
+
+        Public ReadOnly Property SecurityReceivablesColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnSecurityReceivables
             End Get
         End Property
 
@@ -3797,9 +3829,9 @@ Partial Public Class DataSetKredietrapportage2010
             Me.Rows.Add(row)
         End Sub
 
-        Public Overloads Function AddvirtualPMdtToelichtingBalansBancairVorderingenMeervoudigRow(ByVal ID As String, ByVal GUID As String, ByVal IsVorigePeriode As Boolean, ByVal IdentificationNumberReceivables As String, ByVal BalanceSheetValueReceivables As String) As virtualPMdtToelichtingBalansBancairVorderingenMeervoudigRow
+        Public Overloads Function AddvirtualPMdtToelichtingBalansBancairVorderingenMeervoudigRow(ByVal ID As String, ByVal GUID As String, ByVal IdentificationNumberReceivables As String, ByVal BalanceSheetValueReceivables As String, ByVal NameReceivables As String, ByVal RedemptionYearlyReceivables As String, ByVal InterestRateYearlyReceivablesPercentage As String, ByVal IndicationSubordinationReceivables As Boolean, ByVal SecurityReceivables As Boolean) As virtualPMdtToelichtingBalansBancairVorderingenMeervoudigRow
             Dim rowvirtualPMdtToelichtingBalansBancairVorderingenMeervoudigRow As virtualPMdtToelichtingBalansBancairVorderingenMeervoudigRow = CType(Me.NewRow,virtualPMdtToelichtingBalansBancairVorderingenMeervoudigRow)
-            Dim columnValuesArray() As Object = New Object() {ID, GUID, IsVorigePeriode, IdentificationNumberReceivables, BalanceSheetValueReceivables}
+            Dim columnValuesArray() As Object = New Object() {ID, GUID, IdentificationNumberReceivables, BalanceSheetValueReceivables, NameReceivables, RedemptionYearlyReceivables, InterestRateYearlyReceivablesPercentage, IndicationSubordinationReceivables, SecurityReceivables}
             rowvirtualPMdtToelichtingBalansBancairVorderingenMeervoudigRow.ItemArray = columnValuesArray
             Me.Rows.Add(rowvirtualPMdtToelichtingBalansBancairVorderingenMeervoudigRow)
             Return rowvirtualPMdtToelichtingBalansBancairVorderingenMeervoudigRow
@@ -3818,9 +3850,13 @@ Partial Public Class DataSetKredietrapportage2010
         Friend Sub InitVars()
             Me.columnID = MyBase.Columns("ID")
             Me.columnGUID = MyBase.Columns("GUID")
-            Me.columnIsVorigePeriode = MyBase.Columns("IsVorigePeriode")
             Me.columnIdentificationNumberReceivables = MyBase.Columns("IdentificationNumberReceivables")
             Me.columnBalanceSheetValueReceivables = MyBase.Columns("BalanceSheetValueReceivables")
+            Me.columnNameReceivables = MyBase.Columns("NameReceivables")
+            Me.columnRedemptionYearlyReceivables = MyBase.Columns("RedemptionYearlyReceivables")
+            Me.columnInterestRateYearlyReceivablesPercentage = MyBase.Columns("InterestRateYearlyReceivablesPercentage")
+            Me.columnIndicationSubordinationReceivables = MyBase.Columns("IndicationSubordinationReceivables")
+            Me.columnSecurityReceivables = MyBase.Columns("SecurityReceivables")
         End Sub
 
         Private Sub InitClass()
@@ -3828,13 +3864,24 @@ Partial Public Class DataSetKredietrapportage2010
             MyBase.Columns.Add(Me.columnID)
             Me.columnGUID = New Global.System.Data.DataColumn("GUID", GetType(String), Nothing, Global.System.Data.MappingType.Element)
             MyBase.Columns.Add(Me.columnGUID)
-            Me.columnIsVorigePeriode = New Global.System.Data.DataColumn("IsVorigePeriode", GetType(Boolean), Nothing, Global.System.Data.MappingType.Element)
-            MyBase.Columns.Add(Me.columnIsVorigePeriode)
             Me.columnIdentificationNumberReceivables = New Global.System.Data.DataColumn("IdentificationNumberReceivables", GetType(String), Nothing, Global.System.Data.MappingType.Element)
             MyBase.Columns.Add(Me.columnIdentificationNumberReceivables)
             Me.columnBalanceSheetValueReceivables = New Global.System.Data.DataColumn("BalanceSheetValueReceivables", GetType(String), Nothing, Global.System.Data.MappingType.Element)
             MyBase.Columns.Add(Me.columnBalanceSheetValueReceivables)
-            Me.columnIsVorigePeriode.DefaultValue = CType(false,Boolean)
+            Me.columnNameReceivables = New Global.System.Data.DataColumn("NameReceivables", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnNameReceivables)
+            Me.columnRedemptionYearlyReceivables = New Global.System.Data.DataColumn("RedemptionYearlyReceivables", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnRedemptionYearlyReceivables)
+            Me.columnInterestRateYearlyReceivablesPercentage = New Global.System.Data.DataColumn("InterestRateYearlyReceivablesPercentage", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnInterestRateYearlyReceivablesPercentage)
+            Me.columnIndicationSubordinationReceivables = New Global.System.Data.DataColumn("IndicationSubordinationReceivables", GetType(Boolean), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnIndicationSubordinationReceivables)
+            Me.columnSecurityReceivables = New Global.System.Data.DataColumn("SecurityReceivables", GetType(Boolean), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnSecurityReceivables)
+            Me.columnBalanceSheetValueReceivables.DefaultValue = CType("0",String)
+            Me.columnRedemptionYearlyReceivables.DefaultValue = CType("0",String)
+            Me.columnIndicationSubordinationReceivables.DefaultValue = CType(false,Boolean)
+            Me.columnSecurityReceivables.DefaultValue = CType(false,Boolean)
         End Sub
 
         Public Function NewvirtualPMdtToelichtingBalansBancairVorderingenMeervoudigRow() As virtualPMdtToelichtingBalansBancairVorderingenMeervoudigRow
@@ -3929,17 +3976,13 @@ Partial Public Class DataSetKredietrapportage2010
 
         Private columnGUID As Global.System.Data.DataColumn
 
-        Private columnIsVorigePeriode As Global.System.Data.DataColumn
-
         Private columnIdentificationNumberPayables As Global.System.Data.DataColumn
 
         Private columnBalanceSheetValuePayables As Global.System.Data.DataColumn
 
-        Private columnNameCounterpartyPayables As Global.System.Data.DataColumn
+        Private columnNamePayables As Global.System.Data.DataColumn
 
         Private columnRedemptionYearlyPayables As Global.System.Data.DataColumn
-
-        Private columnInterestRatePayablesIndicator As Global.System.Data.DataColumn
 
         Private columnInterestRateYearlyPayablesPercentage As Global.System.Data.DataColumn
 
@@ -3947,13 +3990,13 @@ Partial Public Class DataSetKredietrapportage2010
 
         Private columnCapitalSumBorrowingArrangements As Global.System.Data.DataColumn
 
-        Private columnFixedMaturityPayablesIndicator As Global.System.Data.DataColumn
-
         Private columnOriginalMaturityInMonthsBorrowingArrangements As Global.System.Data.DataColumn
 
         Private columnNominalCreditLimit As Global.System.Data.DataColumn
 
         Private columnAdditionalCreditLimit As Global.System.Data.DataColumn
+
+        Private columnIdentificationNumberBankOverdrafts As Global.System.Data.DataColumn
 
         Public Sub New()
             MyBase.New
@@ -3996,12 +4039,6 @@ Partial Public Class DataSetKredietrapportage2010
             End Get
         End Property
 
-        Public ReadOnly Property IsVorigePeriodeColumn() As Global.System.Data.DataColumn
-            Get
-                Return Me.columnIsVorigePeriode
-            End Get
-        End Property
-
         Public ReadOnly Property IdentificationNumberPayablesColumn() As Global.System.Data.DataColumn
             Get
                 Return Me.columnIdentificationNumberPayables
@@ -4014,21 +4051,15 @@ Partial Public Class DataSetKredietrapportage2010
             End Get
         End Property
 
-        Public ReadOnly Property NameCounterpartyPayablesColumn() As Global.System.Data.DataColumn
+        Public ReadOnly Property NamePayablesColumn() As Global.System.Data.DataColumn
             Get
-                Return Me.columnNameCounterpartyPayables
+                Return Me.columnNamePayables
             End Get
         End Property
 
         Public ReadOnly Property RedemptionYearlyPayablesColumn() As Global.System.Data.DataColumn
             Get
                 Return Me.columnRedemptionYearlyPayables
-            End Get
-        End Property
-
-        Public ReadOnly Property InterestRatePayablesIndicatorColumn() As Global.System.Data.DataColumn
-            Get
-                Return Me.columnInterestRatePayablesIndicator
             End Get
         End Property
 
@@ -4050,12 +4081,6 @@ Partial Public Class DataSetKredietrapportage2010
             End Get
         End Property
 
-        Public ReadOnly Property FixedMaturityPayablesIndicatorColumn() As Global.System.Data.DataColumn
-            Get
-                Return Me.columnFixedMaturityPayablesIndicator
-            End Get
-        End Property
-
         Public ReadOnly Property OriginalMaturityInMonthsBorrowingArrangementsColumn() As Global.System.Data.DataColumn
             Get
                 Return Me.columnOriginalMaturityInMonthsBorrowingArrangements
@@ -4071,6 +4096,12 @@ Partial Public Class DataSetKredietrapportage2010
         Public ReadOnly Property AdditionalCreditLimitColumn() As Global.System.Data.DataColumn
             Get
                 Return Me.columnAdditionalCreditLimit
+            End Get
+        End Property
+
+        Public ReadOnly Property IdentificationNumberBankOverdraftsColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnIdentificationNumberBankOverdrafts
             End Get
         End Property
 
@@ -4099,9 +4130,9 @@ Partial Public Class DataSetKredietrapportage2010
             Me.Rows.Add(row)
         End Sub
 
-        Public Overloads Function AddvirtualPMdtToelichtingBalansBancairVerplichtingenMeervoudigRow(ByVal ID As String, ByVal GUID As String, ByVal IsVorigePeriode As Boolean, ByVal IdentificationNumberPayables As String, ByVal BalanceSheetValuePayables As String, ByVal NameCounterpartyPayables As String, ByVal RedemptionYearlyPayables As String, ByVal InterestRatePayablesIndicator As Boolean, ByVal InterestRateYearlyPayablesPercentage As String, ByVal SecurityPayables As Boolean, ByVal CapitalSumBorrowingArrangements As String, ByVal FixedMaturityPayablesIndicator As Boolean, ByVal OriginalMaturityInMonthsBorrowingArrangements As String, ByVal NominalCreditLimit As String, ByVal AdditionalCreditLimit As String) As virtualPMdtToelichtingBalansBancairVerplichtingenMeervoudigRow
+        Public Overloads Function AddvirtualPMdtToelichtingBalansBancairVerplichtingenMeervoudigRow(ByVal ID As String, ByVal GUID As String, ByVal IdentificationNumberPayables As String, ByVal BalanceSheetValuePayables As String, ByVal NamePayables As String, ByVal RedemptionYearlyPayables As String, ByVal InterestRateYearlyPayablesPercentage As String, ByVal SecurityPayables As Boolean, ByVal CapitalSumBorrowingArrangements As String, ByVal OriginalMaturityInMonthsBorrowingArrangements As String, ByVal NominalCreditLimit As String, ByVal AdditionalCreditLimit As String, ByVal IdentificationNumberBankOverdrafts As String) As virtualPMdtToelichtingBalansBancairVerplichtingenMeervoudigRow
             Dim rowvirtualPMdtToelichtingBalansBancairVerplichtingenMeervoudigRow As virtualPMdtToelichtingBalansBancairVerplichtingenMeervoudigRow = CType(Me.NewRow,virtualPMdtToelichtingBalansBancairVerplichtingenMeervoudigRow)
-            Dim columnValuesArray() As Object = New Object() {ID, GUID, IsVorigePeriode, IdentificationNumberPayables, BalanceSheetValuePayables, NameCounterpartyPayables, RedemptionYearlyPayables, InterestRatePayablesIndicator, InterestRateYearlyPayablesPercentage, SecurityPayables, CapitalSumBorrowingArrangements, FixedMaturityPayablesIndicator, OriginalMaturityInMonthsBorrowingArrangements, NominalCreditLimit, AdditionalCreditLimit}
+            Dim columnValuesArray() As Object = New Object() {ID, GUID, IdentificationNumberPayables, BalanceSheetValuePayables, NamePayables, RedemptionYearlyPayables, InterestRateYearlyPayablesPercentage, SecurityPayables, CapitalSumBorrowingArrangements, OriginalMaturityInMonthsBorrowingArrangements, NominalCreditLimit, AdditionalCreditLimit, IdentificationNumberBankOverdrafts}
             rowvirtualPMdtToelichtingBalansBancairVerplichtingenMeervoudigRow.ItemArray = columnValuesArray
             Me.Rows.Add(rowvirtualPMdtToelichtingBalansBancairVerplichtingenMeervoudigRow)
             Return rowvirtualPMdtToelichtingBalansBancairVerplichtingenMeervoudigRow
@@ -4120,19 +4151,17 @@ Partial Public Class DataSetKredietrapportage2010
         Friend Sub InitVars()
             Me.columnID = MyBase.Columns("ID")
             Me.columnGUID = MyBase.Columns("GUID")
-            Me.columnIsVorigePeriode = MyBase.Columns("IsVorigePeriode")
             Me.columnIdentificationNumberPayables = MyBase.Columns("IdentificationNumberPayables")
             Me.columnBalanceSheetValuePayables = MyBase.Columns("BalanceSheetValuePayables")
-            Me.columnNameCounterpartyPayables = MyBase.Columns("NameCounterpartyPayables")
+            Me.columnNamePayables = MyBase.Columns("NamePayables")
             Me.columnRedemptionYearlyPayables = MyBase.Columns("RedemptionYearlyPayables")
-            Me.columnInterestRatePayablesIndicator = MyBase.Columns("InterestRatePayablesIndicator")
             Me.columnInterestRateYearlyPayablesPercentage = MyBase.Columns("InterestRateYearlyPayablesPercentage")
             Me.columnSecurityPayables = MyBase.Columns("SecurityPayables")
             Me.columnCapitalSumBorrowingArrangements = MyBase.Columns("CapitalSumBorrowingArrangements")
-            Me.columnFixedMaturityPayablesIndicator = MyBase.Columns("FixedMaturityPayablesIndicator")
             Me.columnOriginalMaturityInMonthsBorrowingArrangements = MyBase.Columns("OriginalMaturityInMonthsBorrowingArrangements")
             Me.columnNominalCreditLimit = MyBase.Columns("NominalCreditLimit")
             Me.columnAdditionalCreditLimit = MyBase.Columns("AdditionalCreditLimit")
+            Me.columnIdentificationNumberBankOverdrafts = MyBase.Columns("IdentificationNumberBankOverdrafts")
         End Sub
 
         Private Sub InitClass()
@@ -4140,40 +4169,33 @@ Partial Public Class DataSetKredietrapportage2010
             MyBase.Columns.Add(Me.columnID)
             Me.columnGUID = New Global.System.Data.DataColumn("GUID", GetType(String), Nothing, Global.System.Data.MappingType.Element)
             MyBase.Columns.Add(Me.columnGUID)
-            Me.columnIsVorigePeriode = New Global.System.Data.DataColumn("IsVorigePeriode", GetType(Boolean), Nothing, Global.System.Data.MappingType.Element)
-            MyBase.Columns.Add(Me.columnIsVorigePeriode)
             Me.columnIdentificationNumberPayables = New Global.System.Data.DataColumn("IdentificationNumberPayables", GetType(String), Nothing, Global.System.Data.MappingType.Element)
             MyBase.Columns.Add(Me.columnIdentificationNumberPayables)
             Me.columnBalanceSheetValuePayables = New Global.System.Data.DataColumn("BalanceSheetValuePayables", GetType(String), Nothing, Global.System.Data.MappingType.Element)
             MyBase.Columns.Add(Me.columnBalanceSheetValuePayables)
-            Me.columnNameCounterpartyPayables = New Global.System.Data.DataColumn("NameCounterpartyPayables", GetType(String), Nothing, Global.System.Data.MappingType.Element)
-            MyBase.Columns.Add(Me.columnNameCounterpartyPayables)
+            Me.columnNamePayables = New Global.System.Data.DataColumn("NamePayables", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnNamePayables)
             Me.columnRedemptionYearlyPayables = New Global.System.Data.DataColumn("RedemptionYearlyPayables", GetType(String), Nothing, Global.System.Data.MappingType.Element)
             MyBase.Columns.Add(Me.columnRedemptionYearlyPayables)
-            Me.columnInterestRatePayablesIndicator = New Global.System.Data.DataColumn("InterestRatePayablesIndicator", GetType(Boolean), Nothing, Global.System.Data.MappingType.Element)
-            MyBase.Columns.Add(Me.columnInterestRatePayablesIndicator)
             Me.columnInterestRateYearlyPayablesPercentage = New Global.System.Data.DataColumn("InterestRateYearlyPayablesPercentage", GetType(String), Nothing, Global.System.Data.MappingType.Element)
             MyBase.Columns.Add(Me.columnInterestRateYearlyPayablesPercentage)
             Me.columnSecurityPayables = New Global.System.Data.DataColumn("SecurityPayables", GetType(Boolean), Nothing, Global.System.Data.MappingType.Element)
             MyBase.Columns.Add(Me.columnSecurityPayables)
             Me.columnCapitalSumBorrowingArrangements = New Global.System.Data.DataColumn("CapitalSumBorrowingArrangements", GetType(String), Nothing, Global.System.Data.MappingType.Element)
             MyBase.Columns.Add(Me.columnCapitalSumBorrowingArrangements)
-            Me.columnFixedMaturityPayablesIndicator = New Global.System.Data.DataColumn("FixedMaturityPayablesIndicator", GetType(Boolean), Nothing, Global.System.Data.MappingType.Element)
-            MyBase.Columns.Add(Me.columnFixedMaturityPayablesIndicator)
             Me.columnOriginalMaturityInMonthsBorrowingArrangements = New Global.System.Data.DataColumn("OriginalMaturityInMonthsBorrowingArrangements", GetType(String), Nothing, Global.System.Data.MappingType.Element)
             MyBase.Columns.Add(Me.columnOriginalMaturityInMonthsBorrowingArrangements)
             Me.columnNominalCreditLimit = New Global.System.Data.DataColumn("NominalCreditLimit", GetType(String), Nothing, Global.System.Data.MappingType.Element)
             MyBase.Columns.Add(Me.columnNominalCreditLimit)
             Me.columnAdditionalCreditLimit = New Global.System.Data.DataColumn("AdditionalCreditLimit", GetType(String), Nothing, Global.System.Data.MappingType.Element)
             MyBase.Columns.Add(Me.columnAdditionalCreditLimit)
-            Me.columnIsVorigePeriode.DefaultValue = CType(false,Boolean)
+            Me.columnIdentificationNumberBankOverdrafts = New Global.System.Data.DataColumn("IdentificationNumberBankOverdrafts", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnIdentificationNumberBankOverdrafts)
             Me.columnBalanceSheetValuePayables.DefaultValue = CType("0",String)
             Me.columnRedemptionYearlyPayables.DefaultValue = CType("0",String)
-            Me.columnInterestRatePayablesIndicator.DefaultValue = CType(true,Boolean)
             Me.columnInterestRateYearlyPayablesPercentage.DefaultValue = CType("0,00",String)
             Me.columnSecurityPayables.DefaultValue = CType(false,Boolean)
             Me.columnCapitalSumBorrowingArrangements.DefaultValue = CType("0",String)
-            Me.columnFixedMaturityPayablesIndicator.DefaultValue = CType(true,Boolean)
             Me.columnOriginalMaturityInMonthsBorrowingArrangements.DefaultValue = CType("0",String)
             Me.columnNominalCreditLimit.DefaultValue = CType("0",String)
             Me.columnAdditionalCreditLimit.DefaultValue = CType("0",String)
@@ -5217,6 +5239,8 @@ Partial Public Class DataSetKredietrapportage2010
 
         Private columnRemunerationManagingSupervisoryDirectorsExemptionDescription As Global.System.Data.DataColumn
 
+        Private columnDateOfAdoptionForIssueOfFinancialStatements As Global.System.Data.DataColumn
+
         Public Sub New()
             MyBase.New
             Me.TableName = "virtualPMdtOverigeToelichtingen"
@@ -5318,6 +5342,12 @@ Partial Public Class DataSetKredietrapportage2010
             End Get
         End Property
 
+        Public ReadOnly Property DateOfAdoptionForIssueOfFinancialStatementsColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnDateOfAdoptionForIssueOfFinancialStatements
+            End Get
+        End Property
+
         <Global.System.ComponentModel.Browsable(false)>  _
         Public ReadOnly Property Count() As Integer
             Get
@@ -5343,9 +5373,9 @@ Partial Public Class DataSetKredietrapportage2010
             Me.Rows.Add(row)
         End Sub
 
-        Public Overloads Function AddvirtualPMdtOverigeToelichtingenRow(ByVal LoansAdvancesGuaranteesOnBehalfOfDirectorsDisclosure As String, ByVal AverageNumberEmployeesDisclosure As String, ByVal AverageNumberEmployees As String, ByVal AverageNumberEmployeesNetherlands As String, ByVal AverageNumberEmployeesAbroad As String, ByVal NumberOfManagingDirectorsInFTEs As String, ByVal NumberOfSupervisoryDirectorsInFTEs As String, ByVal NumberOfBusinessPartnersInFTEs As String, ByVal DeviationsRegulationsBasedTrueAndFairViewDisclosure As String, ByVal RemunerationManagingDirectorsCurrentFormer As String, ByVal RemunerationSupervisoryDirectorsCurrentFormer As String, ByVal RemunerationManagingSupervisoryDirectorsExemptionDescription As String) As virtualPMdtOverigeToelichtingenRow
+        Public Overloads Function AddvirtualPMdtOverigeToelichtingenRow(ByVal LoansAdvancesGuaranteesOnBehalfOfDirectorsDisclosure As String, ByVal AverageNumberEmployeesDisclosure As String, ByVal AverageNumberEmployees As String, ByVal AverageNumberEmployeesNetherlands As String, ByVal AverageNumberEmployeesAbroad As String, ByVal NumberOfManagingDirectorsInFTEs As String, ByVal NumberOfSupervisoryDirectorsInFTEs As String, ByVal NumberOfBusinessPartnersInFTEs As String, ByVal DeviationsRegulationsBasedTrueAndFairViewDisclosure As String, ByVal RemunerationManagingDirectorsCurrentFormer As String, ByVal RemunerationSupervisoryDirectorsCurrentFormer As String, ByVal RemunerationManagingSupervisoryDirectorsExemptionDescription As String, ByVal DateOfAdoptionForIssueOfFinancialStatements As String) As virtualPMdtOverigeToelichtingenRow
             Dim rowvirtualPMdtOverigeToelichtingenRow As virtualPMdtOverigeToelichtingenRow = CType(Me.NewRow,virtualPMdtOverigeToelichtingenRow)
-            Dim columnValuesArray() As Object = New Object() {LoansAdvancesGuaranteesOnBehalfOfDirectorsDisclosure, AverageNumberEmployeesDisclosure, AverageNumberEmployees, AverageNumberEmployeesNetherlands, AverageNumberEmployeesAbroad, NumberOfManagingDirectorsInFTEs, NumberOfSupervisoryDirectorsInFTEs, NumberOfBusinessPartnersInFTEs, DeviationsRegulationsBasedTrueAndFairViewDisclosure, RemunerationManagingDirectorsCurrentFormer, RemunerationSupervisoryDirectorsCurrentFormer, RemunerationManagingSupervisoryDirectorsExemptionDescription}
+            Dim columnValuesArray() As Object = New Object() {LoansAdvancesGuaranteesOnBehalfOfDirectorsDisclosure, AverageNumberEmployeesDisclosure, AverageNumberEmployees, AverageNumberEmployeesNetherlands, AverageNumberEmployeesAbroad, NumberOfManagingDirectorsInFTEs, NumberOfSupervisoryDirectorsInFTEs, NumberOfBusinessPartnersInFTEs, DeviationsRegulationsBasedTrueAndFairViewDisclosure, RemunerationManagingDirectorsCurrentFormer, RemunerationSupervisoryDirectorsCurrentFormer, RemunerationManagingSupervisoryDirectorsExemptionDescription, DateOfAdoptionForIssueOfFinancialStatements}
             rowvirtualPMdtOverigeToelichtingenRow.ItemArray = columnValuesArray
             Me.Rows.Add(rowvirtualPMdtOverigeToelichtingenRow)
             Return rowvirtualPMdtOverigeToelichtingenRow
@@ -5374,6 +5404,7 @@ Partial Public Class DataSetKredietrapportage2010
             Me.columnRemunerationManagingDirectorsCurrentFormer = MyBase.Columns("RemunerationManagingDirectorsCurrentFormer")
             Me.columnRemunerationSupervisoryDirectorsCurrentFormer = MyBase.Columns("RemunerationSupervisoryDirectorsCurrentFormer")
             Me.columnRemunerationManagingSupervisoryDirectorsExemptionDescription = MyBase.Columns("RemunerationManagingSupervisoryDirectorsExemptionDescription")
+            Me.columnDateOfAdoptionForIssueOfFinancialStatements = MyBase.Columns("DateOfAdoptionForIssueOfFinancialStatements")
         End Sub
 
         Private Sub InitClass()
@@ -5401,6 +5432,8 @@ Partial Public Class DataSetKredietrapportage2010
             MyBase.Columns.Add(Me.columnRemunerationSupervisoryDirectorsCurrentFormer)
             Me.columnRemunerationManagingSupervisoryDirectorsExemptionDescription = New Global.System.Data.DataColumn("RemunerationManagingSupervisoryDirectorsExemptionDescription", GetType(String), Nothing, Global.System.Data.MappingType.Element)
             MyBase.Columns.Add(Me.columnRemunerationManagingSupervisoryDirectorsExemptionDescription)
+            Me.columnDateOfAdoptionForIssueOfFinancialStatements = New Global.System.Data.DataColumn("DateOfAdoptionForIssueOfFinancialStatements", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnDateOfAdoptionForIssueOfFinancialStatements)
         End Sub
 
         Public Function NewvirtualPMdtOverigeToelichtingenRow() As virtualPMdtOverigeToelichtingenRow
@@ -5495,13 +5528,19 @@ Partial Public Class DataSetKredietrapportage2010
 
         Private columnGUID As Global.System.Data.DataColumn
 
-        Private columnIsVorigePeriode As Global.System.Data.DataColumn
-
         Private columnManagingDirectorName As Global.System.Data.DataColumn
+
+        Private columnManagingDirectorDateOfBirth As Global.System.Data.DataColumn
+
+        Private columnManagingDirectorRegistrationChamberOfCommerce As Global.System.Data.DataColumn
 
         Private columnPartnerName As Global.System.Data.DataColumn
 
         Private columnPartnerDateOfBirth As Global.System.Data.DataColumn
+
+        Private columnSupervisoryDirectorName As Global.System.Data.DataColumn
+
+        Private columnSupervisoryDirectorDateOfBirth As Global.System.Data.DataColumn
 
         Public Sub New()
             MyBase.New
@@ -5544,15 +5583,21 @@ Partial Public Class DataSetKredietrapportage2010
             End Get
         End Property
 
-        Public ReadOnly Property IsVorigePeriodeColumn() As Global.System.Data.DataColumn
-            Get
-                Return Me.columnIsVorigePeriode
-            End Get
-        End Property
-
         Public ReadOnly Property ManagingDirectorNameColumn() As Global.System.Data.DataColumn
             Get
                 Return Me.columnManagingDirectorName
+            End Get
+        End Property
+
+        Public ReadOnly Property ManagingDirectorDateOfBirthColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnManagingDirectorDateOfBirth
+            End Get
+        End Property
+
+        Public ReadOnly Property ManagingDirectorRegistrationChamberOfCommerceColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnManagingDirectorRegistrationChamberOfCommerce
             End Get
         End Property
 
@@ -5565,6 +5610,18 @@ Partial Public Class DataSetKredietrapportage2010
         Public ReadOnly Property PartnerDateOfBirthColumn() As Global.System.Data.DataColumn
             Get
                 Return Me.columnPartnerDateOfBirth
+            End Get
+        End Property
+
+        Public ReadOnly Property SupervisoryDirectorNameColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnSupervisoryDirectorName
+            End Get
+        End Property
+
+        Public ReadOnly Property SupervisoryDirectorDateOfBirthColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnSupervisoryDirectorDateOfBirth
             End Get
         End Property
 
@@ -5593,9 +5650,9 @@ Partial Public Class DataSetKredietrapportage2010
             Me.Rows.Add(row)
         End Sub
 
-        Public Overloads Function AddvirtualPMdtOverigeToelichtingenMeervoudigRow(ByVal ID As String, ByVal GUID As String, ByVal IsVorigePeriode As Boolean, ByVal ManagingDirectorName As String, ByVal PartnerName As String, ByVal PartnerDateOfBirth As String) As virtualPMdtOverigeToelichtingenMeervoudigRow
+        Public Overloads Function AddvirtualPMdtOverigeToelichtingenMeervoudigRow(ByVal ID As String, ByVal GUID As String, ByVal ManagingDirectorName As String, ByVal ManagingDirectorDateOfBirth As String, ByVal ManagingDirectorRegistrationChamberOfCommerce As String, ByVal PartnerName As String, ByVal PartnerDateOfBirth As String, ByVal SupervisoryDirectorName As String, ByVal SupervisoryDirectorDateOfBirth As String) As virtualPMdtOverigeToelichtingenMeervoudigRow
             Dim rowvirtualPMdtOverigeToelichtingenMeervoudigRow As virtualPMdtOverigeToelichtingenMeervoudigRow = CType(Me.NewRow,virtualPMdtOverigeToelichtingenMeervoudigRow)
-            Dim columnValuesArray() As Object = New Object() {ID, GUID, IsVorigePeriode, ManagingDirectorName, PartnerName, PartnerDateOfBirth}
+            Dim columnValuesArray() As Object = New Object() {ID, GUID, ManagingDirectorName, ManagingDirectorDateOfBirth, ManagingDirectorRegistrationChamberOfCommerce, PartnerName, PartnerDateOfBirth, SupervisoryDirectorName, SupervisoryDirectorDateOfBirth}
             rowvirtualPMdtOverigeToelichtingenMeervoudigRow.ItemArray = columnValuesArray
             Me.Rows.Add(rowvirtualPMdtOverigeToelichtingenMeervoudigRow)
             Return rowvirtualPMdtOverigeToelichtingenMeervoudigRow
@@ -5614,10 +5671,13 @@ Partial Public Class DataSetKredietrapportage2010
         Friend Sub InitVars()
             Me.columnID = MyBase.Columns("ID")
             Me.columnGUID = MyBase.Columns("GUID")
-            Me.columnIsVorigePeriode = MyBase.Columns("IsVorigePeriode")
             Me.columnManagingDirectorName = MyBase.Columns("ManagingDirectorName")
+            Me.columnManagingDirectorDateOfBirth = MyBase.Columns("ManagingDirectorDateOfBirth")
+            Me.columnManagingDirectorRegistrationChamberOfCommerce = MyBase.Columns("ManagingDirectorRegistrationChamberOfCommerce")
             Me.columnPartnerName = MyBase.Columns("PartnerName")
             Me.columnPartnerDateOfBirth = MyBase.Columns("PartnerDateOfBirth")
+            Me.columnSupervisoryDirectorName = MyBase.Columns("SupervisoryDirectorName")
+            Me.columnSupervisoryDirectorDateOfBirth = MyBase.Columns("SupervisoryDirectorDateOfBirth")
         End Sub
 
         Private Sub InitClass()
@@ -5625,15 +5685,20 @@ Partial Public Class DataSetKredietrapportage2010
             MyBase.Columns.Add(Me.columnID)
             Me.columnGUID = New Global.System.Data.DataColumn("GUID", GetType(String), Nothing, Global.System.Data.MappingType.Element)
             MyBase.Columns.Add(Me.columnGUID)
-            Me.columnIsVorigePeriode = New Global.System.Data.DataColumn("IsVorigePeriode", GetType(Boolean), Nothing, Global.System.Data.MappingType.Element)
-            MyBase.Columns.Add(Me.columnIsVorigePeriode)
             Me.columnManagingDirectorName = New Global.System.Data.DataColumn("ManagingDirectorName", GetType(String), Nothing, Global.System.Data.MappingType.Element)
             MyBase.Columns.Add(Me.columnManagingDirectorName)
+            Me.columnManagingDirectorDateOfBirth = New Global.System.Data.DataColumn("ManagingDirectorDateOfBirth", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnManagingDirectorDateOfBirth)
+            Me.columnManagingDirectorRegistrationChamberOfCommerce = New Global.System.Data.DataColumn("ManagingDirectorRegistrationChamberOfCommerce", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnManagingDirectorRegistrationChamberOfCommerce)
             Me.columnPartnerName = New Global.System.Data.DataColumn("PartnerName", GetType(String), Nothing, Global.System.Data.MappingType.Element)
             MyBase.Columns.Add(Me.columnPartnerName)
             Me.columnPartnerDateOfBirth = New Global.System.Data.DataColumn("PartnerDateOfBirth", GetType(String), Nothing, Global.System.Data.MappingType.Element)
             MyBase.Columns.Add(Me.columnPartnerDateOfBirth)
-            Me.columnIsVorigePeriode.DefaultValue = CType(false,Boolean)
+            Me.columnSupervisoryDirectorName = New Global.System.Data.DataColumn("SupervisoryDirectorName", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnSupervisoryDirectorName)
+            Me.columnSupervisoryDirectorDateOfBirth = New Global.System.Data.DataColumn("SupervisoryDirectorDateOfBirth", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnSupervisoryDirectorDateOfBirth)
         End Sub
 
         Public Function NewvirtualPMdtOverigeToelichtingenMeervoudigRow() As virtualPMdtOverigeToelichtingenMeervoudigRow
@@ -6015,7 +6080,27 @@ Partial Public Class DataSetKredietrapportage2010
 
         Private columnGUID As Global.System.Data.DataColumn
 
-        Private columnIsVorigePeriode As Global.System.Data.DataColumn
+        Private columnSubsequentEventsDescription As Global.System.Data.DataColumn
+
+        Private columnSubsequentEventsScope As Global.System.Data.DataColumn
+
+        Private columnProvisionsArticlesAssociationSpecialGoverningControlStructureName As Global.System.Data.DataColumn
+
+        Private columnProvisionsArticlesAssociationSpecialGoverningControlStructureNature As Global.System.Data.DataColumn
+
+        Private columnProvisionsArticlesAssociationSpecialGoverningControlStructureShare As Global.System.Data.DataColumn
+
+        Private columnProvisionsArticlesAssociationSpecialGoverningControlStructureNameDirectorsEntity As Global.System.Data.DataColumn
+
+        Private columnProfitCertificatesSimilarRightsNumber As Global.System.Data.DataColumn
+
+        Private columnProfitCertificatesSimilarRightsAuthority As Global.System.Data.DataColumn
+
+        Private columnBranchOfficesName As Global.System.Data.DataColumn
+
+        Private columnBranchOfficesCountry As Global.System.Data.DataColumn
+
+        Private columnBranchOfficesTradeName As Global.System.Data.DataColumn
 
         Public Sub New()
             MyBase.New
@@ -6058,9 +6143,69 @@ Partial Public Class DataSetKredietrapportage2010
             End Get
         End Property
 
-        Public ReadOnly Property IsVorigePeriodeColumn() As Global.System.Data.DataColumn
+        Public ReadOnly Property SubsequentEventsDescriptionColumn() As Global.System.Data.DataColumn
             Get
-                Return Me.columnIsVorigePeriode
+                Return Me.columnSubsequentEventsDescription
+            End Get
+        End Property
+
+        Public ReadOnly Property SubsequentEventsScopeColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnSubsequentEventsScope
+            End Get
+        End Property
+
+        Public ReadOnly Property ProvisionsArticlesAssociationSpecialGoverningControlStructureNameColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnProvisionsArticlesAssociationSpecialGoverningControlStructureName
+            End Get
+        End Property
+
+        Public ReadOnly Property ProvisionsArticlesAssociationSpecialGoverningControlStructureNatureColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnProvisionsArticlesAssociationSpecialGoverningControlStructureNature
+            End Get
+        End Property
+
+        Public ReadOnly Property ProvisionsArticlesAssociationSpecialGoverningControlStructureShareColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnProvisionsArticlesAssociationSpecialGoverningControlStructureShare
+            End Get
+        End Property
+
+        Public ReadOnly Property ProvisionsArticlesAssociationSpecialGoverningControlStructureNameDirectorsEntityColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnProvisionsArticlesAssociationSpecialGoverningControlStructureNameDirectorsEntity
+            End Get
+        End Property
+
+        Public ReadOnly Property ProfitCertificatesSimilarRightsNumberColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnProfitCertificatesSimilarRightsNumber
+            End Get
+        End Property
+
+        Public ReadOnly Property ProfitCertificatesSimilarRightsAuthorityColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnProfitCertificatesSimilarRightsAuthority
+            End Get
+        End Property
+
+        Public ReadOnly Property BranchOfficesNameColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnBranchOfficesName
+            End Get
+        End Property
+
+        Public ReadOnly Property BranchOfficesCountryColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnBranchOfficesCountry
+            End Get
+        End Property
+
+        Public ReadOnly Property BranchOfficesTradeNameColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnBranchOfficesTradeName
             End Get
         End Property
 
@@ -6089,9 +6234,9 @@ Partial Public Class DataSetKredietrapportage2010
             Me.Rows.Add(row)
         End Sub
 
-        Public Overloads Function AddvirtualPMdtOverigeGegevensMeervoudigRow(ByVal ID As String, ByVal GUID As String, ByVal IsVorigePeriode As Boolean) As virtualPMdtOverigeGegevensMeervoudigRow
+        Public Overloads Function AddvirtualPMdtOverigeGegevensMeervoudigRow(ByVal ID As String, ByVal GUID As String, ByVal SubsequentEventsDescription As String, ByVal SubsequentEventsScope As String, ByVal ProvisionsArticlesAssociationSpecialGoverningControlStructureName As String, ByVal ProvisionsArticlesAssociationSpecialGoverningControlStructureNature As String, ByVal ProvisionsArticlesAssociationSpecialGoverningControlStructureShare As String, ByVal ProvisionsArticlesAssociationSpecialGoverningControlStructureNameDirectorsEntity As String, ByVal ProfitCertificatesSimilarRightsNumber As String, ByVal ProfitCertificatesSimilarRightsAuthority As String, ByVal BranchOfficesName As String, ByVal BranchOfficesCountry As String, ByVal BranchOfficesTradeName As String) As virtualPMdtOverigeGegevensMeervoudigRow
             Dim rowvirtualPMdtOverigeGegevensMeervoudigRow As virtualPMdtOverigeGegevensMeervoudigRow = CType(Me.NewRow,virtualPMdtOverigeGegevensMeervoudigRow)
-            Dim columnValuesArray() As Object = New Object() {ID, GUID, IsVorigePeriode}
+            Dim columnValuesArray() As Object = New Object() {ID, GUID, SubsequentEventsDescription, SubsequentEventsScope, ProvisionsArticlesAssociationSpecialGoverningControlStructureName, ProvisionsArticlesAssociationSpecialGoverningControlStructureNature, ProvisionsArticlesAssociationSpecialGoverningControlStructureShare, ProvisionsArticlesAssociationSpecialGoverningControlStructureNameDirectorsEntity, ProfitCertificatesSimilarRightsNumber, ProfitCertificatesSimilarRightsAuthority, BranchOfficesName, BranchOfficesCountry, BranchOfficesTradeName}
             rowvirtualPMdtOverigeGegevensMeervoudigRow.ItemArray = columnValuesArray
             Me.Rows.Add(rowvirtualPMdtOverigeGegevensMeervoudigRow)
             Return rowvirtualPMdtOverigeGegevensMeervoudigRow
@@ -6110,7 +6255,17 @@ Partial Public Class DataSetKredietrapportage2010
         Friend Sub InitVars()
             Me.columnID = MyBase.Columns("ID")
             Me.columnGUID = MyBase.Columns("GUID")
-            Me.columnIsVorigePeriode = MyBase.Columns("IsVorigePeriode")
+            Me.columnSubsequentEventsDescription = MyBase.Columns("SubsequentEventsDescription")
+            Me.columnSubsequentEventsScope = MyBase.Columns("SubsequentEventsScope")
+            Me.columnProvisionsArticlesAssociationSpecialGoverningControlStructureName = MyBase.Columns("ProvisionsArticlesAssociationSpecialGoverningControlStructureName")
+            Me.columnProvisionsArticlesAssociationSpecialGoverningControlStructureNature = MyBase.Columns("ProvisionsArticlesAssociationSpecialGoverningControlStructureNature")
+            Me.columnProvisionsArticlesAssociationSpecialGoverningControlStructureShare = MyBase.Columns("ProvisionsArticlesAssociationSpecialGoverningControlStructureShare")
+            Me.columnProvisionsArticlesAssociationSpecialGoverningControlStructureNameDirectorsEntity = MyBase.Columns("ProvisionsArticlesAssociationSpecialGoverningControlStructureNameDirectorsEntity")
+            Me.columnProfitCertificatesSimilarRightsNumber = MyBase.Columns("ProfitCertificatesSimilarRightsNumber")
+            Me.columnProfitCertificatesSimilarRightsAuthority = MyBase.Columns("ProfitCertificatesSimilarRightsAuthority")
+            Me.columnBranchOfficesName = MyBase.Columns("BranchOfficesName")
+            Me.columnBranchOfficesCountry = MyBase.Columns("BranchOfficesCountry")
+            Me.columnBranchOfficesTradeName = MyBase.Columns("BranchOfficesTradeName")
         End Sub
 
         Private Sub InitClass()
@@ -6118,9 +6273,28 @@ Partial Public Class DataSetKredietrapportage2010
             MyBase.Columns.Add(Me.columnID)
             Me.columnGUID = New Global.System.Data.DataColumn("GUID", GetType(String), Nothing, Global.System.Data.MappingType.Element)
             MyBase.Columns.Add(Me.columnGUID)
-            Me.columnIsVorigePeriode = New Global.System.Data.DataColumn("IsVorigePeriode", GetType(Boolean), Nothing, Global.System.Data.MappingType.Element)
-            MyBase.Columns.Add(Me.columnIsVorigePeriode)
-            Me.columnIsVorigePeriode.DefaultValue = CType(false,Boolean)
+            Me.columnSubsequentEventsDescription = New Global.System.Data.DataColumn("SubsequentEventsDescription", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnSubsequentEventsDescription)
+            Me.columnSubsequentEventsScope = New Global.System.Data.DataColumn("SubsequentEventsScope", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnSubsequentEventsScope)
+            Me.columnProvisionsArticlesAssociationSpecialGoverningControlStructureName = New Global.System.Data.DataColumn("ProvisionsArticlesAssociationSpecialGoverningControlStructureName", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnProvisionsArticlesAssociationSpecialGoverningControlStructureName)
+            Me.columnProvisionsArticlesAssociationSpecialGoverningControlStructureNature = New Global.System.Data.DataColumn("ProvisionsArticlesAssociationSpecialGoverningControlStructureNature", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnProvisionsArticlesAssociationSpecialGoverningControlStructureNature)
+            Me.columnProvisionsArticlesAssociationSpecialGoverningControlStructureShare = New Global.System.Data.DataColumn("ProvisionsArticlesAssociationSpecialGoverningControlStructureShare", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnProvisionsArticlesAssociationSpecialGoverningControlStructureShare)
+            Me.columnProvisionsArticlesAssociationSpecialGoverningControlStructureNameDirectorsEntity = New Global.System.Data.DataColumn("ProvisionsArticlesAssociationSpecialGoverningControlStructureNameDirectorsEntity", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnProvisionsArticlesAssociationSpecialGoverningControlStructureNameDirectorsEntity)
+            Me.columnProfitCertificatesSimilarRightsNumber = New Global.System.Data.DataColumn("ProfitCertificatesSimilarRightsNumber", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnProfitCertificatesSimilarRightsNumber)
+            Me.columnProfitCertificatesSimilarRightsAuthority = New Global.System.Data.DataColumn("ProfitCertificatesSimilarRightsAuthority", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnProfitCertificatesSimilarRightsAuthority)
+            Me.columnBranchOfficesName = New Global.System.Data.DataColumn("BranchOfficesName", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnBranchOfficesName)
+            Me.columnBranchOfficesCountry = New Global.System.Data.DataColumn("BranchOfficesCountry", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnBranchOfficesCountry)
+            Me.columnBranchOfficesTradeName = New Global.System.Data.DataColumn("BranchOfficesTradeName", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnBranchOfficesTradeName)
         End Sub
 
         Public Function NewvirtualPMdtOverigeGegevensMeervoudigRow() As virtualPMdtOverigeGegevensMeervoudigRow
@@ -7307,7 +7481,19 @@ Partial Public Class DataSetKredietrapportage2010
 
         Private columnGUID As Global.System.Data.DataColumn
 
-        Private columnIsVorigePeriode As Global.System.Data.DataColumn
+        Private columnIdentificationNumberReceivables As Global.System.Data.DataColumn
+
+        Private columnBalanceSheetValueReceivables As Global.System.Data.DataColumn
+
+        Private columnNameReceivables As Global.System.Data.DataColumn
+
+        Private columnRedemptionYearlyReceivables As Global.System.Data.DataColumn
+
+        Private columnInterestRateYearlyReceivablesPercentage As Global.System.Data.DataColumn
+
+        Private columnIndicationSubordinationReceivables As Global.System.Data.DataColumn
+
+        Private columnSecurityReceivables As Global.System.Data.DataColumn
 
         Public Sub New()
             MyBase.New
@@ -7350,9 +7536,45 @@ Partial Public Class DataSetKredietrapportage2010
             End Get
         End Property
 
-        Public ReadOnly Property IsVorigePeriodeColumn() As Global.System.Data.DataColumn
+        Public ReadOnly Property IdentificationNumberReceivablesColumn() As Global.System.Data.DataColumn
             Get
-                Return Me.columnIsVorigePeriode
+                Return Me.columnIdentificationNumberReceivables
+            End Get
+        End Property
+
+        Public ReadOnly Property BalanceSheetValueReceivablesColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnBalanceSheetValueReceivables
+            End Get
+        End Property
+
+        Public ReadOnly Property NameReceivablesColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnNameReceivables
+            End Get
+        End Property
+
+        Public ReadOnly Property RedemptionYearlyReceivablesColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnRedemptionYearlyReceivables
+            End Get
+        End Property
+
+        Public ReadOnly Property InterestRateYearlyReceivablesPercentageColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnInterestRateYearlyReceivablesPercentage
+            End Get
+        End Property
+
+        Public ReadOnly Property IndicationSubordinationReceivablesColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnIndicationSubordinationReceivables
+            End Get
+        End Property
+
+        Public ReadOnly Property SecurityReceivablesColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnSecurityReceivables
             End Get
         End Property
 
@@ -7381,9 +7603,9 @@ Partial Public Class DataSetKredietrapportage2010
             Me.Rows.Add(row)
         End Sub
 
-        Public Overloads Function AddvirtualPMdtToelichtingBalansBancairVorderingenMeervoudigVorigePeriodeRow(ByVal ID As String, ByVal GUID As String, ByVal IsVorigePeriode As Boolean) As virtualPMdtToelichtingBalansBancairVorderingenMeervoudigVorigePeriodeRow
+        Public Overloads Function AddvirtualPMdtToelichtingBalansBancairVorderingenMeervoudigVorigePeriodeRow(ByVal ID As String, ByVal GUID As String, ByVal IdentificationNumberReceivables As String, ByVal BalanceSheetValueReceivables As String, ByVal NameReceivables As String, ByVal RedemptionYearlyReceivables As String, ByVal InterestRateYearlyReceivablesPercentage As String, ByVal IndicationSubordinationReceivables As Boolean, ByVal SecurityReceivables As Boolean) As virtualPMdtToelichtingBalansBancairVorderingenMeervoudigVorigePeriodeRow
             Dim rowvirtualPMdtToelichtingBalansBancairVorderingenMeervoudigVorigePeriodeRow As virtualPMdtToelichtingBalansBancairVorderingenMeervoudigVorigePeriodeRow = CType(Me.NewRow,virtualPMdtToelichtingBalansBancairVorderingenMeervoudigVorigePeriodeRow)
-            Dim columnValuesArray() As Object = New Object() {ID, GUID, IsVorigePeriode}
+            Dim columnValuesArray() As Object = New Object() {ID, GUID, IdentificationNumberReceivables, BalanceSheetValueReceivables, NameReceivables, RedemptionYearlyReceivables, InterestRateYearlyReceivablesPercentage, IndicationSubordinationReceivables, SecurityReceivables}
             rowvirtualPMdtToelichtingBalansBancairVorderingenMeervoudigVorigePeriodeRow.ItemArray = columnValuesArray
             Me.Rows.Add(rowvirtualPMdtToelichtingBalansBancairVorderingenMeervoudigVorigePeriodeRow)
             Return rowvirtualPMdtToelichtingBalansBancairVorderingenMeervoudigVorigePeriodeRow
@@ -7402,7 +7624,13 @@ Partial Public Class DataSetKredietrapportage2010
         Friend Sub InitVars()
             Me.columnID = MyBase.Columns("ID")
             Me.columnGUID = MyBase.Columns("GUID")
-            Me.columnIsVorigePeriode = MyBase.Columns("IsVorigePeriode")
+            Me.columnIdentificationNumberReceivables = MyBase.Columns("IdentificationNumberReceivables")
+            Me.columnBalanceSheetValueReceivables = MyBase.Columns("BalanceSheetValueReceivables")
+            Me.columnNameReceivables = MyBase.Columns("NameReceivables")
+            Me.columnRedemptionYearlyReceivables = MyBase.Columns("RedemptionYearlyReceivables")
+            Me.columnInterestRateYearlyReceivablesPercentage = MyBase.Columns("InterestRateYearlyReceivablesPercentage")
+            Me.columnIndicationSubordinationReceivables = MyBase.Columns("IndicationSubordinationReceivables")
+            Me.columnSecurityReceivables = MyBase.Columns("SecurityReceivables")
         End Sub
 
         Private Sub InitClass()
@@ -7410,9 +7638,24 @@ Partial Public Class DataSetKredietrapportage2010
             MyBase.Columns.Add(Me.columnID)
             Me.columnGUID = New Global.System.Data.DataColumn("GUID", GetType(String), Nothing, Global.System.Data.MappingType.Element)
             MyBase.Columns.Add(Me.columnGUID)
-            Me.columnIsVorigePeriode = New Global.System.Data.DataColumn("IsVorigePeriode", GetType(Boolean), Nothing, Global.System.Data.MappingType.Element)
-            MyBase.Columns.Add(Me.columnIsVorigePeriode)
-            Me.columnIsVorigePeriode.DefaultValue = CType(false,Boolean)
+            Me.columnIdentificationNumberReceivables = New Global.System.Data.DataColumn("IdentificationNumberReceivables", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnIdentificationNumberReceivables)
+            Me.columnBalanceSheetValueReceivables = New Global.System.Data.DataColumn("BalanceSheetValueReceivables", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnBalanceSheetValueReceivables)
+            Me.columnNameReceivables = New Global.System.Data.DataColumn("NameReceivables", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnNameReceivables)
+            Me.columnRedemptionYearlyReceivables = New Global.System.Data.DataColumn("RedemptionYearlyReceivables", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnRedemptionYearlyReceivables)
+            Me.columnInterestRateYearlyReceivablesPercentage = New Global.System.Data.DataColumn("InterestRateYearlyReceivablesPercentage", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnInterestRateYearlyReceivablesPercentage)
+            Me.columnIndicationSubordinationReceivables = New Global.System.Data.DataColumn("IndicationSubordinationReceivables", GetType(Boolean), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnIndicationSubordinationReceivables)
+            Me.columnSecurityReceivables = New Global.System.Data.DataColumn("SecurityReceivables", GetType(Boolean), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnSecurityReceivables)
+            Me.columnBalanceSheetValueReceivables.DefaultValue = CType("0",String)
+            Me.columnRedemptionYearlyReceivables.DefaultValue = CType("0",String)
+            Me.columnIndicationSubordinationReceivables.DefaultValue = CType(false,Boolean)
+            Me.columnSecurityReceivables.DefaultValue = CType(false,Boolean)
         End Sub
 
         Public Function NewvirtualPMdtToelichtingBalansBancairVorderingenMeervoudigVorigePeriodeRow() As virtualPMdtToelichtingBalansBancairVorderingenMeervoudigVorigePeriodeRow

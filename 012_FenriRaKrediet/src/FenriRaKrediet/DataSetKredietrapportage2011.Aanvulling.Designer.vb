@@ -370,6 +370,10 @@ Partial Public Class DataSetKredietrapportage2011
 
         Private columnAverageNumberEmployeesAbroadVorigePeriode As Global.System.Data.DataColumn
 
+        Private columnAlgemeenKvknummer As Global.System.Data.DataColumn
+
+        Private columnRechtsvormGewijzigdVorigePeriodeNogNiet As Global.System.Data.DataColumn
+
         Public Sub New()
             MyBase.New
             Me.TableName = "virtualPMdtKrediet"
@@ -489,6 +493,18 @@ Partial Public Class DataSetKredietrapportage2011
             End Get
         End Property
 
+        Public ReadOnly Property AlgemeenKvknummerColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnAlgemeenKvknummer
+            End Get
+        End Property
+
+        Public ReadOnly Property RechtsvormGewijzigdVorigePeriodeNogNietColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnRechtsvormGewijzigdVorigePeriodeNogNiet
+            End Get
+        End Property
+
         <Global.System.ComponentModel.Browsable(false)>  _
         Public ReadOnly Property Count() As Integer
             Get
@@ -514,9 +530,9 @@ Partial Public Class DataSetKredietrapportage2011
             Me.Rows.Add(row)
         End Sub
 
-        Public Overloads Function AddvirtualPMdtKredietRow(ByVal AlgemeenBuitenlandsAdres As Boolean, ByVal TordeLixJaar As String, ByVal TordeLixPeriode As String, ByVal AlgemeenPostbusAdres As Boolean, ByVal AlgemeenPostbusAdres_Stat As Boolean, ByVal AlgemeenGrondslagType As String, ByVal TordeLixJaarVorig As String, ByVal TordeLixPeriodeVorig As String, ByVal TordeLixGrondslagFiscaal As Boolean, ByVal KeuzesGewijzigdMaarVorigePeriodeNogNiet As Boolean, ByVal StartDateForFinancialPeriodVorigePeriode As Date, ByVal EndDateForFinancialPeriodVorigePeriode As Date, ByVal AverageNumberEmployeesVorigePeriode As String, ByVal AverageNumberEmployeesNetherlandsVorigePeriode As String, ByVal AverageNumberEmployeesAbroadVorigePeriode As String) As virtualPMdtKredietRow
+        Public Overloads Function AddvirtualPMdtKredietRow(ByVal AlgemeenBuitenlandsAdres As Boolean, ByVal TordeLixJaar As String, ByVal TordeLixPeriode As String, ByVal AlgemeenPostbusAdres As Boolean, ByVal AlgemeenPostbusAdres_Stat As Boolean, ByVal AlgemeenGrondslagType As String, ByVal TordeLixJaarVorig As String, ByVal TordeLixPeriodeVorig As String, ByVal TordeLixGrondslagFiscaal As Boolean, ByVal KeuzesGewijzigdMaarVorigePeriodeNogNiet As Boolean, ByVal StartDateForFinancialPeriodVorigePeriode As Date, ByVal EndDateForFinancialPeriodVorigePeriode As Date, ByVal AverageNumberEmployeesVorigePeriode As String, ByVal AverageNumberEmployeesNetherlandsVorigePeriode As String, ByVal AverageNumberEmployeesAbroadVorigePeriode As String, ByVal AlgemeenKvknummer As String, ByVal RechtsvormGewijzigdVorigePeriodeNogNiet As Boolean) As virtualPMdtKredietRow
             Dim rowvirtualPMdtKredietRow As virtualPMdtKredietRow = CType(Me.NewRow,virtualPMdtKredietRow)
-            Dim columnValuesArray() As Object = New Object() {AlgemeenBuitenlandsAdres, TordeLixJaar, TordeLixPeriode, AlgemeenPostbusAdres, AlgemeenPostbusAdres_Stat, AlgemeenGrondslagType, TordeLixJaarVorig, TordeLixPeriodeVorig, TordeLixGrondslagFiscaal, KeuzesGewijzigdMaarVorigePeriodeNogNiet, StartDateForFinancialPeriodVorigePeriode, EndDateForFinancialPeriodVorigePeriode, AverageNumberEmployeesVorigePeriode, AverageNumberEmployeesNetherlandsVorigePeriode, AverageNumberEmployeesAbroadVorigePeriode}
+            Dim columnValuesArray() As Object = New Object() {AlgemeenBuitenlandsAdres, TordeLixJaar, TordeLixPeriode, AlgemeenPostbusAdres, AlgemeenPostbusAdres_Stat, AlgemeenGrondslagType, TordeLixJaarVorig, TordeLixPeriodeVorig, TordeLixGrondslagFiscaal, KeuzesGewijzigdMaarVorigePeriodeNogNiet, StartDateForFinancialPeriodVorigePeriode, EndDateForFinancialPeriodVorigePeriode, AverageNumberEmployeesVorigePeriode, AverageNumberEmployeesNetherlandsVorigePeriode, AverageNumberEmployeesAbroadVorigePeriode, AlgemeenKvknummer, RechtsvormGewijzigdVorigePeriodeNogNiet}
             rowvirtualPMdtKredietRow.ItemArray = columnValuesArray
             Me.Rows.Add(rowvirtualPMdtKredietRow)
             Return rowvirtualPMdtKredietRow
@@ -548,6 +564,8 @@ Partial Public Class DataSetKredietrapportage2011
             Me.columnAverageNumberEmployeesVorigePeriode = MyBase.Columns("AverageNumberEmployeesVorigePeriode")
             Me.columnAverageNumberEmployeesNetherlandsVorigePeriode = MyBase.Columns("AverageNumberEmployeesNetherlandsVorigePeriode")
             Me.columnAverageNumberEmployeesAbroadVorigePeriode = MyBase.Columns("AverageNumberEmployeesAbroadVorigePeriode")
+            Me.columnAlgemeenKvknummer = MyBase.Columns("AlgemeenKvknummer")
+            Me.columnRechtsvormGewijzigdVorigePeriodeNogNiet = MyBase.Columns("RechtsvormGewijzigdVorigePeriodeNogNiet")
         End Sub
 
         Private Sub InitClass()
@@ -581,6 +599,10 @@ Partial Public Class DataSetKredietrapportage2011
             MyBase.Columns.Add(Me.columnAverageNumberEmployeesNetherlandsVorigePeriode)
             Me.columnAverageNumberEmployeesAbroadVorigePeriode = New Global.System.Data.DataColumn("AverageNumberEmployeesAbroadVorigePeriode", GetType(String), Nothing, Global.System.Data.MappingType.Element)
             MyBase.Columns.Add(Me.columnAverageNumberEmployeesAbroadVorigePeriode)
+            Me.columnAlgemeenKvknummer = New Global.System.Data.DataColumn("AlgemeenKvknummer", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnAlgemeenKvknummer)
+            Me.columnRechtsvormGewijzigdVorigePeriodeNogNiet = New Global.System.Data.DataColumn("RechtsvormGewijzigdVorigePeriodeNogNiet", GetType(Boolean), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnRechtsvormGewijzigdVorigePeriodeNogNiet)
             Me.columnAlgemeenBuitenlandsAdres.DefaultValue = false
             Me.columnTordeLixJaar.DefaultValue = "0"
             Me.columnTordeLixPeriode.DefaultValue = "0"
@@ -593,6 +615,7 @@ Partial Public Class DataSetKredietrapportage2011
             Me.columnAverageNumberEmployeesVorigePeriode.DefaultValue = "0,00"
             Me.columnAverageNumberEmployeesNetherlandsVorigePeriode.DefaultValue = "0,00"
             Me.columnAverageNumberEmployeesAbroadVorigePeriode.DefaultValue = "0,00"
+            Me.columnRechtsvormGewijzigdVorigePeriodeNogNiet.DefaultValue = CType(false,Boolean)
         End Sub
 
         Public Function NewvirtualPMdtKredietRow() As virtualPMdtKredietRow
@@ -3464,11 +3487,19 @@ Partial Public Class DataSetKredietrapportage2011
 
         Private columnGUID As Global.System.Data.DataColumn
 
-        Private columnIsVorigePeriode As Global.System.Data.DataColumn
-
         Private columnIdentificationNumberReceivables As Global.System.Data.DataColumn
 
         Private columnBalanceSheetValueReceivables As Global.System.Data.DataColumn
+
+        Private columnNameReceivables As Global.System.Data.DataColumn
+
+        Private columnRedemptionYearlyReceivables As Global.System.Data.DataColumn
+
+        Private columnInterestRateYearlyReceivablesPercentage As Global.System.Data.DataColumn
+
+        Private columnIndicationSubordinationReceivables As Global.System.Data.DataColumn
+
+        Private columnSecurityReceivables As Global.System.Data.DataColumn
 
         Public Sub New()
             MyBase.New
@@ -3511,12 +3542,6 @@ Partial Public Class DataSetKredietrapportage2011
             End Get
         End Property
 
-        Public ReadOnly Property IsVorigePeriodeColumn() As Global.System.Data.DataColumn
-            Get
-                Return Me.columnIsVorigePeriode
-            End Get
-        End Property
-
         Public ReadOnly Property IdentificationNumberReceivablesColumn() As Global.System.Data.DataColumn
             Get
                 Return Me.columnIdentificationNumberReceivables
@@ -3526,6 +3551,36 @@ Partial Public Class DataSetKredietrapportage2011
         Public ReadOnly Property BalanceSheetValueReceivablesColumn() As Global.System.Data.DataColumn
             Get
                 Return Me.columnBalanceSheetValueReceivables
+            End Get
+        End Property
+
+        Public ReadOnly Property NameReceivablesColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnNameReceivables
+            End Get
+        End Property
+
+        Public ReadOnly Property RedemptionYearlyReceivablesColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnRedemptionYearlyReceivables
+            End Get
+        End Property
+
+        Public ReadOnly Property InterestRateYearlyReceivablesPercentageColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnInterestRateYearlyReceivablesPercentage
+            End Get
+        End Property
+
+        Public ReadOnly Property IndicationSubordinationReceivablesColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnIndicationSubordinationReceivables
+            End Get
+        End Property
+
+        Public ReadOnly Property SecurityReceivablesColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnSecurityReceivables
             End Get
         End Property
 
@@ -3554,9 +3609,9 @@ Partial Public Class DataSetKredietrapportage2011
             Me.Rows.Add(row)
         End Sub
 
-        Public Overloads Function AddvirtualPMdtToelichtingBalansBancairVorderingenMeervoudigRow(ByVal ID As String, ByVal GUID As String, ByVal IsVorigePeriode As Boolean, ByVal IdentificationNumberReceivables As String, ByVal BalanceSheetValueReceivables As String) As virtualPMdtToelichtingBalansBancairVorderingenMeervoudigRow
+        Public Overloads Function AddvirtualPMdtToelichtingBalansBancairVorderingenMeervoudigRow(ByVal ID As String, ByVal GUID As String, ByVal IdentificationNumberReceivables As String, ByVal BalanceSheetValueReceivables As String, ByVal NameReceivables As String, ByVal RedemptionYearlyReceivables As String, ByVal InterestRateYearlyReceivablesPercentage As String, ByVal IndicationSubordinationReceivables As Boolean, ByVal SecurityReceivables As Boolean) As virtualPMdtToelichtingBalansBancairVorderingenMeervoudigRow
             Dim rowvirtualPMdtToelichtingBalansBancairVorderingenMeervoudigRow As virtualPMdtToelichtingBalansBancairVorderingenMeervoudigRow = CType(Me.NewRow,virtualPMdtToelichtingBalansBancairVorderingenMeervoudigRow)
-            Dim columnValuesArray() As Object = New Object() {ID, GUID, IsVorigePeriode, IdentificationNumberReceivables, BalanceSheetValueReceivables}
+            Dim columnValuesArray() As Object = New Object() {ID, GUID, IdentificationNumberReceivables, BalanceSheetValueReceivables, NameReceivables, RedemptionYearlyReceivables, InterestRateYearlyReceivablesPercentage, IndicationSubordinationReceivables, SecurityReceivables}
             rowvirtualPMdtToelichtingBalansBancairVorderingenMeervoudigRow.ItemArray = columnValuesArray
             Me.Rows.Add(rowvirtualPMdtToelichtingBalansBancairVorderingenMeervoudigRow)
             Return rowvirtualPMdtToelichtingBalansBancairVorderingenMeervoudigRow
@@ -3575,9 +3630,13 @@ Partial Public Class DataSetKredietrapportage2011
         Friend Sub InitVars()
             Me.columnID = MyBase.Columns("ID")
             Me.columnGUID = MyBase.Columns("GUID")
-            Me.columnIsVorigePeriode = MyBase.Columns("IsVorigePeriode")
             Me.columnIdentificationNumberReceivables = MyBase.Columns("IdentificationNumberReceivables")
             Me.columnBalanceSheetValueReceivables = MyBase.Columns("BalanceSheetValueReceivables")
+            Me.columnNameReceivables = MyBase.Columns("NameReceivables")
+            Me.columnRedemptionYearlyReceivables = MyBase.Columns("RedemptionYearlyReceivables")
+            Me.columnInterestRateYearlyReceivablesPercentage = MyBase.Columns("InterestRateYearlyReceivablesPercentage")
+            Me.columnIndicationSubordinationReceivables = MyBase.Columns("IndicationSubordinationReceivables")
+            Me.columnSecurityReceivables = MyBase.Columns("SecurityReceivables")
         End Sub
 
         Private Sub InitClass()
@@ -3585,13 +3644,24 @@ Partial Public Class DataSetKredietrapportage2011
             MyBase.Columns.Add(Me.columnID)
             Me.columnGUID = New Global.System.Data.DataColumn("GUID", GetType(String), Nothing, Global.System.Data.MappingType.Element)
             MyBase.Columns.Add(Me.columnGUID)
-            Me.columnIsVorigePeriode = New Global.System.Data.DataColumn("IsVorigePeriode", GetType(Boolean), Nothing, Global.System.Data.MappingType.Element)
-            MyBase.Columns.Add(Me.columnIsVorigePeriode)
             Me.columnIdentificationNumberReceivables = New Global.System.Data.DataColumn("IdentificationNumberReceivables", GetType(String), Nothing, Global.System.Data.MappingType.Element)
             MyBase.Columns.Add(Me.columnIdentificationNumberReceivables)
             Me.columnBalanceSheetValueReceivables = New Global.System.Data.DataColumn("BalanceSheetValueReceivables", GetType(String), Nothing, Global.System.Data.MappingType.Element)
             MyBase.Columns.Add(Me.columnBalanceSheetValueReceivables)
-            Me.columnIsVorigePeriode.DefaultValue = CType(false,Boolean)
+            Me.columnNameReceivables = New Global.System.Data.DataColumn("NameReceivables", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnNameReceivables)
+            Me.columnRedemptionYearlyReceivables = New Global.System.Data.DataColumn("RedemptionYearlyReceivables", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnRedemptionYearlyReceivables)
+            Me.columnInterestRateYearlyReceivablesPercentage = New Global.System.Data.DataColumn("InterestRateYearlyReceivablesPercentage", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnInterestRateYearlyReceivablesPercentage)
+            Me.columnIndicationSubordinationReceivables = New Global.System.Data.DataColumn("IndicationSubordinationReceivables", GetType(Boolean), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnIndicationSubordinationReceivables)
+            Me.columnSecurityReceivables = New Global.System.Data.DataColumn("SecurityReceivables", GetType(Boolean), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnSecurityReceivables)
+            Me.columnBalanceSheetValueReceivables.DefaultValue = CType("0",String)
+            Me.columnRedemptionYearlyReceivables.DefaultValue = CType("0",String)
+            Me.columnIndicationSubordinationReceivables.DefaultValue = CType(false,Boolean)
+            Me.columnSecurityReceivables.DefaultValue = CType(false,Boolean)
         End Sub
 
         Public Function NewvirtualPMdtToelichtingBalansBancairVorderingenMeervoudigRow() As virtualPMdtToelichtingBalansBancairVorderingenMeervoudigRow
@@ -3686,17 +3756,13 @@ Partial Public Class DataSetKredietrapportage2011
 
         Private columnGUID As Global.System.Data.DataColumn
 
-        Private columnIsVorigePeriode As Global.System.Data.DataColumn
-
         Private columnIdentificationNumberPayables As Global.System.Data.DataColumn
 
         Private columnBalanceSheetValuePayables As Global.System.Data.DataColumn
 
-        Private columnNameCounterpartyPayables As Global.System.Data.DataColumn
+        Private columnNamePayables As Global.System.Data.DataColumn
 
         Private columnRedemptionYearlyPayables As Global.System.Data.DataColumn
-
-        Private columnInterestRatePayablesIndicator As Global.System.Data.DataColumn
 
         Private columnInterestRateYearlyPayablesPercentage As Global.System.Data.DataColumn
 
@@ -3704,13 +3770,13 @@ Partial Public Class DataSetKredietrapportage2011
 
         Private columnCapitalSumBorrowingArrangements As Global.System.Data.DataColumn
 
-        Private columnFixedMaturityPayablesIndicator As Global.System.Data.DataColumn
-
         Private columnOriginalMaturityInMonthsBorrowingArrangements As Global.System.Data.DataColumn
 
         Private columnNominalCreditLimit As Global.System.Data.DataColumn
 
         Private columnAdditionalCreditLimit As Global.System.Data.DataColumn
+
+        Private columnIdentificationNumberBankOverdrafts As Global.System.Data.DataColumn
 
         Public Sub New()
             MyBase.New
@@ -3753,12 +3819,6 @@ Partial Public Class DataSetKredietrapportage2011
             End Get
         End Property
 
-        Public ReadOnly Property IsVorigePeriodeColumn() As Global.System.Data.DataColumn
-            Get
-                Return Me.columnIsVorigePeriode
-            End Get
-        End Property
-
         Public ReadOnly Property IdentificationNumberPayablesColumn() As Global.System.Data.DataColumn
             Get
                 Return Me.columnIdentificationNumberPayables
@@ -3771,21 +3831,15 @@ Partial Public Class DataSetKredietrapportage2011
             End Get
         End Property
 
-        Public ReadOnly Property NameCounterpartyPayablesColumn() As Global.System.Data.DataColumn
+        Public ReadOnly Property NamePayablesColumn() As Global.System.Data.DataColumn
             Get
-                Return Me.columnNameCounterpartyPayables
+                Return Me.columnNamePayables
             End Get
         End Property
 
         Public ReadOnly Property RedemptionYearlyPayablesColumn() As Global.System.Data.DataColumn
             Get
                 Return Me.columnRedemptionYearlyPayables
-            End Get
-        End Property
-
-        Public ReadOnly Property InterestRatePayablesIndicatorColumn() As Global.System.Data.DataColumn
-            Get
-                Return Me.columnInterestRatePayablesIndicator
             End Get
         End Property
 
@@ -3807,12 +3861,6 @@ Partial Public Class DataSetKredietrapportage2011
             End Get
         End Property
 
-        Public ReadOnly Property FixedMaturityPayablesIndicatorColumn() As Global.System.Data.DataColumn
-            Get
-                Return Me.columnFixedMaturityPayablesIndicator
-            End Get
-        End Property
-
         Public ReadOnly Property OriginalMaturityInMonthsBorrowingArrangementsColumn() As Global.System.Data.DataColumn
             Get
                 Return Me.columnOriginalMaturityInMonthsBorrowingArrangements
@@ -3828,6 +3876,12 @@ Partial Public Class DataSetKredietrapportage2011
         Public ReadOnly Property AdditionalCreditLimitColumn() As Global.System.Data.DataColumn
             Get
                 Return Me.columnAdditionalCreditLimit
+            End Get
+        End Property
+
+        Public ReadOnly Property IdentificationNumberBankOverdraftsColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnIdentificationNumberBankOverdrafts
             End Get
         End Property
 
@@ -3856,9 +3910,9 @@ Partial Public Class DataSetKredietrapportage2011
             Me.Rows.Add(row)
         End Sub
 
-        Public Overloads Function AddvirtualPMdtToelichtingBalansBancairVerplichtingenMeervoudigRow(ByVal ID As String, ByVal GUID As String, ByVal IsVorigePeriode As Boolean, ByVal IdentificationNumberPayables As String, ByVal BalanceSheetValuePayables As String, ByVal NameCounterpartyPayables As String, ByVal RedemptionYearlyPayables As String, ByVal InterestRatePayablesIndicator As Boolean, ByVal InterestRateYearlyPayablesPercentage As String, ByVal SecurityPayables As Boolean, ByVal CapitalSumBorrowingArrangements As String, ByVal FixedMaturityPayablesIndicator As Boolean, ByVal OriginalMaturityInMonthsBorrowingArrangements As String, ByVal NominalCreditLimit As String, ByVal AdditionalCreditLimit As String) As virtualPMdtToelichtingBalansBancairVerplichtingenMeervoudigRow
+        Public Overloads Function AddvirtualPMdtToelichtingBalansBancairVerplichtingenMeervoudigRow(ByVal ID As String, ByVal GUID As String, ByVal IdentificationNumberPayables As String, ByVal BalanceSheetValuePayables As String, ByVal NamePayables As String, ByVal RedemptionYearlyPayables As String, ByVal InterestRateYearlyPayablesPercentage As String, ByVal SecurityPayables As Boolean, ByVal CapitalSumBorrowingArrangements As String, ByVal OriginalMaturityInMonthsBorrowingArrangements As String, ByVal NominalCreditLimit As String, ByVal AdditionalCreditLimit As String, ByVal IdentificationNumberBankOverdrafts As String) As virtualPMdtToelichtingBalansBancairVerplichtingenMeervoudigRow
             Dim rowvirtualPMdtToelichtingBalansBancairVerplichtingenMeervoudigRow As virtualPMdtToelichtingBalansBancairVerplichtingenMeervoudigRow = CType(Me.NewRow,virtualPMdtToelichtingBalansBancairVerplichtingenMeervoudigRow)
-            Dim columnValuesArray() As Object = New Object() {ID, GUID, IsVorigePeriode, IdentificationNumberPayables, BalanceSheetValuePayables, NameCounterpartyPayables, RedemptionYearlyPayables, InterestRatePayablesIndicator, InterestRateYearlyPayablesPercentage, SecurityPayables, CapitalSumBorrowingArrangements, FixedMaturityPayablesIndicator, OriginalMaturityInMonthsBorrowingArrangements, NominalCreditLimit, AdditionalCreditLimit}
+            Dim columnValuesArray() As Object = New Object() {ID, GUID, IdentificationNumberPayables, BalanceSheetValuePayables, NamePayables, RedemptionYearlyPayables, InterestRateYearlyPayablesPercentage, SecurityPayables, CapitalSumBorrowingArrangements, OriginalMaturityInMonthsBorrowingArrangements, NominalCreditLimit, AdditionalCreditLimit, IdentificationNumberBankOverdrafts}
             rowvirtualPMdtToelichtingBalansBancairVerplichtingenMeervoudigRow.ItemArray = columnValuesArray
             Me.Rows.Add(rowvirtualPMdtToelichtingBalansBancairVerplichtingenMeervoudigRow)
             Return rowvirtualPMdtToelichtingBalansBancairVerplichtingenMeervoudigRow
@@ -3877,19 +3931,17 @@ Partial Public Class DataSetKredietrapportage2011
         Friend Sub InitVars()
             Me.columnID = MyBase.Columns("ID")
             Me.columnGUID = MyBase.Columns("GUID")
-            Me.columnIsVorigePeriode = MyBase.Columns("IsVorigePeriode")
             Me.columnIdentificationNumberPayables = MyBase.Columns("IdentificationNumberPayables")
             Me.columnBalanceSheetValuePayables = MyBase.Columns("BalanceSheetValuePayables")
-            Me.columnNameCounterpartyPayables = MyBase.Columns("NameCounterpartyPayables")
+            Me.columnNamePayables = MyBase.Columns("NamePayables")
             Me.columnRedemptionYearlyPayables = MyBase.Columns("RedemptionYearlyPayables")
-            Me.columnInterestRatePayablesIndicator = MyBase.Columns("InterestRatePayablesIndicator")
             Me.columnInterestRateYearlyPayablesPercentage = MyBase.Columns("InterestRateYearlyPayablesPercentage")
             Me.columnSecurityPayables = MyBase.Columns("SecurityPayables")
             Me.columnCapitalSumBorrowingArrangements = MyBase.Columns("CapitalSumBorrowingArrangements")
-            Me.columnFixedMaturityPayablesIndicator = MyBase.Columns("FixedMaturityPayablesIndicator")
             Me.columnOriginalMaturityInMonthsBorrowingArrangements = MyBase.Columns("OriginalMaturityInMonthsBorrowingArrangements")
             Me.columnNominalCreditLimit = MyBase.Columns("NominalCreditLimit")
             Me.columnAdditionalCreditLimit = MyBase.Columns("AdditionalCreditLimit")
+            Me.columnIdentificationNumberBankOverdrafts = MyBase.Columns("IdentificationNumberBankOverdrafts")
         End Sub
 
         Private Sub InitClass()
@@ -3897,40 +3949,33 @@ Partial Public Class DataSetKredietrapportage2011
             MyBase.Columns.Add(Me.columnID)
             Me.columnGUID = New Global.System.Data.DataColumn("GUID", GetType(String), Nothing, Global.System.Data.MappingType.Element)
             MyBase.Columns.Add(Me.columnGUID)
-            Me.columnIsVorigePeriode = New Global.System.Data.DataColumn("IsVorigePeriode", GetType(Boolean), Nothing, Global.System.Data.MappingType.Element)
-            MyBase.Columns.Add(Me.columnIsVorigePeriode)
             Me.columnIdentificationNumberPayables = New Global.System.Data.DataColumn("IdentificationNumberPayables", GetType(String), Nothing, Global.System.Data.MappingType.Element)
             MyBase.Columns.Add(Me.columnIdentificationNumberPayables)
             Me.columnBalanceSheetValuePayables = New Global.System.Data.DataColumn("BalanceSheetValuePayables", GetType(String), Nothing, Global.System.Data.MappingType.Element)
             MyBase.Columns.Add(Me.columnBalanceSheetValuePayables)
-            Me.columnNameCounterpartyPayables = New Global.System.Data.DataColumn("NameCounterpartyPayables", GetType(String), Nothing, Global.System.Data.MappingType.Element)
-            MyBase.Columns.Add(Me.columnNameCounterpartyPayables)
+            Me.columnNamePayables = New Global.System.Data.DataColumn("NamePayables", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnNamePayables)
             Me.columnRedemptionYearlyPayables = New Global.System.Data.DataColumn("RedemptionYearlyPayables", GetType(String), Nothing, Global.System.Data.MappingType.Element)
             MyBase.Columns.Add(Me.columnRedemptionYearlyPayables)
-            Me.columnInterestRatePayablesIndicator = New Global.System.Data.DataColumn("InterestRatePayablesIndicator", GetType(Boolean), Nothing, Global.System.Data.MappingType.Element)
-            MyBase.Columns.Add(Me.columnInterestRatePayablesIndicator)
             Me.columnInterestRateYearlyPayablesPercentage = New Global.System.Data.DataColumn("InterestRateYearlyPayablesPercentage", GetType(String), Nothing, Global.System.Data.MappingType.Element)
             MyBase.Columns.Add(Me.columnInterestRateYearlyPayablesPercentage)
             Me.columnSecurityPayables = New Global.System.Data.DataColumn("SecurityPayables", GetType(Boolean), Nothing, Global.System.Data.MappingType.Element)
             MyBase.Columns.Add(Me.columnSecurityPayables)
             Me.columnCapitalSumBorrowingArrangements = New Global.System.Data.DataColumn("CapitalSumBorrowingArrangements", GetType(String), Nothing, Global.System.Data.MappingType.Element)
             MyBase.Columns.Add(Me.columnCapitalSumBorrowingArrangements)
-            Me.columnFixedMaturityPayablesIndicator = New Global.System.Data.DataColumn("FixedMaturityPayablesIndicator", GetType(Boolean), Nothing, Global.System.Data.MappingType.Element)
-            MyBase.Columns.Add(Me.columnFixedMaturityPayablesIndicator)
             Me.columnOriginalMaturityInMonthsBorrowingArrangements = New Global.System.Data.DataColumn("OriginalMaturityInMonthsBorrowingArrangements", GetType(String), Nothing, Global.System.Data.MappingType.Element)
             MyBase.Columns.Add(Me.columnOriginalMaturityInMonthsBorrowingArrangements)
             Me.columnNominalCreditLimit = New Global.System.Data.DataColumn("NominalCreditLimit", GetType(String), Nothing, Global.System.Data.MappingType.Element)
             MyBase.Columns.Add(Me.columnNominalCreditLimit)
             Me.columnAdditionalCreditLimit = New Global.System.Data.DataColumn("AdditionalCreditLimit", GetType(String), Nothing, Global.System.Data.MappingType.Element)
             MyBase.Columns.Add(Me.columnAdditionalCreditLimit)
-            Me.columnIsVorigePeriode.DefaultValue = CType(false,Boolean)
+            Me.columnIdentificationNumberBankOverdrafts = New Global.System.Data.DataColumn("IdentificationNumberBankOverdrafts", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnIdentificationNumberBankOverdrafts)
             Me.columnBalanceSheetValuePayables.DefaultValue = CType("0",String)
             Me.columnRedemptionYearlyPayables.DefaultValue = CType("0",String)
-            Me.columnInterestRatePayablesIndicator.DefaultValue = CType(true,Boolean)
             Me.columnInterestRateYearlyPayablesPercentage.DefaultValue = CType("0,00",String)
             Me.columnSecurityPayables.DefaultValue = CType(false,Boolean)
             Me.columnCapitalSumBorrowingArrangements.DefaultValue = CType("0",String)
-            Me.columnFixedMaturityPayablesIndicator.DefaultValue = CType(true,Boolean)
             Me.columnOriginalMaturityInMonthsBorrowingArrangements.DefaultValue = CType("0",String)
             Me.columnNominalCreditLimit.DefaultValue = CType("0",String)
             Me.columnAdditionalCreditLimit.DefaultValue = CType("0",String)
@@ -4833,19 +4878,39 @@ Partial Public Class DataSetKredietrapportage2011
 
         Private columnGUID As Global.System.Data.DataColumn
 
-        Private columnIsVorigePeriode As Global.System.Data.DataColumn
+        Private columnFirstName As Global.System.Data.DataColumn
 
         Private columnFamilyName As Global.System.Data.DataColumn
+
+        Private columnDateOfBirth As Global.System.Data.DataColumn
+
+        Private columnDirectorsRegistrationChamberOfCommerce As Global.System.Data.DataColumn
+
+        Private columnDirectorType As Global.System.Data.DataColumn
 
         Private columnIsCommissaris As Global.System.Data.DataColumn
 
         Private columnIsVoormaligBestuurderOfCommissaris As Global.System.Data.DataColumn
 
-        Private columnFirstName As Global.System.Data.DataColumn
+        Private columnLoansAdvancesGuaranteesOnBehalfOfDirectorsTypeDirector As Global.System.Data.DataColumn
 
-        Private columnDateOfBirth As Global.System.Data.DataColumn
+        Private columnIsLening As Global.System.Data.DataColumn
 
-        Private columnDirectorsRegistrationChamberOfCommerce As Global.System.Data.DataColumn
+        Private columnIsVoorschot As Global.System.Data.DataColumn
+
+        Private columnIsGarantie As Global.System.Data.DataColumn
+
+        Private columnLoansAdvancesGuaranteesOnBehalfOfDirectorsAmount As Global.System.Data.DataColumn
+
+        Private columnLoansAdvancesGuaranteesOnBehalfOfDirectorsOutstandingAmount As Global.System.Data.DataColumn
+
+        Private columnLoansAdvancesGuaranteesOnBehalfOfDirectorsRepayments As Global.System.Data.DataColumn
+
+        Private columnLoansAdvancesGuaranteesOnBehalfOfDirectorsInterestRate As Global.System.Data.DataColumn
+
+        Private columnLoansAdvancesGuaranteesOnBehalfOfDirectorsConditions As Global.System.Data.DataColumn
+
+        Private columnLoansAdvancesGuaranteesOnBehalfOfDirectorsTypeLoanAdvanceGuarantee As Global.System.Data.DataColumn
 
         Public Sub New()
             MyBase.New
@@ -4888,15 +4953,33 @@ Partial Public Class DataSetKredietrapportage2011
             End Get
         End Property
 
-        Public ReadOnly Property IsVorigePeriodeColumn() As Global.System.Data.DataColumn
+        Public ReadOnly Property FirstNameColumn() As Global.System.Data.DataColumn
             Get
-                Return Me.columnIsVorigePeriode
+                Return Me.columnFirstName
             End Get
         End Property
 
         Public ReadOnly Property FamilyNameColumn() As Global.System.Data.DataColumn
             Get
                 Return Me.columnFamilyName
+            End Get
+        End Property
+
+        Public ReadOnly Property DateOfBirthColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnDateOfBirth
+            End Get
+        End Property
+
+        Public ReadOnly Property DirectorsRegistrationChamberOfCommerceColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnDirectorsRegistrationChamberOfCommerce
+            End Get
+        End Property
+
+        Public ReadOnly Property DirectorTypeColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnDirectorType
             End Get
         End Property
 
@@ -4912,21 +4995,63 @@ Partial Public Class DataSetKredietrapportage2011
             End Get
         End Property
 
-        Public ReadOnly Property FirstNameColumn() As Global.System.Data.DataColumn
+        Public ReadOnly Property LoansAdvancesGuaranteesOnBehalfOfDirectorsTypeDirectorColumn() As Global.System.Data.DataColumn
             Get
-                Return Me.columnFirstName
+                Return Me.columnLoansAdvancesGuaranteesOnBehalfOfDirectorsTypeDirector
             End Get
         End Property
 
-        Public ReadOnly Property DateOfBirthColumn() As Global.System.Data.DataColumn
+        Public ReadOnly Property IsLeningColumn() As Global.System.Data.DataColumn
             Get
-                Return Me.columnDateOfBirth
+                Return Me.columnIsLening
             End Get
         End Property
 
-        Public ReadOnly Property DirectorsRegistrationChamberOfCommerceColumn() As Global.System.Data.DataColumn
+        Public ReadOnly Property IsVoorschotColumn() As Global.System.Data.DataColumn
             Get
-                Return Me.columnDirectorsRegistrationChamberOfCommerce
+                Return Me.columnIsVoorschot
+            End Get
+        End Property
+
+        Public ReadOnly Property IsGarantieColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnIsGarantie
+            End Get
+        End Property
+
+        Public ReadOnly Property LoansAdvancesGuaranteesOnBehalfOfDirectorsAmountColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnLoansAdvancesGuaranteesOnBehalfOfDirectorsAmount
+            End Get
+        End Property
+
+        Public ReadOnly Property LoansAdvancesGuaranteesOnBehalfOfDirectorsOutstandingAmountColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnLoansAdvancesGuaranteesOnBehalfOfDirectorsOutstandingAmount
+            End Get
+        End Property
+
+        Public ReadOnly Property LoansAdvancesGuaranteesOnBehalfOfDirectorsRepaymentsColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnLoansAdvancesGuaranteesOnBehalfOfDirectorsRepayments
+            End Get
+        End Property
+
+        Public ReadOnly Property LoansAdvancesGuaranteesOnBehalfOfDirectorsInterestRateColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnLoansAdvancesGuaranteesOnBehalfOfDirectorsInterestRate
+            End Get
+        End Property
+
+        Public ReadOnly Property LoansAdvancesGuaranteesOnBehalfOfDirectorsConditionsColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnLoansAdvancesGuaranteesOnBehalfOfDirectorsConditions
+            End Get
+        End Property
+
+        Public ReadOnly Property LoansAdvancesGuaranteesOnBehalfOfDirectorsTypeLoanAdvanceGuaranteeColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnLoansAdvancesGuaranteesOnBehalfOfDirectorsTypeLoanAdvanceGuarantee
             End Get
         End Property
 
@@ -4955,9 +5080,9 @@ Partial Public Class DataSetKredietrapportage2011
             Me.Rows.Add(row)
         End Sub
 
-        Public Overloads Function AddvirtualPMdtOverigeToelichtingenMeervoudigRow(ByVal ID As String, ByVal GUID As String, ByVal IsVorigePeriode As Boolean, ByVal FamilyName As String, ByVal IsCommissaris As Boolean, ByVal IsVoormaligBestuurderOfCommissaris As Boolean, ByVal FirstName As String, ByVal DateOfBirth As Date, ByVal DirectorsRegistrationChamberOfCommerce As String) As virtualPMdtOverigeToelichtingenMeervoudigRow
+        Public Overloads Function AddvirtualPMdtOverigeToelichtingenMeervoudigRow(ByVal ID As String, ByVal GUID As String, ByVal FirstName As String, ByVal FamilyName As String, ByVal DateOfBirth As Date, ByVal DirectorsRegistrationChamberOfCommerce As String, ByVal DirectorType As String, ByVal IsCommissaris As Boolean, ByVal IsVoormaligBestuurderOfCommissaris As Boolean, ByVal LoansAdvancesGuaranteesOnBehalfOfDirectorsTypeDirector As String, ByVal IsLening As Boolean, ByVal IsVoorschot As Boolean, ByVal IsGarantie As Boolean, ByVal LoansAdvancesGuaranteesOnBehalfOfDirectorsAmount As String, ByVal LoansAdvancesGuaranteesOnBehalfOfDirectorsOutstandingAmount As String, ByVal LoansAdvancesGuaranteesOnBehalfOfDirectorsRepayments As String, ByVal LoansAdvancesGuaranteesOnBehalfOfDirectorsInterestRate As String, ByVal LoansAdvancesGuaranteesOnBehalfOfDirectorsConditions As String, ByVal LoansAdvancesGuaranteesOnBehalfOfDirectorsTypeLoanAdvanceGuarantee As String) As virtualPMdtOverigeToelichtingenMeervoudigRow
             Dim rowvirtualPMdtOverigeToelichtingenMeervoudigRow As virtualPMdtOverigeToelichtingenMeervoudigRow = CType(Me.NewRow,virtualPMdtOverigeToelichtingenMeervoudigRow)
-            Dim columnValuesArray() As Object = New Object() {ID, GUID, IsVorigePeriode, FamilyName, IsCommissaris, IsVoormaligBestuurderOfCommissaris, FirstName, DateOfBirth, DirectorsRegistrationChamberOfCommerce}
+            Dim columnValuesArray() As Object = New Object() {ID, GUID, FirstName, FamilyName, DateOfBirth, DirectorsRegistrationChamberOfCommerce, DirectorType, IsCommissaris, IsVoormaligBestuurderOfCommissaris, LoansAdvancesGuaranteesOnBehalfOfDirectorsTypeDirector, IsLening, IsVoorschot, IsGarantie, LoansAdvancesGuaranteesOnBehalfOfDirectorsAmount, LoansAdvancesGuaranteesOnBehalfOfDirectorsOutstandingAmount, LoansAdvancesGuaranteesOnBehalfOfDirectorsRepayments, LoansAdvancesGuaranteesOnBehalfOfDirectorsInterestRate, LoansAdvancesGuaranteesOnBehalfOfDirectorsConditions, LoansAdvancesGuaranteesOnBehalfOfDirectorsTypeLoanAdvanceGuarantee}
             rowvirtualPMdtOverigeToelichtingenMeervoudigRow.ItemArray = columnValuesArray
             Me.Rows.Add(rowvirtualPMdtOverigeToelichtingenMeervoudigRow)
             Return rowvirtualPMdtOverigeToelichtingenMeervoudigRow
@@ -4976,13 +5101,23 @@ Partial Public Class DataSetKredietrapportage2011
         Friend Sub InitVars()
             Me.columnID = MyBase.Columns("ID")
             Me.columnGUID = MyBase.Columns("GUID")
-            Me.columnIsVorigePeriode = MyBase.Columns("IsVorigePeriode")
-            Me.columnFamilyName = MyBase.Columns("FamilyName")
-            Me.columnIsCommissaris = MyBase.Columns("IsCommissaris")
-            Me.columnIsVoormaligBestuurderOfCommissaris = MyBase.Columns("IsVoormaligBestuurderOfCommissaris")
             Me.columnFirstName = MyBase.Columns("FirstName")
+            Me.columnFamilyName = MyBase.Columns("FamilyName")
             Me.columnDateOfBirth = MyBase.Columns("DateOfBirth")
             Me.columnDirectorsRegistrationChamberOfCommerce = MyBase.Columns("DirectorsRegistrationChamberOfCommerce")
+            Me.columnDirectorType = MyBase.Columns("DirectorType")
+            Me.columnIsCommissaris = MyBase.Columns("IsCommissaris")
+            Me.columnIsVoormaligBestuurderOfCommissaris = MyBase.Columns("IsVoormaligBestuurderOfCommissaris")
+            Me.columnLoansAdvancesGuaranteesOnBehalfOfDirectorsTypeDirector = MyBase.Columns("LoansAdvancesGuaranteesOnBehalfOfDirectorsTypeDirector")
+            Me.columnIsLening = MyBase.Columns("IsLening")
+            Me.columnIsVoorschot = MyBase.Columns("IsVoorschot")
+            Me.columnIsGarantie = MyBase.Columns("IsGarantie")
+            Me.columnLoansAdvancesGuaranteesOnBehalfOfDirectorsAmount = MyBase.Columns("LoansAdvancesGuaranteesOnBehalfOfDirectorsAmount")
+            Me.columnLoansAdvancesGuaranteesOnBehalfOfDirectorsOutstandingAmount = MyBase.Columns("LoansAdvancesGuaranteesOnBehalfOfDirectorsOutstandingAmount")
+            Me.columnLoansAdvancesGuaranteesOnBehalfOfDirectorsRepayments = MyBase.Columns("LoansAdvancesGuaranteesOnBehalfOfDirectorsRepayments")
+            Me.columnLoansAdvancesGuaranteesOnBehalfOfDirectorsInterestRate = MyBase.Columns("LoansAdvancesGuaranteesOnBehalfOfDirectorsInterestRate")
+            Me.columnLoansAdvancesGuaranteesOnBehalfOfDirectorsConditions = MyBase.Columns("LoansAdvancesGuaranteesOnBehalfOfDirectorsConditions")
+            Me.columnLoansAdvancesGuaranteesOnBehalfOfDirectorsTypeLoanAdvanceGuarantee = MyBase.Columns("LoansAdvancesGuaranteesOnBehalfOfDirectorsTypeLoanAdvanceGuarantee")
         End Sub
 
         Private Sub InitClass()
@@ -4990,21 +5125,48 @@ Partial Public Class DataSetKredietrapportage2011
             MyBase.Columns.Add(Me.columnID)
             Me.columnGUID = New Global.System.Data.DataColumn("GUID", GetType(String), Nothing, Global.System.Data.MappingType.Element)
             MyBase.Columns.Add(Me.columnGUID)
-            Me.columnIsVorigePeriode = New Global.System.Data.DataColumn("IsVorigePeriode", GetType(Boolean), Nothing, Global.System.Data.MappingType.Element)
-            MyBase.Columns.Add(Me.columnIsVorigePeriode)
-            Me.columnFamilyName = New Global.System.Data.DataColumn("FamilyName", GetType(String), Nothing, Global.System.Data.MappingType.Element)
-            MyBase.Columns.Add(Me.columnFamilyName)
-            Me.columnIsCommissaris = New Global.System.Data.DataColumn("IsCommissaris", GetType(Boolean), Nothing, Global.System.Data.MappingType.Element)
-            MyBase.Columns.Add(Me.columnIsCommissaris)
-            Me.columnIsVoormaligBestuurderOfCommissaris = New Global.System.Data.DataColumn("IsVoormaligBestuurderOfCommissaris", GetType(Boolean), Nothing, Global.System.Data.MappingType.Element)
-            MyBase.Columns.Add(Me.columnIsVoormaligBestuurderOfCommissaris)
             Me.columnFirstName = New Global.System.Data.DataColumn("FirstName", GetType(String), Nothing, Global.System.Data.MappingType.Element)
             MyBase.Columns.Add(Me.columnFirstName)
+            Me.columnFamilyName = New Global.System.Data.DataColumn("FamilyName", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnFamilyName)
             Me.columnDateOfBirth = New Global.System.Data.DataColumn("DateOfBirth", GetType(Date), Nothing, Global.System.Data.MappingType.Element)
             MyBase.Columns.Add(Me.columnDateOfBirth)
             Me.columnDirectorsRegistrationChamberOfCommerce = New Global.System.Data.DataColumn("DirectorsRegistrationChamberOfCommerce", GetType(String), Nothing, Global.System.Data.MappingType.Element)
             MyBase.Columns.Add(Me.columnDirectorsRegistrationChamberOfCommerce)
-            Me.columnIsVorigePeriode.DefaultValue = CType(false,Boolean)
+            Me.columnDirectorType = New Global.System.Data.DataColumn("DirectorType", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnDirectorType)
+            Me.columnIsCommissaris = New Global.System.Data.DataColumn("IsCommissaris", GetType(Boolean), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnIsCommissaris)
+            Me.columnIsVoormaligBestuurderOfCommissaris = New Global.System.Data.DataColumn("IsVoormaligBestuurderOfCommissaris", GetType(Boolean), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnIsVoormaligBestuurderOfCommissaris)
+            Me.columnLoansAdvancesGuaranteesOnBehalfOfDirectorsTypeDirector = New Global.System.Data.DataColumn("LoansAdvancesGuaranteesOnBehalfOfDirectorsTypeDirector", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnLoansAdvancesGuaranteesOnBehalfOfDirectorsTypeDirector)
+            Me.columnIsLening = New Global.System.Data.DataColumn("IsLening", GetType(Boolean), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnIsLening)
+            Me.columnIsVoorschot = New Global.System.Data.DataColumn("IsVoorschot", GetType(Boolean), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnIsVoorschot)
+            Me.columnIsGarantie = New Global.System.Data.DataColumn("IsGarantie", GetType(Boolean), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnIsGarantie)
+            Me.columnLoansAdvancesGuaranteesOnBehalfOfDirectorsAmount = New Global.System.Data.DataColumn("LoansAdvancesGuaranteesOnBehalfOfDirectorsAmount", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnLoansAdvancesGuaranteesOnBehalfOfDirectorsAmount)
+            Me.columnLoansAdvancesGuaranteesOnBehalfOfDirectorsOutstandingAmount = New Global.System.Data.DataColumn("LoansAdvancesGuaranteesOnBehalfOfDirectorsOutstandingAmount", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnLoansAdvancesGuaranteesOnBehalfOfDirectorsOutstandingAmount)
+            Me.columnLoansAdvancesGuaranteesOnBehalfOfDirectorsRepayments = New Global.System.Data.DataColumn("LoansAdvancesGuaranteesOnBehalfOfDirectorsRepayments", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnLoansAdvancesGuaranteesOnBehalfOfDirectorsRepayments)
+            Me.columnLoansAdvancesGuaranteesOnBehalfOfDirectorsInterestRate = New Global.System.Data.DataColumn("LoansAdvancesGuaranteesOnBehalfOfDirectorsInterestRate", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnLoansAdvancesGuaranteesOnBehalfOfDirectorsInterestRate)
+            Me.columnLoansAdvancesGuaranteesOnBehalfOfDirectorsConditions = New Global.System.Data.DataColumn("LoansAdvancesGuaranteesOnBehalfOfDirectorsConditions", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnLoansAdvancesGuaranteesOnBehalfOfDirectorsConditions)
+            Me.columnLoansAdvancesGuaranteesOnBehalfOfDirectorsTypeLoanAdvanceGuarantee = New Global.System.Data.DataColumn("LoansAdvancesGuaranteesOnBehalfOfDirectorsTypeLoanAdvanceGuarantee", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnLoansAdvancesGuaranteesOnBehalfOfDirectorsTypeLoanAdvanceGuarantee)
+            Me.columnIsCommissaris.DefaultValue = CType(false,Boolean)
+            Me.columnIsVoormaligBestuurderOfCommissaris.DefaultValue = CType(false,Boolean)
+            Me.columnIsLening.DefaultValue = CType(false,Boolean)
+            Me.columnIsVoorschot.DefaultValue = CType(false,Boolean)
+            Me.columnIsGarantie.DefaultValue = CType(false,Boolean)
+            Me.columnLoansAdvancesGuaranteesOnBehalfOfDirectorsAmount.DefaultValue = CType("0",String)
+            Me.columnLoansAdvancesGuaranteesOnBehalfOfDirectorsOutstandingAmount.DefaultValue = CType("0",String)
+            Me.columnLoansAdvancesGuaranteesOnBehalfOfDirectorsRepayments.DefaultValue = CType("0",String)
         End Sub
 
         Public Function NewvirtualPMdtOverigeToelichtingenMeervoudigRow() As virtualPMdtOverigeToelichtingenMeervoudigRow
@@ -6795,7 +6957,19 @@ Partial Public Class DataSetKredietrapportage2011
 
         Private columnGUID As Global.System.Data.DataColumn
 
-        Private columnIsVorigePeriode As Global.System.Data.DataColumn
+        Private columnIdentificationNumberReceivables As Global.System.Data.DataColumn
+
+        Private columnBalanceSheetValueReceivables As Global.System.Data.DataColumn
+
+        Private columnNameReceivables As Global.System.Data.DataColumn
+
+        Private columnRedemptionYearlyReceivables As Global.System.Data.DataColumn
+
+        Private columnInterestRateYearlyReceivablesPercentage As Global.System.Data.DataColumn
+
+        Private columnIndicationSubordinationReceivables As Global.System.Data.DataColumn
+
+        Private columnSecurityReceivables As Global.System.Data.DataColumn
 
         Public Sub New()
             MyBase.New
@@ -6838,9 +7012,45 @@ Partial Public Class DataSetKredietrapportage2011
             End Get
         End Property
 
-        Public ReadOnly Property IsVorigePeriodeColumn() As Global.System.Data.DataColumn
+        Public ReadOnly Property IdentificationNumberReceivablesColumn() As Global.System.Data.DataColumn
             Get
-                Return Me.columnIsVorigePeriode
+                Return Me.columnIdentificationNumberReceivables
+            End Get
+        End Property
+
+        Public ReadOnly Property BalanceSheetValueReceivablesColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnBalanceSheetValueReceivables
+            End Get
+        End Property
+
+        Public ReadOnly Property NameReceivablesColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnNameReceivables
+            End Get
+        End Property
+
+        Public ReadOnly Property RedemptionYearlyReceivablesColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnRedemptionYearlyReceivables
+            End Get
+        End Property
+
+        Public ReadOnly Property InterestRateYearlyReceivablesPercentageColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnInterestRateYearlyReceivablesPercentage
+            End Get
+        End Property
+
+        Public ReadOnly Property IndicationSubordinationReceivablesColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnIndicationSubordinationReceivables
+            End Get
+        End Property
+
+        Public ReadOnly Property SecurityReceivablesColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnSecurityReceivables
             End Get
         End Property
 
@@ -6869,9 +7079,9 @@ Partial Public Class DataSetKredietrapportage2011
             Me.Rows.Add(row)
         End Sub
 
-        Public Overloads Function AddvirtualPMdtToelichtingBalansBancairVorderingenMeervoudigVorigePeriodeRow(ByVal ID As String, ByVal GUID As String, ByVal IsVorigePeriode As Boolean) As virtualPMdtToelichtingBalansBancairVorderingenMeervoudigVorigePeriodeRow
+        Public Overloads Function AddvirtualPMdtToelichtingBalansBancairVorderingenMeervoudigVorigePeriodeRow(ByVal ID As String, ByVal GUID As String, ByVal IdentificationNumberReceivables As String, ByVal BalanceSheetValueReceivables As String, ByVal NameReceivables As String, ByVal RedemptionYearlyReceivables As String, ByVal InterestRateYearlyReceivablesPercentage As String, ByVal IndicationSubordinationReceivables As Boolean, ByVal SecurityReceivables As Boolean) As virtualPMdtToelichtingBalansBancairVorderingenMeervoudigVorigePeriodeRow
             Dim rowvirtualPMdtToelichtingBalansBancairVorderingenMeervoudigVorigePeriodeRow As virtualPMdtToelichtingBalansBancairVorderingenMeervoudigVorigePeriodeRow = CType(Me.NewRow,virtualPMdtToelichtingBalansBancairVorderingenMeervoudigVorigePeriodeRow)
-            Dim columnValuesArray() As Object = New Object() {ID, GUID, IsVorigePeriode}
+            Dim columnValuesArray() As Object = New Object() {ID, GUID, IdentificationNumberReceivables, BalanceSheetValueReceivables, NameReceivables, RedemptionYearlyReceivables, InterestRateYearlyReceivablesPercentage, IndicationSubordinationReceivables, SecurityReceivables}
             rowvirtualPMdtToelichtingBalansBancairVorderingenMeervoudigVorigePeriodeRow.ItemArray = columnValuesArray
             Me.Rows.Add(rowvirtualPMdtToelichtingBalansBancairVorderingenMeervoudigVorigePeriodeRow)
             Return rowvirtualPMdtToelichtingBalansBancairVorderingenMeervoudigVorigePeriodeRow
@@ -6890,7 +7100,13 @@ Partial Public Class DataSetKredietrapportage2011
         Friend Sub InitVars()
             Me.columnID = MyBase.Columns("ID")
             Me.columnGUID = MyBase.Columns("GUID")
-            Me.columnIsVorigePeriode = MyBase.Columns("IsVorigePeriode")
+            Me.columnIdentificationNumberReceivables = MyBase.Columns("IdentificationNumberReceivables")
+            Me.columnBalanceSheetValueReceivables = MyBase.Columns("BalanceSheetValueReceivables")
+            Me.columnNameReceivables = MyBase.Columns("NameReceivables")
+            Me.columnRedemptionYearlyReceivables = MyBase.Columns("RedemptionYearlyReceivables")
+            Me.columnInterestRateYearlyReceivablesPercentage = MyBase.Columns("InterestRateYearlyReceivablesPercentage")
+            Me.columnIndicationSubordinationReceivables = MyBase.Columns("IndicationSubordinationReceivables")
+            Me.columnSecurityReceivables = MyBase.Columns("SecurityReceivables")
         End Sub
 
         Private Sub InitClass()
@@ -6898,9 +7114,24 @@ Partial Public Class DataSetKredietrapportage2011
             MyBase.Columns.Add(Me.columnID)
             Me.columnGUID = New Global.System.Data.DataColumn("GUID", GetType(String), Nothing, Global.System.Data.MappingType.Element)
             MyBase.Columns.Add(Me.columnGUID)
-            Me.columnIsVorigePeriode = New Global.System.Data.DataColumn("IsVorigePeriode", GetType(Boolean), Nothing, Global.System.Data.MappingType.Element)
-            MyBase.Columns.Add(Me.columnIsVorigePeriode)
-            Me.columnIsVorigePeriode.DefaultValue = CType(false,Boolean)
+            Me.columnIdentificationNumberReceivables = New Global.System.Data.DataColumn("IdentificationNumberReceivables", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnIdentificationNumberReceivables)
+            Me.columnBalanceSheetValueReceivables = New Global.System.Data.DataColumn("BalanceSheetValueReceivables", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnBalanceSheetValueReceivables)
+            Me.columnNameReceivables = New Global.System.Data.DataColumn("NameReceivables", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnNameReceivables)
+            Me.columnRedemptionYearlyReceivables = New Global.System.Data.DataColumn("RedemptionYearlyReceivables", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnRedemptionYearlyReceivables)
+            Me.columnInterestRateYearlyReceivablesPercentage = New Global.System.Data.DataColumn("InterestRateYearlyReceivablesPercentage", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnInterestRateYearlyReceivablesPercentage)
+            Me.columnIndicationSubordinationReceivables = New Global.System.Data.DataColumn("IndicationSubordinationReceivables", GetType(Boolean), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnIndicationSubordinationReceivables)
+            Me.columnSecurityReceivables = New Global.System.Data.DataColumn("SecurityReceivables", GetType(Boolean), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnSecurityReceivables)
+            Me.columnBalanceSheetValueReceivables.DefaultValue = CType("0",String)
+            Me.columnRedemptionYearlyReceivables.DefaultValue = CType("0",String)
+            Me.columnIndicationSubordinationReceivables.DefaultValue = CType(false,Boolean)
+            Me.columnSecurityReceivables.DefaultValue = CType(false,Boolean)
         End Sub
 
         Public Function NewvirtualPMdtToelichtingBalansBancairVorderingenMeervoudigVorigePeriodeRow() As virtualPMdtToelichtingBalansBancairVorderingenMeervoudigVorigePeriodeRow

@@ -3854,6 +3854,18 @@ Partial Public Class DataSetKredietrapportage2012
 
         Private columnBalanceSheetValueReceivables As Global.System.Data.DataColumn
 
+        Private columnInterestRateYearlyReceivablesPercentage As Global.System.Data.DataColumn
+
+        Private columnInterestRateReceivablesIndicator As Global.System.Data.DataColumn
+
+        Private columnNameCounterpartyReceivables As Global.System.Data.DataColumn
+
+        Private columnRedemptionYearlyReceivables As Global.System.Data.DataColumn
+
+        Private columnIndicationSubordinationReceivables As Global.System.Data.DataColumn
+
+        Private columnSecurityReceivables As Global.System.Data.DataColumn
+
         Public Sub New()
             MyBase.New
             Me.TableName = "virtualPMdtToelichtingBalansBancairVorderingenMeervoudig"
@@ -3913,6 +3925,42 @@ Partial Public Class DataSetKredietrapportage2012
             End Get
         End Property
 
+        Public ReadOnly Property InterestRateYearlyReceivablesPercentageColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnInterestRateYearlyReceivablesPercentage
+            End Get
+        End Property
+
+        Public ReadOnly Property InterestRateReceivablesIndicatorColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnInterestRateReceivablesIndicator
+            End Get
+        End Property
+
+        Public ReadOnly Property NameCounterpartyReceivablesColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnNameCounterpartyReceivables
+            End Get
+        End Property
+
+        Public ReadOnly Property RedemptionYearlyReceivablesColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnRedemptionYearlyReceivables
+            End Get
+        End Property
+
+        Public ReadOnly Property IndicationSubordinationReceivablesColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnIndicationSubordinationReceivables
+            End Get
+        End Property
+
+        Public ReadOnly Property SecurityReceivablesColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnSecurityReceivables
+            End Get
+        End Property
+
         <Global.System.ComponentModel.Browsable(false)>  _
         Public ReadOnly Property Count() As Integer
             Get
@@ -3938,9 +3986,9 @@ Partial Public Class DataSetKredietrapportage2012
             Me.Rows.Add(row)
         End Sub
 
-        Public Overloads Function AddvirtualPMdtToelichtingBalansBancairVorderingenMeervoudigRow(ByVal ID As String, ByVal GUID As String, ByVal IsVorigePeriode As Boolean, ByVal IdentificationNumberReceivables As String, ByVal BalanceSheetValueReceivables As String) As virtualPMdtToelichtingBalansBancairVorderingenMeervoudigRow
+        Public Overloads Function AddvirtualPMdtToelichtingBalansBancairVorderingenMeervoudigRow(ByVal ID As String, ByVal GUID As String, ByVal IsVorigePeriode As Boolean, ByVal IdentificationNumberReceivables As String, ByVal BalanceSheetValueReceivables As String, ByVal InterestRateYearlyReceivablesPercentage As String, ByVal InterestRateReceivablesIndicator As Boolean, ByVal NameCounterpartyReceivables As String, ByVal RedemptionYearlyReceivables As String, ByVal IndicationSubordinationReceivables As Boolean, ByVal SecurityReceivables As Boolean) As virtualPMdtToelichtingBalansBancairVorderingenMeervoudigRow
             Dim rowvirtualPMdtToelichtingBalansBancairVorderingenMeervoudigRow As virtualPMdtToelichtingBalansBancairVorderingenMeervoudigRow = CType(Me.NewRow,virtualPMdtToelichtingBalansBancairVorderingenMeervoudigRow)
-            Dim columnValuesArray() As Object = New Object() {ID, GUID, IsVorigePeriode, IdentificationNumberReceivables, BalanceSheetValueReceivables}
+            Dim columnValuesArray() As Object = New Object() {ID, GUID, IsVorigePeriode, IdentificationNumberReceivables, BalanceSheetValueReceivables, InterestRateYearlyReceivablesPercentage, InterestRateReceivablesIndicator, NameCounterpartyReceivables, RedemptionYearlyReceivables, IndicationSubordinationReceivables, SecurityReceivables}
             rowvirtualPMdtToelichtingBalansBancairVorderingenMeervoudigRow.ItemArray = columnValuesArray
             Me.Rows.Add(rowvirtualPMdtToelichtingBalansBancairVorderingenMeervoudigRow)
             Return rowvirtualPMdtToelichtingBalansBancairVorderingenMeervoudigRow
@@ -3962,6 +4010,12 @@ Partial Public Class DataSetKredietrapportage2012
             Me.columnIsVorigePeriode = MyBase.Columns("IsVorigePeriode")
             Me.columnIdentificationNumberReceivables = MyBase.Columns("IdentificationNumberReceivables")
             Me.columnBalanceSheetValueReceivables = MyBase.Columns("BalanceSheetValueReceivables")
+            Me.columnInterestRateYearlyReceivablesPercentage = MyBase.Columns("InterestRateYearlyReceivablesPercentage")
+            Me.columnInterestRateReceivablesIndicator = MyBase.Columns("InterestRateReceivablesIndicator")
+            Me.columnNameCounterpartyReceivables = MyBase.Columns("NameCounterpartyReceivables")
+            Me.columnRedemptionYearlyReceivables = MyBase.Columns("RedemptionYearlyReceivables")
+            Me.columnIndicationSubordinationReceivables = MyBase.Columns("IndicationSubordinationReceivables")
+            Me.columnSecurityReceivables = MyBase.Columns("SecurityReceivables")
         End Sub
 
         Private Sub InitClass()
@@ -3975,7 +4029,22 @@ Partial Public Class DataSetKredietrapportage2012
             MyBase.Columns.Add(Me.columnIdentificationNumberReceivables)
             Me.columnBalanceSheetValueReceivables = New Global.System.Data.DataColumn("BalanceSheetValueReceivables", GetType(String), Nothing, Global.System.Data.MappingType.Element)
             MyBase.Columns.Add(Me.columnBalanceSheetValueReceivables)
+            Me.columnInterestRateYearlyReceivablesPercentage = New Global.System.Data.DataColumn("InterestRateYearlyReceivablesPercentage", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnInterestRateYearlyReceivablesPercentage)
+            Me.columnInterestRateReceivablesIndicator = New Global.System.Data.DataColumn("InterestRateReceivablesIndicator", GetType(Boolean), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnInterestRateReceivablesIndicator)
+            Me.columnNameCounterpartyReceivables = New Global.System.Data.DataColumn("NameCounterpartyReceivables", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnNameCounterpartyReceivables)
+            Me.columnRedemptionYearlyReceivables = New Global.System.Data.DataColumn("RedemptionYearlyReceivables", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnRedemptionYearlyReceivables)
+            Me.columnIndicationSubordinationReceivables = New Global.System.Data.DataColumn("IndicationSubordinationReceivables", GetType(Boolean), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnIndicationSubordinationReceivables)
+            Me.columnSecurityReceivables = New Global.System.Data.DataColumn("SecurityReceivables", GetType(Boolean), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnSecurityReceivables)
             Me.columnIsVorigePeriode.DefaultValue = CType(false,Boolean)
+            Me.columnRedemptionYearlyReceivables.DefaultValue = CType("0",String)
+            Me.columnSecurityReceivables.DefaultValue = CType(false,Boolean)
+            Me.columnIndicationSubordinationReceivables.DefaultValue = CType(false,Boolean)
         End Sub
 
         Public Function NewvirtualPMdtToelichtingBalansBancairVorderingenMeervoudigRow() As virtualPMdtToelichtingBalansBancairVorderingenMeervoudigRow
@@ -5034,13 +5103,31 @@ Partial Public Class DataSetKredietrapportage2012
 
         Private columnDateOfBirth As Global.System.Data.DataColumn
 
+        Private columnDirectorsRegistrationChamberOfCommerce As Global.System.Data.DataColumn
+
         Private columnDirectorType As Global.System.Data.DataColumn
 
         Private columnIsCommissaris As Global.System.Data.DataColumn
 
         Private columnIsVoormaligBestuurderOfCommissaris As Global.System.Data.DataColumn
 
-        Private columnDirectorsRegistrationChamberOfCommerce As Global.System.Data.DataColumn
+        Private columnLoansAdvancesGuaranteesOnBehalfOfDirectorsTypeDirector As Global.System.Data.DataColumn
+
+        Private columnIsLening As Global.System.Data.DataColumn
+
+        Private columnIsVoorschot As Global.System.Data.DataColumn
+
+        Private columnIsGarantie As Global.System.Data.DataColumn
+
+        Private columnLoansAdvancesGuaranteesOnBehalfOfDirectorsOutstandingAmount As Global.System.Data.DataColumn
+
+        Private columnLoansAdvancesGuaranteesOnBehalfOfDirectorsRepayments As Global.System.Data.DataColumn
+
+        Private columnLoansAdvancesGuaranteesOnBehalfOfDirectorsInterestRate As Global.System.Data.DataColumn
+
+        Private columnLoansAdvancesGuaranteesOnBehalfOfDirectorsConditions As Global.System.Data.DataColumn
+
+        Private columnLoansAdvancesGuaranteesOnBehalfOfDirectorsTypeLoanAdvanceGuarantee As Global.System.Data.DataColumn
 
         Public Sub New()
             MyBase.New
@@ -5107,6 +5194,12 @@ Partial Public Class DataSetKredietrapportage2012
             End Get
         End Property
 
+        Public ReadOnly Property DirectorsRegistrationChamberOfCommerceColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnDirectorsRegistrationChamberOfCommerce
+            End Get
+        End Property
+
         Public ReadOnly Property DirectorTypeColumn() As Global.System.Data.DataColumn
             Get
                 Return Me.columnDirectorType
@@ -5125,9 +5218,57 @@ Partial Public Class DataSetKredietrapportage2012
             End Get
         End Property
 
-        Public ReadOnly Property DirectorsRegistrationChamberOfCommerceColumn() As Global.System.Data.DataColumn
+        Public ReadOnly Property LoansAdvancesGuaranteesOnBehalfOfDirectorsTypeDirectorColumn() As Global.System.Data.DataColumn
             Get
-                Return Me.columnDirectorsRegistrationChamberOfCommerce
+                Return Me.columnLoansAdvancesGuaranteesOnBehalfOfDirectorsTypeDirector
+            End Get
+        End Property
+
+        Public ReadOnly Property IsLeningColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnIsLening
+            End Get
+        End Property
+
+        Public ReadOnly Property IsVoorschotColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnIsVoorschot
+            End Get
+        End Property
+
+        Public ReadOnly Property IsGarantieColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnIsGarantie
+            End Get
+        End Property
+
+        Public ReadOnly Property LoansAdvancesGuaranteesOnBehalfOfDirectorsOutstandingAmountColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnLoansAdvancesGuaranteesOnBehalfOfDirectorsOutstandingAmount
+            End Get
+        End Property
+
+        Public ReadOnly Property LoansAdvancesGuaranteesOnBehalfOfDirectorsRepaymentsColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnLoansAdvancesGuaranteesOnBehalfOfDirectorsRepayments
+            End Get
+        End Property
+
+        Public ReadOnly Property LoansAdvancesGuaranteesOnBehalfOfDirectorsInterestRateColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnLoansAdvancesGuaranteesOnBehalfOfDirectorsInterestRate
+            End Get
+        End Property
+
+        Public ReadOnly Property LoansAdvancesGuaranteesOnBehalfOfDirectorsConditionsColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnLoansAdvancesGuaranteesOnBehalfOfDirectorsConditions
+            End Get
+        End Property
+
+        Public ReadOnly Property LoansAdvancesGuaranteesOnBehalfOfDirectorsTypeLoanAdvanceGuaranteeColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnLoansAdvancesGuaranteesOnBehalfOfDirectorsTypeLoanAdvanceGuarantee
             End Get
         End Property
 
@@ -5156,9 +5297,9 @@ Partial Public Class DataSetKredietrapportage2012
             Me.Rows.Add(row)
         End Sub
 
-        Public Overloads Function AddvirtualPMdtOverigeToelichtingenMeervoudigRow(ByVal ID As String, ByVal GUID As String, ByVal IsVorigePeriode As Boolean, ByVal FirstName As String, ByVal FamilyName As String, ByVal DateOfBirth As Date, ByVal DirectorType As String, ByVal IsCommissaris As Boolean, ByVal IsVoormaligBestuurderOfCommissaris As Boolean, ByVal DirectorsRegistrationChamberOfCommerce As String) As virtualPMdtOverigeToelichtingenMeervoudigRow
+        Public Overloads Function AddvirtualPMdtOverigeToelichtingenMeervoudigRow(ByVal ID As String, ByVal GUID As String, ByVal IsVorigePeriode As Boolean, ByVal FirstName As String, ByVal FamilyName As String, ByVal DateOfBirth As Date, ByVal DirectorsRegistrationChamberOfCommerce As String, ByVal DirectorType As String, ByVal IsCommissaris As Boolean, ByVal IsVoormaligBestuurderOfCommissaris As Boolean, ByVal LoansAdvancesGuaranteesOnBehalfOfDirectorsTypeDirector As String, ByVal IsLening As Boolean, ByVal IsVoorschot As Boolean, ByVal IsGarantie As Boolean, ByVal LoansAdvancesGuaranteesOnBehalfOfDirectorsOutstandingAmount As String, ByVal LoansAdvancesGuaranteesOnBehalfOfDirectorsRepayments As String, ByVal LoansAdvancesGuaranteesOnBehalfOfDirectorsInterestRate As String, ByVal LoansAdvancesGuaranteesOnBehalfOfDirectorsConditions As String, ByVal LoansAdvancesGuaranteesOnBehalfOfDirectorsTypeLoanAdvanceGuarantee As String) As virtualPMdtOverigeToelichtingenMeervoudigRow
             Dim rowvirtualPMdtOverigeToelichtingenMeervoudigRow As virtualPMdtOverigeToelichtingenMeervoudigRow = CType(Me.NewRow,virtualPMdtOverigeToelichtingenMeervoudigRow)
-            Dim columnValuesArray() As Object = New Object() {ID, GUID, IsVorigePeriode, FirstName, FamilyName, DateOfBirth, DirectorType, IsCommissaris, IsVoormaligBestuurderOfCommissaris, DirectorsRegistrationChamberOfCommerce}
+            Dim columnValuesArray() As Object = New Object() {ID, GUID, IsVorigePeriode, FirstName, FamilyName, DateOfBirth, DirectorsRegistrationChamberOfCommerce, DirectorType, IsCommissaris, IsVoormaligBestuurderOfCommissaris, LoansAdvancesGuaranteesOnBehalfOfDirectorsTypeDirector, IsLening, IsVoorschot, IsGarantie, LoansAdvancesGuaranteesOnBehalfOfDirectorsOutstandingAmount, LoansAdvancesGuaranteesOnBehalfOfDirectorsRepayments, LoansAdvancesGuaranteesOnBehalfOfDirectorsInterestRate, LoansAdvancesGuaranteesOnBehalfOfDirectorsConditions, LoansAdvancesGuaranteesOnBehalfOfDirectorsTypeLoanAdvanceGuarantee}
             rowvirtualPMdtOverigeToelichtingenMeervoudigRow.ItemArray = columnValuesArray
             Me.Rows.Add(rowvirtualPMdtOverigeToelichtingenMeervoudigRow)
             Return rowvirtualPMdtOverigeToelichtingenMeervoudigRow
@@ -5181,10 +5322,19 @@ Partial Public Class DataSetKredietrapportage2012
             Me.columnFirstName = MyBase.Columns("FirstName")
             Me.columnFamilyName = MyBase.Columns("FamilyName")
             Me.columnDateOfBirth = MyBase.Columns("DateOfBirth")
+            Me.columnDirectorsRegistrationChamberOfCommerce = MyBase.Columns("DirectorsRegistrationChamberOfCommerce")
             Me.columnDirectorType = MyBase.Columns("DirectorType")
             Me.columnIsCommissaris = MyBase.Columns("IsCommissaris")
             Me.columnIsVoormaligBestuurderOfCommissaris = MyBase.Columns("IsVoormaligBestuurderOfCommissaris")
-            Me.columnDirectorsRegistrationChamberOfCommerce = MyBase.Columns("DirectorsRegistrationChamberOfCommerce")
+            Me.columnLoansAdvancesGuaranteesOnBehalfOfDirectorsTypeDirector = MyBase.Columns("LoansAdvancesGuaranteesOnBehalfOfDirectorsTypeDirector")
+            Me.columnIsLening = MyBase.Columns("IsLening")
+            Me.columnIsVoorschot = MyBase.Columns("IsVoorschot")
+            Me.columnIsGarantie = MyBase.Columns("IsGarantie")
+            Me.columnLoansAdvancesGuaranteesOnBehalfOfDirectorsOutstandingAmount = MyBase.Columns("LoansAdvancesGuaranteesOnBehalfOfDirectorsOutstandingAmount")
+            Me.columnLoansAdvancesGuaranteesOnBehalfOfDirectorsRepayments = MyBase.Columns("LoansAdvancesGuaranteesOnBehalfOfDirectorsRepayments")
+            Me.columnLoansAdvancesGuaranteesOnBehalfOfDirectorsInterestRate = MyBase.Columns("LoansAdvancesGuaranteesOnBehalfOfDirectorsInterestRate")
+            Me.columnLoansAdvancesGuaranteesOnBehalfOfDirectorsConditions = MyBase.Columns("LoansAdvancesGuaranteesOnBehalfOfDirectorsConditions")
+            Me.columnLoansAdvancesGuaranteesOnBehalfOfDirectorsTypeLoanAdvanceGuarantee = MyBase.Columns("LoansAdvancesGuaranteesOnBehalfOfDirectorsTypeLoanAdvanceGuarantee")
         End Sub
 
         Private Sub InitClass()
@@ -5200,15 +5350,40 @@ Partial Public Class DataSetKredietrapportage2012
             MyBase.Columns.Add(Me.columnFamilyName)
             Me.columnDateOfBirth = New Global.System.Data.DataColumn("DateOfBirth", GetType(Date), Nothing, Global.System.Data.MappingType.Element)
             MyBase.Columns.Add(Me.columnDateOfBirth)
+            Me.columnDirectorsRegistrationChamberOfCommerce = New Global.System.Data.DataColumn("DirectorsRegistrationChamberOfCommerce", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnDirectorsRegistrationChamberOfCommerce)
             Me.columnDirectorType = New Global.System.Data.DataColumn("DirectorType", GetType(String), Nothing, Global.System.Data.MappingType.Element)
             MyBase.Columns.Add(Me.columnDirectorType)
             Me.columnIsCommissaris = New Global.System.Data.DataColumn("IsCommissaris", GetType(Boolean), Nothing, Global.System.Data.MappingType.Element)
             MyBase.Columns.Add(Me.columnIsCommissaris)
             Me.columnIsVoormaligBestuurderOfCommissaris = New Global.System.Data.DataColumn("IsVoormaligBestuurderOfCommissaris", GetType(Boolean), Nothing, Global.System.Data.MappingType.Element)
             MyBase.Columns.Add(Me.columnIsVoormaligBestuurderOfCommissaris)
-            Me.columnDirectorsRegistrationChamberOfCommerce = New Global.System.Data.DataColumn("DirectorsRegistrationChamberOfCommerce", GetType(String), Nothing, Global.System.Data.MappingType.Element)
-            MyBase.Columns.Add(Me.columnDirectorsRegistrationChamberOfCommerce)
+            Me.columnLoansAdvancesGuaranteesOnBehalfOfDirectorsTypeDirector = New Global.System.Data.DataColumn("LoansAdvancesGuaranteesOnBehalfOfDirectorsTypeDirector", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnLoansAdvancesGuaranteesOnBehalfOfDirectorsTypeDirector)
+            Me.columnIsLening = New Global.System.Data.DataColumn("IsLening", GetType(Boolean), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnIsLening)
+            Me.columnIsVoorschot = New Global.System.Data.DataColumn("IsVoorschot", GetType(Boolean), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnIsVoorschot)
+            Me.columnIsGarantie = New Global.System.Data.DataColumn("IsGarantie", GetType(Boolean), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnIsGarantie)
+            Me.columnLoansAdvancesGuaranteesOnBehalfOfDirectorsOutstandingAmount = New Global.System.Data.DataColumn("LoansAdvancesGuaranteesOnBehalfOfDirectorsOutstandingAmount", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnLoansAdvancesGuaranteesOnBehalfOfDirectorsOutstandingAmount)
+            Me.columnLoansAdvancesGuaranteesOnBehalfOfDirectorsRepayments = New Global.System.Data.DataColumn("LoansAdvancesGuaranteesOnBehalfOfDirectorsRepayments", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnLoansAdvancesGuaranteesOnBehalfOfDirectorsRepayments)
+            Me.columnLoansAdvancesGuaranteesOnBehalfOfDirectorsInterestRate = New Global.System.Data.DataColumn("LoansAdvancesGuaranteesOnBehalfOfDirectorsInterestRate", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnLoansAdvancesGuaranteesOnBehalfOfDirectorsInterestRate)
+            Me.columnLoansAdvancesGuaranteesOnBehalfOfDirectorsConditions = New Global.System.Data.DataColumn("LoansAdvancesGuaranteesOnBehalfOfDirectorsConditions", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnLoansAdvancesGuaranteesOnBehalfOfDirectorsConditions)
+            Me.columnLoansAdvancesGuaranteesOnBehalfOfDirectorsTypeLoanAdvanceGuarantee = New Global.System.Data.DataColumn("LoansAdvancesGuaranteesOnBehalfOfDirectorsTypeLoanAdvanceGuarantee", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnLoansAdvancesGuaranteesOnBehalfOfDirectorsTypeLoanAdvanceGuarantee)
             Me.columnIsVorigePeriode.DefaultValue = CType(false,Boolean)
+            Me.columnIsCommissaris.DefaultValue = CType(false,Boolean)
+            Me.columnIsVoormaligBestuurderOfCommissaris.DefaultValue = CType(false,Boolean)
+            Me.columnIsLening.DefaultValue = CType(false,Boolean)
+            Me.columnIsVoorschot.DefaultValue = CType(false,Boolean)
+            Me.columnIsGarantie.DefaultValue = CType(false,Boolean)
+            Me.columnLoansAdvancesGuaranteesOnBehalfOfDirectorsOutstandingAmount.DefaultValue = CType("0",String)
+            Me.columnLoansAdvancesGuaranteesOnBehalfOfDirectorsRepayments.DefaultValue = CType("0",String)
         End Sub
 
         Public Function NewvirtualPMdtOverigeToelichtingenMeervoudigRow() As virtualPMdtOverigeToelichtingenMeervoudigRow

@@ -3657,6 +3657,18 @@ Partial Public Class DataSetKredietrapportage2013
 
         Private columnBalanceSheetValueReceivables As Global.System.Data.DataColumn
 
+        Private columnInterestRateYearlyReceivablesPercentage As Global.System.Data.DataColumn
+
+        Private columnInterestRateReceivablesIndicator As Global.System.Data.DataColumn
+
+        Private columnNameCounterpartyReceivables As Global.System.Data.DataColumn
+
+        Private columnRedemptionYearlyReceivables As Global.System.Data.DataColumn
+
+        Private columnSubordinationReceivablesIndicator As Global.System.Data.DataColumn
+
+        Private columnSecurityReceivables As Global.System.Data.DataColumn
+
         Public Sub New()
             MyBase.New
             Me.TableName = "virtualPMdtToelichtingBalansBancairVorderingenMeervoudig"
@@ -3716,6 +3728,42 @@ Partial Public Class DataSetKredietrapportage2013
             End Get
         End Property
 
+        Public ReadOnly Property InterestRateYearlyReceivablesPercentageColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnInterestRateYearlyReceivablesPercentage
+            End Get
+        End Property
+
+        Public ReadOnly Property InterestRateReceivablesIndicatorColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnInterestRateReceivablesIndicator
+            End Get
+        End Property
+
+        Public ReadOnly Property NameCounterpartyReceivablesColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnNameCounterpartyReceivables
+            End Get
+        End Property
+
+        Public ReadOnly Property RedemptionYearlyReceivablesColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnRedemptionYearlyReceivables
+            End Get
+        End Property
+
+        Public ReadOnly Property SubordinationReceivablesIndicatorColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnSubordinationReceivablesIndicator
+            End Get
+        End Property
+
+        Public ReadOnly Property SecurityReceivablesColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnSecurityReceivables
+            End Get
+        End Property
+
         <Global.System.ComponentModel.Browsable(false)>  _
         Public ReadOnly Property Count() As Integer
             Get
@@ -3741,9 +3789,9 @@ Partial Public Class DataSetKredietrapportage2013
             Me.Rows.Add(row)
         End Sub
 
-        Public Overloads Function AddvirtualPMdtToelichtingBalansBancairVorderingenMeervoudigRow(ByVal ID As String, ByVal GUID As String, ByVal IsVorigePeriode As Boolean, ByVal IdentificationNumberReceivables As String, ByVal BalanceSheetValueReceivables As String) As virtualPMdtToelichtingBalansBancairVorderingenMeervoudigRow
+        Public Overloads Function AddvirtualPMdtToelichtingBalansBancairVorderingenMeervoudigRow(ByVal ID As String, ByVal GUID As String, ByVal IsVorigePeriode As Boolean, ByVal IdentificationNumberReceivables As String, ByVal BalanceSheetValueReceivables As String, ByVal InterestRateYearlyReceivablesPercentage As String, ByVal InterestRateReceivablesIndicator As Boolean, ByVal NameCounterpartyReceivables As String, ByVal RedemptionYearlyReceivables As String, ByVal SubordinationReceivablesIndicator As Boolean, ByVal SecurityReceivables As Boolean) As virtualPMdtToelichtingBalansBancairVorderingenMeervoudigRow
             Dim rowvirtualPMdtToelichtingBalansBancairVorderingenMeervoudigRow As virtualPMdtToelichtingBalansBancairVorderingenMeervoudigRow = CType(Me.NewRow,virtualPMdtToelichtingBalansBancairVorderingenMeervoudigRow)
-            Dim columnValuesArray() As Object = New Object() {ID, GUID, IsVorigePeriode, IdentificationNumberReceivables, BalanceSheetValueReceivables}
+            Dim columnValuesArray() As Object = New Object() {ID, GUID, IsVorigePeriode, IdentificationNumberReceivables, BalanceSheetValueReceivables, InterestRateYearlyReceivablesPercentage, InterestRateReceivablesIndicator, NameCounterpartyReceivables, RedemptionYearlyReceivables, SubordinationReceivablesIndicator, SecurityReceivables}
             rowvirtualPMdtToelichtingBalansBancairVorderingenMeervoudigRow.ItemArray = columnValuesArray
             Me.Rows.Add(rowvirtualPMdtToelichtingBalansBancairVorderingenMeervoudigRow)
             Return rowvirtualPMdtToelichtingBalansBancairVorderingenMeervoudigRow
@@ -3765,6 +3813,12 @@ Partial Public Class DataSetKredietrapportage2013
             Me.columnIsVorigePeriode = MyBase.Columns("IsVorigePeriode")
             Me.columnIdentificationNumberReceivables = MyBase.Columns("IdentificationNumberReceivables")
             Me.columnBalanceSheetValueReceivables = MyBase.Columns("BalanceSheetValueReceivables")
+            Me.columnInterestRateYearlyReceivablesPercentage = MyBase.Columns("InterestRateYearlyReceivablesPercentage")
+            Me.columnInterestRateReceivablesIndicator = MyBase.Columns("InterestRateReceivablesIndicator")
+            Me.columnNameCounterpartyReceivables = MyBase.Columns("NameCounterpartyReceivables")
+            Me.columnRedemptionYearlyReceivables = MyBase.Columns("RedemptionYearlyReceivables")
+            Me.columnSubordinationReceivablesIndicator = MyBase.Columns("SubordinationReceivablesIndicator")
+            Me.columnSecurityReceivables = MyBase.Columns("SecurityReceivables")
         End Sub
 
         Private Sub InitClass()
@@ -3778,7 +3832,22 @@ Partial Public Class DataSetKredietrapportage2013
             MyBase.Columns.Add(Me.columnIdentificationNumberReceivables)
             Me.columnBalanceSheetValueReceivables = New Global.System.Data.DataColumn("BalanceSheetValueReceivables", GetType(String), Nothing, Global.System.Data.MappingType.Element)
             MyBase.Columns.Add(Me.columnBalanceSheetValueReceivables)
+            Me.columnInterestRateYearlyReceivablesPercentage = New Global.System.Data.DataColumn("InterestRateYearlyReceivablesPercentage", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnInterestRateYearlyReceivablesPercentage)
+            Me.columnInterestRateReceivablesIndicator = New Global.System.Data.DataColumn("InterestRateReceivablesIndicator", GetType(Boolean), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnInterestRateReceivablesIndicator)
+            Me.columnNameCounterpartyReceivables = New Global.System.Data.DataColumn("NameCounterpartyReceivables", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnNameCounterpartyReceivables)
+            Me.columnRedemptionYearlyReceivables = New Global.System.Data.DataColumn("RedemptionYearlyReceivables", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnRedemptionYearlyReceivables)
+            Me.columnSubordinationReceivablesIndicator = New Global.System.Data.DataColumn("SubordinationReceivablesIndicator", GetType(Boolean), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnSubordinationReceivablesIndicator)
+            Me.columnSecurityReceivables = New Global.System.Data.DataColumn("SecurityReceivables", GetType(Boolean), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnSecurityReceivables)
             Me.columnIsVorigePeriode.DefaultValue = CType(false,Boolean)
+            Me.columnRedemptionYearlyReceivables.DefaultValue = CType("0",String)
+            Me.columnSubordinationReceivablesIndicator.DefaultValue = CType(false,Boolean)
+            Me.columnSecurityReceivables.DefaultValue = CType(false,Boolean)
         End Sub
 
         Public Function NewvirtualPMdtToelichtingBalansBancairVorderingenMeervoudigRow() As virtualPMdtToelichtingBalansBancairVorderingenMeervoudigRow
@@ -3899,6 +3968,8 @@ Partial Public Class DataSetKredietrapportage2013
 
         Private columnAdditionalCreditLimit As Global.System.Data.DataColumn
 
+        Private columnFamilyFriendsSubordinatedLoansIndicator As Global.System.Data.DataColumn
+
         Public Sub New()
             MyBase.New
             Me.TableName = "virtualPMdtToelichtingBalansBancairVerplichtingenMeervoudig"
@@ -4018,6 +4089,12 @@ Partial Public Class DataSetKredietrapportage2013
             End Get
         End Property
 
+        Public ReadOnly Property FamilyFriendsSubordinatedLoansIndicatorColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnFamilyFriendsSubordinatedLoansIndicator
+            End Get
+        End Property
+
         <Global.System.ComponentModel.Browsable(false)>  _
         Public ReadOnly Property Count() As Integer
             Get
@@ -4043,9 +4120,9 @@ Partial Public Class DataSetKredietrapportage2013
             Me.Rows.Add(row)
         End Sub
 
-        Public Overloads Function AddvirtualPMdtToelichtingBalansBancairVerplichtingenMeervoudigRow(ByVal ID As String, ByVal GUID As String, ByVal IsVorigePeriode As Boolean, ByVal IdentificationNumberPayables As String, ByVal BalanceSheetValuePayables As String, ByVal NameCounterpartyPayables As String, ByVal RedemptionYearlyPayables As String, ByVal InterestRatePayablesIndicator As Boolean, ByVal InterestRateYearlyPayablesPercentage As String, ByVal SecurityPayables As Boolean, ByVal CapitalSumBorrowingArrangements As String, ByVal FixedMaturityPayablesIndicator As Boolean, ByVal OriginalMaturityInMonthsBorrowingArrangements As String, ByVal NominalCreditLimit As String, ByVal AdditionalCreditLimit As String) As virtualPMdtToelichtingBalansBancairVerplichtingenMeervoudigRow
+        Public Overloads Function AddvirtualPMdtToelichtingBalansBancairVerplichtingenMeervoudigRow(ByVal ID As String, ByVal GUID As String, ByVal IsVorigePeriode As Boolean, ByVal IdentificationNumberPayables As String, ByVal BalanceSheetValuePayables As String, ByVal NameCounterpartyPayables As String, ByVal RedemptionYearlyPayables As String, ByVal InterestRatePayablesIndicator As Boolean, ByVal InterestRateYearlyPayablesPercentage As String, ByVal SecurityPayables As Boolean, ByVal CapitalSumBorrowingArrangements As String, ByVal FixedMaturityPayablesIndicator As Boolean, ByVal OriginalMaturityInMonthsBorrowingArrangements As String, ByVal NominalCreditLimit As String, ByVal AdditionalCreditLimit As String, ByVal FamilyFriendsSubordinatedLoansIndicator As Boolean) As virtualPMdtToelichtingBalansBancairVerplichtingenMeervoudigRow
             Dim rowvirtualPMdtToelichtingBalansBancairVerplichtingenMeervoudigRow As virtualPMdtToelichtingBalansBancairVerplichtingenMeervoudigRow = CType(Me.NewRow,virtualPMdtToelichtingBalansBancairVerplichtingenMeervoudigRow)
-            Dim columnValuesArray() As Object = New Object() {ID, GUID, IsVorigePeriode, IdentificationNumberPayables, BalanceSheetValuePayables, NameCounterpartyPayables, RedemptionYearlyPayables, InterestRatePayablesIndicator, InterestRateYearlyPayablesPercentage, SecurityPayables, CapitalSumBorrowingArrangements, FixedMaturityPayablesIndicator, OriginalMaturityInMonthsBorrowingArrangements, NominalCreditLimit, AdditionalCreditLimit}
+            Dim columnValuesArray() As Object = New Object() {ID, GUID, IsVorigePeriode, IdentificationNumberPayables, BalanceSheetValuePayables, NameCounterpartyPayables, RedemptionYearlyPayables, InterestRatePayablesIndicator, InterestRateYearlyPayablesPercentage, SecurityPayables, CapitalSumBorrowingArrangements, FixedMaturityPayablesIndicator, OriginalMaturityInMonthsBorrowingArrangements, NominalCreditLimit, AdditionalCreditLimit, FamilyFriendsSubordinatedLoansIndicator}
             rowvirtualPMdtToelichtingBalansBancairVerplichtingenMeervoudigRow.ItemArray = columnValuesArray
             Me.Rows.Add(rowvirtualPMdtToelichtingBalansBancairVerplichtingenMeervoudigRow)
             Return rowvirtualPMdtToelichtingBalansBancairVerplichtingenMeervoudigRow
@@ -4077,6 +4154,7 @@ Partial Public Class DataSetKredietrapportage2013
             Me.columnOriginalMaturityInMonthsBorrowingArrangements = MyBase.Columns("OriginalMaturityInMonthsBorrowingArrangements")
             Me.columnNominalCreditLimit = MyBase.Columns("NominalCreditLimit")
             Me.columnAdditionalCreditLimit = MyBase.Columns("AdditionalCreditLimit")
+            Me.columnFamilyFriendsSubordinatedLoansIndicator = MyBase.Columns("FamilyFriendsSubordinatedLoansIndicator")
         End Sub
 
         Private Sub InitClass()
@@ -4110,6 +4188,8 @@ Partial Public Class DataSetKredietrapportage2013
             MyBase.Columns.Add(Me.columnNominalCreditLimit)
             Me.columnAdditionalCreditLimit = New Global.System.Data.DataColumn("AdditionalCreditLimit", GetType(String), Nothing, Global.System.Data.MappingType.Element)
             MyBase.Columns.Add(Me.columnAdditionalCreditLimit)
+            Me.columnFamilyFriendsSubordinatedLoansIndicator = New Global.System.Data.DataColumn("FamilyFriendsSubordinatedLoansIndicator", GetType(Boolean), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnFamilyFriendsSubordinatedLoansIndicator)
             Me.columnIsVorigePeriode.DefaultValue = CType(false,Boolean)
             Me.columnBalanceSheetValuePayables.DefaultValue = CType("0",String)
             Me.columnRedemptionYearlyPayables.DefaultValue = CType("0",String)
@@ -4121,6 +4201,7 @@ Partial Public Class DataSetKredietrapportage2013
             Me.columnOriginalMaturityInMonthsBorrowingArrangements.DefaultValue = CType("0",String)
             Me.columnNominalCreditLimit.DefaultValue = CType("0",String)
             Me.columnAdditionalCreditLimit.DefaultValue = CType("0",String)
+            Me.columnFamilyFriendsSubordinatedLoansIndicator.DefaultValue = CType(false,Boolean)
         End Sub
 
         Public Function NewvirtualPMdtToelichtingBalansBancairVerplichtingenMeervoudigRow() As virtualPMdtToelichtingBalansBancairVerplichtingenMeervoudigRow
@@ -5086,10 +5167,6 @@ Partial Public Class DataSetKredietrapportage2013
 
         Private columnFamilyName As Global.System.Data.DataColumn
 
-        Private columnIsCommissaris As Global.System.Data.DataColumn
-
-        Private columnIsVoormaligBestuurderOfCommissaris As Global.System.Data.DataColumn
-
         Private columnFirstName As Global.System.Data.DataColumn
 
         Private columnDateOfBirth As Global.System.Data.DataColumn
@@ -5097,6 +5174,28 @@ Partial Public Class DataSetKredietrapportage2013
         Private columnManagingSupervisoryDirectorsRegistrationChamberOfCommerce As Global.System.Data.DataColumn
 
         Private columnDirectorType As Global.System.Data.DataColumn
+
+        Private columnIsCommissaris As Global.System.Data.DataColumn
+
+        Private columnIsVoormaligBestuurderOfCommissaris As Global.System.Data.DataColumn
+
+        Private columnLoansAdvancesGuaranteesOnBehalfOfDirectorsTypeDirector As Global.System.Data.DataColumn
+
+        Private columnIsLening As Global.System.Data.DataColumn
+
+        Private columnIsVoorschot As Global.System.Data.DataColumn
+
+        Private columnIsGarantie As Global.System.Data.DataColumn
+
+        Private columnLoansAdvancesGuaranteesOnBehalfOfDirectorsOutstandingAmount As Global.System.Data.DataColumn
+
+        Private columnLoansAdvancesGuaranteesOnBehalfOfDirectorsRepayments As Global.System.Data.DataColumn
+
+        Private columnLoansAdvancesGuaranteesOnBehalfOfDirectorsInterestRate As Global.System.Data.DataColumn
+
+        Private columnLoansAdvancesGuaranteesOnBehalfOfDirectorsConditions As Global.System.Data.DataColumn
+
+        Private columnLoansAdvancesGuaranteesOnBehalfOfDirectorsTypeLoanAdvanceGuarantee As Global.System.Data.DataColumn
 
         Public Sub New()
             MyBase.New
@@ -5151,18 +5250,6 @@ Partial Public Class DataSetKredietrapportage2013
             End Get
         End Property
 
-        Public ReadOnly Property IsCommissarisColumn() As Global.System.Data.DataColumn
-            Get
-                Return Me.columnIsCommissaris
-            End Get
-        End Property
-
-        Public ReadOnly Property IsVoormaligBestuurderOfCommissarisColumn() As Global.System.Data.DataColumn
-            Get
-                Return Me.columnIsVoormaligBestuurderOfCommissaris
-            End Get
-        End Property
-
         Public ReadOnly Property FirstNameColumn() As Global.System.Data.DataColumn
             Get
                 Return Me.columnFirstName
@@ -5184,6 +5271,72 @@ Partial Public Class DataSetKredietrapportage2013
         Public ReadOnly Property DirectorTypeColumn() As Global.System.Data.DataColumn
             Get
                 Return Me.columnDirectorType
+            End Get
+        End Property
+
+        Public ReadOnly Property IsCommissarisColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnIsCommissaris
+            End Get
+        End Property
+
+        Public ReadOnly Property IsVoormaligBestuurderOfCommissarisColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnIsVoormaligBestuurderOfCommissaris
+            End Get
+        End Property
+
+        Public ReadOnly Property LoansAdvancesGuaranteesOnBehalfOfDirectorsTypeDirectorColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnLoansAdvancesGuaranteesOnBehalfOfDirectorsTypeDirector
+            End Get
+        End Property
+
+        Public ReadOnly Property IsLeningColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnIsLening
+            End Get
+        End Property
+
+        Public ReadOnly Property IsVoorschotColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnIsVoorschot
+            End Get
+        End Property
+
+        Public ReadOnly Property IsGarantieColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnIsGarantie
+            End Get
+        End Property
+
+        Public ReadOnly Property LoansAdvancesGuaranteesOnBehalfOfDirectorsOutstandingAmountColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnLoansAdvancesGuaranteesOnBehalfOfDirectorsOutstandingAmount
+            End Get
+        End Property
+
+        Public ReadOnly Property LoansAdvancesGuaranteesOnBehalfOfDirectorsRepaymentsColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnLoansAdvancesGuaranteesOnBehalfOfDirectorsRepayments
+            End Get
+        End Property
+
+        Public ReadOnly Property LoansAdvancesGuaranteesOnBehalfOfDirectorsInterestRateColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnLoansAdvancesGuaranteesOnBehalfOfDirectorsInterestRate
+            End Get
+        End Property
+
+        Public ReadOnly Property LoansAdvancesGuaranteesOnBehalfOfDirectorsConditionsColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnLoansAdvancesGuaranteesOnBehalfOfDirectorsConditions
+            End Get
+        End Property
+
+        Public ReadOnly Property LoansAdvancesGuaranteesOnBehalfOfDirectorsTypeLoanAdvanceGuaranteeColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnLoansAdvancesGuaranteesOnBehalfOfDirectorsTypeLoanAdvanceGuarantee
             End Get
         End Property
 
@@ -5212,9 +5365,9 @@ Partial Public Class DataSetKredietrapportage2013
             Me.Rows.Add(row)
         End Sub
 
-        Public Overloads Function AddvirtualPMdtOverigeToelichtingenMeervoudigRow(ByVal ID As String, ByVal GUID As String, ByVal IsVorigePeriode As Boolean, ByVal FamilyName As String, ByVal IsCommissaris As Boolean, ByVal IsVoormaligBestuurderOfCommissaris As Boolean, ByVal FirstName As String, ByVal DateOfBirth As Date, ByVal ManagingSupervisoryDirectorsRegistrationChamberOfCommerce As String, ByVal DirectorType As String) As virtualPMdtOverigeToelichtingenMeervoudigRow
+        Public Overloads Function AddvirtualPMdtOverigeToelichtingenMeervoudigRow(ByVal ID As String, ByVal GUID As String, ByVal IsVorigePeriode As Boolean, ByVal FamilyName As String, ByVal FirstName As String, ByVal DateOfBirth As Date, ByVal ManagingSupervisoryDirectorsRegistrationChamberOfCommerce As String, ByVal DirectorType As String, ByVal IsCommissaris As Boolean, ByVal IsVoormaligBestuurderOfCommissaris As Boolean, ByVal LoansAdvancesGuaranteesOnBehalfOfDirectorsTypeDirector As String, ByVal IsLening As Boolean, ByVal IsVoorschot As Boolean, ByVal IsGarantie As Boolean, ByVal LoansAdvancesGuaranteesOnBehalfOfDirectorsOutstandingAmount As String, ByVal LoansAdvancesGuaranteesOnBehalfOfDirectorsRepayments As String, ByVal LoansAdvancesGuaranteesOnBehalfOfDirectorsInterestRate As String, ByVal LoansAdvancesGuaranteesOnBehalfOfDirectorsConditions As String, ByVal LoansAdvancesGuaranteesOnBehalfOfDirectorsTypeLoanAdvanceGuarantee As String) As virtualPMdtOverigeToelichtingenMeervoudigRow
             Dim rowvirtualPMdtOverigeToelichtingenMeervoudigRow As virtualPMdtOverigeToelichtingenMeervoudigRow = CType(Me.NewRow,virtualPMdtOverigeToelichtingenMeervoudigRow)
-            Dim columnValuesArray() As Object = New Object() {ID, GUID, IsVorigePeriode, FamilyName, IsCommissaris, IsVoormaligBestuurderOfCommissaris, FirstName, DateOfBirth, ManagingSupervisoryDirectorsRegistrationChamberOfCommerce, DirectorType}
+            Dim columnValuesArray() As Object = New Object() {ID, GUID, IsVorigePeriode, FamilyName, FirstName, DateOfBirth, ManagingSupervisoryDirectorsRegistrationChamberOfCommerce, DirectorType, IsCommissaris, IsVoormaligBestuurderOfCommissaris, LoansAdvancesGuaranteesOnBehalfOfDirectorsTypeDirector, IsLening, IsVoorschot, IsGarantie, LoansAdvancesGuaranteesOnBehalfOfDirectorsOutstandingAmount, LoansAdvancesGuaranteesOnBehalfOfDirectorsRepayments, LoansAdvancesGuaranteesOnBehalfOfDirectorsInterestRate, LoansAdvancesGuaranteesOnBehalfOfDirectorsConditions, LoansAdvancesGuaranteesOnBehalfOfDirectorsTypeLoanAdvanceGuarantee}
             rowvirtualPMdtOverigeToelichtingenMeervoudigRow.ItemArray = columnValuesArray
             Me.Rows.Add(rowvirtualPMdtOverigeToelichtingenMeervoudigRow)
             Return rowvirtualPMdtOverigeToelichtingenMeervoudigRow
@@ -5235,12 +5388,21 @@ Partial Public Class DataSetKredietrapportage2013
             Me.columnGUID = MyBase.Columns("GUID")
             Me.columnIsVorigePeriode = MyBase.Columns("IsVorigePeriode")
             Me.columnFamilyName = MyBase.Columns("FamilyName")
-            Me.columnIsCommissaris = MyBase.Columns("IsCommissaris")
-            Me.columnIsVoormaligBestuurderOfCommissaris = MyBase.Columns("IsVoormaligBestuurderOfCommissaris")
             Me.columnFirstName = MyBase.Columns("FirstName")
             Me.columnDateOfBirth = MyBase.Columns("DateOfBirth")
             Me.columnManagingSupervisoryDirectorsRegistrationChamberOfCommerce = MyBase.Columns("ManagingSupervisoryDirectorsRegistrationChamberOfCommerce")
             Me.columnDirectorType = MyBase.Columns("DirectorType")
+            Me.columnIsCommissaris = MyBase.Columns("IsCommissaris")
+            Me.columnIsVoormaligBestuurderOfCommissaris = MyBase.Columns("IsVoormaligBestuurderOfCommissaris")
+            Me.columnLoansAdvancesGuaranteesOnBehalfOfDirectorsTypeDirector = MyBase.Columns("LoansAdvancesGuaranteesOnBehalfOfDirectorsTypeDirector")
+            Me.columnIsLening = MyBase.Columns("IsLening")
+            Me.columnIsVoorschot = MyBase.Columns("IsVoorschot")
+            Me.columnIsGarantie = MyBase.Columns("IsGarantie")
+            Me.columnLoansAdvancesGuaranteesOnBehalfOfDirectorsOutstandingAmount = MyBase.Columns("LoansAdvancesGuaranteesOnBehalfOfDirectorsOutstandingAmount")
+            Me.columnLoansAdvancesGuaranteesOnBehalfOfDirectorsRepayments = MyBase.Columns("LoansAdvancesGuaranteesOnBehalfOfDirectorsRepayments")
+            Me.columnLoansAdvancesGuaranteesOnBehalfOfDirectorsInterestRate = MyBase.Columns("LoansAdvancesGuaranteesOnBehalfOfDirectorsInterestRate")
+            Me.columnLoansAdvancesGuaranteesOnBehalfOfDirectorsConditions = MyBase.Columns("LoansAdvancesGuaranteesOnBehalfOfDirectorsConditions")
+            Me.columnLoansAdvancesGuaranteesOnBehalfOfDirectorsTypeLoanAdvanceGuarantee = MyBase.Columns("LoansAdvancesGuaranteesOnBehalfOfDirectorsTypeLoanAdvanceGuarantee")
         End Sub
 
         Private Sub InitClass()
@@ -5252,10 +5414,6 @@ Partial Public Class DataSetKredietrapportage2013
             MyBase.Columns.Add(Me.columnIsVorigePeriode)
             Me.columnFamilyName = New Global.System.Data.DataColumn("FamilyName", GetType(String), Nothing, Global.System.Data.MappingType.Element)
             MyBase.Columns.Add(Me.columnFamilyName)
-            Me.columnIsCommissaris = New Global.System.Data.DataColumn("IsCommissaris", GetType(Boolean), Nothing, Global.System.Data.MappingType.Element)
-            MyBase.Columns.Add(Me.columnIsCommissaris)
-            Me.columnIsVoormaligBestuurderOfCommissaris = New Global.System.Data.DataColumn("IsVoormaligBestuurderOfCommissaris", GetType(Boolean), Nothing, Global.System.Data.MappingType.Element)
-            MyBase.Columns.Add(Me.columnIsVoormaligBestuurderOfCommissaris)
             Me.columnFirstName = New Global.System.Data.DataColumn("FirstName", GetType(String), Nothing, Global.System.Data.MappingType.Element)
             MyBase.Columns.Add(Me.columnFirstName)
             Me.columnDateOfBirth = New Global.System.Data.DataColumn("DateOfBirth", GetType(Date), Nothing, Global.System.Data.MappingType.Element)
@@ -5264,7 +5422,34 @@ Partial Public Class DataSetKredietrapportage2013
             MyBase.Columns.Add(Me.columnManagingSupervisoryDirectorsRegistrationChamberOfCommerce)
             Me.columnDirectorType = New Global.System.Data.DataColumn("DirectorType", GetType(String), Nothing, Global.System.Data.MappingType.Element)
             MyBase.Columns.Add(Me.columnDirectorType)
+            Me.columnIsCommissaris = New Global.System.Data.DataColumn("IsCommissaris", GetType(Boolean), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnIsCommissaris)
+            Me.columnIsVoormaligBestuurderOfCommissaris = New Global.System.Data.DataColumn("IsVoormaligBestuurderOfCommissaris", GetType(Boolean), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnIsVoormaligBestuurderOfCommissaris)
+            Me.columnLoansAdvancesGuaranteesOnBehalfOfDirectorsTypeDirector = New Global.System.Data.DataColumn("LoansAdvancesGuaranteesOnBehalfOfDirectorsTypeDirector", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnLoansAdvancesGuaranteesOnBehalfOfDirectorsTypeDirector)
+            Me.columnIsLening = New Global.System.Data.DataColumn("IsLening", GetType(Boolean), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnIsLening)
+            Me.columnIsVoorschot = New Global.System.Data.DataColumn("IsVoorschot", GetType(Boolean), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnIsVoorschot)
+            Me.columnIsGarantie = New Global.System.Data.DataColumn("IsGarantie", GetType(Boolean), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnIsGarantie)
+            Me.columnLoansAdvancesGuaranteesOnBehalfOfDirectorsOutstandingAmount = New Global.System.Data.DataColumn("LoansAdvancesGuaranteesOnBehalfOfDirectorsOutstandingAmount", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnLoansAdvancesGuaranteesOnBehalfOfDirectorsOutstandingAmount)
+            Me.columnLoansAdvancesGuaranteesOnBehalfOfDirectorsRepayments = New Global.System.Data.DataColumn("LoansAdvancesGuaranteesOnBehalfOfDirectorsRepayments", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnLoansAdvancesGuaranteesOnBehalfOfDirectorsRepayments)
+            Me.columnLoansAdvancesGuaranteesOnBehalfOfDirectorsInterestRate = New Global.System.Data.DataColumn("LoansAdvancesGuaranteesOnBehalfOfDirectorsInterestRate", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnLoansAdvancesGuaranteesOnBehalfOfDirectorsInterestRate)
+            Me.columnLoansAdvancesGuaranteesOnBehalfOfDirectorsConditions = New Global.System.Data.DataColumn("LoansAdvancesGuaranteesOnBehalfOfDirectorsConditions", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnLoansAdvancesGuaranteesOnBehalfOfDirectorsConditions)
+            Me.columnLoansAdvancesGuaranteesOnBehalfOfDirectorsTypeLoanAdvanceGuarantee = New Global.System.Data.DataColumn("LoansAdvancesGuaranteesOnBehalfOfDirectorsTypeLoanAdvanceGuarantee", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnLoansAdvancesGuaranteesOnBehalfOfDirectorsTypeLoanAdvanceGuarantee)
             Me.columnIsVorigePeriode.DefaultValue = CType(false,Boolean)
+            Me.columnIsLening.DefaultValue = CType(false,Boolean)
+            Me.columnIsVoorschot.DefaultValue = CType(false,Boolean)
+            Me.columnIsGarantie.DefaultValue = CType(false,Boolean)
+            Me.columnLoansAdvancesGuaranteesOnBehalfOfDirectorsOutstandingAmount.DefaultValue = CType("0",String)
+            Me.columnLoansAdvancesGuaranteesOnBehalfOfDirectorsRepayments.DefaultValue = CType("0",String)
         End Sub
 
         Public Function NewvirtualPMdtOverigeToelichtingenMeervoudigRow() As virtualPMdtOverigeToelichtingenMeervoudigRow

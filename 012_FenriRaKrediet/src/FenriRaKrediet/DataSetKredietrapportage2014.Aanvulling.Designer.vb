@@ -3796,6 +3796,14 @@ Partial Public Class DataSetKredietrapportage2014
 
         Private columnInterestRateReceivablesIndicator As Global.System.Data.DataColumn
 
+        Private columnNameCounterpartyReceivables As Global.System.Data.DataColumn
+
+        Private columnRedemptionYearlyReceivables As Global.System.Data.DataColumn
+
+        Private columnSubordinationReceivablesIndicator As Global.System.Data.DataColumn
+
+        Private columnSecurityReceivables As Global.System.Data.DataColumn
+
         Public Sub New()
             MyBase.New
             Me.TableName = "virtualPMdtToelichtingBalansBancairVorderingenMeervoudig"
@@ -3867,6 +3875,30 @@ Partial Public Class DataSetKredietrapportage2014
             End Get
         End Property
 
+        Public ReadOnly Property NameCounterpartyReceivablesColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnNameCounterpartyReceivables
+            End Get
+        End Property
+
+        Public ReadOnly Property RedemptionYearlyReceivablesColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnRedemptionYearlyReceivables
+            End Get
+        End Property
+
+        Public ReadOnly Property SubordinationReceivablesIndicatorColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnSubordinationReceivablesIndicator
+            End Get
+        End Property
+
+        Public ReadOnly Property SecurityReceivablesColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnSecurityReceivables
+            End Get
+        End Property
+
         <Global.System.ComponentModel.Browsable(false)>  _
         Public ReadOnly Property Count() As Integer
             Get
@@ -3892,9 +3924,9 @@ Partial Public Class DataSetKredietrapportage2014
             Me.Rows.Add(row)
         End Sub
 
-        Public Overloads Function AddvirtualPMdtToelichtingBalansBancairVorderingenMeervoudigRow(ByVal ID As String, ByVal GUID As String, ByVal IsVorigePeriode As Boolean, ByVal IdentificationNumberReceivables As String, ByVal BalanceSheetValueReceivables As String, ByVal InterestRateYearlyReceivablesPercentage As String, ByVal InterestRateReceivablesIndicator As Boolean) As virtualPMdtToelichtingBalansBancairVorderingenMeervoudigRow
+        Public Overloads Function AddvirtualPMdtToelichtingBalansBancairVorderingenMeervoudigRow(ByVal ID As String, ByVal GUID As String, ByVal IsVorigePeriode As Boolean, ByVal IdentificationNumberReceivables As String, ByVal BalanceSheetValueReceivables As String, ByVal InterestRateYearlyReceivablesPercentage As String, ByVal InterestRateReceivablesIndicator As Boolean, ByVal NameCounterpartyReceivables As String, ByVal RedemptionYearlyReceivables As String, ByVal SubordinationReceivablesIndicator As Boolean, ByVal SecurityReceivables As Boolean) As virtualPMdtToelichtingBalansBancairVorderingenMeervoudigRow
             Dim rowvirtualPMdtToelichtingBalansBancairVorderingenMeervoudigRow As virtualPMdtToelichtingBalansBancairVorderingenMeervoudigRow = CType(Me.NewRow,virtualPMdtToelichtingBalansBancairVorderingenMeervoudigRow)
-            Dim columnValuesArray() As Object = New Object() {ID, GUID, IsVorigePeriode, IdentificationNumberReceivables, BalanceSheetValueReceivables, InterestRateYearlyReceivablesPercentage, InterestRateReceivablesIndicator}
+            Dim columnValuesArray() As Object = New Object() {ID, GUID, IsVorigePeriode, IdentificationNumberReceivables, BalanceSheetValueReceivables, InterestRateYearlyReceivablesPercentage, InterestRateReceivablesIndicator, NameCounterpartyReceivables, RedemptionYearlyReceivables, SubordinationReceivablesIndicator, SecurityReceivables}
             rowvirtualPMdtToelichtingBalansBancairVorderingenMeervoudigRow.ItemArray = columnValuesArray
             Me.Rows.Add(rowvirtualPMdtToelichtingBalansBancairVorderingenMeervoudigRow)
             Return rowvirtualPMdtToelichtingBalansBancairVorderingenMeervoudigRow
@@ -3918,6 +3950,10 @@ Partial Public Class DataSetKredietrapportage2014
             Me.columnBalanceSheetValueReceivables = MyBase.Columns("BalanceSheetValueReceivables")
             Me.columnInterestRateYearlyReceivablesPercentage = MyBase.Columns("InterestRateYearlyReceivablesPercentage")
             Me.columnInterestRateReceivablesIndicator = MyBase.Columns("InterestRateReceivablesIndicator")
+            Me.columnNameCounterpartyReceivables = MyBase.Columns("NameCounterpartyReceivables")
+            Me.columnRedemptionYearlyReceivables = MyBase.Columns("RedemptionYearlyReceivables")
+            Me.columnSubordinationReceivablesIndicator = MyBase.Columns("SubordinationReceivablesIndicator")
+            Me.columnSecurityReceivables = MyBase.Columns("SecurityReceivables")
         End Sub
 
         Private Sub InitClass()
@@ -3935,7 +3971,18 @@ Partial Public Class DataSetKredietrapportage2014
             MyBase.Columns.Add(Me.columnInterestRateYearlyReceivablesPercentage)
             Me.columnInterestRateReceivablesIndicator = New Global.System.Data.DataColumn("InterestRateReceivablesIndicator", GetType(Boolean), Nothing, Global.System.Data.MappingType.Element)
             MyBase.Columns.Add(Me.columnInterestRateReceivablesIndicator)
+            Me.columnNameCounterpartyReceivables = New Global.System.Data.DataColumn("NameCounterpartyReceivables", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnNameCounterpartyReceivables)
+            Me.columnRedemptionYearlyReceivables = New Global.System.Data.DataColumn("RedemptionYearlyReceivables", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnRedemptionYearlyReceivables)
+            Me.columnSubordinationReceivablesIndicator = New Global.System.Data.DataColumn("SubordinationReceivablesIndicator", GetType(Boolean), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnSubordinationReceivablesIndicator)
+            Me.columnSecurityReceivables = New Global.System.Data.DataColumn("SecurityReceivables", GetType(Boolean), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnSecurityReceivables)
             Me.columnIsVorigePeriode.DefaultValue = CType(false,Boolean)
+            Me.columnRedemptionYearlyReceivables.DefaultValue = CType("0",String)
+            Me.columnSubordinationReceivablesIndicator.DefaultValue = CType(false,Boolean)
+            Me.columnSecurityReceivables.DefaultValue = CType(false,Boolean)
         End Sub
 
         Public Function NewvirtualPMdtToelichtingBalansBancairVorderingenMeervoudigRow() As virtualPMdtToelichtingBalansBancairVorderingenMeervoudigRow
@@ -4026,10 +4073,6 @@ Partial Public Class DataSetKredietrapportage2014
     Partial Public Class virtualPMdtToelichtingBalansBancairVerplichtingenMeervoudigDataTable
         Inherits Global.System.Data.TypedTableBase(Of virtualPMdtToelichtingBalansBancairVerplichtingenMeervoudigRow)
 
-        Private columnNominalCreditLimit As Global.System.Data.DataColumn
-
-        Private columnAdditionalCreditLimit As Global.System.Data.DataColumn
-
         Private columnID As Global.System.Data.DataColumn
 
         Private columnGUID As Global.System.Data.DataColumn
@@ -4055,6 +4098,12 @@ Partial Public Class DataSetKredietrapportage2014
         Private columnFixedMaturityPayablesIndicator As Global.System.Data.DataColumn
 
         Private columnOriginalMaturityInMonthsBorrowingArrangements As Global.System.Data.DataColumn
+
+        Private columnNominalCreditLimit As Global.System.Data.DataColumn
+
+        Private columnAdditionalCreditLimit As Global.System.Data.DataColumn
+
+        Private columnFamilyFriendsSubordinatedLoansIndicator As Global.System.Data.DataColumn
 
         Public Sub New()
             MyBase.New
@@ -4084,18 +4133,6 @@ Partial Public Class DataSetKredietrapportage2014
             MyBase.New(info, context)
             Me.InitVars
         End Sub
-
-        Public ReadOnly Property NominalCreditLimitColumn() As Global.System.Data.DataColumn
-            Get
-                Return Me.columnNominalCreditLimit
-            End Get
-        End Property
-
-        Public ReadOnly Property AdditionalCreditLimitColumn() As Global.System.Data.DataColumn
-            Get
-                Return Me.columnAdditionalCreditLimit
-            End Get
-        End Property
 
         Public ReadOnly Property IDColumn() As Global.System.Data.DataColumn
             Get
@@ -4175,6 +4212,24 @@ Partial Public Class DataSetKredietrapportage2014
             End Get
         End Property
 
+        Public ReadOnly Property NominalCreditLimitColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnNominalCreditLimit
+            End Get
+        End Property
+
+        Public ReadOnly Property AdditionalCreditLimitColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnAdditionalCreditLimit
+            End Get
+        End Property
+
+        Public ReadOnly Property FamilyFriendsSubordinatedLoansIndicatorColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnFamilyFriendsSubordinatedLoansIndicator
+            End Get
+        End Property
+
         <Global.System.ComponentModel.Browsable(false)>  _
         Public ReadOnly Property Count() As Integer
             Get
@@ -4200,9 +4255,9 @@ Partial Public Class DataSetKredietrapportage2014
             Me.Rows.Add(row)
         End Sub
 
-        Public Overloads Function AddvirtualPMdtToelichtingBalansBancairVerplichtingenMeervoudigRow(ByVal NominalCreditLimit As String, ByVal AdditionalCreditLimit As String, ByVal ID As String, ByVal GUID As String, ByVal IsVorigePeriode As Boolean, ByVal IdentificationNumberPayables As String, ByVal BalanceSheetValuePayables As String, ByVal NameCounterpartyPayables As String, ByVal RedemptionYearlyPayables As String, ByVal InterestRatePayablesIndicator As Boolean, ByVal InterestRateYearlyPayablesPercentage As String, ByVal SecurityPayables As Boolean, ByVal CapitalSumBorrowingArrangements As String, ByVal FixedMaturityPayablesIndicator As Boolean, ByVal OriginalMaturityInMonthsBorrowingArrangements As String) As virtualPMdtToelichtingBalansBancairVerplichtingenMeervoudigRow
+        Public Overloads Function AddvirtualPMdtToelichtingBalansBancairVerplichtingenMeervoudigRow(ByVal ID As String, ByVal GUID As String, ByVal IsVorigePeriode As Boolean, ByVal IdentificationNumberPayables As String, ByVal BalanceSheetValuePayables As String, ByVal NameCounterpartyPayables As String, ByVal RedemptionYearlyPayables As String, ByVal InterestRatePayablesIndicator As Boolean, ByVal InterestRateYearlyPayablesPercentage As String, ByVal SecurityPayables As Boolean, ByVal CapitalSumBorrowingArrangements As String, ByVal FixedMaturityPayablesIndicator As Boolean, ByVal OriginalMaturityInMonthsBorrowingArrangements As String, ByVal NominalCreditLimit As String, ByVal AdditionalCreditLimit As String, ByVal FamilyFriendsSubordinatedLoansIndicator As Boolean) As virtualPMdtToelichtingBalansBancairVerplichtingenMeervoudigRow
             Dim rowvirtualPMdtToelichtingBalansBancairVerplichtingenMeervoudigRow As virtualPMdtToelichtingBalansBancairVerplichtingenMeervoudigRow = CType(Me.NewRow,virtualPMdtToelichtingBalansBancairVerplichtingenMeervoudigRow)
-            Dim columnValuesArray() As Object = New Object() {NominalCreditLimit, AdditionalCreditLimit, ID, GUID, IsVorigePeriode, IdentificationNumberPayables, BalanceSheetValuePayables, NameCounterpartyPayables, RedemptionYearlyPayables, InterestRatePayablesIndicator, InterestRateYearlyPayablesPercentage, SecurityPayables, CapitalSumBorrowingArrangements, FixedMaturityPayablesIndicator, OriginalMaturityInMonthsBorrowingArrangements}
+            Dim columnValuesArray() As Object = New Object() {ID, GUID, IsVorigePeriode, IdentificationNumberPayables, BalanceSheetValuePayables, NameCounterpartyPayables, RedemptionYearlyPayables, InterestRatePayablesIndicator, InterestRateYearlyPayablesPercentage, SecurityPayables, CapitalSumBorrowingArrangements, FixedMaturityPayablesIndicator, OriginalMaturityInMonthsBorrowingArrangements, NominalCreditLimit, AdditionalCreditLimit, FamilyFriendsSubordinatedLoansIndicator}
             rowvirtualPMdtToelichtingBalansBancairVerplichtingenMeervoudigRow.ItemArray = columnValuesArray
             Me.Rows.Add(rowvirtualPMdtToelichtingBalansBancairVerplichtingenMeervoudigRow)
             Return rowvirtualPMdtToelichtingBalansBancairVerplichtingenMeervoudigRow
@@ -4219,8 +4274,6 @@ Partial Public Class DataSetKredietrapportage2014
         End Function
 
         Friend Sub InitVars()
-            Me.columnNominalCreditLimit = MyBase.Columns("NominalCreditLimit")
-            Me.columnAdditionalCreditLimit = MyBase.Columns("AdditionalCreditLimit")
             Me.columnID = MyBase.Columns("ID")
             Me.columnGUID = MyBase.Columns("GUID")
             Me.columnIsVorigePeriode = MyBase.Columns("IsVorigePeriode")
@@ -4234,13 +4287,12 @@ Partial Public Class DataSetKredietrapportage2014
             Me.columnCapitalSumBorrowingArrangements = MyBase.Columns("CapitalSumBorrowingArrangements")
             Me.columnFixedMaturityPayablesIndicator = MyBase.Columns("FixedMaturityPayablesIndicator")
             Me.columnOriginalMaturityInMonthsBorrowingArrangements = MyBase.Columns("OriginalMaturityInMonthsBorrowingArrangements")
+            Me.columnNominalCreditLimit = MyBase.Columns("NominalCreditLimit")
+            Me.columnAdditionalCreditLimit = MyBase.Columns("AdditionalCreditLimit")
+            Me.columnFamilyFriendsSubordinatedLoansIndicator = MyBase.Columns("FamilyFriendsSubordinatedLoansIndicator")
         End Sub
 
         Private Sub InitClass()
-            Me.columnNominalCreditLimit = New Global.System.Data.DataColumn("NominalCreditLimit", GetType(String), Nothing, Global.System.Data.MappingType.Element)
-            MyBase.Columns.Add(Me.columnNominalCreditLimit)
-            Me.columnAdditionalCreditLimit = New Global.System.Data.DataColumn("AdditionalCreditLimit", GetType(String), Nothing, Global.System.Data.MappingType.Element)
-            MyBase.Columns.Add(Me.columnAdditionalCreditLimit)
             Me.columnID = New Global.System.Data.DataColumn("ID", GetType(String), Nothing, Global.System.Data.MappingType.Element)
             MyBase.Columns.Add(Me.columnID)
             Me.columnGUID = New Global.System.Data.DataColumn("GUID", GetType(String), Nothing, Global.System.Data.MappingType.Element)
@@ -4267,6 +4319,12 @@ Partial Public Class DataSetKredietrapportage2014
             MyBase.Columns.Add(Me.columnFixedMaturityPayablesIndicator)
             Me.columnOriginalMaturityInMonthsBorrowingArrangements = New Global.System.Data.DataColumn("OriginalMaturityInMonthsBorrowingArrangements", GetType(String), Nothing, Global.System.Data.MappingType.Element)
             MyBase.Columns.Add(Me.columnOriginalMaturityInMonthsBorrowingArrangements)
+            Me.columnNominalCreditLimit = New Global.System.Data.DataColumn("NominalCreditLimit", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnNominalCreditLimit)
+            Me.columnAdditionalCreditLimit = New Global.System.Data.DataColumn("AdditionalCreditLimit", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnAdditionalCreditLimit)
+            Me.columnFamilyFriendsSubordinatedLoansIndicator = New Global.System.Data.DataColumn("FamilyFriendsSubordinatedLoansIndicator", GetType(Boolean), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnFamilyFriendsSubordinatedLoansIndicator)
             Me.columnNominalCreditLimit.DefaultValue = CType("0",String)
             Me.columnAdditionalCreditLimit.DefaultValue = CType("0",String)
             Me.columnIsVorigePeriode.DefaultValue = CType(false,Boolean)
@@ -4278,6 +4336,7 @@ Partial Public Class DataSetKredietrapportage2014
             Me.columnCapitalSumBorrowingArrangements.DefaultValue = CType("0",String)
             Me.columnFixedMaturityPayablesIndicator.DefaultValue = CType(true,Boolean)
             Me.columnOriginalMaturityInMonthsBorrowingArrangements.DefaultValue = CType("0",String)
+            Me.columnFamilyFriendsSubordinatedLoansIndicator.DefaultValue = CType(false,Boolean)
         End Sub
 
         Public Function NewvirtualPMdtToelichtingBalansBancairVerplichtingenMeervoudigRow() As virtualPMdtToelichtingBalansBancairVerplichtingenMeervoudigRow
@@ -5175,13 +5234,31 @@ Partial Public Class DataSetKredietrapportage2014
 
         Private columnFamilyName As Global.System.Data.DataColumn
 
-        Private columnDirectorType As Global.System.Data.DataColumn
-
         Private columnFirstName As Global.System.Data.DataColumn
 
         Private columnDateOfBirth As Global.System.Data.DataColumn
 
         Private columnManagingSupervisoryDirectorsRegistrationChamberOfCommerce As Global.System.Data.DataColumn
+
+        Private columnDirectorType As Global.System.Data.DataColumn
+
+        Private columnHighestEducation As Global.System.Data.DataColumn
+
+        Private columnRelevantWorkExperience As Global.System.Data.DataColumn
+
+        Private columnSpecificationAndOtherRelevantEducation As Global.System.Data.DataColumn
+
+        Private columnLoansAdvancesGuaranteesOnBehalfOfDirectorsTypeLoanAdvanceGuarantee As Global.System.Data.DataColumn
+
+        Private columnLoansAdvancesGuaranteesOnBehalfOfDirectorsTypeDirector As Global.System.Data.DataColumn
+
+        Private columnLoansAdvancesGuaranteesOnBehalfOfDirectorsOutstandingAmount As Global.System.Data.DataColumn
+
+        Private columnLoansAdvancesGuaranteesOnBehalfOfDirectorsRepayments As Global.System.Data.DataColumn
+
+        Private columnLoansAdvancesGuaranteesOnBehalfOfDirectorsInterestRate As Global.System.Data.DataColumn
+
+        Private columnLoansAdvancesGuaranteesOnBehalfOfDirectorsConditions As Global.System.Data.DataColumn
 
         Public Sub New()
             MyBase.New
@@ -5236,12 +5313,6 @@ Partial Public Class DataSetKredietrapportage2014
             End Get
         End Property
 
-        Public ReadOnly Property DirectorTypeColumn() As Global.System.Data.DataColumn
-            Get
-                Return Me.columnDirectorType
-            End Get
-        End Property
-
         Public ReadOnly Property FirstNameColumn() As Global.System.Data.DataColumn
             Get
                 Return Me.columnFirstName
@@ -5257,6 +5328,66 @@ Partial Public Class DataSetKredietrapportage2014
         Public ReadOnly Property ManagingSupervisoryDirectorsRegistrationChamberOfCommerceColumn() As Global.System.Data.DataColumn
             Get
                 Return Me.columnManagingSupervisoryDirectorsRegistrationChamberOfCommerce
+            End Get
+        End Property
+
+        Public ReadOnly Property DirectorTypeColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnDirectorType
+            End Get
+        End Property
+
+        Public ReadOnly Property HighestEducationColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnHighestEducation
+            End Get
+        End Property
+
+        Public ReadOnly Property RelevantWorkExperienceColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnRelevantWorkExperience
+            End Get
+        End Property
+
+        Public ReadOnly Property SpecificationAndOtherRelevantEducationColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnSpecificationAndOtherRelevantEducation
+            End Get
+        End Property
+
+        Public ReadOnly Property LoansAdvancesGuaranteesOnBehalfOfDirectorsTypeLoanAdvanceGuaranteeColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnLoansAdvancesGuaranteesOnBehalfOfDirectorsTypeLoanAdvanceGuarantee
+            End Get
+        End Property
+
+        Public ReadOnly Property LoansAdvancesGuaranteesOnBehalfOfDirectorsTypeDirectorColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnLoansAdvancesGuaranteesOnBehalfOfDirectorsTypeDirector
+            End Get
+        End Property
+
+        Public ReadOnly Property LoansAdvancesGuaranteesOnBehalfOfDirectorsOutstandingAmountColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnLoansAdvancesGuaranteesOnBehalfOfDirectorsOutstandingAmount
+            End Get
+        End Property
+
+        Public ReadOnly Property LoansAdvancesGuaranteesOnBehalfOfDirectorsRepaymentsColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnLoansAdvancesGuaranteesOnBehalfOfDirectorsRepayments
+            End Get
+        End Property
+
+        Public ReadOnly Property LoansAdvancesGuaranteesOnBehalfOfDirectorsInterestRateColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnLoansAdvancesGuaranteesOnBehalfOfDirectorsInterestRate
+            End Get
+        End Property
+
+        Public ReadOnly Property LoansAdvancesGuaranteesOnBehalfOfDirectorsConditionsColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnLoansAdvancesGuaranteesOnBehalfOfDirectorsConditions
             End Get
         End Property
 
@@ -5285,9 +5416,9 @@ Partial Public Class DataSetKredietrapportage2014
             Me.Rows.Add(row)
         End Sub
 
-        Public Overloads Function AddvirtualPMdtOverigeToelichtingenMeervoudigRow(ByVal ID As String, ByVal GUID As String, ByVal IsVorigePeriode As Boolean, ByVal FamilyName As String, ByVal DirectorType As String, ByVal FirstName As String, ByVal DateOfBirth As Date, ByVal ManagingSupervisoryDirectorsRegistrationChamberOfCommerce As String) As virtualPMdtOverigeToelichtingenMeervoudigRow
+        Public Overloads Function AddvirtualPMdtOverigeToelichtingenMeervoudigRow(ByVal ID As String, ByVal GUID As String, ByVal IsVorigePeriode As Boolean, ByVal FamilyName As String, ByVal FirstName As String, ByVal DateOfBirth As Date, ByVal ManagingSupervisoryDirectorsRegistrationChamberOfCommerce As String, ByVal DirectorType As String, ByVal HighestEducation As String, ByVal RelevantWorkExperience As String, ByVal SpecificationAndOtherRelevantEducation As String, ByVal LoansAdvancesGuaranteesOnBehalfOfDirectorsTypeLoanAdvanceGuarantee As String, ByVal LoansAdvancesGuaranteesOnBehalfOfDirectorsTypeDirector As String, ByVal LoansAdvancesGuaranteesOnBehalfOfDirectorsOutstandingAmount As String, ByVal LoansAdvancesGuaranteesOnBehalfOfDirectorsRepayments As String, ByVal LoansAdvancesGuaranteesOnBehalfOfDirectorsInterestRate As String, ByVal LoansAdvancesGuaranteesOnBehalfOfDirectorsConditions As String) As virtualPMdtOverigeToelichtingenMeervoudigRow
             Dim rowvirtualPMdtOverigeToelichtingenMeervoudigRow As virtualPMdtOverigeToelichtingenMeervoudigRow = CType(Me.NewRow,virtualPMdtOverigeToelichtingenMeervoudigRow)
-            Dim columnValuesArray() As Object = New Object() {ID, GUID, IsVorigePeriode, FamilyName, DirectorType, FirstName, DateOfBirth, ManagingSupervisoryDirectorsRegistrationChamberOfCommerce}
+            Dim columnValuesArray() As Object = New Object() {ID, GUID, IsVorigePeriode, FamilyName, FirstName, DateOfBirth, ManagingSupervisoryDirectorsRegistrationChamberOfCommerce, DirectorType, HighestEducation, RelevantWorkExperience, SpecificationAndOtherRelevantEducation, LoansAdvancesGuaranteesOnBehalfOfDirectorsTypeLoanAdvanceGuarantee, LoansAdvancesGuaranteesOnBehalfOfDirectorsTypeDirector, LoansAdvancesGuaranteesOnBehalfOfDirectorsOutstandingAmount, LoansAdvancesGuaranteesOnBehalfOfDirectorsRepayments, LoansAdvancesGuaranteesOnBehalfOfDirectorsInterestRate, LoansAdvancesGuaranteesOnBehalfOfDirectorsConditions}
             rowvirtualPMdtOverigeToelichtingenMeervoudigRow.ItemArray = columnValuesArray
             Me.Rows.Add(rowvirtualPMdtOverigeToelichtingenMeervoudigRow)
             Return rowvirtualPMdtOverigeToelichtingenMeervoudigRow
@@ -5308,10 +5439,19 @@ Partial Public Class DataSetKredietrapportage2014
             Me.columnGUID = MyBase.Columns("GUID")
             Me.columnIsVorigePeriode = MyBase.Columns("IsVorigePeriode")
             Me.columnFamilyName = MyBase.Columns("FamilyName")
-            Me.columnDirectorType = MyBase.Columns("DirectorType")
             Me.columnFirstName = MyBase.Columns("FirstName")
             Me.columnDateOfBirth = MyBase.Columns("DateOfBirth")
             Me.columnManagingSupervisoryDirectorsRegistrationChamberOfCommerce = MyBase.Columns("ManagingSupervisoryDirectorsRegistrationChamberOfCommerce")
+            Me.columnDirectorType = MyBase.Columns("DirectorType")
+            Me.columnHighestEducation = MyBase.Columns("HighestEducation")
+            Me.columnRelevantWorkExperience = MyBase.Columns("RelevantWorkExperience")
+            Me.columnSpecificationAndOtherRelevantEducation = MyBase.Columns("SpecificationAndOtherRelevantEducation")
+            Me.columnLoansAdvancesGuaranteesOnBehalfOfDirectorsTypeLoanAdvanceGuarantee = MyBase.Columns("LoansAdvancesGuaranteesOnBehalfOfDirectorsTypeLoanAdvanceGuarantee")
+            Me.columnLoansAdvancesGuaranteesOnBehalfOfDirectorsTypeDirector = MyBase.Columns("LoansAdvancesGuaranteesOnBehalfOfDirectorsTypeDirector")
+            Me.columnLoansAdvancesGuaranteesOnBehalfOfDirectorsOutstandingAmount = MyBase.Columns("LoansAdvancesGuaranteesOnBehalfOfDirectorsOutstandingAmount")
+            Me.columnLoansAdvancesGuaranteesOnBehalfOfDirectorsRepayments = MyBase.Columns("LoansAdvancesGuaranteesOnBehalfOfDirectorsRepayments")
+            Me.columnLoansAdvancesGuaranteesOnBehalfOfDirectorsInterestRate = MyBase.Columns("LoansAdvancesGuaranteesOnBehalfOfDirectorsInterestRate")
+            Me.columnLoansAdvancesGuaranteesOnBehalfOfDirectorsConditions = MyBase.Columns("LoansAdvancesGuaranteesOnBehalfOfDirectorsConditions")
         End Sub
 
         Private Sub InitClass()
@@ -5323,15 +5463,35 @@ Partial Public Class DataSetKredietrapportage2014
             MyBase.Columns.Add(Me.columnIsVorigePeriode)
             Me.columnFamilyName = New Global.System.Data.DataColumn("FamilyName", GetType(String), Nothing, Global.System.Data.MappingType.Element)
             MyBase.Columns.Add(Me.columnFamilyName)
-            Me.columnDirectorType = New Global.System.Data.DataColumn("DirectorType", GetType(String), Nothing, Global.System.Data.MappingType.Element)
-            MyBase.Columns.Add(Me.columnDirectorType)
             Me.columnFirstName = New Global.System.Data.DataColumn("FirstName", GetType(String), Nothing, Global.System.Data.MappingType.Element)
             MyBase.Columns.Add(Me.columnFirstName)
             Me.columnDateOfBirth = New Global.System.Data.DataColumn("DateOfBirth", GetType(Date), Nothing, Global.System.Data.MappingType.Element)
             MyBase.Columns.Add(Me.columnDateOfBirth)
             Me.columnManagingSupervisoryDirectorsRegistrationChamberOfCommerce = New Global.System.Data.DataColumn("ManagingSupervisoryDirectorsRegistrationChamberOfCommerce", GetType(String), Nothing, Global.System.Data.MappingType.Element)
             MyBase.Columns.Add(Me.columnManagingSupervisoryDirectorsRegistrationChamberOfCommerce)
+            Me.columnDirectorType = New Global.System.Data.DataColumn("DirectorType", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnDirectorType)
+            Me.columnHighestEducation = New Global.System.Data.DataColumn("HighestEducation", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnHighestEducation)
+            Me.columnRelevantWorkExperience = New Global.System.Data.DataColumn("RelevantWorkExperience", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnRelevantWorkExperience)
+            Me.columnSpecificationAndOtherRelevantEducation = New Global.System.Data.DataColumn("SpecificationAndOtherRelevantEducation", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnSpecificationAndOtherRelevantEducation)
+            Me.columnLoansAdvancesGuaranteesOnBehalfOfDirectorsTypeLoanAdvanceGuarantee = New Global.System.Data.DataColumn("LoansAdvancesGuaranteesOnBehalfOfDirectorsTypeLoanAdvanceGuarantee", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnLoansAdvancesGuaranteesOnBehalfOfDirectorsTypeLoanAdvanceGuarantee)
+            Me.columnLoansAdvancesGuaranteesOnBehalfOfDirectorsTypeDirector = New Global.System.Data.DataColumn("LoansAdvancesGuaranteesOnBehalfOfDirectorsTypeDirector", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnLoansAdvancesGuaranteesOnBehalfOfDirectorsTypeDirector)
+            Me.columnLoansAdvancesGuaranteesOnBehalfOfDirectorsOutstandingAmount = New Global.System.Data.DataColumn("LoansAdvancesGuaranteesOnBehalfOfDirectorsOutstandingAmount", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnLoansAdvancesGuaranteesOnBehalfOfDirectorsOutstandingAmount)
+            Me.columnLoansAdvancesGuaranteesOnBehalfOfDirectorsRepayments = New Global.System.Data.DataColumn("LoansAdvancesGuaranteesOnBehalfOfDirectorsRepayments", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnLoansAdvancesGuaranteesOnBehalfOfDirectorsRepayments)
+            Me.columnLoansAdvancesGuaranteesOnBehalfOfDirectorsInterestRate = New Global.System.Data.DataColumn("LoansAdvancesGuaranteesOnBehalfOfDirectorsInterestRate", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnLoansAdvancesGuaranteesOnBehalfOfDirectorsInterestRate)
+            Me.columnLoansAdvancesGuaranteesOnBehalfOfDirectorsConditions = New Global.System.Data.DataColumn("LoansAdvancesGuaranteesOnBehalfOfDirectorsConditions", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnLoansAdvancesGuaranteesOnBehalfOfDirectorsConditions)
             Me.columnIsVorigePeriode.DefaultValue = CType(false,Boolean)
+            Me.columnLoansAdvancesGuaranteesOnBehalfOfDirectorsOutstandingAmount.DefaultValue = CType("0",String)
+            Me.columnLoansAdvancesGuaranteesOnBehalfOfDirectorsRepayments.DefaultValue = CType("0",String)
         End Sub
 
         Public Function NewvirtualPMdtOverigeToelichtingenMeervoudigRow() As virtualPMdtOverigeToelichtingenMeervoudigRow

@@ -3583,6 +3583,14 @@ Partial Public Class DataSetKredietrapportage2016
 
         Private columnInterestRateReceivablesIndicator As Global.System.Data.DataColumn
 
+        Private columnNameCounterpartyReceivables As Global.System.Data.DataColumn
+
+        Private columnRedemptionYearlyReceivables As Global.System.Data.DataColumn
+
+        Private columnSubordinationReceivablesIndicator As Global.System.Data.DataColumn
+
+        Private columnSecurityReceivables As Global.System.Data.DataColumn
+
         Public Sub New()
             MyBase.New
             Me.TableName = "virtualPMdtToelichtingBalansBancairVorderingenMeervoudig"
@@ -3654,6 +3662,30 @@ Partial Public Class DataSetKredietrapportage2016
             End Get
         End Property
 
+        Public ReadOnly Property NameCounterpartyReceivablesColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnNameCounterpartyReceivables
+            End Get
+        End Property
+
+        Public ReadOnly Property RedemptionYearlyReceivablesColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnRedemptionYearlyReceivables
+            End Get
+        End Property
+
+        Public ReadOnly Property SubordinationReceivablesIndicatorColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnSubordinationReceivablesIndicator
+            End Get
+        End Property
+
+        Public ReadOnly Property SecurityReceivablesColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnSecurityReceivables
+            End Get
+        End Property
+
         <Global.System.ComponentModel.Browsable(false)>  _
         Public ReadOnly Property Count() As Integer
             Get
@@ -3679,9 +3711,9 @@ Partial Public Class DataSetKredietrapportage2016
             Me.Rows.Add(row)
         End Sub
 
-        Public Overloads Function AddvirtualPMdtToelichtingBalansBancairVorderingenMeervoudigRow(ByVal ID As String, ByVal GUID As String, ByVal IsVorigePeriode As Boolean, ByVal IdentificationNumberReceivables As String, ByVal BalanceSheetValueReceivables As String, ByVal InterestRateYearlyReceivablesPercentage As String, ByVal InterestRateReceivablesIndicator As Boolean) As virtualPMdtToelichtingBalansBancairVorderingenMeervoudigRow
+        Public Overloads Function AddvirtualPMdtToelichtingBalansBancairVorderingenMeervoudigRow(ByVal ID As String, ByVal GUID As String, ByVal IsVorigePeriode As Boolean, ByVal IdentificationNumberReceivables As String, ByVal BalanceSheetValueReceivables As String, ByVal InterestRateYearlyReceivablesPercentage As String, ByVal InterestRateReceivablesIndicator As Boolean, ByVal NameCounterpartyReceivables As String, ByVal RedemptionYearlyReceivables As String, ByVal SubordinationReceivablesIndicator As Boolean, ByVal SecurityReceivables As Boolean) As virtualPMdtToelichtingBalansBancairVorderingenMeervoudigRow
             Dim rowvirtualPMdtToelichtingBalansBancairVorderingenMeervoudigRow As virtualPMdtToelichtingBalansBancairVorderingenMeervoudigRow = CType(Me.NewRow,virtualPMdtToelichtingBalansBancairVorderingenMeervoudigRow)
-            Dim columnValuesArray() As Object = New Object() {ID, GUID, IsVorigePeriode, IdentificationNumberReceivables, BalanceSheetValueReceivables, InterestRateYearlyReceivablesPercentage, InterestRateReceivablesIndicator}
+            Dim columnValuesArray() As Object = New Object() {ID, GUID, IsVorigePeriode, IdentificationNumberReceivables, BalanceSheetValueReceivables, InterestRateYearlyReceivablesPercentage, InterestRateReceivablesIndicator, NameCounterpartyReceivables, RedemptionYearlyReceivables, SubordinationReceivablesIndicator, SecurityReceivables}
             rowvirtualPMdtToelichtingBalansBancairVorderingenMeervoudigRow.ItemArray = columnValuesArray
             Me.Rows.Add(rowvirtualPMdtToelichtingBalansBancairVorderingenMeervoudigRow)
             Return rowvirtualPMdtToelichtingBalansBancairVorderingenMeervoudigRow
@@ -3705,6 +3737,10 @@ Partial Public Class DataSetKredietrapportage2016
             Me.columnBalanceSheetValueReceivables = MyBase.Columns("BalanceSheetValueReceivables")
             Me.columnInterestRateYearlyReceivablesPercentage = MyBase.Columns("InterestRateYearlyReceivablesPercentage")
             Me.columnInterestRateReceivablesIndicator = MyBase.Columns("InterestRateReceivablesIndicator")
+            Me.columnNameCounterpartyReceivables = MyBase.Columns("NameCounterpartyReceivables")
+            Me.columnRedemptionYearlyReceivables = MyBase.Columns("RedemptionYearlyReceivables")
+            Me.columnSubordinationReceivablesIndicator = MyBase.Columns("SubordinationReceivablesIndicator")
+            Me.columnSecurityReceivables = MyBase.Columns("SecurityReceivables")
         End Sub
 
         Private Sub InitClass()
@@ -3722,7 +3758,18 @@ Partial Public Class DataSetKredietrapportage2016
             MyBase.Columns.Add(Me.columnInterestRateYearlyReceivablesPercentage)
             Me.columnInterestRateReceivablesIndicator = New Global.System.Data.DataColumn("InterestRateReceivablesIndicator", GetType(Boolean), Nothing, Global.System.Data.MappingType.Element)
             MyBase.Columns.Add(Me.columnInterestRateReceivablesIndicator)
+            Me.columnNameCounterpartyReceivables = New Global.System.Data.DataColumn("NameCounterpartyReceivables", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnNameCounterpartyReceivables)
+            Me.columnRedemptionYearlyReceivables = New Global.System.Data.DataColumn("RedemptionYearlyReceivables", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnRedemptionYearlyReceivables)
+            Me.columnSubordinationReceivablesIndicator = New Global.System.Data.DataColumn("SubordinationReceivablesIndicator", GetType(Boolean), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnSubordinationReceivablesIndicator)
+            Me.columnSecurityReceivables = New Global.System.Data.DataColumn("SecurityReceivables", GetType(Boolean), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnSecurityReceivables)
             Me.columnIsVorigePeriode.DefaultValue = CType(false,Boolean)
+            Me.columnRedemptionYearlyReceivables.DefaultValue = CType("0",String)
+            Me.columnSubordinationReceivablesIndicator.DefaultValue = CType(false,Boolean)
+            Me.columnSecurityReceivables.DefaultValue = CType(false,Boolean)
         End Sub
 
         Public Function NewvirtualPMdtToelichtingBalansBancairVorderingenMeervoudigRow() As virtualPMdtToelichtingBalansBancairVorderingenMeervoudigRow
@@ -3843,6 +3890,8 @@ Partial Public Class DataSetKredietrapportage2016
 
         Private columnAdditionalCreditLimit As Global.System.Data.DataColumn
 
+        Private columnFamilyFriendsOthersSubordinatedLoansIndicator As Global.System.Data.DataColumn
+
         Public Sub New()
             MyBase.New
             Me.TableName = "virtualPMdtToelichtingBalansBancairVerplichtingenMeervoudig"
@@ -3962,6 +4011,12 @@ Partial Public Class DataSetKredietrapportage2016
             End Get
         End Property
 
+        Public ReadOnly Property FamilyFriendsOthersSubordinatedLoansIndicatorColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnFamilyFriendsOthersSubordinatedLoansIndicator
+            End Get
+        End Property
+
         <Global.System.ComponentModel.Browsable(false)>  _
         Public ReadOnly Property Count() As Integer
             Get
@@ -3987,9 +4042,9 @@ Partial Public Class DataSetKredietrapportage2016
             Me.Rows.Add(row)
         End Sub
 
-        Public Overloads Function AddvirtualPMdtToelichtingBalansBancairVerplichtingenMeervoudigRow(ByVal ID As String, ByVal GUID As String, ByVal IsVorigePeriode As Boolean, ByVal IdentificationNumberPayables As String, ByVal BalanceSheetValuePayables As String, ByVal NameCounterpartyPayables As String, ByVal RedemptionYearlyPayables As String, ByVal InterestRatePayablesIndicator As Boolean, ByVal InterestRateYearlyPayablesPercentage As String, ByVal SecurityPayables As Boolean, ByVal CapitalSumBorrowingArrangements As String, ByVal FixedMaturityPayablesIndicator As Boolean, ByVal OriginalMaturityInMonthsBorrowingArrangements As String, ByVal NominalCreditLimit As String, ByVal AdditionalCreditLimit As String) As virtualPMdtToelichtingBalansBancairVerplichtingenMeervoudigRow
+        Public Overloads Function AddvirtualPMdtToelichtingBalansBancairVerplichtingenMeervoudigRow(ByVal ID As String, ByVal GUID As String, ByVal IsVorigePeriode As Boolean, ByVal IdentificationNumberPayables As String, ByVal BalanceSheetValuePayables As String, ByVal NameCounterpartyPayables As String, ByVal RedemptionYearlyPayables As String, ByVal InterestRatePayablesIndicator As Boolean, ByVal InterestRateYearlyPayablesPercentage As String, ByVal SecurityPayables As Boolean, ByVal CapitalSumBorrowingArrangements As String, ByVal FixedMaturityPayablesIndicator As Boolean, ByVal OriginalMaturityInMonthsBorrowingArrangements As String, ByVal NominalCreditLimit As String, ByVal AdditionalCreditLimit As String, ByVal FamilyFriendsOthersSubordinatedLoansIndicator As Boolean) As virtualPMdtToelichtingBalansBancairVerplichtingenMeervoudigRow
             Dim rowvirtualPMdtToelichtingBalansBancairVerplichtingenMeervoudigRow As virtualPMdtToelichtingBalansBancairVerplichtingenMeervoudigRow = CType(Me.NewRow,virtualPMdtToelichtingBalansBancairVerplichtingenMeervoudigRow)
-            Dim columnValuesArray() As Object = New Object() {ID, GUID, IsVorigePeriode, IdentificationNumberPayables, BalanceSheetValuePayables, NameCounterpartyPayables, RedemptionYearlyPayables, InterestRatePayablesIndicator, InterestRateYearlyPayablesPercentage, SecurityPayables, CapitalSumBorrowingArrangements, FixedMaturityPayablesIndicator, OriginalMaturityInMonthsBorrowingArrangements, NominalCreditLimit, AdditionalCreditLimit}
+            Dim columnValuesArray() As Object = New Object() {ID, GUID, IsVorigePeriode, IdentificationNumberPayables, BalanceSheetValuePayables, NameCounterpartyPayables, RedemptionYearlyPayables, InterestRatePayablesIndicator, InterestRateYearlyPayablesPercentage, SecurityPayables, CapitalSumBorrowingArrangements, FixedMaturityPayablesIndicator, OriginalMaturityInMonthsBorrowingArrangements, NominalCreditLimit, AdditionalCreditLimit, FamilyFriendsOthersSubordinatedLoansIndicator}
             rowvirtualPMdtToelichtingBalansBancairVerplichtingenMeervoudigRow.ItemArray = columnValuesArray
             Me.Rows.Add(rowvirtualPMdtToelichtingBalansBancairVerplichtingenMeervoudigRow)
             Return rowvirtualPMdtToelichtingBalansBancairVerplichtingenMeervoudigRow
@@ -4021,6 +4076,7 @@ Partial Public Class DataSetKredietrapportage2016
             Me.columnOriginalMaturityInMonthsBorrowingArrangements = MyBase.Columns("OriginalMaturityInMonthsBorrowingArrangements")
             Me.columnNominalCreditLimit = MyBase.Columns("NominalCreditLimit")
             Me.columnAdditionalCreditLimit = MyBase.Columns("AdditionalCreditLimit")
+            Me.columnFamilyFriendsOthersSubordinatedLoansIndicator = MyBase.Columns("FamilyFriendsOthersSubordinatedLoansIndicator")
         End Sub
 
         Private Sub InitClass()
@@ -4054,6 +4110,8 @@ Partial Public Class DataSetKredietrapportage2016
             MyBase.Columns.Add(Me.columnNominalCreditLimit)
             Me.columnAdditionalCreditLimit = New Global.System.Data.DataColumn("AdditionalCreditLimit", GetType(String), Nothing, Global.System.Data.MappingType.Element)
             MyBase.Columns.Add(Me.columnAdditionalCreditLimit)
+            Me.columnFamilyFriendsOthersSubordinatedLoansIndicator = New Global.System.Data.DataColumn("FamilyFriendsOthersSubordinatedLoansIndicator", GetType(Boolean), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnFamilyFriendsOthersSubordinatedLoansIndicator)
             Me.columnIsVorigePeriode.DefaultValue = CType(false,Boolean)
             Me.columnBalanceSheetValuePayables.DefaultValue = CType("0",String)
             Me.columnRedemptionYearlyPayables.DefaultValue = CType("0",String)
@@ -4065,6 +4123,7 @@ Partial Public Class DataSetKredietrapportage2016
             Me.columnOriginalMaturityInMonthsBorrowingArrangements.DefaultValue = CType("0",String)
             Me.columnNominalCreditLimit.DefaultValue = CType("0",String)
             Me.columnAdditionalCreditLimit.DefaultValue = CType("0",String)
+            Me.columnFamilyFriendsOthersSubordinatedLoansIndicator.DefaultValue = CType(false,Boolean)
         End Sub
 
         Public Function NewvirtualPMdtToelichtingBalansBancairVerplichtingenMeervoudigRow() As virtualPMdtToelichtingBalansBancairVerplichtingenMeervoudigRow
@@ -5044,6 +5103,12 @@ Partial Public Class DataSetKredietrapportage2016
 
         Private columnDirectorType As Global.System.Data.DataColumn
 
+        Private columnHighestEducation As Global.System.Data.DataColumn
+
+        Private columnRelevantWorkExperience As Global.System.Data.DataColumn
+
+        Private columnSpecificationAndOtherRelevantEducation As Global.System.Data.DataColumn
+
         Public Sub New()
             MyBase.New
             Me.TableName = "virtualPMdtOverigeToelichtingenMeervoudig"
@@ -5121,6 +5186,24 @@ Partial Public Class DataSetKredietrapportage2016
             End Get
         End Property
 
+        Public ReadOnly Property HighestEducationColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnHighestEducation
+            End Get
+        End Property
+
+        Public ReadOnly Property RelevantWorkExperienceColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnRelevantWorkExperience
+            End Get
+        End Property
+
+        Public ReadOnly Property SpecificationAndOtherRelevantEducationColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnSpecificationAndOtherRelevantEducation
+            End Get
+        End Property
+
         <Global.System.ComponentModel.Browsable(false)>  _
         Public ReadOnly Property Count() As Integer
             Get
@@ -5146,9 +5229,9 @@ Partial Public Class DataSetKredietrapportage2016
             Me.Rows.Add(row)
         End Sub
 
-        Public Overloads Function AddvirtualPMdtOverigeToelichtingenMeervoudigRow(ByVal ID As String, ByVal GUID As String, ByVal IsVorigePeriode As Boolean, ByVal FamilyName As String, ByVal FirstName As String, ByVal DateOfBirth As Date, ByVal ManagingSupervisoryDirectorsRegistrationChamberOfCommerce As String, ByVal DirectorType As String) As virtualPMdtOverigeToelichtingenMeervoudigRow
+        Public Overloads Function AddvirtualPMdtOverigeToelichtingenMeervoudigRow(ByVal ID As String, ByVal GUID As String, ByVal IsVorigePeriode As Boolean, ByVal FamilyName As String, ByVal FirstName As String, ByVal DateOfBirth As Date, ByVal ManagingSupervisoryDirectorsRegistrationChamberOfCommerce As String, ByVal DirectorType As String, ByVal HighestEducation As String, ByVal RelevantWorkExperience As String, ByVal SpecificationAndOtherRelevantEducation As String) As virtualPMdtOverigeToelichtingenMeervoudigRow
             Dim rowvirtualPMdtOverigeToelichtingenMeervoudigRow As virtualPMdtOverigeToelichtingenMeervoudigRow = CType(Me.NewRow,virtualPMdtOverigeToelichtingenMeervoudigRow)
-            Dim columnValuesArray() As Object = New Object() {ID, GUID, IsVorigePeriode, FamilyName, FirstName, DateOfBirth, ManagingSupervisoryDirectorsRegistrationChamberOfCommerce, DirectorType}
+            Dim columnValuesArray() As Object = New Object() {ID, GUID, IsVorigePeriode, FamilyName, FirstName, DateOfBirth, ManagingSupervisoryDirectorsRegistrationChamberOfCommerce, DirectorType, HighestEducation, RelevantWorkExperience, SpecificationAndOtherRelevantEducation}
             rowvirtualPMdtOverigeToelichtingenMeervoudigRow.ItemArray = columnValuesArray
             Me.Rows.Add(rowvirtualPMdtOverigeToelichtingenMeervoudigRow)
             Return rowvirtualPMdtOverigeToelichtingenMeervoudigRow
@@ -5173,6 +5256,9 @@ Partial Public Class DataSetKredietrapportage2016
             Me.columnDateOfBirth = MyBase.Columns("DateOfBirth")
             Me.columnManagingSupervisoryDirectorsRegistrationChamberOfCommerce = MyBase.Columns("ManagingSupervisoryDirectorsRegistrationChamberOfCommerce")
             Me.columnDirectorType = MyBase.Columns("DirectorType")
+            Me.columnHighestEducation = MyBase.Columns("HighestEducation")
+            Me.columnRelevantWorkExperience = MyBase.Columns("RelevantWorkExperience")
+            Me.columnSpecificationAndOtherRelevantEducation = MyBase.Columns("SpecificationAndOtherRelevantEducation")
         End Sub
 
         Private Sub InitClass()
@@ -5192,6 +5278,12 @@ Partial Public Class DataSetKredietrapportage2016
             MyBase.Columns.Add(Me.columnManagingSupervisoryDirectorsRegistrationChamberOfCommerce)
             Me.columnDirectorType = New Global.System.Data.DataColumn("DirectorType", GetType(String), Nothing, Global.System.Data.MappingType.Element)
             MyBase.Columns.Add(Me.columnDirectorType)
+            Me.columnHighestEducation = New Global.System.Data.DataColumn("HighestEducation", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnHighestEducation)
+            Me.columnRelevantWorkExperience = New Global.System.Data.DataColumn("RelevantWorkExperience", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnRelevantWorkExperience)
+            Me.columnSpecificationAndOtherRelevantEducation = New Global.System.Data.DataColumn("SpecificationAndOtherRelevantEducation", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnSpecificationAndOtherRelevantEducation)
             Me.columnIsVorigePeriode.DefaultValue = CType(false,Boolean)
         End Sub
 

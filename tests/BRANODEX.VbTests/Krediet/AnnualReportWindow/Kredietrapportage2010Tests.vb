@@ -20,8 +20,8 @@ Namespace Krediet.Jaar2010
                 Dim alg = v.Rij("Algemeen") : alg("StreetNameNL") = "Dorpsstraat" : alg("StreetNameAbroad") = "Hauptstrasse"
                 alg("StartDateForFinancialPeriod") = "01-01-2010" : alg("EndDateForFinancialPeriod") = "31-12-2010"
                 Dim leiding = v.Ds.Tables("virtualPMdtOverigeToelichtingenMeervoudig")
-                JaarVenster.NieuweRij(leiding, "ID=ManagingDirectorsSpecification", "GUID=g1", "IsVorigePeriode=False", "ManagingDirectorName=Jansen")
-                JaarVenster.NieuweRij(leiding, "ID=PartnersSpecification", "GUID=g2", "IsVorigePeriode=False", "PartnerName=Pietersen")
+                JaarVenster.NieuweRij(leiding, "ID=ManagingDirectorsSpecification", "GUID=g1", "ManagingDirectorName=Jansen")
+                JaarVenster.NieuweRij(leiding, "ID=PartnersSpecification", "GUID=g2", "PartnerName=Pietersen")
 
                 Dim doc As New XmlDocument
                 v.Roep("MaakXmlDeclaration", doc)

@@ -59,7 +59,7 @@ Namespace Krediet.Vensters2011en2012
             Dim vorig As New FenriRaKrediet.DataSetKredietrapportage2011
             vorig.virtualPMdtToelichtingBalansMeervoudig.Rows.Add("ParticipatingInterestsDisclosureSpecification", "g1", Nothing, Nothing, "Dochter BV").Item("EntityDateLastFinancialStatements") = "31-12-2010"
             vorig.virtualPMdtToelichtingBalansMeervoudig.Rows.Add("RentContractsSpecification", "g2").Item("RentCostsYearlyRentContracts") = "1200"
-            vorig.virtualPMdtToelichtingBalansBancairVorderingenMeervoudig.Rows.Add("OtherReceivablesCurrentSpecification", "g3", False, "NL01")
+            vorig.virtualPMdtToelichtingBalansBancairVorderingenMeervoudig.Rows.Add("OtherReceivablesCurrentSpecification", "g3", "NL01")
             Dim xml As New IO.StringWriter
             vorig.WriteXml(xml, XmlWriteMode.IgnoreSchema)
 

@@ -21,7 +21,7 @@ Namespace Krediet.Jaar2009
                 Dim alg = v.Rij("Algemeen") : alg("StreetNameNL") = "Dorpsstraat" : alg("StreetNameAbroad") = "Hauptstrasse"
                 alg("StartDateForFinancialPeriod") = "01-01-2009" : alg("EndDateForFinancialPeriod") = "31-12-2009"
                 v.Rij("Balans")("GoodwillFiscal") = "100" : v.Rij("Balans")("EquityBusinessNaturalPersons") = "50"
-                JaarVenster.NieuweRij(v.Ds.Tables("virtualPMdtToelichtingBalansBancairVerplichtingenMeervoudig"), "ID=LongTermPayablesCreditInstitutionSpecification", "GUID=g1", "IsVorigePeriode=False", "NameCounterpartyPayables=Bank", "InterestRateYearlyPayablesPercentage=5,10")
+                JaarVenster.NieuweRij(v.Ds.Tables("virtualPMdtToelichtingBalansBancairVerplichtingenMeervoudig"), "ID=LongTermPayablesPrivateLoansSpecification", "GUID=g1", "Party=Bank", "InterestRateYearlyPayables=5,10")
 
                 Dim doc As New XmlDocument
                 v.Roep("MaakXmlDeclaration", doc)
@@ -41,8 +41,8 @@ Namespace Krediet.Jaar2009
                 Assert.Contains("<dbsx:AccountValue>100</dbsx:AccountValue><common:RoundingMethod><common:Decimals>INF</common:Decimals></common:RoundingMethod>", xml)
                 Assert.DoesNotContain("Hauptstrasse", xml)
                 Assert.DoesNotContain("EquityBusinessNaturalPersons", xml)
-                Assert.Contains(">LongTermPayablesCreditInstitutionSpecification,NameCounterpartyPayables</dbsx:AccountName><dbsx:AccountValue>Bank<", xml)
-                Assert.Contains("InterestRateYearlyPayablesPercentage</dbsx:AccountName><dbsx:AccountValue>5.10</dbsx:AccountValue><common:RoundingMethod><common:Decimals>2<", xml)
+                Assert.Contains(">LongTermPayablesPrivateLoansSpecification,Party</dbsx:AccountName><dbsx:AccountValue>Bank<", xml)
+                Assert.Contains("InterestRateYearlyPayables</dbsx:AccountName><dbsx:AccountValue>5.10</dbsx:AccountValue><common:RoundingMethod><common:Decimals>2<", xml)
                 Assert.Matches("CapitalSumBorrowingArrangements</dbsx:AccountName>.*<dbsx:Finalize /></dbsx:DataRow></dbsx:DataGroup>", xml)
             End Using
         End Sub

@@ -61,7 +61,7 @@ Namespace Krediet.Vensters2011en2012
         Public Sub SpecificatiesUitHetVorigeJaar()
             Dim v As New Jaarvenster("CreditReportWindow4", 2011)
             Dim vorig As New FenriRaKrediet.DataSetKredietrapportage2010
-            vorig.virtualPMdtToelichtingBalansBancairVorderingenMeervoudig.Rows.Add("OtherReceivablesSpecification", "g1", False, "NL01")
+            vorig.virtualPMdtToelichtingBalansBancairVorderingenMeervoudig.Rows.Add("OtherReceivablesSpecification", "g1", "NL01")
             vorig.virtualPMdtToelichtingBalansMeervoudig.Rows.Add("RentContractsSpecification", "g2").Item("RentCostsYearlyRentContracts") = "1200"
             Dim xml As New IO.StringWriter
             vorig.WriteXml(xml, XmlWriteMode.IgnoreSchema)
