@@ -1,7 +1,7 @@
 // Stand-in for WPF's PresentationFramework under Mono, which has no WPF: the element tree's base classes and the
 // state that the VB programs' window code reads and sets on its controls (013's VatReturnWindow and
-// IcpDeclarationWindow), kept as plain values, so that the tests can run that code on controls they name and fill.
-// Nothing is drawn or bound.
+// IcpDeclarationWindow, 012's credit reports, 076's day registration), kept as plain values, so that the tests can run that
+// code on controls they name and fill. Nothing is drawn or bound.
 using System.Collections;
 using System.Collections.Generic;
 
@@ -12,6 +12,7 @@ namespace System.Windows
         public string Name { get; set; } = "";
         public object ToolTip { get; set; }
         public object DataContext { get; set; }
+        public object Tag { get; set; }
         public Input.Cursor Cursor { get; set; }
 
         public virtual void OnApplyTemplate() { }
@@ -81,6 +82,9 @@ namespace System.Windows.Controls
     public partial class ListView : ListBox { }
     public partial class ComboBox : Primitives.Selector
     {
+        /// <summary>The text the box shows (012's credit reports write it into the data file of the prior period).</summary>
+        public string Text { get; set; } = "";
+
         protected virtual void OnDropDownClosed(EventArgs e) { }
     }
 }
@@ -124,6 +128,27 @@ namespace System.Windows.Controls.Primitives
                     if (Equals(Items[i], value)) index = i;
                 SelectedIndex = index;
             }
+        }
+
+        /// <summary>The column of an item (a row of a DataView) that SelectedValue gives and selects by.</summary>
+        public string SelectedValuePath { get; set; } = "";
+
+        public object SelectedValue
+        {
+            get { return ValueOf(SelectedItem); }
+            set
+            {
+                int index = -1;
+                for (int i = 0; i < Items.Count; i++)
+                    if (Equals(ValueOf(Items[i]), value)) index = i;
+                SelectedIndex = index;
+            }
+        }
+
+        private object ValueOf(object item)
+        {
+            System.Data.DataRowView row = item as System.Data.DataRowView;
+            return row != null && SelectedValuePath != "" ? row[SelectedValuePath] : item;
         }
     }
 

@@ -34,6 +34,12 @@ namespace BRANODEX.Tests.Sbr
 
         [OperationContract(Action = "http://tempuri.org/iSbrReportsSvc/SubmitSbrReport", ReplyAction = "*")]
         SbrReportSubmitStatus SubmitSbrReport(PMAuthenticate pmAuth, int SbrReportId, int PmPersoneelEigenId, DateTime? deadline, int aanleverIDENT);
+
+        [OperationContract(Action = "http://tempuri.org/iSbrReportsSvc/EditSbrReport", ReplyAction = "*")]
+        SbrClientResponseCreateOpenSbrReport EditSbrReport(PMAuthenticate pmAuth, int pmSbrReportId, int PmPersoneelEigenId, int aanleverIDENT);
+
+        [OperationContract(Action = "http://tempuri.org/iSbrReportsSvc/CancelSbrReport", ReplyAction = "*")]
+        ResponseCancelSbrReport CancelSbrReport(PMAuthenticate pmAuth, int SbrReportId, int PmPersoneelEigenId, string cancellationReason, bool forceCancellation, int aanleverIDENT);
     }
 
     [ServiceBehavior(InstanceContextMode = InstanceContextMode.Single)]
@@ -63,6 +69,18 @@ namespace BRANODEX.Tests.Sbr
         {
             Calls.Add((reportId, deadline, aanleverIdent));
             return SbrReportSubmitStatus.NotAcceptableForSoort;
+        }
+
+        public SbrClientResponseCreateOpenSbrReport EditSbrReport(PMAuthenticate pmAuth, int reportId, int personeelId, int aanleverIdent)
+        {
+            Calls.Add((reportId, personeelId, aanleverIdent));
+            return new SbrClientResponseCreateOpenSbrReport { Url = "http://rapport/" + reportId, PmSbrReportId = reportId };
+        }
+
+        public ResponseCancelSbrReport CancelSbrReport(PMAuthenticate pmAuth, int reportId, int personeelId, string reason, bool force, int aanleverIdent)
+        {
+            Calls.Add((reportId, personeelId, reason, force, aanleverIdent));
+            return reportId == 7 ? ResponseCancelSbrReport.Success : ResponseCancelSbrReport.Error;
         }
 
         private static byte[] Xml<T>(T value)
@@ -141,6 +159,18 @@ namespace BRANODEX.Tests.Sbr
 
             Assert.Equal(SbrReportSubmitStatus.NotAcceptableForSoort, status);
             Assert.Equal((object)(0, (DateTime?)deadline, 55), service.Calls[0]);
+        }
+
+        [Fact]
+        public void EditAndCancelSelectAReportByItsIdOrByItsAanleverIdent()
+        {
+            CallSbrService client = Client();
+
+            Assert.Equal("http://rapport/7", client.EditSbrReport(7, 9).Url);
+            client.EditSbrReportByAanleverIdent(55, 9);
+            Assert.Equal(ResponseCancelSbrReport.Success, client.CancelSbrReport(7, 9, "dubbel", true));
+            Assert.Equal(ResponseCancelSbrReport.Error, client.CancelSbrReportByAanleverIdent(55, 9, "dubbel", false));
+            Assert.Equal(new object[] { (7, 9, 0), (0, 9, 55), (7, 9, "dubbel", true, 0), (0, 9, "dubbel", false, 55) }, service.Calls);
         }
 
         [Fact]

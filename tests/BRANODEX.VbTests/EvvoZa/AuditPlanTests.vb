@@ -70,6 +70,24 @@ Namespace EvvoZaTests
         End Sub
 
         <Fact>
+        Public Sub DocumentBijSubrubriekInDeWerkpapieren()
+            Dim v As New Venster("AuditPlanWindow",
+                "CREATE TABLE bb_balance (CompanyID INT, Year INT, Period INT)", "INSERT INTO bb_balance VALUES (7,2024,3),(7,2024,5),(7,2023,12),(8,2024,9)",
+                "CREATE TABLE tblDocs (Doc_id INT, Naam TEXT, Pad TEXT, Ond TEXT, Ref TEXT, Opm TEXT, DatumImport TEXT, Registrant INT, DigiRecordDocumentID TEXT)",
+                "INSERT INTO tblDocs VALUES (5,'Kas.pdf','KL7','Kastelling','','','2024-02-01',3,NULL),(6,'Bank.pdf','KL7','Bank','','','2024-02-02',3,'d1')",
+                "CREATE TABLE tblPersoneelEigen (PersoonID INT, PersoneelsId TEXT)", "INSERT INTO tblPersoneelEigen VALUES (3,'JB')",
+                "CREATE TABLE bb_leadsheet_documents (doc_id INT, CompanyID INT, ReportingCode TEXT, RubriekSjabloon TEXT, RBE TEXT, Period INT, Year INT)")
+            v.KenTabel("bb_leadsheet_documents", "doc_id:int", "CompanyID:int", "ReportingCode:nvarchar", "RubriekSjabloon:nvarchar", "RBE:nvarchar", "Period:int", "Year:int")
+            Dim dossier As New Global.EvvoZa.ClsDigitaalDossier
+            Assert.True(dossier.Registreren_in_bb_leadsheet_documents(v.Db, 5, 7, "L1", "S", 2024) And dossier.Registreren_in_bb_leadsheet_documents(v.Db, 6, 7, "L2", "S", 2024))
+            v("pub_iRelatieID") = 7 : v("pub_iSelectieJaar") = 2024
+            v.Roep("Vul_lvwDocs", "L1", "S")
+            Dim lijst As DataView = CType(v("_lvwDocumentatie").DataContext, DataView)
+            Assert.Equal({"5|File|Kas.pdf|JB|L1|S|5"}, lijst.Cast(Of DataRowView).Select(Function(r) String.Join("|", {r("ID"), r("RegistratieType"), r("Bestandsnaam"), r("Door"), r("LeadSheetCode"), r("RubriekSjabloon"), r("Periode")})).ToArray())
+            Assert.Equal("1 bestand in getoonde subrubriek", v("_txtDocumentatieInfo").Text)
+        End Sub
+
+        <Fact>
         Public Sub WerkprogrammaSjabloonNaarKlantZonderDubbeleInstructies()
             Dim v As New Venster("InstructiesNaarKlantenreeksWindow",
                 "CREATE TABLE tblGeleideAccControle (ID INT, Jaar INT, RelatieID INT)", "INSERT INTO tblGeleideAccControle VALUES (40,2024,7)",

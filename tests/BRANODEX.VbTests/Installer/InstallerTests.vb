@@ -37,6 +37,29 @@ Namespace Installer
         End Sub
 
         <Fact>
+        Public Sub MissingInstalledListIsCopiedFromTheDefaultPath()
+            Assert.Equal({"True", "<PM-Installed />", "True", "True", "False"}, CType(InEigenDomein(AddressOf KopieerInstallatielijst), String()))
+        End Sub
+
+        Private Shared Sub KopieerInstallatielijst()
+            Dim map As String = CStr(AppDomain.CurrentDomain.GetData("map"))
+            Directory.CreateDirectory(map)
+            Using welraLor As RegistryKey = Registry.LocalMachine.CreateSubKey("Software\\WelraLor") ' as the code names it
+                welraLor.SetValue("MachineInstellingen", Path.Combine(map, "machine"))
+                welraLor.SetValue("DefaultPath", Path.Combine(map, "standaard"))
+            End Using
+            Dim bron As String = Path.Combine(map, "standaard") & "\BRANODEX-Installer\BRANODEX-Installed.xml" ' one file name without MONO_IOMAP
+            File.WriteAllText(bron, "<PM-Installed />")
+            Dim items As New clsCheckInstallerItems
+            Dim doel As String = Path.Combine(map, "PM-Installed.xml")
+
+            Dim gekopieerd As Boolean = items.CheckInstalledItemsFile(doel)
+            File.Delete(bron)
+            AppDomain.CurrentDomain.SetData("uitkomst", {gekopieerd.ToString, File.ReadAllText(doel), Directory.Exists(Path.Combine(map, "machine") & "\BRANODEX-Installer").ToString,
+                                                         items.CheckInstalledItemsFile(doel).ToString, items.CheckInstalledItemsFile(Path.Combine(map, "ander.xml")).ToString})
+        End Sub
+
+        <Fact>
         Public Sub LicenceNumberComesFromLogOnXmlAndNotFromATamperedLicenceFile()
             Dim uitkomst = CType(InEigenDomein(AddressOf LeesLicentie), String())
 

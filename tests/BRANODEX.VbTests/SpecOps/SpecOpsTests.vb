@@ -1,4 +1,5 @@
 Imports System.IO
+Imports System.Runtime.Serialization
 Imports FenriRaSpecOps
 Imports Microsoft.Win32
 Imports Xunit
@@ -132,6 +133,64 @@ Namespace SpecOpsTests
                     Registry.LocalMachine.DeleteSubKeyTree(Pad & naam & i, False)
                 Next
             End Try
+        End Sub
+
+        ''' <summary>Runs a step of SpecOpsWindow (made without its view: WPF does not run under Mono) that fills its info list, and gives the lines.</summary>
+        Private Shared Function Info(stap As String, Optional db As BRANODEX.DataBase = Nothing) As List(Of String)
+            Dim vlaggen = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
+            Dim venster As Object = FormatterServices.GetUninitializedObject(GetType(SpecOpsWindow))
+            Dim veld = GetType(SpecOpsWindow).GetField("_lvwSysteemInfo", vlaggen)
+            Dim lijst As Object = Activator.CreateInstance(veld.FieldType)
+            veld.SetValue(venster, lijst)
+            GetType(SpecOpsWindow).GetField("PMdb", vlaggen).SetValue(venster, db)
+            GetType(SpecOpsWindow).GetMethod(stap, vlaggen).Invoke(venster, Nothing)
+            Return CType(lijst.Items, IEnumerable).Cast(Of clsDummyObjectListView).Select(Function(r) r.Omschrijving & "=" & r.Tekst).ToList()
+        End Function
+
+        <Fact>
+        Public Sub SysteeminformatieNoemtGebruikerComputerEnProcessoren()
+            Dim regels = Info("getSystemInfo")
+
+            Assert.Equal({"PC gebruikersnaam=" & Environment.UserName, "Computernaam=" & Environment.MachineName}, regels.Take(2))
+            Assert.Contains("OS Version=" & Environment.OSVersion.VersionString, regels)
+            Assert.Contains("ProcessorCount=" & Environment.ProcessorCount, regels)
+        End Sub
+
+        <Fact>
+        Public Sub DatabaseinformatieToontDeInstellingenZonderWachtwoordEnMeldtOntbrekendeServergegevens()
+            Dim app As Type = GetType(SpecOpsWindow).Assembly.GetType("FenriRaSpecOps.App")
+            app.GetField("sPersoneelsID", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static).SetValue(Nothing, "JDV")
+            app.GetField("iPersoonID", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static).SetValue(Nothing, 7L)
+            Dim instellingen = GetType(BRANODEX.Configuration.ConfigService).GetField("_databaseInfo", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+            instellingen.SetValue(BRANODEX.Configuration.ConfigService.Current, New BRANODEX.Configuration.DataBaseInfo With {.ServerNaam = "SRV", .Type = "SQL", .DataBaseNaam = "PM", .GebruikersNaam = "sa", .Wachtwoord = "geheim", .Port = 1433})
+            Dim regels As List(Of String)
+            Try
+                regels = Info("getDBinfo", Database()) ' SQLite: it has no SQL Server properties
+            Finally
+                instellingen.SetValue(BRANODEX.Configuration.ConfigService.Current, Nothing)
+            End Try
+
+            Assert.Equal({"Server=SRV", "Database type=SQL", "Naam database=PM", "UID=sa", "Trusted=False", "Port=1433", "Driver=-", "=", "Gebruikers-logon=JDV", "Personeels ID nummer=7", "=",
+                          "De applicatie kon geen ServerProperties lezen=", "=", "De applicatie kon geen sysindexes lezen="}, regels)
+        End Sub
+
+        <Fact>
+        Public Sub KlantfactuurgegevensWordenMetDeKopregelAlsKolommenUitExcelGelezen()
+            Dim bestand As String = Path.Combine(Path.GetTempPath(), "klanten-" & Guid.NewGuid().ToString("N") & ".xlsx")
+            Using boek As New ClosedXML.Excel.XLWorkbook()
+                Dim blad = boek.AddWorksheet("Blad1")
+                blad.Cell(1, 1).Value = "Klantnr" : blad.Cell(1, 2).Value = "E-mail 1" : blad.Cell(1, 3).Value = "IBAN"
+                blad.Cell(2, 1).Value = "100" : blad.Cell(2, 2).Value = "info@jansen.nl" : blad.Cell(2, 3).Value = "NL91ABNA0417164300"
+                blad.Cell(3, 1).Value = 101
+                boek.SaveAs(bestand)
+            End Using
+
+            Dim venster As Object = FormatterServices.GetUninitializedObject(GetType(SpecOpsWindow))
+            Dim tabel As DataTable = venster.ImportExcelToDataTable(bestand, "Blad1")
+            File.Delete(bestand)
+
+            Assert.Equal({"Klantnr", "E-mail 1", "IBAN"}, tabel.Columns.Cast(Of DataColumn).Select(Function(c) c.ColumnName))
+            Assert.Equal({"100|info@jansen.nl|NL91ABNA0417164300", "101||"}, tabel.Rows.Cast(Of DataRow).Select(Function(r) String.Join("|", r.ItemArray)))
         End Sub
 
         <Fact>

@@ -1,5 +1,6 @@
 Imports System.Globalization
 Imports System.IO
+Imports System.Runtime.Serialization
 Imports System.Text
 Imports System.Threading
 Imports Microsoft.Reporting.WinForms
@@ -220,6 +221,44 @@ Namespace Uren
             Assert.Equal({"OPL|2", "OVERLEG|1"}, codes.Rows.Cast(Of DataRow).Select(Function(r) r("Werkcode") & "|" & r("HasSubs")))
             Dim zoek = Function(tekst As String) codes.Select("Omschrijving LIKE '%" & CStr(v.Roep("EscapeLikeValue", tekst)) & "%'").Length
             Assert.Equal({1, 0, 2}, {zoek("50%"), zoek("5%"), zoek("O")})
+        End Sub
+
+        <Fact>
+        Public Sub TimerPauzeertEnGaatVerderEnToontDeTijdInUren()
+            Dim v As New Venster("FenriRaUren.TimeRegistrationWindow2")
+            Dim klok As Stopwatch = v.Zet("priv_Stopwatch", Stopwatch.StartNew())
+            Dim knop As Object = v.Zet("cmdPauze"), tijd As Object = v.Zet("txtTijd"), uren As Object = v.Zet("txtUren")
+
+            v.Roep("cmdPauze_Click", Nothing, Nothing)
+            Dim stand As TimeSpan = klok.Elapsed
+            v.Roep("priv_Klok_Tick", Nothing, EventArgs.Empty)
+            Assert.Equal({"False", "Verder", stand.ToString("hh\:mm\:ss"), "0,00 uur"}, {klok.IsRunning.ToString, knop.Content, tijd.Text, uren.Text})
+            Assert.Equal(stand, klok.Elapsed)
+            v.Roep("cmdPauze_Click", Nothing, Nothing)
+            Assert.Equal({"True", "Pauze"}, {klok.IsRunning.ToString, knop.Content})
+        End Sub
+
+        <Fact>
+        Public Sub ArtikelprijsKomtVanDeTariefgroepAlsDeKlantGeenAfspraakHeeft()
+            Dim v As New Venster("FenriRaUren.TimeRegistrationWindow",
+                                 "CREATE TABLE tblKlantArtikelprijzen (RelatieID INT, TariefgroepID INT, ArtikelID INT, PersoneelslidID INT, Eenheidsprijs REAL)",
+                                 "CREATE TABLE Klanten (RelatieID INT, TariefgroepID INT)", "INSERT INTO Klanten VALUES (5, 2)",
+                                 "INSERT INTO tblKlantArtikelprijzen VALUES (5, NULL, 3, 8, 0.3), (NULL, 2, 3, NULL, 0.19), (NULL, 2, 3, 7, 0.23), (NULL, 2, 4, 7, 0.5)")
+            v.AlsInstelling()
+            For Each keuze In {("cmbKlant", "RelatieID", 5), ("cmbWerkcode", "ID", 3)}
+                Dim combo As Object = FormatterServices.GetUninitializedObject(v.W.GetType().GetField("_" & keuze.Item1, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).FieldType)
+                combo.Items.Add(Venster.Tabel(keuze.Item2 & ":i", {keuze.Item3}).DefaultView(0))
+                combo.SelectedIndex = 0
+                v.Zet(keuze.Item1, combo)
+            Next
+            v.Zet("_database", v.Db) : v.Zet("PMmisc", New BRANODEX.Miscelaneous) : v.Zet("PMfuncties", New BRANODEX.Functies)
+            v.Zet("pub_iPersoonId", 7) : v.Zet("priv_dGekozenDatum", New Date(2024, 3, 4)) : v.Zet("priv_bNieuweRegel", True)
+
+            v.Roep("GetGeselecteerdeArtikelPrijzen")
+
+            ' The agreed price heads the prices of the article on the day (the SQL is SQL Server's, so only its text is checked).
+            Assert.StartsWith(" SELECT 0 AS ID, CONVERT(DECIMAL(19,2), 0.23) AS Eenheidsprijs", v.Db.Statement)
+            Assert.Contains("WHERE (tblArtikelen.ID=3) AND (tblPrijsperiodes.StartDatum<='", v.Db.Statement)
         End Sub
 
         <Fact>

@@ -1,0 +1,119 @@
+using System;
+using System.Collections.Generic;
+using System.IO;
+using System.Linq;
+using BRANODEX.Facturatie.Domain;
+using BRANODEX.Tests.BaseLayer;
+using PM_Facturatie;
+using PM_Facturatie.BusinessLogic;
+using PM_Facturatie.ViewModels;
+using Xunit;
+
+namespace BRANODEX.Tests.Facturatie
+{
+    /// <summary>
+    /// Jobs of 010 reached through its dialogs, reports and archive folder, on data built in memory; the invoice
+    /// date dialog makes its database context on activation but never opens it.
+    /// </summary>
+    [Collection("ConfigService")]
+    public class FacturatieJobTests
+    {
+        [Fact]
+        public void Invoice_date_dialog_confirms_only_with_a_date_and_offers_today()
+        {
+            using (var sandbox = new ConfigSandbox())
+            {
+                sandbox.Server(("DataBase.Server", "localhost"), ("DataBase.Naam", "Niet"));
+                using (var dialog = new FactuurdatumEditViewModel(null, true))
+                {
+                    dialog.Activate();
+
+                    Assert.False(dialog.ConfirmCommand.CanExecute(null));
+                    dialog.VandaagCommand.Execute(null);
+
+                    Assert.Equal(DateTime.Today, dialog.Factuurdatum);
+                    Assert.False(dialog.VandaagCommand.CanExecute(null));
+                    Assert.True(dialog.ConfirmCommand.CanExecute(null));
+                }
+            }
+        }
+
+        private static List<Dagregistratie> Registraties()
+        {
+            var relatie = new Relatie { Naam = "Klant NV" };
+            return new List<Dagregistratie>
+            {
+                new Dagregistratie { Relatie = relatie, Item = "Advies", Jaarcode = 2023, Aantal = 2, Eenheidsprijs = 60m, Bedrag = 120m },
+                new Dagregistratie { Relatie = relatie, Item = "Advies", Jaarcode = 2024, Aantal = 1, Eenheidsprijs = 90m, Bedrag = 90m },
+                new Dagregistratie { Relatie = relatie, Item = "Advies", Jaarcode = 2024, Aantal = 3, Eenheidsprijs = 100m, Bedrag = 300m, AantalAfgeboekt = 1 },
+            };
+        }
+
+        [Fact]
+        public void Hours_report_totals_the_registrations_per_book_year()
+        {
+            var configuration = new ReportRegistratiesViewModel("Registraties 2024", Registraties()).GetReportConfiguration("Boekjaar", Subgroepering.Werkcode);
+            var report = new Microsoft.Reporting.WinForms.LocalReport();
+            report.LoadReportDefinition(typeof(App).Assembly.GetManifestResourceStream(configuration.ReportResourceName));
+            report.SetParameters(configuration.Parameters);
+            report.DataSources.Add(configuration.DataSource);
+            var text = System.Text.Encoding.UTF8.GetString(report.Render("PDF", null, out _, out _, out _, out _, out _));
+
+            Assert.Contains("ParamTitle: Registraties 2024", text);
+            Assert.Contains("ParamIsHidden_BedragOpen: True", text);
+            var rijen = text.Split('\n').Where(r => r.Contains("Advies")).ToList();
+            Assert.Equal(2, rijen.Count);
+            Assert.Contains(rijen, r => r.Contains("2024") && r.Contains("390"));
+        }
+
+        [Fact]
+        public void Work_in_progress_report_weights_the_price_by_the_open_hours()
+        {
+            var rij = ((IEnumerable<ReportOpenRegistratiesViewModel.ReportView>)new ReportOpenRegistratiesViewModel("Openstaande registraties", Registraties())
+                .GetReportConfiguration(null, Subgroepering.Werkcode).DataSource.Value).Single();
+
+            Assert.Equal(5m, rij.AantalOpen);
+            Assert.Equal(410m, rij.BedragOpen);
+            Assert.Equal(82m, rij.Eenheidsprijs);
+        }
+
+        [Fact]
+        public void Archive_access_check_leaves_nothing_behind_and_names_the_step_that_fails()
+        {
+            var dossier = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N"))).FullName;
+            var gebruiker = ApplicationState.Current.Gebruiker;
+            ApplicationState.Current.Gebruiker = new Personeelslid { Gebruikersnaam = "jan " };
+            try
+            {
+                var service = FactuurdossierFileService.Create(dossier);
+
+                Assert.True(service.CheckDossierAccess(out var melding, out var fout));
+                Assert.Empty(Directory.GetFileSystemEntries(dossier));
+
+                File.WriteAllText(Path.Combine(dossier, "Test_jan"), "");
+                Assert.False(service.CheckDossierAccess(out melding, out fout));
+                Assert.EndsWith("U kunt geen submappen aanmaken.", melding);
+                Assert.IsAssignableFrom<IOException>(fout);
+            }
+            finally
+            {
+                ApplicationState.Current.Gebruiker = gebruiker;
+                Directory.Delete(dossier, true);
+            }
+        }
+
+        [Fact]
+        public void Time_module_is_started_on_the_day_registration_of_the_billing_line()
+        {
+            var facturatie = new BRANODEX.Facturatie.Domain.Facturatie(new Dagregistratie { ID = 42, Relatie = new Relatie { Naam = "Klant NV" } });
+
+            Assert.Equal("-i 42 -f frmDagRegistratie", new Details(facturatie).Arguments);
+        }
+
+        private sealed class Details : FacturatieDetailsViewModel
+        {
+            public Details(BRANODEX.Facturatie.Domain.Facturatie facturatie) : base(null, facturatie, false, true) { }
+            public string Arguments => CreateArguments();
+        }
+    }
+}
