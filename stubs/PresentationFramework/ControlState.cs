@@ -1,7 +1,7 @@
 // Stand-in for WPF's PresentationFramework under Mono, which has no WPF: the element tree's base classes and the
 // state that the VB programs' window code reads and sets on its controls (013's VatReturnWindow and
-// IcpDeclarationWindow, 012's credit reports, 076's day registration), kept as plain values, so that the tests can run that
-// code on controls they name and fill. Nothing is drawn or bound.
+// IcpDeclarationWindow, 012's credit reports, 076's day registration, 070's ManualInput total and its colour), kept as
+// plain values, so that the tests can run that code on controls they name and fill. Nothing is drawn or bound.
 using System.Collections;
 using System.Collections.Generic;
 
@@ -21,7 +21,10 @@ namespace System.Windows
 
 namespace System.Windows.Controls
 {
-    public partial class Control : FrameworkElement { }
+    public partial class Control : FrameworkElement
+    {
+        public Media.Brush Foreground { get; set; }
+    }
 
     public class ContentControl : Control
     {

@@ -1,11 +1,16 @@
 // Stand-in for WPF's PresentationFramework under Mono, which has no WPF: the types that the fields and base
 // classes of the WPF windows name (011's InvoiceExportWindow, frmMsgBox, Application, 073's windows), so that Mono can load those
-// classes and run their methods that touch no control. Nothing can be shown or bound with them; loading a window's
-// markup (Application.LoadComponent) only makes the elements it names, as plain elements.
+// classes and run their methods that touch no control (070's dialogs, made without their view; its trial balance reads
+// the selected tab and hides or shows a grid column; its maintenance window keeps styles). Nothing can be shown or bound
+// with them; loading a window's markup (Application.LoadComponent) only makes the elements it names, as plain elements.
 using System.Reflection;
 
 namespace System.Windows
 {
+    public class Style
+    {
+    }
+
     public class Application
     {
         public static Application Current { get; }
@@ -55,7 +60,16 @@ namespace System.Windows.Controls
     public partial class CheckBox { }
     public partial class ComboBox { }
     public partial class Control { }
-    public class DataGrid { }
+    public class DataGrid
+    {
+        public System.Collections.ObjectModel.ObservableCollection<DataGridColumn> Columns { get; } = new System.Collections.ObjectModel.ObservableCollection<DataGridColumn>();
+    }
+
+    public class DataGridColumn
+    {
+        public Visibility Visibility { get; set; }
+    }
+
     public class DataGridComboBoxColumn { }
     public class DataGridTemplateColumn { }
     public partial class DatePicker { }
@@ -69,11 +83,15 @@ namespace System.Windows.Controls
     public class ListViewItem { }
     public class MenuItem { }
     public class PasswordBox { }
+    public class ProgressBar { }
     public partial class RadioButton { }
     public class ScrollViewer { }
     public class StackPanel { }
     public class TabControl { }
-    public class TabItem { }
+    public class TabItem
+    {
+        public bool IsSelected { get; set; }
+    }
     public partial class TextBlock { }
     public partial class TextBox { }
     public class TreeView { }

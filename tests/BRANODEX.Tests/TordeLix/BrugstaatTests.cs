@@ -81,5 +81,24 @@ namespace BRANODEX.Tests.TordeLix
             nieuw.IsDeleted = true;
             Assert.Null(nieuw.Error);
         }
+
+        [Fact]
+        public void TheUnusedSubCodesAreTheLeavesNoAccountIsLinkedToAndFollowTheLinks()
+        {
+            var helpers = Helpers(TordeLixDatabase.Create());
+            BridgeSchemeData code(string bridgeCode, string parent, string lastLevel) => new BridgeSchemeData { BridgeCode = bridgeCode, Parent = parent, LastLevel = lastLevel, Description = "Code " + bridgeCode };
+            helpers.FullBridgeScheme = new List<BridgeSchemeData> { code("1", "0", "N"), code("10", "1", "N"), code("101", "10", "Y"), code("102", "10", "Y"), code("103", "10", "Y") };
+            var kas = Account(helpers, "1000", "101");
+            var bank = Account(helpers, "1100", "101");
+            var dialog = Venster.Maak<UnUsedSubCodesDialog>(new List<AccountSchemeData> { kas, bank });
+
+            bank.BridgeCode = "102";
+            dialog.AccountScheme[1] = bank;
+
+            Assert.Equal(new[] { "103:10:1" }, dialog.UnUsedSubCodes.Select(c => c.SubCode + ":" + c.SubGroup + ":" + c.Group));
+            bank.BridgeCode = "103";
+            dialog.AccountScheme[1] = bank;
+            Assert.Equal(new[] { "102" }, dialog.UnUsedSubCodes.Select(c => c.SubCode));
+        }
     }
 }
