@@ -90,6 +90,9 @@ namespace System.Windows.Controls
 
         protected virtual void OnDropDownClosed(EventArgs e) { }
     }
+
+    /// <summary>An item of a combo box whose Content the code reads (077's ProgressWindow: the year to copy to).</summary>
+    public class ComboBoxItem : ContentControl { }
 }
 
 namespace System.Windows.Data

@@ -65,6 +65,10 @@ Namespace Dossier
         ''' ("kolom:type") are put in DataBase's cache.
         ''' </summary>
         Friend Sub KenTabel(tabel As String, ParamArray kolommen As String())
+            KenTabel(Db, tabel, kolommen)
+        End Sub
+
+        Friend Shared Sub KenTabel(db As DataBase, tabel As String, ParamArray kolommen As String())
             Dim flags = BindingFlags.NonPublic Or BindingFlags.Instance
             For Each k As String In kolommen
                 CType(GetType(DataBase).GetField("htColumnTypes", flags).GetValue(Db), Hashtable)(tabel & "." & k.Split(":"c)(0)) = k.Split(":"c)(1)

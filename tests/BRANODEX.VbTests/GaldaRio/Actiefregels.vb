@@ -17,10 +17,15 @@ Namespace GaldaRioTests
         Sub ZorgVoorScherm()
             If schermGestart OrElse Environment.GetEnvironmentVariable("DISPLAY") <> "" Then Return
             Dim pid As Integer = Process.GetCurrentProcess().Id
-            Dim scherm As String = ":" & (50 + pid Mod 400).ToString
+            Dim nummer As Integer = 50 + pid Mod 400
+            Dim scherm As String = ":" & nummer.ToString
             Process.Start("bash", "-c ""Xvfb " & scherm & " -screen 0 1024x768x24 -nolisten tcp & while kill -0 " & pid & " 2>/dev/null; do sleep 1; done; kill $!""")
             Environment.SetEnvironmentVariable("DISPLAY", scherm)
-            Threading.Thread.Sleep(1500)
+            ' Windows Forms opens the display once per process: wait until Xvfb listens.
+            Dim tot As Date = Now.AddSeconds(60)
+            Do Until IO.File.Exists("/tmp/.X11-unix/X" & nummer) OrElse Now > tot
+                Threading.Thread.Sleep(200)
+            Loop
             schermGestart = True
         End Sub
 

@@ -48,6 +48,7 @@ Namespace Installer
                 welraLor.SetValue("MachineInstellingen", Path.Combine(map, "machine"))
                 welraLor.SetValue("DefaultPath", Path.Combine(map, "standaard"))
             End Using
+            Directory.CreateDirectory(Path.Combine(map, "standaard", "BRANODEX-Installer")) ' the folder it names under MONO_IOMAP
             Dim bron As String = Path.Combine(map, "standaard") & "\BRANODEX-Installer\BRANODEX-Installed.xml" ' one file name without MONO_IOMAP
             File.WriteAllText(bron, "<PM-Installed />")
             Dim items As New clsCheckInstallerItems

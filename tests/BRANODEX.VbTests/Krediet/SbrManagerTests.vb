@@ -14,7 +14,8 @@ Namespace Krediet
 
         ''' <summary>
         ''' Stands in for SBR Manager under the name the window looks for (it builds the path with a backslash): writes
-        ''' the command line it gets and leaves the file of the given kind next to the -x file.
+        ''' the command line it gets and leaves the file of the given kind next to the -x file (under MONO_IOMAP where
+        ''' .NET looks for it: the backslash as a folder separator).
         ''' </summary>
         Private Shared Function Verzend(zet As Action(Of String, Object), roep As Action, soort As String) As String
             Dim naam = "sbr" & Guid.NewGuid.ToString("N") & ".exe", uitvoer = Path.GetTempFileName()
@@ -22,7 +23,7 @@ Namespace Krediet
             Dim namen = {map & "\" & naam, Path.Combine(map, naam)}
             For Each n In namen
                 File.WriteAllText(n, "#!/bin/sh" & vbLf & "printf '%s\n' ""$*"" > '" & uitvoer & "'" & vbLf &
-                                  "while [ $# -gt 1 ]; do [ ""$1"" = -x ] && : > ""${2%???}" & soort & """; shift; done" & vbLf)
+                                  "while [ $# -gt 1 ]; do if [ ""$1"" = -x ]; then f=""${2%???}" & soort & """; [ -n ""$MONO_IOMAP"" ] && f=$(printf %s ""$f"" | tr '\\' /); : > ""$f""; fi; shift; done" & vbLf)
                 Process.Start("chmod", "+x """ & n & """").WaitForExit()
             Next
             zet("sBestandsnaamSBRManager", naam) : zet("iActieveRapportage", 7) : zet("bGecontroleerd", True) : zet("sBerichtsoortSBRManager", "ABNAMRO_kred")

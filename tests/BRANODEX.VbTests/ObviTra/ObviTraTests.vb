@@ -183,6 +183,31 @@ Namespace ObviTraTests
         End Sub
 
         <Fact>
+        Public Sub GebruikersbeheerSlaatHetGewijzigdeWachtwoordVersleuteldOp()
+            Dim kolommen() As String = "PersoneelsID Inlognaam NaamPersoneel DatumUitDienst Computer Password EmailZakelijk PmOnlineUserId EntiteitID".Split(" "c)
+            Dim d = Db("CREATE TABLE tblPersoneelEigen (PersoonID INT, " & String.Join(" TEXT, ", kolommen) & " TEXT)",
+                       "INSERT INTO tblPersoneelEigen (PersoonID, PersoneelsID, Password) VALUES (7, 'JDV', 'x'), (8, 'PV', 'y')")
+            Dossier.DossierVenster.KenTabel(d, "tblPersoneelEigen", kolommen.Select(Function(k) k & ":varchar").Concat({"PersoonID:int"}).ToArray())
+            Dim gebruikers As New DataTable
+            For Each k As String In "PersoonID PersoneelsID Inlognaam NaamPersoneel DatumUitDienst Computer Password Email PmOnlineUserId EntiteitID".Split(" "c)
+                gebruikers.Columns.Add(k)
+            Next
+            gebruikers.Rows.Add(7, "JDV ", "jdv", "Jansen", DBNull.Value, DBNull.Value, "x")
+            gebruikers.Rows.Add(8, "PV", "pv", "Vries", DBNull.Value, DBNull.Value, "y")
+            gebruikers.AcceptChanges()
+            gebruikers.Rows(0)("Password") = "Geheim!1"
+
+            Roep(Venster("UserAccountsWindow", "PMdb", d, "PMdtGebruikers", gebruikers, "pub_bHRMLicentieAanwezig", True), "cmdOpslaan_Click", Nothing, Nothing)
+
+            Dim wachtwoorden() As String = Waarden(d, "SELECT Password FROM tblPersoneelEigen ORDER BY PersoonID")
+            Assert.NotEqual("Geheim!1", wachtwoorden(0))
+            Assert.Equal("Geheim!1", BRANODEX.Security.Cryptography.EncryptionService.DecryptString(wachtwoorden(0)))
+            Assert.Equal("y", wachtwoorden(1))
+            Assert.Equal({"JDV", "PV"}, Waarden(d, "SELECT PersoneelsID FROM tblPersoneelEigen ORDER BY PersoonID"))
+            Assert.Null(gebruikers.GetChanges())
+        End Sub
+
+        <Fact>
         Public Sub OnderhoudHernoemtDossiermappenNaarPersoneelsIdEnPastPadenAan()
             Dim root As String = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), "dossier" & Guid.NewGuid().ToString("N"))).FullName
             Directory.CreateDirectory(Path.Combine(root, "12 - oud"))

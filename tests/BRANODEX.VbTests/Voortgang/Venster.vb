@@ -12,7 +12,7 @@ Namespace Voortgang
     ''' window calls them, with the fields they read. Its database is SQLite over ODBC, holding the tables a step reads.
     ''' </summary>
     Friend Class Venster
-        Private Const Alles As BindingFlags = BindingFlags.NonPublic Or BindingFlags.Instance
+        Private Const Alles As BindingFlags = BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance
         Private ReadOnly soort As Type
         Private ReadOnly w As Object
         Friend ReadOnly Db As New DataBase("Driver=SQLite3;Database=" & Path.Combine(Path.GetTempPath(), "voortgang" & Guid.NewGuid.ToString("N") & ".db"))
@@ -25,9 +25,21 @@ Namespace Voortgang
             Next
         End Sub
 
-        Friend Sub Zet(veld As String, waarde As Object)
-            soort.GetField(veld, Alles).SetValue(w, waarde)
+        ''' <summary>A field; a control of the view (WithEvents) through its backing field.</summary>
+        Private Function Veld(naam As String) As FieldInfo
+            Return If(soort.GetField(naam, Alles), soort.GetField("_" & naam, Alles))
+        End Function
+
+        Friend Sub Zet(naam As String, waarde As Object)
+            Veld(naam).SetValue(w, waarde)
         End Sub
+
+        ''' <summary>Puts a control of the field's own type in the field, made without its constructor as the window is.</summary>
+        Friend Function Nieuw(naam As String) As Object
+            Dim control As Object = FormatterServices.GetUninitializedObject(Veld(naam).FieldType)
+            Zet(naam, control)
+            Return control
+        End Function
 
         ''' <summary>Calls a step; a ByRef argument comes back in args.</summary>
         Friend Function Roep(methode As String, ParamArray args As Object()) As Object

@@ -26,6 +26,35 @@ Namespace Voortgang
         End Sub
 
         <Fact>
+        Public Sub JaarKopierenNeemtHetLaatsteJaarVanDeAangevinkteActieveKlantenMee()
+            Dim v As New Venster("ProgressWindow", "CREATE TABLE tblProgress (RelatieID INT, Jaar INT, Werkzaamheid TEXT, Verantw1 INT, Verantw2 INT)",
+                                 "INSERT INTO tblProgress VALUES (1, 2024, 'BTW', 7, NULL), (1, 2024, 'Jaarrekening O''B', 7, 8), (1, 2023, 'Oud', NULL, NULL), (2, 2024, 'IB', NULL, 8), (3, 2025, 'IB', NULL, NULL), (4, 2024, 'IB', NULL, NULL)",
+                                 "CREATE TABLE Klanten (RelatieID INT, Vervallen INT)", "INSERT INTO Klanten VALUES (1, 0), (2, 1), (3, 0), (4, 0)")
+            v.Zet("_mainDatabase", v.Db)
+            Dim klanten As New DataTable
+            For Each k As String In "Aangevinkt RelatieID JaarPlus1 JaarNu JaarMin1 JaarMin2 JaarMin3".Split(" "c)
+                klanten.Columns.Add(k)
+            Next
+            klanten.Rows.Add("True", 1, "-", "2024", "2023", "-", "-")
+            klanten.Rows.Add("True", 2, "-", "2024", "-", "-", "-")
+            klanten.Rows.Add("True", 3, "2025", "-", "-", "-", "-")
+            klanten.Rows.Add("False", 4, "-", "2024", "-", "-", "-")
+            v.Zet("pub_PMdtKlanten", klanten)
+            Dim doeljaar As Object = v.Nieuw("cmbKopieerAlleJarenNaar")
+            Dim item As Object = Activator.CreateInstance(Type.GetType("System.Windows.Controls.ComboBoxItem, PresentationFramework"))
+            item.Content = "2025"
+            doeljaar.Items.Add(item)
+            doeljaar.SelectedIndex = 0
+            v.Nieuw("PopupKopierenAlleKlantenVoortgang")
+
+            v.Roep("cmdBevestigenAlleJarenKopieren_Click", Nothing, Nothing)
+
+            Dim dt As New DataTable
+            v.Db.GetData("SELECT RelatieID, Werkzaamheid, Verantw1, Verantw2 FROM tblProgress WHERE Jaar=2025 ORDER BY RelatieID, Werkzaamheid", dt)
+            Assert.Equal({"1|BTW|7|", "1|Jaarrekening O'B|7|8", "3|IB||"}, dt.Rows.Cast(Of DataRow).Select(Function(r) String.Join("|", r.ItemArray)))
+        End Sub
+
+        <Fact>
         Public Sub PeriodenEindigenOpHunDatumEnKnoppenOpHunVak()
             Dim oud As CultureInfo = Thread.CurrentThread.CurrentCulture
             ' The program builds its period dates as day-month-year text, read in the Dutch culture it runs in.
