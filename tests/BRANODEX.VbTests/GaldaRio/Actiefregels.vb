@@ -17,15 +17,10 @@ Namespace GaldaRioTests
         Sub ZorgVoorScherm()
             If schermGestart OrElse Environment.GetEnvironmentVariable("DISPLAY") <> "" Then Return
             Dim pid As Integer = Process.GetCurrentProcess().Id
-            Dim nummer As Integer = 50 + pid Mod 400
-            Dim scherm As String = ":" & nummer.ToString
-            Process.Start("bash", "-c ""Xvfb " & scherm & " -screen 0 1024x768x24 -nolisten tcp & while kill -0 " & pid & " 2>/dev/null; do sleep 1; done; kill $!""")
-            Environment.SetEnvironmentVariable("DISPLAY", scherm)
-            ' Windows Forms opens the display once per process: wait until Xvfb listens.
-            Dim tot As Date = Now.AddSeconds(60)
-            Do Until IO.File.Exists("/tmp/.X11-unix/X" & nummer) OrElse Now > tot
-                Threading.Thread.Sleep(200)
-            Loop
+            ' Xvfb takes a free display and writes its number once it accepts connections; Windows Forms opens the
+            ' display once per process, so the number is awaited before DISPLAY is set.
+            Dim xvfb As New ProcessStartInfo("bash", "-c ""exec 4>&1 >/dev/null; Xvfb -displayfd 4 -screen 0 1024x768x24 -nolisten tcp 2>/dev/null & exec 4>&-; while kill -0 " & pid & " 2>/dev/null; do sleep 1; done; kill $!""") With {.UseShellExecute = False, .RedirectStandardOutput = True}
+            Environment.SetEnvironmentVariable("DISPLAY", ":" & Process.Start(xvfb).StandardOutput.ReadLine())
             schermGestart = True
         End Sub
 
