@@ -35,13 +35,26 @@ Namespace ObviTraTests
             Dim soort As Type = ObviTraTests.Soort(naam)
             Dim w As Object = FormatterServices.GetUninitializedObject(soort)
             For i As Integer = 0 To velden.Length - 1 Step 2
-                soort.GetField(CStr(velden(i)), BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(w, velden(i + 1))
+                soort.GetField(CStr(velden(i)), BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance).SetValue(w, velden(i + 1))
             Next
             Return w
         End Function
 
         Private Shared Function Roep(w As Object, methode As String, ParamArray args() As Object) As Object
             Return w.GetType().GetMethod(methode, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(w, args)
+        End Function
+
+        Private Shared Function Element(naam As String, veld As String) As Object
+            Return FormatterServices.GetUninitializedObject(Soort(naam).GetField(veld, BindingFlags.NonPublic Or BindingFlags.Instance).FieldType)
+        End Function
+
+        ' The planning table of the leave jobs, with the date table that gives every date the year 2024.
+        Private Shared Function PlanDb(ParamArray sql() As String) As BRANODEX.DataBase
+            Dim d = Db({"CREATE TABLE tblUrenPlanningPerDag (IDUrenPerDag INTEGER PRIMARY KEY AUTOINCREMENT, Jaar INT, Week INT, Werkcode TEXT, PersoonID INT, Omschrijving TEXT, RelatieID INT" &
+                        String.Concat(Enumerable.Range(1, 7).Select(Function(i) ", Plan" & i & " NUMERIC DEFAULT 0")) & ")",
+                        "CREATE TABLE DatumTabel13 (Jaar INT, Week INT, Van TEXT, TM TEXT)", "INSERT INTO DatumTabel13 VALUES (2024, 24, '0', '9')"}.Concat(sql).ToArray())
+            Dossier.DossierVenster.KenTabel(d, "tblUrenPlanningPerDag", "IDUrenPerDag:int Jaar:int Week:int PersoonID:int RelatieID:int Werkcode:varchar Omschrijving:varchar".Split(" "c).Concat(Enumerable.Range(1, 7).Select(Function(i) "Plan" & i & ":double")).ToArray())
+            Return d
         End Function
 
         Private Shared Function Waarden(d As BRANODEX.DataBase, sql As String) As String()
@@ -221,6 +234,90 @@ Namespace ObviTraTests
             Assert.Equal({"12 - P012", "Overig"}, Directory.GetDirectories(root).Select(Function(p) Path.GetFileName(p)).OrderBy(Function(n) n).ToArray())
             Assert.Equal({"\12 - P012\Contracten"}, Waarden(d, "SELECT BestandsPad FROM tblDocsPersoneel"))
             Assert.Equal({"\12 - P012\pas.pdf"}, Waarden(d, "SELECT PadPDFpaspoort FROM tblPersoneelEigen"))
+        End Sub
+
+        <Fact>
+        Public Sub VerlofaanvraagTeltDeUrenBijDePlanningOfMaaktEenWeekregel()
+            Dim d = PlanDb("INSERT INTO tblUrenPlanningPerDag (Jaar, Week, Werkcode, PersoonID, Plan1) VALUES (2024, 24, 'VAK', 5, 4)")
+            Dim tekst As Object = Element("LeaveRequestWindow", "_txtOmschrijving")
+            tekst.Text = "Zomer"
+            Dim dagen As New DataTable
+            dagen.Columns.Add("Dag") : dagen.Columns.Add("Datum", GetType(Date)) : dagen.Columns.Add("Week", GetType(Integer)) : dagen.Columns.Add("UrenAanvraag", GetType(Double))
+            dagen.Rows.Add("Maandag", #6/10/2024#, 24, 3.5) : dagen.Rows.Add("Dinsdag", #6/18/2024#, 25, 8)
+
+            Roep(Venster("LeaveRequestWindow", "_database", d, "PMFuncties", New BRANODEX.Functies, "pub_iPersoonID", 5, "_txtOmschrijving", tekst), "PlanningWegschrijven", "VAK", dagen)
+
+            Assert.Equal({"2024|24|VAK|7.5|0|Zomer", "2024|25|VAK|0|8|Zomer"}, Waarden(d, "SELECT Jaar || '|' || Week || '|' || Werkcode || '|' || Plan1 || '|' || Plan2 || '|' || Omschrijving FROM tblUrenPlanningPerDag ORDER BY Week"))
+        End Sub
+
+        <Fact>
+        Public Sub ZiekteverlofPlantDeUrenEnVerlaagtDeAndereWerkcodeTotHetContract()
+            Dim d = PlanDb("INSERT INTO tblUrenPlanningPerDag (Jaar, Week, Werkcode, PersoonID, Plan1) VALUES (2024, 24, 'VAK', 5, 8)",
+                           "CREATE TABLE tblPersoneelEigenVerlofAanvragen (AanvraagID INT, PersoonID INT, Omschrijving TEXT)", "CREATE TABLE tblPersoneelEigenVerlofAanvragenDatums (GekoppeldeAanvraagID INT, DatumVerlof TEXT)")
+            Dim tekst As Object = Element("SickLeavePlanningWindow", "_txtOmschrijving")
+            tekst.Text = "Griep"
+            Dim dagen As New DataTable
+            dagen.Columns.Add("Dag") : dagen.Columns.Add("Datum", GetType(Date)) : dagen.Columns.Add("Week", GetType(Integer))
+            dagen.Columns.Add("UrenZiekGepland", GetType(Double)) : dagen.Columns.Add("ContracturenDag", GetType(Double))
+            dagen.Rows.Add("Maandag", #6/10/2024#, 24, 5, 8)
+
+            ' Without settings the date syntax of the request lookup falls back to month first.
+            BRANODEX.Configuration.ConfigService.Current.RaiseException = False
+            Try
+                Roep(Venster("SickLeavePlanningWindow", "_mainDb", d, "PMFuncties", New BRANODEX.Functies, "pub_iPersoonID", 5, "_txtOmschrijving", tekst), "PlanningZVWegschrijven", "ZK", dagen)
+            Finally
+                BRANODEX.Configuration.ConfigService.Current.RaiseException = True
+            End Try
+
+            Assert.Equal({"VAK|3|", "ZK|5|Griep"}, Waarden(d, "SELECT Werkcode || '|' || Plan1 || '|' || IFNULL(Omschrijving, '') FROM tblUrenPlanningPerDag ORDER BY Werkcode"))
+        End Sub
+
+        <Fact>
+        Public Sub VerlofAfboekenTeltPerKwartierEnBevestigtAlleenBijUren()
+            Dim regels As New DataTable
+            regels.Columns.Add("VirtualID") : regels.Columns.Add("UrenBoeken")
+            regels.Rows.Add(1, Format(7.5, "0.00")) : regels.Rows.Add(2, Format(0.25, "0.00"))
+            Dim knop As Object = Element("LeaveBookingWindow", "_cmdBevestigen")
+            Dim w As Object = Venster("LeaveBookingWindow", "virtualPMdtJaar", regels, "_cmdBevestigen", knop)
+
+            Roep(w, "TimeUP", regels, 1, 2024) : Roep(w, "TimeDOWN", regels, 2, 2024) : Roep(w, "CountUren")
+            Assert.Equal({Format(7.75, "0.00"), Format(0.0, "0.00")}, regels.Rows.Cast(Of DataRow).Select(Function(r) r("UrenBoeken").ToString).ToArray())
+            Assert.True(CBool(knop.IsEnabled))
+            regels.Rows(0)("UrenBoeken") = "0" : Roep(w, "CountUren")
+            Assert.False(CBool(knop.IsEnabled))
+        End Sub
+
+        <Theory>
+        <InlineData("LoanDetailsWindow")>
+        <InlineData("VerzekeringDetailsForm")>
+        Public Sub LeningEnVerzekeringTonenDeResterendeLooptijdVanafVandaag(naam As String)
+            Dim begin As Object = Element(naam, "_dpIngangsdatum"), eind As Object = Element(naam, "_dpEinddatum")
+            Dim looptijd As Object = Element(naam, "_txtLooptijd"), rest As Object = Element(naam, "_txtResterendeLooptijd")
+            looptijd.Text = "24" : eind.SelectedDate = Date.Today.AddYears(2)
+            Dim w As Object = Venster(naam, "_dpIngangsdatum", begin, "_dpEinddatum", eind, "_txtLooptijd", looptijd, "_txtResterendeLooptijd", rest)
+            Dim uitkomst As New List(Of String)
+            For Each ingang As Date In {Date.Today.AddMonths(-6), Date.Today.AddMonths(-30), Date.Today.AddDays(1)}
+                begin.SelectedDate = ingang
+                Roep(w, "BerekenResterendeLooptijd")
+                uitkomst.Add(rest.Text)
+            Next
+            Assert.Equal({"18", "0", "0"}, uitkomst)
+        End Sub
+
+        <Fact>
+        Public Sub VerlofrechtNeemtDeUrenVanVorigJaarOverEnRekentDagenVanAchtUur()
+            Dim d = Db("CREATE TABLE tblPersoneelEigenVerlofRegelingen (VerlofID INTEGER PRIMARY KEY AUTOINCREMENT, PersoonID INT, Jaar TEXT, Opmerkingen TEXT" &
+                       String.Concat({"VakV", "ADV", "StudieV"}.Select(Function(k) ", AantalUren" & k & " NUMERIC, AantalDagen" & k & " NUMERIC")) & ")",
+                       "INSERT INTO tblPersoneelEigenVerlofRegelingen (PersoonID, Jaar, AantalUrenVakV, AantalUrenADV, AantalUrenStudieV, Opmerkingen) VALUES (4, '2023', 30, 36, 8, 'oud')")
+            Dossier.DossierVenster.KenTabel(d, "tblPersoneelEigenVerlofRegelingen", {"VerlofID:int", "PersoonID:int", "Jaar:int", "Opmerkingen:varchar"}.Concat({"VakV", "ADV", "StudieV"}.SelectMany(Function(k) {"AantalUren" & k & ":double", "AantalDagen" & k & ":double"})).ToArray())
+            Dim w As Object = Venster("VerlofRechtWindow", "PMdb", d, "PMdb2", d, "pub_iGekozenMedewerker", 4)
+
+            For Each persoon As Integer In {4, 5}
+                w.GetType().GetMethod("MaakNieuwePeriodePersoneelslid").Invoke(w, {persoon, 2024})
+            Next
+            Roep(w, "SchrijfVerlofRecht", 2023, 40.0, 36.0, 4.0, "nieuw")
+
+            Assert.Equal({"4|2023|40|5|36|4.5|4|0.5|nieuw", "4|2024|30|3.75|36|4.5|8|1|", "5|2024|0|0|0|0|0|0|"}, Waarden(d, "SELECT PersoonID || '|' || Jaar || '|' || AantalUrenVakV || '|' || AantalDagenVakV || '|' || AantalUrenADV || '|' || AantalDagenADV || '|' || AantalUrenStudieV || '|' || AantalDagenStudieV || '|' || IFNULL(Opmerkingen, '') FROM tblPersoneelEigenVerlofRegelingen ORDER BY PersoonID, Jaar"))
         End Sub
 
     End Class
