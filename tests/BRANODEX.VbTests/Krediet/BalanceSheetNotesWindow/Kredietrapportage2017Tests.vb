@@ -23,7 +23,7 @@ Namespace Krediet.Jaar2017
         Public Sub KlantEnJaarBepalenDeAdministratie()
             Using v As New Venster2017
                 Dim args As Object() = {0, 0, 0, True, False}
-                Dim kies As MethodInfo = Venster2017.Soort.GetMethod("HaalTordeLixArgs", BindingFlags.NonPublic Or BindingFlags.Instance)
+                Dim kies As MethodInfo = v.Soort.GetMethod("HaalTordeLixArgs", BindingFlags.NonPublic Or BindingFlags.Instance)
                 Assert.False(kies.Invoke(v.W, args))
                 v.Zet("pub_iRelatieID", 42L) : v.Zet("iTordeLixJaar", 2017) : v.Zet("iTordeLixPeriode", 12) : v.Zet("iTordeLixJaarVorig", 2016) : v.Zet("iTordeLixPeriodeVorig", 12)
                 Assert.True(kies.Invoke(v.W, args))

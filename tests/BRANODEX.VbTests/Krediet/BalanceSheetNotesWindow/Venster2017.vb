@@ -1,8 +1,6 @@
 Imports System.Globalization
 Imports System.IO
 Imports System.Reflection
-Imports System.Runtime.ExceptionServices
-Imports System.Runtime.Serialization
 Imports System.Threading
 Imports BRANODEX
 Imports FenriRaKrediet
@@ -16,32 +14,18 @@ Namespace Krediet.Jaar2017
     ''' initializers give. Its steps are called as its handlers call them; its database is SQLite over ODBC.
     ''' </summary>
     Friend Class Venster2017
+        Inherits Jaarvensterbasis
         Implements IDisposable
-        Private Const Alles As BindingFlags = BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance
-        Friend Shared ReadOnly Soort As Type = GetType(clsFuncties).Assembly.GetType("FenriRaKrediet.BalanceSheetNotesWindow")
-        Friend ReadOnly W As Object = FormatterServices.GetUninitializedObject(Soort)
         Friend ReadOnly Ds As New DataSetKredietrapportage2017
         Friend ReadOnly Map As String = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), "kr" & Guid.NewGuid.ToString("N"))).FullName
         Private ReadOnly cultuur As CultureInfo = Thread.CurrentThread.CurrentCulture
         Private mDb As DataBase
 
         Friend Sub New()
+            MyBase.New("BalanceSheetNotesWindow")
             Thread.CurrentThread.CurrentCulture = New CultureInfo("nl-NL")
             For Each f As FieldInfo In Soort.GetFields(Alles)
-                Dim t As Type = f.FieldType
-                If f.Name.StartsWith("virtualPMdt") Then
-                    f.SetValue(W, Ds.Tables(f.Name))
-                ElseIf t.GetProperty("Name") IsNot Nothing AndAlso t.GetConstructor(Type.EmptyTypes) IsNot Nothing Then
-                    Dim c As Object
-                    Try
-                        c = Activator.CreateInstance(t)
-                    Catch ex As Exception
-                        ' Controls of BRANODEX whose constructor needs WPF are made without it.
-                        c = FormatterServices.GetUninitializedObject(t)
-                    End Try
-                    t.GetProperty("Name").SetValue(c, f.Name.TrimStart("_"c))
-                    f.SetValue(W, c)
-                End If
+                If f.Name.StartsWith("virtualPMdt") Then f.SetValue(W, Ds.Tables(f.Name))
             Next
             ' What the field initializers of the window would have made.
             Zet("PMdsXbrl", Ds) : Zet("PMmisc", New Miscelaneous) : Zet("PMfuncties", New clsFuncties(2017)) : Zet("iRapportageJaar", 2017)
@@ -80,38 +64,6 @@ Namespace Krediet.Jaar2017
             t.Rows.Add(r)
             Return r
         End Function
-
-        Friend Sub Zet(veld As String, waarde As Object)
-            Dim p As PropertyInfo = Soort.GetProperty(veld, Alles)
-            If p IsNot Nothing AndAlso p.CanWrite Then p.SetValue(W, waarde) Else Soort.GetField(veld, Alles).SetValue(W, waarde)
-        End Sub
-
-        Friend Function Lees(veld As String) As Object
-            Dim f As FieldInfo = If(Soort.GetField(veld, Alles), Soort.GetField("_" & veld, Alles))
-            If f IsNot Nothing Then Return f.GetValue(W)
-            Return Soort.GetProperty(veld, Alles).GetValue(W)
-        End Function
-
-        Friend Function Roep(methode As String, ParamArray args As Object()) As Object
-            Try
-                Return Soort.GetMethod(methode, Alles).Invoke(W, args)
-            Catch ex As TargetInvocationException
-                ExceptionDispatchInfo.Capture(ex.InnerException).Throw()
-                Return Nothing
-            End Try
-        End Function
-
-        ''' <summary>The Text of a text box or text block of the window; Tekst(naam, waarde) sets it.</summary>
-        Default Friend Property Tekst(naam As String) As String
-            Get
-                Dim c As Object = Lees(naam)
-                Return CStr(c.GetType().GetProperty("Text").GetValue(c))
-            End Get
-            Set(waarde As String)
-                Dim c As Object = Lees(naam)
-                c.GetType().GetProperty("Text").SetValue(c, waarde)
-            End Set
-        End Property
 
         ''' <summary>Row 0 of a table of the report, made when missing.</summary>
         Friend Function Rij(tabel As String) As DataRow

@@ -1,8 +1,6 @@
 Imports System.Globalization
 Imports System.IO
 Imports System.Reflection
-Imports System.Runtime.ExceptionServices
-Imports System.Runtime.Serialization
 Imports System.Threading
 Imports BRANODEX
 Imports FenriRaKrediet
@@ -16,33 +14,17 @@ Namespace Krediet.Jaar2009
     ''' them; its database is SQLite over ODBC.
     ''' </summary>
     Friend Class JaarVenster
+        Inherits Jaarvensterbasis
         Implements IDisposable
-        Private Const Alles As BindingFlags = BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance Or BindingFlags.IgnoreCase
-        Friend ReadOnly Soort As Type
-        Friend ReadOnly W As Object
         Friend ReadOnly Ds As DataSet
         Private ReadOnly cultuur As CultureInfo = Thread.CurrentThread.CurrentCulture
 
         Friend Sub New(klasse As String, jaar As Integer)
+            MyBase.New(klasse)
             Thread.CurrentThread.CurrentCulture = New CultureInfo("nl-NL")
-            Soort = GetType(clsFuncties).Assembly.GetType("FenriRaKrediet." & klasse)
-            W = FormatterServices.GetUninitializedObject(Soort)
             Ds = CType(Activator.CreateInstance(GetType(clsFuncties).Assembly.GetType("FenriRaKrediet.DataSetKredietrapportage" & jaar)), DataSet)
             For Each f As FieldInfo In Soort.GetFields(Alles)
-                Dim t As Type = f.FieldType
-                If f.Name.StartsWith("virtualPMdt") Then
-                    f.SetValue(W, Ds.Tables(f.Name))
-                ElseIf t.GetProperty("Name") IsNot Nothing AndAlso t.GetConstructor(Type.EmptyTypes) IsNot Nothing Then
-                    Dim c As Object
-                    Try
-                        c = Activator.CreateInstance(t)
-                    Catch ex As Exception
-                        ' Controls of BRANODEX whose constructor needs WPF are made without it.
-                        c = FormatterServices.GetUninitializedObject(t)
-                    End Try
-                    t.GetProperty("Name").SetValue(c, f.Name.TrimStart("_"c))
-                    f.SetValue(W, c)
-                End If
+                If f.Name.StartsWith("virtualPMdt") Then f.SetValue(W, Ds.Tables(f.Name))
             Next
             ' What the field initializers and the constructor of the window would have set (the same in 2009 and 2010).
             Zet("PMdsXbrl", Ds) : Zet("PMmisc", New Miscelaneous) : Zet("PMfuncties", New clsFuncties(jaar)) : Zet("iRapportageJaar", jaar)
@@ -51,7 +33,7 @@ Namespace Krediet.Jaar2009
             Zet("sEntitySchemeURL", "http://www.bank.nl/bank-id") : Zet("sScenarioElementName", "bank-sc:bankScenario")
             Zet("sScenarioElementValueVastgesteld", "Vastgesteld")
             For Each n In {"DataBridge", "DataSource", "DataGroup", "DataRow", "ScenarioElement", "AccountCode", "AccountName", "AccountValue", "Finalize"}
-                Zet("s" & n(0) & n.Substring(1).ToLower, "dbsx:" & n)
+                Soort.GetField("s" & n, Alles Or BindingFlags.IgnoreCase).SetValue(W, "dbsx:" & n)
             Next
             Zet("sPrefixDatabridge", "dbsx") : Zet("sXsiURL", "http://www.w3.org/2001/XMLSchema-instance")
             Zet("sCommonURL", "http://xbrlone.com/xbrl/xsd/2008/semansys-common-2008-03-31.xsd")
@@ -77,36 +59,6 @@ Namespace Krediet.Jaar2009
             t.Rows.Add(r)
             Return r
         End Function
-
-        Friend Sub Zet(veld As String, waarde As Object)
-            Dim p As PropertyInfo = Soort.GetProperty(veld, Alles)
-            If p IsNot Nothing AndAlso p.CanWrite Then p.SetValue(W, waarde) Else Soort.GetField(veld, Alles).SetValue(W, waarde)
-        End Sub
-
-        Friend Function Lees(veld As String) As Object
-            Return If(Soort.GetField(veld, Alles), Soort.GetField("_" & veld, Alles)).GetValue(W)
-        End Function
-
-        Friend Function Roep(methode As String, ParamArray args As Object()) As Object
-            Try
-                Return Soort.GetMethod(methode, Alles).Invoke(W, args)
-            Catch ex As TargetInvocationException
-                ExceptionDispatchInfo.Capture(ex.InnerException).Throw()
-                Return Nothing
-            End Try
-        End Function
-
-        ''' <summary>The Text of a text box or text block of the window.</summary>
-        Default Friend Property Tekst(naam As String) As String
-            Get
-                Dim c As Object = Lees(naam)
-                Return CStr(c.GetType().GetProperty("Text").GetValue(c))
-            End Get
-            Set(waarde As String)
-                Dim c As Object = Lees(naam)
-                c.GetType().GetProperty("Text").SetValue(c, waarde)
-            End Set
-        End Property
 
         ''' <summary>Row 0 of a table of the report, made when missing.</summary>
         Friend Function Rij(tabel As String) As DataRow

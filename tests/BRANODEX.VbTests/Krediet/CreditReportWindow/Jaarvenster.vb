@@ -1,7 +1,4 @@
 Imports System.IO
-Imports System.Reflection
-Imports System.Runtime.ExceptionServices
-Imports System.Runtime.Serialization
 Imports BRANODEX
 Imports FenriRaKrediet
 
@@ -13,26 +10,11 @@ Namespace Krediet.Vensters2015en2016
     ''' tables and helpers are those its field initializers give.
     ''' </summary>
     Friend Class Jaarvenster
-        Private Const Alles As BindingFlags = BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance
-        Friend ReadOnly Soort As Type
-        Friend ReadOnly W As Object
+        Inherits Jaarvensterbasis
         Friend ReadOnly Map As String = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), "kr" & Guid.NewGuid.ToString("N"))).FullName
 
         Friend Sub New(naam As String, jaar As Integer)
-            Soort = GetType(clsFuncties).Assembly.GetType("FenriRaKrediet." & naam)
-            W = FormatterServices.GetUninitializedObject(Soort)
-            For Each f As FieldInfo In Soort.GetFields(Alles)
-                Dim t As Type = f.FieldType
-                If t.GetProperty("Name") Is Nothing OrElse t.GetConstructor(Type.EmptyTypes) Is Nothing OrElse t Is Soort Then Continue For
-                Dim c As Object
-                Try
-                    c = Activator.CreateInstance(t)
-                Catch ex As Exception
-                    c = FormatterServices.GetUninitializedObject(t)
-                End Try
-                t.GetProperty("Name").SetValue(c, f.Name.TrimStart("_"c))
-                f.SetValue(W, c)
-            Next
+            MyBase.New(naam)
             Dim ds = CType(Activator.CreateInstance(Soort.Assembly.GetType("FenriRaKrediet.DataSetKredietrapportage" & jaar)), DataSet)
             Zet("PMdsXbrl", ds)
             For Each dt As DataTable In ds.Tables
@@ -67,25 +49,7 @@ Namespace Krediet.Vensters2015en2016
             Return dt.Rows(i)
         End Function
 
-        Friend Sub Zet(veld As String, waarde As Object)
-            Dim p As PropertyInfo = Soort.GetProperty(veld, Alles)
-            If p IsNot Nothing AndAlso p.CanWrite Then p.SetValue(W, waarde) Else Soort.GetField(veld, Alles).SetValue(W, waarde)
-        End Sub
 
-        Friend Function Lees(veld As String) As Object
-            Dim f As FieldInfo = If(Soort.GetField(veld, Alles), Soort.GetField("_" & veld, Alles))
-            If f IsNot Nothing Then Return f.GetValue(W)
-            Return Soort.GetProperty(veld, Alles).GetValue(W)
-        End Function
-
-        Friend Function Roep(methode As String, ParamArray args As Object()) As Object
-            Try
-                Return Soort.GetMethod(methode, Alles).Invoke(W, args)
-            Catch ex As TargetInvocationException
-                ExceptionDispatchInfo.Capture(ex.InnerException).Throw()
-                Return Nothing
-            End Try
-        End Function
     End Class
 
 End Namespace

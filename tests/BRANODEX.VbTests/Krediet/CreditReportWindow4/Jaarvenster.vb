@@ -1,6 +1,4 @@
 Imports System.Reflection
-Imports System.Runtime.ExceptionServices
-Imports System.Runtime.Serialization
 Imports FenriRaKrediet
 
 Namespace Krediet.Vensters2011en2012
@@ -12,25 +10,10 @@ Namespace Krediet.Vensters2011en2012
     ''' texts) and stops where InitializeComponent loads the view; the element list of the year gets the given elements.
     ''' </summary>
     Friend Class Jaarvenster
-        Private Const Alles As BindingFlags = BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance
-        Friend ReadOnly Soort As Type
-        Friend ReadOnly W As Object
+        Inherits Jaarvensterbasis
 
         Friend Sub New(naam As String, jaar As Integer)
-            Soort = GetType(clsFuncties).Assembly.GetType("FenriRaKrediet." & naam)
-            W = FormatterServices.GetUninitializedObject(Soort)
-            For Each f As FieldInfo In Soort.GetFields(Alles)
-                Dim t As Type = f.FieldType
-                If t.GetProperty("Name") Is Nothing OrElse t.GetConstructor(Type.EmptyTypes) Is Nothing OrElse t Is Soort Then Continue For
-                Dim c As Object
-                Try
-                    c = Activator.CreateInstance(t)
-                Catch ex As Exception
-                    c = FormatterServices.GetUninitializedObject(t)
-                End Try
-                t.GetProperty("Name").SetValue(c, f.Name.TrimStart("_"c))
-                f.SetValue(W, c)
-            Next
+            MyBase.New(naam)
             Try
                 Soort.GetConstructor(Type.EmptyTypes).Invoke(W, Nothing)
             Catch ex As TargetInvocationException
@@ -57,25 +40,7 @@ Namespace Krediet.Vensters2011en2012
             Return dt.Rows(i)
         End Function
 
-        Friend Sub Zet(veld As String, waarde As Object)
-            Dim p As PropertyInfo = Soort.GetProperty(veld, Alles)
-            If p IsNot Nothing AndAlso p.CanWrite Then p.SetValue(W, waarde) Else Soort.GetField(veld, Alles).SetValue(W, waarde)
-        End Sub
 
-        Friend Function Lees(veld As String) As Object
-            Dim f As FieldInfo = If(Soort.GetField(veld, Alles), Soort.GetField("_" & veld, Alles))
-            If f IsNot Nothing Then Return f.GetValue(W)
-            Return Soort.GetProperty(veld, Alles).GetValue(W)
-        End Function
-
-        Friend Function Roep(methode As String, ParamArray args As Object()) As Object
-            Try
-                Return Soort.GetMethod(methode, Alles).Invoke(W, args)
-            Catch ex As TargetInvocationException
-                ExceptionDispatchInfo.Capture(ex.InnerException).Throw()
-                Return Nothing
-            End Try
-        End Function
 
         ''' <summary>The data rows of each datagroup of the XML for the banks, as "code=value".</summary>
         Friend Shared Function Datagroepen(doc As Xml.XmlDocument) As List(Of String())
@@ -83,17 +48,6 @@ Namespace Krediet.Vensters2011en2012
                 Select(Function(r) r.ChildNodes(0).InnerText & "=" & r.ChildNodes(2).InnerText).ToArray()).ToList()
         End Function
 
-        ''' <summary>The Text of a text box or combo box of the window.</summary>
-        Default Friend Property Tekst(naam As String) As String
-            Get
-                Dim c As Object = Lees(naam)
-                Return CStr(c.GetType().GetProperty("Text").GetValue(c))
-            End Get
-            Set(waarde As String)
-                Dim c As Object = Lees(naam)
-                c.GetType().GetProperty("Text").SetValue(c, waarde)
-            End Set
-        End Property
     End Class
 
 End Namespace
