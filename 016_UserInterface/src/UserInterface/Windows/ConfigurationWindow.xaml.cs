@@ -24,5 +24,14 @@ namespace UserInterface.Windows
         {
             DialogResult = result;
         }
+
+        // A PasswordBox can't be bound, so the passwords are handed to the view model here.
+        private ConfigurationViewModel ViewModel => (ConfigurationViewModel)DataContext;
+
+        private void OnDatabaseWachtwoordChanged(object sender, RoutedEventArgs e) => ViewModel.DatabaseWachtwoord = databaseWachtwoord.Password;
+
+        private void OnAdminWachtwoordChanged(object sender, RoutedEventArgs e) => ViewModel.AdminWachtwoord = adminWachtwoord.Password;
+
+        private void OnNieuwAdminWachtwoordChanged(object sender, RoutedEventArgs e) => ViewModel.NieuwAdminWachtwoord = nieuwAdminWachtwoord.Password;
     }
 }
