@@ -1,8 +1,12 @@
+using System;
 using System.Collections.Generic;
 using System.Data;
+using System.IO;
+using System.Linq;
 using System.Reflection;
 using System.Runtime.Serialization;
 using BRANODEX.Domain;
+using ClosedXML.Excel;
 using UserInterface.ViewModels;
 using Xunit;
 
@@ -35,6 +39,56 @@ namespace BRANODEX.Tests.Record
             Assert.Null(Call("GetAdresFromDataRow", row, "Factuur"));
             Assert.Equal(("Jansen", true, 19, false), (contact.Persoon.Achternaam, contact.Persoon.IsVrouw, contact.Persoon.AanhefID, contact.Persoon.IsBsnMaskEnabled));
             Assert.Equal(("j@acme.nl", true), (contact.Email, contact.IsDefault));
+        }
+
+        [Fact]
+        public void TheEmptySheetTheProgramShipsIsFilledInAndItsColumnsAreTheOnesTheImportReads()
+        {
+            string file = Path.Combine(Path.GetTempPath(), "PM-Record-Import" + Guid.NewGuid().ToString("N") + ".xlsx");
+            try
+            {
+                // The sheet the import selects; each cell under the header gets its column's name.
+                using (Stream resource = typeof(KlantBatchInvoerViewModel).Assembly.GetManifestResourceStream("UserInterface.Resources.PM-Record-Import.xlsx"))
+                using (var workbook = new XLWorkbook(resource))
+                {
+                    IXLWorksheet sheet = workbook.Worksheet("PM-Record NAW-import");
+                    Assert.Single(sheet.RowsUsed());
+                    foreach (IXLCell header in sheet.Row(1).CellsUsed())
+                        sheet.Cell(2, header.Address.ColumnNumber).Value = header.GetString();
+                    workbook.SaveAs(file);
+                }
+                // Read back as the import's OLE DB reader gives it: the header names the columns, the cells come as text.
+                var table = new DataTable();
+                using (var workbook = new XLWorkbook(file))
+                {
+                    IXLRow[] rows = workbook.Worksheet("PM-Record NAW-import").RowsUsed().ToArray();
+                    foreach (IXLCell header in rows[0].CellsUsed())
+                        table.Columns.Add(header.GetString());
+                    table.Rows.Add(rows[1].Cells(1, table.Columns.Count).Select(cell => (object)cell.GetString()).ToArray());
+                }
+                var batch = (KlantBatchInvoerViewModel)FormatterServices.GetUninitializedObject(typeof(KlantBatchInvoerViewModel));
+                batch.Landen = new List<Land> { new Land { ID = 206, Naam = "Nederland" } };
+                batch.Aanheffen = new List<Aanhef>();
+                object Call(string method, params object[] args) =>
+                    typeof(KlantBatchInvoerViewModel).GetMethod(method, BindingFlags.NonPublic | BindingFlags.Instance).Invoke(batch, args);
+                DataRow row = table.Rows[0];
+
+                Assert.Equal("Klantnaam", Call("GetTextFromDataRow", row, "Klantnaam"));
+                foreach (string prefix in new[] { "Vestiging", "Post", "Factuur", "Statutair" })
+                {
+                    var adres = (Adres)Call("GetAdresFromDataRow", row, prefix);
+                    Assert.Equal(new[] { "Straat", "Huisnr", "Huisnr toevoeging", "Postcode", "Plaats" }.Select(veld => prefix + " - " + veld),
+                        new[] { adres.Straat, adres.Huisnummer, adres.Huisnummertoevoeging, adres.Postcode, adres.Plaats });
+                }
+                var contact = (RelatieContactpersoon)Call("GetContactpersoonFromDataRow", row);
+                Persoon persoon = contact.Persoon;
+                Assert.Equal(new[] { "Achternaam", "Geboortenaam", "Roepnaam", "Voorletters", "Tussenvoegsels", "Titel(s) voor", "Titel(s) achter", "Geboorteplaats", "Persoon - Email", "Mobiel" },
+                    new[] { persoon.Achternaam, persoon.Geboortenaam, persoon.Roepnaam, persoon.Voorletters, persoon.Tussenvoegsels, persoon.Voorvoegsels, persoon.Achtervoegsels, persoon.Geboorteplaats, contact.Email, contact.Mobiel });
+            }
+            finally
+            {
+                File.Delete(file);
+            }
         }
     }
 }
