@@ -126,7 +126,7 @@ namespace BRANODEX.SBRManager.ViewModels
         }
 
         /// <summary>
-        /// Nieuwe aanlevering zoals andere modules die starten: -m mapping, -t taxonomie, -p klantgegevens (Naam=Waarde|...),
+        /// Nieuwe aanlevering zoals andere modules die starten: -m het bestand met de mapping, -t taxonomie, -p klantgegevens (Naam=Waarde|...),
         /// -x het bestand met het bericht, -b berichtsoort. Na afloop sluit de SBR Manager.
         /// </summary>
         public void NieuweAanlevering(string[] args)
@@ -161,7 +161,7 @@ namespace BRANODEX.SBRManager.ViewModels
                 string waarde = args[i + 1].Trim().Trim('"');
                 switch (args[i].Trim())
                 {
-                    case "-m": result.Mapping = waarde; i++; break;
+                    case "-m": result.Mapping = File.Exists(waarde) ? File.ReadAllText(waarde) : waarde; i++; break;
                     case "-t": result.TaxonomyIdentifier = waarde; i++; break;
                     case "-x": result.Document = File.Exists(waarde) ? File.ReadAllText(waarde) : waarde; i++; break;
                     case "-b": result.OriginalBerichtsoort = waarde; i++; break;

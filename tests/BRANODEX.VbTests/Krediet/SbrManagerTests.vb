@@ -14,16 +14,17 @@ Namespace Krediet
 
         ''' <summary>
         ''' Stands in for SBR Manager under the name the window looks for (it builds the path with a backslash): writes
-        ''' the command line it gets and leaves the file of the given kind next to the -x file (under MONO_IOMAP where
-        ''' .NET looks for it: the backslash as a folder separator).
+        ''' the command line it gets, keeps the mapping of the -m file, and leaves the file of the given kind next to the -x
+        ''' file (under MONO_IOMAP where .NET looks for it: the backslash as a folder separator).
         ''' </summary>
-        Private Shared Function Verzend(zet As Action(Of String, Object), roep As Action, soort As String) As String
+        Private Shared Function Verzend(zet As Action(Of String, Object), roep As Action, soort As String) As (Regel As String, Mapping As String)
             Dim naam = "sbr" & Guid.NewGuid.ToString("N") & ".exe", uitvoer = Path.GetTempFileName()
             Dim map = Path.GetDirectoryName(GetType(clsFuncties).Assembly.Location)
             Dim namen = {map & "\" & naam, Path.Combine(map, naam)}
             For Each n In namen
                 File.WriteAllText(n, "#!/bin/sh" & vbLf & "printf '%s\n' ""$*"" > '" & uitvoer & "'" & vbLf &
-                                  "while [ $# -gt 1 ]; do if [ ""$1"" = -x ]; then f=""${2%???}" & soort & """; [ -n ""$MONO_IOMAP"" ] && f=$(printf %s ""$f"" | tr '\\' /); : > ""$f""; fi; shift; done" & vbLf)
+                                  "while [ $# -gt 1 ]; do if [ ""$1"" = -x ]; then f=""${2%???}" & soort & """; [ -n ""$MONO_IOMAP"" ] && f=$(printf %s ""$f"" | tr '\\' /); : > ""$f""; fi; " &
+                                  "if [ ""$1"" = -m ]; then m=""$2""; [ -n ""$MONO_IOMAP"" ] && m=$(printf %s ""$m"" | tr '\\' /); cp ""$m"" '" & uitvoer & ".map' 2>/dev/null; fi; shift; done" & vbLf)
                 Process.Start("chmod", "+x """ & n & """").WaitForExit()
             Next
             zet("sBestandsnaamSBRManager", naam) : zet("iActieveRapportage", 7) : zet("bGecontroleerd", True) : zet("sBerichtsoortSBRManager", "ABNAMRO_kred")
@@ -32,13 +33,16 @@ Namespace Krediet
                 roep()
                 Dim regel = File.ReadAllText(uitvoer).Trim()
                 File.Delete(regel.Substring(regel.IndexOf(" -x ") + 4, regel.IndexOf(" -b ") - regel.IndexOf(" -x ") - 7) & soort)
-                Return regel
+                Return (regel, If(File.Exists(uitvoer & ".map"), File.ReadAllText(uitvoer & ".map"), ""))
             Finally
-                Array.ForEach(namen, AddressOf File.Delete) : File.Delete(uitvoer)
+                Array.ForEach(namen, AddressOf File.Delete) : File.Delete(uitvoer) : File.Delete(uitvoer & ".map")
             End Try
         End Function
 
-        ''' <summary>2013 and 2014 hand over their map file (-m); a report is marked sent when SBR Manager made the .xbrl.</summary>
+        ''' <summary>
+        ''' 2013 and 2014 hand over the year's mapping of the data file's codes to the taxonomy (-m); a report is marked
+        ''' sent when SBR Manager made the .xbrl.
+        ''' </summary>
         <Theory>
         <InlineData("CreditReportWindow3", 2013, "_pmDatabase", "Vennootschappelijk", "xbrl")>
         <InlineData("CreditReportWindow2", 2014, "_database", "Enkelvoudig", "log")>
@@ -49,8 +53,11 @@ Namespace Krediet
                  "INSERT INTO tblXbrlRapportage (RapportID) VALUES (7)")
             v.Kolommen("tblXbrlRapportage", "RapportID:int", "Data:text", "VorigePeriodeOpnemen:bit", "Gecontroleerd:bit", "Verzonden:bit", "VerzondenDoor:int", "VerzendDatum:datetime")
             v.Zet("sActieveJaarrekeningType", type)
-            Dim regel = Verzend(AddressOf v.Zet, Sub() v.Roep("cmdVerzenden_Click", Nothing, Nothing), soort)
+            Dim sbr = Verzend(AddressOf v.Zet, Sub() v.Roep("cmdVerzenden_Click", Nothing, Nothing), soort)
+            Dim regel = sbr.Regel
 
+            Assert.Contains("<Element AccountCode=""Goodwill"" Concept=""bd-i:Goodwill"" />", sbr.Mapping)
+            Assert.Contains("<Tuple AccountCode=""RentContractsSpecification"" Concept=""bd-t:RentContractsSpecification"" />", sbr.Mapping)
             Assert.Matches("^-m .*BRANODEX-Map\.xml -t kl-comm\.xsd -p KvKBedrijf=12345678\|.*\|Verslagjaar=" & jaar & "\|.* -x .*BRANODEX-Krediet_\d{4}\.xml -b ABNAMRO_kred$", regel)
             Assert.Equal(soort = "xbrl", CBool(v.Lees("bVerzonden")))
             Assert.Equal(soort = "xbrl", CType(v.Lees(db), BRANODEX.DataBase).GetValue("Verzonden", "tblXbrlRapportage", "RapportID=7") IsNot DBNull.Value)
@@ -66,7 +73,7 @@ Namespace Krediet
             Dim alg = v.Rij("Algemeen") : alg("venjbw2i_ChamberOfCommerceRegistrationNumber") = "12345678"
             alg("StartDateForFinancialPeriod") = New Date(jaar, 1, 1) : alg("EndDateForFinancialPeriod") = New Date(jaar, 12, 31)
             v.Lees("txtStartDateForFinancialPeriod").SelectedDate = alg("StartDateForFinancialPeriod") : v.Lees("txtEndDateForFinancialPeriod").SelectedDate = alg("EndDateForFinancialPeriod")
-            Dim regel = Verzend(AddressOf v.Zet, Sub() v.Roep("cmdVerzenden_Click", Nothing, Nothing), "log")
+            Dim regel = Verzend(AddressOf v.Zet, Sub() v.Roep("cmdVerzenden_Click", Nothing, Nothing), "log").Regel
 
             Assert.Matches("^-m  -t kl-comm\.xsd -p KvKBedrijf=12345678\|.*\|Verslagjaar=" & jaar & "\|.* -x .*PM-Krediet_\d{4}\.xml -b ABNAMRO_kred$", regel)
             Assert.False(CBool(v.Lees("bVerzonden")))

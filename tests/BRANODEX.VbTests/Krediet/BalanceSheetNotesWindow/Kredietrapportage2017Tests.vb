@@ -10,10 +10,10 @@ Namespace Krediet.Jaar2017
     ''' </summary>
     Public Class Kredietrapportage2017Tests
 
-        ''' <summary>An element of the taxonomy year's list (ID=..., DataType=..., Subcodes=..., RechtsvormID=...).</summary>
-        Private Shared Sub Element(v As Venster2017, ParamArray waarden As String())
-            Venster2017.NieuweRij(CType(v.Lees("PMfuncties"), clsFuncties).PMdtElementen, waarden)
-        End Sub
+        ''' <summary>The element of the taxonomy year's list (the shipped Elementen2015.xml) with the given ID.</summary>
+        Private Shared Function Element(v As Venster2017, id As String) As DataRow
+            Return CType(v.Lees("PMfuncties"), clsFuncties).PMdtElementen.Select("ID='" & id & "'").Single()
+        End Function
 
         ''' <summary>
         ''' The client and the year chosen decide which ledger the figures come from: the relation, and the TordeLix year
@@ -107,7 +107,7 @@ Namespace Krediet.Jaar2017
                      "INSERT INTO bb_accountscheme VALUES (42, '0100', 'Goodwill a', 'NL'), (42, '0200', 'Goodwill b', 'NL')",
                      "INSERT INTO bb_balance VALUES (42, 2017, 12, '0100', 500, 'R', ''), (42, 2017, 12, '0200', 300, 'R', ''), (42, 2017, 12, '0200', 200, 'R', 'F'), (42, 2017, 11, '0100', 9, 'R', '')")
                 v.Kolommen("systeem")
-                Element(v, "ID=Goodwill", "Subcodes=1000", "Omschrijving=Goodwill", "Omrekenfactor=1")
+                Dim goodwill = Element(v, "Goodwill") : goodwill("Subcodes") = "1000" : goodwill("Omschrijving") = "Goodwill" : goodwill("Omrekenfactor") = "1"
                 v.Zet("pub_iRelatieID", 42L) : v.Zet("iTordeLixJaar", 2017) : v.Zet("iTordeLixPeriode", 12)
 
                 Assert.Equal("800", v.Roep("HaalSaldoUitTordeLixElement", "Goodwill", False))
@@ -134,7 +134,7 @@ Namespace Krediet.Jaar2017
                 v.Roep("TotaalTellingBalans", True)
                 Assert.Equal({"100", "250", "25", "375", "375"}, {v("txtIntangibleAssets"), v("txtPropertyPlantEquipment"), v("txtCashAndCashEquivalents"), v("txtAssets"), v("txtEquityAndLiabilities")})
 
-                Element(v, "ID=Goodwill", "DataType=nonNegativeMonetaryNoDecimals", "Omschrijving=Goodwill")
+                Element(v, "Goodwill")("DataType") = "nonNegativeMonetaryNoDecimals" : Element(v, "Goodwill")("Omschrijving") = "Goodwill"
                 v.Zet("sActieveGrondslagType", "Commercieel")
                 v.Rij("Balans")("Goodwill") = "-5" : v.Rij("Balans")("Land") = "-5"
                 v.Zet("sTekstCheckData", "")
@@ -150,8 +150,6 @@ Namespace Krediet.Jaar2017
         <Fact>
         Public Sub XbrlVanDeRapportage()
             Using v As New Venster2017
-                Element(v, "ID=Goodwill", "Prefix=bd-i") : Element(v, "ID=EquityBusinessNaturalPersons", "Prefix=bd-i", "RechtsvormID=N")
-                Element(v, "ID=ReceivablesOtherSpecification", "Prefix=bd-t") : Element(v, "ID=IdentificationNumberReceivables", "Prefix=bd-i")
                 v.Zet("sActieveRechtsvorm", "Besloten vennootschap") : v.Zet("sActieveGrondslagType", "Commercieel")
                 v.Rij("Balans")("Goodwill") = "100" : v.Rij("Balans")("EquityBusinessNaturalPersons") = "50"
                 Venster2017.NieuweRij(v.Ds.virtualPMdtToelichtingBalansBancairVorderingenMeervoudig, "ID=ReceivablesOtherSpecification", "GUID=g1", "IsVorigePeriode=False", "IdentificationNumberReceivables=NL01")

@@ -18,7 +18,6 @@ Namespace Krediet.Vensters2011en2012
             Thread.CurrentThread.CurrentCulture = New CultureInfo("nl-NL")
             Dim v As New Jaarvenster("BalanceSheetNotesWindow3", 2012)
             v.Zet("sActieveRechtsvorm", "Eenmanszaak") : v.Zet("sActieveGrondslagType", "Commercieel")
-            v.Element("ShareCapital", "R", "")
             v.Lees("txtStartDateForFinancialPeriod").SelectedDate = #1/1/2012# : v.Lees("txtEndDateForFinancialPeriod").SelectedDate = #12/31/2012#
             v.Lees("txtStartDateForFinancialPeriodVorigePeriode").SelectedDate = #1/1/2011# : v.Lees("txtEndDateForFinancialPeriodVorigePeriode").SelectedDate = #12/31/2011#
             v.Rij("Algemeen")("bankcd_RegistrationChamberOfCommerce") = "12345678"
@@ -93,18 +92,17 @@ Namespace Krediet.Vensters2011en2012
                     "INSERT INTO bb_balance VALUES (42, 2012, 12, '0100', 500, 'R', ''), (42, 2012, 12, '0400', -300, 'R', '')"}
                 db.ExecSQL(opdracht)
             Next
-            v.Element("Goodwill", "", "", "", "", "Goodwill", "", "20410;1000") : v.Element("GoodwillAlles", "", "", "", "", "Goodwill", "", "20410;1000")
-            For Each k In {"SubcodesNegeren", "Omrekenfactor", "SoortTelling"}
-                CType(v.Lees("PMfuncties"), FenriRaKrediet.clsFuncties).PMdtElementen.Columns.Add(k)
+            For Each id In {"Goodwill", "IntangibleAssets"}
+                v.Element(id)("Omschrijving") = id : v.Element(id)("Subcodes") = "20410;1000"
             Next
-            CType(v.Lees("PMfuncties"), FenriRaKrediet.clsFuncties).PMdtElementen.Rows(0)("SoortTelling") = "PositiefGroep"
+            v.Element("Goodwill")("SoortTelling") = "PositiefGroep"
             ' Mono's ODBC has no schema metadata: the table Accountancy checks for is the one DataBase last looked up.
             GetType(BRANODEX.DataBase).GetField("strCurrentTable", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).SetValue(db, "systeem")
             v.Zet("PMacc", New BRANODEX.Accountancy(db)) : v.Zet("pub_iRelatieID", 42L) : v.Zet("iTordeLixJaar", 2012) : v.Zet("iTordeLixPeriode", 12)
 
             Assert.Equal("500", v.Roep("HaalSaldoUitTordeLixElement", "Goodwill"))
             Assert.EndsWith("Telling: afwijkend, bevat subcodegroep die als geheel debet is", CStr(v.Lees("sToolTipTordeLixElement")))
-            Assert.Equal("200", v.Roep("HaalSaldoUitTordeLixElement", "GoodwillAlles"))
+            Assert.Equal("200", v.Roep("HaalSaldoUitTordeLixElement", "IntangibleAssets"))
             Assert.EndsWith("Telling: normaal", CStr(v.Lees("sToolTipTordeLixElement")))
         End Sub
 
@@ -116,7 +114,7 @@ Namespace Krediet.Vensters2011en2012
         Public Sub ControleOokVanDeVorigePeriode()
             Dim v As New Jaarvenster("BalanceSheetNotesWindow3", 2012)
             v.Zet("sActieveRechtsvorm", "Besloten vennootschap") : v.Zet("sActieveGrondslagType", "Commercieel")
-            v.Element("Goodwill", "", "", "", "nonNegativeMonetaryNoDecimals", "Goodwill")
+            v.Element("Goodwill")("DataType") = "nonNegativeMonetaryNoDecimals" : v.Element("Goodwill")("Omschrijving") = "Goodwill"
             v.Rij("Balans")("Goodwill") = " 100 " : v.Rij("Balans", 1)("Goodwill") = "-5"
             v.Zet("sTekstCheckData", "")
 

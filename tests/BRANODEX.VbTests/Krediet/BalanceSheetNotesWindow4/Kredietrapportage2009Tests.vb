@@ -16,7 +16,6 @@ Namespace Krediet.Jaar2009
         Public Sub XbrlDataBridge()
             Using v As New JaarVenster("BalanceSheetNotesWindow4", 2009)
                 v.Zet("sActieveRechtsvorm", "Besloten vennootschap")
-                JaarVenster.NieuweRij(CType(v.Lees("PMfuncties"), clsFuncties).PMdtElementen, "ID=EquityBusinessNaturalPersons", "RechtsvormID=N")
                 Dim k = v.Rij("Krediet") : k("AlgemeenKvknummer") = "12345678" : k("AlgemeenBuitenlandsAdres") = False
                 Dim alg = v.Rij("Algemeen") : alg("StreetNameNL") = "Dorpsstraat" : alg("StreetNameAbroad") = "Hauptstrasse"
                 alg("StartDateForFinancialPeriod") = "01-01-2009" : alg("EndDateForFinancialPeriod") = "31-12-2009"
@@ -63,7 +62,8 @@ Namespace Krediet.Jaar2009
                      "INSERT INTO bb_accountscheme VALUES (42, '0100', 'Goodwill a', 'NL'), (42, '0200', 'Goodwill b', 'NL')",
                      "INSERT INTO bb_balance VALUES (42, 2009, 12, '0100', 500, 'R', ''), (42, 2009, 12, '0200', 300, 'R', ''), (42, 2009, 12, '0200', 200, 'R', 'F'), (42, 2009, 11, '0100', 9, 'R', ''), (42, 2008, 12, '0100', 70, 'R', '')")
                 v.Zet("PMacc", New BRANODEX.Accountancy(CType(v.Lees("PMdb"), BRANODEX.DataBase)))
-                JaarVenster.NieuweRij(CType(v.Lees("PMfuncties"), clsFuncties).PMdtElementen, "ID=GoodwillFiscal", "Subcodes=1000", "Omrekenfactor=-1")
+                Dim goodwill = CType(v.Lees("PMfuncties"), clsFuncties).PMdtElementen.Select("ID='GoodwillFiscal'").Single()
+                goodwill("Subcodes") = "1000" : goodwill("Omrekenfactor") = "-1"
                 Assert.Equal("", v.Roep("HaalSaldoUitTordeLixElement", "GoodwillFiscal"))
                 v.Zet("iActieveRelatieID", 42) : v.Zet("iTordeLixJaar", 2009) : v.Zet("iTordeLixPeriode", 12) : v.Zet("iTordeLixJaarVorig", 2008) : v.Zet("iTordeLixPeriodeVorig", 12)
 

@@ -6,18 +6,6 @@ Namespace Krediet.Vensters2015en2016
     ''' <summary>The credit reports of 2015 (BalanceSheetNotesWindow2) and 2016 (CreditReportWindow), each through its own code.</summary>
     Public Class Kredietrapportage2015en2016Tests
 
-        Private Shared Function Venster(naam As String, jaar As Integer) As Jaarvenster
-            Dim v As New Jaarvenster(naam, jaar)
-            Dim el = CType(v.Lees("PMfuncties"), clsFuncties).PMdtElementen
-            For Each k In {"RechtsvormID", "GrondslagTypeID"}
-                If Not el.Columns.Contains(k) Then el.Columns.Add(k)
-            Next
-            el.Rows.Add("Goodwill", Nothing, Nothing, "bd-i") : el.Rows.Add("PayablesOtherPartiesSpecification", Nothing, Nothing, "bd-t")
-            el.Rows.Add("NameCounterpartyPayables", Nothing, Nothing, "bd-i")
-            el.Rows.Add("EquityBusinessNaturalPersons", Nothing, Nothing, "bd-i").Item("RechtsvormID") = "N"
-            Return v
-        End Function
-
         ''' <summary>
         ''' The XBRL data for the banks of the taxonomy year: the balance sheet elements with their prefix (not those of
         ''' another legal form), a bank specification as a tuple, and the client data that SBR Manager gets with it.
@@ -26,7 +14,7 @@ Namespace Krediet.Vensters2015en2016
         <InlineData("BalanceSheetNotesWindow2", 2015)>
         <InlineData("CreditReportWindow", 2016)>
         Public Sub XbrlVanDeRapportage(naam As String, jaar As Integer)
-            Dim v = Venster(naam, jaar)
+            Dim v = New Jaarvenster(naam, jaar)
             v.Zet("sActieveRechtsvorm", "Besloten vennootschap") : v.Zet("sActieveGrondslagType", "Commercieel") : v.Zet("sActieveJaarrekeningType", "Enkelvoudig")
             v.Rij("Balans")("Goodwill") = "100" : v.Rij("Balans")("EquityBusinessNaturalPersons") = "50"
             Dim sch = CType(v.Lees("virtualPMdtToelichtingBalansBancairVerplichtingenMeervoudig"), DataTable)
@@ -55,12 +43,12 @@ Namespace Krediet.Vensters2015en2016
         <InlineData("BalanceSheetNotesWindow2", 2015, "_database")>
         <InlineData("CreditReportWindow", 2016, "PMdb")>
         Public Sub RapportageOpslaanEnOpenen(naam As String, jaar As Integer, db As String)
-            Dim v = Venster(naam, jaar)
+            Dim v = New Jaarvenster(naam, jaar)
             v.Db(db)
             v.Rij("Balans")("Goodwill") = "125000" : v.Zet("bVorigePeriodeOpnemen", True)
             v.Roep("OpslaanDataXML", 7)
 
-            Dim geopend = Venster(naam, jaar)
+            Dim geopend = New Jaarvenster(naam, jaar)
             geopend.Zet(db, v.Lees(db))
             Assert.True(CBool(geopend.Roep("InlezenDataXML", 7)))
             Assert.Equal("125000", geopend.Rij("Balans")("Goodwill"))
@@ -72,7 +60,7 @@ Namespace Krediet.Vensters2015en2016
         <InlineData("BalanceSheetNotesWindow2", 2015)>
         <InlineData("CreditReportWindow", 2016)>
         Public Sub WaardenTegenHunDatatype(naam As String, jaar As Integer)
-            Dim v = Venster(naam, jaar)
+            Dim v = New Jaarvenster(naam, jaar)
             Dim goodwill = CType(v.Lees("PMfuncties"), clsFuncties).PMdtElementen.Select("ID='Goodwill'")(0)
             goodwill("DataType") = "nonNegativeMonetaryNoDecimals" : goodwill("Omschrijving") = "Goodwill"
             v.Zet("sActieveRechtsvorm", "Besloten vennootschap") : v.Zet("sActieveGrondslagType", "Commercieel") : v.Zet("sActieveJaarrekeningType", "Enkelvoudig")
@@ -86,7 +74,7 @@ Namespace Krediet.Vensters2015en2016
         <InlineData("BalanceSheetNotesWindow2", 2015)>
         <InlineData("CreditReportWindow", 2016)>
         Public Sub SymbidExportWordtGecontroleerd(naam As String, jaar As Integer)
-            Dim v = Venster(naam, jaar)
+            Dim v = New Jaarvenster(naam, jaar)
             v.Rij("Algemeen")("StartDateForFinancialPeriod") = New Date(jaar, 12, 31) : v.Rij("Algemeen")("EndDateForFinancialPeriod") = New Date(jaar, 1, 1)
             v.Rij("Balans")("Assets") = "100" : v.Rij("Balans")("EquityAndLiabilities") = "90"
             v.Roep("CheckDataConsistentieSymbid", "Algemene gegevens")

@@ -19,7 +19,7 @@ Namespace Krediet.CreditReportWindow3
 
         ''' <summary>
         ''' The window of the taxonomy year, with what its constructor sets before its view loads: the year's DataSet
-        ''' and its tables, the section names, the helpers, and an element list with the columns the window reads.
+        ''' and its tables, the section names, and the helpers with the year's shipped element list.
         ''' </summary>
         Friend Sub New(naam As String, jaar As Integer)
             MyBase.New(naam)
@@ -35,21 +35,7 @@ Namespace Krediet.CreditReportWindow3
                 Zet(onderdelen(i), onderdelen(i + 1))
             Next
             Zet("iRapportageJaar", jaar) : Zet("PMmisc", New Miscelaneous)
-            Dim fu As New clsFuncties(jaar)
-            fu.PMdtElementen = New DataTable
-            For Each k In {"ID", "DataType", "Omschrijving", "Prefix", "Subcodes", "SubcodesNegeren", "Omrekenfactor", "SoortTelling", "RechtsvormID", "JaarrekeningTypeID", "GrondslagTypeID"}
-                fu.PMdtElementen.Columns.Add(k)
-            Next
-            Zet("PMfuncties", fu)
-        End Sub
-
-        ''' <summary>An element of the taxonomy: {ID, DataType, Omschrijving, Subcodes, SoortTelling, RechtsvormID, GrondslagTypeID}.</summary>
-        Friend Sub Element(ParamArray w As String())
-            Dim r = CType(Lees("PMfuncties"), clsFuncties).PMdtElementen.NewRow()
-            For Each k In {"ID", "DataType", "Omschrijving", "Subcodes", "SoortTelling", "RechtsvormID", "GrondslagTypeID"}.Take(w.Length).Select(Function(n, i) New With {n, i})
-                r(k.n) = w(k.i)
-            Next
-            r.Table.Rows.Add(r)
+            Zet("PMfuncties", New clsFuncties(jaar))
         End Sub
 
         ''' <summary>
@@ -64,7 +50,6 @@ Namespace Krediet.CreditReportWindow3
             Zet("sCommonURL", "http://xbrlone.com/xbrl/xsd/2008/semansys-common-2008-03-31.xsd")
             Zet("sDatabridgeURL", "http://xbrlone.com/xbrl/xsd/2008/semansys-databridge-2008-03-31.xsd")
             Zet("sSchemeURL", "http://www.semansys.com/xbrl/databridge/v2.1/2008-03-31 http://xbrlone.com/xbrl/xsd/2008/semansys-databridge-2008-03-31.xsd")
-            Element("EquityBusinessNaturalPersons", "", "", "", "", "N")
             Zet("sActieveRechtsvorm", "Besloten vennootschap") : Zet("sActieveGrondslagType", "Commercieel")
             Lees("txtStartDateForFinancialPeriod").SelectedDate = New Date(jaar, 1, 1)
             Lees("txtEndDateForFinancialPeriod").SelectedDate = New Date(jaar, 12, 31)

@@ -7,7 +7,7 @@ Namespace Krediet.Vensters2011en2012
     ''' A year window of 012 without its view: WPF does not run under Mono, so the window is made without its
     ''' constructor and its controls are the WPF stand-ins (stubs/PresentationFramework, PresentationCore), each named as
     ''' the field the view's Connect fills. The constructor then runs on it for the field initializers (DataSet, tables,
-    ''' texts) and stops where InitializeComponent loads the view; the element list of the year gets the given elements.
+    ''' texts) and stops where InitializeComponent loads the view; the element list is the year's shipped one.
     ''' </summary>
     Friend Class Jaarvenster
         Inherits Jaarvensterbasis
@@ -18,18 +18,13 @@ Namespace Krediet.Vensters2011en2012
                 Soort.GetConstructor(Type.EmptyTypes).Invoke(W, Nothing)
             Catch ex As TargetInvocationException
             End Try
-            Dim fu As New clsFuncties(jaar)
-            fu.PMdtElementen = New DataTable
-            For Each k In {"ID", "RechtsvormID", "JaarrekeningTypeID", "GrondslagTypeID", "DataType", "Omschrijving", "Prefix", "Subcodes"}
-                fu.PMdtElementen.Columns.Add(k)
-            Next
-            Zet("PMfuncties", fu)
+            Zet("PMfuncties", New clsFuncties(jaar))
         End Sub
 
-        ''' <summary>An element of the taxonomy year: ID, RechtsvormID, JaarrekeningTypeID, GrondslagTypeID.</summary>
-        Friend Sub Element(ParamArray w As Object())
-            CType(Lees("PMfuncties"), clsFuncties).PMdtElementen.Rows.Add(w)
-        End Sub
+        ''' <summary>The element of the year's element list with the given ID.</summary>
+        Friend Function Element(id As String) As DataRow
+            Return CType(Lees("PMfuncties"), clsFuncties).PMdtElementen.Select("ID='" & id & "'").Single()
+        End Function
 
         ''' <summary>Row i of a table of the year's DataSet, made when it is not there.</summary>
         Friend Function Rij(tabel As String, Optional i As Integer = 0) As DataRow

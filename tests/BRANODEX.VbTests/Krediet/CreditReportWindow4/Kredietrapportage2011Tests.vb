@@ -18,7 +18,6 @@ Namespace Krediet.Vensters2011en2012
             Thread.CurrentThread.CurrentCulture = New CultureInfo("nl-NL")
             Dim v As New Jaarvenster("CreditReportWindow4", 2011)
             v.Zet("sActieveRechtsvorm", "Besloten vennootschap")
-            v.Element("EquityBusinessNaturalPersons", "N", "")
             v("txtNamebusiness") = "Jansen BV"
             v.Rij("Krediet")
             Dim alg = v.Rij("Algemeen")
