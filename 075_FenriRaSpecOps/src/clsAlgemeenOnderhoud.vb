@@ -53,17 +53,25 @@ Public Class clsAlgemeenOnderhoud
                 dtDocs = New DataTable
                 database.GetData("SELECT Doc_id, Rel_id, Pad FROM tblDocs", dtDocs)
             End If
-            For Each doc As DataRow In dtDocs.Select("Rel_id = " & CInt(row("RelatieID")))
-                Dim sPad As String = doc("Pad").ToString & "\"
-                If sPad.Contains("\" & sOud & "\") Then
-                    sPad = sPad.Replace("\" & sOud & "\", "\" & sNieuw & "\")
-                    database.UpdateRecords("tblDocs", New Hashtable From {{"Pad", sPad.Substring(0, sPad.Length - 1)}}, New Hashtable From {{"Doc_id", doc("Doc_id")}})
-                End If
-            Next
+            DocumentenVolgen(database, dtDocs.Select("Rel_id = " & CInt(row("RelatieID"))), sOud, sNieuw)
         Next
 
         Return "Aantal gewijzigde zoekcodes: " & iAantal.ToString & "." & Environment.NewLine & Environment.NewLine & sResult
     End Function
+
+    ''' <summary>
+    ''' Points the relation's file registrations at its renamed dossier folder. Pad is stored relative to the dossier
+    ''' (SStripFilePath), so the search-code folder comes first.
+    ''' </summary>
+    Private Sub DocumentenVolgen(database As BRANODEX.DataBase, docs As DataRow(), sOud As String, sNieuw As String)
+        For Each doc As DataRow In docs
+            Dim sPad As String = doc("Pad").ToString & "\"
+            If sPad.StartsWith(sOud & "\", StringComparison.OrdinalIgnoreCase) Then
+                sPad = sNieuw & sPad.Substring(sOud.Length)
+                database.UpdateRecords("tblDocs", New Hashtable From {{"Pad", sPad.Substring(0, sPad.Length - 1)}}, New Hashtable From {{"Doc_id", doc("Doc_id")}})
+            End If
+        Next
+    End Sub
 
     ''' <summary>
     ''' Removes what was entered under the 'Admin' login: the rows with its PersoonID in every table

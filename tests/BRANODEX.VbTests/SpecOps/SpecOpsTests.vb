@@ -85,7 +85,7 @@ Namespace SpecOpsTests
         End Sub
 
         <Fact>
-        Public Sub ZoekcodesVerliezenSpatiesEnTekensEnBlijvenUniek()
+        Public Sub ZoekcodesVerliezenSpatiesEnTekensEnBlijvenUniekEnDeDocumentenVolgen()
             Dim db = Database("CREATE TABLE tblNAW (RelatieID INTEGER, Zoekcode TEXT)", "CREATE TABLE tblDocs (Doc_id INTEGER, Rel_id INTEGER, Pad TEXT)",
                               "INSERT INTO tblNAW VALUES (1, 'JANSEN BV'), (2, 'JANSENBV'), (3, 'Café&Co'), (4, 'OK-1'), (5, '&&')")
             ' Mono's ODBC has no schema metadata, so the column types DataBase looks up are put in its cache.
@@ -108,6 +108,17 @@ Namespace SpecOpsTests
             Assert.StartsWith("Aantal gewijzigde zoekcodes: 3.", uitkomst)
             Assert.Contains("'JANSEN BV' is gewijzigd in 'JANSENBV1'", uitkomst)
             Assert.Equal({"JANSENBV1", "JANSENBV", "CafCo", "OK-1", "5"}, Waarden(db, "SELECT Zoekcode FROM tblNAW ORDER BY RelatieID"))
+
+            ' The registered documents follow the folder; their paths are stored relative to the dossier. Mono's ODBC knows
+            ' one table at a time, so the step is run on its own, as the rename runs it.
+            db.ExecSQL("INSERT INTO tblDocs VALUES (10, 1, 'JANSEN BV\Jaar\2024'), (11, 1, 'jansen bv'), (12, 1, 'Algemeen\JANSEN BV')")
+            types("tblDocs.Pad") = "varchar" : sizes("tblDocs.Pad") = 0
+            types("tblDocs.Doc_id") = "int" : sizes("tblDocs.Doc_id") = 0
+            GetType(BRANODEX.DataBase).GetField("strCurrentTable", flags).SetValue(db, "tbldocs")
+            Dim docs As New DataTable
+            db.GetData("SELECT Doc_id, Rel_id, Pad FROM tblDocs", docs)
+            GetType(clsAlgemeenOnderhoud).GetMethod("DocumentenVolgen", flags).Invoke(New clsAlgemeenOnderhoud(), {db, docs.Select("Rel_id = 1"), "JANSEN BV", "JANSENBV1"})
+            Assert.Equal({"JANSENBV1\Jaar\2024", "JANSENBV1", "Algemeen\JANSEN BV"}, Waarden(db, "SELECT Pad FROM tblDocs ORDER BY Doc_id"))
         End Sub
 
         <Fact>
