@@ -534,6 +534,21 @@ Partial Public Class TimeRegistrationWindow
         System.Windows.Input.Mouse.OverrideCursor = Nothing
     End Sub
 
+    ''' <summary>
+    ''' Takes the time a timer session measured, as the hours from the day planning are taken: into the new line that
+    ''' is being entered, or else a new hours line; with the session's entity where the entity is not client-bound.
+    ''' </summary>
+    Public Sub NeemTimerTijdOver(ByVal dUren As Double, ByVal bEntiteit_is_KlantJN As Boolean, ByVal iEntiteitMedewerker As Integer)
+        If priv_bNieuweRegel = False Then
+            ' The time is hours: without indirect hours chosen it becomes a direct-hours line.
+            If chkIndirecteUren.IsChecked <> True Then chkDirecteUren.IsChecked = True
+            GetNieuweRegel()
+        End If
+        If bEntiteit_is_KlantJN = False Then cmbEntiteit.SelectedValue = iEntiteitMedewerker
+        txtUren.Text = String.Format("{0:#0.00}", dUren)
+        CountUrenAnaloog()
+    End Sub
+
     Private Sub cmdResetLaatsteEindtijd_Click(ByVal sender As System.Object, ByVal e As System.Windows.RoutedEventArgs)
 
         Call GetLaatsteEindtijd()

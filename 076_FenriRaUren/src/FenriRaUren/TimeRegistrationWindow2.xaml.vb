@@ -4,8 +4,8 @@ Namespace FenriRaUren
 
     ''' <summary>
     ''' A timer session: the time runs from the moment the window is made, Pauze stops and resumes it, and the time is
-    ''' shown as a clock and in hours (two decimals) for the registration. Closing it counts as closing one of the
-    ''' program's windows, as the day registration does.
+    ''' shown as a clock and in hours (two decimals) for the registration. Closing it hands the time to the day
+    ''' registration and counts as closing one of the program's windows, as the day registration does.
     ''' </summary>
     Partial Public Class TimeRegistrationWindow2
         Inherits Window
@@ -39,7 +39,13 @@ Namespace FenriRaUren
             End If
         End Sub
 
+        ''' <summary>
+        ''' The session ends by handing its time to the day registration that opened it (Nothing once that was closed),
+        ''' for the entity it was given, and refreshes the hours overview that opened that registration.
+        ''' </summary>
         Private Sub TimeRegistrationWindow2_Closing(sender As Object, e As ComponentModel.CancelEventArgs)
+            If parentFormTimer IsNot Nothing Then parentFormTimer.NeemTimerTijdOver(Math.Round(priv_Stopwatch.Elapsed.TotalHours, 2), pub_bTimerDefaultEntiteit_is_KlantJN, pub_iTimerDefaultEntiteitMedewerker)
+            If MasterParentFormTimer IsNot Nothing Then MasterParentFormTimer.VulWeekGegevens()
             priv_Klok.Stop()
             App.app_iNumberOfOpenedWindows = App.app_iNumberOfOpenedWindows - 1
             If App.app_iNumberOfOpenedWindows = 0 Then

@@ -239,6 +239,32 @@ Namespace Uren
         End Sub
 
         <Fact>
+        Public Sub TimerGeeftZijnTijdBijHetSluitenAanDeDagregistratieDieHemOpende()
+            Dim dag As New Venster("FenriRaUren.TimeRegistrationWindow")
+            Dim uren As Object = dag.Zet("txtUren"), analoog As Object = dag.Zet("txtUrenAnaloog")
+            Dim entiteit As Object = dag.Zet("cmbEntiteit", FormatterServices.GetUninitializedObject(Type.GetType("BRANODEX.Controls.FilteredComboBox, BRANODEX.Controls")))
+            entiteit.Items.Add(1) : entiteit.Items.Add(3)
+            dag.Zet("lblBedrag")
+            dag.Zet("priv_bNieuweRegel", True) ' a new line is being entered: it takes the time
+            Dim timer As New Venster("FenriRaUren.TimeRegistrationWindow2")
+            Dim klok As Stopwatch = timer.Zet("priv_Stopwatch", New Stopwatch)
+            GetType(Stopwatch).GetField("elapsed", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).SetValue(klok, CLng(1.25 * 3600 * Stopwatch.Frequency))
+            timer.Zet("priv_Klok")
+            timer.Zet("parentFormTimer", dag.W)
+            timer.Zet("pub_iTimerDefaultEntiteitMedewerker", 3)
+            Venster.ZetApp("app_iNumberOfOpenedWindows", 3)
+
+            timer.Roep("TimeRegistrationWindow2_Closing", Nothing, New ComponentModel.CancelEventArgs)
+            Assert.Equal({"1,25", "1 uur, 15 minuten", "3"}, {uren.Text, analoog.Text, CStr(entiteit.SelectedValue)})
+
+            ' A day registration that was closed has cleared parentFormTimer: the session still closes.
+            Dim los As New Venster("FenriRaUren.TimeRegistrationWindow2")
+            los.Zet("priv_Stopwatch", klok) : los.Zet("priv_Klok")
+            los.Roep("TimeRegistrationWindow2_Closing", Nothing, New ComponentModel.CancelEventArgs)
+            Assert.Equal(1, GetType(FenriRaUren.App).GetProperty("app_iNumberOfOpenedWindows").GetValue(Nothing))
+        End Sub
+
+        <Fact>
         Public Sub ArtikelprijsKomtVanDeTariefgroepAlsDeKlantGeenAfspraakHeeft()
             Dim v As New Venster("FenriRaUren.TimeRegistrationWindow",
                                  "CREATE TABLE tblKlantArtikelprijzen (RelatieID INT, TariefgroepID INT, ArtikelID INT, PersoneelslidID INT, Eenheidsprijs REAL)",
