@@ -159,6 +159,30 @@ Namespace EvvoZaTests
             Assert.Equal({"2"}, v.Waarden("SELECT ID FROM tblGeleideJRFormulierenInhoud"))
         End Sub
 
+        ''' <summary>
+        ''' Rubric maintenance's view names the maintenance menu item and the display and search option buttons its
+        ''' handlers are for, and wires them: its Connect (the markup compiler's) sets each and adds its Click handler.
+        ''' </summary>
+        <Fact>
+        Public Sub RubriekenbeheerToontOnderhoudsmenuEnOptieknoppen()
+            Dim connect = GetType(Global.EvvoZa.RubriekenBeheerWindow).GetMethod("System_Windows_Markup_IComponentConnector_Connect", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public Or Reflection.BindingFlags.Instance)
+            Dim il As Byte() = connect.GetMethodBody().GetILAsByteArray()
+            Dim genoemd As New HashSet(Of String)
+            For i As Integer = 0 To il.Length - 5
+                If il(i) = &H28 OrElse il(i) = &H6F OrElse (il(i) = &H6 AndAlso i > 0 AndAlso il(i - 1) = &HFE) Then ' call, callvirt, ldftn
+                    Try
+                        genoemd.Add(connect.Module.ResolveMethod(BitConverter.ToInt32(il, i + 1)).Name)
+                    Catch ex As Exception ' no method token here, or a member the stand-in lacks
+                    End Try
+                End If
+            Next
+
+            For Each knop As String In {"mnuOnderhoud", "optToonHeleBoom", "optToonEnkelInstructies", "optRubriek", "optInstructieID", "optLeadsheet", "optOmschrijving"}
+                Assert.Contains("set_" & knop, genoemd)
+                Assert.Contains(knop & "_Click", genoemd)
+            Next
+        End Sub
+
     End Class
 
 End Namespace
