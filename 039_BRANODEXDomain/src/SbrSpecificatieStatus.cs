@@ -10,7 +10,8 @@ namespace BRANODEX.Domain
         Gereed,
         Verzonden,
         Actief,
-        Geldig,
+        // The SBR report asks for Geldig where the status service answers Actief: one status.
+        Geldig = Actief,
         Toekomstig,
         Verlopen
     }

@@ -1,7 +1,9 @@
 using System;
 using System.Collections.Generic;
 using System.Linq;
+using System.Reflection;
 using System.Xml;
+using BRANODEX.Domain;
 using BRANODEX.SBR;
 using Xunit;
 
@@ -109,6 +111,34 @@ namespace BRANODEX.Tests.Sbr
 
             Assert.Equal("NL001B01", entity.InnerText);
             Assert.Equal("www.belastingdienst.nl/omzetbelastingnummer", entity.Attributes["scheme"].Value);
+        }
+
+        [Fact]
+        public void ASpecificationGivesItsTotalRuleAsANumber()
+        {
+            // The relation's data as SbrDataService.Create loads it, without the database: one valid specification of
+            // work in progress (type 13) whose name is rule 1 and whose total (Telling) is rule 4.
+            var specificatie = new SbrSpecificatie { TypeID = 13, Volgnummer = 1 };
+            specificatie.SbrSpecificatieRegels.Add(new SbrSpecificatieRegel { SbrSpecificatie = specificatie, SubID = 1, Tekst = "Project A" });
+            specificatie.SbrSpecificatieRegels.Add(new SbrSpecificatieRegel { SbrSpecificatie = specificatie, SubID = 4, Numeriek = 1234.5m });
+            const BindingFlags Intern = BindingFlags.NonPublic | BindingFlags.Instance;
+            var gegevens = typeof(SbrDataService).GetNestedType("SbrDataServiceParameters", BindingFlags.NonPublic).GetConstructors(Intern).Single();
+            var waarden = gegevens.GetParameters().Select(p =>
+                p.Name == "sbrReportParameters" ? Parameters(UitvragendePartij.KvK) :
+                p.Name == "relatie" ? new Relatie() :
+                p.Name == "sbrSpecificaties" ? new List<SbrSpecificatie> { specificatie } :
+                p.ParameterType.IsValueType || p.ParameterType.IsGenericType ? Activator.CreateInstance(p.ParameterType) : null).ToArray();
+            var service = (SbrDataService)typeof(SbrDataService).GetConstructors(Intern).Single().Invoke(new[] { gegevens.Invoke(waarden) });
+            PmSbrElement Regel(int subID) => new PmSbrElement { ElementName = "Regel" + subID, PmType = PmType.SbrSpecificatie, SbrSpecificatieParameters = new SbrSpecificatieParameters { TypeID = 13, SubID = subID } };
+
+            var tuple = service.GetPmSbrElementenInstance(new List<PmSbrElement> { new PmSbrElement
+            {
+                SbrType = SbrType.Tuple, PmType = PmType.SbrSpecificatie, SbrSpecificatieParameters = new SbrSpecificatieParameters { TypeID = 13 },
+                Children = new List<PmSbrElement> { Regel(1), Regel(4) }
+            } }).Single();
+
+            Assert.Equal("Project A", tuple.ValuePeriod1);
+            Assert.Equal(new[] { ("Regel1", "Project A"), ("Regel4", 1234.5m.ToString("0.00")) }, tuple.Children.Select(c => (c.ElementName, c.ValuePeriod1)));
         }
 
         [Fact]

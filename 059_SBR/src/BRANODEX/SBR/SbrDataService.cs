@@ -640,6 +640,9 @@ namespace BRANODEX.SBR
                 case SbrSpecificatieRegel.SbrDataType.Percentage:
                 case SbrSpecificatieRegel.SbrDataType.PositiefBedrag:
                 case SbrSpecificatieRegel.SbrDataType.Aantal:
+                case SbrSpecificatieRegel.SbrDataType.Telling:
+                case SbrSpecificatieRegel.SbrDataType.Decimaal:
+                case SbrSpecificatieRegel.SbrDataType.PositiefDecimaal:
                     if (regel.Numeriek == null)
                         return null;
                     // Every numeric rule type is written with two decimals and without rounding
