@@ -309,7 +309,7 @@ namespace BRANODEX
 
             var talen = new DataTable();
             var x1 = this.Database.GetData("SELECT LanguageID FROM bb_languages", talen);
-            var languageID = (string)this.Database.GetValue("LanguageID", "bb_settings", "NL");
+            var languageID = (string)this.Database.GetValue("LanguageID", "bb_settings", (object)"NL");
 
             this.Database.ClearBatch();
             switch (dataSource)
@@ -495,7 +495,7 @@ namespace BRANODEX
             var exportTable = new DataTable("ExportTabel");
             var tSql = new StringBuilder();
             zoekCode = this.Database.GetValue("zoekcode", "tblNAW", "RelatieID = " + companyId, "Algemeen").ToString();
-            var languageID = this.Database.GetValue("LanguageID", "bb_settings", "NL").ToString();
+            var languageID = this.Database.GetValue("LanguageID", "bb_settings", (object)"NL").ToString();
             switch (dataSource)
             {
                 case DataSource.Accountscheme:
