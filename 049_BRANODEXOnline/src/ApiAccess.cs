@@ -123,13 +123,27 @@ namespace BRANODEX.Online
             return ConfigService.Current.UserSettings.ValueOf<string>("BRANODEX.Online.DigiRecord.LicenseeNumber");
         }
 
+        /// <summary>
+        /// The client factories sign in with the stored token of the scope they ask for (refreshed when
+        /// expired), as the record's sign-in stores it; only without one does the sign-in window show.
+        /// </summary>
+        private static IAuthorizationClient CreateStoredTokenAuthorizationClient()
+        {
+            var serviceProvider = GetServiceProvider();
+            var configuration = serviceProvider.GetRequiredService<IIdentityModelConfiguration>();
+            var authorizationClientOptions = serviceProvider.GetRequiredService<AuthorizationClientOptions>();
+            var accessTokenRepository = serviceProvider.GetRequiredService<IAccessTokenRepository>();
+            var cookieRepository = serviceProvider.GetRequiredService<ICookieRepository>();
+            return new StoredTokenAuthorizationClient(CreateAuthorizationClient(), accessTokenRepository, cookieRepository, configuration.Issuer.Authority, authorizationClientOptions.ClientId);
+        }
+
         public static ICrmClientFactory CreateCrmClientFactory()
         {
             var serviceProvider = GetServiceProvider();
             var httpClientFactory = serviceProvider.GetRequiredService<System.Net.Http.IHttpClientFactory>();
             // Each factory call gets its own authorization client, and with it a check that the
             // token helper is running.
-            var authorizationClient = CreateAuthorizationClient();
+            var authorizationClient = CreateStoredTokenAuthorizationClient();
             var crmConfigurationProvider = serviceProvider.GetRequiredService<ICrmConfigurationProvider>();
             return new CrmClientFactory(httpClientFactory, authorizationClient, crmConfigurationProvider);
         }
@@ -138,7 +152,7 @@ namespace BRANODEX.Online
         {
             var serviceProvider = GetServiceProvider();
             var httpClientFactory = serviceProvider.GetRequiredService<System.Net.Http.IHttpClientFactory>();
-            var authorizationClient = CreateAuthorizationClient();
+            var authorizationClient = CreateStoredTokenAuthorizationClient();
             var digiRecordConfigurationProvider = serviceProvider.GetRequiredService<IPortalConfigurationProvider>();
             return new PortalClientFactory(httpClientFactory, authorizationClient, digiRecordConfigurationProvider);
         }
@@ -147,7 +161,7 @@ namespace BRANODEX.Online
         {
             var serviceProvider = GetServiceProvider();
             var httpClientFactory = serviceProvider.GetRequiredService<System.Net.Http.IHttpClientFactory>();
-            var authorizationClient = CreateAuthorizationClient();
+            var authorizationClient = CreateStoredTokenAuthorizationClient();
             var digiRecordConfigurationProvider = serviceProvider.GetRequiredService<IDigiRecordConfigurationProvider>();
             return new DigiRecordClientFactory(httpClientFactory, authorizationClient, digiRecordConfigurationProvider);
         }

@@ -79,11 +79,16 @@ namespace BRANODEX.Online.DigiRecord
             return new ClaimsPrincipal(identity);
         }
 
+        public void SignIn()
+        {
+            GetAccessToken();
+        }
+
         /// <summary>
         /// A valid or refreshable stored token counts as signed in; only otherwise does an
         /// interactive login run and its result get stored.
         /// </summary>
-        public void SignIn()
+        public IAccessToken GetAccessToken()
         {
             var accessToken = _accessTokenRepository.Get(_options.Authority, _options.ClientId, _options.Scope);
             if (accessToken is not null)
@@ -91,12 +96,13 @@ namespace BRANODEX.Online.DigiRecord
                 accessToken = RefreshExpiredToken(accessToken);
                 if (accessToken is not null)
                 {
-                    return;
+                    return accessToken;
                 }
             }
 
             accessToken = _authorizationClient.Login(_options.Scope);
             _accessTokenRepository.AddOrUpdate(accessToken);
+            return accessToken;
         }
         /// <summary>
         /// The local token is removed before ending the session, so it is gone even if EndSession

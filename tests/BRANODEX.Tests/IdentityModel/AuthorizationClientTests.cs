@@ -44,7 +44,7 @@ namespace BRANODEX.Tests.IdentityModel
             return new Uri($"http://127.0.0.1:{port}/");
         }
 
-        private static IAuthorizationClient CreateClient(Uri server, ClientAuthenticationMethod method)
+        internal static IAuthorizationClient CreateClient(Uri server, ClientAuthenticationMethod method)
         {
             var configuration = new IdentityModelConfiguration(new Uri("https://sts.example"), "Test", method, null, null, new Uri(server, "connect/token"),
                 new Uri(server, "connect/introspect"), null, null, null, null, new string[0], new string[0], new string[0], new string[0], new string[0], new[] { "sub" });

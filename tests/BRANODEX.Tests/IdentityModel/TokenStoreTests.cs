@@ -13,7 +13,7 @@ namespace BRANODEX.Tests.IdentityModel
     // here: the repositories talk to the server's message handler in-process, JSON both ways.
     public class TokenStoreTests
     {
-        private sealed class InProcessPipe : INamedPipeClient
+        internal sealed class InProcessPipe : INamedPipeClient
         {
             public NamedPipeServerMessageHandler Server { get; } = CreateServer();
 

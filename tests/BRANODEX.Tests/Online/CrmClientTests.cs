@@ -13,7 +13,7 @@ namespace BRANODEX.Tests.Online
         private readonly LocalServer _server = new LocalServer();
         private readonly SignedIn _user = new SignedIn();
 
-        private sealed class LocalCrm : ICrmConfigurationProvider
+        internal sealed class LocalCrm : ICrmConfigurationProvider
         {
             public Uri Uri;
             public ICrmConfiguration GetConfiguration(string licenseeNumber) => new global::BRANODEX.Online.Crm.Configuration(Uri, $"openid {licenseeNumber}.Crm.api");

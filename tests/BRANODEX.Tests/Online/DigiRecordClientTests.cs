@@ -13,7 +13,7 @@ namespace BRANODEX.Tests.Online
         private const string D = "00000000-0000-0000-0000-00000000000d", R = "00000000-0000-0000-0000-00000000000a", F = "00000000-0000-0000-0000-00000000000f", X = "00000000-0000-0000-0000-00000000000c";
         private readonly LocalServer _server = new LocalServer();
 
-        private sealed class LocalDigiRecord : IDigiRecordConfigurationProvider
+        internal sealed class LocalDigiRecord : IDigiRecordConfigurationProvider
         {
             public Uri Uri;
             public IDigiRecordConfiguration GetConfiguration(string licenseeNumber) => new global::BRANODEX.Online.DigiRecord.Configuration(Uri, $"openid {licenseeNumber}.DigiRecord.api");

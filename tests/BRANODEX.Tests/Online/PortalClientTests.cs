@@ -11,7 +11,7 @@ namespace BRANODEX.Tests.Online
     {
         private readonly LocalServer _server = new LocalServer();
 
-        private sealed class LocalPortal : IConfigurationProvider
+        internal sealed class LocalPortal : IConfigurationProvider
         {
             public Uri Uri;
             public IConfiguration GetConfiguration() => new global::BRANODEX.Online.Portal.Configuration(Uri, "openid multi-tenant.Portal.api");

@@ -8,7 +8,8 @@ namespace BRANODEX.Tests.Online
 {
     /// <summary>
     /// A user who is signed in already (the sign-in window can't run here): Login answers every scope
-    /// with the access token "token-1"; any other call of the client fails the test.
+    /// with the access token "token-1" of the authority "sts.example" for the client "app"; any other
+    /// call of the client fails the test.
     /// </summary>
     public sealed class SignedIn : RealProxy
     {
@@ -23,7 +24,8 @@ namespace BRANODEX.Tests.Online
             var call = (IMethodCallMessage)message;
             if (call.MethodName != nameof(IAuthorizationClient.Login)) throw new NotSupportedException(call.MethodName);
             Scopes.Add((string)call.Args[0]);
-            return new ReturnMessage(new AccessToken { Value = "token-1" }, null, 0, call.LogicalCallContext, call);
+            var token = new AccessToken { Authority = "sts.example", ClientId = "app", Scope = (string)call.Args[0], Value = "token-1" };
+            return new ReturnMessage(token, null, 0, call.LogicalCallContext, call);
         }
     }
 }
