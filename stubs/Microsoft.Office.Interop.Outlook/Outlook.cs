@@ -64,19 +64,25 @@ namespace Microsoft.Office.Interop.Outlook
         public string Name { get; internal set; }
     }
 
-    // Without Exchange the current user is an SMTP entry, which has no Exchange user.
+    // The entry of a recipient answers from the recipient's own kind: an Exchange user (address type EX) gives its
+    // user with the SMTP address the address book holds; an SMTP entry (also a mail's sender) has no Exchange user.
     public class AddressEntry
     {
-        public string Type { get { return "SMTP"; } }
+        internal Recipient owner;
+        public string Type { get { object type = owner?.PropertyAccessor.GetProperty(PropTag.AddressType); return type as string ?? "SMTP"; } }
         public string Address { get; internal set; }
-        public ExchangeUser GetExchangeUser() { return null; }
+        public ExchangeUser GetExchangeUser()
+        {
+            object smtpAddress = owner?.PropertyAccessor.GetProperty(PropTag.SmtpAddress);
+            return Type != "EX" ? null : new ExchangeUser { Name = owner.Name, PrimarySmtpAddress = smtpAddress as string };
+        }
     }
 
     public partial class Recipient
     {
         public Recipient() { }
         internal Recipient(string name) { Name = name; Type = (int)OlMailRecipientType.olTo; if (name != null && name.Contains("@")) UseSmtpAddress(name); }
-        public AddressEntry AddressEntry { get; } = new AddressEntry();
+        public AddressEntry AddressEntry { get { return new AddressEntry { owner = this }; } }
         public string Name { get; internal set; }
         public int Type { get; set; }
         public PropertyAccessor PropertyAccessor { get; } = new PropertyAccessor();
@@ -183,7 +189,17 @@ namespace Microsoft.Office.Interop.Outlook
             }
         }
 
-        public Recipient CurrentUser { get; } = new Recipient();
+        // The profile's user: the owner of the default store when that is an Exchange mailbox, else an SMTP entry.
+        public Recipient CurrentUser
+        {
+            get
+            {
+                var owner = stores.Count > 0 ? stores[0].PropertyAccessor.GetProperty(PropTag.MailboxOwnerEntryId) as byte[] : null;
+                return owner == null ? currentUser : GetRecipientFromID(stores[0].PropertyAccessor.BinaryToString(owner));
+            }
+        }
+
+        private readonly Recipient currentUser = new Recipient();
     }
 
     [ProgId("Outlook.Application")]

@@ -2,6 +2,7 @@ extern alias file;
 
 using System;
 using System.ComponentModel.Design;
+using System.IO;
 using System.Linq;
 using BRANODEX.Base;
 using BRANODEX.Configuration;
@@ -57,6 +58,48 @@ namespace BRANODEX.Tests.Office
             {
                 Environment.SetEnvironmentVariable("OUTLOOK_STANDIN_STORE", null);
                 Sandbox.Dispose();
+            }
+        }
+
+        /// <summary>
+        /// A host that has no configuration of its own (so no binding redirects), as an application domain with the
+        /// add-in's folder: it loads the ribbon of an explorer and tells what the button shows and whether the
+        /// resources needed System.Resources.Extensions.
+        /// </summary>
+        public sealed class PlainHost : MarshalByRefObject
+        {
+            public string[] LoadRibbon()
+            {
+                var outlook = new Application();
+                var services = new ServiceContainer();
+                services.AddService(typeof(Application), outlook);
+                IEntryPoint addIn = new ThisAddIn(new Factory(), services);
+                addIn.Initialize(services);
+                var explorer = outlook.Explorers.Add(outlook.Session.GetDefaultFolder(OlDefaultFolders.olFolderSentMail));
+                var button = ((WelraLorOfficeRibbon)((ThisAddIn)addIn).LoadRibbons("Microsoft.Outlook.Explorer", explorer).Single()).MailRegisterMailItemRibbonButton;
+                return new[] { button.Label, button.Image.Width.ToString() }
+                    .Concat(AppDomain.CurrentDomain.GetAssemblies().Select(a => a.GetName().Name).Where(name => name == "System.Resources.Extensions")).ToArray();
+            }
+        }
+
+        [Fact]
+        public void TheRibbonLoadsInAHostWithoutBindingRedirects()
+        {
+            var setup = new AppDomainSetup
+            {
+                ApplicationBase = Path.GetDirectoryName(new Uri(typeof(ThisAddIn).Assembly.CodeBase).LocalPath),
+                ConfigurationFile = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N") + ".config")
+            };
+            var outlook = AppDomain.CreateDomain("Outlook", null, setup);
+            try
+            {
+                var host = (PlainHost)outlook.CreateInstanceAndUnwrap(typeof(PlainHost).Assembly.FullName, typeof(PlainHost).FullName);
+
+                Assert.Equal(new[] { "Registreren", "1" }, host.LoadRibbon());
+            }
+            finally
+            {
+                AppDomain.Unload(outlook);
             }
         }
 
