@@ -1,5 +1,6 @@
 using System;
 using System.Data;
+using System.Data.Odbc;
 using System.IO;
 using System.Windows;
 using System.Windows.Controls;
@@ -9,7 +10,8 @@ namespace BRANODEX.File.DocMaker
 {
     /// <summary>
     /// DocMaker 2.0 mail merge: one document per row of pub_dtRelaties (RelatieID, PersoonID, Zoekcode) from the
-    /// chosen template, kept as a batch that Batchbeheer prints, mails, moves, deletes or registers.
+    /// chosen template, kept as a batch that Batchbeheer prints, mails, moves, deletes or registers. Choosing a mail
+    /// code fills pub_dtRelaties with the contacts that carry it.
     /// </summary>
     public class ctrlMultiDoc20 : UserControl
     {
@@ -17,6 +19,7 @@ namespace BRANODEX.File.DocMaker
         private readonly ClsDocMakerCreate ClsPMDocMaker = new ClsDocMakerCreate();
         private readonly ClsMultiDoc20 clsMultiDoc = new ClsMultiDoc20();
         private readonly TreeView tvSjablonen = new TreeView { Height = 220 };
+        private readonly ComboBox cmbMailcode = new ComboBox { DisplayMemberPath = "Omschrijving", SelectedValuePath = "ID" };
         private readonly TextBox txtDoelmap = new TextBox { Text = "Correspondentie" };
         private readonly TextBox txtBestandsnaam = new TextBox();
         private readonly TextBox txtOnderwerp = new TextBox();
@@ -39,6 +42,7 @@ namespace BRANODEX.File.DocMaker
             var velden = new Grid();
             velden.ColumnDefinitions.Add(new ColumnDefinition { Width = GridLength.Auto });
             velden.ColumnDefinitions.Add(new ColumnDefinition());
+            AddVeld(velden, "Mailcode", cmbMailcode);
             AddVeld(velden, "Map in dossier", txtDoelmap);
             AddVeld(velden, "Bestandsnaam", txtBestandsnaam);
             AddVeld(velden, "Onderwerp", txtOnderwerp);
@@ -70,7 +74,18 @@ namespace BRANODEX.File.DocMaker
                 if (tvSjablonen.SelectedItem is TreeViewItem item && PMTV.isLeaf(item))
                     txtBestandsnaam.Text = Path.GetFileNameWithoutExtension(item.Tag.ToString());
             };
-            Loaded += (sender, e) => VulSjablonen();
+            cmbMailcode.SelectionChanged += (sender, e) =>
+            {
+                if (cmbMailcode.SelectedValue != null)
+                    KiesRelaties(Convert.ToInt32(cmbMailcode.SelectedValue));
+            };
+            Loaded += (sender, e) =>
+            {
+                VulSjablonen();
+                var mailcodes = new DataTable();
+                new DataBase(ConfigService.Current.OdbcConnectionString).GetData("SELECT ID, Omschrijving FROM tblMailcodes ORDER BY Omschrijving", mailcodes);
+                cmbMailcode.ItemsSource = mailcodes.DefaultView;
+            };
         }
 
         private static void AddVeld(Grid grid, string label, Control veld)
@@ -96,6 +111,28 @@ namespace BRANODEX.File.DocMaker
             }
 
             PMTV = ClsPMDocMaker.TvSjablonenLocatie(ClsPMDocMaker.doc_sDocMakerSjabloonLocatie, null, tvSjablonen);
+        }
+
+        /// <summary>
+        /// The relations of the batch are the contacts that carry the mail code, as the mail-code export of the
+        /// relations program selects them (contacts that have lapsed left out), one row per contact; the batch names
+        /// the mail code as its source.
+        /// </summary>
+        private void KiesRelaties(int mailcodeID)
+        {
+            pub_dtRelaties = new DataTable();
+            using (var adapter = new OdbcDataAdapter(@"SELECT tblRelatieContactpersonen.RelatieID, tblRelatieContactpersonen.PersoonID, tblNAW.Zoekcode
+                FROM tblRelatieContactpersoonMailcodes
+                INNER JOIN tblRelatieContactpersonen ON tblRelatieContactpersonen.ID = tblRelatieContactpersoonMailcodes.RelatieContactpersoonID
+                INNER JOIN tblNAW ON tblNAW.RelatieID = tblRelatieContactpersonen.RelatieID
+                WHERE tblRelatieContactpersoonMailcodes.MailcodeID = ? AND tblRelatieContactpersonen.IsVervallen = 0
+                ORDER BY tblNAW.Zoekcode", ConfigService.Current.OdbcConnectionString))
+            {
+                adapter.SelectCommand.Parameters.AddWithValue("@MailcodeID", mailcodeID);
+                adapter.Fill(pub_dtRelaties);
+            }
+            pub_sMailbron = "Mailcodes";
+            pub_sMailbronID = mailcodeID.ToString();
         }
 
         private void Genereren()

@@ -2,9 +2,12 @@ extern alias file;
 
 using System;
 using System.IO;
+using System.Linq;
 using BRANODEX.Configuration;
 using file::BRANODEX.File.DocMaker;
 using BRANODEX.Tests.BaseLayer;
+using BRANODEX.Tests.Core;
+using BRANODEX.Tests.TordeLix;
 using Microsoft.Win32;
 using Xunit;
 
@@ -54,6 +57,34 @@ namespace BRANODEX.Tests.Documents
                 {
                     Registry.CurrentUser.DeleteSubKeyTree(@"SOFTWARE\WelraLor\BRANODEX-Record", false);
                 }
+            }
+        }
+
+        [Fact]
+        public void ChoosingAMailCodeGivesTheBatchTheRelationsOfTheContactsThatCarryIt()
+        {
+            using (new ConfigSandbox())
+            {
+                var db = OdbcTestDatabase.Create(
+                    "CREATE TABLE tblMailcodes (ID INTEGER, Omschrijving VARCHAR(40))",
+                    "CREATE TABLE tblRelatieContactpersoonMailcodes (ID INTEGER, RelatieContactpersoonID INTEGER, MailcodeID INTEGER)",
+                    "CREATE TABLE tblRelatieContactpersonen (ID INTEGER, RelatieID INTEGER, PersoonID INTEGER, IsVervallen BIT)",
+                    "CREATE TABLE tblNAW (RelatieID INTEGER, Zoekcode VARCHAR(20))",
+                    "INSERT INTO tblMailcodes VALUES (7, 'Nieuwsbrief'), (8, 'Kerstkaart')",
+                    "INSERT INTO tblNAW VALUES (10, 'JANSEN'), (11, 'PIETERS'), (12, 'KLAASSEN'), (13, 'BAKKER')",
+                    "INSERT INTO tblRelatieContactpersonen VALUES (1, 10, 100, 0), (2, 11, 101, 1), (3, 12, 102, 0), (4, 13, 103, 0)",
+                    "INSERT INTO tblRelatieContactpersoonMailcodes VALUES (1, 1, 7), (2, 2, 7), (3, 3, 8), (4, 4, 7)");
+                typeof(ConfigService).GetField("_odbcConnectionString", System.Reflection.BindingFlags.NonPublic | System.Reflection.BindingFlags.Instance)
+                    .SetValue(ConfigService.Current, db.ConnectionString);
+                // The DocMaker tab of the mail module, without its view; choosing the mail code runs this step.
+                var docMaker = Venster.Zonder<ctrlMultiDoc20>();
+
+                Venster.Roep(docMaker, "KiesRelaties", 7);
+
+                // What Genereren passes to CreateMultiDocs.
+                Assert.Equal(new[] { "13 103 BAKKER", "10 100 JANSEN" },
+                    docMaker.pub_dtRelaties.Rows.Cast<System.Data.DataRow>().Select(r => $"{r["RelatieID"]} {r["PersoonID"]} {r["Zoekcode"]}"));
+                Assert.Equal(("Mailcodes", "7"), (docMaker.pub_sMailbron, docMaker.pub_sMailbronID));
             }
         }
 
