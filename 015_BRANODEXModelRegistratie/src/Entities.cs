@@ -49,7 +49,7 @@ namespace BRANODEX.ModelRegistratie
         public virtual DbSet<tblDocTrefwoorden> DocTrefwoorden { get; set; }
 
         /// <summary>
-        /// Tables whose name the suite's own SQL gives; the others carry the entity's name.
+        /// Tables and columns as the suite's own SQL names them; the others carry the entity's and the property's name.
         /// </summary>
         protected override void OnModelCreating(DbModelBuilder modelBuilder)
         {
@@ -74,6 +74,81 @@ namespace BRANODEX.ModelRegistratie
             modelBuilder.Entity<Relatie>().ToTable("tblNAW");
             modelBuilder.Entity<KVK>().ToTable("tblKVK");
             modelBuilder.Entity<Inspectie>().ToTable("tblInspectie");
+            modelBuilder.Entity<Klant>().ToTable("Klanten");
+            modelBuilder.Entity<NotitieStatus>().ToTable("Statussen");
+
+            // Foreign keys of the navigation properties.
+            modelBuilder.Entity<Klant>().HasOptional(k => k.tblDoc).WithMany().HasForeignKey(k => k.KvkUittrekselDocID);
+            modelBuilder.Entity<Klant>().HasOptional(k => k.tblDoc1).WithMany().HasForeignKey(k => k.OpdrachtbevestigingDocID);
+            modelBuilder.Entity<KVK>().HasOptional(k => k.Relatie).WithMany().Map(m => m.MapKey("RelatieID"));
+            modelBuilder.Entity<Inspectie>().HasOptional(i => i.Relatie).WithMany().Map(m => m.MapKey("RelatieID"));
+            var notitie = modelBuilder.Entity<Notitie>();
+            notitie.HasOptional(n => n.Actie).WithMany(s => s.tblNotities).HasForeignKey(n => n.VervolgcontactsoortID);
+            notitie.HasMany(n => n.NotitieBron).WithOptional().HasForeignKey(n => n.BronNotitieID);
+            notitie.HasRequired(n => n.PersoneelsLidVan).WithMany().HasForeignKey(n => n.VanID);
+            notitie.HasOptional(n => n.PersoneelsLidVoor).WithMany().HasForeignKey(n => n.VoorID);
+            notitie.HasOptional(n => n.PersoneelsLidCC1).WithMany().HasForeignKey(n => n.CC1ID);
+            notitie.HasOptional(n => n.PersoneelsLidCC2).WithMany().HasForeignKey(n => n.CC2ID);
+            notitie.HasOptional(n => n.RelatieContactpersonen).WithMany(c => c.Notities).HasForeignKey(n => n.ContactpersoonID);
+            notitie.HasOptional(n => n.tblNotitieprioriteiten).WithMany(p => p.tblNotities).HasForeignKey(n => n.PrioriteitID);
+            var inkomend = modelBuilder.Entity<InkomendPoststuk>();
+            inkomend.HasOptional(p => p.Document).WithMany().Map(m => m.MapKey("GekoppeldeDocID"));
+            inkomend.HasOptional(p => p.KomtVanRelatie).WithMany().HasForeignKey(p => p.Van);
+            inkomend.HasOptional(p => p.TenBehoeveVanRelatie).WithMany().HasForeignKey(p => p.Tbv);
+            inkomend.HasOptional(p => p.IngeboektDoorMedewerker).WithMany().HasForeignKey(p => p.IngeboektDoor);
+            inkomend.HasOptional(p => p.VoorMedewerker).WithMany().HasForeignKey(p => p.Voor);
+            var uitgaand = modelBuilder.Entity<UitgaandPoststuk>();
+            uitgaand.HasOptional(p => p.Document).WithMany().HasForeignKey(p => p.GekoppeldeDocID);
+            uitgaand.HasOptional(p => p.Relatie_aan).WithMany().HasForeignKey(p => p.Aan);
+            uitgaand.HasOptional(p => p.Relatie_dossierVan).WithMany().HasForeignKey(p => p.DossierVan);
+            uitgaand.HasOptional(p => p.Relatie_tbv).WithMany().HasForeignKey(p => p.Tbv);
+            uitgaand.HasOptional(p => p.Personeelslid_Van).WithMany().HasForeignKey(p => p.Van);
+            uitgaand.HasOptional(p => p.Personeelslid_IngeboektDoor).WithMany().HasForeignKey(p => p.IngeboektDoor);
+
+            // Numbers the screens hand out before saving; no column holds them.
+            inkomend.Ignore(p => p.VoorlopigPoststuknummer);
+            uitgaand.Ignore(p => p.VoorlopigPoststuknummer);
+
+            // Columns that the suite's SQL names otherwise than the property.
+            var document = modelBuilder.Entity<Document>();
+            document.Property(d => d.ID).HasColumnName("Doc_id");
+            document.Property(d => d.RelatieID).HasColumnName("Rel_id");
+            document.Property(d => d.PersoonID).HasColumnName("GekoppeldeCPID");
+            document.Property(d => d.MedewerkerID).HasColumnName("Registrant");
+            document.Property(d => d.Onderwerp).HasColumnName("Ond");
+            document.Property(d => d.Referentie).HasColumnName("Ref");
+            document.Property(d => d.Trefwoorden).HasColumnName("Tref");
+            document.Property(d => d.Opmerking).HasColumnName("Opm");
+            inkomend.Property(p => p.ID).HasColumnName("PostNummer");
+            inkomend.Property(p => p.E_mail).HasColumnName("E-mail");
+            uitgaand.Property(p => p.ID).HasColumnName("PostNummer");
+            var klant = modelBuilder.Entity<Klant>();
+            klant.Property(k => k.ID).HasColumnName("RelatieID");
+            klant.Property(k => k.Client_begeleider).HasColumnName("Client begeleider");
+            klant.Property(k => k.Fiscaal_adviseur).HasColumnName("Fiscaal adviseur");
+            klant.Property(k => k.KvK_nummer).HasColumnName("KvK-nummer");
+            klant.Property(k => k.IB_VPB_nummer).HasColumnName("IB/VPB-nummer");
+            klant.Property(k => k.LB_nummer).HasColumnName("LB-nummer");
+            klant.Property(k => k.OB_nummer).HasColumnName("OB-nummer");
+            klant.Property(k => k.Datum_opgericht).HasColumnName("Datum opgericht");
+            modelBuilder.Entity<NotitieSoort>().Property(s => s.ID).HasColumnName("ContactSoortID");
+            modelBuilder.Entity<NotitieStatus>().Property(s => s.ID).HasColumnName("Statuscode");
+            modelBuilder.Entity<PersoneelsLid>().Property(p => p.ID).HasColumnName("PersoonID");
+            modelBuilder.Entity<PersoneelsLid>().Property(p => p.Man_vrouw).HasColumnName("Man/vrouw");
+            modelBuilder.Entity<Relatie>().Property(r => r.ID).HasColumnName("RelatieID");
+            modelBuilder.Entity<Relatie>().Property(r => r.E_Mail).HasColumnName("E-Mail");
+            var systeem = modelBuilder.Entity<Systeem>();
+            systeem.Property(s => s.PM_Progress).HasColumnName("BRANODEX-Progress");
+            systeem.Property(s => s.PM_ProgressNieuw).HasColumnName("BRANODEX-ProgressNieuw");
+            systeem.Property(s => s.PM_ProgressAdvanced).HasColumnName("BRANODEX-ProgressAdvanced");
+            systeem.Property(s => s.PM_Perf).HasColumnName("BRANODEX-Perf");
+            systeem.Property(s => s.PM_Employee).HasColumnName("BRANODEX-Employee");
+            systeem.Property(s => s.PM_Planning).HasColumnName("BRANODEX-Planning");
+            systeem.Property(s => s.PM_Record).HasColumnName("BRANODEX-Record");
+            systeem.Property(s => s.PM_Post).HasColumnName("BRANODEX-Post");
+            systeem.Property(s => s.PM_Docmaker).HasColumnName("BRANODEX-Docmaker");
+            systeem.Property(s => s.PM_Time).HasColumnName("BRANODEX-Time");
+            systeem.Property(s => s.PM_Invoice).HasColumnName("BRANODEX-Invoice");
         }
     }
 }

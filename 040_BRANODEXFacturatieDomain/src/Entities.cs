@@ -108,18 +108,19 @@ namespace BRANODEX.Facturatie.Domain
         public virtual DbSet<Werkcode> Werkcodes { get; set; }
 
         /// <summary>
-        /// Tables whose name the suite's own SQL gives; the others carry the entity's name.
+        /// Tables and columns as the suite's own SQL names them; the others carry the entity's and the property's name.
         /// </summary>
         protected override void OnModelCreating(DbModelBuilder modelBuilder)
         {
             base.OnModelCreating(modelBuilder);
             IgnoreNonEntityClasses(modelBuilder, typeof(BRANODEX.Domain.EntityBase));
             
-            // The client role shares the key of its relation, the PDF of an invoice that of the invoice.
+            // The client role shares the key of its relation; the PDFs of an invoice are columns of its row.
             modelBuilder.Entity<Klant>().HasRequired(k => k.Relatie).WithOptional(r => r.Klant);
             // Sub-customers are the clients invoiced to another relation.
             modelBuilder.Entity<Klant>().HasOptional(k => k.FactuurNaarRelatie).WithMany(r => r.Subklanten).HasForeignKey(k => k.FactuurNaarRelatieID);
-            modelBuilder.Entity<FactuurData>().HasRequired(d => d.Factuur).WithOptional(f => f.Data);
+            modelBuilder.Entity<Factuur>().HasRequired(f => f.Data).WithRequiredPrincipal(d => d.Factuur);
+            modelBuilder.Entity<FactuurData>().ToTable("tblFacturen");
             
             modelBuilder.Entity<FactuurReportDefinition>().HasRequired(d => d.Factuur).WithOptional(f => f.FactuursjabloonData);
 
@@ -158,6 +159,68 @@ namespace BRANODEX.Facturatie.Domain
             modelBuilder.Entity<WerkcodeTariefcode>().ToTable("tblWerkcodeTariefcodes");
             modelBuilder.Entity<Werkcodegroep>().ToTable("tblWerkcodegroepen");
             modelBuilder.Entity<Werkcode>().ToTable("tblWerkcodes");
+            modelBuilder.Entity<Klant>().ToTable("Klanten");
+            modelBuilder.Entity<Persoon>().ToTable("tblPersonen");
+            modelBuilder.Entity<RelatieAdres>().ToTable("tblRelatieAdressen");
+            modelBuilder.Entity<Adres>().ToTable("tblAdressen");
+
+            // Foreign keys of the navigation properties.
+            modelBuilder.Entity<Aanhef>().HasMany(a => a.Personen).WithOptional().Map(m => m.MapKey("AanhefID"));
+            modelBuilder.Entity<Factuur>().HasOptional(f => f.Afspraak).WithMany(a => a.Facturen).HasForeignKey(f => f.AfspraakID);
+            modelBuilder.Entity<Abonnementregel>().HasRequired(r => r.Factuurafspraak).WithMany(a => a.Abonnementregels).HasForeignKey(r => r.AfspraakID);
+            modelBuilder.Entity<Factuurafspraak>().HasMany(a => a.Dagregistraties).WithOptional().HasForeignKey(d => d.AfspraakID);
+            modelBuilder.Entity<FactuurafspraakKopie>().HasRequired(k => k.Factuurafspraak).WithMany(a => a.FactuurafspraakKopieën).HasForeignKey(k => k.FactuurafspraakID);
+
+            // Values the screens and services fill at run time; no column holds them.
+            modelBuilder.Entity<Factuur>().Ignore(f => f.AllPropertiesLoaded).Ignore(f => f.FactuurdossierInformation).Ignore(f => f.HeeftGrondslag)
+                .Ignore(f => f.PrintPdfData).Ignore(f => f.PrintSpecificatiePdfData).Ignore(f => f.PrintUblData).Ignore(f => f.Status).Ignore(f => f.AbonnementFactuurtype);
+            modelBuilder.Entity<Factuurafspraak>().Ignore(a => a.Afspraakfacturen);
+            modelBuilder.Entity<Facturatie>().Ignore(f => f.OverigeFacturaties);
+            modelBuilder.Entity<WerkcodegroepBtwType>().Ignore(t => t.InheritedBtwCode).Ignore(t => t.InheritedOmzetrekening).Ignore(t => t.AfwijkendeInheritedOmzetrekening);
+            modelBuilder.Entity<AbonnementsartikelBtwType>().Ignore(t => t.InheritedBtwCode).Ignore(t => t.InheritedOmzetrekening).Ignore(t => t.AfwijkendeInheritedOmzetrekening);
+
+            // Columns that the suite's SQL names otherwise than the property.
+            modelBuilder.Entity<Aanhef>().Property(a => a.Naam).HasColumnName("Aanhef");
+            modelBuilder.Entity<Afdeling>().Property(a => a.ID).HasColumnName("AfdelingID");
+            modelBuilder.Entity<Afdeling>().Property(a => a.Naam).HasColumnName("Afdeling");
+            modelBuilder.Entity<Bank>().Property(b => b.ID).HasColumnName("BankID");
+            modelBuilder.Entity<Bank>().Property(b => b.Naam).HasColumnName("Bank");
+            modelBuilder.Entity<BtwCode>().Property(c => c.ID).HasColumnName("BTW_id");
+            modelBuilder.Entity<BtwCode>().Property(c => c.Naam).HasColumnName("Code");
+            modelBuilder.Entity<BtwCode>().Property(c => c.ClassicPercentage).HasColumnName("Perc");
+            modelBuilder.Entity<BtwType>().Property(t => t.Naam).HasColumnName("BtwType");
+            modelBuilder.Entity<Entiteit>().Property(e => e.Naam).HasColumnName("Entiteit");
+            modelBuilder.Entity<Entiteit>().Property(e => e.Postcode).HasColumnName("PC");
+            modelBuilder.Entity<Functie>().Property(f => f.ID).HasColumnName("FunctieID");
+            modelBuilder.Entity<Functie>().Property(f => f.Naam).HasColumnName("Omschrijving");
+            var klant = modelBuilder.Entity<Klant>();
+            klant.Property(k => k.ID).HasColumnName("RelatieID");
+            klant.Property(k => k.Klantnummer).HasColumnName("KlantNr");
+            klant.Property(k => k.IsVervallen).HasColumnName("Vervallen");
+            klant.Property(k => k.KvkNummer).HasColumnName("KvK-nummer");
+            klant.Property(k => k.DeclarantID).HasColumnName("Declarant");
+            klant.Property(k => k.FactuurNaarRelatieID).HasColumnName("FactuurAanDerde");
+            var personeelslid = modelBuilder.Entity<Personeelslid>();
+            personeelslid.Property(p => p.ID).HasColumnName("PersoonID");
+            personeelslid.Property(p => p.VolledigeNaam).HasColumnName("NaamPersoneel");
+            personeelslid.Property(p => p.Gebruikersnaam).HasColumnName("Inlognaam");
+            personeelslid.Property(p => p.Overlijdensdatum).HasColumnName("DatumOverlijden");
+            personeelslid.Property(p => p.IsAccountant).HasColumnName("Accountant");
+            personeelslid.Property(p => p.IsClientbegeleider).HasColumnName("Client begeleider");
+            personeelslid.Property(p => p.IsDeclarant).HasColumnName("Declarant");
+            personeelslid.Property(p => p.IsFiscaalAdviseur).HasColumnName("Fiscaal adviseur");
+            personeelslid.Property(p => p.IsKwaliteitsbeoordelaar).HasColumnName("KwaliteitsBeoordelaar");
+            var relatie = modelBuilder.Entity<Relatie>();
+            relatie.Property(r => r.ID).HasColumnName("RelatieID");
+            relatie.Property(r => r.Naam).HasColumnName("BedrijfsNaam");
+            relatie.Property(r => r.Telefoonnummer).HasColumnName("TelNr");
+            relatie.Property(r => r.Email).HasColumnName("E-Mail");
+            relatie.Property(r => r.EntiteitID).HasColumnName("Entiteit");
+            var werkcode = modelBuilder.Entity<Werkcode>();
+            werkcode.Property(w => w.ID).HasColumnName("Werkcode");
+            werkcode.Property(w => w.IsActief).HasColumnName("ActiefJN");
+            werkcode.Property(w => w.IsDirect).HasColumnName("Direct");
+            werkcode.Property(w => w.IsIndirect).HasColumnName("Indirect");
         }
     }
 }
