@@ -25,6 +25,9 @@ namespace BRANODEX.Domain
         private bool _isBeginbalans;
         private bool _isOnzekerheidContinuiteit;
         private string _soortRapport3;
+        private decimal? _aantalMedewJaar1;
+        private decimal? _aantalMedewJaar2;
+        private decimal? _aantalMedewJaar3;
         private Relatie _relatie;
 
         public int ID
@@ -109,6 +112,27 @@ namespace BRANODEX.Domain
             set { _soortRapport3 = value; RaisePropertyChanged("SoortRapport3"); }
         }
 
+        /// <summary>
+        /// Average number of employees in period 1 (the current one), 2 and 3.
+        /// </summary>
+        public decimal? AantalMedewJaar1
+        {
+            get { return _aantalMedewJaar1; }
+            set { _aantalMedewJaar1 = value; RaisePropertyChanged("AantalMedewJaar1"); }
+        }
+
+        public decimal? AantalMedewJaar2
+        {
+            get { return _aantalMedewJaar2; }
+            set { _aantalMedewJaar2 = value; RaisePropertyChanged("AantalMedewJaar2"); }
+        }
+
+        public decimal? AantalMedewJaar3
+        {
+            get { return _aantalMedewJaar3; }
+            set { _aantalMedewJaar3 = value; RaisePropertyChanged("AantalMedewJaar3"); }
+        }
+
         public virtual Relatie Relatie
         {
             get { return _relatie; }
@@ -143,11 +167,21 @@ namespace BRANODEX.Domain
       }
 
       /// <summary>
-      /// Moves the figures per period one period back (isMin) or forward. This model holds no
-      /// figures per period yet, so there is nothing to move.
+      /// Moves the figures per period one period back (isMin: period 2 into 1 and 3 into 2) or
+      /// forward (2 into 3 and 1 into 2). Each source is read before it is overwritten.
       /// </summary>
       public void CopyPeriodeGegevens(bool isMin)
       {
+          if (isMin)
+          {
+              AantalMedewJaar1 = AantalMedewJaar2;
+              AantalMedewJaar2 = AantalMedewJaar3;
+          }
+          else
+          {
+              AantalMedewJaar3 = AantalMedewJaar2;
+              AantalMedewJaar2 = AantalMedewJaar1;
+          }
       }
 
         public class Metadata
