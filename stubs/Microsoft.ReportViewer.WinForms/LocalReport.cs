@@ -1,8 +1,9 @@
 // Stand-in for Microsoft.Reporting.WinForms.LocalReport and ReportPageSettings
 // (Microsoft.ReportViewer.WinForms), which are not served here. It loads the RDLC definition
-// (embedded resource or file), checks parameters and data sources against it and hands the rows
-// of each data set of the definition to the viewer. Subreport definitions loaded by name get their
-// rows through SubreportProcessing, with the parameter values that the main definition gives as text.
+// (embedded resource or file), checks parameters and data sources against it, hands the rows
+// of each data set of the definition to the viewer and renders them (PDF through PDFsharp).
+// Subreport definitions loaded by name get their rows through SubreportProcessing, with the
+// parameter values that the main definition gives as text.
 using System;
 using System.Collections;
 using System.Collections.Generic;
@@ -16,6 +17,10 @@ using System.Reflection;
 using System.Runtime.CompilerServices;
 using System.Windows.Forms;
 using System.Xml.Linq;
+using PdfSharp.Drawing;
+using PdfSharp.Fonts;
+using PdfSharp.Pdf;
+using PdfSharp.Snippets.Font;
 
 namespace Microsoft.Reporting.WinForms
 {
@@ -127,29 +132,110 @@ namespace Microsoft.Reporting.WinForms
         }
 
         /// <summary>
-        /// Renders the processed report as text whatever format is asked: the parameters, then each data set as
-        /// lines of tab-separated values.
+        /// Renders the processed report: the title, the parameters, the text boxes outside tables, then each data
+        /// set with its column names and one line per row. PDF is written with PDFsharp on pages of the definition's size; any other format as text,
+        /// the columns separated by tabs.
         /// </summary>
         public byte[] Render(string format, string deviceInfo, out string mimeType, out string encoding,
             out string fileNameExtension, out string[] streams, out Warning[] warnings)
         {
-            var text = new System.Text.StringBuilder();
-            text.AppendLine(DisplayName);
-            foreach (KeyValuePair<string, string> p in ParameterValues())
-                text.AppendLine(p.Key + ": " + p.Value);
+            var lines = new List<string> { DisplayName };
+            IList<KeyValuePair<string, string>> parameterValues = ParameterValues();
+            foreach (KeyValuePair<string, string> p in parameterValues)
+                lines.Add(p.Key + ": " + p.Value);
+            lines.AddRange(Texts(parameterValues));
             foreach (DataTable table in ProcessDataSets())
             {
-                text.AppendLine().AppendLine(table.TableName);
-                text.AppendLine(string.Join("\t", table.Columns.Cast<DataColumn>().Select(c => c.ColumnName)));
+                lines.Add("");
+                lines.Add(table.TableName);
+                lines.Add(string.Join("\t", table.Columns.Cast<DataColumn>().Select(c => c.ColumnName)));
                 foreach (DataRow row in table.Rows)
-                    text.AppendLine(string.Join("\t", row.ItemArray.Select(v => Convert.ToString(v, CultureInfo.CurrentCulture))));
+                    lines.Add(string.Join("\t", row.ItemArray.Select(v => Convert.ToString(v, CultureInfo.CurrentCulture))));
+            }
+            streams = new string[0];
+            if (string.Equals(format, "PDF", StringComparison.OrdinalIgnoreCase))
+            {
+                mimeType = "application/pdf";
+                encoding = null;
+                fileNameExtension = "pdf";
+                warnings = new Warning[0];
+                return RenderPdf(lines);
             }
             mimeType = "text/plain";
             encoding = "utf-8";
             fileNameExtension = "txt";
-            streams = new string[0];
             warnings = new[] { new Warning("The " + format + " format is rendered as text.") };
-            return System.Text.Encoding.UTF8.GetBytes(text.ToString());
+            return System.Text.Encoding.UTF8.GetBytes(string.Join(Environment.NewLine, lines) + Environment.NewLine);
+        }
+
+        /// <summary>The text boxes of the definition that stand outside tables, a paragraph as its lines: text as
+        /// it stands and parameters by their value; other expressions have no value outside a data set.</summary>
+        private IEnumerable<string> Texts(IList<KeyValuePair<string, string>> parameterValues)
+        {
+            foreach (XElement paragraph in Definition().Descendants().Where(e => e.Name.LocalName == "Paragraph"
+                && !e.Ancestors().Any(a => a.Name.LocalName == "Tablix")))
+            {
+                var text = new System.Text.StringBuilder();
+                foreach (XElement run in paragraph.Descendants().Where(e => e.Name.LocalName == "TextRun"))
+                {
+                    string value = Value(run, "Value") ?? "";
+                    System.Text.RegularExpressions.Match parameter = System.Text.RegularExpressions.Regex.Match(value, @"^=Parameters!(\w+)\.Value$");
+                    if (parameter.Success)
+                        text.Append(parameterValues.FirstOrDefault(p => string.Equals(p.Key, parameter.Groups[1].Value, StringComparison.OrdinalIgnoreCase)).Value);
+                    else if (!value.StartsWith("="))
+                        text.Append(value);
+                }
+                if (text.ToString().Trim().Length > 0)
+                    foreach (string line in text.ToString().Replace("\r\n", "\n").Split('\n'))
+                        yield return line;
+            }
+        }
+
+        /// <summary>The lines on pages of the definition's size and margins (at least half an inch), a row's columns
+        /// spaced apart, a line too wide for the page carried on to the next.</summary>
+        private byte[] RenderPdf(IList<string> lines)
+        {
+            // Where the platform has no font (Linux), PDFsharp's own fonts are taken.
+            if (GlobalFontSettings.FallbackFontResolver == null)
+                GlobalFontSettings.FallbackFontResolver = new FailsafeFontResolver();
+            ReportPageSettings settings = GetDefaultPageSettings();
+            Func<int, double> points = hundredths => hundredths * 72.0 / 100;
+            double left = Math.Max(36, points(settings.Margins.Left)), top = Math.Max(36, points(settings.Margins.Top));
+            var font = new XFont("Arial", 9);
+            var document = new PdfDocument();
+            document.Info.Title = DisplayName ?? "";
+            XGraphics graphics = null;
+            PdfPage page = null;
+            double y = 0;
+            foreach (string line in lines)
+            {
+                string rest = (line ?? "").Replace("\t", "   ");
+                do
+                {
+                    if (graphics == null || y + font.Height > page.Height.Point - Math.Max(36, points(settings.Margins.Bottom)))
+                    {
+                        graphics?.Dispose();
+                        page = document.AddPage();
+                        page.Width = XUnit.FromPoint(points(settings.PaperSize.Width));
+                        page.Height = XUnit.FromPoint(points(settings.PaperSize.Height));
+                        graphics = XGraphics.FromPdfPage(page);
+                        y = top;
+                    }
+                    double width = page.Width.Point - left - Math.Max(36, points(settings.Margins.Right));
+                    int length = rest.Length;
+                    while (length > 1 && graphics.MeasureString(rest.Substring(0, length), font).Width > width)
+                        length--;
+                    graphics.DrawString(rest.Substring(0, length), font, XBrushes.Black, left, y + font.Height, XStringFormats.BottomLeft);
+                    y += font.Height;
+                    rest = rest.Substring(length);
+                } while (rest.Length > 0);
+            }
+            graphics?.Dispose();
+            using (var stream = new MemoryStream())
+            {
+                document.Save(stream, false);
+                return stream.ToArray();
+            }
         }
 
         /// <summary>Parameter values as set, in the order the definition declares them.</summary>

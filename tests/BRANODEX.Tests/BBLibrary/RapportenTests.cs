@@ -21,7 +21,14 @@ namespace BRANODEX.Tests.BBLibrary
             foreach (ReportDataSource source in data)
                 report.DataSources.Add(source);
             report.SetParameters(parameters);
-            return Encoding.UTF8.GetString(report.Render("PDF", null, out _, out _, out _, out _, out _));
+            return PdfText(report.Render("PDF", null, out _, out _, out _, out _, out _));
+        }
+
+        /// <summary>The text of a rendered PDF, line by line.</summary>
+        internal static string PdfText(byte[] pdf)
+        {
+            using (var document = UglyToad.PdfPig.PdfDocument.Open(pdf))
+                return string.Join("\n", document.GetPages().Select(page => UglyToad.PdfPig.DocumentLayoutAnalysis.TextExtractor.ContentOrderTextExtractor.GetText(page)));
         }
 
         private static IEnumerable<ReportParameter> Parameters(params string[] names) => names.Select(n => new ReportParameter(n, n + "-waarde", false));

@@ -38,6 +38,40 @@ namespace BRANODEX.Tests.Facturatie
             }
         }
 
+        [Fact]
+        public void Printing_merges_the_rendered_invoices_into_one_pdf()
+        {
+            using (var sandbox = new ConfigSandbox())
+            {
+                sandbox.Server(("DataBase.Server", "localhost"), ("DataBase.Naam", "Niet"));
+                using (var db = Entities.CreateDbContext("Data Source=localhost;Initial Catalog=Niet"))
+                {
+                    var printData = new[] { "Klant NV", "Tweede BV" }.Select(naam =>
+                    {
+                        var factuur = FacturatieTests.Factuur();
+                        factuur.Relatie.Naam = naam;
+                        factuur.AllPropertiesLoaded = true;
+                        new FactuurBtwService().BerekenBtwRegels(factuur);
+                        using (var reader = new StreamReader(typeof(App).Assembly.GetManifestResourceStream("PM_Facturatie.Factuursjablonen.Default.xml")))
+                            factuur.ReportDefinition = ReportDefinition.ReadFromXml(reader.ReadToEnd());
+                        return new FactuurPrintData { Referentie = naam, FactuurData = new FactuurService(factuur, db).CreatePdfData(false) };
+                    }).ToList();
+                    var merged = new MemoryStream();
+
+                    Assert.True(HelperService.MergeFacturen(merged, printData, false));
+                    Assert.False(HelperService.MergeFacturen(new MemoryStream(), printData, true));
+
+                    using (var pdf = UglyToad.PdfPig.PdfDocument.Open(merged.ToArray()))
+                    {
+                        var pages = pdf.GetPages().Select(page => page.Text).ToList();
+                        Assert.Equal(printData.Sum(p => UglyToad.PdfPig.PdfDocument.Open(p.FactuurData).NumberOfPages), pages.Count);
+                        Assert.Contains(pages, page => page.Contains("Klant NV") && page.Contains("BtwBedrag"));
+                        Assert.Contains(pages, page => page.Contains("Tweede BV") && page.Contains("BtwBedrag"));
+                    }
+                }
+            }
+        }
+
         private static List<Dagregistratie> Registraties()
         {
             var relatie = new Relatie { Naam = "Klant NV" };
@@ -57,7 +91,7 @@ namespace BRANODEX.Tests.Facturatie
             report.LoadReportDefinition(typeof(App).Assembly.GetManifestResourceStream(configuration.ReportResourceName));
             report.SetParameters(configuration.Parameters);
             report.DataSources.Add(configuration.DataSource);
-            var text = System.Text.Encoding.UTF8.GetString(report.Render("PDF", null, out _, out _, out _, out _, out _));
+            var text = BBLibrary.RapportenTests.PdfText(report.Render("PDF", null, out _, out _, out _, out _, out _));
 
             Assert.Contains("ParamTitle: Registraties 2024", text);
             Assert.Contains("ParamIsHidden_BedragOpen: True", text);

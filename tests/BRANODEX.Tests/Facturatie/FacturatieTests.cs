@@ -280,7 +280,7 @@ namespace BRANODEX.Tests.Facturatie
             report.SetParameters(configuration.Parameters);
             report.DataSources.Add(configuration.DataSource);
 
-            var text = System.Text.Encoding.UTF8.GetString(report.Render("PDF", null, out _, out _, out _, out _, out _));
+            var text = BBLibrary.RapportenTests.PdfText(report.Render("PDF", null, out _, out _, out _, out _, out _));
 
             Assert.Contains("ParamTitle: Facturen - Alles", text);
             Assert.Contains("2024001", text);
@@ -299,7 +299,7 @@ namespace BRANODEX.Tests.Facturatie
             using (var data = new RdlcService(factuur, false).CreateReportRdlcData())
             {
                 new ReportViewerService(report).PrepareForRendering(factuur, false, data);
-                var text = System.Text.Encoding.UTF8.GetString(report.Render("PDF", null, out _, out _, out _, out _, out _));
+                var text = BBLibrary.RapportenTests.PdfText(report.Render("PDF", null, out _, out _, out _, out _, out _));
 
                 Assert.Contains("Advies", text);
                 Assert.Contains("Boek", text);

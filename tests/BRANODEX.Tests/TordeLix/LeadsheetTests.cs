@@ -34,7 +34,7 @@ namespace BRANODEX.Tests.TordeLix
             string print = RapportenTests.Render("Leadsheet", new[] { "Omschrijving", "Code", "Periode", "Naam" }.Select(n => new ReportParameter(n, n, false)),
                 new ReportDataSource("Balance", data.Balance), new ReportDataSource("Aantekeningen", data.Aantekeningen), new ReportDataSource("Instructies", data.Instructies),
                 new ReportDataSource("Documenten", data.Documenten), new ReportDataSource("Opmerkingen", data.Opmerking));
-            Assert.Contains("telling.pdf\tKasopname", print);
+            Assert.Contains(print.Split('\n'), line => line.Contains("telling.pdf") && line.Contains("Kasopname"));
         }
     }
 }
