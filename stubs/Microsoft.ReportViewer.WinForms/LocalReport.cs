@@ -192,7 +192,7 @@ namespace Microsoft.Reporting.WinForms
         }
 
         /// <summary>The lines on pages of the definition's size and margins (at least half an inch), a row's columns
-        /// spaced apart, a line too wide for the page carried on to the next.</summary>
+        /// spaced apart, a line too wide for the page carried on to the next at a space where it has one.</summary>
         private byte[] RenderPdf(IList<string> lines)
         {
             // Where the platform has no font (Linux), PDFsharp's own fonts are taken.
@@ -225,7 +225,10 @@ namespace Microsoft.Reporting.WinForms
                     int length = rest.Length;
                     while (length > 1 && graphics.MeasureString(rest.Substring(0, length), font).Width > width)
                         length--;
-                    graphics.DrawString(rest.Substring(0, length), font, XBrushes.Black, left, y + font.Height, XStringFormats.BottomLeft);
+                    int space = length < rest.Length ? rest.LastIndexOf(' ', length - 1) : -1;
+                    if (space > 0)
+                        length = space + 1;
+                    graphics.DrawString(rest.Substring(0, length).TrimEnd(), font, XBrushes.Black, left, y + font.Height, XStringFormats.BottomLeft);
                     y += font.Height;
                     rest = rest.Substring(length);
                 } while (rest.Length > 0);

@@ -141,7 +141,7 @@ Namespace EvvoZaTests
                 report.LoadReportDefinition(GetType(Global.EvvoZa.App).Assembly.GetManifestResourceStream("EvvoZa." & deel(0) & ".rdlc"))
                 report.DataSources.Add(New ReportDataSource("dsRubrieken_" & deel(1), dt.DefaultView))
                 report.SetParameters({"Titel", "Aanmaakdatum", "UserID", "CriteriaString", "ParamLanguage"}.Select(Function(p) New ReportParameter(p, p & "!")))
-                Dim tekst As String = Text.Encoding.UTF8.GetString(report.Render("PDF", Nothing, Nothing, Nothing, Nothing, Nothing, Nothing))
+                Dim tekst As String = PdfTekst(report.Render("PDF", Nothing, Nothing, Nothing, Nothing, Nothing, Nothing))
                 Assert.Contains("Kas tellen", tekst)
                 Assert.Contains("Titel: Titel!", tekst)
             Next

@@ -44,10 +44,10 @@ Namespace FacturenExport
                                    New ReportParameter("UserID", "P7", False), New ReportParameter("CriteriaString", "- entiteit: Kantoor", False)})
             rapport.DataSources.Add(New ReportDataSource("dsFacturen_tblOverzichtFactuurbedragen", selectie))
             Dim mime As String = "", codering As String = "", extensie As String = "", stromen As String() = Nothing, meldingen As Warning() = Nothing
-            Dim tekst As String = Encoding.UTF8.GetString(rapport.Render("PDF", Nothing, mime, codering, extensie, stromen, meldingen))
+            Dim tekst As String = PdfTekst(rapport.Render("PDF", Nothing, mime, codering, extensie, stromen, meldingen))
 
             Assert.Contains("UserID: P7", tekst)
-            Assert.Contains("15-03-2024" & vbTab & "JANSEN" & vbTab & "D100" & vbTab & "Kantoor" & vbTab & "Piet" & vbTab & vbTab & "2024001", tekst)
+            Assert.Contains(tekst.Split(CChar(vbLf)), Function(regel) regel Like "*15-03-2024*JANSEN*D100*Kantoor*Piet*2024001*")
         End Sub
 
     End Class

@@ -149,7 +149,7 @@ Namespace ObviTraTests
             report.SetParameters({New ReportParameter("Titel", "Overzicht", False), New ReportParameter("Aanmaakdatum", "01-02-2024", False),
                                   New ReportParameter("UserID", "JdV", False), New ReportParameter("CriteriaString", "- jaar 2024", False)})
 
-            Dim tekst As String = Text.Encoding.UTF8.GetString(report.Render("PDF", Nothing, Nothing, Nothing, Nothing, Nothing, Nothing))
+            Dim tekst As String = PdfTekst(report.Render("PDF", Nothing, Nothing, Nothing, Nothing, Nothing, Nothing))
             For Each k As String In kolommen.Split("|"c)
                 Assert.Contains("w-" & k, tekst)
             Next

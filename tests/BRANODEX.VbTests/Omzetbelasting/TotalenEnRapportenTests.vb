@@ -47,7 +47,7 @@ Namespace Omzetbelasting
             report.DataSources.Add(New ReportDataSource(bron, dt))
             report.SetParameters(("Titel|Aanmaakdatum|UserID|CriteriaString|" & parameters).Split({"|"c}, StringSplitOptions.RemoveEmptyEntries).Select(Function(p) New ReportParameter(p, "p-" & p, False)))
 
-            Dim tekst As String = Text.Encoding.UTF8.GetString(report.Render("PDF", Nothing, Nothing, Nothing, Nothing, Nothing, Nothing))
+            Dim tekst As String = PdfTekst(report.Render("PDF", Nothing, Nothing, Nothing, Nothing, Nothing, Nothing))
 
             Assert.Contains("w-" & veld, tekst)
             Assert.Contains("p-CriteriaString", tekst)

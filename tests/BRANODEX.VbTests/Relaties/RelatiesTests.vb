@@ -39,7 +39,7 @@ Namespace RelatiesTests
                                       New ReportParameter("UserID", "JdV", False), New ReportParameter("CriteriaString", "- Relatievorm = klanten", False)})
             End If
 
-            Dim tekst As String = Text.Encoding.UTF8.GetString(report.Render("PDF", Nothing, Nothing, Nothing, Nothing, Nothing, Nothing))
+            Dim tekst As String = PdfTekst(report.Render("PDF", Nothing, Nothing, Nothing, Nothing, Nothing, Nothing))
 
             For Each kolom As String In kolommen.Split("|"c)
                 Assert.Contains("w-" & kolom, tekst)

@@ -160,7 +160,7 @@ Namespace Uren
             report.SetParameters({New ReportParameter("Titel", "Uren"), New ReportParameter("Aanmaakdatum", "01-03-2024"),
                                   New ReportParameter("UserID", "JDV"), New ReportParameter("CriteriaString", "- week 10")})
 
-            Dim tekst As String = Encoding.UTF8.GetString(report.Render("PDF", Nothing, Nothing, Nothing, Nothing, Nothing, Nothing))
+            Dim tekst As String = PdfTekst(report.Render("PDF", Nothing, Nothing, Nothing, Nothing, Nothing, Nothing))
 
             Assert.All(kolommen.Split("|"c), Sub(k) Assert.Contains("w-" & k, tekst))
             Assert.Contains("CriteriaString: - week 10", tekst)

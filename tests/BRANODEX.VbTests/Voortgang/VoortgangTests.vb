@@ -170,7 +170,7 @@ Namespace Voortgang
                                   New ReportParameter("UserID", "JDV", False), New ReportParameter("CriteriaString", "- alle categorieën", False),
                                   New ReportParameter("ParamLanguage", "nl-NL")})
 
-            Dim tekst As String = Encoding.UTF8.GetString(report.Render("PDF", Nothing, Nothing, Nothing, Nothing, Nothing, Nothing))
+            Dim tekst As String = PdfTekst(report.Render("PDF", Nothing, Nothing, Nothing, Nothing, Nothing, Nothing))
 
             For Each kolom As String In kolommen.Split("|"c)
                 Assert.Contains("w-" & kolom, tekst)
