@@ -1,6 +1,5 @@
 using System;
 using System.Collections.Generic;
-using System.Text;
 using BRANODEX.Domain;
 using BRANODEX.Tests.TordeLix;
 using Microsoft.Reporting.WinForms;
@@ -37,12 +36,11 @@ namespace BRANODEX.Tests.Record
                 ApplicationState.Current.Gebruiker = null;
             }
 
-            string text = Encoding.UTF8.GetString(viewer.LocalReport.Render("PDF", null, out _, out _, out _, out _, out _));
+            string text = BBLibrary.RapportenTests.PdfText(viewer.LocalReport.Render("PDF", null, out _, out _, out _, out _, out _));
             Assert.Contains("Titel: Aantekeningen", text);
             Assert.Contains("UserID: A. de Vries", text);
             Assert.Contains("CriteriaString: Acme", text);
-            Assert.Contains("Fiscaal\t2023\t", text);
-            Assert.Contains("J. Bakker\tAangifte nakijken", text);
+            Assert.Contains(text.Split('\n'), line => line.Contains("Fiscaal") && line.Contains("2023") && line.Contains("J. Bakker") && line.Contains("Aangifte nakijken"));
         }
     }
 }
