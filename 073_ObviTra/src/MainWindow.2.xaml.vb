@@ -15,8 +15,6 @@ Partial Public Class LeaveRequestWindow
     Dim _database As BRANODEX.DataBase
     Dim _secondaryDatabase As BRANODEX.DataBase
 
-    Friend WithEvents optAlleUren As RadioButton
-
 
     'PUBLIC GLOBAL VARIABLES
     Private pub_iJaar1 As Integer

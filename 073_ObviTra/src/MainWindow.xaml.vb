@@ -27,15 +27,6 @@ Partial Class SickLeavePlanningWindow
 
 #Region "Controls"
 
-    Friend WithEvents grdMaanden As Grid
-    Friend WithEvents cmdAanvragen As Button
-    Friend WithEvents tabCtrl As TabControl
-    Friend WithEvents lvwVerlofAanvraagJaar1 As ListView
-    Friend WithEvents lblUrenInAanvraagJaar1 As TextBlock
-    Friend WithEvents lvwVerlofAanvraagJaar2 As ListView
-    Friend WithEvents lblUrenInAanvraagJaar2 As TextBlock
-    Friend WithEvents grdContractUren As Grid
-
 #End Region
 
 #Region " Gekoppelde Event Handlers ('Handles' evenhandlers)"

@@ -33,8 +33,6 @@ Partial Public Class ChecklistWindow
 
     Friend WithEvents SectionOneOption1142 As Global.System.Windows.Controls.CheckBox
 
-    Friend WithEvents SectionOneLabel As Global.System.Windows.Controls.Label
-
     Friend WithEvents SectionTwoGrid As Global.System.Windows.Controls.Grid
 
     Friend WithEvents wrap12 As Global.System.Windows.Controls.WrapPanel
@@ -123,28 +121,8 @@ Partial Public Class ChecklistWindow
 
     Friend WithEvents SectionTwoOption1242 As Global.System.Windows.Controls.CheckBox
 
-    Friend WithEvents SectionTwoLabel As Global.System.Windows.Controls.Label
-
-    Friend WithEvents txtVerlofType As Global.System.Windows.Controls.TextBlock
-
-    Friend WithEvents cmdBevestigen As Global.System.Windows.Controls.Button
-
     Friend WithEvents lblVerlofverantwoordelijke_Copy As Global.System.Windows.Controls.TextBlock
 
     Friend WithEvents txtInfoTekst_Copy40 As Global.System.Windows.Controls.TextBlock
-
-    Friend WithEvents lblRechtHuidigJaar As Global.System.Windows.Controls.TextBlock
-
-    Friend WithEvents lblSaldoHuidigJaar As Global.System.Windows.Controls.TextBlock
-
-    Friend WithEvents lblUrenInAanvraagJaar As Global.System.Windows.Controls.TextBlock
-
-    Friend WithEvents lblSaldoVirtueelJaar As Global.System.Windows.Controls.TextBlock
-
-    Friend WithEvents txtJaar As Global.System.Windows.Controls.TextBlock
-
-    Friend WithEvents lblOpgenomenHuidigJaar As Global.System.Windows.Controls.TextBlock
-
-    Friend WithEvents lbGeplandHuidigJaar As Global.System.Windows.Controls.TextBlock
 
 End Class

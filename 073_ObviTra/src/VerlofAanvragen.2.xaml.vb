@@ -8,20 +8,6 @@ Imports System.Windows.Input
 Partial Public Class LeaveRequestWindow
     Inherits System.Windows.Window
 
-    Friend WithEvents dHeader As BRANODEX.CompositeControls.DialogHeader
-    Friend WithEvents txtNaam As System.Windows.Controls.TextBlock
-    Friend WithEvents txtVerlofVerantwoordelijke As System.Windows.Controls.TextBlock
-    Friend WithEvents scrollKalender As System.Windows.Controls.ScrollViewer
-    Friend WithEvents grdMaanden As System.Windows.Controls.Grid
-    Friend WithEvents lbl01 As System.Windows.Controls.Label
-    Friend WithEvents Section02Label As System.Windows.Controls.Label
-    Friend WithEvents Section03Label As System.Windows.Controls.Label
-    Friend WithEvents HeaderLabel As System.Windows.Controls.Label
-    Friend WithEvents Group07Label As System.Windows.Controls.Label
-    Friend WithEvents Group08Label As System.Windows.Controls.Label
-    Friend WithEvents HeaderLabel10 As System.Windows.Controls.Label
-    Friend WithEvents HeaderLabel11 As System.Windows.Controls.Label
-
     Private PMmisc As New Miscelaneous
     Private ReadOnly PMFuncties As New BRANODEX.Functies
     Private ReadOnly FunctiesLocal As New clsFuncties

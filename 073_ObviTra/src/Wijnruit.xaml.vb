@@ -58,10 +58,6 @@ Partial Public Class SickLeavePlanningWindow
     Friend WithEvents Section2Check41 As CheckBox
     Friend WithEvents Section2Check42 As CheckBox
     ''' <summary>
-    ''' This caption belongs to the second section only. The third section declares no label.
-    ''' </summary>
-    Friend WithEvents Section2Label As Label
-    ''' <summary>
     ''' The third section repeats the second section's grid, wrap panel and checkbox pattern, but
     ''' with 28 checkboxes instead of 42.
     ''' </summary>

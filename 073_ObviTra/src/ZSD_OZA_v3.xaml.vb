@@ -50,10 +50,6 @@ Partial Public Class LeaveRequestWindow
     Friend WithEvents chkMa0941 As System.Windows.Controls.CheckBox
     Friend WithEvents chkMa0942 As System.Windows.Controls.CheckBox
     ''' <summary>
-    ''' This label is the only non-checkbox member of section nine declared here.
-    ''' </summary>
-    Friend WithEvents lbl09 As System.Windows.Controls.Label
-    ''' <summary>
     ''' Section ten declares a grid and a wrap panel before its checkboxes. These fields only
     ''' hold references and set no parent-child relation between the controls.
     ''' </summary>

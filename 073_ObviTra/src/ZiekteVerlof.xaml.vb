@@ -18,9 +18,6 @@ Partial Public Class SickLeavePlanningWindow
     ''' </summary>
     Friend WithEvents frmZiekteverlofPlannen As ObviTra.SickLeavePlanningWindow
     Friend WithEvents LayoutRoot As System.Windows.Controls.Grid
-    Friend WithEvents dHeader As BRANODEX.CompositeControls.DialogHeader
-    Friend WithEvents txtNaam As System.Windows.Controls.TextBlock
-    Friend WithEvents scrollKalender As System.Windows.Controls.ScrollViewer
 
     ''' <summary>
     ''' Each day-box section has the same shape: a Grid, a WrapPanel, 42 CheckBoxes and a Label.
@@ -77,7 +74,6 @@ Partial Public Class SickLeavePlanningWindow
     Friend WithEvents chkMa0140 As System.Windows.Controls.CheckBox
     Friend WithEvents chkMa0141 As System.Windows.Controls.CheckBox
     Friend WithEvents chkMa0142 As System.Windows.Controls.CheckBox
-    Friend WithEvents lbl01 As System.Windows.Controls.Label
 
     ''' <summary>
     ''' The box names change pattern partway through this section (Section3Check28, then
@@ -98,7 +94,6 @@ Partial Public Class SickLeavePlanningWindow
     Friend WithEvents Group03Option40 As System.Windows.Controls.CheckBox
     Friend WithEvents Group03Option41 As System.Windows.Controls.CheckBox
     Friend WithEvents Group03Option42 As System.Windows.Controls.CheckBox
-    Friend WithEvents Group03Label As System.Windows.Controls.Label
 
     Friend WithEvents Group04Grid As System.Windows.Controls.Grid
     Friend WithEvents wrap04 As System.Windows.Controls.WrapPanel
@@ -144,7 +139,6 @@ Partial Public Class SickLeavePlanningWindow
     Friend WithEvents Group04Option40 As System.Windows.Controls.CheckBox
     Friend WithEvents Group04Option41 As System.Windows.Controls.CheckBox
     Friend WithEvents Group04Option42 As System.Windows.Controls.CheckBox
-    Friend WithEvents Group04Label As System.Windows.Controls.Label
 
     Friend WithEvents Group05Grid As System.Windows.Controls.Grid
     Friend WithEvents wrap05 As System.Windows.Controls.WrapPanel
@@ -193,7 +187,6 @@ Partial Public Class SickLeavePlanningWindow
     Friend WithEvents Group05Item40Check As System.Windows.Controls.CheckBox
     Friend WithEvents Group05Item41Check As System.Windows.Controls.CheckBox
     Friend WithEvents Group05Item42Check As System.Windows.Controls.CheckBox
-    Friend WithEvents Group05Label As System.Windows.Controls.Label
 
     Friend WithEvents Group06Grid As System.Windows.Controls.Grid
     Friend WithEvents wrap06 As System.Windows.Controls.WrapPanel
@@ -273,9 +266,7 @@ Partial Public Class SickLeavePlanningWindow
     Friend WithEvents FirstGroupCheck1040 As System.Windows.Controls.CheckBox
     Friend WithEvents FirstGroupCheck1041 As System.Windows.Controls.CheckBox
     Friend WithEvents FirstGroupCheck1042 As System.Windows.Controls.CheckBox
-    Friend WithEvents HeaderLabel As System.Windows.Controls.Label
 
-    Friend WithEvents ContentGrid As System.Windows.Controls.Grid
     Friend WithEvents wrap11 As System.Windows.Controls.WrapPanel
     Friend WithEvents SecondGroupCheck111 As System.Windows.Controls.CheckBox
     Friend WithEvents SecondGroupCheck112 As System.Windows.Controls.CheckBox
@@ -323,7 +314,6 @@ Partial Public Class SickLeavePlanningWindow
     ''' SecondGroupCheck prefix.
     ''' </summary>
     Friend WithEvents chkMa1142 As System.Windows.Controls.CheckBox
-    Friend WithEvents lbl11 As System.Windows.Controls.Label
 
     Friend WithEvents grd12 As System.Windows.Controls.Grid
     Friend WithEvents wrap12 As System.Windows.Controls.WrapPanel
@@ -369,39 +359,19 @@ Partial Public Class SickLeavePlanningWindow
     Friend WithEvents chkMa1240 As System.Windows.Controls.CheckBox
     Friend WithEvents chkMa1241 As System.Windows.Controls.CheckBox
     Friend WithEvents chkMa1242 As System.Windows.Controls.CheckBox
-    Friend WithEvents lbl12 As System.Windows.Controls.Label
 
     Friend WithEvents txtWeekInfo_Copy2 As System.Windows.Controls.TextBlock
     Friend WithEvents lblVerlofVan As System.Windows.Controls.TextBlock
-    Friend WithEvents tabJaar1 As System.Windows.Controls.TabItem
     Friend WithEvents celAanvragenJaar1 As System.Windows.Controls.GridViewColumn
-    Friend WithEvents tabJaar2 As System.Windows.Controls.TabItem
     Friend WithEvents celAanvragenJaar2 As System.Windows.Controls.GridViewColumn
-    Friend WithEvents txtOmschrijving As System.Windows.Controls.TextBox
     Friend WithEvents txtInfoTekst_Copy40 As System.Windows.Controls.TextBlock
     Friend WithEvents txtFunctie As System.Windows.Controls.TextBlock
-    ''' <summary>
-    ''' The contract-hour day fields are TextBoxes, so each value arrives as a string. It must
-    ''' be parsed before use, and empty or non-numeric text gives no number.
-    ''' </summary>
-    Friend WithEvents txtMaEven As System.Windows.Controls.TextBox
-    Friend WithEvents txtZoEven As System.Windows.Controls.TextBox
-    Friend WithEvents txtZaEven As System.Windows.Controls.TextBox
-    Friend WithEvents txtVrEven As System.Windows.Controls.TextBox
-    Friend WithEvents txtDoEven As System.Windows.Controls.TextBox
-    Friend WithEvents txtWoEven As System.Windows.Controls.TextBox
-    Friend WithEvents txtDiEven As System.Windows.Controls.TextBox
     Friend WithEvents txtInfoTekst_Copy26 As System.Windows.Controls.TextBlock
     ''' <summary>
     ''' The weekly total is a TextBlock, not a TextBox. It shows a value, but the user cannot
     ''' type into it.
     ''' </summary>
     Friend WithEvents txtTotaalWerkweekEven As System.Windows.Controls.TextBlock
-    ''' <summary>
-    ''' These odd-week day fields mirror the even-week TextBoxes above and follow the same
-    ''' parsing rule.
-    ''' </summary>
-    Friend WithEvents txtMaOneven As System.Windows.Controls.TextBox
 
     ''' <summary>
     ''' This flag is False until set. In the usual WPF pattern, InitializeComponent checks it so

@@ -37,19 +37,7 @@ Partial Public Class ChecklistWindow
     ''' </summary>
     Friend WithEvents frmVerlofBeoordelen As ChecklistWindow
     Friend WithEvents LayoutRoot As Grid
-    ''' <summary>
-    ''' A WPF Popup is shown only while IsOpen is True. StaysOpen defaults to True, so the popup
-    ''' does not close on its own when the user clicks outside it.
-    ''' </summary>
-    Friend WithEvents PopupBevestigen As Popup
-    Friend WithEvents lblBeoordelingsTekst As TextBlock
-    Friend WithEvents txtBeoordelingsTekst As TextBox
-    Friend WithEvents cmdAfsluiten As Button
-    Friend WithEvents txtNaam As TextBlock
     Friend WithEvents lblVerlofverantwoordelijke As TextBlock
-    Friend WithEvents txtVerlofVerantwoordelijke As TextBlock
-    Friend WithEvents scrollKalender As ScrollViewer
-    Friend WithEvents grdMaanden As Grid
 
     ''' <summary>
     ''' Each of the twelve month blocks declares 42 day boxes, which is 6 × 7. Six rows of seven is
@@ -105,7 +93,6 @@ Partial Public Class ChecklistWindow
     Friend WithEvents Section1CheckBox0140 As CheckBox
     Friend WithEvents Section1CheckBox0141 As CheckBox
     Friend WithEvents Section1CheckBox0142 As CheckBox
-    Friend WithEvents Section1Label As Label
 
     Friend WithEvents Section2Grid As Grid
     Friend WithEvents wrap02 As WrapPanel
@@ -151,7 +138,6 @@ Partial Public Class ChecklistWindow
     Friend WithEvents Section2CheckBox0240 As CheckBox
     Friend WithEvents Section2CheckBox0241 As CheckBox
     Friend WithEvents Section2CheckBox0242 As CheckBox
-    Friend WithEvents Section2Label As Label
 
     Friend WithEvents Section3Grid As Grid
     Friend WithEvents wrap03 As WrapPanel
@@ -201,7 +187,6 @@ Partial Public Class ChecklistWindow
     Friend WithEvents chkMa0340 As CheckBox
     Friend WithEvents chkMa0341 As CheckBox
     Friend WithEvents chkMa0342 As CheckBox
-    Friend WithEvents lbl03 As Label
 
     Friend WithEvents grd04 As Grid
     Friend WithEvents wrap04 As WrapPanel
@@ -247,7 +232,6 @@ Partial Public Class ChecklistWindow
     Friend WithEvents chkMa0440 As CheckBox
     Friend WithEvents chkMa0441 As CheckBox
     Friend WithEvents chkMa0442 As CheckBox
-    Friend WithEvents SectionLabel04 As Label
 
     Friend WithEvents SectionGrid05 As Grid
     Friend WithEvents wrap05 As WrapPanel
@@ -293,7 +277,6 @@ Partial Public Class ChecklistWindow
     Friend WithEvents Section05Check40 As CheckBox
     Friend WithEvents Section05Check41 As CheckBox
     Friend WithEvents Section05Check42 As CheckBox
-    Friend WithEvents SectionLabel05 As Label
 
     Friend WithEvents SectionGrid06 As Grid
     Friend WithEvents wrap06 As WrapPanel
@@ -343,7 +326,6 @@ Partial Public Class ChecklistWindow
     Friend WithEvents chkMa0640 As CheckBox
     Friend WithEvents chkMa0641 As CheckBox
     Friend WithEvents chkMa0642 As CheckBox
-    Friend WithEvents lbl06 As Label
 
     Friend WithEvents grd07 As Grid
     Friend WithEvents wrap07 As WrapPanel
@@ -389,7 +371,6 @@ Partial Public Class ChecklistWindow
     Friend WithEvents chkMa0740 As CheckBox
     Friend WithEvents chkMa0741 As CheckBox
     Friend WithEvents chkMa0742 As CheckBox
-    Friend WithEvents lbl07 As Label
 
     Friend WithEvents grd08 As Grid
     Friend WithEvents wrap08 As WrapPanel
@@ -435,7 +416,6 @@ Partial Public Class ChecklistWindow
     Friend WithEvents chkMa0840 As CheckBox
     Friend WithEvents chkMa0841 As CheckBox
     Friend WithEvents chkMa0842 As CheckBox
-    Friend WithEvents lbl08 As Label
 
     Friend WithEvents grd09 As Grid
     Friend WithEvents wrap09 As WrapPanel
@@ -481,7 +461,6 @@ Partial Public Class ChecklistWindow
     Friend WithEvents chkMa0940 As CheckBox
     Friend WithEvents chkMa0941 As CheckBox
     Friend WithEvents chkMa0942 As CheckBox
-    Friend WithEvents lbl09 As Label
 
     Friend WithEvents grd10 As Grid
     Friend WithEvents wrap10 As WrapPanel
@@ -527,7 +506,6 @@ Partial Public Class ChecklistWindow
     Friend WithEvents chkMa1040 As CheckBox
     Friend WithEvents chkMa1041 As CheckBox
     Friend WithEvents chkMa1042 As CheckBox
-    Friend WithEvents lbl10 As Label
 
     Friend WithEvents grd11 As Grid
     Friend WithEvents wrap11 As WrapPanel

@@ -39,35 +39,11 @@ Partial Public Class LeaveRequestWindow
     Friend WithEvents LeaveDay1240CheckBox As CheckBox
     Friend WithEvents LeaveDay1241CheckBox As CheckBox
     Friend WithEvents LeaveDay1242CheckBox As CheckBox
-    Friend WithEvents LeaveLabel12 As Label
     Friend WithEvents txtWeekInfo_Copy2 As TextBlock
-    Friend WithEvents txtVerlofInfo As TextBlock
-    Friend WithEvents lblVerlofVan As TextBlock
-    Friend WithEvents chkPostPeriodeJN As CheckBox
-    Friend WithEvents tabJaar1 As TabItem
-    Friend WithEvents colSaldo As GridViewColumn
-    Friend WithEvents celAanvragenJaar1 As GridViewColumn
-    Friend WithEvents lblSaldoHuidigJaar1 As TextBlock
-    Friend WithEvents lblJaar1 As TextBlock
-    Friend WithEvents lblOpgenomenHuidigJaar1 As TextBlock
-    Friend WithEvents lbGeplandHuidigJaar1 As TextBlock
-    Friend WithEvents lblVirtueelSaldoHuidigJaar1 As TextBlock
-    ''' <summary>
-    ''' The Jaar2 fields match the Jaar1 set one to one, except colSaldo, which has no Jaar2
-    ''' counterpart.
-    ''' </summary>
-    Friend WithEvents tabJaar2 As TabItem
     Friend WithEvents celAanvragenJaar2 As GridViewColumn
-    Friend WithEvents lblSaldoHuidigJaar2 As TextBlock
-    Friend WithEvents lblJaar2 As TextBlock
-    Friend WithEvents lblOpgenomenHuidigJaar2 As TextBlock
-    Friend WithEvents lbGeplandHuidigJaar2 As TextBlock
-    Friend WithEvents lblVirtueelSaldoHuidigJaar2 As TextBlock
-    Friend WithEvents txtOmschrijving As TextBox
     Friend WithEvents txtInfoTekst_Copy40 As TextBlock
     Friend WithEvents optVerlofUren As RadioButton
     Friend WithEvents txtWeekInfo_Copy As TextBlock
-    Friend WithEvents grdContractUren As Grid
     Friend WithEvents txtFunctie As TextBlock
     Friend WithEvents txtMaEven As TextBox
     Friend WithEvents txtZoEven As TextBox

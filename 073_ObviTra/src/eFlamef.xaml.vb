@@ -1,12 +1,6 @@
 Partial Public Class SickLeavePlanningWindow
     Inherits System.Windows.Window
 
-    ''' <summary>
-    ''' WithEvents lets Handles clauses in this class bind to whatever control the field holds.
-    ''' Assigning a different control to the field moves those handlers to the new one. Friend makes
-    ''' the field visible across the whole assembly, not just this window.
-    ''' </summary>
-    Friend WithEvents Section06Label As System.Windows.Controls.Label
     Friend WithEvents Section07Grid As System.Windows.Controls.Grid
     ''' <summary>
     ''' A WrapPanel lays out its children in the order they were added and starts a new line when
@@ -61,7 +55,6 @@ Partial Public Class SickLeavePlanningWindow
     Friend WithEvents Section07Check40 As System.Windows.Controls.CheckBox
     Friend WithEvents Section07Check41 As System.Windows.Controls.CheckBox
     Friend WithEvents Section07Check42 As System.Windows.Controls.CheckBox
-    Friend WithEvents Section07Label As System.Windows.Controls.Label
     Friend WithEvents Section08Grid As System.Windows.Controls.Grid
     Friend WithEvents wrap08 As System.Windows.Controls.WrapPanel
     ''' <summary>

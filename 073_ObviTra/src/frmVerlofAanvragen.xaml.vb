@@ -62,88 +62,6 @@ Partial Public Class LeaveRequestWindow
     ''' detaches them.
     ''' </summary>
     Friend WithEvents frmVerlofAanvragen As ObviTra.LeaveRequestWindow
-    Friend WithEvents LayoutRoot As System.Windows.Controls.Grid
-    Friend WithEvents lblVerlofverantwoordelijke As System.Windows.Controls.TextBlock
-    ''' <summary>
-    ''' Forty-two boxes are six rows of seven. A 31-day month whose first day lands in the seventh
-    ''' column needs 6 + 31 = 37 cells, two more than five rows (35) can hold, so a sixth row is
-    ''' required. A 28-day month starting in the first column fills 28 cells and leaves 14 over.
-    ''' </summary>
-    Friend WithEvents grd01 As System.Windows.Controls.Grid
-    Friend WithEvents wrap01 As System.Windows.Controls.WrapPanel
-    ''' <summary>
-    ''' Block 01 keeps one prefix for all 42 boxes. The suffix is the two-digit block number
-    ''' followed by 1 to 42 with no leading zero, so chkMa011 is block 01, box 1, and chkMa0111 is
-    ''' block 01, box 11.
-    ''' </summary>
-    Friend WithEvents chkMa011 As System.Windows.Controls.CheckBox
-    Friend WithEvents chkMa012 As System.Windows.Controls.CheckBox
-    Friend WithEvents chkMa013 As System.Windows.Controls.CheckBox
-    Friend WithEvents chkMa014 As System.Windows.Controls.CheckBox
-    Friend WithEvents chkMa015 As System.Windows.Controls.CheckBox
-    Friend WithEvents chkMa016 As System.Windows.Controls.CheckBox
-    Friend WithEvents chkMa017 As System.Windows.Controls.CheckBox
-    Friend WithEvents chkMa018 As System.Windows.Controls.CheckBox
-    Friend WithEvents chkMa019 As System.Windows.Controls.CheckBox
-    Friend WithEvents chkMa0110 As System.Windows.Controls.CheckBox
-    Friend WithEvents chkMa0111 As System.Windows.Controls.CheckBox
-    Friend WithEvents chkMa0112 As System.Windows.Controls.CheckBox
-    Friend WithEvents chkMa0113 As System.Windows.Controls.CheckBox
-    Friend WithEvents chkMa0114 As System.Windows.Controls.CheckBox
-    Friend WithEvents chkMa0115 As System.Windows.Controls.CheckBox
-    Friend WithEvents chkMa0116 As System.Windows.Controls.CheckBox
-    Friend WithEvents chkMa0117 As System.Windows.Controls.CheckBox
-    Friend WithEvents chkMa0118 As System.Windows.Controls.CheckBox
-    Friend WithEvents chkMa0119 As System.Windows.Controls.CheckBox
-    Friend WithEvents chkMa0120 As System.Windows.Controls.CheckBox
-    Friend WithEvents chkMa0121 As System.Windows.Controls.CheckBox
-    Friend WithEvents chkMa0122 As System.Windows.Controls.CheckBox
-    Friend WithEvents chkMa0123 As System.Windows.Controls.CheckBox
-    Friend WithEvents chkMa0124 As System.Windows.Controls.CheckBox
-    Friend WithEvents chkMa0125 As System.Windows.Controls.CheckBox
-    Friend WithEvents chkMa0126 As System.Windows.Controls.CheckBox
-    Friend WithEvents chkMa0127 As System.Windows.Controls.CheckBox
-    Friend WithEvents chkMa0128 As System.Windows.Controls.CheckBox
-    Friend WithEvents chkMa0129 As System.Windows.Controls.CheckBox
-    Friend WithEvents chkMa0130 As System.Windows.Controls.CheckBox
-    Friend WithEvents chkMa0131 As System.Windows.Controls.CheckBox
-    Friend WithEvents chkMa0132 As System.Windows.Controls.CheckBox
-    Friend WithEvents chkMa0133 As System.Windows.Controls.CheckBox
-    Friend WithEvents chkMa0134 As System.Windows.Controls.CheckBox
-    Friend WithEvents chkMa0135 As System.Windows.Controls.CheckBox
-    Friend WithEvents chkMa0136 As System.Windows.Controls.CheckBox
-    Friend WithEvents chkMa0137 As System.Windows.Controls.CheckBox
-    Friend WithEvents chkMa0138 As System.Windows.Controls.CheckBox
-    Friend WithEvents chkMa0139 As System.Windows.Controls.CheckBox
-    Friend WithEvents chkMa0140 As System.Windows.Controls.CheckBox
-    Friend WithEvents chkMa0141 As System.Windows.Controls.CheckBox
-    Friend WithEvents chkMa0142 As System.Windows.Controls.CheckBox
-    ''' <summary>
-    ''' Block 02 starts with the chkMa02 prefix but changes names halfway through; see
-    ''' Section02Check21.
-    ''' </summary>
-    Friend WithEvents grd02 As System.Windows.Controls.Grid
-    Friend WithEvents wrap02 As System.Windows.Controls.WrapPanel
-    Friend WithEvents chkMa021 As System.Windows.Controls.CheckBox
-    Friend WithEvents chkMa022 As System.Windows.Controls.CheckBox
-    Friend WithEvents chkMa023 As System.Windows.Controls.CheckBox
-    Friend WithEvents chkMa024 As System.Windows.Controls.CheckBox
-    Friend WithEvents chkMa025 As System.Windows.Controls.CheckBox
-    Friend WithEvents chkMa026 As System.Windows.Controls.CheckBox
-    Friend WithEvents chkMa027 As System.Windows.Controls.CheckBox
-    Friend WithEvents chkMa028 As System.Windows.Controls.CheckBox
-    Friend WithEvents chkMa029 As System.Windows.Controls.CheckBox
-    Friend WithEvents chkMa0210 As System.Windows.Controls.CheckBox
-    Friend WithEvents chkMa0211 As System.Windows.Controls.CheckBox
-    Friend WithEvents chkMa0212 As System.Windows.Controls.CheckBox
-    Friend WithEvents chkMa0213 As System.Windows.Controls.CheckBox
-    Friend WithEvents chkMa0214 As System.Windows.Controls.CheckBox
-    Friend WithEvents chkMa0215 As System.Windows.Controls.CheckBox
-    Friend WithEvents chkMa0216 As System.Windows.Controls.CheckBox
-    Friend WithEvents chkMa0217 As System.Windows.Controls.CheckBox
-    Friend WithEvents chkMa0218 As System.Windows.Controls.CheckBox
-    Friend WithEvents chkMa0219 As System.Windows.Controls.CheckBox
-    Friend WithEvents chkMa0220 As System.Windows.Controls.CheckBox
     ''' <summary>
     ''' Section02Check21 to Section02Check42 continue the count after chkMa0220, giving 20 + 22 = 42
     ''' boxes for block 02. A name built from the chkMa02 pattern reaches only boxes 1 to 20.
@@ -473,19 +391,5 @@ Partial Public Class LeaveRequestWindow
     Friend WithEvents Option1216 As System.Windows.Controls.CheckBox
     Friend WithEvents Option1217 As System.Windows.Controls.CheckBox
     Friend WithEvents Option1218 As System.Windows.Controls.CheckBox
-    Friend WithEvents txtWoEven As System.Windows.Controls.TextBox
-    Friend WithEvents txtDiEven As System.Windows.Controls.TextBox
-    Friend WithEvents txtInfoTekst_Copy26 As System.Windows.Controls.TextBlock
-    Friend WithEvents txtTotaalWerkweekEven As System.Windows.Controls.TextBlock
-    Friend WithEvents txtMaOneven As System.Windows.Controls.TextBox
-    Friend WithEvents txtZoOneven As System.Windows.Controls.TextBox
-    Friend WithEvents txtZaOneven As System.Windows.Controls.TextBox
-    Friend WithEvents txtVrOneven As System.Windows.Controls.TextBox
-    Friend WithEvents txtDoOneven As System.Windows.Controls.TextBox
-    Friend WithEvents txtWoOneven As System.Windows.Controls.TextBox
-    Friend WithEvents txtDiOneven As System.Windows.Controls.TextBox
-    Friend WithEvents txtTotaalWerkweekOneven As System.Windows.Controls.TextBlock
-    Friend WithEvents txtFunctie_Copy As System.Windows.Controls.TextBlock
-    Friend WithEvents txtFunctie_Copy1 As System.Windows.Controls.TextBlock
 
 End Class
