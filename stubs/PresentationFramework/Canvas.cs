@@ -2,7 +2,7 @@
 // (071's frmRelatieDossier), so that Mono can load the window's class. Nothing is laid out.
 namespace System.Windows.Controls
 {
-    public class Canvas
+    public class Canvas : Panel
     {
     }
 }
