@@ -25,7 +25,7 @@ Namespace Omzetbelasting
             W = FormatterServices.GetUninitializedObject(Soort)
             For Each f As FieldInfo In Soort.GetFields(Alles)
                 Dim t As Type = f.FieldType
-                If t.GetProperty("Name") Is Nothing OrElse t.GetConstructor(Type.EmptyTypes) Is Nothing Then Continue For
+                If t.GetProperty("Name") Is Nothing OrElse t.GetConstructor(Type.EmptyTypes) Is Nothing OrElse t Is Soort Then Continue For
                 ' Controls of BRANODEX whose constructor needs WPF are made without it.
                 Dim c As Object
                 Try
