@@ -17,7 +17,8 @@ namespace BRANODEX.Tests.Installer
     /// Runs PM-UpdateManager.exe for real: `xvfb-run -a mono` with MONO_IOMAP=all, its own machine registry
     /// (MONO_REGISTRY_PATH) and a trust store (XDG_CONFIG_HOME) that trusts the certificate of the local server.
     /// The environment "development" points the program at https://localhost:5001/downloads/, where an HttpListener
-    /// serves the lists and files made here; xdotool answers the program's "Otap environment" question with OK.
+    /// serves the lists and files made here; xdotool answers the program's "Otap environment" question with OK,
+    /// each second until the question is gone (a key that comes before the dialog takes keys is lost).
     /// </summary>
     [Collection("ConfigService")]
     public class UpdateManagerTests
@@ -63,7 +64,7 @@ namespace BRANODEX.Tests.Installer
                 using (HttpListener listener = Serve(files, requested))
                 {
                     string config = TrustServerCertificate(sandbox.Root);
-                    var start = new ProcessStartInfo("xvfb-run", "-a sh -c 'mono PM-UpdateManager.exe & xdotool search --sync --name \"^Otap environment$\" windowfocus --sync key Return; wait'")
+                    var start = new ProcessStartInfo("xvfb-run", "-a sh -c 'mono PM-UpdateManager.exe & xdotool search --sync --name \"^Otap environment$\" > /dev/null; while sleep 1; xdotool search --name \"^Otap environment$\" windowfocus --sync key Return; do :; done; wait'")
                     { UseShellExecute = false, WorkingDirectory = prog };
                     start.EnvironmentVariables["MONO_IOMAP"] = "all";
                     start.EnvironmentVariables["MONO_REGISTRY_PATH"] = Path.Combine(sandbox.Root, "registry");
