@@ -74,6 +74,7 @@ namespace PM_Facturatie.BusinessLogic
             _variables[ReportVariable.Entiteit_Land] = _factuur.Entiteit.Land?.Naam;
             _variables[ReportVariable.Factuur_Datum] = FormatDatumLang(_factuur.Datum);
             _variables[ReportVariable.Factuur_Referentie] = _factuur.Referentie;
+            _variables[ReportVariable.Factuur_Nummer] = _factuur.Referentie;
             _variables[ReportVariable.Factuur_Valutateken] = _factuur.Valutateken;
             _variables[ReportVariable.Factuur_BetalingstermijnInDagen] = _factuur.Betalingstermijn.ToString();
             _variables[ReportVariable.Factuur_UitersteBetaaldatum] = FormatDatumLang(_factuur.UitersteBetaaldatum);

@@ -303,6 +303,7 @@ namespace BRANODEX.Tests.Facturatie
 
                 Assert.Contains("Advies", text);
                 Assert.Contains("Boek", text);
+                Assert.Contains("Factuurnummer: 2024001", text);
             }
         }
     }
