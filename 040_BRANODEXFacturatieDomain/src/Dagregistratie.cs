@@ -266,6 +266,12 @@ namespace BRANODEX.Facturatie.Domain
       /// </summary>
       public decimal AantalVerschil => AantalGefactureerd - AantalAfgeboekt;
 
+      /// <summary>
+      /// The date as shown (short date of the current culture), by which the invoicing lists group
+      /// hours and articles.
+      /// </summary>
+      public string DatumDisplayText => Datum.ToString("d");
+
         public class Metadata
         {
         }

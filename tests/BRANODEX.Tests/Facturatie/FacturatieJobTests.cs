@@ -149,5 +149,23 @@ namespace BRANODEX.Tests.Facturatie
             public Details(BRANODEX.Facturatie.Domain.Facturatie facturatie) : base(null, facturatie, false, true) { }
             public string Arguments => CreateArguments();
         }
+
+        [Fact]
+        public void Invoiced_hours_are_grouped_by_the_date_of_their_registration()
+        {
+            var factuur = FacturatieTests.Factuur();
+            foreach (var dag in new[] { 4, 4, 5 })
+                factuur.Facturaties.Add(new BRANODEX.Facturatie.Domain.Facturatie(new Dagregistratie { Datum = new DateTime(2024, 3, dag), Aantal = 1 }));
+            using (var db = Entities.CreateDbContext("Data Source=localhost;Initial Catalog=Niet"))
+            {
+                // The tests see WPF's list view through the stand-in, so the view model's view is read by name.
+                var uren = (System.Windows.Data.CollectionView)typeof(FacturatiesViewModel).GetProperty("Urenfacturaties").GetValue(new FacturatiesViewModel(new Scherm(), db) { Factuur = factuur });
+
+                Assert.Equal(new[] { (new DateTime(2024, 3, 4).ToString("d"), 2), (new DateTime(2024, 3, 5).ToString("d"), 1) },
+                    uren.Groups.Cast<System.Windows.Data.CollectionViewGroup>().Select(g => (g.Name as string, g.Items.Count)));
+            }
+        }
+
+        private sealed class Scherm : PM_Facturatie.MVVM.ViewModel { }
     }
 }
