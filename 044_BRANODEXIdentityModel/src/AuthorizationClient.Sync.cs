@@ -33,6 +33,7 @@ namespace BRANODEX.IdentityModel {
                 request.SetScope(scope);
             }
 
+            _scope = scope;
             IResponseMessage response = Send(request);
 
             return response?.GetAuthorizationCode();
@@ -90,13 +91,13 @@ namespace BRANODEX.IdentityModel {
 
         /// <summary>
         /// The token is keyed by this client's issuer and client id; a reply without a scope keeps
-        /// the default scope.
+        /// the scope that was asked for, or the default scope when none was.
         /// </summary>
-        private IAccessToken GetAccessToken(IResponseMessage response) {
+        private IAccessToken GetAccessToken(IResponseMessage response, String scope = null) {
             return new AccessToken {
                 Authority = _configuration.Issuer.Authority,
                 ClientId = _options.ClientId,
-                Scope = response.HasScope() ? response.GetScope().ToString() : _options.DefaultScope,
+                Scope = response.HasScope() ? response.GetScope().ToString() : String.IsNullOrEmpty(scope) ? _options.DefaultScope : scope,
                 Value = response.GetAccessToken(),
                 ExpiresOn = response.GetAccessTokenExpiresOn(),
                 RefreshToken = response.GetRefreshToken(),

@@ -11,6 +11,11 @@ namespace BRANODEX.IdentityModel {
         private readonly IMessageHandler _messageHandler;
         private readonly IIdentityModelConfiguration _configuration;
         private readonly AuthorizationClientOptions _options;
+        /// <summary>
+        /// The scope the last authorization request asked for; a code token whose answer leaves
+        /// scope out is stored under it.
+        /// </summary>
+        private String _scope;
 
         public AuthorizationClient(IMessageHandler messageHandler,
                                    IIdentityModelConfiguration configuration,
@@ -77,6 +82,7 @@ namespace BRANODEX.IdentityModel {
                 request.SetScope(scope);
             }
 
+            _scope = scope;
             IResponseMessage response = await SendAsync(request, cancellationToken);
 
             // Returns null when no handler produced a response, rather than throwing.
@@ -118,7 +124,7 @@ namespace BRANODEX.IdentityModel {
                 return null;
             }
 
-            return GetAccessToken(response);
+            return GetAccessToken(response, _scope);
         }
 
         public async Task<IAccessToken> GetAuthorizationCodeTokenAsync(String authorizationCode,
@@ -151,7 +157,7 @@ namespace BRANODEX.IdentityModel {
                 return null;
             }
 
-            return GetAccessToken(response);
+            return GetAccessToken(response, _scope);
         }
 
         /// <summary>

@@ -127,6 +127,21 @@ namespace BRANODEX.Tests.IdentityModel
         }
 
         [Fact]
+        public void LoginKeysATokenWhoseAnswerLeavesScopeOutByTheAskedScope()
+        {
+            var configuration = new IdentityModelConfiguration(new Uri("https://sts.example"), "Test", ClientAuthenticationMethod.Parameters, new Uri("pmoidc://callback/"),
+                new Uri("https://sts.example/connect/authorize"), new Uri(Serve(200, "{\"access_token\":\"at1\",\"expires_in\":3600}"), "connect/token"), null, null, null, null, null, new string[0], new string[0], new string[0], new string[0], new string[0], new string[0]);
+            var handler = new AuthorizationCodeHandler(new CallbackInvoker());
+            handler.SetNextHandler(new ValidateStateHandler()).SetNextHandler(new AuthorizationCodeTokenHandler(new HttpClientMessageInvokerFactory()));
+            var client = new AuthorizationClient(handler, configuration, new AuthorizationClientOptions { ClientId = "app", DefaultScope = "openid multi-tenant.Portal.api" });
+
+            var token = client.Login("openid 12345.Crm.api");
+
+            Assert.StartsWith("grant_type=authorization_code&", _form);
+            Assert.Equal(("at1", "openid 12345.Crm.api"), (token.Value, token.Scope));
+        }
+
+        [Fact]
         public async Task IntrospectionReadsActiveAndOnlyTheSupportedClaims()
         {
             var client = CreateClient(Serve(200, "{\"active\":true,\"sub\":\"u1\",\"secret\":\"x\"}"), ClientAuthenticationMethod.Parameters);
