@@ -202,48 +202,6 @@ Partial Public Class PersonnelCardWindow
     Friend WithEvents RightMonthCheck40 As System.Windows.Controls.CheckBox
     Friend WithEvents RightMonthCheck41 As System.Windows.Controls.CheckBox
     Friend WithEvents RightMonthCheck42 As System.Windows.Controls.CheckBox
-    Friend WithEvents chkMaMid1 As System.Windows.Controls.CheckBox
-    Friend WithEvents chkMaMid2 As System.Windows.Controls.CheckBox
-    Friend WithEvents chkMaMid3 As System.Windows.Controls.CheckBox
-    Friend WithEvents chkMaMid4 As System.Windows.Controls.CheckBox
-    Friend WithEvents chkMaMid5 As System.Windows.Controls.CheckBox
-    Friend WithEvents chkMaMid6 As System.Windows.Controls.CheckBox
-    Friend WithEvents chkMaMid7 As System.Windows.Controls.CheckBox
-    Friend WithEvents chkMaMid8 As System.Windows.Controls.CheckBox
-    Friend WithEvents chkMaMid9 As System.Windows.Controls.CheckBox
-    Friend WithEvents chkMaMid10 As System.Windows.Controls.CheckBox
-    Friend WithEvents chkMaMid11 As System.Windows.Controls.CheckBox
-    Friend WithEvents chkMaMid12 As System.Windows.Controls.CheckBox
-    Friend WithEvents chkMaMid13 As System.Windows.Controls.CheckBox
-    Friend WithEvents chkMaMid14 As System.Windows.Controls.CheckBox
-    Friend WithEvents chkMaMid15 As System.Windows.Controls.CheckBox
-    Friend WithEvents chkMaMid16 As System.Windows.Controls.CheckBox
-    Friend WithEvents chkMaMid17 As System.Windows.Controls.CheckBox
-    Friend WithEvents chkMaMid18 As System.Windows.Controls.CheckBox
-    Friend WithEvents chkMaMid19 As System.Windows.Controls.CheckBox
-    Friend WithEvents chkMaMid20 As System.Windows.Controls.CheckBox
-    Friend WithEvents chkMaMid21 As System.Windows.Controls.CheckBox
-    Friend WithEvents chkMaMid22 As System.Windows.Controls.CheckBox
-    Friend WithEvents chkMaMid23 As System.Windows.Controls.CheckBox
-    Friend WithEvents chkMaMid24 As System.Windows.Controls.CheckBox
-    Friend WithEvents chkMaMid25 As System.Windows.Controls.CheckBox
-    Friend WithEvents chkMaMid26 As System.Windows.Controls.CheckBox
-    Friend WithEvents chkMaMid27 As System.Windows.Controls.CheckBox
-    Friend WithEvents chkMaMid28 As System.Windows.Controls.CheckBox
-    Friend WithEvents chkMaMid29 As System.Windows.Controls.CheckBox
-    Friend WithEvents chkMaMid30 As System.Windows.Controls.CheckBox
-    Friend WithEvents chkMaMid31 As System.Windows.Controls.CheckBox
-    Friend WithEvents chkMaMid32 As System.Windows.Controls.CheckBox
-    Friend WithEvents chkMaMid33 As System.Windows.Controls.CheckBox
-    Friend WithEvents chkMaMid34 As System.Windows.Controls.CheckBox
-    Friend WithEvents chkMaMid35 As System.Windows.Controls.CheckBox
-    Friend WithEvents chkMaMid36 As System.Windows.Controls.CheckBox
-    Friend WithEvents chkMaMid37 As System.Windows.Controls.CheckBox
-    Friend WithEvents chkMaMid38 As System.Windows.Controls.CheckBox
-    Friend WithEvents chkMaMid39 As System.Windows.Controls.CheckBox
-    Friend WithEvents chkMaMid40 As System.Windows.Controls.CheckBox
-    Friend WithEvents chkMaMid41 As System.Windows.Controls.CheckBox
-    Friend WithEvents chkMaMid42 As System.Windows.Controls.CheckBox
     Friend WithEvents txtWeekInfo_Copy1 As System.Windows.Controls.TextBlock
     Friend WithEvents txtWeekInfo_Copy2 As System.Windows.Controls.TextBlock
     Friend WithEvents txtWeekInfo_Copy As System.Windows.Controls.TextBlock
