@@ -35,7 +35,6 @@ Partial Public Class ChecklistWindow
 
     Friend WithEvents SectionTwoGrid As Global.System.Windows.Controls.Grid
 
-    Friend WithEvents wrap12 As Global.System.Windows.Controls.WrapPanel
 
     Friend WithEvents SectionTwoOption121 As Global.System.Windows.Controls.CheckBox
 

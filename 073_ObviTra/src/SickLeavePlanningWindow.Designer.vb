@@ -17,7 +17,6 @@ Partial Class SickLeavePlanningWindow
     Friend WithEvents Group08Check0841 As System.Windows.Controls.CheckBox
     Friend WithEvents Group08Check0842 As System.Windows.Controls.CheckBox
     Friend WithEvents Group09Grid As System.Windows.Controls.Grid
-    Friend WithEvents wrap09 As System.Windows.Controls.WrapPanel
     Friend WithEvents Group09Check091 As System.Windows.Controls.CheckBox
     Friend WithEvents Group09Check092 As System.Windows.Controls.CheckBox
     Friend WithEvents Group09Check093 As System.Windows.Controls.CheckBox
@@ -61,7 +60,6 @@ Partial Class SickLeavePlanningWindow
     Friend WithEvents Group09Check0941 As System.Windows.Controls.CheckBox
     Friend WithEvents Group09Check0942 As System.Windows.Controls.CheckBox
     Friend WithEvents Group10Grid As System.Windows.Controls.Grid
-    Friend WithEvents wrap10 As System.Windows.Controls.WrapPanel
     Friend WithEvents Group10Check101 As System.Windows.Controls.CheckBox
     Friend WithEvents Group10Check102 As System.Windows.Controls.CheckBox
     Friend WithEvents Group10Check103 As System.Windows.Controls.CheckBox

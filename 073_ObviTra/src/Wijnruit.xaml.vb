@@ -10,7 +10,6 @@ Partial Public Class SickLeavePlanningWindow
     ''' is Nothing until it is set.
     ''' </summary>
     Friend WithEvents Section2Grid As Grid
-    Friend WithEvents wrap02 As WrapPanel
     ''' <summary>
     ''' The number in each name is part of the identifier that Handles clauses and other code refer
     ''' to. Renaming or renumbering a checkbox means updating every such reference.
@@ -62,7 +61,6 @@ Partial Public Class SickLeavePlanningWindow
     ''' with 28 checkboxes instead of 42.
     ''' </summary>
     Friend WithEvents Section3Grid As Grid
-    Friend WithEvents wrap03 As WrapPanel
     Friend WithEvents Section3Check1 As CheckBox
     Friend WithEvents Section3Check2 As CheckBox
     Friend WithEvents Section3Check3 As CheckBox

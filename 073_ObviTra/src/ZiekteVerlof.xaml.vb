@@ -19,61 +19,6 @@ Partial Public Class SickLeavePlanningWindow
     Friend WithEvents frmZiekteverlofPlannen As ObviTra.SickLeavePlanningWindow
     Friend WithEvents LayoutRoot As System.Windows.Controls.Grid
 
-    ''' <summary>
-    ''' Each day-box section has the same shape: a Grid, a WrapPanel, 42 CheckBoxes and a Label.
-    ''' Forty-two is six rows of seven, the most a month can need when its days sit under fixed
-    ''' weekday columns. For example, a 31-day month that starts in the last column fills 1 box
-    ''' in row one, 7 in each of rows two to five, and the last 2 in row six (1 + 28 + 2 = 31).
-    ''' </summary>
-    Friend WithEvents grd01 As System.Windows.Controls.Grid
-    ''' <summary>
-    ''' A WrapPanel starts a new row only when the next box no longer fits its width. The rows
-    ''' of seven therefore hold only while the panel and box widths leave room for exactly seven
-    ''' per row.
-    ''' </summary>
-    Friend WithEvents wrap01 As System.Windows.Controls.WrapPanel
-    Friend WithEvents chkMa011 As System.Windows.Controls.CheckBox
-    Friend WithEvents chkMa012 As System.Windows.Controls.CheckBox
-    Friend WithEvents chkMa013 As System.Windows.Controls.CheckBox
-    Friend WithEvents chkMa014 As System.Windows.Controls.CheckBox
-    Friend WithEvents chkMa015 As System.Windows.Controls.CheckBox
-    Friend WithEvents chkMa016 As System.Windows.Controls.CheckBox
-    Friend WithEvents chkMa017 As System.Windows.Controls.CheckBox
-    Friend WithEvents chkMa018 As System.Windows.Controls.CheckBox
-    Friend WithEvents chkMa019 As System.Windows.Controls.CheckBox
-    Friend WithEvents chkMa0110 As System.Windows.Controls.CheckBox
-    Friend WithEvents chkMa0111 As System.Windows.Controls.CheckBox
-    Friend WithEvents chkMa0112 As System.Windows.Controls.CheckBox
-    Friend WithEvents chkMa0113 As System.Windows.Controls.CheckBox
-    Friend WithEvents chkMa0114 As System.Windows.Controls.CheckBox
-    Friend WithEvents chkMa0115 As System.Windows.Controls.CheckBox
-    Friend WithEvents chkMa0116 As System.Windows.Controls.CheckBox
-    Friend WithEvents chkMa0117 As System.Windows.Controls.CheckBox
-    Friend WithEvents chkMa0118 As System.Windows.Controls.CheckBox
-    Friend WithEvents chkMa0119 As System.Windows.Controls.CheckBox
-    Friend WithEvents chkMa0120 As System.Windows.Controls.CheckBox
-    Friend WithEvents chkMa0121 As System.Windows.Controls.CheckBox
-    Friend WithEvents chkMa0122 As System.Windows.Controls.CheckBox
-    Friend WithEvents chkMa0123 As System.Windows.Controls.CheckBox
-    Friend WithEvents chkMa0124 As System.Windows.Controls.CheckBox
-    Friend WithEvents chkMa0125 As System.Windows.Controls.CheckBox
-    Friend WithEvents chkMa0126 As System.Windows.Controls.CheckBox
-    Friend WithEvents chkMa0127 As System.Windows.Controls.CheckBox
-    Friend WithEvents chkMa0128 As System.Windows.Controls.CheckBox
-    Friend WithEvents chkMa0129 As System.Windows.Controls.CheckBox
-    Friend WithEvents chkMa0130 As System.Windows.Controls.CheckBox
-    Friend WithEvents chkMa0131 As System.Windows.Controls.CheckBox
-    Friend WithEvents chkMa0132 As System.Windows.Controls.CheckBox
-    Friend WithEvents chkMa0133 As System.Windows.Controls.CheckBox
-    Friend WithEvents chkMa0134 As System.Windows.Controls.CheckBox
-    Friend WithEvents chkMa0135 As System.Windows.Controls.CheckBox
-    Friend WithEvents chkMa0136 As System.Windows.Controls.CheckBox
-    Friend WithEvents chkMa0137 As System.Windows.Controls.CheckBox
-    Friend WithEvents chkMa0138 As System.Windows.Controls.CheckBox
-    Friend WithEvents chkMa0139 As System.Windows.Controls.CheckBox
-    Friend WithEvents chkMa0140 As System.Windows.Controls.CheckBox
-    Friend WithEvents chkMa0141 As System.Windows.Controls.CheckBox
-    Friend WithEvents chkMa0142 As System.Windows.Controls.CheckBox
 
     ''' <summary>
     ''' The box names change pattern partway through this section (Section3Check28, then
@@ -96,7 +41,6 @@ Partial Public Class SickLeavePlanningWindow
     Friend WithEvents Group03Option42 As System.Windows.Controls.CheckBox
 
     Friend WithEvents Group04Grid As System.Windows.Controls.Grid
-    Friend WithEvents wrap04 As System.Windows.Controls.WrapPanel
     Friend WithEvents Group04Option1 As System.Windows.Controls.CheckBox
     Friend WithEvents Group04Option2 As System.Windows.Controls.CheckBox
     Friend WithEvents Group04Option3 As System.Windows.Controls.CheckBox
@@ -141,7 +85,6 @@ Partial Public Class SickLeavePlanningWindow
     Friend WithEvents Group04Option42 As System.Windows.Controls.CheckBox
 
     Friend WithEvents Group05Grid As System.Windows.Controls.Grid
-    Friend WithEvents wrap05 As System.Windows.Controls.WrapPanel
     Friend WithEvents Group05Option1 As System.Windows.Controls.CheckBox
     Friend WithEvents Group05Option2 As System.Windows.Controls.CheckBox
     Friend WithEvents Group05Option3 As System.Windows.Controls.CheckBox
@@ -189,7 +132,6 @@ Partial Public Class SickLeavePlanningWindow
     Friend WithEvents Group05Item42Check As System.Windows.Controls.CheckBox
 
     Friend WithEvents Group06Grid As System.Windows.Controls.Grid
-    Friend WithEvents wrap06 As System.Windows.Controls.WrapPanel
     Friend WithEvents Group06Item1Check As System.Windows.Controls.CheckBox
     Friend WithEvents Group06Item2Check As System.Windows.Controls.CheckBox
     Friend WithEvents Group06Item3Check As System.Windows.Controls.CheckBox
@@ -267,7 +209,6 @@ Partial Public Class SickLeavePlanningWindow
     Friend WithEvents FirstGroupCheck1041 As System.Windows.Controls.CheckBox
     Friend WithEvents FirstGroupCheck1042 As System.Windows.Controls.CheckBox
 
-    Friend WithEvents wrap11 As System.Windows.Controls.WrapPanel
     Friend WithEvents SecondGroupCheck111 As System.Windows.Controls.CheckBox
     Friend WithEvents SecondGroupCheck112 As System.Windows.Controls.CheckBox
     Friend WithEvents SecondGroupCheck113 As System.Windows.Controls.CheckBox
@@ -309,56 +250,7 @@ Partial Public Class SickLeavePlanningWindow
     Friend WithEvents SecondGroupCheck1139 As System.Windows.Controls.CheckBox
     Friend WithEvents SecondGroupCheck1140 As System.Windows.Controls.CheckBox
     Friend WithEvents SecondGroupCheck1141 As System.Windows.Controls.CheckBox
-    ''' <summary>
-    ''' This last box of its section is named chkMa1142, while the 41 before it use the
-    ''' SecondGroupCheck prefix.
-    ''' </summary>
-    Friend WithEvents chkMa1142 As System.Windows.Controls.CheckBox
 
-    Friend WithEvents grd12 As System.Windows.Controls.Grid
-    Friend WithEvents wrap12 As System.Windows.Controls.WrapPanel
-    Friend WithEvents chkMa121 As System.Windows.Controls.CheckBox
-    Friend WithEvents chkMa122 As System.Windows.Controls.CheckBox
-    Friend WithEvents chkMa123 As System.Windows.Controls.CheckBox
-    Friend WithEvents chkMa124 As System.Windows.Controls.CheckBox
-    Friend WithEvents chkMa125 As System.Windows.Controls.CheckBox
-    Friend WithEvents chkMa126 As System.Windows.Controls.CheckBox
-    Friend WithEvents chkMa127 As System.Windows.Controls.CheckBox
-    Friend WithEvents chkMa128 As System.Windows.Controls.CheckBox
-    Friend WithEvents chkMa129 As System.Windows.Controls.CheckBox
-    Friend WithEvents chkMa1210 As System.Windows.Controls.CheckBox
-    Friend WithEvents chkMa1211 As System.Windows.Controls.CheckBox
-    Friend WithEvents chkMa1212 As System.Windows.Controls.CheckBox
-    Friend WithEvents chkMa1213 As System.Windows.Controls.CheckBox
-    Friend WithEvents chkMa1214 As System.Windows.Controls.CheckBox
-    Friend WithEvents chkMa1215 As System.Windows.Controls.CheckBox
-    Friend WithEvents chkMa1216 As System.Windows.Controls.CheckBox
-    Friend WithEvents chkMa1217 As System.Windows.Controls.CheckBox
-    Friend WithEvents chkMa1218 As System.Windows.Controls.CheckBox
-    Friend WithEvents chkMa1219 As System.Windows.Controls.CheckBox
-    Friend WithEvents chkMa1220 As System.Windows.Controls.CheckBox
-    Friend WithEvents chkMa1221 As System.Windows.Controls.CheckBox
-    Friend WithEvents chkMa1222 As System.Windows.Controls.CheckBox
-    Friend WithEvents chkMa1223 As System.Windows.Controls.CheckBox
-    Friend WithEvents chkMa1224 As System.Windows.Controls.CheckBox
-    Friend WithEvents chkMa1225 As System.Windows.Controls.CheckBox
-    Friend WithEvents chkMa1226 As System.Windows.Controls.CheckBox
-    Friend WithEvents chkMa1227 As System.Windows.Controls.CheckBox
-    Friend WithEvents chkMa1228 As System.Windows.Controls.CheckBox
-    Friend WithEvents chkMa1229 As System.Windows.Controls.CheckBox
-    Friend WithEvents chkMa1230 As System.Windows.Controls.CheckBox
-    Friend WithEvents chkMa1231 As System.Windows.Controls.CheckBox
-    Friend WithEvents chkMa1232 As System.Windows.Controls.CheckBox
-    Friend WithEvents chkMa1233 As System.Windows.Controls.CheckBox
-    Friend WithEvents chkMa1234 As System.Windows.Controls.CheckBox
-    Friend WithEvents chkMa1235 As System.Windows.Controls.CheckBox
-    Friend WithEvents chkMa1236 As System.Windows.Controls.CheckBox
-    Friend WithEvents chkMa1237 As System.Windows.Controls.CheckBox
-    Friend WithEvents chkMa1238 As System.Windows.Controls.CheckBox
-    Friend WithEvents chkMa1239 As System.Windows.Controls.CheckBox
-    Friend WithEvents chkMa1240 As System.Windows.Controls.CheckBox
-    Friend WithEvents chkMa1241 As System.Windows.Controls.CheckBox
-    Friend WithEvents chkMa1242 As System.Windows.Controls.CheckBox
 
     Friend WithEvents txtWeekInfo_Copy2 As System.Windows.Controls.TextBlock
     Friend WithEvents lblVerlofVan As System.Windows.Controls.TextBlock

@@ -45,11 +45,6 @@ Partial Public Class LeaveRequestWindow
     Friend WithEvents optVerlofUren As RadioButton
     Friend WithEvents txtWeekInfo_Copy As TextBlock
     Friend WithEvents txtFunctie As TextBlock
-    Friend WithEvents txtMaEven As TextBox
-    Friend WithEvents txtZoEven As TextBox
-    Friend WithEvents txtZaEven As TextBox
-    Friend WithEvents txtVrEven As TextBox
-    Friend WithEvents txtDoEven As TextBox
 
 #End Region
 

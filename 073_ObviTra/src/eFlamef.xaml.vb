@@ -3,12 +3,6 @@ Partial Public Class SickLeavePlanningWindow
 
     Friend WithEvents Section07Grid As System.Windows.Controls.Grid
     ''' <summary>
-    ''' A WrapPanel lays out its children in the order they were added and starts a new line when
-    ''' the width runs out. So the order in which days appear on screen follows the panel's child
-    ''' order, not the order of these declarations.
-    ''' </summary>
-    Friend WithEvents wrap07 As System.Windows.Controls.WrapPanel
-    ''' <summary>
     ''' Section 07 holds 42 boxes, Check01 to Check42, each numbered with two digits. Any code that
     ''' builds a box name from a day number must pad it to two digits; for example, day 7 becomes
     ''' Section07Check07.
@@ -56,7 +50,6 @@ Partial Public Class SickLeavePlanningWindow
     Friend WithEvents Section07Check41 As System.Windows.Controls.CheckBox
     Friend WithEvents Section07Check42 As System.Windows.Controls.CheckBox
     Friend WithEvents Section08Grid As System.Windows.Controls.Grid
-    Friend WithEvents wrap08 As System.Windows.Controls.WrapPanel
     ''' <summary>
     ''' Section 08 uses the same two-digit numbering as Section 07. Code written for one section can
     ''' reach the matching box in the other by changing only the section prefix.

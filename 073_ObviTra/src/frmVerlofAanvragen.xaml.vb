@@ -93,7 +93,6 @@ Partial Public Class LeaveRequestWindow
     ''' prefix, and wrap03 is the only member of the block named in the grd/wrap style.
     ''' </summary>
     Friend WithEvents Section03Grid As System.Windows.Controls.Grid
-    Friend WithEvents wrap03 As System.Windows.Controls.WrapPanel
     Friend WithEvents Section03Check1 As System.Windows.Controls.CheckBox
     Friend WithEvents Section03Check2 As System.Windows.Controls.CheckBox
     Friend WithEvents Section03Check3 As System.Windows.Controls.CheckBox
@@ -137,7 +136,6 @@ Partial Public Class LeaveRequestWindow
     Friend WithEvents Section03Check41 As System.Windows.Controls.CheckBox
     Friend WithEvents Section03Check42 As System.Windows.Controls.CheckBox
     Friend WithEvents Section04Grid As System.Windows.Controls.Grid
-    Friend WithEvents wrap04 As System.Windows.Controls.WrapPanel
     ''' <summary>
     ''' Block 04 mixes two prefixes: Section04Check1 to Section04Check5, then OptionCheck046 to
     ''' OptionCheck0442, giving 5 + 37 = 42.
@@ -189,7 +187,6 @@ Partial Public Class LeaveRequestWindow
     ''' and 12.
     ''' </summary>
     Friend WithEvents ItemGrid As System.Windows.Controls.Grid
-    Friend WithEvents wrap05 As System.Windows.Controls.WrapPanel
     ''' <summary>
     ''' OptionCheck051 to OptionCheck0534 are boxes 1 to 34 of block 05. The last eight follow as
     ''' Group5Option1 to Group5Option8, giving 34 + 8 = 42, so Group5Option1 stands at box 35, not
@@ -256,7 +253,6 @@ Partial Public Class LeaveRequestWindow
     ''' Block 08 uses Group08 names for all 42 boxes, with the number between Item and CheckBox.
     ''' </summary>
     Friend WithEvents Group08Grid As System.Windows.Controls.Grid
-    Friend WithEvents wrap08 As System.Windows.Controls.WrapPanel
     Friend WithEvents Group08Item1CheckBox As System.Windows.Controls.CheckBox
     Friend WithEvents Group08Item2CheckBox As System.Windows.Controls.CheckBox
     Friend WithEvents Group08Item3CheckBox As System.Windows.Controls.CheckBox
@@ -300,7 +296,6 @@ Partial Public Class LeaveRequestWindow
     Friend WithEvents Group08Item41CheckBox As System.Windows.Controls.CheckBox
     Friend WithEvents Group08Item42CheckBox As System.Windows.Controls.CheckBox
     Friend WithEvents Group09Grid As System.Windows.Controls.Grid
-    Friend WithEvents wrap09 As System.Windows.Controls.WrapPanel
     ''' <summary>
     ''' Block 09 runs Group09Item1CheckBox to Group09Item4CheckBox, then chkMa095 to chkMa0942,
     ''' giving 4 + 38 = 42.
@@ -319,7 +314,6 @@ Partial Public Class LeaveRequestWindow
     Friend WithEvents Option1041 As System.Windows.Controls.CheckBox
     Friend WithEvents Option1042 As System.Windows.Controls.CheckBox
     Friend WithEvents ItemGrid11 As System.Windows.Controls.Grid
-    Friend WithEvents wrap11 As System.Windows.Controls.WrapPanel
     ''' <summary>
     ''' In block 11 the suffix again starts with the two-digit block number: Option111 is box 1,
     ''' Option1110 is box 10 and Option1142 is box 42. Option1034 above belongs to block 10, so
@@ -368,7 +362,6 @@ Partial Public Class LeaveRequestWindow
     Friend WithEvents Option1141 As System.Windows.Controls.CheckBox
     Friend WithEvents Option1142 As System.Windows.Controls.CheckBox
     Friend WithEvents ItemGrid12 As System.Windows.Controls.Grid
-    Friend WithEvents wrap12 As System.Windows.Controls.WrapPanel
     ''' <summary>
     ''' Block 12 runs Option121 to Option1218, then LeaveDay1219CheckBox to LeaveDay1242CheckBox,
     ''' giving 18 + 24 = 42, and is closed by LeaveLabel12.
