@@ -2,9 +2,11 @@
 // state that the VB programs' window code reads and sets on its controls (013's VatReturnWindow and
 // IcpDeclarationWindow, 012's credit reports, 076's day registration, 070's ManualInput total and its colour, and what
 // the constructors of the VB programs' start windows set), kept as plain values, so that the tests can run that code on
-// controls they name and fill or that the view's loading makes. Nothing is drawn or bound.
+// controls they name and fill or that the view's loading makes. Nothing is drawn; a text box bound by path to a column
+// shows it from the data context it has or inherits (073's contract hours).
 using System.Collections;
 using System.Collections.Generic;
+using System.Globalization;
 
 namespace System.Windows
 {
@@ -21,9 +23,47 @@ namespace System.Windows
         /// <summary>The key of an element's default style: no theme is read here, controls only register theirs.</summary>
         protected internal static readonly DependencyProperty DefaultStyleKeyProperty = DependencyProperty.Register("DefaultStyleKey", typeof(object), typeof(FrameworkElement), new FrameworkPropertyMetadata(null));
 
+        private object dataContext;
+        private Dictionary<DependencyProperty, string> bindings;
+
         public string Name { get; set; } = "";
         public object ToolTip { get; set; }
-        public object DataContext { get; set; }
+
+        /// <summary>As under WPF, an element without a data context of its own has that of its parent.</summary>
+        public object DataContext
+        {
+            get { return dataContext ?? (Parent as FrameworkElement)?.DataContext; }
+            set { dataContext = value; }
+        }
+
+        /// <summary>The panel the element was added to.</summary>
+        public DependencyObject Parent { get; internal set; }
+
+        /// <summary>Binds the property to a path of the data context: a column of a table's first row, or a property.</summary>
+        public Data.BindingExpression SetBinding(DependencyProperty dp, string path)
+        {
+            (bindings ?? (bindings = new Dictionary<DependencyProperty, string>()))[dp] = path;
+            return new Data.BindingExpression();
+        }
+
+        /// <summary>The text a bound property shows, converted as WPF does (its default language is en-US), or null when
+        /// the property is not bound.</summary>
+        internal string Bound(DependencyProperty dp)
+        {
+            string path;
+            if (bindings == null || !bindings.TryGetValue(dp, out path)) return null;
+            object source = DataContext;
+            if (source is System.Data.DataTable) source = ((System.Data.DataTable)source).DefaultView;
+            if (source is System.Data.DataView) source = ((System.Data.DataView)source).Count > 0 ? ((System.Data.DataView)source)[0] : null;
+            if (source == null) return "";
+            object value = source is System.Data.DataRowView ? ((System.Data.DataRowView)source)[path] : source.GetType().GetProperty(path)?.GetValue(source);
+            return Convert.ToString(value, CultureInfo.GetCultureInfo("en-US"));
+        }
+
+        internal void Unbind(DependencyProperty dp)
+        {
+            if (bindings != null) bindings.Remove(dp);
+        }
         public object Tag { get; set; }
         public Input.Cursor Cursor { get; set; }
         public Style Style { get; set; }
@@ -46,6 +86,8 @@ namespace System.Windows.Controls
     {
         public Media.Brush Foreground { get; set; }
         public Media.Brush Background { get; set; }
+        public FontWeight FontWeight { get; set; } = FontWeights.Normal;
+        public double FontSize { get; set; } = 12;
     }
 
     public class ContentControl : Control
@@ -55,7 +97,16 @@ namespace System.Windows.Controls
 
     public partial class TextBox : Control
     {
-        public string Text { get; set; } = "";
+        public static readonly DependencyProperty TextProperty = DependencyProperty.Register("Text", typeof(string), typeof(TextBox), new FrameworkPropertyMetadata(""));
+
+        private string text = "";
+
+        /// <summary>The text set, or that of the binding; setting it ends the binding, as for a one-way binding in WPF.</summary>
+        public string Text
+        {
+            get { return Bound(TextProperty) ?? text; }
+            set { Unbind(TextProperty); text = value ?? ""; }
+        }
     }
 
     public partial class TextBlock : FrameworkElement

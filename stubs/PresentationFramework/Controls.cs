@@ -175,9 +175,12 @@ namespace System.Windows.Controls
     }
     public class StackPanel : Panel { }
     public class TabControl : Primitives.Selector { }
-    public class TabItem : ContentControl
+    public class HeaderedContentControl : ContentControl
     {
         public object Header { get; set; }
+    }
+    public class TabItem : HeaderedContentControl
+    {
         public bool IsSelected { get; set; }
     }
     public partial class TextBlock { }

@@ -99,12 +99,34 @@ namespace System.Windows.Controls
     public class UIElementCollection : IEnumerable
     {
         private readonly List<UIElement> items = new List<UIElement>();
+        private readonly FrameworkElement logicalParent;
+
+        public UIElementCollection(UIElement visualParent, FrameworkElement logicalParent)
+        {
+            this.logicalParent = logicalParent;
+        }
 
         public int Count { get { return items.Count; } }
         public UIElement this[int index] { get { return items[index]; } }
-        public int Add(UIElement element) { items.Add(element); return items.Count - 1; }
-        public void Remove(UIElement element) { items.Remove(element); }
-        public void Clear() { items.Clear(); }
+
+        /// <summary>The element becomes the panel's child: it inherits the panel's data context.</summary>
+        public int Add(UIElement element)
+        {
+            if (element is FrameworkElement) ((FrameworkElement)element).Parent = logicalParent;
+            items.Add(element);
+            return items.Count - 1;
+        }
+        public void Remove(UIElement element)
+        {
+            if (items.Remove(element) && element is FrameworkElement) ((FrameworkElement)element).Parent = null;
+        }
+
+        public void Clear()
+        {
+            foreach (UIElement element in items)
+                if (element is FrameworkElement) ((FrameworkElement)element).Parent = null;
+            items.Clear();
+        }
         public IEnumerator GetEnumerator() { return items.GetEnumerator(); }
     }
 
@@ -141,13 +163,19 @@ namespace System.Windows.Controls
     {
         private UIElementCollection children;
 
-        public UIElementCollection Children { get { return children ?? (children = new UIElementCollection()); } }
+        public UIElementCollection Children { get { return children ?? (children = new UIElementCollection(this, this)); } }
     }
 }
 
 namespace System.Windows.Data
 {
     public abstract class BindingBase { }
+
+    /// <summary>What SetBinding gives; the binding itself is kept by the element.</summary>
+    public sealed class BindingExpression
+    {
+        internal BindingExpression() { }
+    }
 
     /// <summary>A binding by path, as a grid-view column keeps it.</summary>
     public class Binding : BindingBase

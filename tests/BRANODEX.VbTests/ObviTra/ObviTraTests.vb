@@ -320,6 +320,54 @@ Namespace ObviTraTests
             Assert.Equal({"4|2023|40|5|36|4.5|4|0.5|nieuw", "4|2024|30|3.75|36|4.5|8|1|", "5|2024|0|0|0|0|0|0|"}, Waarden(d, "SELECT PersoonID || '|' || Jaar || '|' || AantalUrenVakV || '|' || AantalDagenVakV || '|' || AantalUrenADV || '|' || AantalDagenADV || '|' || AantalUrenStudieV || '|' || AantalDagenStudieV || '|' || IFNULL(Opmerkingen, '') FROM tblPersoneelEigenVerlofRegelingen ORDER BY PersoonID, Jaar"))
         End Sub
 
+        ''' <summary>
+        ''' The leave request as the personnel card opens it (the program's application first): its twelve month calendars are
+        ''' filled and two working days are requested by a person with 8 contract hours a day. WPF's part, which the stand-in
+        ''' leaves out, is done by hand: the calendar panels and contract boxes that the view names are joined as the view
+        ''' nests them, and the boxes bound to their columns as the view binds them.
+        ''' </summary>
+        <Fact>
+        Public Sub VerlofaanvraagVultTwaalfMaandenEnVraagtDeContracturenVanTweeDagen()
+            Dim cultuur As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+            Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("nl-NL")
+            Dim uren As String = String.Join(", ", {"Ma", "Di", "Wo", "Do", "Vr", "Za", "Zo"}.SelectMany(Function(d) {d & "Even", d & "Oneven"}))
+            Dim veld = Function(w As Object, naam As String) w.GetType().GetField(naam, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(w)
+            Try
+                Assert.Null(Startvensters.StartvenstersTests.Maak("ObviTra", "ObviTra.App", "ObviTra.LeaveRequestWindow", New String() {},
+                    Sub(w)
+                        w.pub_iPersoonID = 5
+                        For m As Integer = 1 To 12
+                            Dim grd As Object = w.FindName("grd" & m.ToString("00")), wrap As Object = w.FindName("wrap" & m.ToString("00"))
+                            w.FindName("grdMaanden").Children.Add(grd) : grd.Children.Add(wrap)
+                            For d As Integer = 1 To 42
+                                wrap.Children.Add(w.FindName("chkMa" & m.ToString("00") & d))
+                            Next
+                        Next
+                        For Each kolom As String In uren.Split({", "}, StringSplitOptions.None)
+                            Dim txt As Object = w.FindName("txt" & kolom)
+                            w.FindName("grdContractUren").Children.Add(txt)
+                            txt.SetBinding(txt.GetType().GetField("TextProperty").GetValue(Nothing), kolom)
+                        Next
+
+                        Roep(w, "VulMaandKalendersDefault")
+                        For Each m As String In {"02", "12"}
+                            Roep(w, "VirtualPMdt_RegelErbij", CType(w.FindName("wrap" & m).Children, IEnumerable).Cast(Of Object).First(
+                                 Function(c) c.IsEnabled AndAlso CDate(c.Tag).DayOfWeek <> DayOfWeek.Saturday AndAlso CDate(c.Tag).DayOfWeek <> DayOfWeek.Sunday))
+                        Next
+
+                        Assert.Equal(Date.Today.AddMonths(11).Year, veld(w, "pub_iJaar2"))
+                        Assert.Equal(16.0, veld(w, "pub_iAanvraagUrenJaar1") + veld(w, "pub_iAanvraagUrenJaar2"))
+                    End Sub,
+                    "CREATE TABLE Systeem (ID INTEGER, VakantieCode TEXT, ATVCode TEXT, BijzonderCode TEXT, StudieCode TEXT, ZiekteCode TEXT); INSERT INTO Systeem (ID) VALUES (1)",
+                    "CREATE TABLE DatumTabel13 (Jaar INT, Week INT, Van TEXT, TM TEXT); INSERT INTO DatumTabel13 VALUES (2024, 24, '0', '9')",
+                    "CREATE TABLE tblPersoneelEigenFuncties (PersoonID INT, BeginDatum TEXT, EindDatum TEXT, " & uren.Replace(",", " NUMERIC,") & " NUMERIC)",
+                    "INSERT INTO tblPersoneelEigenFuncties VALUES (5, '0', NULL, 8, 8, 8, 8, 8, 8, 8, 8, 8, 8, 0, 0, 0, 0)",
+                    "CREATE TABLE vwPlanningPerDagDatum (PersoonID INT, Ma TEXT, Di TEXT, Wo TEXT, Do TEXT, Vr TEXT, Za TEXT, Zo TEXT, Plan1 NUMERIC, Plan2 NUMERIC, Plan3 NUMERIC, Plan4 NUMERIC, Plan5 NUMERIC, Plan6 NUMERIC, Plan7 NUMERIC)"))
+            Finally
+                Threading.Thread.CurrentThread.CurrentCulture = cultuur
+            End Try
+        End Sub
+
     End Class
 
 End Namespace

@@ -128,11 +128,16 @@ Namespace Startvensters
             Return Maak(programma, app, venster, New String() {}, sql)
         End Function
 
+        Private Shared Function Maak(programma As String, app As String, venster As String, server As String(), ParamArray sql As String()) As Exception
+            Return Maak(programma, app, venster, server, Nothing, sql)
+        End Function
+
         ''' <summary>
         ''' Makes the program's application and then the window, with the settings of the sandbox (the server's settings
-        ''' plus the given key, value pairs) and a fresh SQLite database; gives what the making threw, or Nothing.
+        ''' plus the given key, value pairs) and a fresh SQLite database, and hands the window to daarna while those
+        ''' settings hold; gives what the making threw, or Nothing.
         ''' </summary>
-        Private Shared Function Maak(programma As String, app As String, venster As String, server As String(), ParamArray sql As String()) As Exception
+        Friend Shared Function Maak(programma As String, app As String, venster As String, server As String(), daarna As Action(Of Object), ParamArray sql As String()) As Exception
             Dim map As String = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), "startvenster" & Guid.NewGuid.ToString("N"))).FullName
             Schrijf(Path.Combine(Directory.CreateDirectory(Path.Combine(map, "machine")).FullName, "MachineInstellingen.xml"),
                     "ServerPath", Path.Combine(map, "server"), "UserPath", Path.Combine(map, "user"))
@@ -162,7 +167,8 @@ Namespace Startvensters
                 End Using
                 Dim programmaAssembly As Assembly = Assembly.Load(programma)
                 Activator.CreateInstance(programmaAssembly.GetType(app, True))
-                Activator.CreateInstance(programmaAssembly.GetType(venster, True))
+                Dim gemaakt As Object = Activator.CreateInstance(programmaAssembly.GetType(venster, True))
+                If daarna IsNot Nothing Then daarna(gemaakt)
                 Return Nothing
             Catch ex As TargetInvocationException
                 Return ex.InnerException
