@@ -195,7 +195,7 @@ Partial Public Class CreditReportWindow2
         sXbrlDatum = "yyyy-MM-dd"
         sToolTipTordeLixElement = ""
         sOmschrijvingTordeLixElement = ""
-        sBestandsnaamSBRManager = "PM-SBRManager.exe"
+        sBestandsnaamSBRManager = "BRANODEX-SBRManager.exe"
         sBestandsnaamTordeLix = "PM_TordeLix.exe"
         dScrollAlgemeen = 0
         dScrollBalans = 0
