@@ -1,3 +1,5 @@
+Imports System.IO
+Imports System.Text.RegularExpressions
 Imports FenriRaKrediet
 Imports BRANODEX.VbTests.Krediet.CreditReportWindow3
 Imports Xunit
@@ -59,6 +61,25 @@ Namespace Krediet.CreditReportWindow2
             Assert.DoesNotContain("Dochter BV", xml)
             Assert.Contains("KvKBedrijf=12345678|SbicodeBedrijf=|NaamBedrijf=|AdresBedrijf=Dorpsstraat|", CStr(v.Roep("XbrlKlantDataGenerate")))
             Assert.Contains("|Verslagjaar=2014|PeriodeStartDatum=2014-01-01|PeriodeEindDatum=2014-12-31|", CStr(v.Roep("XbrlKlantDataGenerate")))
+        End Sub
+
+        ''' <summary>
+        ''' The boxes for legal form, basis, statement type and bank offer the window's own lists: the compiled view binds
+        ''' each box's items by path, which WPF reads on the window (its constructor makes the window its DataContext).
+        ''' </summary>
+        <Fact>
+        Public Sub KeuzelijstenUitHetVenster()
+            Dim v = Venster(), baml As New MemoryStream, asm = v.Soort.Assembly
+            Using r As New System.Resources.ResourceReader(asm.GetManifestResourceStream(asm.GetName().Name & ".g.resources"))
+                CType(r.Cast(Of DictionaryEntry).Single(Function(e) CStr(e.Key) = "fenrirakrediet/creditreportwindow2.venster.baml").Value, Stream).CopyTo(baml)
+            End Using
+            Dim view = Text.Encoding.GetEncoding(28591).GetString(baml.ToArray())
+            For Each keuze In {"cmbLegalForm|Besloten vennootschap", "cmbAlgemeenGrondslagType|Fiscaal", "cmbFinancialStatementType|Geconsolideerd", "cmbBankName|Rabobank"}
+                Dim d = keuze.Split("|"c)
+                ' The box's name, then its ItemsSource (known property FFAE) set to a Binding (known type FFEC) whose one argument is the path.
+                Dim pad = Regex.Match(view, ChrW(d(0).Length) & d(0) & "[\s\S]{0,80}?\x07\xAE\xFF[\s\S]{0,8}?\x03\xEC\xFF\x00\*\x10[\s\S]{2}(\w+)\+").Groups(1).Value
+                Assert.Contains(d(1), CType(v.Soort.GetProperty(pad).GetValue(v.W), IEnumerable(Of String)))
+            Next
         End Sub
 
     End Class
