@@ -127,7 +127,7 @@ namespace BRANODEX.SBRManager.ViewModels
 
         /// <summary>
         /// Nieuwe aanlevering zoals andere modules die starten: -m het bestand met de mapping, -t taxonomie, -p klantgegevens (Naam=Waarde|...),
-        /// -x het bestand met het bericht, -b berichtsoort. Na afloop sluit de SBR Manager.
+        /// -x het bestand met het bericht, -b berichtsoort. Na afloop staat de uitkomst naast het bestand van -x en sluit de SBR Manager.
         /// </summary>
         public void NieuweAanlevering(string[] args)
         {
@@ -135,6 +135,7 @@ namespace BRANODEX.SBRManager.ViewModels
             var window = new NieuweAanleveringWindow(argumenten.KlantNummer, argumenten.Document, argumenten.Mapping, argumenten.TaxonomyIdentifier,
                 argumenten.SoortBericht, argumenten.XbrlParameters, argumenten.OriginalBerichtsoort);
             window.ShowDialog();
+            argumenten.SchrijfUitkomst(window.LogData, window.ConcernedData);
             Application.Current.Shutdown();
         }
     }
@@ -147,6 +148,7 @@ namespace BRANODEX.SBRManager.ViewModels
         public string Mapping { get; private set; }
         public string TaxonomyIdentifier { get; private set; }
         public string Document { get; private set; }
+        public string DocumentBestand { get; private set; }
         public string OriginalBerichtsoort { get; private set; }
         public BerichtSoort SoortBericht { get; private set; }
         public IDictionary<string, string> Parameters { get; private set; }
@@ -163,7 +165,7 @@ namespace BRANODEX.SBRManager.ViewModels
                 {
                     case "-m": result.Mapping = File.Exists(waarde) ? File.ReadAllText(waarde) : waarde; i++; break;
                     case "-t": result.TaxonomyIdentifier = waarde; i++; break;
-                    case "-x": result.Document = File.Exists(waarde) ? File.ReadAllText(waarde) : waarde; i++; break;
+                    case "-x": result.DocumentBestand = waarde; result.Document = File.Exists(waarde) ? File.ReadAllText(waarde) : waarde; i++; break;
                     case "-b": result.OriginalBerichtsoort = waarde; i++; break;
                     case "-p":
                         foreach (string deel in waarde.Split(new[] { '|' }, StringSplitOptions.RemoveEmptyEntries))
@@ -181,6 +183,21 @@ namespace BRANODEX.SBRManager.ViewModels
             result.KlantNummer = result.Parameters.MapToServiceAdres().KlantNummer;
             result.XbrlParameters = result.Parameters.MapToXbrlParameters();
             return result;
+        }
+
+        /// <summary>
+        /// Wat de aanroepende module na afloop leest naast het bestand van -x (de laatste drie tekens van het pad, "xml", vervangen):
+        /// de fout van de aanlevering in .log, anders de instance die is gemaakt in .xbrl.
+        /// </summary>
+        public void SchrijfUitkomst(string logData, string instance)
+        {
+            if (DocumentBestand == null)
+                return;
+            string basis = DocumentBestand.Substring(0, DocumentBestand.Length - 3);
+            if (logData != null)
+                File.WriteAllText(basis + "log", logData);
+            else if (!string.IsNullOrEmpty(instance))
+                File.WriteAllText(basis + "xbrl", instance);
         }
     }
 }

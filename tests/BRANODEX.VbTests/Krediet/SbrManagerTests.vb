@@ -1,4 +1,6 @@
 Imports System.IO
+Imports System.Reflection
+Imports System.Threading
 Imports FenriRaKrediet
 Imports Xunit
 
@@ -13,57 +15,74 @@ Namespace Krediet
     Public Class SbrManagerTests
 
         ''' <summary>
-        ''' Stands in for SBR Manager under the name the window looks for (it builds the path with a backslash): writes
-        ''' the command line it gets, keeps the mapping of the -m file, and leaves the file of the given kind next to the -x
-        ''' file (under MONO_IOMAP where .NET looks for it: the backslash as a folder separator).
+        ''' Stands in for SBR Manager's program under the name the window looks for (it builds the path with a backslash):
+        ''' it hands the command line it gets to 017's command-line submission (NieuweAanleveringArgumenten, here in the
+        ''' test's process: the submission itself reads the SBR licence), which leaves what the submission ended with next
+        ''' to the data file (the instance it made, or its error); then the program ends. Notepad, with which the window
+        ''' shows an error log, is a stand-in on the PATH that keeps the name of the file it was given.
         ''' </summary>
-        Private Shared Function Verzend(zet As Action(Of String, Object), roep As Action, soort As String) As (Regel As String, Mapping As String)
-            Dim naam = "sbr" & Guid.NewGuid.ToString("N") & ".exe", uitvoer = Path.GetTempFileName()
-            Dim map = Path.GetDirectoryName(GetType(clsFuncties).Assembly.Location)
-            Dim namen = {map & "\" & naam, Path.Combine(map, naam)}
+        Private Shared Function Verzend(zet As Action(Of String, Object), roep As Action, gelukt As Boolean) As (Regel As String, Mapping As String, Getoond As String)
+            Dim naam = "sbr" & Guid.NewGuid.ToString("N") & ".exe", uitvoer = Path.GetTempFileName(), pad = Environment.GetEnvironmentVariable("PATH")
+            Dim map = Path.GetDirectoryName(GetType(clsFuncties).Assembly.Location), kladblok = Directory.CreateDirectory(uitvoer & ".pad").FullName
+            Dim namen = {map & "\" & naam, Path.Combine(map, naam), Path.Combine(kladblok, "notepad.exe")}
             For Each n In namen
-                File.WriteAllText(n, "#!/bin/sh" & vbLf & "printf '%s\n' ""$*"" > '" & uitvoer & "'" & vbLf &
-                                  "while [ $# -gt 1 ]; do if [ ""$1"" = -x ]; then f=""${2%???}" & soort & """; [ -n ""$MONO_IOMAP"" ] && f=$(printf %s ""$f"" | tr '\\' /); : > ""$f""; fi; " &
-                                  "if [ ""$1"" = -m ]; then m=""$2""; [ -n ""$MONO_IOMAP"" ] && m=$(printf %s ""$m"" | tr '\\' /); cp ""$m"" '" & uitvoer & ".map' 2>/dev/null; fi; shift; done" & vbLf)
+                File.WriteAllText(n, "#!/bin/sh" & vbLf & If(n.EndsWith("notepad.exe"), "printf %s ""${1##*[/\\]}"" > '" & uitvoer & ".tmp'; mv '" & uitvoer & ".tmp' '" & uitvoer & ".getoond'",
+                                  "printf '%s\n' ""$@"" > '" & uitvoer & ".tmp'; mv '" & uitvoer & ".tmp' '" & uitvoer & ".args'; while [ ! -e '" & uitvoer & ".klaar' ]; do sleep 0.1; done") & vbLf)
                 Process.Start("chmod", "+x """ & n & """").WaitForExit()
             Next
             zet("sBestandsnaamSBRManager", naam) : zet("iActieveRapportage", 7) : zet("bGecontroleerd", True) : zet("sBerichtsoortSBRManager", "ABNAMRO_kred")
             zet("sActieveRechtsvorm", "Besloten vennootschap") : zet("sActieveGrondslagType", "Commercieel") : zet("sInstanceXSD_R_C", "kl-comm.xsd")
+            Dim sbr = Task.Run(Function()
+                                   Try
+                                       SpinWait.SpinUntil(Function() File.Exists(uitvoer & ".args"), 60000)
+                                       Dim a As Object = Assembly.Load("BRANODEX-SBRManager").GetType("BRANODEX.SBRManager.ViewModels.NieuweAanleveringArgumenten").
+                                           GetMethod("Lees").Invoke(Nothing, {File.ReadAllLines(uitvoer & ".args")})
+                                       a.SchrijfUitkomst(If(gelukt, Nothing, "Het SBR-bericht kon niet worden gemaakt."), If(gelukt, "<xbrli:xbrl/>", Nothing))
+                                       Return a
+                                   Finally
+                                       File.WriteAllText(uitvoer & ".klaar", "")
+                                   End Try
+                               End Function)
             Try
+                Environment.SetEnvironmentVariable("PATH", kladblok & Path.PathSeparator & pad)
                 roep()
-                Dim regel = File.ReadAllText(uitvoer).Trim()
-                File.Delete(regel.Substring(regel.IndexOf(" -x ") + 4, regel.IndexOf(" -b ") - regel.IndexOf(" -x ") - 7) & soort)
-                Return (regel, If(File.Exists(uitvoer & ".map"), File.ReadAllText(uitvoer & ".map"), ""))
+                Dim x As String = sbr.Result.DocumentBestand
+                SpinWait.SpinUntil(Function() File.Exists(uitvoer & ".getoond"), If(gelukt, 0, 10000))
+                File.Delete(x.Substring(0, x.Length - 3) & If(gelukt, "xbrl", "log"))
+                Return (String.Join(" ", File.ReadAllLines(uitvoer & ".args")), sbr.Result.Mapping, If(File.Exists(uitvoer & ".getoond"), File.ReadAllText(uitvoer & ".getoond"), ""))
             Finally
-                Array.ForEach(namen, AddressOf File.Delete) : File.Delete(uitvoer) : File.Delete(uitvoer & ".map")
+                Environment.SetEnvironmentVariable("PATH", pad)
+                Array.ForEach(namen, AddressOf File.Delete) : Directory.Delete(kladblok)
+                Array.ForEach({"", ".args", ".klaar", ".getoond"}, Sub(f) File.Delete(uitvoer & f))
             End Try
         End Function
 
         ''' <summary>
         ''' 2013 and 2014 hand over the year's mapping of the data file's codes to the taxonomy (-m); a report is marked
-        ''' sent when SBR Manager made the .xbrl.
+        ''' sent when SBR Manager made the instance (.xbrl); when it could not (.log) it stays unsent and the log is shown.
         ''' </summary>
         <Theory>
-        <InlineData("CreditReportWindow3", 2013, "_pmDatabase", "Vennootschappelijk", "xbrl")>
-        <InlineData("CreditReportWindow2", 2014, "_database", "Enkelvoudig", "log")>
-        Public Sub VerzendenMetMapbestand(naam As String, jaar As Integer, db As String, type As String, soort As String)
+        <InlineData("CreditReportWindow3", 2013, "_pmDatabase", "Vennootschappelijk", True)>
+        <InlineData("CreditReportWindow2", 2014, "_database", "Enkelvoudig", False)>
+        Public Sub VerzendenMetMapbestand(naam As String, jaar As Integer, db As String, type As String, gelukt As Boolean)
             Dim v As New CreditReportWindow3.Jaarvenster(naam, jaar)
             v.Databestand(jaar)
             v.Db(db, "CREATE TABLE tblXbrlRapportage (RapportID INT, Data TEXT, VorigePeriodeOpnemen BIT, Gecontroleerd BIT, Verzonden BIT, VerzondenDoor INT, VerzendDatum DATETIME)",
                  "INSERT INTO tblXbrlRapportage (RapportID) VALUES (7)")
             v.Kolommen("tblXbrlRapportage", "RapportID:int", "Data:text", "VorigePeriodeOpnemen:bit", "Gecontroleerd:bit", "Verzonden:bit", "VerzondenDoor:int", "VerzendDatum:datetime")
             v.Zet("sActieveJaarrekeningType", type)
-            Dim sbr = Verzend(AddressOf v.Zet, Sub() v.Roep("cmdVerzenden_Click", Nothing, Nothing), soort)
+            Dim sbr = Verzend(AddressOf v.Zet, Sub() v.Roep("cmdVerzenden_Click", Nothing, Nothing), gelukt)
             Dim regel = sbr.Regel
 
             Assert.Contains("<Element AccountCode=""Goodwill"" Concept=""bd-i:Goodwill"" />", sbr.Mapping)
             Assert.Contains("<Tuple AccountCode=""RentContractsSpecification"" Concept=""bd-t:RentContractsSpecification"" />", sbr.Mapping)
             Assert.Matches("^-m .*BRANODEX-Map\.xml -t kl-comm\.xsd -p KvKBedrijf=12345678\|.*\|Verslagjaar=" & jaar & "\|.* -x .*BRANODEX-Krediet_\d{4}\.xml -b ABNAMRO_kred$", regel)
-            Assert.Equal(soort = "xbrl", CBool(v.Lees("bVerzonden")))
-            Assert.Equal(soort = "xbrl", CType(v.Lees(db), BRANODEX.DataBase).GetValue("Verzonden", "tblXbrlRapportage", "RapportID=7") IsNot DBNull.Value)
+            Assert.Matches(If(gelukt, "^$", "^BRANODEX-Krediet_\d{4}\.log$"), sbr.Getoond)
+            Assert.Equal(gelukt, CBool(v.Lees("bVerzonden")))
+            Assert.Equal(gelukt, CType(v.Lees(db), BRANODEX.DataBase).GetValue("Verzonden", "tblXbrlRapportage", "RapportID=7") IsNot DBNull.Value)
         End Sub
 
-        ''' <summary>2015 and 2016 hand over no map file; a report that SBR Manager refused (.log) stays unsent.</summary>
+        ''' <summary>2015 and 2016 hand over no map file; a report that SBR Manager could not make (.log) stays unsent and its log is shown.</summary>
         <Theory>
         <InlineData("BalanceSheetNotesWindow2", 2015, "_database")>
         <InlineData("CreditReportWindow", 2016, "PMdb")>
@@ -73,9 +92,10 @@ Namespace Krediet
             Dim alg = v.Rij("Algemeen") : alg("venjbw2i_ChamberOfCommerceRegistrationNumber") = "12345678"
             alg("StartDateForFinancialPeriod") = New Date(jaar, 1, 1) : alg("EndDateForFinancialPeriod") = New Date(jaar, 12, 31)
             v.Lees("txtStartDateForFinancialPeriod").SelectedDate = alg("StartDateForFinancialPeriod") : v.Lees("txtEndDateForFinancialPeriod").SelectedDate = alg("EndDateForFinancialPeriod")
-            Dim regel = Verzend(AddressOf v.Zet, Sub() v.Roep("cmdVerzenden_Click", Nothing, Nothing), "log").Regel
+            Dim sbr = Verzend(AddressOf v.Zet, Sub() v.Roep("cmdVerzenden_Click", Nothing, Nothing), False), regel = sbr.Regel
 
             Assert.Matches("^-m  -t kl-comm\.xsd -p KvKBedrijf=12345678\|.*\|Verslagjaar=" & jaar & "\|.* -x .*PM-Krediet_\d{4}\.xml -b ABNAMRO_kred$", regel)
+            Assert.Matches("^PM-Krediet_\d{4}\.log$", sbr.Getoond)
             Assert.False(CBool(v.Lees("bVerzonden")))
         End Sub
 
