@@ -68,7 +68,12 @@ namespace BRANODEX.Tests.Record
                     Skip(ConfigurationWizardPages.SetPasswordForAdmin, true);
                     Skip(ConfigurationWizardPages.CreateUser, false);
                     Save(ConfigurationWizardPages.AcceptChoices);
-                    Save(ConfigurationWizardPages.FillDatabase);
+
+                    // Filling the database brings it up to date as signing in does, which fails here too.
+                    wizard.ApplyCommand.Execute(null);
+                    Assert.NotNull(wizard.UserMessage);
+                    Assert.False(wizard.ConfigurationWizard.FillDatabase.StepCompleted);
+                    Skip(ConfigurationWizardPages.FillDatabase, true);
 
                     // The last step checks the configuration again.
                     Assert.Equal(ConfigurationWizardPages.OfficeIntegration, Page());

@@ -214,7 +214,7 @@ namespace UserInterface.ViewModels
                         authentication.ChangePassword(AdminWachtwoord, NieuwAdminWachtwoord);
                         break;
                     case ConfigurationWizardPages.FillDatabase:
-                        new DbManager().UpdateDatabase(0);
+                        new InitializationService().UpdateApplication();
                         break;
                 }
                 ConfigurationWizard.Single(step => step.IsActive).StepCompleted = true;
