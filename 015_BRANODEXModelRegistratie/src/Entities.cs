@@ -56,8 +56,9 @@ namespace BRANODEX.ModelRegistratie
             base.OnModelCreating(modelBuilder);
             IgnoreNonEntityClasses(modelBuilder, typeof(BRANODEX.Domain.EntityBase));
             
-            // The client role shares the key of its relation.
+            // The client and supplier roles share the key of their relation.
             modelBuilder.Entity<Klant>().HasRequired(k => k.Relatie).WithOptional(r => r.Klant);
+            modelBuilder.Entity<Leverancier>().HasRequired(l => l.tblNAW).WithOptional();
             
 
             modelBuilder.Entity<Document>().ToTable("tblDocs");
@@ -75,6 +76,7 @@ namespace BRANODEX.ModelRegistratie
             modelBuilder.Entity<KVK>().ToTable("tblKVK");
             modelBuilder.Entity<Inspectie>().ToTable("tblInspectie");
             modelBuilder.Entity<Klant>().ToTable("Klanten");
+            modelBuilder.Entity<Leverancier>().ToTable("Leveranciers");
             modelBuilder.Entity<NotitieStatus>().ToTable("Statussen");
 
             // Foreign keys of the navigation properties.
@@ -122,6 +124,7 @@ namespace BRANODEX.ModelRegistratie
             inkomend.Property(p => p.ID).HasColumnName("PostNummer");
             inkomend.Property(p => p.E_mail).HasColumnName("E-mail");
             uitgaand.Property(p => p.ID).HasColumnName("PostNummer");
+            uitgaand.Property(p => p.E_mail).HasColumnName("E-mail");
             var klant = modelBuilder.Entity<Klant>();
             klant.Property(k => k.ID).HasColumnName("RelatieID");
             klant.Property(k => k.Client_begeleider).HasColumnName("Client begeleider");
@@ -131,6 +134,7 @@ namespace BRANODEX.ModelRegistratie
             klant.Property(k => k.LB_nummer).HasColumnName("LB-nummer");
             klant.Property(k => k.OB_nummer).HasColumnName("OB-nummer");
             klant.Property(k => k.Datum_opgericht).HasColumnName("Datum opgericht");
+            modelBuilder.Entity<Leverancier>().Property(l => l.ID).HasColumnName("RelatieID");
             modelBuilder.Entity<NotitieSoort>().Property(s => s.ID).HasColumnName("ContactSoortID");
             modelBuilder.Entity<NotitieStatus>().Property(s => s.ID).HasColumnName("Statuscode");
             modelBuilder.Entity<PersoneelsLid>().Property(p => p.ID).HasColumnName("PersoonID");

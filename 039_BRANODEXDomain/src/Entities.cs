@@ -173,6 +173,7 @@ namespace BRANODEX.Domain
             modelBuilder.Entity<SbrSpecificatie>().ToTable("tblSbrSpecificaties");
             modelBuilder.Entity<Valuta>().ToTable("tblCurrency");
 
+            modelBuilder.Entity<Adviseur>().ToTable("Adviseurs");
             modelBuilder.Entity<Aantekening>().ToTable("tblAandachtspunten");
             modelBuilder.Entity<AantekeningType>().ToTable("tblAandachtspuntenTypen");
             modelBuilder.Entity<Berichttype>().ToTable("tblNotitietypen");
@@ -184,6 +185,7 @@ namespace BRANODEX.Domain
             modelBuilder.Entity<KlantRelatie>().ToTable("tblKlantenRelaties");
             modelBuilder.Entity<Kvk>().ToTable("tblKVK");
             modelBuilder.Entity<Lening>().ToTable("tblLeningen");
+            modelBuilder.Entity<Leverancier>().ToTable("Leveranciers");
             modelBuilder.Entity<Omzetgroep>().ToTable("tblOmzetKostprijsGroepen");
             modelBuilder.Entity<PmReportConfiguratie>().ToTable("tblPMReportOnderdelen");
             modelBuilder.Entity<PmReportSpecificatieSubcode>().ToTable("tblLeningenSubcode");
@@ -257,6 +259,8 @@ namespace BRANODEX.Domain
             aantekening.Property(a => a.AangemaaktDoorID).HasColumnName("Door1");
             aantekening.Property(a => a.GereageerdDoorID).HasColumnName("Door2");
             aantekening.Property(a => a.Soort).HasColumnName("Soort Aantekening");
+            modelBuilder.Entity<Adviseur>().Property(a => a.ID).HasColumnName("RelatieID");
+            modelBuilder.Entity<Adviseur>().Property(a => a.IsVervallen).HasColumnName("Vervallen");
             modelBuilder.Entity<AantekeningType>().Property(t => t.Naam).HasColumnName("Type");
             modelBuilder.Entity<Bank>().Property(b => b.ID).HasColumnName("BankID");
             modelBuilder.Entity<Bank>().Property(b => b.Naam).HasColumnName("Bank");
@@ -308,6 +312,8 @@ namespace BRANODEX.Domain
             modelBuilder.Entity<Lening>().Property(l => l.AflossingPerMaand).HasColumnName("Aflossing per maand");
             modelBuilder.Entity<Lening>().Property(l => l.LanglopendDeel).HasColumnName("Langlopend_deel");
             modelBuilder.Entity<Lening>().Property(l => l.Interestpercentage).HasColumnName("%SI");
+            modelBuilder.Entity<Leverancier>().Property(l => l.ID).HasColumnName("RelatieID");
+            modelBuilder.Entity<Leverancier>().Property(l => l.IsVervallen).HasColumnName("Vervallen");
             modelBuilder.Entity<Mailcode>().Property(m => m.Naam).HasColumnName("MailcodeID");
             modelBuilder.Entity<Omzetgroep>().Property(o => o.OmzetgroepSubcodeGroepID).HasColumnName("GroepID");
             modelBuilder.Entity<Omzetgroep>().Property(o => o.IsKostprijs).HasColumnName("KostprijsJN");

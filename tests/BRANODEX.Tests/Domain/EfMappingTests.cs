@@ -19,10 +19,12 @@ namespace BRANODEX.Tests.Domain
         /// <summary>The store columns a context's model (built without a server) reads from a table.</summary>
         private static string[] Columns(Type contextType, string table)
         {
+            // The context comes first: it sets the suite's EF configuration, which a model builder made before it would lock out.
+            var context = (DbContext)contextType.GetMethod("CreateDbContext").Invoke(null, new object[] { "Data Source=localhost;Initial Catalog=Niet" });
             var builder = new DbModelBuilder();
             foreach (var set in contextType.GetProperties().Where(p => p.PropertyType.IsGenericType && p.PropertyType.GetGenericTypeDefinition() == typeof(DbSet<>)))
                 builder.RegisterEntityType(set.PropertyType.GetGenericArguments()[0]);
-            using (var context = (DbContext)contextType.GetMethod("CreateDbContext").Invoke(null, new object[] { "Data Source=localhost;Initial Catalog=Niet" }))
+            using (context)
                 contextType.GetMethod("OnModelCreating", BindingFlags.Instance | BindingFlags.NonPublic).Invoke(context, new object[] { builder });
             var edmx = new StringWriter();
             using (var writer = XmlWriter.Create(edmx))
@@ -50,10 +52,14 @@ namespace BRANODEX.Tests.Domain
                 ReadsAsTheSqlNames(Columns(typeof(Entities), "tblPersoneelEigen"), new[] { "PersoonID", "Inlognaam", "NaamPersoneel" }, new[] { "ID" });
                 ReadsAsTheSqlNames(Columns(typeof(Entities), "tblPMReport"), new[] { "RelatieID", "chkOnzekerheidContinuiteit", "chkAndereEenheid", "AccountantAanhefID", "AantalMedewJaar1" },
                     new[] { "IsOnzekerheidContinuiteit", "IsAndereEenheid", "Aanhef_ID", "Aanhef_ID1", "Aanhef_ID2", "Aanhef_ID3", "Aanhef_ID4" });
+                foreach (var table in new[] { "Leveranciers", "Adviseurs" })
+                    ReadsAsTheSqlNames(Columns(typeof(Entities), table), new[] { "RelatieID", "Vervallen" }, new[] { "ID", "IsVervallen" });
                 ReadsAsTheSqlNames(Columns(typeof(BRANODEX.Facturatie.Domain.Entities), "tblFacturen"), new[] { "AfspraakID", "FactuurstatusID", "PdfData", "SpecificatiePdfData" },
                     new[] { "AllPropertiesLoaded", "FactuurdossierInformation", "Factuurafspraak_ID", "Factuurafspraak_ID1" });
                 ReadsAsTheSqlNames(Columns(typeof(BRANODEX.Facturatie.Domain.Entities), "tblNAW"), new[] { "RelatieID", "BedrijfsNaam", "TelNr" }, new[] { "ID", "Naam" });
                 ReadsAsTheSqlNames(Columns(typeof(BRANODEX.ModelRegistratie.Entities), "tblPersoneelEigen"), new[] { "PersoonID", "Man/vrouw" }, new[] { "ID", "Man_vrouw" });
+                ReadsAsTheSqlNames(Columns(typeof(BRANODEX.ModelRegistratie.Entities), "Leveranciers"), new[] { "RelatieID", "Vervallen" }, new[] { "ID", "tblNAW_ID" });
+                ReadsAsTheSqlNames(Columns(typeof(BRANODEX.ModelRegistratie.Entities), "tblPostUitgaand"), new[] { "E-mail" }, new[] { "E_mail" });
             }
         }
 
