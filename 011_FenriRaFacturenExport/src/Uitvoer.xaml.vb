@@ -357,6 +357,15 @@ Partial Public Class InvoiceExportWindow
         PMmisc.PM_ShowHelp("https://help.example/handleidingen/export_facturen.pdf")
     End Sub
 
+    ' F1 (ApplicationCommands.Help of the view) opens the manual.
+    Private Sub OpenHelpFile(sender As Object, e As Input.ExecutedRoutedEventArgs)
+        frmHelp()
+    End Sub
+
+    Private Sub CommandBinding_CanExecute(sender As Object, e As Input.CanExecuteRoutedEventArgs)
+        e.CanExecute = True
+    End Sub
+
     ' Close huidig formulier:
     Private Sub frmClose()
         Me.Close()

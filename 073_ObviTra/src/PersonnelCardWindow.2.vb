@@ -320,6 +320,12 @@ Partial Public Class PersonnelCardWindow
 
     End Sub
 
+    Private Sub cmdNaamBijwerken_Click(sender As Object, e As RoutedEventArgs)
+
+        Call NaamveldBijwerken()
+
+    End Sub
+
     Private Sub cmdNaamBijwerken_LostKeyboardFocus(sender As Object, e As KeyboardFocusChangedEventArgs)
 
         cmbVoorvoegsels.Focus()

@@ -651,6 +651,10 @@ Verdergaan:
         End If
     End Sub
 
+    Private Sub cmdExcelStream_Click(ByVal sender As System.Object, ByVal e As System.Windows.RoutedEventArgs)
+        If lvwUren.Items.Count <> 0 Then PMDTfiller.Create__Excel_Stream(PMdturen.DefaultView.ToTable, txtInfoTekst.Text)
+    End Sub
+
     Private Sub cmdRapport3Artikelen_Click(ByVal sender As System.Object, ByVal e As System.Windows.RoutedEventArgs)
         ' MaakRapportQuery must run first, because it fills dtReportQuery and
         ' priv_sSelectieInfoFilter.

@@ -50,6 +50,23 @@ Namespace FacturenExport
             Assert.Contains(tekst.Split(CChar(vbLf)), Function(regel) regel Like "*15-03-2024*JANSEN*D100*Kantoor*Piet*2024001*")
         End Sub
 
+        ''' <summary>F1 (the window's Help command) opens the export manual through the suite's help (PM_ShowHelp); the window is made
+        ''' as the program makes it. No browser can be had here, so the opening stops in Process.Start, which the test checks.</summary>
+        <Fact>
+        Public Sub F1OpentDeHandleidingVanDeExport()
+            Assert.Null(Startvensters.StartvenstersTests.Maak("BRANODEX-FlameFacturenExport", "FenriRaFacturenExport.Application", "FenriRaFacturenExport.InvoiceExportWindow", New String() {},
+                Sub(w)
+                    Dim fout As Exception = Assert.Throws(Of Reflection.TargetInvocationException)(
+                        Function() w.GetType().GetMethod("OpenHelpFile", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(w, {Nothing, Nothing})).InnerException
+                    Assert.IsType(Of ComponentModel.Win32Exception)(fout)
+                    Assert.Matches("Process\.Start[\s\S]*Miscelaneous\.PM_ShowHelp[\s\S]*InvoiceExportWindow\.frmHelp[\s\S]*InvoiceExportWindow\.OpenHelpFile", fout.StackTrace)
+                End Sub,
+                "CREATE TABLE tblFinPakket (ID INTEGER PRIMARY KEY AUTOINCREMENT, Finpakket TEXT, Exportmod INTEGER, Omschrijving TEXT)",
+                "CREATE TABLE tblGrbOmzet (Omzet_id INTEGER, [Default] INTEGER); INSERT INTO tblGrbOmzet VALUES (8000, 1)",
+                "CREATE TABLE tblGrbBTWs (BTW_id INTEGER, [Default] INTEGER); INSERT INTO tblGrbBTWs VALUES (1500, 1)",
+                "CREATE TABLE tblEntiteiten (ID INTEGER, Entiteit TEXT, chkIsDefault INTEGER); INSERT INTO tblEntiteiten VALUES (1, 'Kantoor', 1)"))
+        End Sub
+
     End Class
 
 End Namespace

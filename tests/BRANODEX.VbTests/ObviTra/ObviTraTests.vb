@@ -320,6 +320,31 @@ Namespace ObviTraTests
             Assert.Equal({"4|2023|40|5|36|4.5|4|0.5|nieuw", "4|2024|30|3.75|36|4.5|8|1|", "5|2024|0|0|0|0|0|0|"}, Waarden(d, "SELECT PersoonID || '|' || Jaar || '|' || AantalUrenVakV || '|' || AantalDagenVakV || '|' || AantalUrenADV || '|' || AantalDagenADV || '|' || AantalUrenStudieV || '|' || AantalDagenStudieV || '|' || IFNULL(Opmerkingen, '') FROM tblPersoneelEigenVerlofRegelingen ORDER BY PersoonID, Jaar"))
         End Sub
 
+        ''' <summary>The personnel card as the program opens it: "Naam bijwerken" builds the name from its parts, with the
+        ''' birth name of a married person; without surname or birth name the name stays as it was.</summary>
+        <Fact>
+        Public Sub NaamBijwerkenBouwtDeNaamUitDeNaamvelden()
+            Dim app As Type = Assembly.Load("ObviTra").GetType("ObviTra.App", True)
+            app.GetProperty("sStartTAB").SetValue(Nothing, "")
+            Assert.Null(Startvensters.StartvenstersTests.Maak("ObviTra", "ObviTra.App", "ObviTra.PersonnelCardWindow", New String() {},
+                Sub(w)
+                    Dim uitkomst As New List(Of String)
+                    w.FindName("cmbBurgelijkeStaat").Items.Add("Gehuwd") : w.FindName("cmbBurgelijkeStaat").SelectedIndex = 0
+                    For Each velden As String In {"Jan|VAN DER|Berg||", "Jan|VAN DER|Berg|Vries|de", "Piet||||"}
+                        Dim deel() As String = velden.Split("|"c)
+                        w.FindName("txtRoepnaam").Text = deel(0) : w.FindName("txtTussenvoegsels").Text = deel(1) : w.FindName("txtAchternaam").Text = deel(2)
+                        w.FindName("txtGeboorteNaam").Text = deel(3) : w.FindName("txtTussenvoegselsGeboortenaam").Text = deel(4)
+                        Roep(w, "cmdNaamBijwerken_Click", Nothing, Nothing)
+                        uitkomst.Add(w.FindName("txtNaamPersoneel").Text & "|" & w.FindName("frmHeader").SubTitle)
+                    Next
+                    Assert.Equal({"Jan van der Berg|Jan van der Berg", "Jan van der Berg-de Vries|Jan van der Berg-de Vries", "Jan van der Berg-de Vries|Jan van der Berg-de Vries"}, uitkomst)
+                End Sub,
+                "CREATE TABLE Systeem (ID INTEGER, VakantieCode TEXT, ATVCode TEXT, BijzonderCode TEXT, StudieCode TEXT, ZiekteCode TEXT, FeestCode TEXT); INSERT INTO Systeem (ID) VALUES (1)",
+                "CREATE TABLE tblPersoneelEigen (PersoonID INTEGER, PersoneelsId TEXT, NaamPersoneel TEXT, Inlognaam TEXT, DatumUitDienst TEXT, DatumOverlijden TEXT, VerlofVerantw INTEGER)",
+                "INSERT INTO tblPersoneelEigen (PersoonID, PersoneelsId, NaamPersoneel, Inlognaam) VALUES (0, 'JDV', 'J. de Vries', 'jdv')",
+                "CREATE TABLE tblPersoneelEigenVerlofAanvragen (ID INTEGER, PersoonID INTEGER, Afgehandeld INTEGER)"))
+        End Sub
+
         ''' <summary>
         ''' The leave request as the personnel card opens it (the program's application first): its twelve month calendars are
         ''' filled and two working days are requested by a person with 8 contract hours a day. WPF's part, which the stand-in

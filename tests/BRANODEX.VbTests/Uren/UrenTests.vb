@@ -287,6 +287,35 @@ Namespace Uren
             Assert.Contains("WHERE (tblArtikelen.ID=3) AND (tblPrijsperiodes.StartDatum<='", v.Db.Statement)
         End Sub
 
+        ''' <summary>The day registration as the program opens it: its Excel button exports the list as shown, headed by the
+        ''' window's info text; an empty list exports nothing. The file goes to the user's TEMP.</summary>
+        <Fact>
+        Public Sub DagregistratieExporteertDeLijstZoalsGetoondNaarExcel()
+            Dim temp As String = Environment.GetEnvironmentVariable("TEMP")
+            Dim map As String = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), "excel" & Guid.NewGuid.ToString("N"))).FullName
+            Dim bestand As String = map & "\Export_" & Date.Now.ToShortDateString.Replace("/", "-").Replace("\", "-") & ".xls"
+            Environment.SetEnvironmentVariable("TEMP", map)
+            Try
+                Assert.Null(Startvensters.StartvenstersTests.Maak("FenriRaUren", "FenriRaUren.App", "FenriRaUren.TimeRegistrationWindow", New String() {},
+                    Sub(w)
+                        Dim uren As DataTable = Venster.Tabel("Klant:s Aantal:m", {"Aalders", 1.5D}, {"Zwart", 2D})
+                        uren.DefaultView.Sort = "Klant DESC"
+                        w.GetType().GetField("PMdturen", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).SetValue(w, uren)
+                        w.FindName("txtInfoTekst").Text = "Dagregistraties 3-6-2024"
+                        w.GetType().GetMethod("cmdExcelStream_Click", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(w, {Nothing, Nothing})
+                        Assert.False(File.Exists(bestand))
+                        For Each rij As DataRowView In uren.DefaultView
+                            w.FindName("lvwUren").Items.Add(rij)
+                        Next
+                        w.GetType().GetMethod("cmdExcelStream_Click", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(w, {Nothing, Nothing})
+                    End Sub, "CREATE TABLE Systeem (ID INTEGER); INSERT INTO Systeem (ID) VALUES (1)"))
+                Dim tekst As String = File.ReadAllText(bestand)
+                Assert.Matches("Dagregistraties 3-6-2024.*Zwart.*2.*Aalders.*1,5", tekst.Replace(vbCr, "").Replace(vbLf, " "))
+            Finally
+                Environment.SetEnvironmentVariable("TEMP", temp)
+            End Try
+        End Sub
+
         <Fact>
         Public Sub ScriptGeeftFunctieperiodesZonderAfdelingDeAfdelingAlgemeen()
             Dim v As New Venster("FenriRaUren.clsOnderhoud",
