@@ -60,11 +60,7 @@ Namespace FacturenExport
                         Function() w.GetType().GetMethod("OpenHelpFile", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(w, {Nothing, Nothing})).InnerException
                     Assert.IsType(Of ComponentModel.Win32Exception)(fout)
                     Assert.Matches("Process\.Start[\s\S]*Miscelaneous\.PM_ShowHelp[\s\S]*InvoiceExportWindow\.frmHelp[\s\S]*InvoiceExportWindow\.OpenHelpFile", fout.StackTrace)
-                End Sub,
-                "CREATE TABLE tblFinPakket (ID INTEGER PRIMARY KEY AUTOINCREMENT, Finpakket TEXT, Exportmod INTEGER, Omschrijving TEXT)",
-                "CREATE TABLE tblGrbOmzet (Omzet_id INTEGER, [Default] INTEGER); INSERT INTO tblGrbOmzet VALUES (8000, 1)",
-                "CREATE TABLE tblGrbBTWs (BTW_id INTEGER, [Default] INTEGER); INSERT INTO tblGrbBTWs VALUES (1500, 1)",
-                "CREATE TABLE tblEntiteiten (ID INTEGER, Entiteit TEXT, chkIsDefault INTEGER); INSERT INTO tblEntiteiten VALUES (1, 'Kantoor', 1)"))
+                End Sub, Startvensters.StartvenstersTests.FacturenExportTabellen))
         End Sub
 
     End Class

@@ -338,11 +338,7 @@ Namespace ObviTraTests
                         uitkomst.Add(w.FindName("txtNaamPersoneel").Text & "|" & w.FindName("frmHeader").SubTitle)
                     Next
                     Assert.Equal({"Jan van der Berg|Jan van der Berg", "Jan van der Berg-de Vries|Jan van der Berg-de Vries", "Jan van der Berg-de Vries|Jan van der Berg-de Vries"}, uitkomst)
-                End Sub,
-                "CREATE TABLE Systeem (ID INTEGER, VakantieCode TEXT, ATVCode TEXT, BijzonderCode TEXT, StudieCode TEXT, ZiekteCode TEXT, FeestCode TEXT); INSERT INTO Systeem (ID) VALUES (1)",
-                "CREATE TABLE tblPersoneelEigen (PersoonID INTEGER, PersoneelsId TEXT, NaamPersoneel TEXT, Inlognaam TEXT, DatumUitDienst TEXT, DatumOverlijden TEXT, VerlofVerantw INTEGER)",
-                "INSERT INTO tblPersoneelEigen (PersoonID, PersoneelsId, NaamPersoneel, Inlognaam) VALUES (0, 'JDV', 'J. de Vries', 'jdv')",
-                "CREATE TABLE tblPersoneelEigenVerlofAanvragen (ID INTEGER, PersoonID INTEGER, Afgehandeld INTEGER)"))
+                End Sub, Startvensters.StartvenstersTests.ObviTraTabellen))
         End Sub
 
         ''' <summary>

@@ -18,15 +18,26 @@ Namespace Startvensters
     ''' </summary>
     Public Class StartvenstersTests
 
-        Private Const Systeem As String = "CREATE TABLE Systeem (ID INTEGER); INSERT INTO Systeem (ID) VALUES (1)"
+        Friend Const Systeem As String = "CREATE TABLE Systeem (ID INTEGER); INSERT INTO Systeem (ID) VALUES (1)"
+
+        ''' <summary>The tables that the invoice export's window reads while it is made.</summary>
+        Friend Shared ReadOnly FacturenExportTabellen As String() = {
+            "CREATE TABLE tblFinPakket (ID INTEGER PRIMARY KEY AUTOINCREMENT, Finpakket TEXT, Exportmod INTEGER, Omschrijving TEXT)",
+            "CREATE TABLE tblGrbOmzet (Omzet_id INTEGER, [Default] INTEGER); INSERT INTO tblGrbOmzet VALUES (8000, 1)",
+            "CREATE TABLE tblGrbBTWs (BTW_id INTEGER, [Default] INTEGER); INSERT INTO tblGrbBTWs VALUES (1500, 1)",
+            "CREATE TABLE tblEntiteiten (ID INTEGER, Entiteit TEXT, chkIsDefault INTEGER); INSERT INTO tblEntiteiten VALUES (1, 'Kantoor', 1)"}
+
+        ''' <summary>The tables that the HRM windows read while they are made.</summary>
+        Friend Shared ReadOnly ObviTraTabellen As String() = {
+            "CREATE TABLE Systeem (ID INTEGER, VakantieCode TEXT, ATVCode TEXT, BijzonderCode TEXT, StudieCode TEXT, ZiekteCode TEXT, FeestCode TEXT); INSERT INTO Systeem (ID) VALUES (1)",
+            "CREATE TABLE tblPersoneelEigen (PersoonID INTEGER, PersoneelsId TEXT, NaamPersoneel TEXT, Inlognaam TEXT, DatumUitDienst TEXT, DatumOverlijden TEXT, VerlofVerantw INTEGER)",
+            "INSERT INTO tblPersoneelEigen (PersoonID, PersoneelsId, NaamPersoneel, Inlognaam) VALUES (0, 'JDV', 'J. de Vries', 'jdv')",
+            "CREATE TABLE tblPersoneelEigenVerlofAanvragen (ID INTEGER, PersoonID INTEGER, Afgehandeld INTEGER)"}
 
         <Fact>
         Public Sub FacturenExport()
             Assert.Null(Maak("BRANODEX-FlameFacturenExport", "FenriRaFacturenExport.Application", "FenriRaFacturenExport.InvoiceExportWindow",
-                             "CREATE TABLE tblFinPakket (ID INTEGER PRIMARY KEY AUTOINCREMENT, Finpakket TEXT, Exportmod INTEGER, Omschrijving TEXT)",
-                             "CREATE TABLE tblGrbOmzet (Omzet_id INTEGER, [Default] INTEGER); INSERT INTO tblGrbOmzet VALUES (8000, 1)",
-                             "CREATE TABLE tblGrbBTWs (BTW_id INTEGER, [Default] INTEGER); INSERT INTO tblGrbBTWs VALUES (1500, 1)",
-                             "CREATE TABLE tblEntiteiten (ID INTEGER, Entiteit TEXT, chkIsDefault INTEGER); INSERT INTO tblEntiteiten VALUES (1, 'Kantoor', 1)"))
+                             FacturenExportTabellen))
         End Sub
 
         ''' <summary>frmKrediet2009 … frmKrediet2017: one window per year.</summary>
@@ -71,10 +82,7 @@ Namespace Startvensters
             For Each naam In {"frmPersoneelsKaart", "frmVerlof", "frmPersoneelsLijst", "frmToDo", "frmGebruikers"}
                 app.GetProperty("sStartTAB").SetValue(Nothing, If(naam = "frmVerlof", "3", ""))
                 Assert.Null(Maak("ObviTra", "ObviTra.App", CType(app.GetMethod("StartVenster").Invoke(Nothing, {naam}), Type).FullName,
-                                 "CREATE TABLE Systeem (ID INTEGER, VakantieCode TEXT, ATVCode TEXT, BijzonderCode TEXT, StudieCode TEXT, ZiekteCode TEXT, FeestCode TEXT); INSERT INTO Systeem (ID) VALUES (1)",
-                                 "CREATE TABLE tblPersoneelEigen (PersoonID INTEGER, PersoneelsId TEXT, NaamPersoneel TEXT, Inlognaam TEXT, DatumUitDienst TEXT, DatumOverlijden TEXT, VerlofVerantw INTEGER)",
-                                 "INSERT INTO tblPersoneelEigen (PersoonID, PersoneelsId, NaamPersoneel, Inlognaam) VALUES (0, 'JDV', 'J. de Vries', 'jdv')",
-                                 "CREATE TABLE tblPersoneelEigenVerlofAanvragen (ID INTEGER, PersoonID INTEGER, Afgehandeld INTEGER)"))
+                                 ObviTraTabellen))
             Next
         End Sub
 

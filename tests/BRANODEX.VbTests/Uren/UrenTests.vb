@@ -302,13 +302,14 @@ Namespace Uren
                         uren.DefaultView.Sort = "Klant DESC"
                         w.GetType().GetField("PMdturen", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).SetValue(w, uren)
                         w.FindName("txtInfoTekst").Text = "Dagregistraties 3-6-2024"
-                        w.GetType().GetMethod("cmdExcelStream_Click", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(w, {Nothing, Nothing})
+                        Dim klik As Reflection.MethodInfo = w.GetType().GetMethod("cmdExcelStream_Click", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+                        klik.Invoke(w, {Nothing, Nothing})
                         Assert.False(File.Exists(bestand))
                         For Each rij As DataRowView In uren.DefaultView
                             w.FindName("lvwUren").Items.Add(rij)
                         Next
-                        w.GetType().GetMethod("cmdExcelStream_Click", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(w, {Nothing, Nothing})
-                    End Sub, "CREATE TABLE Systeem (ID INTEGER); INSERT INTO Systeem (ID) VALUES (1)"))
+                        klik.Invoke(w, {Nothing, Nothing})
+                    End Sub, Startvensters.StartvenstersTests.Systeem))
                 Dim tekst As String = File.ReadAllText(bestand)
                 Assert.Matches("Dagregistraties 3-6-2024.*Zwart.*2.*Aalders.*1,5", tekst.Replace(vbCr, "").Replace(vbLf, " "))
             Finally
