@@ -328,23 +328,21 @@ namespace BB_Library
 
                         case (VerslagCyclus.per4weken):
 
-                            // With 13 periods per year, these thresholds are in weeks but the
-                            // values returned are period numbers 1 to 13, so for eindPeriode 12
-                            // the result is 1, 2, 3. Thresholds above 13 are only reached with an
-                            // eindPeriode given in weeks.
-                            if (eindPeriode >= 4) { Array.Resize(ref gewenstePerioden, 1); gewenstePerioden[0] = 1; }
-                            if (eindPeriode >= 8) { Array.Resize(ref gewenstePerioden, 2); gewenstePerioden[1] = 2; }
-                            if (eindPeriode >= 12) { Array.Resize(ref gewenstePerioden, 3); gewenstePerioden[2] = 3; }
-                            if (eindPeriode >= 16) { Array.Resize(ref gewenstePerioden, 4); gewenstePerioden[3] = 4; }
-                            if (eindPeriode >= 20) { Array.Resize(ref gewenstePerioden, 5); gewenstePerioden[4] = 5; }
-                            if (eindPeriode >= 24) { Array.Resize(ref gewenstePerioden, 6); gewenstePerioden[5] = 6; }
-                            if (eindPeriode >= 28) { Array.Resize(ref gewenstePerioden, 7); gewenstePerioden[6] = 7; }
-                            if (eindPeriode >= 32) { Array.Resize(ref gewenstePerioden, 8); gewenstePerioden[7] = 8; }
-                            if (eindPeriode >= 36) { Array.Resize(ref gewenstePerioden, 9); gewenstePerioden[8] = 9; }
-                            if (eindPeriode >= 40) { Array.Resize(ref gewenstePerioden, 10); gewenstePerioden[9] = 10; }
-                            if (eindPeriode >= 44) { Array.Resize(ref gewenstePerioden, 11); gewenstePerioden[10] = 11; }
-                            if (eindPeriode >= 48) { Array.Resize(ref gewenstePerioden, 12); gewenstePerioden[11] = 12; }
-                            if (eindPeriode >= 53) { Array.Resize(ref gewenstePerioden, 13); gewenstePerioden[12] = 13; }
+                            // With 13 periods per year, every period is a four-week period, so
+                            // each period number 1 to 13 up to eindPeriode is listed.
+                            if (eindPeriode >= 1) { Array.Resize(ref gewenstePerioden, 1); gewenstePerioden[0] = 1; }
+                            if (eindPeriode >= 2) { Array.Resize(ref gewenstePerioden, 2); gewenstePerioden[1] = 2; }
+                            if (eindPeriode >= 3) { Array.Resize(ref gewenstePerioden, 3); gewenstePerioden[2] = 3; }
+                            if (eindPeriode >= 4) { Array.Resize(ref gewenstePerioden, 4); gewenstePerioden[3] = 4; }
+                            if (eindPeriode >= 5) { Array.Resize(ref gewenstePerioden, 5); gewenstePerioden[4] = 5; }
+                            if (eindPeriode >= 6) { Array.Resize(ref gewenstePerioden, 6); gewenstePerioden[5] = 6; }
+                            if (eindPeriode >= 7) { Array.Resize(ref gewenstePerioden, 7); gewenstePerioden[6] = 7; }
+                            if (eindPeriode >= 8) { Array.Resize(ref gewenstePerioden, 8); gewenstePerioden[7] = 8; }
+                            if (eindPeriode >= 9) { Array.Resize(ref gewenstePerioden, 9); gewenstePerioden[8] = 9; }
+                            if (eindPeriode >= 10) { Array.Resize(ref gewenstePerioden, 10); gewenstePerioden[9] = 10; }
+                            if (eindPeriode >= 11) { Array.Resize(ref gewenstePerioden, 11); gewenstePerioden[10] = 11; }
+                            if (eindPeriode >= 12) { Array.Resize(ref gewenstePerioden, 12); gewenstePerioden[11] = 12; }
+                            if (eindPeriode >= 13) { Array.Resize(ref gewenstePerioden, 13); gewenstePerioden[12] = 13; }
 
                             break;
 

@@ -13,7 +13,7 @@ namespace BRANODEX.Tests.BBLibrary
         {
             Assert.Equal(new[] { 3, 6 }, Rapportagefuncties.getGewenstePeriodenInBoekjaar(VerslagCyclus.kwartaal, 1, 7, 12));
             Assert.Equal(new[] { 13, 26, 39, 53 }, Rapportagefuncties.getGewenstePeriodenInBoekjaar(VerslagCyclus.kwartaal, 1, 53, 53));
-            Assert.Equal(new[] { 1, 2, 3 }, Rapportagefuncties.getGewenstePeriodenInBoekjaar(VerslagCyclus.per4weken, 1, 12, 13));
+            Assert.Equal(new[] { 1, 2, 3, 4, 5, 6, 7, 8, 9, 10, 11, 12 }, Rapportagefuncties.getGewenstePeriodenInBoekjaar(VerslagCyclus.per4weken, 1, 12, 13));
             Assert.Empty(Rapportagefuncties.getGewenstePeriodenInBoekjaar(VerslagCyclus.jaar, 1, 11, 12));
             Assert.True(Rapportagefuncties.checkIfFirstPeriodNeedsToBeSkipped(5, VerslagCyclus.kwartaal, 12));
             Assert.False(Rapportagefuncties.checkIfFirstPeriodNeedsToBeSkipped(6, VerslagCyclus.kwartaal, 12));
