@@ -42,6 +42,7 @@ namespace BRANODEX
 
         public BBLib()
         {
+            this.BbUsageRecord = new Bb();
             Initialize(null);
         }
 
@@ -72,7 +73,7 @@ namespace BRANODEX
 
         public bool ImportData(DataSource dataSource, Hashtable parameters)
         {
-            return ImportData(dataSource, parameters, null, null, null, null, "0", false, null);
+            return ImportData(dataSource, parameters, new Action<int, int>((current, total) => { }), null, null, null, "0", false, null);
         }
 
         public bool ImportData(DataSource dataSource, Hashtable parameters, Delegate func)
@@ -109,8 +110,8 @@ namespace BRANODEX
             var paramMutatieSql = "SELECT tblNAW.Zoekcode, klanten.* FROM tblNAW, klanten WHERE tblNAW.RelatieID = klanten.RelatieID AND klanten.RelatieID = " + companyId;
             if (!this.Database.ColumnExists("klanten", "FDFID"))
             {
-                fdfSql = "SELECT bb_fdf.* FROM bb_fdf, bb_company WHERE CompanyID = " + companyId + " AND klanten.FDFID = bb_fdf.FDFID";
-                paramMutatieSql = "SELECT * FROM bb_company WHERE CompanyID = " + companyId;
+                fdfSql = "SELECT bb_fdf.* FROM bb_fdf, bb_company WHERE CompanyID = " + companyId + " AND bb_company.FDFID = bb_fdf.FDFID";
+                paramMutatieSql = "SELECT tblNAW.Zoekcode, bb_company.* FROM tblNAW, bb_company WHERE tblNAW.RelatieID = bb_company.CompanyID AND bb_company.CompanyID = " + companyId;
             }
             Hashtable fdfSettings = new Hashtable();
             var klantenFdfSettings = new Hashtable();
@@ -263,7 +264,7 @@ namespace BRANODEX
                     if (exportBuffer.Columns.Contains("JournalCode") &&
                                         exportBuffer.Columns.Contains("Description"))
                     {
-                        writePortion = true;
+                        writePortion = this.MustDeleteBoekingen();
                         if (!exportBuffer.Columns.Contains("RgsCode")) exportBuffer.Columns.Add("RgsCode", typeof(string));
                         break;
                     }
@@ -489,12 +490,13 @@ namespace BRANODEX
                 companyId = parameters["CompanyID"].ToString();
             }
             else
-                companyId = parameters["CompanyID"].ToString();
+                companyId = parameters == null ? null : parameters["CompanyID"].ToString();
 
             var zoekCode = "";
             var exportTable = new DataTable("ExportTabel");
             var tSql = new StringBuilder();
-            zoekCode = this.Database.GetValue("zoekcode", "tblNAW", "RelatieID = " + companyId, "Algemeen").ToString();
+            if (companyId != null)
+                zoekCode = this.Database.GetValue("zoekcode", "tblNAW", "RelatieID = " + companyId, "Algemeen").ToString();
             var languageID = this.Database.GetValue("LanguageID", "bb_settings", (object)"NL").ToString();
             switch (dataSource)
             {
@@ -930,7 +932,7 @@ namespace BRANODEX
             var accountscheme = new DataTable();
             var bridgescheme = new DataTable();
             var dtLanguages = new DataTable();
-            var cc = this.GetCurrency(iCompany.ToString(), iWaarden.YVALUE, iWaarden.PVALUE);
+            var cc = this.GetCurrency(iCompany, year, period);
             Hashtable htBatchStatement = new Hashtable();
             Hashtable htSettings = new Hashtable();
             Hashtable htFDF = new Hashtable();
@@ -1233,14 +1235,14 @@ namespace BRANODEX
                     }
                     if (xmlAuditTransactionRecord["creditAmount"] == null ||
                         xmlAuditTransactionRecord["creditAmount"] == DBNull.Value ||
-                        Convert.ToDouble(xmlAuditTransactionRecord["creditAmount"].ToString().Replace(".", ",")) == 0)
+                        Convert.ToDouble(xmlAuditTransactionRecord["creditAmount"].ToString().Replace(".", System.Globalization.CultureInfo.CurrentCulture.NumberFormat.NumberDecimalSeparator)) == 0)
                         batchStatement.fields.Add("Amount",
                                                   this.misc.Null2Double(
-                                                  xmlAuditTransactionRecord["debitAmount"].ToString().Replace(".", ","), 0));
+                                                  xmlAuditTransactionRecord["debitAmount"].ToString().Replace(".", System.Globalization.CultureInfo.CurrentCulture.NumberFormat.NumberDecimalSeparator), 0));
                     else
                         batchStatement.fields.Add("Amount",
                                                   this.misc.Null2Double(
-                                                          xmlAuditTransactionRecord["creditAmount"].ToString().Replace(".", ","), 0) *
+                                                          xmlAuditTransactionRecord["creditAmount"].ToString().Replace(".", System.Globalization.CultureInfo.CurrentCulture.NumberFormat.NumberDecimalSeparator), 0) *
                                                   -1);
                     if (xmlAuditTransactionRecord.Table.Columns.Contains("custSupID"))
                         batchStatement.fields.Add("PaymentRelationID", xmlAuditTransactionRecord["custSupID"]);
@@ -2019,11 +2021,12 @@ namespace BRANODEX
                         iWaarden.PRVALUE = "0";
                     var upPrioriteit = false;
 
+                    var statementKey = iWaarden.JCValue + "|" + iWaarden.PRVALUE + "|" + iWaarden.COVALUE;
                     if (iWaarden.AMValue != 0)
                     {
-                        if (htStatements.ContainsKey(iWaarden.JCValue))
+                        if (htStatements.ContainsKey(statementKey))
                         {
-                            updateAccountschemes = (DataBase.BatchStatement)(htStatements[iWaarden.JCValue]);
+                            updateAccountschemes = (DataBase.BatchStatement)(htStatements[statementKey]);
                             if (iWaarden.PRVALUE == updateAccountschemes.fields["Priority"].ToString() &&
                                 (iWaarden.COVALUE ==
                                  (string)(updateAccountschemes.fields["Code"])))
@@ -2050,7 +2053,7 @@ namespace BRANODEX
                             updateAccountschemes.fields.Add("Recat", iWaarden.RTVALUE);
                             updateAccountschemes.fields.Add("UserID", UserID);
                             updateAccountschemes.fields.Add("JournaalpostVolgnummer", 0);
-                            htStatements.Add(iWaarden.JCValue, updateAccountschemes);
+                            htStatements.Add(statementKey, updateAccountschemes);
                         }
                     }
                 }
