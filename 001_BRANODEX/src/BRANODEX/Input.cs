@@ -267,8 +267,8 @@ namespace BRANODEX
               dr["journal_Id"] = OJournalId;
               transactionsHeader.Rows.Add(dr);
               DataRow dr2 = transactions.NewRow();
-              // This sets the header row's nr to 1 after the header row has already been added.
-              dr["nr"] = 1;
+              // The line gets nr 1 within its transaction.
+              dr2["nr"] = 1;
               dr2["effectiveDate"] = startDate;
               dr2["description"] = "openings balans";
               dr2["amnt"] = row["amnt"];
@@ -375,9 +375,9 @@ namespace BRANODEX
           DataRow[] drsPosten = posten.Select("transaction_Id = '" + misc.Null2String(dr["transaction_Id"], "").Trim() + "'");
 
           // Rows without date - because no transaction_id/journal_id in M2K transaction record
-          if (misc.Null2String(dr["effectiveDate"], "") == "")
+          if (misc.Null2String(dr["effectiveDate"], "") == "" && drsPosten.Length > 0)
           {
-            // Throws when a line has no effective date and no matching transaction header.
+            // A line without an effective date and without a matching transaction header keeps an empty date.
             dr["effectiveDate"] = misc.Null2String(drsPosten[0]["transactionDate"], "");
           }
 
@@ -388,9 +388,8 @@ namespace BRANODEX
           }
           DataRow[] drs = ledgerAccount.Select("accountID = '" + misc.Null2String(dr["accountID"], "").Trim() + "'");
           balans = 0;
-          // Select never returns null, so an account id without a ledger account makes drs[0]
-          // throw.
-          if (drs != null)
+          // A line whose account id has no ledger account adds to no totals.
+          if (drs.Length > 0)
           {
             // Any type other than C adds to the debit total.
             if (misc.Null2String(dr["amntTp"], "") == "C")
@@ -729,12 +728,12 @@ namespace BRANODEX
       }
       currentRow++;
 
-      // Moves to the next sheet once the current one is exhausted; since the test is currentSheet
-      // >= Sheets.Count, the workbook's last sheet is never read.
+      // Moves to the next sheet once the current one is exhausted; stops after the last requested
+      // sheet or the workbook's last sheet.
       if (currentRow > ExcelRange.Rows.Count)
       {
         currentSheet++;
-        if (currentSheet > totalSheets || currentSheet >= ExcelWorkbook.Sheets.Count)
+        if (currentSheet > totalSheets || currentSheet > ExcelWorkbook.Sheets.Count)
         {
           eof = true;
           return null;
