@@ -663,7 +663,7 @@ namespace BRANODEX {
                 budgetRow.CumGerealiseerd = (cumCijfersRow != null ? cumCijfersRow.Bedrag ?? 0 : 0);
                 budgetRow.CumGerealiseerdMin1 = (cumCijfersPrevJaar != null ? cumCijfersPrevJaar.Bedrag ?? 0 : 0);
                 budgetRow.Gerealiseerd = (cumCijfersRow != null ? cumCijfersRow.Bedrag ?? 0 : 0) - (cumCijfersVorigePeriode != null ? cumCijfersVorigePeriode.Bedrag ?? 0 : 0);
-                budgetRow.GerealiseerdMin1 = (cumCijfersVorigePeriode != null ? cumCijfersVorigePeriode.Bedrag ?? 0 : 0) - (cumCijfersPrevJaar != null ? cumCijfersPrevJaar.Bedrag ?? 0 : 0);
+                budgetRow.GerealiseerdMin1 = (cumCijfersPrevJaar != null ? cumCijfersPrevJaar.Bedrag ?? 0 : 0) - (Cijfers.Where(f => f.Jaar == iJaar - 1 && f.Periode == iPeriode - 1 && f.RBE == "R" && f.SubCode == budgetRow.SubCode).Select(f => f.Bedrag).FirstOrDefault() ?? 0);
 
                 // The differences are budget minus realised. The percentages are relative to the
                 // realised amount and stay null when the realised amount is 0.
@@ -701,7 +701,7 @@ namespace BRANODEX {
 
 			int currentJaar = iJaar;
 			int currentPeriode = iPeriode;
-			Array.Resize(ref gewenstePerioden,53);
+			Array.Resize(ref gewenstePerioden,AantalPerioden + 1);
 
 			// This walks back from the selected period for AantalPerioden + 1 steps. The newest
 			// period lands at index 0, and the last index is the baseline that is subtracted from
