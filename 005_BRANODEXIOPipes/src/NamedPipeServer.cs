@@ -54,48 +54,46 @@ public class NamedPipeServer(
     {
         // The instance limit equals the number of listeners, so creating more than that many
         // throws.
-        using var serverStream = new NamedPipeServerStream(
-            pipeName: PipeName,
-            direction: PipeDirection.InOut,
-            maxNumberOfServerInstances: NumberOfInstances,
-            transmissionMode: PipeTransmissionMode.Message,
-            options: PipeOptions.Asynchronous,
-            inBufferSize: 0,
-            outBufferSize: 0,
-            pipeSecurity: PipeSecurity);
-
-        try
+        // The loop replaces this listener after each connection until cancellation is
+        // requested; each stream is disposed before the next one is created.
+        while (cancellationToken.IsCancellationRequested == false)
         {
-            await serverStream.WaitForConnectionAsync(cancellationToken);
+            using var serverStream = new NamedPipeServerStream(
+                pipeName: PipeName,
+                direction: PipeDirection.InOut,
+                maxNumberOfServerInstances: NumberOfInstances,
+                transmissionMode: PipeTransmissionMode.Message,
+                options: PipeOptions.Asynchronous,
+                inBufferSize: 0,
+                outBufferSize: 0,
+                pipeSecurity: PipeSecurity);
 
-            if (serverStream.IsConnected)
+            try
             {
-                var message = await serverStream.ReadMessageAsync(cancellationToken);
+                await serverStream.WaitForConnectionAsync(cancellationToken);
 
-                var response = await MessageHandler.HandleAsync(message, cancellationToken);
-
-                if (string.IsNullOrEmpty(response) == false)
+                if (serverStream.IsConnected)
                 {
-                    await serverStream.WriteMessageAsync(response, cancellationToken);
-                }
+                    var message = await serverStream.ReadMessageAsync(cancellationToken);
 
-                // Disconnect frees the instance, so it can be re-created for the next client.
+                    var response = await MessageHandler.HandleAsync(message, cancellationToken);
+
+                    if (string.IsNullOrEmpty(response) == false)
+                    {
+                        await serverStream.WriteMessageAsync(response, cancellationToken);
+                    }
+
+                    // Disconnect ends the session; disposing the stream frees the instance.
+                    serverStream.Disconnect();
+                }
+            }
+            catch (IOException)
+            {
                 serverStream.Disconnect();
             }
-        }
-        catch (IOException)
-        {
-            serverStream.Disconnect();
-        }
-        catch (OperationCanceledException)
-        {
-        }
-
-        if (cancellationToken.IsCancellationRequested == false)
-        {
-            // Recursion replaces this listener after each connection until cancellation is
-            // requested.
-            await StartInstanceAsync(cancellationToken);
+            catch (OperationCanceledException)
+            {
+            }
         }
     }
 
