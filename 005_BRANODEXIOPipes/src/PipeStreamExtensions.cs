@@ -19,6 +19,7 @@ public static class PipeStreamExtensions
         }
 
         var responseBuilder = new StringBuilder();
+        var decoder = Encoding.UTF8.GetDecoder();
 
         do
         {
@@ -27,9 +28,11 @@ public static class PipeStreamExtensions
 
             if (numberOfBytesRead > 0)
             {
-                // Each chunk is decoded on its own, so a multi-byte UTF-8 character split across a
-                // chunk boundary decodes as replacement characters.
-                responseBuilder.Append(Encoding.UTF8.GetString(buffer, 0, numberOfBytesRead));
+                // A shared decoder carries a multi-byte UTF-8 character split across a chunk
+                // boundary over to the next chunk.
+                var chars = new char[Encoding.UTF8.GetMaxCharCount(numberOfBytesRead)];
+                var charCount = decoder.GetChars(buffer, 0, numberOfBytesRead, chars, 0, stream.IsMessageComplete);
+                responseBuilder.Append(chars, 0, charCount);
             }
         }
         while (stream.IsMessageComplete == false);
