@@ -722,7 +722,22 @@ namespace BRANODEX
                 "AND a.LanguageID = '{4}' AND bs.LanguageID = a.LanguageID " +
                 "GROUP BY a.JournalCode, a.Description, b.BridgeCode, bs.Description, bs.PLB", this._Company, this._Year, this._Period, this._sRBE, this._Language);
 
-            this.db.GetData(sql.ToString(), this.dtBalance);
+            try
+            {
+                this.db.GetData(sql.ToString(), this.dtBalance);
+            }
+            catch
+            {
+                // Selection no longer matches the table, so the next call must reload.
+                this._Company = -1;
+                throw;
+            }
+
+            if (this.db.DbError())
+            {
+                this._Company = -1;
+                throw new Accountancy.DataBaseException(this.db.GetErrorMessages());
+            }
         }
 
         // eenmalig vullen, tenzij sprake is van een wijziging binnen active driver
