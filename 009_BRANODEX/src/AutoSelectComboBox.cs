@@ -103,6 +103,7 @@ namespace BRANODEX
             }
 
             dataTable = combo.DataContext as DataTable;
+            fields.Clear();
 
             if (dataTable == null)
             {
@@ -163,6 +164,11 @@ namespace BRANODEX
             if (e.Key == Key.Tab || e.Key == Key.Return || e.Key == Key.Enter)
             {
                 base.OnKeyDown(e);
+                return;
+            }
+
+            if (dataTable == null)
+            {
                 return;
             }
 
@@ -352,7 +358,7 @@ namespace BRANODEX
                         }
                         // With fields Name and Code and pattern "ab", this gives "Name like '%ab%'
                         // or Code like '%ab%'".
-                        sFilter = sFilter + f + " like '%" + sSearchPattern + "%'";    
+                        sFilter = sFilter + "[" + f + "]" + " like '%" + sSearchPattern + "%'";    
                     }
                     if (InitialRowFilter.Length > 0)
                     {
@@ -425,7 +431,7 @@ namespace BRANODEX
                 {
                     sFilter += " or ";
                 }
-                sFilter = sFilter + f + " like '%" + sSearchPattern + "%'";  
+                sFilter = sFilter + "[" + f + "]" + " like '%" + sSearchPattern + "%'";  
             }
 
             // The typed search is ANDed onto the initial filter as one OR group across all text
