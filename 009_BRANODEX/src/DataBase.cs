@@ -900,8 +900,8 @@ namespace BRANODEX
                 // closed. The caller must close the reader before this object opens cn again.
                 return cmd.ExecuteReader(CommandBehavior.CloseConnection);
             }
-            catch (OdbcException e) { SetErrors(e); return null; }
-            catch (Exception e) { SetErrors(e); return null; }
+            catch (OdbcException e) { SetErrors(e); cn.Close(); return null; }
+            catch (Exception e) { SetErrors(e); cn.Close(); return null; }
         }
 
         /// <summary>
