@@ -12,11 +12,11 @@ namespace BRANODEX
       private Hashtable                      row = new Hashtable();
       private bool                           disposed;
       /// <summary>
-      /// These cursors are static, so every DataMatrix instance shares one row cursor and one
-      /// column cursor. Stepping through one table moves the cursor that every other table sees.
+      /// Each DataMatrix instance keeps its own row cursor and column cursor. Stepping through one
+      /// table does not move the cursor of any other table.
       /// </summary>
-      private static object                  currentRowKey;
-      private static object                  currentColKey;
+      private object                         currentRowKey;
+      private object                         currentColKey;
       public  object                         containingRowKey { get; private set; }
       public  object                         containingColKey { get; private set; }
 
