@@ -53,7 +53,7 @@ namespace BRANODEX
                 }
              public int GetJaarNumber(DataBase PMdbCloneConn1, DateTime dDate)
                 {
-                int iJaar = System.DateTime.Now.Year;
+                int iJaar = dDate.Year;
                 Int32 iReturn;
                 try
                    {
@@ -88,10 +88,9 @@ namespace BRANODEX
                          iReturn = Convert.ToInt32(PMdbCloneConn1.GetValue("Jaar", "DatumTabel13", "Van<='" + sDatum + "' AND TM>='" + sDatum + "'", 0));
                       }
                    }
-                // Any result other than the current calendar year triggers a month-first retry.
-                // Lookups for dates in other years therefore always repeat the query with month
-                // first and keep that second answer.
-                if (iReturn != iJaar) // dan is de syntax binnen de SQL querystrings verkeerd
+                // A result more than one year away from the date's own year, or no match, triggers
+                // a month-first retry, and that second answer is kept.
+                if (iReturn - iJaar > 1 | iJaar - iReturn > 1) // dan is de syntax binnen de SQL querystrings verkeerd
                    {
                    //Magelijk is het juiste nummer 
                    //Probeer de syntax om te wisselen
@@ -270,8 +269,8 @@ namespace BRANODEX
                   sValue = sValue.Replace(",", "");
                   }
                string sMinCheck = "";
-               // If the first character is not a digit, it is dropped. This removes a leading "€"
-               // but also a leading minus sign, so "-5" is parsed as 5.
+               // If the first character is not a digit or a minus sign, it is dropped. This removes
+               // a leading "€" and keeps a leading minus sign.
                sMinCheck = sValue.Substring(0, 1);
                try
                   {
@@ -279,7 +278,8 @@ namespace BRANODEX
                   }
                catch
                   {
-                  sValue = sValue.Substring(1);
+                  if (sMinCheck != "-")
+                     sValue = sValue.Substring(1);
                   }
                sValue = sValue.Replace("€", "");
                sValue = sValue.Trim();
@@ -462,8 +462,8 @@ namespace BRANODEX
 
             public bool UnRead
             {
-               get { return (bool)this["UnRead"]; }
-               set { this["UnRead"] = value; }
+               get { return !(bool)this["Read"]; }
+               set { this["Read"] = !value; }
             }
 
             public bool Sent
@@ -498,6 +498,8 @@ namespace BRANODEX
                this.Importance = MailPriority.Normal;
                this.Categories = String.Empty;
                this.FlagStatus = MailFlags.None;
+               this.UnRead = false;
+               this.Sent = false;
                this.EMail = null;
                this.ReceivedTime = DateTime.MinValue;
             }
