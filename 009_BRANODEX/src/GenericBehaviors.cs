@@ -1,4 +1,5 @@
 using Microsoft.Xaml.Behaviors;
+using System.Runtime.CompilerServices;
 using System.Windows;
 
 namespace BRANODEX
@@ -14,6 +15,10 @@ namespace BRANODEX
         public static readonly DependencyProperty BehaviorsProperty =
             DependencyProperty.RegisterAttached("Behaviors", typeof(GenericBehaviorCollection), typeof(GenericBehaviors),
                 new FrameworkPropertyMetadata(null, OnPropertyChanged));
+
+        // Copies attached in place of frozen collections, kept per element so they can be removed later.
+        private static readonly ConditionalWeakTable<DependencyObject, GenericBehaviorCollection> AttachedCopies =
+            new ConditionalWeakTable<DependencyObject, GenericBehaviorCollection>();
 
         /// <summary>
         /// Gets behavior.
@@ -50,10 +55,25 @@ namespace BRANODEX
             // and then reattaching them.
             if (newBehaviors == oldBehaviors) return;
 
+            // A frozen old collection was attached through its copy, so the copy is what gets removed.
+            if (oldBehaviors != null && oldBehaviors.IsFrozen)
+            {
+                GenericBehaviorCollection attachedCopy;
+                if (AttachedCopies.TryGetValue(element, out attachedCopy))
+                {
+                    oldBehaviors = attachedCopy;
+                    AttachedCopies.Remove(element);
+                }
+            }
+
             // A collection set from a style or resource may be frozen, which makes its behaviors
             // read-only. A clone gives this element its own modifiable copies to attach.
             if (newBehaviors != null && newBehaviors.IsFrozen)
+            {
                 newBehaviors = newBehaviors.Clone() as GenericBehaviorCollection;
+                AttachedCopies.Remove(element);
+                AttachedCopies.Add(element, newBehaviors);
+            }
 
             // The old set is removed before the new one is added, so a behavior found in both
             // collections ends up attached once.
