@@ -451,11 +451,11 @@ namespace BRANODEX
                 }
             }
 
-            // An empty Description yields null, so assigning the result clears the control's
-            // tooltip.
+            // An empty Description yields the default tooltip, or null when there is none, and
+            // the SetText methods then keep the control's tooltip.
             if (toolTipText.Length <= 0)
             {
-                return null;
+                return string.IsNullOrEmpty(defaultToolTipText) ? null : defaultToolTipText;
             }
             else
             {
@@ -467,7 +467,7 @@ namespace BRANODEX
         {
             // The window title is stored under the fixed key "Caption".
             wdw.Title = GetLanguageText("Caption", wdw.Title, wdw.ToolTip);
-            wdw.ToolTip = GetLanguageTip("Caption", wdw.ToolTip);
+            wdw.ToolTip = GetLanguageTip("Caption", wdw.ToolTip) ?? wdw.ToolTip;
         }
 
         public void SetText(Label label)
@@ -478,13 +478,13 @@ namespace BRANODEX
             }
             // Content that is not a string is stored by its ToString() text.
             label.Content = GetLanguageText(label.Name, label.Content.ToString(), label.ToolTip);
-            label.ToolTip = GetLanguageTip(label.Name, label.ToolTip);
+            label.ToolTip = GetLanguageTip(label.Name, label.ToolTip) ?? label.ToolTip;
         }
 
         public void SetText(TabItem tabItem)
         {
             tabItem.Header = GetLanguageText(tabItem.Name, tabItem.Header.ToString(), tabItem.ToolTip);
-            tabItem.ToolTip = GetLanguageTip(tabItem.Name, tabItem.ToolTip);
+            tabItem.ToolTip = GetLanguageTip(tabItem.Name, tabItem.ToolTip) ?? tabItem.ToolTip;
         }
 
         public void SetText(MenuItem menuItem)
@@ -492,7 +492,7 @@ namespace BRANODEX
             if (menuItem.Header != null)
             {
                 menuItem.Header = GetLanguageText(menuItem.Name, menuItem.Header.ToString(), menuItem.ToolTip);
-                menuItem.ToolTip = GetLanguageTip(menuItem.Name, menuItem.ToolTip);
+                menuItem.ToolTip = GetLanguageTip(menuItem.Name, menuItem.ToolTip) ?? menuItem.ToolTip;
             }
             else
             {
@@ -506,7 +506,7 @@ namespace BRANODEX
         public void SetText(TextBlock textBlock)
         {
             textBlock.Text = GetLanguageText(textBlock.Name, textBlock.Text, textBlock.ToolTip);
-            textBlock.ToolTip = GetLanguageTip(textBlock.Name, textBlock.ToolTip);
+            textBlock.ToolTip = GetLanguageTip(textBlock.Name, textBlock.ToolTip) ?? textBlock.ToolTip;
         }
 
         public void SetText(Button button)
@@ -521,7 +521,7 @@ namespace BRANODEX
             {
                 button.Content = GetLanguageText(button.Name, button.Content.ToString(), button.ToolTip);
             }
-            button.ToolTip = GetLanguageTip(button.Name, button.ToolTip);
+            button.ToolTip = GetLanguageTip(button.Name, button.ToolTip) ?? button.ToolTip;
         }
 
         public void SetText(SortableWPFGridView.SortableGridViewColumn wpfText)
@@ -537,7 +537,7 @@ namespace BRANODEX
         public void SetText(RadioButton radioButton)
         {
             radioButton.Content = GetLanguageText(radioButton.Name, radioButton.Content.ToString(), radioButton.ToolTip);
-            radioButton.ToolTip = GetLanguageTip(radioButton.Name, radioButton.ToolTip);
+            radioButton.ToolTip = GetLanguageTip(radioButton.Name, radioButton.ToolTip) ?? radioButton.ToolTip;
         }
 
         public void SetText(CheckBox checkBox)
@@ -552,7 +552,7 @@ namespace BRANODEX
                 // returned string.
                 checkBox.Content = GetLanguageText(checkBox.Name, "", checkBox.ToolTip);
             }
-            checkBox.ToolTip = GetLanguageTip(checkBox.Name, checkBox.ToolTip);
+            checkBox.ToolTip = GetLanguageTip(checkBox.Name, checkBox.ToolTip) ?? checkBox.ToolTip;
         }
 
         public void SetText(ContextMenu contextmenu)
