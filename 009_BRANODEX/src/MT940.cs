@@ -1,5 +1,6 @@
 using System;
 using System.Collections.Generic;
+using System.Globalization;
 using System.IO;
 
 namespace BRANODEX
@@ -104,7 +105,7 @@ namespace BRANODEX
                 get { return this._Records; }
 
                 // Entries is rebuilt only when the Records list itself is replaced. The parser
-                // adds to Records in place, so Entries stays null after parsing.
+                // reassigns Records once parsing is done, so Entries is built then.
                 set
                 {
                     this._Records = value;
@@ -188,6 +189,7 @@ namespace BRANODEX
                         }
                     }
 
+                    result.Records = result.Records;
                     return result;
                 }
 
@@ -259,9 +261,10 @@ namespace BRANODEX
                                 str = str.Substring(4);    // Removing ":61:"
                                 str = parseDateJJMMTT(currentEntry, str);
 
-                                // The four-digit MMDD entry date is assumed to always be present
-                                // and is skipped without being parsed or checked.
-                                str = str.Substring(4);    // Skip MMDD
+                                // The optional four-digit MMDD entry date is skipped without
+                                // being parsed when present.
+                                if (Char.IsDigit(str, 0))
+                                    str = str.Substring(4);    // Skip MMDD
                                 str = parseDebitCreditSign(currentEntry, str);
                                 str = parseAmount(currentEntry, str);
 
@@ -299,14 +302,13 @@ namespace BRANODEX
                 private String parseAmount(Entry currentEntry, String line)
                 {
                     // The amount runs up to the first 'N'. If there is no 'N', IndexOf returns -1
-                    // and Substring throws. Convert.ToDecimal uses the current culture, so a comma
-                    // decimal separator such as "123,45" only reads correctly under a culture that
-                    // uses commas.
+                    // and Substring throws. The comma decimal separator, such as in "123,45", is
+                    // read with the invariant culture.
                     int pos = line.IndexOf('N');
                     var amount = line.Substring(0, pos);
 
 
-                    currentEntry.Amount = Convert.ToDecimal(amount);
+                    currentEntry.Amount = Convert.ToDecimal(amount.Replace(',', '.'), CultureInfo.InvariantCulture);
 
                     return line.Substring(pos);
                 }
@@ -325,12 +327,12 @@ namespace BRANODEX
                     }
                     else if (str.StartsWith("RC"))
                     {
-                        currentEntry.DebitCredit = Entry.DebitCreditSign.CREDIT;
+                        currentEntry.DebitCredit = Entry.DebitCreditSign.STORNO_CREDIT;
                         str = str.Substring(2);
                     }
                     else if (str.StartsWith("RD"))
                     {
-                        currentEntry.DebitCredit = Entry.DebitCreditSign.DEBIT;
+                        currentEntry.DebitCredit = Entry.DebitCreditSign.STORNO_DEBIT;
                         str = str.Substring(2);
                     }
                     else
@@ -415,7 +417,7 @@ namespace BRANODEX
                 }
                 else
                 {
-                    if (Char.IsDigit(dataField, 0))
+                    if (dataField.Length >= 13 && Char.IsDigit(dataField, 0))
                     {
                         this.TransferorAccount = dataField.Substring(0, 13).Trim();
 
