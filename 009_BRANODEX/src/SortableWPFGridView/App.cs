@@ -57,14 +57,14 @@ public class NaturalSort : IComparable {
         this.Value = sortObject.ToString();
         this.obj = sortObject;
 
-        if (this.obj is double || this.obj is decimal)
+        if (this.obj is double || this.obj is decimal || this.obj is float)
         {
           // Decimal values take the double path and are compared after conversion to double.
           this.type = typeof(double);
           return;
         }
 
-        if (this.obj is long)
+        if (this.obj is long || this.obj is short || this.obj is byte)
         {
           this.type = typeof(long);
           return;
@@ -76,7 +76,7 @@ public class NaturalSort : IComparable {
           return;
         }
 
-        if (this.obj is string)
+        if (this.obj is string || this.obj is bool)
         {
           this.type = typeof(string);
           return;
@@ -869,7 +869,6 @@ namespace SortableWPFGridView
       dataTable.AllowEdit = true;
       try
       {
-        theSortDataTable.Constraints.Clear();
         foreach (DataRow dr in dataTable.Table.Rows)
         {
           // Each row's value in the sort property is wrapped. A missing value becomes empty text,
