@@ -41,7 +41,9 @@ namespace BRANODEX
             TreeViewItem item = e.NewValue as TreeViewItem;
             if (item == null) return;
 
-            Vector v = VisualTreeHelper.GetOffset(item);
+            if (!item.IsDescendantOf(scrollViewer)) return;
+            Point p = item.TransformToAncestor(scrollViewer).Transform(new Point(0, 0));
+            Vector v = new Vector(p.X + scrollViewer.HorizontalOffset, p.Y + scrollViewer.VerticalOffset);
             TreeView tv = GetTreeview(item);
 
             // With VerticalOffset 100 and ViewportHeight 200, an item at 350 or at 50 triggers a
@@ -49,7 +51,7 @@ namespace BRANODEX
             if ((scrollViewer.VerticalOffset + scrollViewer.ViewportHeight) < v.Y || scrollViewer.VerticalOffset > v.Y)
             {
                 scrollViewer.ScrollToVerticalOffset(v.Y);
-                scrollViewer.ScrollToHorizontalOffset(CurrentHorizontalChange);
+                scrollViewer.ScrollToHorizontalOffset(scrollViewer.HorizontalOffset);
             }
         }
 
