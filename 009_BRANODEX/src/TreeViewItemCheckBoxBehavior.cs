@@ -23,7 +23,7 @@ namespace BRANODEX
 
         private void OnClick(object sender, MouseButtonEventArgs e)
         {
-            if (AssociatedObject.ItemStringFormat.ToLower() == "checkbox")
+            if (AssociatedObject.ItemStringFormat?.ToLower() == "checkbox")
             {
                 // Only items whose template has a part named "check" respond. Other items are left
                 // unchanged.
