@@ -52,7 +52,9 @@ namespace BRANODEX
                 TreeViewImages.TreeViewIcons _icon = TreeViewImages.TreeViewIcons.Unknown;
 
                 // Names are matched against TreeViewIcons without regard to case.
-                _icon = (TreeViewImages.TreeViewIcons)Enum.Parse(typeof(TreeViewImages.TreeViewIcons), values.ToString(), true);
+                if (!Enum.TryParse(displayParameters[displayParameters.Length - 1], true, out _icon)) {
+                    _icon = TreeViewImages.TreeViewIcons.Unknown;
+                }
 
                 if (_icon == TreeViewImages.TreeViewIcons.Unknown) {
                     return _result;
