@@ -132,8 +132,11 @@ namespace BRANODEX
             {
                 SetValue(AllowDatabaseChangeProperty, value);
 
-                // btnDataBase stays null until the template is applied, so assigning this property
-                // in code before then throws.
+                // btnDataBase stays null until the template is applied; OnApplyTemplate then sets
+                // its visibility.
+                if (btnDataBase == null)
+                    return;
+
                 if (AllowDatabaseChange == false)
                 {
                     // Hidden keeps the button's space in the header, so the layout does not move
@@ -177,13 +180,13 @@ namespace BRANODEX
 
             MenuProperty = DependencyProperty.Register("Menu", typeof(Menu), typeof(WindowHeader), new UIPropertyMetadata(null));
 
-            ShowWordProperty = DependencyProperty.Register("ShowWord", typeof(bool), typeof(WindowHeader), new UIPropertyMetadata(null));
+            ShowWordProperty = DependencyProperty.Register("ShowWord", typeof(bool), typeof(WindowHeader), new UIPropertyMetadata(false));
             
             IconProperty = DependencyProperty.Register("Icon", typeof(ImageSource), typeof(WindowHeader), new UIPropertyMetadata(null));
 
-            ShowCalculatorProperty = DependencyProperty.Register("ShowCalculator", typeof(bool), typeof(WindowHeader), new UIPropertyMetadata(null));
+            ShowCalculatorProperty = DependencyProperty.Register("ShowCalculator", typeof(bool), typeof(WindowHeader), new UIPropertyMetadata(false));
 
-            ShowExcelProperty = DependencyProperty.Register("ShowExcel", typeof(bool), typeof(WindowHeader), new UIPropertyMetadata(null));
+            ShowExcelProperty = DependencyProperty.Register("ShowExcel", typeof(bool), typeof(WindowHeader), new UIPropertyMetadata(false));
 
             ApplicatieNaamProperty = DependencyProperty.Register("ApplicatieNaam", typeof(string), typeof(WindowHeader), new UIPropertyMetadata(""));
 
