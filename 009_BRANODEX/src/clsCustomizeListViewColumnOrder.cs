@@ -75,8 +75,8 @@ namespace BRANODEX
             DataTable dtVarWaarden = new DataTable();
 
             dtVarWaarden.Columns.Add("Header");
-            dtVarWaarden.Columns.Add("DefaultWaarde");
-            dtVarWaarden.Columns.Add("NieuweWaarde");
+            dtVarWaarden.Columns.Add("DefaultWaarde", typeof(int));
+            dtVarWaarden.Columns.Add("NieuweWaarde", typeof(int));
 
             #region // VULLEN VAN DATATABLE VOOR SORTEREN
             GridView grd = lvw.View as GridView;
@@ -171,7 +171,7 @@ namespace BRANODEX
                     // index of the others.
                     foreach (GridViewColumn column in grd.Columns)
                     {
-                        sThisHeader = column.Header.ToString();
+                        sThisHeader = column.Header?.ToString();
                         iCounter++;
                         if (sThisHeader == row["Header"].ToString())
                         {
@@ -277,6 +277,7 @@ namespace BRANODEX
                 GridView grd = lvw.View as GridView;
                 foreach (GridViewColumn column in grd.Columns)
                 {
+                    if (column.Header == null) continue;
                     string sThisHeader = column.Header.ToString();
                     ConfigService.Current.RemoveVariable(sApplicationName, sForm, lvw.Name + "_" + sThisHeader);
                 }
