@@ -97,7 +97,7 @@ namespace BRANODEX
                         }
                         if (iTotalRecs != 0)
                         {
-                            strSQL = " INSERT INTO tblExplFoldersParent (DossierSchemaNaam) VALUES ('Schema" + (i + 2).ToString() + "')";
+                            strSQL = " SET IDENTITY_INSERT tblExplFoldersParent ON; INSERT INTO tblExplFoldersParent (DossierSchemaID, DossierSchemaNaam) VALUES (" + (i + 2).ToString() + ", 'Schema" + (i + 2).ToString() + "'); SET IDENTITY_INSERT tblExplFoldersParent OFF;";
                             PMdbCloneConn1.ExecSQL(strSQL);
                             strSQL = "INSERT INTO tblExplFoldersDossierSchemas (DossierSchemaID,Dossier_id,Submap1,Submap2,Submap3,Submap4) SELECT " + (i + 2).ToString() + ",Dossier_id,Submap1,Submap2,Submap3,Submap4 FROM " + strTabel;
                             PMdbCloneConn1.ExecSQL(strSQL);
