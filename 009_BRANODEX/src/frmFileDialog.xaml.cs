@@ -141,6 +141,7 @@ namespace BRANODEX
 								_FileName += defaultExtension.Trim();
 							else
 								_FileName += "." + defaultExtension.Trim();
+							_FileNames = new string[] { _FileName };
 						}
 					}
 					else if (!SaveFile)
@@ -215,9 +216,9 @@ namespace BRANODEX
 				{
 					tvd.addDocumentsToListview(CurrentItem, lvFiles);
 				}
-				// Clearing CurrentItem after each completion means that when two selections
-				// overlap, the later one can find it null and leave the list empty.
-				if (CurrentItem != null)
+				// CurrentItem is cleared only by the completion of its own selection, so a later
+				// overlapping selection still finds its folder and fills the list.
+				if (CurrentItem != null && eventData.Result as TreeViewItem == CurrentItem)
 					CurrentItem = null;
 			});
 			worker.RunWorkerAsync(data);
@@ -624,7 +625,14 @@ namespace BRANODEX
 				DirectoryInfo dir = new DirectoryInfo(targetMenuItem.Tag.ToString());
 				// The delete is recursive and removes all files and subfolders before the parent
 				// is reloaded.
-				dir.Delete(true);
+				try
+				{
+					dir.Delete(true);
+				}
+				catch (Exception ex)
+				{
+					misc.Information(ex.ToString(), null);
+				}
 
 				tvd.FillItem(ParentTreeviewItem, true);
 			}
