@@ -133,9 +133,9 @@ namespace BRANODEX
             this.txtMelding.Visibility    = Visibility.Visible;
             this.txtMeldingRTF.Visibility = Visibility.Hidden;
             // A text message of at most one non-blank character counts as empty, so the
-            // FlowDocument is shown instead. With the string constructor and such a message, the
-            // document is null.
-            if ((this._message ?? "").Trim().Length <= 1)
+            // FlowDocument is shown instead. With the string constructor there is no document, so
+            // the text is shown as given.
+            if (this._rtfMessage != null && (this._message ?? "").Trim().Length <= 1)
             {
                 this.txtMelding.Visibility = Visibility.Hidden;
                 this.txtMeldingRTF.Visibility = Visibility.Visible;
