@@ -33,7 +33,7 @@ public class FactuurregelsResizeAdorner : ResizeAdornerBase
 
     public FactuurregelsResizeAdorner(UIElement adornedElement) : base(adornedElement)
     {
-        // Without a current level there are no rows or columns, so the thumb lists stay null and
+        // Without a current level there are no rows or columns, so the thumb lists stay empty and
         // no handles are made.
         if (FactuurregelsReport == null || FactuurregelsReport.CurrentFactuurniveauReport == null)
         {
@@ -73,8 +73,8 @@ public class FactuurregelsResizeAdorner : ResizeAdornerBase
         InvalidateVisual();
     }
 
-    private readonly List<Thumb> rowThumbs;
-    private readonly List<Thumb> columnThumbs;
+    private readonly List<Thumb> rowThumbs = new List<Thumb>();
+    private readonly List<Thumb> columnThumbs = new List<Thumb>();
     private List<TableColumn> visibleColumns;
 
     private void InitThumbs()
@@ -226,6 +226,12 @@ public class FactuurregelsResizeAdorner : ResizeAdornerBase
             foreach (var f in FactuurregelsReport.FactuurniveauReports)
             {
                 f.Rows[index].Height = newHeight;
+                if (index < rowThumbs.Count - 2)
+                {
+                    f.Rows[index + 1].Height = UnitsConverter.RoundCentimeters(origRowHeights[index + 1]
+                        + origRowHeights[index]
+                        - newHeight);
+                }
             }
         }
         else
