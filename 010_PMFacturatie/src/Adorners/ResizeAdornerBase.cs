@@ -64,6 +64,7 @@ public abstract class ResizeAdornerBase : Adorner
     {
         // Records the position and size at drag start; every Handle* method computes from these
         // values, not from the current size.
+        EnforceSize();
         origPosition = new Rect(Canvas.GetLeft(frameworkElement),
                                 Canvas.GetTop(frameworkElement),
                                 frameworkElement.Width,
