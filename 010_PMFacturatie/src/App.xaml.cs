@@ -665,7 +665,7 @@ namespace PM_Facturatie.Windows
         {
             ConfirmCommand = new RelayCommand(
                 param => Confirm(),
-                param => FontSettings != null && FontSettings.FontFamily != null
+                param => FontSettings != null && FontSettings.FontFamily != null && FontSettings.FontColor != null
             );
 
             CancelCommand = new RelayCommand(
