@@ -28,8 +28,8 @@ namespace PM_Facturatie.BusinessLogic
         private bool isUpdateAction;
         private bool isCompletedSuccessfully;
         /// <summary>
-        /// Filled by each indexing step and never cleared here, so a second call on the same
-        /// instance also sees the results of earlier calls.
+        /// Filled by each indexing step and cleared at the start of each Indexeren call, so a
+        /// call only sees its own results.
         /// </summary>
         private List<AbonnementIndexatie> abonnementIndexaties = new List<AbonnementIndexatie>();
 
@@ -53,6 +53,7 @@ namespace PM_Facturatie.BusinessLogic
         public bool Indexeren(List<Factuurafspraak> abonnementen, Indexatielabel indexatielabel)
         {
             this.indexatielabel = indexatielabel;
+            abonnementIndexaties.Clear();
 
             if (!CanIndexeren(abonnementen))
                 return false;
