@@ -25,8 +25,8 @@ namespace PM_Facturatie.BusinessLogic
 		/// </summary>
 		public IEnumerable<Factuurperiode> CalculatePeriodes(DateTime startdatum, DateTime einddatum, DateTime startFactuurdatum, bool isFacturatiePinning)
 		{
-			// Yields nothing when the start is after the end, and also when they are equal,
-			// because the loop needs start < end.
+			// Yields nothing when the start is after the end; equal dates give a single
+			// one-day period, because the end date is inclusive.
 			if (startdatum > einddatum)
 			{
 				yield break;
@@ -34,7 +34,7 @@ namespace PM_Facturatie.BusinessLogic
 			
 			var periodeStartdatum = startdatum;
 			var factuurdatum = startFactuurdatum;
-			while (periodeStartdatum < einddatum)
+			while (periodeStartdatum <= einddatum)
 			{
 				// Example: monthly billing starting 15 Jan gives a calculated end of 14 Feb.
 				var calculatedPeriodeEinddatum = Increment(periodeStartdatum).AddDays(-1);
