@@ -76,7 +76,7 @@ namespace PM_Facturatie.BusinessLogic
                     }
                     return query;
                 case Registratiestatus.NietAfgeboekt:
-                    return query.Where(d => d.AantalAfgeboekt != 0);
+                    return query.Where(d => d.AantalAfgeboekt == 0);
                 case Registratiestatus.MaarGedeeltelijkAfgeboekt:
                     // Registrations with no invoicings are excluded here, unlike the offered
                     // status.
