@@ -37,7 +37,7 @@ namespace PM_Facturatie.BusinessLogic
             try
             {
                 // Step 1: Remove comments
-                contents = Regex.Replace(contents, @"/\*(.*?)\*/|//(.*?)\r?\n|""((\\[^\n]|[^""\n])*)""|@(""[^""]*"")+", match =>
+                contents = Regex.Replace(contents, @"'([^']|'')*'|/\*(.*?)\*/|//(.*?)\r?\n|""((\\[^\n]|[^""\n])*)""|@(""[^""]*"")+", match =>
                 {
                     // A line comment is replaced by a newline because the pattern also consumed
                     // the line break after it, so the following lines do not merge.
