@@ -29,10 +29,11 @@ namespace PM_Facturatie.BusinessLogic
                 throw new ArgumentNullException(nameof(factuur));
 
             // Reverse-charge invoices carry no VAT lines at all, so every existing line is removed
-            // and no total is recalculated.
+            // and the total is recalculated from the now empty lines.
             if (factuur.IsBtwVerlegd)
             {
                 VerwijderBtwRegels(factuur);
+                BerekenBtwBedrag(factuur);
                 return;
             }
 
