@@ -36,9 +36,9 @@ namespace PM_Facturatie.BusinessLogic
                         break;
 
                     case FactuurstatusFilter.NietBetaald:
-                        // Not paid here means anything past concept, which includes the paid and
-                        // refunded statuses 3 and 4.
-                        query = query.Where(factuur => factuur.FactuurstatusID != 5 && factuur.FactuurstatusID != 1);
+                        // Not paid here means anything past concept, except the paid status 4
+                        // (Factuurstatus.Betaald); a sent invoice (3) is still unpaid.
+                        query = query.Where(factuur => factuur.FactuurstatusID != 5 && factuur.FactuurstatusID != 1 && factuur.FactuurstatusID != 4);
                         break;
 
                     case FactuurstatusFilter.Definitief:
