@@ -61,9 +61,10 @@ namespace PM_Facturatie.BusinessLogic
                         }
                         else
                         {
-                            // The price is zeroed but Bedrag is not recalculated for these lines,
-                            // so it keeps its previous value.
+                            // The price is zeroed and Bedrag is recalculated for these lines,
+                            // so it becomes zero as well.
                             factuurregel.Eenheidsprijs = decimal.Zero;
+                            BerekenBedrag(factuurregel, AfrondingsService);
                         }
                     }
                     else
