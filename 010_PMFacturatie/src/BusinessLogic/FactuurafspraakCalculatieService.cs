@@ -64,6 +64,9 @@ namespace PM_Facturatie.BusinessLogic
 
             int aantalPerioden = BerekenAantalPerioden(startdatum, einddatum, eenheid, aantalEenheden);
 
+            if (aantalPerioden == 0)
+                return startdatum.AddDays(-1);
+
             // Adds all units from the start in one step rather than period by period. Because
             // AddMonths clips to the end of the month, this can differ from chaining periods when
             // the start day is 29 to 31.
