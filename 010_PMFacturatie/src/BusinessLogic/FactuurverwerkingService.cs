@@ -176,21 +176,21 @@ namespace PM_Facturatie.BusinessLogic
                 }
             }
                 
+            _factuurDatum = null;
             var datum = DateTime.Today;
             var aantalFactureDatumAfwijkend = facturen.Count(f => f.Datum != datum);
             if (aantalFactureDatumAfwijkend > 0)
             {
                 var waarschuwingsbericht = string.Format("Voor {0} {1} is de factuurdatum niet gelijk aan vandaag. \r\n\r\nIs dit juist? \r\n\r\nKies Ja als u de ingestelde factuurdatum wilt behouden.\r\nKies Nee als u de factuurdatum wilt wijzigen naar vandaag.\r\nKies Annuleren als u het definitief maken van de facturen wilt annuleren.", aantalFactureDatumAfwijkend, aantalFactureDatumAfwijkend == 1 ? "factuur" : "facturen");
                 var confirmed = WindowService.Current.ShowConfirmationDialog(waarschuwingsbericht);
-                // A null answer means Cancel; Yes keeps the current _factuurDatum.
+                // A null answer means Cancel; Yes keeps the current invoice dates.
                 if (!confirmed.HasValue)
                 {
                     return false;
                 }
                 else if (confirmed == false)
                 {
-                    // This field is never reset, so a date set here stays in effect for later
-                    // actions on the same instance.
+                    // The date set here is used by the finalising pass below.
                     _factuurDatum = datum;
                 } 
             }
