@@ -98,6 +98,7 @@ namespace PM_Facturatie.BusinessLogic
             // even when an account is set on the code.
             if (btwCode.TypeIdentifier != BtwCodeTypeIdentifier.Betalend) return null;
             if (btwCode != null && btwCode.BtwRekening != null) return btwCode.BtwRekening;
+            if (!dbContext.BtwRekeningen.Local.Any()) dbContext.BtwRekeningen.Load();
             return dbContext.BtwRekeningen.Local.OrderByDescending(r => r.IsDefault).FirstOrDefault();
         }
 
