@@ -546,7 +546,11 @@ namespace PM_Facturatie.BusinessLogic
                             { Value = Math.Round(btwRegel.Bedrag, 2, MidpointRounding.AwayFromZero), currencyID = CurrencyID },
                         TaxAmount = new TaxAmountType
                             { Value = Math.Round(btwRegel.BtwBedrag, 2, MidpointRounding.AwayFromZero), currencyID = CurrencyID },
-                        TaxCategory = CreateTaxCategory(PmBtwCodeTypeIdentifier.BelastingPlichtig, btwRegel.BtwPercentage)
+                        TaxCategory = CreateTaxCategory(
+                            factuur.IsBtwVerlegd ? PmBtwCodeTypeIdentifier.BtwVerlegd
+                                : btwRegel.BtwPercentage == 0 ? PmBtwCodeTypeIdentifier.Nultarief
+                                : PmBtwCodeTypeIdentifier.BelastingPlichtig,
+                            btwRegel.BtwPercentage)
                     };
 
                     taxSubtotalTypes.Add(taxSubtotalType);
