@@ -196,17 +196,27 @@ namespace PM_Facturatie.MVVM
                 // A false result or a ServiceException cancels the save. The exception's message
                 // is shown to the user. Other exceptions propagate.
                 if (!OnSaving())
+                {
+                    WindowService.Current.EnableUserInput();
                     return false;
+                }
             }
             catch (BRANODEX.ServiceException exception)
             {
                 WindowService.Current.ShowMessageDialog(exception.Message);
+                WindowService.Current.EnableUserInput();
                 return false;
             }
 
-            // Assumes Activate has run. Before that the context is null.
-            DbContext!.Save();
-            WindowService.Current.EnableUserInput();
+            try
+            {
+                // Assumes Activate has run. Before that the context is null.
+                DbContext!.Save();
+            }
+            finally
+            {
+                WindowService.Current.EnableUserInput();
+            }
 
             OnSaved();
 
