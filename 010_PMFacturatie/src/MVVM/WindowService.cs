@@ -73,8 +73,7 @@ namespace PM_Facturatie.MVVM
             else
             {
                 // Pops screens until a HomeViewModel is found and cleans up each screen it skips.
-                // The loop has no other exit, so it relies on a HomeViewModel being somewhere in
-                // the history when the history is not empty.
+                // When the history holds no HomeViewModel, a new home screen is created instead.
                 WindowViewModel viewModel;
                 do
                 {
@@ -82,7 +81,9 @@ namespace PM_Facturatie.MVVM
                     if (viewModel is HomeViewModel)
                         break;
                     viewModel.Cleanup();
-                } while (true);
+                } while (_history.Count > 0);
+                if (!(viewModel is HomeViewModel))
+                    viewModel = new HomeViewModel();
                 // The found home screen goes through Activate again rather than ReloadModel, so
                 // its commands are rebuilt and the user is validated once more.
                 Activate(viewModel, null, false);
