@@ -80,6 +80,7 @@ namespace PM_Facturatie.Payments
             {
                 if (Entiteit != null)
                 {
+                    Entiteit.PaymentProviderAccounts.CollectionChanged -= PaymentProviderAccounts_CollectionChanged;
                     Entiteit.PaymentProviderAccounts.CollectionChanged += PaymentProviderAccounts_CollectionChanged;
                 }
 
