@@ -96,8 +96,9 @@ namespace PM_Facturatie.ViewModels
 
             Afspraak.IsAfgesloten = value;
 
-            // The two editable flags depend on IsAfgesloten, so bindings are told to re-read them.
+            // The editable flags depend on IsAfgesloten, so bindings are told to re-read them.
             OnPropertyChanged("IsFacturatieInstellingenEditable");
+            OnPropertyChanged("IsAfspraaktypeEditable");
             OnPropertyChanged("IsStartdatumEditable");
             OnPropertyChanged("IsAfgesloten");
         }
