@@ -106,10 +106,10 @@ namespace PM_Facturatie.ViewModels
             get { return this.status; }
             set
             {
-                this.status = value;
                 // Changing the filter clears every selection in the filtered list before the list
                 // is refreshed.
                 this.IsAllesSelected = false;
+                this.status = value;
                 this.RaisePropertyChanged("Facturen");
                 this.RaisePropertyChanged("Status");
             }
@@ -175,9 +175,9 @@ namespace PM_Facturatie.ViewModels
             this.CreateExtraPeriodiekeFactuurCommand = new RelayCommand(param => this.CreateExtraPeriodiekeFactuur((KeyValuePair<Factuur, List<Abonnementregel>>)param));
             this.CreateExtraFactuurCommand = new RelayCommand(param => this.CreateExtraFactuur());
             this.PrintFacturenCommand = new RelayCommand(param => this.PrintFacturen(), param => this.CanPrintFacturen());
-            // Delete is enabled only when every selected invoice is definitive or withdrawn.
-            this.DeleteFacturenCommand = new RelayCommand(param => this.DeleteFacturen(), param => { return this.Afspraak.Facturen.Any(f => f.IsSelected) && this.Afspraak.Facturen.Where(f => f.IsSelected).All(f => f.Status == Factuurstatus.Ingetrokken || f.Status == Factuurstatus.Definitief); });
-            this.AddPeriodiekeFactuurCommand = new RelayCommand(param => this.AddPeriodiekeFactuur(param as Factuur));
+            // Delete is enabled only when every selected invoice is a concept or withdrawn.
+            this.DeleteFacturenCommand = new RelayCommand(param => this.DeleteFacturen(), param => { return this.Afspraak.Facturen.Any(f => f.IsSelected) && this.Afspraak.Facturen.Where(f => f.IsSelected).All(f => f.Status == Factuurstatus.Ingetrokken || f.Status == Factuurstatus.Concept); });
+            this.AddPeriodiekeFactuurCommand = new RelayCommand(param => this.AddPeriodiekeFactuur(param as Factuur), param => this.CanAddPeriodiekeFactuur(param as Factuur));
             this.ViewCommand = new RelayCommand(param => this.View(param as Factuur), param => param != null && this.CanView(param as Factuur));
             this.SelectCommand = new RelayCommand(param => this.Select(param as Factuur));
         }
