@@ -430,6 +430,10 @@ namespace PM_Facturatie.ViewModels
         {
             // Steps back one place from the current ID's position in the list. VorigeCommand is
             // disabled on the first ID, so the index never drops below 0 from that command.
+            if (this.HasChanges() && !this.SaveModel())
+            {
+                return;
+            }
             this.artikelID = this.artikelIDs[this.artikelIDs.IndexOf(this.artikelID) - 1];
             this.EditArtikel();
         }
@@ -437,6 +441,10 @@ namespace PM_Facturatie.ViewModels
         private void LoadVolgende()
         {
             // VolgendeCommand is disabled on the last ID, so the index stays within the list.
+            if (this.HasChanges() && !this.SaveModel())
+            {
+                return;
+            }
             this.artikelID = this.artikelIDs[this.artikelIDs.IndexOf(this.artikelID) + 1];
             this.EditArtikel();
         }
