@@ -424,6 +424,7 @@ namespace PM_Facturatie.ViewModels
 
 		private void Select()
         {
+			if (this.Abonnementregel == null) return;
 			var dialogViewModel = new AbonnementregelEditViewModel(this.Abonnementregel.ID);
 
 			dialogViewModel.DialogConfirmed += (sender, e) =>

@@ -223,7 +223,8 @@ namespace PM_Facturatie.ViewModels
         private void Select()
         {
             // The IDs of the current list are passed to the dialog, which may use them to step
-            // between articles. Throws if nothing is selected.
+            // between articles. Does nothing if nothing is selected.
+            if (Artikel == null) return;
             var dialogViewModel = new AbonnementsartikelEditViewModel(Artikel.ID, Artikelen.Select(a => a.ID).ToList());
             dialogViewModel.DialogConfirmed += (sender, e) =>
             {

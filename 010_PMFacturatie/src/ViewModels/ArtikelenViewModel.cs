@@ -130,6 +130,7 @@ namespace PM_Facturatie.ViewModels
         private void Select()
         {
             // Hands the dialog the IDs of the list as it is currently filtered and sorted.
+            if (Artikel == null) return;
             var dialogViewModel = new ArtikelEditViewModel(Artikel.ID, Artikelen.Select(a => a.ID).ToList());
 
             dialogViewModel.DialogConfirmed += (sender, e) =>
