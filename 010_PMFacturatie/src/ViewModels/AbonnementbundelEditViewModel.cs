@@ -209,6 +209,7 @@ namespace PM_Facturatie.ViewModels
             // Save any changes to current bundel (if any)
             if (HasChanges() == true && SaveModel() == false)
             {
+                bundelID = Bundel.ID;
                 return;
             }
 

@@ -303,11 +303,12 @@ namespace PM_Facturatie.ViewModels
         private void EditArtikel()
         {
             // Pending changes are saved before the next article is loaded; if saving fails, the
-            // current article stays on screen, even though artikelID has already moved on.
+            // current article stays on screen and artikelID is set back to it.
             if (HasChanges())
             {
                 if (!SaveModel())
                 {
+                    artikelID = Artikel.ID;
                     return;
                 }
             }
@@ -581,6 +582,11 @@ namespace PM_Facturatie.ViewModels
 
         private void SelectWerkcode()
         {
+            if (Artikel.Werkcodegroep == null)
+            {
+                return;
+            }
+
             SubwerkcodeSelectViewModel dialogViewModel = new SubwerkcodeSelectViewModel(Artikel.Werkcodegroep.ID);
 
             dialogViewModel.DialogConfirmed += (sender, e) =>
