@@ -238,7 +238,9 @@ namespace PM_Facturatie.ViewModels
                 if (i == btwCodePercentages.Count - 1)
                     btwCodePercentages[i].Einddatum = null;
                 else
-                    btwCodePercentages[i].Einddatum = btwCodePercentages[i + 1].Startdatum.Value.AddDays(-1);
+                    btwCodePercentages[i].Einddatum = btwCodePercentages[i + 1].Startdatum.HasValue
+                        ? btwCodePercentages[i + 1].Startdatum.Value.AddDays(-1)
+                        : (DateTime?)null;
             }
         }
 
