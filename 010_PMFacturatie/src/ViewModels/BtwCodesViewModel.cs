@@ -88,8 +88,8 @@ namespace PM_Facturatie.ViewModels
 
         private void Select()
         {
-            // Throws if no code is selected, because BtwCode is dereferenced before the dialog
-            // opens.
+            // Does nothing if no code is selected.
+            if (BtwCode == null) return;
             var dialogViewModel = new BtwCodeEditViewModel(BtwCode.ID);
             dialogViewModel.DialogConfirmed += (sender, e) =>
             {

@@ -93,7 +93,8 @@ namespace PM_Facturatie.ViewModels
 
         private void Select()
         {
-            // Throws if nothing is selected, because BtwType is read without a null check.
+            // Does nothing if no VAT type is selected.
+            if (BtwType == null) return;
             var dialogViewModel = new BtwTypeEditViewModel(BtwType.ID);
             dialogViewModel.DialogConfirmed += (sender, e) =>
             {
