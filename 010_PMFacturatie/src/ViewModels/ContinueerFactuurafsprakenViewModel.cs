@@ -669,7 +669,7 @@ namespace PM_Facturatie.ViewModels
                 if (!this.StartdatumFactuurafspraken.HasValue) throw new InvalidOperationException("Startdatum factuurafspraken is verplicht");
                 if (!this.StartdatumPeriodiekeFacturen.HasValue) throw new InvalidOperationException("Startdatum periodefacturen is verplicht");
                 if (!this.EinddatumPeriodiekeFacturen.HasValue) throw new InvalidOperationException("Einddatum periodefacturen is verplicht");
-                this.CreëerFactuurafspraken(this.Basisfactuurafspraken, this.Naam, this.Omschrijving,
+                this.CreëerFactuurafspraken(this.Basisfactuurafspraken.TakeWhile(_ => !batchContinuationService.CancellationPending), this.Naam, this.Omschrijving,
                     this.Jaarcode.Value,
                     this.StartdatumFactuurafspraken.Value,
                     this.StartdatumPeriodiekeFacturen.Value,
@@ -679,6 +679,11 @@ namespace PM_Facturatie.ViewModels
                     this.WerkcodeIndexatieLabel,
                     this.ArtikelIndexatieLabel,
                     batchContinuationService.ReportProgress);
+                if (batchContinuationService.CancellationPending)
+                {
+                    eventArgs.Cancel = true;
+                    this.BatchContinuationCompleted = false;
+                }
             };
             // Cancelling clears BatchContinuationCompleted and requests cancellation. Agreements
             // already saved before that point remain in the database.
