@@ -253,6 +253,10 @@ namespace PM_Facturatie.ViewModels
                     // has no levels.
                     this.FactuurniveauID = this.Factuurniveaus.Select(f => f.ID).Min(f => f);
                 }
+                else
+                {
+                    this.FactuurniveauID = this.FactuurniveauID;
+                }
                 RaisePropertyChanged("Factuurniveaus");
                 RaisePropertyChanged("FactuurgroepniveauID");
             }
