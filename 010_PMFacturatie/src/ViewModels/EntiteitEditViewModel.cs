@@ -117,8 +117,8 @@ namespace PM_Facturatie.ViewModels
 
 		/// <summary>
 		/// Saves pending changes before switching to EntiteitId. If there are changes and the save
-		/// fails, it returns and keeps the current entity. EntiteitId has already been moved by
-		/// then, so it no longer matches Entiteit.
+		/// fails, it returns and keeps the current entity. EntiteitId is then set back to match
+		/// Entiteit.
 		/// </summary>
 		private void EditEntiteit()
 		{
@@ -126,6 +126,7 @@ namespace PM_Facturatie.ViewModels
 				&& !this.SaveModel()
 				)
 			{
+				this.EntiteitId = this.Entiteit?.ID ?? this.EntiteitId;
 				return;
 			}
 
