@@ -299,10 +299,12 @@ namespace PM_Facturatie.ViewModels
             RaisePropertyChanged("IsSearchOnWindowLoad");
 
             WindowService.Current.DisableUserInput();
+            try
+            {
 
 			// Change detection is off only while loading in bulk and is switched back on once
-			// loading is done. If a query in between throws, it stays off, and user input stays
-			// disabled.
+			// loading is done. If a query in between throws, the error is shown and both are
+			// restored.
 			DbContext.Configuration.AutoDetectChangesEnabled = false;
 
 			var dagregistraties = CreateDagregistratieQuery()
@@ -352,7 +354,16 @@ namespace PM_Facturatie.ViewModels
                 .OrderBy(r => r.Relatie.Zoekcode)
                 .ToList();
 
-            WindowService.Current.EnableUserInput();
+            }
+            catch (Exception exception)
+            {
+                ShowError(exception);
+            }
+            finally
+            {
+                DbContext.Configuration.AutoDetectChangesEnabled = true;
+                WindowService.Current.EnableUserInput();
+            }
         }
 
         private IQueryable<Dagregistratie> CreateDagregistratieQuery()
@@ -772,6 +783,8 @@ namespace PM_Facturatie.ViewModels
                 facturatie.Factuur = null;
                 facturatie.Factuurregel = null;
                 Dagregistratie dagregistratie = facturatie.Dagregistratie;
+                dagregistratie.AantalAfgeboekt -= facturatie.AantalAfboeken;
+                dagregistratie.IsUitgesteld = DbContext.Entry(dagregistratie).Property(d => d.IsUitgesteld).OriginalValue;
 
                 DbContext.Entry(facturatie).State = EntityState.Detached;
 
