@@ -215,9 +215,10 @@ namespace PM_Facturatie.ViewModels
                     embeddedImage = sourceReport.EmbeddedImages.SingleOrDefault(
                         e => e.Name == reportImage.EmbeddedImageName);
 
-                    // If the source has no image with that name either, null is added to the
-                    // target collection and assigned to the element.
-                    targetReport.EmbeddedImages.Add(embeddedImage);
+                    // If the source has no image with that name either, null is assigned to the
+                    // element and nothing is added to the target collection.
+                    if (embeddedImage != null)
+                        targetReport.EmbeddedImages.Add(embeddedImage);
                 }
 
                 reportImage.EmbeddedImage = embeddedImage;
