@@ -124,6 +124,7 @@ namespace PM_Facturatie.ViewModels
             _factuurtoelichting = factuurtoelichting;
             _factuurbedrag = factuurbedrag;
             _btwCodePlusPercentage = btwCodePlusPercentage;
+            _nieuweFactuur = true;
         }
 
         #region Public properties
