@@ -97,10 +97,12 @@ namespace PM_Facturatie.ViewModels
                     FactuurverwerkingService service = new FactuurverwerkingService(parentDbContext);
                     List<Factuur> verwerkfacturen = new List<Factuur>();
                     verwerkfacturen.Add(_factuur);
-                    // If print data cannot be loaded the method returns early: the paths still
-                    // point at the deleted files and no property change is raised.
+                    // If print data cannot be loaded the method returns early: the paths are
+                    // cleared and no change of Factuur is raised.
                     if (!service.LoadPrintData(verwerkfacturen))
                     {
+                        this.FactuurFilePath = null;
+                        this.SpecificatieFilePath = null;
                         return;
                     }
 
