@@ -397,7 +397,14 @@ namespace PM_Facturatie.ViewModels
                     }
 
                     factuur.AfspraakEinddatum = model.Einddatum;
-                    SaveModel();
+                    try
+                    {
+                        SaveModel();
+                    }
+                    catch (DbEntityValidationException exception)
+                    {
+                        WindowService.Current.ShowValidationErrorDialog(exception);
+                    }
                 }
             };
             WindowService.Current.ShowDialog(viewModel);
@@ -411,7 +418,7 @@ namespace PM_Facturatie.ViewModels
 
             // Exactly one periodic invoice must be selected. The Single call below also needs the
             // whole selection to be that one invoice.
-            if (Facturen.GetSelectedEntities().Count(factuur => factuur.IsAfspraakPeriodiekeFactuur) != 1)
+            if (Facturen.GetSelectedEntities().Count() != 1 || Facturen.GetSelectedEntities().Count(factuur => factuur.IsAfspraakPeriodiekeFactuur) != 1)
             {
                 return false;
             }
