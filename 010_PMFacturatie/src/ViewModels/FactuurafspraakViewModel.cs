@@ -368,6 +368,7 @@ namespace PM_Facturatie.ViewModels
             }
             this._heeftPeriodiekeFacturen = this.HeeftPeriodiekeFacturen();
           }
+          this.OnPropertyChanged("IsAfgesloten");
           break;
         // The editable flags depend on IsAfgesloten, so bindings are told to re-read them.
         case "IsAfgesloten":
