@@ -39,7 +39,7 @@ namespace PM_Facturatie.ViewModels
             { "Hetzelfde gefactureerd", FactuurverschilStatus.Gelijk },
         };
 
-        public bool IsSearchOnWindowLoad => ApplicationState.Current.FiltersFactuuroverzicht.ExecuteOnWindowLoad;
+        public bool IsSearchOnWindowLoad => ApplicationState.Current.FiltersFactuuroverzicht?.ExecuteOnWindowLoad ?? false;
 
         private List<FactuurView> _facturen;
 
