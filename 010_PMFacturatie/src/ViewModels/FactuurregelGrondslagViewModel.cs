@@ -13,6 +13,7 @@ namespace PM_Facturatie.ViewModels
 	public class FactuurregelGrondslagViewModel : DialogViewModel
 	{
 		private readonly Factuurregel _factuurregel;
+		private readonly Entities _parentDbContext;
 		
 		public FactuurregelGrondslagViewModel(Factuurregel factuurregel,
 			ViewModel parentViewModel,
@@ -31,6 +32,7 @@ namespace PM_Facturatie.ViewModels
 			// context.
 			this.FacturatiesViewModel = new FacturatiesViewModel(parentViewModel,
 				parentDbContext);
+			this._parentDbContext = parentDbContext;
 
 			this.WindowTitle = "Factuurregelgrondslag";
 			this.IsOkCancel = false;
@@ -61,7 +63,7 @@ namespace PM_Facturatie.ViewModels
 				// Matches on BasisregistratieID, so it loads the registrations derived from those
 				// day registrations, together with their Werkcode and Artikel. Rows with a null
 				// BasisregistratieID fail on .Value.
-				this.DbContext.Dagregistraties.Where(dagregistratie => overigeDagregistratiesIds.Contains(dagregistratie.BasisregistratieID.Value))
+				this._parentDbContext.Dagregistraties.Where(dagregistratie => overigeDagregistratiesIds.Contains(dagregistratie.BasisregistratieID.Value))
 					.Include(dagregistratie => dagregistratie.Werkcode)
 					.Include(dagregistratie => dagregistratie.Artikel)
 					.Load();
