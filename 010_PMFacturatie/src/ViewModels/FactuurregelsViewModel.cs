@@ -332,10 +332,15 @@ namespace PM_Facturatie.ViewModels
             }
 
             // The dialog is skipped only when there is at most one possible relation and the
-            // invoice has no group level. In that case the remembered relation and group are
-            // reused as they are.
+            // invoice has no group level. In that case that one relation is taken and the
+            // remembered group is reused as it is.
             if ((subrelaties == null || subrelaties.Count == 1) && Factuur.FactuurgroepniveauID == 0)
             {
+                if (subrelaties != null)
+                {
+                    _currentFactuurregelRelatie = subrelaties[0];
+                }
+
                 return true;
             }
 
@@ -877,6 +882,16 @@ namespace PM_Facturatie.ViewModels
                 Urenregels.CommitNew();
             }
 
+            if (Artikelregels.IsEditingItem)
+            {
+                Artikelregels.CommitEdit();
+            }
+
+            if (Artikelregels.IsAddingNew)
+            {
+                Artikelregels.CommitNew();
+            }
+
             // Moving a line swaps its number with the line numbered one higher in the same kind,
             // relation and group. This relies on numbers being consecutive. ResetVolgnummers keeps
             // them so after a delete. If no such neighbour exists, nothing changes.
@@ -909,6 +924,16 @@ namespace PM_Facturatie.ViewModels
             if (Urenregels.IsAddingNew)
             {
                 Urenregels.CommitNew();
+            }
+
+            if (Artikelregels.IsEditingItem)
+            {
+                Artikelregels.CommitEdit();
+            }
+
+            if (Artikelregels.IsAddingNew)
+            {
+                Artikelregels.CommitNew();
             }
 
             // Same swap as MoveDown, with the line numbered one lower.
