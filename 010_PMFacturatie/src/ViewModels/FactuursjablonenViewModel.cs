@@ -236,7 +236,7 @@ namespace PM_Facturatie.ViewModels
     {
       CreateSjabloonCommand = new RelayCommand(param => CreateSjabloon());
 
-      SelectSjabloonCommand = new RelayCommand(param => SelectSjabloon());
+      SelectSjabloonCommand = new RelayCommand(param => SelectSjabloon(), param => Factuursjabloon != null);
 
       EditSjabloonCommand = new RelayCommand(param => EditSjabloon(Factuursjabloon), param => Factuursjabloon != null);
 
@@ -425,13 +425,17 @@ namespace PM_Facturatie.ViewModels
 
     /// <summary>
     /// Throws a ServiceException as soon as an entiteit, klant or factuur points to the template
-    /// through FactuursjabloonID. DeleteSjabloon shows the message and stops.
+    /// as its factuur-, afspraak- or abonnementsjabloon. DeleteSjabloon shows the message and stops.
     /// </summary>
     private void ValidateDelete(Factuursjabloon factuursjabloon)
     {
       if (DbContext.Entiteiten.Any(e => e.FactuursjabloonID == factuursjabloon.ID)) { throw new ServiceException(String.Format(Teksten.DeleteDeniedMessage, factuursjabloon)); }
 
+      if (DbContext.Entiteiten.Any(e => e.AfspraakFactuursjabloonID == factuursjabloon.ID || e.AbonnementFactuursjabloonID == factuursjabloon.ID)) { throw new ServiceException(String.Format(Teksten.DeleteDeniedMessage, factuursjabloon)); }
+
       if (DbContext.Klanten.Any(k => k.FactuursjabloonID == factuursjabloon.ID)) { throw new ServiceException(String.Format(Teksten.DeleteDeniedMessage, factuursjabloon)); }
+
+      if (DbContext.Klanten.Any(k => k.AfspraakFactuursjabloonID == factuursjabloon.ID || k.AbonnementFactuursjabloonID == factuursjabloon.ID)) { throw new ServiceException(String.Format(Teksten.DeleteDeniedMessage, factuursjabloon)); }
 
       if (DbContext.Facturen.Any(f => f.FactuursjabloonID == factuursjabloon.ID)) { throw new ServiceException(String.Format(Teksten.DeleteDeniedMessage, factuursjabloon)); }
     }
