@@ -210,14 +210,14 @@ namespace PM_Facturatie.ViewModels
 				LaadFactuurafspraakFacturen(factuurafspraak);
 
 				factuurafspraak.AfrondingsMethode = AfrondingsMethode;
-				// Invoices are filtered again on Status instead of FactuurstatusID, because the
+				// Invoices are filtered again on FactuurstatusID, because the
 				// collection may already have been loaded elsewhere and can then hold invoices
 				// that the load query would have left out. They are sorted by AfspraakStartdatum
 				// so that First() below is the earliest periodic invoice.
 				var facturenToebeIndexeren =
 					factuurafspraak
 						.Facturen
-						.Where(factuur => factuur.IsAfspraakBasisfactuur == false && factuur.Status == Factuurstatus.Verstuurd && factuur.AfspraakStartdatum != null && factuur.AfspraakEinddatum != null)
+						.Where(factuur => factuur.IsAfspraakBasisfactuur == false && factuur.FactuurstatusID == 1 && factuur.AfspraakStartdatum != null && factuur.AfspraakEinddatum != null)
 						.OrderBy(factuur => factuur.AfspraakStartdatum)
 						.ToArray();
 				// Agreements without matching invoices get no indexation label records. Their
