@@ -103,6 +103,11 @@ namespace PM_Facturatie.ViewModels
 
 		private void Select()
 		{
+			if (this.Entiteit == null)
+			{
+				return;
+			}
+
 			var dialogViewModel = new EntiteitEditViewModel(
 				this.Entiteit.ID,
 				this.Entiteiten.Select(e => e.ID).ToList());
