@@ -175,8 +175,11 @@ namespace PM_Facturatie.ViewModels {
             if (!dialog.ShowDialog().GetValueOrDefault()) {
                 return; //cancel geselecteerd
             }
-            //pak de relatie uit de lijst die overeenkomt met de selectie in de dialog
-            Relatie = Relaties.SingleOrDefault(r => r.ID == dialog.CurrentRelatie.ID);
+            //pak de (niet vervallen) relatie die overeenkomt met de selectie in de dialog, ook als die niet in de lijst staat
+            var geselecteerdID = dialog.CurrentRelatie.ID;
+            Relatie = DbContext.Relaties
+                .Where(r => !r.Klant.IsVervallen)
+                .SingleOrDefault(r => r.ID == geselecteerdID);
             return;
         }
 
