@@ -60,16 +60,16 @@ namespace PM_Facturatie.BusinessLogic
         {
             // Agreements with AfspraaktypeID 1 are never returned by any query in this service.
             var queryAbonnementen = dbContext.Factuurafspraken.Where(a => a.AfspraaktypeID != 1)
-                .Where(a => isOpen == null || a.IsAfgesloten != isOpen.Value)
-                .Where(a => heeftFacturen == null || a.Facturen.Any() == heeftFacturen.Value) //Krijgt EF naar SQL te vertalen
+                .Where(a => isOpen == null || a.IsAfgesloten != isOpen)
+                .Where(a => heeftFacturen == null || a.Facturen.Any() == heeftFacturen) //Krijgt EF naar SQL te vertalen
                 .Where(a => string.IsNullOrEmpty(zoektekst) || (!string.IsNullOrEmpty(a.Naam) &&
                     a.Naam.Contains(zoektekst)) || (!string.IsNullOrEmpty(a.Omschrijving) && a.Omschrijving.Contains(zoektekst)) ||
                     (!string.IsNullOrEmpty(a.Relatie.Naam) && a.Relatie.Naam.Contains(zoektekst)) ||
                     (!string.IsNullOrEmpty(a.Relatie.Zoekcode) && a.Relatie.Zoekcode.StartsWith(zoektekst)) ||
                     (!string.IsNullOrEmpty(a.Relatie.Klant.Klantnummer) && a.Relatie.Klant.Klantnummer.StartsWith(zoektekst)))
                 .Where(a => string.IsNullOrEmpty(naam) || (!string.IsNullOrEmpty(a.Naam) && a.Naam.StartsWith(naam)))
-                .Where(a => datum == null || datum.Value >= a.Startdatum)
-                .Where(a => datum == null || !a.Einddatum.HasValue || datum.Value <= a.Einddatum);
+                .Where(a => datum == null || datum >= a.Startdatum)
+                .Where(a => datum == null || !a.Einddatum.HasValue || datum <= a.Einddatum);
 
             // An absent relatie or entiteit becomes ID 0, which turns its filter off.
             var relatieID = relatie?.ID ?? default;

@@ -25,8 +25,8 @@ namespace PM_Facturatie.BusinessLogic
             return dbContext.Dagregistraties
                 .Where(d => d.BasisregistratieID == null)
                 .Where(d => (isDirect == null || (isDirect == true && (d.Werkcode.IsDirect || d.Artikel != null)) || (isDirect == false && d.Werkcode.IsIndirect)))
-                .Where(d => startdatum == null || d.Datum >= startdatum.Value)
-                .Where(d => einddatum == null || d.Datum <= einddatum.Value)
+                .Where(d => startdatum == null || d.Datum >= startdatum)
+                .Where(d => einddatum == null || d.Datum <= einddatum)
                 .WhereJaar(jaar, eindjaar)
                 .Where(d => relatieID == 0 || d.RelatieID == relatieID)
                 .Where(d => entiteitID == 0 || d.EntiteitID == entiteitID)

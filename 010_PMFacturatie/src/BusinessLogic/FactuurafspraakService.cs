@@ -47,8 +47,8 @@ namespace PM_Facturatie.BusinessLogic
                                    || (string.IsNullOrEmpty(afspraak.Relatie.Zoekcode) == false && afspraak.Relatie.Zoekcode.StartsWith(zoektekst))
                                    || (string.IsNullOrEmpty(afspraak.Relatie.Klant.Klantnummer) == false && afspraak.Relatie.Klant.Klantnummer.StartsWith(zoektekst)))
                 .Where(afspraak => string.IsNullOrEmpty(naam) || (string.IsNullOrEmpty(afspraak.Naam) == false && afspraak.Naam.StartsWith(naam)))
-                .Where(afspraak => datum == null || datum.Value >= afspraak.Startdatum)
-                .Where(afspraak => datum == null || afspraak.Einddatum.HasValue == false || datum.Value <= afspraak.Einddatum)
+                .Where(afspraak => datum == null || datum >= afspraak.Startdatum)
+                .Where(afspraak => datum == null || afspraak.Einddatum.HasValue == false || datum <= afspraak.Einddatum)
                 .Where(afspraak => relatieId == 0 || afspraak.RelatieID == relatieId)
                 .Where(afspraak => entiteitId == 0 || afspraak.EntiteitID == entiteitId);
 

@@ -58,16 +58,19 @@ namespace PM_Facturatie.ViewModels
             // Only invoices with a status ID above 1 count. Each filter is skipped when its value
             // is null (dates, year) or 0 (IDs), so the default filter yields all invoiced
             // registrations.
+            var startdatum = this.FilterViewModel.Startdatum;
+            var einddatum = this.FilterViewModel.Einddatum;
+            var jaar = this.FilterViewModel.Jaar;
             var facturaties = this.DbContext.Facturaties
                                     .Where(f => f.Factuur.FactuurstatusID > 1)
-                                    .Where(f => (this.FilterViewModel.Startdatum == null) || (f.Factuur.Datum >= this.FilterViewModel.Startdatum.Value))
-                                    .Where(f => (this.FilterViewModel.Einddatum == null) || (f.Factuur.Datum <= this.FilterViewModel.Einddatum.Value))
+                                    .Where(f => (startdatum == null) || (f.Factuur.Datum >= startdatum))
+                                    .Where(f => (einddatum == null) || (f.Factuur.Datum <= einddatum))
                                     .Where(f => (this.FilterViewModel.RelatieId == 0) || (f.Factuur.Relatie.ID == this.FilterViewModel.RelatieId))
                                     .Where(f => (this.FilterViewModel.EntiteitId == 0) || (f.Factuur.EntiteitID == this.FilterViewModel.EntiteitId))
                                     .Where(f => (this.FilterViewModel.DeclarantId == 0) || (f.Factuur.Relatie.Klant.DeclarantID == this.FilterViewModel.DeclarantId))
                                     .Where(f => (this.FilterViewModel.WerkcodegroepId == 0) || (f.Dagregistratie.Werkcode.WerkcodegroepID == this.FilterViewModel.WerkcodegroepId || f.Dagregistratie.Artikel.WerkcodegroepID == this.FilterViewModel.WerkcodegroepId))
                                     .Where(f => (this.FilterViewModel.PersoneelslidId == 0) || (f.Dagregistratie.PersoonID == this.FilterViewModel.PersoneelslidId))
-                                    .Where(f => (this.FilterViewModel.Jaar == null) || (f.Dagregistratie.Jaarcode == this.FilterViewModel.Jaar.Value));
+                                    .Where(f => (jaar == null) || (f.Dagregistratie.Jaarcode == jaar));
             // One row per client and entity pair, so a client invoiced from two entities appears
             // twice, and totals are not per client alone.
             var relatiesEntiteiten = facturaties.GroupBy(f => new { f.Factuur.RelatieID, f.Factuur.EntiteitID });

@@ -178,8 +178,8 @@ namespace PM_Facturatie.ViewModels
             var queryFacturen =
                 DbContext.Facturen.Where(f => f.IsAfspraakBasisfactuur == false)
                          .WhereFilter(Status, false)
-                         .Where(f => FilterViewModel.Startdatum == null || f.Datum >= FilterViewModel.Startdatum.Value)
-                         .Where(f => FilterViewModel.Einddatum == null || f.Datum <= FilterViewModel.Einddatum.Value)
+                         .Where(f => FilterViewModel.Startdatum == null || f.Datum >= FilterViewModel.Startdatum)
+                         .Where(f => FilterViewModel.Einddatum == null || f.Datum <= FilterViewModel.Einddatum)
                          .Where(f => FilterViewModel.RelatieId == 0 || f.Relatie.ID == FilterViewModel.RelatieId)
                          .Where(f => FilterViewModel.EntiteitId == 0 || f.EntiteitID == FilterViewModel.EntiteitId)
                          .Where(f => FilterViewModel.DeclarantId == 0 ||

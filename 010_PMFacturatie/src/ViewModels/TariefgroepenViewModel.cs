@@ -252,7 +252,7 @@ namespace PM_Facturatie.ViewModels
             this.Relaties = this.DbContext.Relaties.Where(r => !r.Klant.IsVervallen)
                                                     .Where(r => relatieID == 0 || r.ID == relatieID)
                                                     .Where(r => entiteitID == 0 || r.EntiteitID == entiteitID)
-                                                    .Where(r => this.IsParticulier == null || r.Klant.IsParticulier == this.IsParticulier.Value)
+                                                    .Where(r => this.IsParticulier == null || r.Klant.IsParticulier == this.IsParticulier)
                                                     .Include(r => r.Klant)
                                                     .OrderBy(r => r.Zoekcode)
                                                     .ToList();
