@@ -79,9 +79,13 @@ namespace PM_Facturatie.ViewModels
         private void EditPersoneelslid()
         {
             // Pending changes are saved before switching. A failed save keeps the current staff
-            // member loaded, although persoonID has already moved on.
+            // member loaded and sets persoonID back to that staff member.
             if (HasChanges() && !SaveModel())
+            {
+                if (Personeelslid != null)
+                    persoonID = Personeelslid.ID;
                 return;
+            }
 
             // Detached from the previous staff member's rate codes so edits there no longer
             // recalculate end dates for the new record.
@@ -148,8 +152,8 @@ namespace PM_Facturatie.ViewModels
         /// <summary>
         /// After sorting by start date, each end date is the day before the next start date, and
         /// the last one stays open. Example: starts on 1 Jan and 1 Mar give an end date of 28 Feb
-        /// (29 Feb in a leap year), then null. Every rate code except the first in order must have
-        /// a start date, or Value throws.
+        /// (29 Feb in a leap year), then null. A rate code followed by one without a start date
+        /// keeps an open end date.
         /// </summary>
         private void CalculatePersoneelTariefcodeEinddatums()
         {
@@ -159,7 +163,7 @@ namespace PM_Facturatie.ViewModels
                 if (i == personeelTariefcodes.Count - 1)
                     personeelTariefcodes[i].Einddatum = null;
                 else
-                    personeelTariefcodes[i].Einddatum = personeelTariefcodes[i + 1].Startdatum.Value.AddDays(-1);
+                    personeelTariefcodes[i].Einddatum = personeelTariefcodes[i + 1].Startdatum.HasValue ? personeelTariefcodes[i + 1].Startdatum.Value.AddDays(-1) : (System.DateTime?)null;
             }
         }
 
