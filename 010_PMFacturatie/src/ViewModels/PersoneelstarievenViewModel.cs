@@ -63,7 +63,7 @@ namespace PM_Facturatie.ViewModels
             SelectCommand = new RelayCommand((param) =>
             {
                 Select();
-            });
+            }, (param) => Personeelslid != null);
         }
 
         protected override void LoadData()
