@@ -435,10 +435,10 @@ namespace PM_Facturatie.ViewModels
             artikelprijs.PropertyChanged -= this.OnArtikelprijsPropertyChanged;
             this.DbContext.Artikelprijzen.Remove(artikelprijs);
 
-            // If the removed row was the default, the first remaining row for the same item
+            // If the removed row was the default, the first remaining checked row for the same item
             // becomes the default. This keeps one default price per item for as long as the item
-            // has any rows.
-            var remainingArtikelprijzen = this.Artikelprijzen.Where(a => a.Artikel == artikel);
+            // has any checked rows.
+            var remainingArtikelprijzen = this.Artikelprijzen.Where(a => a.Artikel == artikel && a.IsSelected);
             if (remainingArtikelprijzen.Count() > 0 && remainingArtikelprijzen.Any(a => a.IsDefault) == false)
             {
               remainingArtikelprijzen.First().IsDefault = true;
