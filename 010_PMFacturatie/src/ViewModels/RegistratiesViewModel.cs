@@ -436,9 +436,9 @@ namespace PM_Facturatie.ViewModels
           return;
         }
 
-        // This assignment runs on the worker thread. The setter builds both collection views and
-        // both totals from this list.
-        this.Dagregistraties = dagregistraties.ToList();
+        // The list is handed to the completed handler, which assigns it on the UI thread. The setter
+        // builds both collection views and both totals from this list.
+        e.Result = dagregistraties.ToList();
       };
       this.worker.RunWorkerCompleted += (s, e) =>
       {
@@ -450,6 +450,8 @@ namespace PM_Facturatie.ViewModels
         }
         else
         {
+          this.Dagregistraties = e.Result as List<Dagregistratie>;
+
           // count is written inside DoWork and read here, after the worker has finished. The check
           // must match the early return in DoWork so the message appears exactly when no results
           // were loaded.
