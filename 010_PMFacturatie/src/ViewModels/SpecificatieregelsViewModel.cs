@@ -69,10 +69,10 @@ namespace PM_Facturatie.ViewModels
       public ICommand MoveDownCommand { get; private set; }
       private void MoveDown(Factuurspecificatieregel specificatieregel)
       {
-         // The neighbour is looked up only within the same kind of line (hour or item) and the
-         // same Groep, without regard to Relatie. Example: moving down a line with Volgnummer 3
+         // The neighbour is looked up only within the same kind of line (hour or item), the
+         // same Relatie and the same Groep. Example: moving down a line with Volgnummer 3
          // swaps it with the line numbered 4.
-         var next = Factuur.Specificatieregels.Where(f => f.IsArtikel == specificatieregel.IsArtikel && f.Groep == specificatieregel.Groep)
+         var next = Factuur.Specificatieregels.Where(f => f.IsArtikel == specificatieregel.IsArtikel && Equals(f.Relatie, specificatieregel.Relatie) && f.Groep == specificatieregel.Groep)
                            .FirstOrDefault(f => f.Volgnummer == specificatieregel.Volgnummer + 1);
          // At the end of the group there is no neighbour, and nothing changes.
          if(next == null)
@@ -98,9 +98,9 @@ namespace PM_Facturatie.ViewModels
       public ICommand MoveUpCommand { get; private set; }
       private void MoveUp(Factuurspecificatieregel specificatieregel)
       {
-         // Mirror of MoveDown: the line with Volgnummer one lower in the same kind and Groep is
-         // swapped with this one.
-         var previous = Factuur.Specificatieregels.Where(f => f.IsArtikel == specificatieregel.IsArtikel && f.Groep == specificatieregel.Groep)
+         // Mirror of MoveDown: the line with Volgnummer one lower in the same kind, Relatie and
+         // Groep is swapped with this one.
+         var previous = Factuur.Specificatieregels.Where(f => f.IsArtikel == specificatieregel.IsArtikel && Equals(f.Relatie, specificatieregel.Relatie) && f.Groep == specificatieregel.Groep)
                                .FirstOrDefault(f => f.Volgnummer == specificatieregel.Volgnummer - 1);
          if(previous == null)
             return;
