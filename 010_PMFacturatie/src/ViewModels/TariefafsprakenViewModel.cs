@@ -281,11 +281,10 @@ namespace PM_Facturatie.ViewModels
 				return;
 			}
 
-			// The chosen customer is looked up in the loaded list. A customer that has no
-			// agreements, is lapsed or falls outside the current filters therefore becomes null,
-			// which clears the filter instead. While a customer filter is set, the list holds only
+			// The chosen customer is looked up in the context, so it becomes the filter even when
+			// it is not in the loaded list. While a customer filter is set, the list holds only
 			// that customer.
-			this.Relatie = this.Relaties.SingleOrDefault(r => r.ID == dialog.CurrentRelatie.ID);
+			this.Relatie = this.DbContext.Relaties.SingleOrDefault(r => r.ID == dialog.CurrentRelatie.ID);
 		}
 
 		private void SelectEntiteit()
