@@ -120,7 +120,10 @@ namespace PM_Facturatie.ViewModels
 			// Unsaved edits are saved before switching to another code; if saving fails, the
 			// current code stays loaded.
 			if (HasChanges() && !SaveModel())
+			{
+				tariefcodeID = Tariefcode.ID;
 				return;
+			}
 
 			Tariefcode = DbContext.Tariefcodes.FirstOrDefault(t => t.ID == tariefcodeID);
 
