@@ -394,9 +394,9 @@ namespace PM_Facturatie.ViewModels
                 return;
             }
 
-            // If the chosen relation is not in the current filtered list, this yields null and
-            // clears the relation filter.
-            this.Relatie = this.Relaties.SingleOrDefault(r => r.ID == dialog.CurrentRelatie.ID);
+            // The chosen relation is looked up in the context rather than in the current filtered
+            // list.
+            this.Relatie = this.DbContext.Relaties.SingleOrDefault(r => r.ID == dialog.CurrentRelatie.ID);
         }
 
         private void SelectEntiteit()
