@@ -248,6 +248,9 @@ namespace PM_Facturatie.ViewModels
       // This relies on the current ID being in the list and not being the first one. The command's
       // CanExecute checks the second condition, but if the ID is absent, IndexOf returns -1 and
       // the index becomes -2.
+      if (HasChanges() && !SaveModel())
+        return;
+
       this.werkcodeID = this.werkcodeIDs[this.werkcodeIDs.IndexOf(this.werkcodeID) - 1];
       EditWerkcode();
     }
@@ -256,6 +259,9 @@ namespace PM_Facturatie.ViewModels
     {
       // This relies on the current ID being in the list and not being the last one, which the
       // command's CanExecute enforces.
+      if (HasChanges() && !SaveModel())
+        return;
+
       this.werkcodeID = this.werkcodeIDs[this.werkcodeIDs.IndexOf(this.werkcodeID) + 1];
       EditWerkcode();
     }
