@@ -179,6 +179,7 @@ namespace PM_Facturatie.ViewModels
             // Index minus one is only in range because VorigeCommand is disabled on the first ID.
             bundelID = bundelIDs[bundelIDs.IndexOf(bundelID) - 1];
             EditBundel();
+            bundelID = Bundel.ID;
 		}
 
 		private void LoadVolgende()
@@ -186,6 +187,7 @@ namespace PM_Facturatie.ViewModels
             // Index plus one is only in range because VolgendeCommand is disabled on the last ID.
             bundelID = bundelIDs[bundelIDs.IndexOf(bundelID) + 1];
             EditBundel();
+            bundelID = Bundel.ID;
 		}
 
         private void OnItemPropertyChanged(object sender, PropertyChangedEventArgs e)
