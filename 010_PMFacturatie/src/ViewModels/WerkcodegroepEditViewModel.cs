@@ -151,9 +151,13 @@ namespace PM_Facturatie.ViewModels
         private void EditWerkcodegroep()
         {
             // Switching records first saves pending changes. If the save fails, the current group
-            // stays loaded and the new ID is kept anyway.
+            // stays loaded and the stored ID is set back to it.
             if (HasChanges() && !SaveModel())
+            {
+                if (Werkcodegroep != null)
+                    werkcodegroepID = Werkcodegroep.ID;
                 return;
+            }
 
             Werkcodegroep = DbContext.Werkcodegroepen.FirstOrDefault(w => w.ID == werkcodegroepID);
             LoadWerkcodegroepBtwTypen();
