@@ -90,6 +90,8 @@ namespace PM_Facturatie.ViewModels
         {
             // The IDs of all listed groups are passed along with the selected ID; the order
             // matches the sorted list.
+            if (Werkcodegroep == null)
+                return;
             var dialogViewModel = new WerkcodegroepEditViewModel(Werkcodegroep.ID, Werkcodegroepen.Select(w => w.ID).ToList());
             dialogViewModel.DialogConfirmed += (sender, e) =>
             {
