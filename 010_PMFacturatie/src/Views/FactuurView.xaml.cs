@@ -21,13 +21,16 @@ namespace PM_Facturatie.Views
 
         private void OnDataContextChanged(object sender, DependencyPropertyChangedEventArgs e)
         {
+            if (viewModel != null)
+            {
+                viewModel.PropertyChanged -= OnFactuurViewModelPropertyChanged;
+            }
             viewModel = DataContext as FactuurViewModel;
             if (viewModel is null)
             {
                 return;
             }
-            // A new view model is subscribed here but one replaced earlier is not unsubscribed, so
-            // the handler can stay attached to it.
+            // A new view model is subscribed here after the one it replaced has been unsubscribed.
             viewModel.PropertyChanged += OnFactuurViewModelPropertyChanged;
             LoadUbl(viewModel.Factuur);
         }
