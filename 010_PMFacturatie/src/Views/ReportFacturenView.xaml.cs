@@ -51,6 +51,10 @@ namespace PM_Facturatie.Views
             // Reset clears the previous definition, parameters and data sources; without it a
             // second Loaded would add a duplicate data source.
             reportViewer.Reset();
+            reportViewer.ProcessingMode = ProcessingMode.Local;
+            reportViewer.SetDisplayMode(ApplicationState.Current.ReportViewerSettings.DisplayMode);
+            reportViewer.ZoomMode = ApplicationState.Current.ReportViewerSettings.ZoomMode;
+            reportViewer.ZoomPercent = ApplicationState.Current.ReportViewerSettings.ZoomPercent;
 
             ReportConfiguration reportConfiguration = viewModel.GetReportConfiguration();
 

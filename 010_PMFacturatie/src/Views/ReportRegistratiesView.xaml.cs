@@ -52,6 +52,10 @@ namespace PM_Facturatie.Views
                 return;
             }
             reportViewer.Reset();
+            reportViewer.ProcessingMode = ProcessingMode.Local;
+            reportViewer.SetDisplayMode(ApplicationState.Current.ReportViewerSettings.DisplayMode);
+            reportViewer.ZoomMode = ApplicationState.Current.ReportViewerSettings.ZoomMode;
+            reportViewer.ZoomPercent = ApplicationState.Current.ReportViewerSettings.ZoomPercent;
 
             var groep = hoofdgroep.SelectedValue as string;
             var subgroepering = (Subgroepering)subgroep.SelectedValue;
