@@ -129,8 +129,8 @@ namespace BusinessLogic
             // en de lijst is leeg, is de update-DLL waarschijnlijk niet toegevoegd aan het project.
             if (scripts == null || scripts.Count == 0)
             {
-                // IsInitializing stays true on this early return, so the progress screen is not
-                // reset when nothing needs to run.
+                // Nothing needs to run, so the progress screen is closed again on this early return.
+                IsInitializing = false;
                 return;
             }
 
