@@ -116,7 +116,7 @@ SELECT
 DATEPART(year, Datum) AS Jaar, 
 CAST(ISNULL(SUM(BedragExBtw), 0) AS decimal(10,2)) AS Bedrag 
 FROM tblFacturen 
-WHERE FactuurstatusID > 1 AND 
+WHERE FactuurstatusID > 1 AND NOT FactuurstatusID = 5 AND 
 ({0} = 0 OR RelatieID = {0}) 
 GROUP BY DATEPART(year, Datum)
 ORDER BY DATEPART (year, Datum)", relatie != null ? relatie.ID : 0);
