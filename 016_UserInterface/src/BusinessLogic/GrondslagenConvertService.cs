@@ -53,7 +53,18 @@ namespace BusinessLogic
                 // while it runs.
                 InstellingenService.Current.SetInstelling("GrondslagenConversie", "Uitvoeren", "Converteren grondslagen van tblGrondslagen naar tblPMReportSpecificaties");
 
-                if (UpdateGrondslagen())
+                bool isUpdated;
+                try
+                {
+                    isUpdated = UpdateGrondslagen();
+                }
+                catch
+                {
+                    InstellingenService.Current.SetInstelling("GrondslagenConversie", "NietUitgevoerd", "Converteren grondslagen van tblGrondslagen naar tblPMReportSpecificaties");
+                    throw;
+                }
+
+                if (isUpdated)
                 {
                     InstellingenService.Current.SetInstelling("GrondslagenConversie", "Uitgevoerd", "Converteren grondslagen van tblGrondslagen naar tblPMReportSpecificaties");
                     return true;
