@@ -293,13 +293,13 @@ namespace BusinessLogic
 			// The marker row written with the new BankID column makes this backfill run once, and
 			// only on a database where the column was just added. Because the marker lives in the
 			// database, a run that stops after adding the column still backfills on the next
-			// start. The marker is deleted before the update in the same batch.
+			// start. The marker is deleted after the update in the same batch.
 			database.ExecSQL(@"
             IF EXISTS(SELECT * FROM tblInstellingen WHERE Naam = 'IsNewcolPersoneelEigen_BankID' AND Waarde = 'true')
             BEGIN
-                DELETE FROM tblInstellingen WHERE Naam = 'IsNewcolPersoneelEigen_BankID' 
+                UPDATE tblPersoneelEigen SET BankID=(SELECT MIN(BankID) FROM tblBanken WHERE Bank=tblPersoneelEigen.Banknaam)
     
-                UPDATE tblPersoneelEigen SET BankID=(SELECT BankID FROM tblBanken WHERE Bank=tblPersoneelEigen.Banknaam)
+                DELETE FROM tblInstellingen WHERE Naam = 'IsNewcolPersoneelEigen_BankID' 
 
             END");
 		}
