@@ -20,7 +20,10 @@ namespace BusinessLogic
             // Only the database owner may apply these updates. Other users get the application
             // closed.
             if (!BlnIsDBOwner)
+            {
                 CloseApplication();
+                return;
+            }
 
             var db = new BRANODEX.DataBase(ConfigService.Current.OdbcConnectionString);
             // Only occurrences of "vrouwe" that follow a space are rewritten.
@@ -56,7 +59,10 @@ namespace BusinessLogic
         private void UpdateToDatabaseversie_34()
         {
             if (!BlnIsDBOwner)
+            {
                 CloseApplication();
+                return;
+            }
 
             // Update omschrijving berichten BM
             var db = new BRANODEX.DataBase(ConfigService.Current.OdbcConnectionString);
