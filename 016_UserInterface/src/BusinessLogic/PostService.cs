@@ -87,8 +87,8 @@ namespace BusinessLogic
             // FROM clause, so those joins stay even when this flag is off.
             if (UserInterface.App.bHideAPDocs)
             {
-                // A document that has a row in either table is left out. The joins can also yield
-                // more than one row for the same post item when a document has several matches.
+                // A document that has a row in either table is left out. The joins give at most
+                // one row per document, so each post item appears once.
                 apDocsQuerySnippet += " AND (bb_leadsheet_documents.doc_id Is Null AND tblGeleideJRData.DocID Is Null)";
             }
 
@@ -129,8 +129,8 @@ namespace BusinessLogic
                                 LEFT OUTER JOIN tblNAW AS VanRelaties ON VanRelaties.RelatieID = tblPostInkomend.Van 
                                 LEFT OUTER JOIN tblNAW AS TbvRelaties ON TbvRelaties.RelatieID = tblPostInkomend.Tbv
                                 LEFT OUTER JOIN tblDocs ON tblDocs.Doc_id = tblPostInkomend.GekoppeldeDocID
-                                LEFT OUTER JOIN bb_leadsheet_documents ON tblDocs.Doc_id = bb_leadsheet_documents.doc_id
-						        LEFT OUTER JOIN tblGeleideJRData ON tblDocs.Doc_id = tblGeleideJRData.DocID" + apDocsQuerySnippet + " ORDER BY tblPostInkomend.Datum DESC, tblPostInkomend.Postnummer DESC";
+                                LEFT OUTER JOIN (SELECT DISTINCT doc_id FROM bb_leadsheet_documents) AS bb_leadsheet_documents ON tblDocs.Doc_id = bb_leadsheet_documents.doc_id
+						        LEFT OUTER JOIN (SELECT DISTINCT DocID FROM tblGeleideJRData) AS tblGeleideJRData ON tblDocs.Doc_id = tblGeleideJRData.DocID" + apDocsQuerySnippet + " ORDER BY tblPostInkomend.Datum DESC, tblPostInkomend.Postnummer DESC";
 
             // Argument order is voor, van, tbv, then the four text filters, then the two flags,
             // matching {0}..{8} above. Blank or whitespace text becomes '' so that the "not set"
@@ -250,8 +250,8 @@ namespace BusinessLogic
                                 LEFT OUTER JOIN tblNAW AS VoorRelaties ON VoorRelaties.RelatieID = tblPostUitgaand.Aan 
                                 LEFT OUTER JOIN tblNAW AS TbvRelaties ON TbvRelaties.RelatieID = tblPostUitgaand.Tbv
                                 LEFT OUTER JOIN tblDocs ON tblDocs.Doc_id = tblPostUitgaand.GekoppeldeDocID
-                                LEFT OUTER JOIN bb_leadsheet_documents ON tblDocs.Doc_id = bb_leadsheet_documents.doc_id
-						        LEFT OUTER JOIN tblGeleideJRData ON tblDocs.Doc_id = tblGeleideJRData.DocID" + apDocsQuerySnippet + " ORDER BY tblPostUitgaand.Datum DESC, tblPostUitgaand.PostNummer DESC";
+                                LEFT OUTER JOIN (SELECT DISTINCT doc_id FROM bb_leadsheet_documents) AS bb_leadsheet_documents ON tblDocs.Doc_id = bb_leadsheet_documents.doc_id
+						        LEFT OUTER JOIN (SELECT DISTINCT DocID FROM tblGeleideJRData) AS tblGeleideJRData ON tblDocs.Doc_id = tblGeleideJRData.DocID" + apDocsQuerySnippet + " ORDER BY tblPostUitgaand.Datum DESC, tblPostUitgaand.PostNummer DESC";
 
             // {0} is bound to the recipient relation (voor) and {1} to the employee (van), the
             // reverse of the parameter order in the method signature.
