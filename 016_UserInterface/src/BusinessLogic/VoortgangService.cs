@@ -113,6 +113,10 @@ ORDER BY tblWerkcodes.Werkcode, tblWerkcodes.Omschrijving").ToList();
             // filledCodes[n]. For example, with ["A", "", "B"] the query gets "{0}, {1}" and the
             // parameters A and B.
             var filledCodes = codes.Where(c => !string.IsNullOrEmpty(c)).Cast<object>().ToArray();
+            if (filledCodes.Length == 0)
+            {
+                return new Werkcode[codes.Length].ToList();
+            }
             var placeholders = String.Join(", ", filledCodes.Select((c, index) => "{" + index + "}"));
 
             var query = $@"
