@@ -193,7 +193,7 @@ namespace UserInterface.Kvk
                 // TotalNumberOfItems is 0, so the page count is 0 and any page resets to 1.
                 if (SearchPageNumber < 1 || SearchPageNumber > CalculateNumberOfPages()) SearchPageNumber = 1;
                 // Spaces are stripped from the registration number before it is sent to the
-                // client. CanSearch, however, checks the length including the spaces.
+                // client. CanSearch likewise checks the length without the spaces.
                 var result = client.Search(searchOptions, SearchPageNumber, PageSize);
                 PageNumber = SearchPageNumber;
                 TotalNumberOfItems = result.TotalItems;
@@ -232,10 +232,10 @@ namespace UserInterface.Kvk
             // only search when at least 2 characters in field is filled
             if (!string.IsNullOrEmpty(KvkNumber))
             {
-                var kvkNumber = KvkNumber;
-                // A non-empty registration number must be exactly ten characters long. Any other
-                // length blocks searching, even when other fields are valid.
-                if (kvkNumber.Length != 10) return false;
+                var kvkNumber = KvkNumber.Replace(" ", "");
+                // A non-empty registration number must be exactly eight characters long, ignoring
+                // spaces. Any other length blocks searching, even when other fields are valid.
+                if (kvkNumber.Length != 8) return false;
             }
 
             if (!string.IsNullOrEmpty(TradeName))
@@ -365,6 +365,9 @@ namespace UserInterface.Kvk
                 case nameof(TradeName):
                 case nameof(Street):
                 case nameof(City):
+                case nameof(FilterMainEstablishments):
+                case nameof(FilterBranchEstablishments):
+                case nameof(FilterLegalPersons):
                     // Any change to the criteria restarts paging at page 1, so a new query never
                     // asks for a page that the previous result set had.
                     SearchPageNumber = 1;
