@@ -137,6 +137,7 @@ namespace UserInterface.MVVM
 
             // Without this, closing the main window below would leave no windows and end the
             // application.
+            var previousShutdownMode = Application.Current.ShutdownMode;
             Application.Current.ShutdownMode = ShutdownMode.OnExplicitShutdown;
 
             if (MainWindow != null)
@@ -147,6 +148,10 @@ namespace UserInterface.MVVM
                 if (MainWindow.IsClosed)
                 {
                     MainWindow = null;
+                }
+                else
+                {
+                    Application.Current.ShutdownMode = previousShutdownMode;
                 }
             }
 
@@ -223,7 +228,7 @@ namespace UserInterface.MVVM
             // Find suitable view model in history
             while (!(viewModel is PortaalViewModel))
             {
-                viewModel = history.Pop();
+                viewModel = history.Count > 0 ? history.Pop() : new PortaalViewModel(calledFromStartUp);
             }
 
             // Prepare to go to new view model
@@ -266,6 +271,10 @@ namespace UserInterface.MVVM
                         Activate(new RelatiekaartViewModel(relatieType, isActief), viewModel, true);
                         break;
                     }
+                }
+                if (!(viewModel is RelatiekaartViewModel) && !(viewModel is PortaalViewModel))
+                {
+                    Activate(new RelatiekaartViewModel(relatieType, isActief), null, false);
                 }
             }
         }
