@@ -806,7 +806,10 @@ namespace UserInterface.Online.Crm
 				relaties = relaties.Where(r => r.PmOnlineCrmAccountId != relatie.PmOnlineCrmAccountId.Value);
 			}
 
-			Guid[] mappedAccountIds = relaties.Select(r => r.PmOnlineCrmAccountId.Value).ToArray();
+			Guid[] mappedAccountIds = relaties.Select(r => r.PmOnlineCrmAccountId.Value).ToArray()
+			                                  .Concat(DbContext.Relaties.Local.Where(r => r.EntiteitID == Entiteit.ID && r.PmOnlineCrmAccountId != null && r.PmOnlineCrmAccountId != relatie?.PmOnlineCrmAccountId).Select(r => r.PmOnlineCrmAccountId.Value))
+			                                  .Distinct()
+			                                  .ToArray();
 			return mappedAccountIds;
 		}
 
