@@ -480,9 +480,21 @@ namespace UserInterface.Online.Crm
 			// User input stays disabled while the synchronization runs synchronously on this
 			// thread.
 			WindowService.Current.DisableUserInput();
-			ISynchronizationService synchronizationService = PmOnlineCrmSynchronizationServiceFactory.Create();
-			SynchronizationResult result = AsyncUtility.RunSync(() => synchronizationService.SynchronizeAsync(commands));
-			WindowService.Current.EnableUserInput();
+			SynchronizationResult result;
+			try
+			{
+				ISynchronizationService synchronizationService = PmOnlineCrmSynchronizationServiceFactory.Create();
+				result = AsyncUtility.RunSync(() => synchronizationService.SynchronizeAsync(commands));
+			}
+			catch (Exception ex)
+			{
+				WindowService.Current.ShowErrorDialog(ex);
+				return;
+			}
+			finally
+			{
+				WindowService.Current.EnableUserInput();
+			}
 			if (!result.Succeeded)
 			{
 				string message = result.Failure.GetPmCrmOnlineAggregatedErrorMessage(false);

@@ -120,7 +120,7 @@ namespace UserInterface.Online.Crm
 				// Both sides are lowercased, so the search ignores case for name, call name and
 				// e-mail.
 				String search = this.Zoektekst.ToLowerInvariant();
-				query = query.Where(contactpersoon => (contactpersoon.Persoon.VolledigeNaam.ToLowerInvariant().Contains(search) || contactpersoon.Persoon.Roepnaam.ToLowerInvariant().Contains(search) || contactpersoon.Persoon.Email.ToLowerInvariant().Contains(search)));
+				query = query.Where(contactpersoon => (contactpersoon.Persoon.VolledigeNaam.ToLower().Contains(search) || contactpersoon.Persoon.Roepnaam.ToLower().Contains(search) || contactpersoon.Persoon.Email.ToLower().Contains(search)));
 			}
 
 			RelatieContactpersoon[] contactpersonen = query
@@ -579,12 +579,24 @@ namespace UserInterface.Online.Crm
 
 			WindowService.Current.DisableUserInput();
 
-			ISynchronizationService service = PmOnlineCrmSynchronizationServiceFactory.Create();
-			// Blocks the UI thread until the synchronization has finished; input is disabled
-			// beforehand so no commands run meanwhile.
-			SynchronizationResult result = AsyncUtility.RunSync(() => service.SynchronizeAsync(commands));
+			SynchronizationResult result;
 
-			WindowService.Current.EnableUserInput();
+			try
+			{
+				ISynchronizationService service = PmOnlineCrmSynchronizationServiceFactory.Create();
+				// Blocks the UI thread until the synchronization has finished; input is disabled
+				// beforehand so no commands run meanwhile.
+				result = AsyncUtility.RunSync(() => service.SynchronizeAsync(commands));
+			}
+			catch (Exception ex)
+			{
+				WindowService.Current.ShowErrorDialog(ex);
+				return;
+			}
+			finally
+			{
+				WindowService.Current.EnableUserInput();
+			}
 
 			if (!result.Succeeded)
 			{
@@ -850,6 +862,7 @@ namespace UserInterface.Online.Crm
 					case "IsActief":
 						LoadContactpersonen();
 						UpdateCrmContactNames();
+						UpdateSelection();
 
 						break;
 				}
