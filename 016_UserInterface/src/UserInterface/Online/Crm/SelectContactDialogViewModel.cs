@@ -45,10 +45,10 @@ namespace UserInterface.Online.Crm
         }
 
         /// <summary>
-        /// Starts false, so the dialog first shows contacts whose disabled flag is true, i.e.
-        /// inactive entries.
+        /// Starts true, so the dialog first shows contacts whose disabled flag is false, i.e.
+        /// active entries.
         /// </summary>
-        private bool _isActief = false;
+        private bool _isActief = true;
         public bool IsActief
         {
             get { return _isActief; }
