@@ -171,7 +171,7 @@ namespace UserInterface.ViewModels
       set
       {
         isFileButtonVisible = value;
-        RaisePropertyChanged("IsFileVisible");
+        RaisePropertyChanged("IsFileButtonVisible");
       }
     }
     
@@ -370,6 +370,7 @@ namespace UserInterface.ViewModels
             DbContext.Berichten.Add(Bericht);
           }
         }
+        Van = Bericht.Van;
       }
       else
       {
@@ -427,7 +428,7 @@ namespace UserInterface.ViewModels
         // opened for editing, a linked relation and a valid FileModule licence. A licence error
         // just leaves it hidden.
         if (licentieFileModule.IsValid && Bericht.Relatie != null && this.WindowTitle == "Bericht")
-          this.isFileButtonVisible = true;
+          this.IsFileButtonVisible = true;
       }
       catch (LicentieException)
       {
