@@ -51,7 +51,7 @@ namespace BRANODEX.Tests.Record
             editor.ItemMargin = 12;
 
             Assert.Equal(new[] { InternalCommandID.KlantenBeheer, InternalCommandID.Leningen, InternalCommandID.Notities }, dashboard.Items.Cast<DashboardLink>().Select(l => l.InternalCommandID.Value).ToArray());
-            Assert.False(dirtyAfterMove);
+            Assert.True(dirtyAfterMove);
             Assert.True(editor.IsDirty);
             Assert.All(dashboard.Items, item => Assert.Equal(12, item.Margin));
         }

@@ -227,9 +227,9 @@ namespace UserInterface.ViewModels
             DashboardItem item = this.CurrentItem;
             int index = this.Dashboard.Items.IndexOf(item);
             this.Dashboard.Items.Remove(item);
-            // Remove and Insert do not raise item PropertyChanged, so reordering alone leaves
-            // IsDirty unchanged.
+            // Remove and Insert do not raise item PropertyChanged, so IsDirty is set here.
             this.Dashboard.Items.Insert(index + offset, item);
+            this.IsDirty = true;
         }
 
         private bool CanMoveLeft()
