@@ -163,7 +163,7 @@ namespace UserInterface.ViewModels
 
 			// Subcodes already used by other rows are excluded, so each subcode goes to at most
 			// one row.
-			var geselecteerdeSubcodes = this.DbContext.RelatieDochters.Local.Where(r => r.ID != relatieDochter.ID).Select(r => r.Subcode);
+			var geselecteerdeSubcodes = this.DbContext.RelatieDochters.Local.Where(r => !ReferenceEquals(r, relatieDochter)).Select(r => r.Subcode);
 			var subcodes = this.subcodes
 				.Where(s => relatieDochter.TeConsolideren && s.Type == SubcodeType.Consolidatie || !relatieDochter.TeConsolideren && s.Type == SubcodeType.Deelneming)
 				.Except(geselecteerdeSubcodes)
