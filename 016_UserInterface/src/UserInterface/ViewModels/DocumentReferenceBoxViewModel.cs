@@ -181,9 +181,9 @@ namespace UserInterface.ViewModels
             OnOpeningDocument(cancelEventArgs);
             if (cancelEventArgs.Cancel)
             {
-                // When a handler cancels, the command throws instead of returning quietly, so
-                // OpenedDocument is never raised and the caller sees the cancellation.
-                throw new OperationCanceledException();
+                // When a handler cancels, the command returns quietly, so OpenedDocument is
+                // never raised.
+                return;
             }
 
             OnOpenedDocument();
@@ -200,7 +200,7 @@ namespace UserInterface.ViewModels
             OnOpeningDocumentFolder(cancelEventArgs);
             if (cancelEventArgs.Cancel)
             {
-                throw new OperationCanceledException();
+                return;
             }
 
             OnOpenedDocumentFolder();
@@ -289,7 +289,7 @@ namespace UserInterface.ViewModels
                 {
                     // The path is lowercased before matching, so the Pad and Naam comparison below
                     // only finds rows whose stored values are lowercase as well.
-                    string path = selectedModel.Document.Uri.LocalPath.ToLower();
+                    string path = selectedModel.Document.Uri.LocalPath;
                     string documentDirectoryPath = Path.GetDirectoryName(path);
                     // Folders under the DigitaalDossier root are stored relative to it, so the
                     // root is stripped before comparing against Pad.
@@ -298,7 +298,8 @@ namespace UserInterface.ViewModels
                         documentDirectoryPath = PMmisc.SStripFilePath(documentDirectoryPath);
                     }
 
-                    string documentFileName = Path.GetFileName(path);
+                    documentDirectoryPath = documentDirectoryPath?.ToLower();
+                    string documentFileName = Path.GetFileName(path).ToLower();
                     // Matches on relation, folder and file name together. When no row matches,
                     // DocumentId becomes null and the PropertyChanged handler also clears
                     // DocumentPath.
