@@ -206,14 +206,15 @@ namespace UserInterface.ViewModels
         private void LoadRolSelections()
         {
             // Staff members that are only added in this context have no stored roles to load, so
-            // the checkboxes keep their previous state.
-            if (this.currentPersoneelslid == null || this.currentPersoneelslid.IsAdded == true)
+            // the checkboxes follow their roles in the context only.
+            if (this.currentPersoneelslid == null)
             {
                 return;
             }
 
             // Load rollen van het personeelslid
-            if (this.DbContext.Entry(this.currentPersoneelslid).Collection(p => p.PersoneelslidRollen).IsLoaded == false)
+            if (this.currentPersoneelslid.IsAdded == false
+                && this.DbContext.Entry(this.currentPersoneelslid).Collection(p => p.PersoneelslidRollen).IsLoaded == false)
             {
                 // The collection is loaded explicitly, only the first time, before it is read
                 // below.
