@@ -287,7 +287,7 @@ namespace UserInterface.ViewModels
                         return
                             (!string.IsNullOrEmpty(relatie.Zoekcode) && relatie.Zoekcode.StartsWith(Zoektekst, StringComparison.OrdinalIgnoreCase)) ||
                             (!string.IsNullOrEmpty(relatie.Naam) && relatie.Naam.Contains(Zoektekst, StringComparison.OrdinalIgnoreCase)) ||
-                            (!string.IsNullOrEmpty(relatie.Klant.Klantnummer) && relatie.Klant.Klantnummer.StartsWith(Zoektekst, StringComparison.OrdinalIgnoreCase)) ||
+                            (relatie.Klant != null && !string.IsNullOrEmpty(relatie.Klant.Klantnummer) && relatie.Klant.Klantnummer.StartsWith(Zoektekst, StringComparison.OrdinalIgnoreCase)) ||
                             (persoon != null && ((!string.IsNullOrEmpty(persoon.VolledigeNaam) && persoon.VolledigeNaam.Contains(Zoektekst, StringComparison.OrdinalIgnoreCase))
                                               || (!string.IsNullOrEmpty(persoon.Roepnaam) && persoon.Roepnaam.Contains(Zoektekst, StringComparison.OrdinalIgnoreCase))
                                               || (!string.IsNullOrEmpty(persoon.BSN) && persoon.BSN.Contains(Zoektekst, StringComparison.OrdinalIgnoreCase))));
@@ -597,18 +597,23 @@ namespace UserInterface.ViewModels
             }
 
             // Change tracking is off while many entities are added and turned back on afterwards.
-            // It is not restored when CreateEntities throws.
+            // It is also restored when CreateEntities throws.
             DbContext.Configuration.AutoDetectChangesEnabled = false;
 
             // Disable event handling to prevent event loop
             WindowService.Current.DisableUserInput();
 
-            CreateEntities(dataTable);
+            try
+            {
+                CreateEntities(dataTable);
+            }
+            finally
+            {
+                // Enable again.
+                WindowService.Current.EnableUserInput();
 
-            // Enable again.
-            WindowService.Current.EnableUserInput();
-
-            DbContext.Configuration.AutoDetectChangesEnabled = true;
+                DbContext.Configuration.AutoDetectChangesEnabled = true;
+            }
         }
 
         /// <summary>
@@ -680,7 +685,7 @@ namespace UserInterface.ViewModels
             // Open Excel spreadsheet containing the data
             OleDbConnection excelConnection = new OleDbConnection(String.Format(
                     Path.GetExtension(openFileResult.FileName).ToLower() == ".xlsx"
-                    ? "Provider=Microsoft.ACE.OLEDB.12.0;Data Source={0};Extended Properties=\"Excel 8.0;HDR=YES;IMEX=1;\""
+                    ? "Provider=Microsoft.ACE.OLEDB.12.0;Data Source={0};Extended Properties=\"Excel 12.0 Xml;HDR=YES;IMEX=1;\""
                     : "Provider=Microsoft.Jet.OLEDB.4.0;Data Source={0};Extended Properties=\"Excel 8.0;IMEX=1;\"",
                     openFileResult.FileName));
 
@@ -941,7 +946,7 @@ namespace UserInterface.ViewModels
                 var zoekcode = GetTextFromDataRow(dataRow, "Zoekcode");
                 if (!string.IsNullOrWhiteSpace(zoekcode))
                 {
-                    if (!tempDbContext.Relaties.Any(r => r.Zoekcode.Equals(zoekcode, StringComparison.OrdinalIgnoreCase)))
+                    if (!tempDbContext.Relaties.Any(r => r.Zoekcode.ToLower() == zoekcode.ToLower()))
                     {
                         logger.AppendLine($"{rowNumber}: GEEN ACTIE - Relatie met zoekcode {zoekcode} bestaat niet.");
                     }
@@ -973,7 +978,7 @@ namespace UserInterface.ViewModels
 
                         BRANODEX.Domain.Relatie relatie = tempDbContext.Relaties
                                                         .Include(r => r.RelatieContactpersonen.Select(rc => rc.Persoon.Aanhef))
-                                                            .FirstOrDefault(r => r.Zoekcode.Equals(zoekcode, StringComparison.OrdinalIgnoreCase));
+                                                            .FirstOrDefault(r => r.Zoekcode.ToLower() == zoekcode.ToLower());
                         Persoon persoon = null;
                         if (!string.IsNullOrWhiteSpace(bsn))
                         {
@@ -1147,8 +1152,7 @@ namespace UserInterface.ViewModels
         }
 
         /// <summary>
-        /// A filled-in cell that fails to parse does not give null. TryParse leaves
-        /// DateTime.MinValue in datum, and that value is returned. Parsing uses the current
+        /// A filled-in cell that fails to parse gives null. Parsing uses the current
         /// culture.
         /// </summary>
         private DateTime? GetDateFromDataRow(DataRow dataRow, string columnName)
@@ -1157,8 +1161,7 @@ namespace UserInterface.ViewModels
             if (!string.IsNullOrWhiteSpace(datumVeld))
             {
                 DateTime datum;
-                DateTime.TryParse(datumVeld, out datum);
-                return datum;
+                return DateTime.TryParse(datumVeld, out datum) ? datum : (DateTime?)null;
             }
             else
             {
@@ -1397,9 +1400,9 @@ namespace UserInterface.ViewModels
             var sql = "SELECT Zoekcode FROM tblNAW WHERE LOWER(Zoekcode) in ({0})";
             // The SQL compares LOWER(Zoekcode), so the values passed in are lowered too, and the
             // match back to local relations is case-insensitive.
-            foreach (var zoekcode in QueryBestaandeWaarden(sql, DbContext.Relaties.Local.Select(r => r.Zoekcode.ToLower())))
+            foreach (var zoekcode in QueryBestaandeWaarden(sql, DbContext.Relaties.Local.Where(r => !string.IsNullOrEmpty(r.Zoekcode)).Select(r => r.Zoekcode.ToLower())))
             {
-                foreach (var relatie in DbContext.Relaties.Local.Where(r => r.Zoekcode.ToLower() == zoekcode.ToLower()))
+                foreach (var relatie in DbContext.Relaties.Local.Where(r => !string.IsNullOrEmpty(r.Zoekcode) && r.Zoekcode.ToLower() == zoekcode.ToLower()))
                 {
                     entityErrors.Add(new EntityError(relatie, string.Format("Zoekcode moet uniek zijn. De zoekcode {0} is al in gebruik.", relatie.Zoekcode)));
                 }
@@ -1410,9 +1413,9 @@ namespace UserInterface.ViewModels
             {
                 sql = "SELECT Klantnr FROM Klanten WHERE LOWER(Klantnr) in ({0})";
 
-                foreach (var klantnummer in QueryBestaandeWaarden(sql, DbContext.Relaties.Local.Select(r => r.Klant.Klantnummer.ToLower())))
+                foreach (var klantnummer in QueryBestaandeWaarden(sql, DbContext.Relaties.Local.Where(r => r.Klant != null && !string.IsNullOrEmpty(r.Klant.Klantnummer)).Select(r => r.Klant.Klantnummer.ToLower())))
                 {
-                    foreach (var relatie in DbContext.Relaties.Local.Where(r => r.Klant.Klantnummer.ToLower() == klantnummer.ToLower()))
+                    foreach (var relatie in DbContext.Relaties.Local.Where(r => r.Klant != null && !string.IsNullOrEmpty(r.Klant.Klantnummer) && r.Klant.Klantnummer.ToLower() == klantnummer.ToLower()))
                     {
                         entityErrors.Add(new EntityError(relatie, string.Format("Klantnummer moet uniek zijn. Het klantnummer {0} is al in gebruik.", relatie.Klant.Klantnummer)));
                     }
@@ -1506,7 +1509,7 @@ namespace UserInterface.ViewModels
             // Runs only after both duplicate checks pass. Change tracking is off during the loop
             // and DetectChanges is called once at the end, so the address rewiring below is picked
             // up in a single pass instead of once per added entity.
-            foreach (Relatie relatie in Relaties)
+            foreach (Relatie relatie in DbContext.Relaties.Local.ToList())
             {
                 // A post address equal in content to the vestiging address is dropped and the
                 // relation points at the vestiging Adres instead, so both types share one Adres
