@@ -73,7 +73,7 @@ namespace UserInterface.ViewModels
       this.CreateRelatieCommand = new RelayCommand((param) => CreateRelatie(), (param) => this.IsValid);
       this.DeleteRelatieCommand = new RelayCommand((param) => DeleteRelatie(param as KlantRelatie));
 
-      this.CreateContactpersoonCommand = new RelayCommand((param) => CreateContactpersoon());
+      this.CreateContactpersoonCommand = new RelayCommand((param) => CreateContactpersoon(), (param) => this.CurrentKlantRelatie != null);
       this.DeleteContactpersoonCommand = new RelayCommand((param) => DeleteContactpersoon(param as KlantRelatieContactpersoon));
     }
 
@@ -173,7 +173,6 @@ namespace UserInterface.ViewModels
 
     private void CreateContactpersoon()
     {
-      // Needs a selected relation; with none, CurrentKlantRelatie is null here.
       var dialogViewModel = new PersoonSelectViewModel(CurrentKlantRelatie.GerelateerdeRelatie);
 
       dialogViewModel.DialogConfirmed += (sender, e) =>
