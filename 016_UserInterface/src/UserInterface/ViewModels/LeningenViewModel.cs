@@ -167,7 +167,7 @@ namespace UserInterface.ViewModels
 
       // Subcodes held by other loans are left out so each subcode is used once. Except compares
       // objects, which works because loans share the instances from the subcodes list.
-      var usedSubcodes = this.DbContext.Leningen.Local.Where(l => l.ID != lening.ID).Select(l => l.Subcode);
+      var usedSubcodes = this.DbContext.Leningen.Local.Where(l => l != lening).Select(l => l.Subcode);
       var filteredSubcodes = this.subcodes.Except(usedSubcodes).ToList();
 
       var dialogViewModel = new SubcodeSelectViewModel(filteredSubcodes);
