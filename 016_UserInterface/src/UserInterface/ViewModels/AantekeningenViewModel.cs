@@ -197,7 +197,7 @@ namespace UserInterface.ViewModels
         protected override void CreateCommands()
         {
             this.CreateCommand = new RelayCommand(param => { this.Create(); });
-            this.SelectCommand = new RelayCommand(param => { this.Select(); });
+            this.SelectCommand = new RelayCommand(param => { this.Select(); }, param => { return this.CurrentAantekening != null; });
             this.DeleteCommand = new RelayCommand(param => { this.Delete(param as Aantekening); });
             this.MarkeerAfgehandeldCommand = new RelayCommand(
                 param => { this.MarkeerAfgehandeld(); },
@@ -249,7 +249,6 @@ namespace UserInterface.ViewModels
 
         private void Select()
         {
-            // Assumes a note is selected; this command has no can-execute check.
             AantekeningEditViewModel aantekeningViewModel = new AantekeningEditViewModel(this.CurrentAantekening.ID);
             aantekeningViewModel.DialogConfirmed += (sender, e) =>
             {

@@ -88,7 +88,7 @@ namespace UserInterface.ViewModels
     protected override void CreateCommands()
     {
       this.CreateCommand = new RelayCommand((param) => this.Create());
-      this.SelectCommand = new RelayCommand((param) => this.Select());
+      this.SelectCommand = new RelayCommand((param) => this.Select(), (param) => this.CurrentNotitie != null);
       this.DeleteCommand = new RelayCommand((param) => this.Delete(param as Notitie));
 			this.MarkeerAfgehandeldCommand = new RelayCommand((param) => this.MarkeerAfgehandeld(), (param) => this.CanMarkeerAfgehandeld());
 		}
