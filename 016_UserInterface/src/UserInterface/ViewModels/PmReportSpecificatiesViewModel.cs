@@ -571,6 +571,8 @@ namespace UserInterface.ViewModels
         static void CopyPmReportSpecificaties(Entities dbContext, Relatie sourceRelatie, List<Relatie> targetRelaties, bool isFullCopy)
         {
             WindowService.Current.DisableUserInput();
+            try
+            {
             // AsNoTracking keeps the source entities separate from the targets. Otherwise, when
             // the source and target context are the same, a source row could be changed by
             // accident.
@@ -635,9 +637,13 @@ namespace UserInterface.ViewModels
             }
 
             // A single save covers all targets. Input is disabled until the save is done. If the
-            // save throws, input is not re-enabled.
+            // save throws, input is still re-enabled.
             dbContext.Save();
-            WindowService.Current.EnableUserInput();
+            }
+            finally
+            {
+                WindowService.Current.EnableUserInput();
+            }
         }
 
         void ListenForEvents(PmReportSpecificatiesViewModel pmReportSpecificatiesViewModel)
