@@ -338,8 +338,8 @@ namespace UserInterface.ViewModels
 									&& (this.CurrentVeld.ID != VeldID.AlleVelden && this.CurrentVeld.ID != VeldID.Postadres || r.Postadres != null && r.Postadres.IsVolledig)
 									&& (this.CurrentVeld.ID != VeldID.AlleVelden && this.CurrentVeld.ID != VeldID.Factuuradres || r.Factuuradres != null && r.Factuuradres.IsVolledig)
 																	//StatutairAdres hoort enkel de controleren wanneer de relatie geen particuliere klant is.
-																	&& (this.CurrentVeld.ID != VeldID.AlleVelden && this.CurrentVeld.ID != VeldID.StatutairAdres || (r.Klant.IsParticulier || (r.StatutairAdres != null && r.StatutairAdres.IsVolledig)))
-																	&& (this.CurrentVeld.ID != VeldID.AlleVelden && this.CurrentVeld.ID != VeldID.Klantnummer || !string.IsNullOrEmpty(r.Klant.Klantnummer))
+																	&& (this.CurrentVeld.ID != VeldID.AlleVelden && this.CurrentVeld.ID != VeldID.StatutairAdres || ((r.Klant != null && r.Klant.IsParticulier) || (r.StatutairAdres != null && r.StatutairAdres.IsVolledig)))
+																	&& (r.Klant == null || (this.CurrentVeld.ID != VeldID.AlleVelden && this.CurrentVeld.ID != VeldID.Klantnummer || !string.IsNullOrEmpty(r.Klant.Klantnummer))
 									&& (this.CurrentVeld.ID != VeldID.AlleVelden && this.CurrentVeld.ID != VeldID.Klantgroep || (r.Klant.Klantgroep != null))
 									&& (this.CurrentVeld.ID != VeldID.AlleVelden && this.CurrentVeld.ID != VeldID.Clientbegeleider || r.Klant.Clientbegeleider != null)
 									&& (this.CurrentVeld.ID != VeldID.AlleVelden && this.CurrentVeld.ID != VeldID.Declarant || r.Klant.Declarant != null)
@@ -363,7 +363,7 @@ namespace UserInterface.ViewModels
 									&& (this.CurrentVeld.ID != VeldID.AlleVelden && this.CurrentVeld.ID != VeldID.AantalWerknemersVastgelegdKvk || (r.Klant.IsParticulier || (r.Klant.AantalWerknemersVastgelegdKvk != null && r.Klant.AantalWerknemersVastgelegdKvk != 0)))
 									&& (this.CurrentVeld.ID != VeldID.AlleVelden && this.CurrentVeld.ID != VeldID.AansluitnummerUwv || (r.Klant.IsParticulier || !string.IsNullOrEmpty(r.Klant.AansluitnummerUwv)))
 									&& (this.CurrentVeld.ID != VeldID.AlleVelden && this.CurrentVeld.ID != VeldID.Entiteitsnummer || (r.Klant.IsParticulier || !string.IsNullOrEmpty(r.Klant.Entiteitsnummer)))
-									&& (this.CurrentVeld.ID != VeldID.AlleVelden && this.CurrentVeld.ID != VeldID.ElektronischeAangifte || !string.IsNullOrEmpty(r.Klant.ElektronischeAangifteGebruikersnaam) && !string.IsNullOrEmpty(r.Klant.ElektronischeAangifteWachtwoord) && !string.IsNullOrEmpty(r.Klant.ElektronischeAangiftePincode))
+									&& (this.CurrentVeld.ID != VeldID.AlleVelden && this.CurrentVeld.ID != VeldID.ElektronischeAangifte || !string.IsNullOrEmpty(r.Klant.ElektronischeAangifteGebruikersnaam) && !string.IsNullOrEmpty(r.Klant.ElektronischeAangifteWachtwoord) && !string.IsNullOrEmpty(r.Klant.ElektronischeAangiftePincode)))
 								);
 		}
 
