@@ -150,6 +150,7 @@ namespace UserInterface.ViewModels
 
 			// A fixed type shows neither the type nor the institution selectors.
 			SetFilterState(RelatieFilterType.None);
+			ShowRelatieTypeSelectors = false;
 		}
 
 		#endregion public RelatieSelectViewModel()
