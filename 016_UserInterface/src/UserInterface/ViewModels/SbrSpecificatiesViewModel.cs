@@ -392,6 +392,7 @@ namespace UserInterface.ViewModels
                         RaisePropertyChanged(nameof(FilteredSbrSpecificatieTypen));
                         if (oldTypeID != null)
                         {
+                            TypeID = null;
                             needsReload = true;
                         }
                     }
