@@ -214,7 +214,7 @@ namespace UserInterface.ViewModels
             DeleteRechtsvormCommand = new RelayCommand((param) => DeleteRechtsvorm(param as BRANODEX.Domain.Rechtsvorm));
             CreateBranchegroepCommand = new RelayCommand((param) => CreateBranchegroep(), (param) => IsValid);
             DeleteBranchegroepCommand = new RelayCommand((param) => DeleteBranchegroep(param as BRANODEX.Domain.Branchegroep));
-            CreateBrancheCommand = new RelayCommand((param) => CreateBranche(), (param) => IsValid);
+            CreateBrancheCommand = new RelayCommand((param) => CreateBranche(), (param) => IsValid && this.CurrentBranchegroep != null);
             DeleteBrancheCommand = new RelayCommand((param) => DeleteBranche(param as BRANODEX.Domain.Branche));
             CreateRelatieSoortCommand = new RelayCommand((param) => CreateRelatieSoort(), (param) => IsValid);
             DeleteRelatieSoortCommand = new RelayCommand((param) => DeleteRelatieSoort(param as BRANODEX.Domain.RelatieSoort));
@@ -736,7 +736,7 @@ namespace UserInterface.ViewModels
         /// </summary>
         private void DeleteRelatieVrijVeld(RelatieVrijVeld relatieVrijVeld)
         {
-            string confirmationMessage = Teksten.DeleteConfirmation;
+            string confirmationMessage = string.Format(Teksten.DeleteConfirmation, relatieVrijVeld);
             if (!relatieVrijVeld.IsAdded)
             {
                 var relaties = DbContext
@@ -757,9 +757,8 @@ namespace UserInterface.ViewModels
                 }
 
             }
-            // string.Format also runs on the custom message, so a "{" or "}" in a relation name
-            // can make the format string invalid.
-            if (WindowService.Current.ShowConfirmationDialog(string.Format(confirmationMessage, relatieVrijVeld)) != true)
+            // The message is already complete here, so it is shown as is.
+            if (WindowService.Current.ShowConfirmationDialog(confirmationMessage) != true)
             {
                 return;
             }
