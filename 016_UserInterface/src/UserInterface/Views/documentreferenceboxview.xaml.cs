@@ -128,7 +128,7 @@ namespace UserInterface.Views
             {
                 // Opens the path with its associated application; an invalid or missing path makes
                 // Process.Start throw here.
-                Process.Start(viewModel.DocumentPath);
+                Process.Start(new ProcessStartInfo(viewModel.DocumentPath) { UseShellExecute = true });
             }
         }
 
