@@ -56,7 +56,8 @@ namespace BRANODEX.SBRManager.UserControls
             // in one control reaches every instance through Skvm_PropertyChanged.
             this.DataContext = skvm;
 
-            skvm.PropertyChanged += Skvm_PropertyChanged;
+            this.Loaded += (s, e) => { skvm.PropertyChanged -= Skvm_PropertyChanged; skvm.PropertyChanged += Skvm_PropertyChanged; };
+            this.Unloaded += (s, e) => skvm.PropertyChanged -= Skvm_PropertyChanged;
         }
 
         /// <summary>
