@@ -35,11 +35,11 @@ namespace BRANODEX.SBRManager
         }
 
         /// <summary>
-        /// Any key press sets the caps-lock flag to true, whatever the actual key state.
+        /// Any key press sets the caps-lock flag to the actual caps-lock key state.
         /// </summary>
         void WachtwoordWindow_KeyDown(object sender, KeyEventArgs e)
         {
-            vm.IsCapsLockOn = true;
+            vm.IsCapsLockOn = Keyboard.IsKeyToggled(Key.CapsLock);
         }
 
         /// <summary>
