@@ -29,14 +29,17 @@ namespace BRANODEX.SBRManager.Windows
 
         /// <summary>
         /// Called by both constructors. With the parameterless one vm is still null here, so
-        /// subscribing to its events throws.
+        /// no events are subscribed.
         /// </summary>
         private void Init()
         {
             InitializeComponent();
             DataContext = vm;
-            vm.AnnuleerEvent += vm_AnnuleerEvent;
-            vm.BewaarEvent += vm_BewaarEvent;
+            if (vm != null)
+            {
+                vm.AnnuleerEvent += vm_AnnuleerEvent;
+                vm.BewaarEvent += vm_BewaarEvent;
+            }
         }
        
         void vm_AnnuleerEvent(object sender, NieuweBedrijfsRolViewModel.AnnuleerEventArgs e)
