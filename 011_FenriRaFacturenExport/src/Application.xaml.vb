@@ -156,6 +156,7 @@ Partial Class Application
             ' argument other than "frmExport" opens no window.
             frmFacturen.ShowDialog()
         End If
+        GC.KeepAlive(singleInstanceMutex)
     End Sub
 
     Private Sub OnDispatcherUnhandledException(ByVal sender As Object, ByVal e As DispatcherUnhandledExceptionEventArgs)

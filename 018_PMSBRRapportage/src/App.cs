@@ -175,6 +175,7 @@ namespace PM_SBRRapportage
             {
                 Environment.Exit(Environment.ExitCode);
             }
+            GC.KeepAlive(m);
         }
         public void ShowMessageDialog(string message)
         {

@@ -219,6 +219,7 @@ Partial Public Class Application : Inherits System.Windows.Application
             Dim uForm As BalanceSheetNotesWindow = New BalanceSheetNotesWindow
             uForm.ShowDialog()
         End If
+        GC.KeepAlive(procMutex)
 
     End Sub
 End Class
