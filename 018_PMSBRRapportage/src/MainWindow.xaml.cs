@@ -708,12 +708,17 @@ namespace PM_SBRRapportage
             if (!AanmeldenSbrGebruiker())
             {
                 Close();
+                return;
             }
 
             // This must follow the login. GetSupportedSbrEntrypoints builds SbrClient from the
             // Licentienummer, Email and Wachtwoord that AanmeldenSbrGebruiker fills in, and every
             // later service call goes through that client.
             GetSupportedSbrEntrypoints();
+            if (this.SupportedSbrEntrypoints == null)
+            {
+                return;
+            }
 
             // SbrReportParameters must exist before Boekjaar is set, because the Boekjaar setter
             // calls ZetDatums and SetSbrEntrypointFilter, and both read it.
@@ -1342,6 +1347,10 @@ namespace PM_SBRRapportage
 
         private void ZetDatums()
         {
+            if (this.Boekjaar < 1)
+            {
+                return;
+            }
             DateTime nieuwDatum = new DateTime(this.Boekjaar, 1, 1);
             this.SbrReportParameters.Begindatum = nieuwDatum;
             this.SbrReportParameters.Einddatum = nieuwDatum.AddYears(1).AddDays(-1);
@@ -2027,7 +2036,7 @@ namespace PM_SBRRapportage
             }
             this.IsBusy = false;
 
-            if (isAanmakenKlant && response != ResponseUpdateSbrClient.Error)
+            if (isAanmakenKlant && response == ResponseUpdateSbrClient.Error)
             {
                 return false;
             }
