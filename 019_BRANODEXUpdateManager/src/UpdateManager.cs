@@ -334,7 +334,7 @@ System.Environment.NewLine +
                             }
 
                             // Niet installeren als overschrijven niet is toegestaan.
-                            if ((Convert.ToInt32(r["Version"]) != -1) && !Convert.ToBoolean(r["Overwrite"]))
+                            if ((Convert.ToInt32(r["Current"]) != -1) && !Convert.ToBoolean(r["Overwrite"]))
                             {
                                 r["Install"] = false;
                             }
