@@ -79,10 +79,13 @@ namespace BRANODEX.DataAnnotations
             // Only fills in the resource type and name when the user gave none, so a message set
             // on the attribute wins. Once filled, they stay on this attribute instance for later
             // calls.
-            ErrorMessageResourceType ??= typeof(ErrorMessages);
-            // The resource name is chosen by DisplayValue on the first failure and kept after
-            // that, so changing DisplayValue later no longer changes which resource is used.
-            ErrorMessageResourceName ??= ( DisplayValue ? nameof(ErrorMessages.CompareToValue) : nameof(ErrorMessages.CompareTo) );
+            if( string.IsNullOrEmpty( ErrorMessage ) )
+            {
+                ErrorMessageResourceType ??= typeof(ErrorMessages);
+                // The resource name is chosen by DisplayValue on the first failure and kept after
+                // that, so changing DisplayValue later no longer changes which resource is used.
+                ErrorMessageResourceName ??= ( DisplayValue ? nameof(ErrorMessages.CompareToValue) : nameof(ErrorMessages.CompareTo) );
+            }
             // DisplayValue picks the third format argument: the other property's value when set,
             // otherwise its display name. Both go into the same placeholder, so either resource
             // text must take three arguments.
