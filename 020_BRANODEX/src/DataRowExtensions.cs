@@ -144,9 +144,9 @@ namespace BRANODEX
       T value;
       // Enums are parsed from the value's text, ignoring case, so both "Active" and "active" map
       // to the same member; a stored number such as 2 also parses to the member with that value.
-      if (typeof(T).IsEnum)
+      if ((Nullable.GetUnderlyingType(typeof(T)) ?? typeof(T)).IsEnum)
       {
-        value = (T)Enum.Parse(typeof(T), row[columnName].ToString(), true);
+        value = (T)Enum.Parse(Nullable.GetUnderlyingType(typeof(T)) ?? typeof(T), row[columnName].ToString(), true);
       }
       else if (typeof(IConvertible).IsAssignableFrom(Nullable.GetUnderlyingType(typeof(T)) ?? typeof(T)))
       {
