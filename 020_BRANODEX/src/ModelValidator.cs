@@ -17,6 +17,7 @@ namespace BRANODEX
   {
     private readonly T _model;
     private bool _includeMetaDataClass;
+    private static readonly HashSet<Type> RegisteredMetadataTypes = new HashSet<Type>();
 
     /// <summary>
     /// Returns a dictionary with all the validation errors for the currently entered data.
@@ -72,9 +73,9 @@ namespace BRANODEX
         OnPropertyChanged(nameof(ValidationErrors));
       }
 
-      // The result is read from ValidationErrors, so with updateValidationErrors false it reflects
-      // the previous stored state and not this run.
-      return ValidationErrors.Count == 0;
+      // The result is read from this run's errors, so it is accurate even when the stored errors
+      // are not updated.
+      return validationErrors.Count == 0;
     }
 
     /// <summary>
@@ -98,7 +99,7 @@ namespace BRANODEX
         OnPropertyChanged(nameof(ValidationErrors));
       }
 
-      // Unlike the whole-model overload, this one returns the fresh result even when the stored
+      // Like the whole-model overload, this one returns the fresh result even when the stored
       // errors are not updated.
       return validationErrors.Length == 0;
     }
@@ -238,7 +239,14 @@ namespace BRANODEX
 
       // Meta data class is defined with the metadatatype attribute/data annotation,
       // use the provided meta data class type further on in the validation process.
-      TypeDescriptor.AddProviderTransparent(new AssociatedMetadataTypeTypeDescriptionProvider(metaDataClassType), type);
+      lock (RegisteredMetadataTypes)
+      {
+        if (!RegisteredMetadataTypes.Contains(type))
+        {
+          TypeDescriptor.AddProviderTransparent(new AssociatedMetadataTypeTypeDescriptionProvider(metaDataClassType), type);
+          RegisteredMetadataTypes.Add(type);
+        }
+      }
     }
 
     /// <summary>

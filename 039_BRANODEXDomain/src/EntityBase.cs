@@ -63,6 +63,21 @@ namespace BRANODEX.Domain
 			.SingleOrDefault()
 			?.DisplayName;
 
+		static readonly HashSet<Type> RegisteredMetadataTypes = new HashSet<Type>();
+
+		/// <summary>
+		/// Adds the metadata class provider once per type, so providers do not pile up on each call.
+		/// </summary>
+		void RegisterMetadataType()
+		{
+			var provider = new AssociatedMetadataTypeTypeDescriptionProvider(MetadataTypeAttribute.MetadataClassType);
+			lock (RegisteredMetadataTypes)
+			{
+				if (RegisteredMetadataTypes.Add(GetType()))
+					TypeDescriptor.AddProviderTransparent(provider, GetType());
+			}
+		}
+
 		#endregion
 
 		private bool _selected;
@@ -98,9 +113,7 @@ namespace BRANODEX.Domain
 
 		protected string Validate()
 		{
-			TypeDescriptor.AddProviderTransparent(
-			  new AssociatedMetadataTypeTypeDescriptionProvider(MetadataTypeAttribute.MetadataClassType),
-			  GetType());
+			RegisterMetadataType();
 			var validationContext = new ValidationContext(this, null, null);
 
 			try
@@ -129,10 +142,7 @@ namespace BRANODEX.Domain
 
 			// Registers the metadata class so the Validator sees its annotations. The type must
 			// carry a MetadataType attribute, or this line throws.
-			TypeDescriptor.AddProviderTransparent(
-				new AssociatedMetadataTypeTypeDescriptionProvider(
-					MetadataTypeAttribute.MetadataClassType),
-				GetType());
+			RegisterMetadataType();
 
 			var context = new ValidationContext(this) { MemberName = prop.Name };
 
@@ -161,8 +171,7 @@ namespace BRANODEX.Domain
 		{
 			get
 			{
-				TypeDescriptor.AddProviderTransparent(
-					new AssociatedMetadataTypeTypeDescriptionProvider(MetadataTypeAttribute.MetadataClassType), GetType());
+				RegisterMetadataType();
 				var validationContext = new ValidationContext(this, null, null);
 
 				// With no results list, only pass or fail is reported.
