@@ -181,7 +181,7 @@ namespace BRANODEX
     /// Only the first two letters of the current culture name are checked, so nl-NL and nl-BE both
     /// count as Dutch.
     /// </summary>
-    private readonly bool _dutch = System.Globalization.CultureInfo.CurrentCulture.ToString().ToLower().Substring(0, 2) == "nl";
+    private readonly bool _dutch = System.Globalization.CultureInfo.CurrentCulture.ToString().ToLower().StartsWith("nl");
 
     public SortNatural(object sortObject)
     {
@@ -240,10 +240,14 @@ namespace BRANODEX
       // (Methodes verderop gebruiken StringLogicalComparer)
       try
       {
-        // An instance whose construction failed always sorts after the other value.
+        // An instance whose construction failed sorts after any valid value.
         if (_type == null) // initialisatie is mislukt
         {
           // sorteer alsof _value != that
+          if (that == null || (that is SortNatural && ((SortNatural)that)._type == null))
+          {
+            return 0;
+          }
           return 1;
         }
 
@@ -256,6 +260,12 @@ namespace BRANODEX
         if (that == null)
         {
           // _value >= that
+          return -1;
+        }
+
+        if (that is SortNatural && ((SortNatural)that)._type == null)
+        {
+          // that >= _value
           return -1;
         }
 
@@ -315,6 +325,11 @@ namespace BRANODEX
         if (_type == typeof(DateTime))
         {
           DateTime dtX = (DateTime)_obj;
+          object other = that is SortNatural ? ((SortNatural)that)._obj : that;
+          if (other is DateTime)
+          {
+            return dtX.CompareTo((DateTime)other);
+          }
           // The other value must be text in day-month-year hour:minute:second order separated by
           // '-', ' ' or ':', such as "31-12-2020 14:05:00"; fewer than six parts throws, and the
           // catch then compares as strings.

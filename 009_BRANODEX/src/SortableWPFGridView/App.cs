@@ -42,7 +42,7 @@ public class NaturalSort : IComparable {
   /// Set once per instance from the first two letters of the current culture name; it only decides
   /// the day/month order used when comparing dates.
   /// </summary>
-  private bool dutch = (System.Globalization.CultureInfo.CurrentCulture.ToString().ToLower().Substring(0, 2) == "nl") ? true : false;
+  private bool dutch = (System.Globalization.CultureInfo.CurrentCulture.ToString().ToLower().StartsWith("nl")) ? true : false;
   public NaturalSort(Object sortObject) {
     try
     {
@@ -167,7 +167,12 @@ public class NaturalSort : IComparable {
       if (this.type == typeof(DateTime))
       {
         DateTime date1 = (DateTime)this.obj;
-        // The other value is read back from its text. It must split on '-', ' ' and ':' into
+        object other = that is NaturalSort ? ((NaturalSort)that).obj : that;
+        if (other is DateTime)
+        {
+          return date1.CompareTo((DateTime)other);
+        }
+        // Any other value is read back from its text. It must split on '-', ' ' and ':' into
         // exactly six numeric fields: day-month-year hour:minute:second under a Dutch culture,
         // with day and month swapped otherwise. For example, "05-03-2020 14:30:00" is 5 March
         // under Dutch and 3 May elsewhere. Any parse failure lands in the catch below and falls
