@@ -93,6 +93,8 @@ namespace BRANODEX.CompositeControls
                             namen.Add(this.Parent.Naam);
                             namen.Add(this.Naam);
                         }
+                        if (sb.Length == 0)
+                            return null;
                         using (SqlDataAdapter da = new SqlDataAdapter(sb.ToString(), cn))
                         {
                             for (int i = 0; i < namen.Count; i++)
@@ -144,7 +146,7 @@ namespace BRANODEX.CompositeControls
         {
             // The selection is cleared first, so a name that is not found leaves nothing selected.
             this.SelectedFolder = null;
-            foreach (var folder in Folders)
+            foreach (var folder in Folders ?? Enumerable.Empty<Folder>())
             {
                 if (folder.Naam == FolderNaam)
                 {
