@@ -183,12 +183,20 @@ namespace BRANODEX.CompositeControls
             // Setting Item to null first triggers the save question when there are pending
             // changes.
             Item = null;
+            if (Item != null)
+            {
+                return;
+            }
             AnnuleerEvent?.Invoke(this, new AnnuleerEventArgs("Cancel login BRANODEX-Record"));
         }
         
         private void Bewaar()
         {
-            // This throws when no type is selected, because DossierSchemas is then null.
+            // Nothing is saved when no type is selected, because DossierSchemas is then null.
+            if (DossierSchemas == null)
+            {
+                return;
+            }
             DossierSchemas.Bewaar();
             BewaarEvent?.Invoke(this, new BewaarEventArgs(""));
         }
