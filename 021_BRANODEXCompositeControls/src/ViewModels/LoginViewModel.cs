@@ -121,14 +121,13 @@ namespace BRANODEX.CompositeControls.ViewModels
         }
 
         /// <summary>
-        /// Uses the indexer through IsPropertyValid? No: IsPropertyValid checks data annotations,
-        /// so these results come from attributes, while the indexer supplies the messages bindings
-        /// display.
+        /// Combines IsPropertyValid, which checks data annotations, with the indexer rules, which
+        /// also supply the messages bindings display.
         /// </summary>
         protected override bool Validate()
         {
-            bool validUsername = this.IsPropertyValid("Username");
-            bool validPassword = this.IsPropertyValid("SecurePassword");
+            bool validUsername = this.IsPropertyValid("Username") && string.IsNullOrEmpty(this["Username"]);
+            bool validPassword = this.IsPropertyValid("SecurePassword") && string.IsNullOrEmpty(this["SecurePassword"]);
             bool isValid = validUsername &&
                            validPassword;
 
