@@ -35,10 +35,11 @@ namespace BRANODEX.CompositeControls.ViewModels
 
                 // OnLoad reads the whole image immediately, so the stream is closed and the bitmap
                 // can be frozen; an invalid URI throws on read.
-                BitmapImage image = new BitmapImage(new Uri(_iconUri))
-                {
-                    CacheOption = BitmapCacheOption.OnLoad // needed for Freeze
-                };
+                BitmapImage image = new BitmapImage();
+                image.BeginInit();
+                image.CacheOption = BitmapCacheOption.OnLoad; // needed for Freeze
+                image.UriSource = new Uri(_iconUri);
+                image.EndInit();
                 image.Freeze();
                 return image;
             }
