@@ -25,11 +25,13 @@ namespace BRANODEX.CompositeControls
             if (!fi.Exists)
             {
                 CompositeControls.Show.Dialog.Error("Het te tonen document bestaat niet.", null);
+                Close();
                 return;
             }
             if ( fi.Extension.ToLower().IndexOf("pdf") == -1)
             {
                 CompositeControls.Show.Dialog.Error("Het te tonen document is geen pdf document.", null);
+                Close();
                 return;
             }
         }
