@@ -266,13 +266,13 @@ Pad like '{""}%' + tblNAW.ZoekCode + '\%'";
 
       private void Confirm()
       {
-         // The question is asked only when a same-named file already exists in the target. Only a
+         // The question is asked only when a same-named file already exists in the target. A No or
          // Cancel answer keeps the dialog open; any other answer closes it with DialogResult true.
          if (File.Exists(currentFilePath))
          {
             string text = $"Het bestand '{fileName}' bestaat al in de map {CurrentFolder}. \r\n\r\nWilt u het bestand overschrijven?";
             MessageBoxResult result = BRANODEX.CompositeControls.Show.Dialog.Question(text, this);
-            if (result == MessageBoxResult.Cancel)
+            if (result == MessageBoxResult.Cancel || result == MessageBoxResult.No)
                return;
          }
 
