@@ -321,6 +321,8 @@ namespace BRANODEX.Configuration
                 // Same pattern as Credentials: the cache is cleared and then written to the server
                 // file. Null removes the database entry.
                 _databaseInfo = null; // Force reload
+                _sqlConnectionString = null;
+                _odbcConnectionString = null;
                 if (value != null)
                 {
                     ServerSettings.SetDatabaseInfo(value);
