@@ -65,11 +65,11 @@ namespace BRANODEX.Configuration
             {
                 return defaultValue;
             }
-            if (typeof(T).IsEnum)
-            {
-                return (T)Enum.Parse(typeof(T), storedValue.ToString(), true);
-            }
             Type type = Nullable.GetUnderlyingType(typeof(T)) ?? typeof(T);
+            if (type.IsEnum)
+            {
+                return (T)Enum.Parse(type, storedValue.ToString(), true);
+            }
             return (T)Convert.ChangeType(storedValue, type, CultureInfo.InvariantCulture);
         }
 

@@ -137,11 +137,11 @@ namespace BRANODEX.Configuration.XmlConfiguration
                 {
                     return value;
                 }
-                if (typeof(T).IsEnum)
+                if ((Nullable.GetUnderlyingType(typeof(T)) ?? typeof(T)).IsEnum)
                 {
                     // Enum names are matched case-insensitively, and numeric text is accepted as
                     // well.
-                    value = (T)Enum.Parse(typeof(T), storedValue, true);
+                    value = (T)Enum.Parse(Nullable.GetUnderlyingType(typeof(T)) ?? typeof(T), storedValue, true);
                     return value;
                 }
                 // For a nullable T the underlying type is converted, so int? reads "5" as 5.
