@@ -23,6 +23,7 @@ namespace BRANODEX.Connect
         {
 
             bool update = false;
+            initDatabaseConnection();
             // For a shared save, the employee's own rows are removed first, so a personal record
             // cannot shadow the shared one on the next Get.
             if (appParameters.AllUsers)
