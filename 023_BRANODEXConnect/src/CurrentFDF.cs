@@ -159,9 +159,9 @@ namespace BRANODEX.Connect
                 // InLine is false only for exactly "N" (case-sensitive) or a null cast result;
                 // "Y", "n" or any other text gives true.
                 const string n = "N";
-                // The direct string cast throws InvalidCastException when the cell holds DBNull or
-                // a non-string value, so InLine must be stored as text.
-                bool bInLine = (((string)drFdf["InLine"] ?? n) == n) ? false : true;
+                // A DBNull cell counts as "N"; the direct string cast throws InvalidCastException
+                // when the cell holds a non-string value, so InLine must be stored as text.
+                bool bInLine = (((drFdf.IsNull("InLine") ? null : (string)drFdf["InLine"]) ?? n) == n) ? false : true;
 
                 // String columns fall back to an empty string only for a null reference; a DBNull
                 // cell gives its ToString result.
@@ -181,7 +181,7 @@ namespace BRANODEX.Connect
                     JournalCodeFormat = drFdf["JournalCodeFormat"] != null ? drFdf["JournalCodeFormat"].ToString() : String.Empty,
                     LinkCharacter = drFdf["LinkCharacter"] != null ? drFdf["LinkCharacter"].ToString() : String.Empty,
                     Macro = drFdf["Macro"] != null ? drFdf["Macro"].ToString() : String.Empty,
-                    NegativeCredit = drFdf["NegativeCredit"] != null ? (bool)drFdf["NegativeCredit"] : false,
+                    NegativeCredit = !drFdf.IsNull("NegativeCredit") ? (bool)drFdf["NegativeCredit"] : false,
                     NumberOfSheets = numberOfSheets,
                     PeriodFormat = drFdf["PeriodFormat"] != null ? drFdf["PeriodFormat"].ToString() : String.Empty,
                     PriorityFormat = drFdf["PriorityFormat"] != null ? drFdf["PriorityFormat"].ToString() : String.Empty,
