@@ -61,17 +61,17 @@ namespace BRANODEX.Connect
             }
 
             T convertedValue;
+            // For a Nullable<T> the conversion targets the underlying type, because
+            // Convert.ChangeType cannot produce a nullable type directly.
+            Type type = Nullable.GetUnderlyingType(typeof(T)) ?? typeof(T);
             // Enum names match case-insensitively. An unknown name throws rather than falling back
             // to the default.
-            if (typeof(T).IsEnum)
+            if (type.IsEnum)
             {
-                convertedValue = (T) Enum.Parse(typeof(T), sValue, true);
+                convertedValue = (T) Enum.Parse(type, sValue, true);
             }
             else
             {
-                // For a Nullable<T> the conversion targets the underlying type, because
-                // Convert.ChangeType cannot produce a nullable type directly.
-                Type type = Nullable.GetUnderlyingType(typeof(T)) ?? typeof(T);
                 convertedValue = (T) Convert.ChangeType(sValue, type, FormatProvider);
             }
             return convertedValue;

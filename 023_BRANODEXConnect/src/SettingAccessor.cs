@@ -92,13 +92,13 @@ namespace BRANODEX.Connect
             }
 
             T convertedValue;
-            if (typeof(T).IsEnum)
+            Type type = Nullable.GetUnderlyingType(typeof(T)) ?? typeof(T);
+            if (type.IsEnum)
             {
-                convertedValue = (T) Enum.Parse(typeof(T), value, true);
+                convertedValue = (T) Enum.Parse(type, value, true);
             }
             else
             {
-                Type type = Nullable.GetUnderlyingType(typeof(T)) ?? typeof(T);
                 convertedValue = (T) Convert.ChangeType(value, type, FormatProvider);
             }
             return convertedValue;

@@ -71,9 +71,9 @@ namespace PM_Facturatie.Payments
             TValue value;
             // Enums are parsed by name ignoring case, because Convert.ChangeType cannot produce an
             // enum. An unknown name throws ArgumentException.
-            if (typeof(TValue).IsEnum)
+            if ((Nullable.GetUnderlyingType(typeof(TValue)) ?? typeof(TValue)).IsEnum)
             {
-                value = (TValue)Enum.Parse(typeof(TValue), setting.Value, true);
+                value = (TValue)Enum.Parse(Nullable.GetUnderlyingType(typeof(TValue)) ?? typeof(TValue), setting.Value, true);
             }
             else
             {
