@@ -113,7 +113,16 @@ namespace BRANODEX.Connect.ExactOnline.Rest
       if (response.IsSuccessStatusCode)
         return;
 
-      var r = Deserialize<ErrorResponse>(response);
+      ErrorResponse r;
+      try
+      {
+        r = Deserialize<ErrorResponse>(response);
+      }
+      catch (System.Text.Json.JsonException)
+      {
+        // A body that is not JSON falls through to the generic status exception.
+        r = null;
+      }
       // An empty message text falls through to the generic status exception.
       if (r?.Error?.Message != null && !string.IsNullOrEmpty(r.Error.Message.Value))
         throw new ServiceClientException(r.Error.Message.Value);
