@@ -156,12 +156,13 @@ namespace BRANODEX.Connect.King.AppLogic
                     saldiBalansregel.RksNaam = (string)queryReader[2];
                     // Column 15 maps to SaldiDebet and column 16 to SaldiCredit, so these indexes
                     // must follow the column order of the saldibalans function.
-                    saldiBalansregel.SaldiDebet = Convert.ToDecimal(queryReader[15] ?? "0"); 
-                    saldiBalansregel.SaldiCredit = Convert.ToDecimal((decimal)(queryReader[16] ?? "0"));
+                    saldiBalansregel.SaldiDebet = DBNull.Value.Equals(queryReader[15]) ? 0m : Convert.ToDecimal(queryReader[15] ?? "0");
+                    saldiBalansregel.SaldiCredit = DBNull.Value.Equals(queryReader[16]) ? 0m : Convert.ToDecimal(queryReader[16] ?? "0");
                     saldiBalans.Add(saldiBalansregel);
                 }
             }
 
+            queryReader.Close();
             string crediteuren = "0";
             string debiteuren = "0";
 
@@ -182,10 +183,14 @@ where  ParSoort in (10,20) /* Soort 10 = Debiteuren, 20 = Crediteuren */
                 if (ledenStateReader[0] != null && !DBNull.Value.Equals(ledenStateReader[0]) && (int)ledenStateReader[0] == 20)
                     crediteuren = (string)ledenStateReader[2];
             }
+            ledenStateReader.Close();
             // "0" is the starting value, so this catches a paragraph of soort 10 or 20 that was
             // never found in tabParagraaf.
             if (debiteuren == "0" || crediteuren == "0")
+            {
+                kingConn.Close();
                 return "Het was niet mogelijk om in King de Debiteuren en of Crediteuren paragraaf op te halen. De import kan niet plaatsvinden. Corrigeer dit aub in uw administratie.";
+            }
 
 
             // Voer query uit
@@ -205,13 +210,16 @@ where  ParSoort in (10,20) /* Soort 10 = Debiteuren, 20 = Crediteuren */
                         // account number, for example "14" becomes "1400".
                         saldiBalansregel.RksNummer = ((string)saldibalansReader[0] == debiteuren + " :") ? debiteuren.PadRight(4, '0') : crediteuren.PadRight(4, '0');
                         saldiBalansregel.RksNaam = ((string)saldibalansReader[0] == debiteuren + " :") ? "debiteuren" : "crediteuren";
-                        saldiBalansregel.SaldiDebet = Convert.ToDecimal(saldibalansReader[15] ?? "0");
-                        saldiBalansregel.SaldiCredit = Convert.ToDecimal((decimal)(saldibalansReader[16] ?? "0"));
+                        saldiBalansregel.SaldiDebet = DBNull.Value.Equals(saldibalansReader[15]) ? 0m : Convert.ToDecimal(saldibalansReader[15] ?? "0");
+                        saldiBalansregel.SaldiCredit = DBNull.Value.Equals(saldibalansReader[16]) ? 0m : Convert.ToDecimal(saldibalansReader[16] ?? "0");
                         saldiBalans.Add(saldiBalansregel);
                     }
                 }
             }
 
+
+            saldibalansReader.Close();
+            kingConn.Close();
 
             // An empty list gives the explanation text instead of XML, so callers must tell XML
             // and messages apart by content.
@@ -266,6 +274,9 @@ where  ParSoort in (10,20) /* Soort 10 = Debiteuren, 20 = Crediteuren */
                 if (queryReader[0] != null && !DBNull.Value.Equals(queryReader[0]))
                     boekjaarID = (int?)(int)queryReader[0];
             }
+
+            queryReader.Close();
+            kingConn.Close();
 
             return boekjaarID;
         }
