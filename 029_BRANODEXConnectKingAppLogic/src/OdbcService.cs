@@ -131,7 +131,7 @@ SELECT
 
             List<String> result = new List<string>();
 
-            int pv = 0;
+            IntPtr pv = IntPtr.Zero;
             if (OdbcWrapper.SQLAllocEnv(ref pv) != -1)
             {
                 int ret;
@@ -186,13 +186,13 @@ SELECT
             // MSDN odbc32.dll: SQLDataSources 
         [DllImport("odbc32.dll")]
         public static extern int SQLDataSources(
-                            int EnvHandle, int Direction, StringBuilder ServerName,
+                            IntPtr EnvHandle, int Direction, StringBuilder ServerName,
                             int ServerNameBufferLenIn, ref int ServerNameBufferLenOut,
                             StringBuilder Driver, int DriverBufferLenIn, ref int DriverBufferLenOut);
 
             // MSDN odbc32.dll: SQLAllocEnv
         [DllImport("odbc32.dll")]
-        public static extern int SQLAllocEnv(ref int EnvHandle);
+        public static extern int SQLAllocEnv(ref IntPtr EnvHandle);
 
     }
 }
