@@ -22,7 +22,7 @@ namespace BRANODEX.Connect.Multivers
         private bool _allUsers;
         private bool _authenticated;
         private IAccessToken _accessToken;
-        private readonly List<Administration> _administrations = new List<Administration>();
+        private List<Administration> _administrations = new List<Administration>();
         private Administration _selectedAdministration;
 
         /// <summary>
@@ -208,7 +208,7 @@ namespace BRANODEX.Connect.Multivers
             {
                 // Clear the existing administrations.
                 SelectedAdministration = null;
-                Administrations.Clear();
+                SetProperty(ref _administrations, new List<Administration>(), nameof(Administrations));
 
                 var options = Factory.GetClientOptions();
                 // This checks the stored options, not the ClientId and ClientSecret fields. Edits
@@ -238,7 +238,7 @@ namespace BRANODEX.Connect.Multivers
 
                 // Store and display the list of administrations.
                 var administrations = apiClient.GetAdministrations().OrderBy(administration => administration.Name, StringComparer.OrdinalIgnoreCase).ToList();
-                Administrations.AddRange(administrations);
+                SetProperty(ref _administrations, administrations, nameof(Administrations));
 
                 // Select the chosen administration.
                 SelectedAdministration = Administrations.FirstOrDefault(administration => administration.Id == SettingAccessor.GetAdministration(null));
