@@ -96,7 +96,7 @@ namespace BRANODEX.Connect.SnelStart.UI
                                 int endOfPeriod = AantalPerioden + AanvangBoekjaar - 1;
                                 if (endOfPeriod > 12)
                                 {
-                                    dt = new DateTime(Boekjaar + 1, endOfPeriod - 12 + 1, 1).AddDays(-1);
+                                    dt = new DateTime(Boekjaar + 1, endOfPeriod - 12, 1).AddMonths(1).AddDays(-1);
                                 }
                                 else
                                 {
