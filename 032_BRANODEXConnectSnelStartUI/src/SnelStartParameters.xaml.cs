@@ -326,6 +326,7 @@ namespace BRANODEX.Connect.SnelStart.UI
                 if (!string.IsNullOrWhiteSpace(newLoginSettings.prpGWayAdmiUserPasswordSet))
                 {
                     this.LoginSettings.prpGWayAdmiUserPasswordSet = newLoginSettings.prpGWayAdmiUserPasswordGet;
+                    this.SnelstartLoginPassword.Password = newLoginSettings.prpGWayAdmiUserPasswordGet;
                 }
                 this.LoginSettings.prpGWayDbAdministratieNaamSet = newLoginSettings.prpGWayDbAdministratieNaamGet;
                 this.LoginSettings.prpGWayDbJetFolderSet = newLoginSettings.prpGWayDbJetFolderGet;
