@@ -119,7 +119,7 @@ namespace BRANODEX.Domain
 			try
 			{
 				// Throws on the first failure, so only that one message is returned.
-				Validator.ValidateObject(this, validationContext);
+				Validator.ValidateObject(this, validationContext, true);
 			}
 			catch (ValidationException exception)
 			{
@@ -175,7 +175,7 @@ namespace BRANODEX.Domain
 				var validationContext = new ValidationContext(this, null, null);
 
 				// With no results list, only pass or fail is reported.
-				return Validator.TryValidateObject(this, validationContext, null);
+				return Validator.TryValidateObject(this, validationContext, null, true);
 			}
 		}
 
