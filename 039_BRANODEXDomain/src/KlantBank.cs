@@ -253,8 +253,10 @@ namespace BRANODEX.Domain
             [StringLength(50, ErrorMessageResourceName = "StringLength", ErrorMessageResourceType = typeof(ValidationMessages))]
             public String Telefoonnummer { get; set; }
 
-            [StringLength(50, ErrorMessageResourceName = "StringLength", ErrorMessageResourceType = typeof(ValidationMessages))]
             public String Valuta { get; set; }
+
+            [StringLength(50, ErrorMessageResourceName = "StringLength", ErrorMessageResourceType = typeof(ValidationMessages))]
+            public String ValutaCode { get; set; }
 
             [StringLength(15, ErrorMessageResourceName = "StringLength", ErrorMessageResourceType = typeof(ValidationMessages))]
             public String Fax { get; set; }
