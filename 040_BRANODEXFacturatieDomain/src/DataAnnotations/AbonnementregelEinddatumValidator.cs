@@ -5,14 +5,19 @@ namespace BRANODEX.Facturatie.Domain.DataAnnotations
     public static class AbonnementregelEinddatumValidator 
     {
         /// <summary>
-        /// A null end date counts as valid. Otherwise FacturatieStartdatum must have a value,
-        /// because .Value throws InvalidOperationException when it is null.
+        /// A null end date counts as valid. Otherwise FacturatieStartdatum must have a value;
+        /// when it or the subscription line is missing, the end date is reported as invalid.
         /// </summary>
         public static bool IsValid(Abonnementregel abonnementregel, DateTime? einddatum)
         {
             if (!einddatum.HasValue)
             {
                 return true;
+            }
+
+            if (abonnementregel == null || !abonnementregel.FacturatieStartdatum.HasValue)
+            {
+                return false;
             }
 
             DateTime startDatum = abonnementregel.FacturatieStartdatum.Value;
