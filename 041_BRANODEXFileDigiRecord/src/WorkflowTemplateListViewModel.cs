@@ -55,9 +55,9 @@ namespace BRANODEX.File.DigiRecord
 
 		public void LoadWorkFlowTemplates(IDossier dossier)
 		{
-			// Lazy query: every enumeration of Items calls the service again and builds new item
-			// view models, so a selected item may not match the new instances by reference.
-			var items = _workflowService.GetWorkflowTemplates(dossier).Select(workflowTemplate => new WorkflowTemplateListItemViewModel(workflowTemplate));
+			// Materialized once so every enumeration of Items returns the same item view models
+			// and the selected item keeps matching them by reference.
+			var items = _workflowService.GetWorkflowTemplates(dossier).Select(workflowTemplate => new WorkflowTemplateListItemViewModel(workflowTemplate)).ToList();
 
 			// SelectedItem is not cleared when a new dossier's templates replace the list.
 			Items = items;
