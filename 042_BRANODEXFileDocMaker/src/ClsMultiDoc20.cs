@@ -196,7 +196,7 @@ namespace BRANODEX.File.DocMaker
             // One timestamp is taken for the whole batch, so every file in it shares the same date
             // part and only the counter i keeps names apart. For example, with "Brief" and the
             // third row, the name becomes Brief_<sDate>_3 plus the extension.
-            sDate = dteDate.ToString("yyyyMMdd_HH-ss");
+            sDate = dteDate.ToString("yyyyMMdd_HH-mm-ss");
 
             // haal de meest recente waarden op
             clsPMDocMakerCreate.GetDefaultValuesFromDocMakerRegistry();
@@ -272,7 +272,7 @@ namespace BRANODEX.File.DocMaker
                     frmInfoBox.prgBar.Value = i;
                     PMmisc.DoEvents();
                     // maak document aan
-                    objDoc = new Microsoft.Office.Interop.Word.Document();
+                    objDoc = null;
                     // bepaal targetpad van het te genereren documenten
                     sSoeDestFullFP = ConfigService.Current.DigitaalDossier + "\\" + drRow["Zoekcode"].ToString() + "\\" + sTargetDirectory;
                     // Stripping the extension is idempotent, so repeating it on every row leaves
