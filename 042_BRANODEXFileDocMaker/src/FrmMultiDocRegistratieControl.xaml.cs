@@ -291,7 +291,7 @@ namespace BRANODEX.File.DocMaker
                                 {
                                     // Convert.ToInt32 throws on non-numeric text. The surrounding
                                     // catch then ends the conversion, and rows added so far are
-                                    // kept.
+                                    // discarded.
                                     newRow["RelatieID"] = Convert.ToInt32(r[c.ColumnName ?? ""]);
                                 }
                             }
@@ -349,7 +349,7 @@ namespace BRANODEX.File.DocMaker
             }
             catch (Exception ex)
             {
-
+                virtualPMdt.Rows.Clear();
             }
         }
 
