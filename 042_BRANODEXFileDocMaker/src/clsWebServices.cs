@@ -58,7 +58,8 @@ namespace BRANODEX.File.DocMaker
             }
             finally
             {
-                System.IO.File.Delete(savePath);
+                if (System.IO.File.Exists(savePath))
+                    System.IO.File.Delete(savePath);
             }
         }
     }
