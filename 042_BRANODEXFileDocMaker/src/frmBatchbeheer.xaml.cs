@@ -357,6 +357,7 @@ namespace BRANODEX.File.DocMaker
             // batch.
             this.cmbBatches.SelectionChanged -= this.cmbBatches_SelectionChanged;
             this.VulBatchesList(null, null);
+            this.cmbBatches.SelectedIndex = -1;
             this.cmbBatches.SelectionChanged += this.cmbBatches_SelectionChanged;
 
             for (var t = 0; t <= this.cmbBatches.Items.Count - 1; t++)
@@ -1205,7 +1206,7 @@ namespace BRANODEX.File.DocMaker
             }
 
             var iDoc_id = Convert.ToInt32(drw.Row["Doc_id"]);
-            var digiRecordDocumentID = (Guid?)drw.Row["DigiRecordDocumentID"];
+            var digiRecordDocumentID = drw.Row["DigiRecordDocumentID"] as Guid?;
 
             // This reads DigiRecordAccess directly instead of the cached property, so the state is
             // current when the dialog opens. The same switch-off and restore pattern is used as in
