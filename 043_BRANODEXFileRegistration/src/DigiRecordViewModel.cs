@@ -449,7 +449,7 @@ namespace BRANODEX.File.Registration
               // raised.
               if (documentId != null)
               {
-                if (WorkflowTemplateList.SelectedItem != null)
+                if (WorkflowTemplateList?.SelectedItem != null)
                   WorkflowTemplateList.SelectedItem.WorkflowTemplate.CreateWorkflow(document);
 
                 // Setting the id hides the tree and workflow list through Document_PropertyChanged
