@@ -80,12 +80,16 @@ namespace BRANODEX.File.Registration
         /// </summary>
         private void IncomingMailTabItemCheckBox_Click(object sender, RoutedEventArgs eventArgs)
         {
+            var isChecked = IncomingMailTabItemCheckBox.IsChecked;
             IncomingMailTabItem.IsSelected = true;
+            IncomingMailTabItemCheckBox.IsChecked = isChecked;
         }
 
         private void OutgoingMailTabItemCheckBox_Click(object sender, RoutedEventArgs eventArgs)
         {
+            var isChecked = OutgoingMailTabItemCheckBox.IsChecked;
             OutgoingMailTabItem.IsSelected = true;
+            OutgoingMailTabItemCheckBox.IsChecked = isChecked;
         }
 
         private void RecordFileTabItem_IsVisibleChanged(object sender, DependencyPropertyChangedEventArgs eventArgs)
