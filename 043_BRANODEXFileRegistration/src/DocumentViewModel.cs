@@ -406,7 +406,7 @@ namespace BRANODEX.File.Registration
          set => SetProperty(ref _keywords, value);
       }
 
-      public virtual bool IsKeywordsEditable => IsReadOnly || _settingsService.GetIsDocTrefwoordenEditable();
+      public virtual bool IsKeywordsEditable => !IsReadOnly && _settingsService.GetIsDocTrefwoordenEditable();
 
       [LocalizedDisplayName(("Document_YearCode_DisplayName"))]
       [LocalizedStringLength(MaximumLength = 50)]
