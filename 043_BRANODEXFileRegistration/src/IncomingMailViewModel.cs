@@ -739,7 +739,10 @@ namespace BRANODEX.File.Registration
 			if (Document.Person != null) notification.RelatieContactpersonen = GetContactPersonByRelationAndPerson(Document.Relation, Document.Person);
 			if (IsHandled) notification.Afgehandelddatum = DateTime.Now;
 			_dbContext.Notities.Add(notification);
+			_dbContext.InkomendePoststukken.Single(m => m.ID == Id).NotitieGemaakt = true;
 			_dbContext.Save();
+			IsNotificationSent = true;
+			NotificationType = null;
 		}
 
 		/// <summary>
@@ -765,6 +768,7 @@ namespace BRANODEX.File.Registration
 			// another instance is left in place.
 			if (incomingMail.KomtVanRelatie?.ID != SenderRelation?.ID) incomingMail.KomtVanRelatie = SenderRelation;
 			if (incomingMail.VoorMedewerker?.ID != RecipientEmployee?.ID) incomingMail.VoorMedewerker = RecipientEmployee;
+			if (incomingMail.TenBehoeveVanRelatie?.ID != Relation?.ID) incomingMail.TenBehoeveVanRelatie = Relation;
 			incomingMail.Omschrijving = Description;
 			incomingMail.Brief = Flow == MailFlow.PostalMail;
 			incomingMail.Fax = Flow == MailFlow.Fax;
