@@ -45,7 +45,15 @@ namespace BRANODEX.File.Registration
         public CultureInfo Culture
         {
             get => _culture;
-            set => ChangeProperty(ref _culture, value, nameof(Culture));
+            set
+            {
+                var previous = _culture;
+                ChangeProperty(ref _culture, value, nameof(Culture));
+                if (!Equals(previous, _culture))
+                {
+                    OnPropertyChanged(new PropertyChangedEventArgs("Item[]"));
+                }
+            }
         }
 
         #endregion
