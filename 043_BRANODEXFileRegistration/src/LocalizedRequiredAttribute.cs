@@ -21,7 +21,7 @@ namespace BRANODEX.File.Registration
 		{
 			// With MissingValue unset, only null counts as missing, and with a sentinel such as 0,
 			// values equal to it are rejected too.
-			if ((value == null && MissingValue == null) || Equals(value, MissingValue))
+			if (value == null || Equals(value, MissingValue))
 			{
 				ErrorMessageResourceName = "ErrorMessage_Required";
 				return new ValidationResult(FormatErrorMessage(validationContext.DisplayName));
