@@ -430,7 +430,9 @@ namespace BRANODEX.File.Registration
                 // entries. Each call queries the database again.
                 if (Id == null) { return false; }
 
-                var outgoingMail = _dbContext.UitgaandPoststuks.Single(m => m.ID == Id.Value);
+                var outgoingMail = _dbContext.UitgaandPoststuks
+                    .Include(m => m.Personeelslid_IngeboektDoor)
+                    .Single(m => m.ID == Id.Value);
 
                 // Only these fields count as changes. Each Flow line parses as (Flow == X) !=
                 // flag, because == and != share precedence and group left to right, so it is true
@@ -445,7 +447,10 @@ namespace BRANODEX.File.Registration
                     SenderEmployee?.ID != outgoingMail.Van ||
                     Description != outgoingMail.Omschrijving ||
                     RecipientRelation?.ID != outgoingMail.Aan ||
-                    RecipientPersonName != outgoingMail.Tav)
+                    RecipientPersonName != outgoingMail.Tav ||
+                    Reference != outgoingMail.Referentie ||
+                    ReferenceDescription != outgoingMail.RefOmschrijving ||
+                    RegistrantEmployee?.ID != outgoingMail.Personeelslid_IngeboektDoor?.ID)
                 {
                     return true;
                 }
