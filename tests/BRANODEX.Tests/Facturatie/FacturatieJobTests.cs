@@ -167,5 +167,40 @@ namespace BRANODEX.Tests.Facturatie
         }
 
         private sealed class Scherm : PM_Facturatie.MVVM.ViewModel { }
+
+        [Fact]
+        public void Invoice_made_reverse_charged_loses_its_vat_total()
+        {
+            var factuur = FacturatieTests.Factuur();
+            var service = new FactuurBtwService();
+            service.BerekenBtwRegels(factuur);
+            Assert.Equal(46.50m, factuur.BtwBedrag);
+
+            factuur.IsBtwVerlegd = true;
+            service.BerekenBtwRegels(factuur);
+
+            Assert.Empty(factuur.BtwRegels);
+            Assert.Equal(0m, factuur.BtwBedrag);
+        }
+
+        [Fact]
+        public void Unpaid_filter_keeps_sent_invoices_and_leaves_out_paid_ones()
+        {
+            var facturen = new[] { Factuurstatus.Concept, Factuurstatus.Definitief, Factuurstatus.Verzonden, Factuurstatus.Betaald }
+                .Select(status => new Factuur { Status = status }).ToList();
+
+            Assert.Equal(new[] { Factuurstatus.Definitief, Factuurstatus.Verzonden },
+                facturen.WhereFilter(FactuurstatusFilter.NietBetaald).Select(f => f.Status).ToArray());
+        }
+
+        [Fact]
+        public void Agreement_periods_bill_up_to_and_including_the_end_date()
+        {
+            var periodes = new AfspraakperiodeService(1, PeriodeEenheid.Maand, false)
+                .CalculatePeriodes(new DateTime(2024, 1, 1), new DateTime(2024, 3, 1), new DateTime(2024, 1, 1), false).ToList();
+
+            Assert.Equal(3, periodes.Count);
+            Assert.Equal((new DateTime(2024, 3, 1), new DateTime(2024, 3, 1)), (periodes[2].Startdatum, periodes[2].Einddatum));
+        }
     }
 }
