@@ -306,5 +306,21 @@ namespace BRANODEX.Tests.Facturatie
                 Assert.Contains("Factuurnummer: 2024001", text);
             }
         }
+
+        [Fact]
+        public void The_period_of_an_agreement_invoice_cannot_be_edited_while_more_invoices_are_ticked()
+        {
+            var periodiek = new Factuur { AfspraakID = 1, AfspraakStartdatum = new DateTime(2024, 1, 1), AfspraakEinddatum = new DateTime(2024, 3, 31) };
+            var viewModel = new Afspraakfacturen { Factuurafspraak = new Factuurafspraak() };
+            foreach (var factuur in new[] { periodiek, new Factuur { AfspraakID = 1 } })
+                viewModel.Facturen.Add(new PM_Facturatie.MVVM.SelectableEntityModel<Factuur>(factuur) { IsChecked = true });
+
+            Assert.False(viewModel.EditFactuurperiodeCommand.CanExecute(null));
+        }
+
+        private sealed class Afspraakfacturen : FactuurafspraakFacturenViewModel
+        {
+            public Afspraakfacturen() : base(1) { CreateCommands(); }
+        }
     }
 }
