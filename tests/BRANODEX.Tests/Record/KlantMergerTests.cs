@@ -1,5 +1,6 @@
 using System;
 using System.Net.Http;
+using System.Reflection;
 using BRANODEX.Domain;
 using BusinessLogic;
 using BRANODEX.Kvk;
@@ -34,6 +35,21 @@ namespace BRANODEX.Tests.Record
 
             Assert.Equal(("Acme BV", "12345678", 4), (relatie.Naam, relatie.Klant.KvkNummer, relatie.Klant.AantalWerknemersVastgelegdKvk));
             Assert.Equal("- Acme" + Environment.NewLine + "- Acme Noord", relatie.Klant.OverigeHandelsnamen);
+        }
+
+        [Fact]
+        public void AnEightDigitKvkNumberCanBeSearchedAndAFilterChangeAsksForPageOneAgain()
+        {
+            var search = new SearchDialogModel(new NoKvkClients()) { KvkNumber = "1234 5678", SearchPageNumber = 3 };
+
+            Assert.True((bool)typeof(SearchDialogModel).GetMethod("CanSearch", BindingFlags.NonPublic | BindingFlags.Instance).Invoke(search, null));
+            search.FilterLegalPersons = true;
+            Assert.Equal(1, search.SearchPageNumber);
+        }
+
+        private class NoKvkClients : IKvkClientFactory
+        {
+            public IKvkClient CreateClient() => throw new NotSupportedException();
         }
 
         public void Dispose() => _server.Dispose();
