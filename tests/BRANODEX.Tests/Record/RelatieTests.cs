@@ -1,8 +1,11 @@
 using System;
+using System.Collections.Generic;
 using System.Linq;
+using System.Reflection;
 using BRANODEX.Domain;
 using BRANODEX.Tests.BaseLayer;
 using BusinessLogic;
+using UserInterface.ViewModels;
 using Xunit;
 
 namespace BRANODEX.Tests.Record
@@ -37,6 +40,23 @@ namespace BRANODEX.Tests.Record
             Assert.Equal(new[] { "O1" }, Select(RelatieType.OverigeRelatie, true));
             Assert.Null(RelatieService.CreateRelatieTypeFilter(RelatieType.Overig));
             Assert.Throws<NotSupportedException>(() => RelatieService.CreateRelatie(RelatieType.Kvk));
+        }
+
+        [Fact]
+        public void TheIncompleteDataListOfSuppliersChecksAllFieldsOfARelationWithoutAClientRecord()
+        {
+            var volledig = Nieuw(RelatieType.Leverancier, "L1");
+            (volledig.Email, volledig.Internetadres, volledig.Telefoonnummer, volledig.Faxnummer, volledig.Entiteit) = ("l@acme.nl", "acme.nl", "0101234567", "0101234568", new Entiteit());
+            var adres = new Adres { Straat = "Kerkstraat", Huisnummer = "12", Plaats = "Delft" };
+            foreach (var type in new[] { AdresType.Vestiging, AdresType.Post, AdresType.Factuur, AdresType.Statutair })
+                volledig.RelatieAdressen.Add(new RelatieAdres { AdresType = type, Adres = adres });
+            var leveranciers = new RelatieOnvolledigeGegevensViewModel(RelatieType.Leverancier);
+            typeof(RelatieOnvolledigeGegevensViewModel).GetField("relaties", BindingFlags.NonPublic | BindingFlags.Instance)
+                .SetValue(leveranciers, new List<Relatie> { volledig, Nieuw(RelatieType.Leverancier, "L2") });
+
+            leveranciers.CurrentVeld = leveranciers.Velden.Single(v => v.ID == RelatieOnvolledigeGegevensViewModel.VeldID.AlleVelden);
+
+            Assert.Equal(new[] { "L2" }, leveranciers.FilteredRelaties.Select(r => r.Zoekcode));
         }
 
         [Fact]
