@@ -42,6 +42,17 @@ namespace BRANODEX.Tests.Record
         }
 
         [Fact]
+        public void ADateCellThatHoldsNoDateGivesNoDate()
+        {
+            var sheet = new DataTable();
+            sheet.Columns.Add("Datum oprichting");
+            var row = sheet.Rows.Add("onbekend");
+            var batch = (KlantBatchInvoerViewModel)FormatterServices.GetUninitializedObject(typeof(KlantBatchInvoerViewModel));
+
+            Assert.Null(typeof(KlantBatchInvoerViewModel).GetMethod("GetDateFromDataRow", BindingFlags.NonPublic | BindingFlags.Instance).Invoke(batch, new object[] { row, "Datum oprichting" }));
+        }
+
+        [Fact]
         public void TheEmptySheetTheProgramShipsIsFilledInAndItsColumnsAreTheOnesTheImportReads()
         {
             string file = Path.Combine(Path.GetTempPath(), "PM-Record-Import" + Guid.NewGuid().ToString("N") + ".xlsx");
