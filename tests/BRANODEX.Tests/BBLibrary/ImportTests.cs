@@ -75,6 +75,24 @@ namespace BRANODEX.Tests.BBLibrary
         }
 
         [Fact]
+        public void LinesOfOneAccountAreAddedPerPriority()
+        {
+            using (new ConfigSandbox())
+            {
+                SettingsInit.Current.statisticsServiceLocatie = StatisticsServiceLocatie.none;
+                var db = Database("INSERT INTO klanten VALUES (7, 5, NULL)",
+                    "INSERT INTO bb_fdf (FDFID, FDFName, Format, InLine, JournalCodeFormat, DescriptionFormat, AmountDebitFormat, AmountCreditFormat, PriorityFormat, HeaderLines, LinkCharacter, DecimalPoint, NegativeCredit) " +
+                    "VALUES (5, 'Tekst', 2, 'N', '1', '2', '3', '4', '5', 1, ';', ',', 0)");
+                string file = Path.GetTempFileName();
+                File.WriteAllLines(file, new[] { "Rekening;Omschrijving;Debet;Credit;Prioriteit", "1000;Kas;150,25;;0", "1000;Kas;10;;1", "1000;Kas;5;;0" });
+
+                Assert.True(new BBLib { Database = db }.ImportBalance(file, BBLib.BalanceType.Real, true, 7, 2024, 12, Voortgang));
+
+                Assert.Equal(new[] { "1000 155.25 0", "1000 10 1" }, Rows(db, "SELECT JournalCode, Amount, Priority FROM bb_balance ORDER BY Priority"));
+            }
+        }
+
+        [Fact]
         public void AFixedWidthTrialBalanceIsCutAtItsPositionsAndSkipsLinesWithoutAnAccountNumber()
         {
             using (new ConfigSandbox())
