@@ -18,6 +18,7 @@ namespace BRANODEX.Tests.Core
                 var f = new Functies();
                 Assert.Equal(1250.5, f.iStripValue("€ 1250.50"));
                 Assert.Equal(125000, f.iStripValue("1.250.00"));
+                Assert.Equal(-1250.5, f.iStripValue("-1250.50"));
                 Assert.Equal(-1, f.iStripValue(""));
             }
             finally
@@ -78,6 +79,31 @@ namespace BRANODEX.Tests.Core
                 Assert.Equal(" Betaling huur januari", entries[0].DataField);
                 Assert.Equal(MT940.Entry.DebitCreditSign.CREDIT, entries[1].DebitCredit);
                 Assert.Equal("12.34.56.789", entries[1].TransferorAccount);
+            }
+            finally
+            {
+                Thread.CurrentThread.CurrentCulture = previous;
+            }
+        }
+
+        [Fact]
+        public void TheReaderListsAllEntriesWithCommaAmountsAndReversals()
+        {
+            string file = Path.GetTempFileName();
+            File.WriteAllLines(file, new[]
+            {
+                ":20:940S240105", ":25:NL00BANK0123456789", ":28C:1",
+                ":61:2401050105D12,50N013NONREF", ":86:huur",
+                ":61:2401050105RC100,00N013NONREF", ":86:terugboeking", "-"
+            });
+            var previous = Thread.CurrentThread.CurrentCulture;
+            Thread.CurrentThread.CurrentCulture = new CultureInfo("en-US");
+            try
+            {
+                var entries = new MT940(file).lezer.Entries;
+
+                Assert.Equal(new[] { 12.50m, 100.00m }, new[] { entries[0].Amount, entries[1].Amount });
+                Assert.Equal(MT940.Entry.DebitCreditSign.STORNO_CREDIT, entries[1].DebitCredit);
             }
             finally
             {
