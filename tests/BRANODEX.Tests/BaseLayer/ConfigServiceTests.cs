@@ -80,6 +80,21 @@ namespace BRANODEX.Tests.BaseLayer
         }
 
         [Fact]
+        public void ChangingTheDatabaseRebuildsTheConnectionString()
+        {
+            using (var sandbox = new ConfigSandbox())
+            {
+                sandbox.Server(("DataBase.Server", "sql01"), ("DataBase.IsTrusted", "True"), ("DataBase.Naam", "Kantoor"));
+                Assert.Equal("Kantoor", new SqlConnectionStringBuilder(ConfigService.Current.SqlConnectionString).InitialCatalog);
+
+                ConfigService.Current.DataBaseDetails = new DataBaseInfo { Type = "SQL", Protocol = "TCP", ServerNaam = "sql02", IsTrusted = true, DataBaseNaam = "Archief" };
+
+                var sql = new SqlConnectionStringBuilder(ConfigService.Current.SqlConnectionString);
+                Assert.Equal(("sql02", "Archief"), (sql.DataSource, sql.InitialCatalog));
+            }
+        }
+
+        [Fact]
         public void MissingMachineFileIsRaisedOrGivesNull()
         {
             using (var sandbox = new ConfigSandbox())

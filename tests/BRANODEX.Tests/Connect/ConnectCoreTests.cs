@@ -60,6 +60,24 @@ namespace BRANODEX.Tests.Connect
         }
 
         [Fact]
+        public void AnFdfRowWithoutInLineAndNegativeCreditReadsBothAsFalse()
+        {
+            var table = new DataTable();
+            foreach (string column in new[] { "HeaderLines", "NumberOfSheets", "Format", "FDFID", "AmountCreditFormat", "AmountDebitFormat", "CodeFormat",
+                "DecimalPoint", "DescriptionFormat", "FDFName", "GlobalTag", "JournalCodeFormat", "LinkCharacter", "Macro", "PeriodFormat", "PriorityFormat",
+                "RBEFormat", "RecatFormat", "Remark", "RemarkFormat", "RowTag", "SkipLineFormat", "Version", "VisitedFormat", "YearFormat", "RgsCodeFormat", "InLine" })
+                table.Columns.Add(column, typeof(string));
+            table.Columns.Add("NegativeCredit", typeof(bool));
+            DataRow row = table.Rows.Add();
+            row["FDFID"] = "12";
+            row["FDFName"] = "Exact";
+
+            CurrentFDF fdf = CurrentFDF.Convert(row);
+
+            Assert.Equal((12, "Exact", false, false), (fdf.FDFID, fdf.FDFName, fdf.InLine, fdf.NegativeCredit));
+        }
+
+        [Fact]
         public void TheDateRangeEndsWithThePeriod()
         {
             Assert.Equal(new DateTime(2024, 9, 30), new SelectDateRangeViewModel(2024, 3, 4).EndDate);

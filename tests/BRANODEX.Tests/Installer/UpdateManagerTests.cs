@@ -47,10 +47,11 @@ namespace BRANODEX.Tests.Installer
                 offered.Rows.Add("Lib.B", "B.dll", "B.dll", 5, false, true);        // not installed yet
                 offered.Rows.Add("Lib.C", "C.dll", "C.dll", 3, false, true);        // same version
                 offered.Rows.Add("Lib.D", "D.dll", "D.dll", 4, false, false);       // newer, but no overwrite
+                offered.Rows.Add("Lib.G", "G.dll", "G.dll", 1, false, false);       // no overwrite, but not installed yet
                 offered.Rows.Add("Lib.E", "E.dll", "E.dll", 1, false, true);        // not required
                 offered.Rows.Add("Lib.F.OI", "F.dll", "F.dll", 9, false, true);     // office integration: skipped
                 var required = Table("PM-DLLsToInstall", "DLL_Name");
-                foreach (string dll in new[] { "A.dll", "B.dll", "C.dll", "D.dll", "F.dll" })
+                foreach (string dll in new[] { "A.dll", "B.dll", "C.dll", "D.dll", "F.dll", "G.dll" })
                     required.Rows.Add(dll);
 
                 var files = new ConcurrentDictionary<string, byte[]>();
@@ -58,6 +59,7 @@ namespace BRANODEX.Tests.Installer
                 files["PM-InstallerRequiredDLLs.xml"] = Xml(required);
                 files["A.dll.gz"] = Gzip("A versie 2");
                 files["B.dll"] = Encoding.ASCII.GetBytes("B versie 5");
+                files["G.dll"] = Encoding.ASCII.GetBytes("G versie 1");
                 files["PM-InstallerR9n.dta"] = Installer(sandbox.Root);
                 var requested = new ConcurrentQueue<string>();
 
@@ -73,13 +75,14 @@ namespace BRANODEX.Tests.Installer
                         Assert.True(run.WaitForExit(120000), "PM-UpdateManager did not finish");
                 }
 
-                Assert.Equal(new[] { "A.dll.gz", "B.dll", "PM-InstallerR9n.dta" }, requested.Where(r => !r.EndsWith(".xml")).OrderBy(r => r));
+                Assert.Equal(new[] { "A.dll.gz", "B.dll", "G.dll", "PM-InstallerR9n.dta" }, requested.Where(r => !r.EndsWith(".xml")).OrderBy(r => r));
                 Assert.Equal("A versie 2", File.ReadAllText(Path.Combine(prog, "A.dll")));
                 Assert.Equal("B versie 5", File.ReadAllText(Path.Combine(prog, "B.dll")));
+                Assert.Equal("G versie 1", File.ReadAllText(Path.Combine(prog, "G.dll")));
                 Assert.False(File.Exists(Path.Combine(prog, "A.dll.gz")) || File.Exists(Path.Combine(prog, "PM-Installer.xml")));
                 var written = Table("PM-InstalledDLLs", "grdName", "Version", "InstallDate");
                 written.ReadXml(Path.Combine(prog, "PM-InstalledDLLs.xml"));
-                Assert.Equal("Lib.A=2 Lib.B=5 Lib.C=3 Lib.D=1", string.Join(" ", written.Rows.Cast<DataRow>().Select(r => r["grdName"] + "=" + r["Version"]).OrderBy(s => s)));
+                Assert.Equal("Lib.A=2 Lib.B=5 Lib.C=3 Lib.D=1 Lib.G=1", string.Join(" ", written.Rows.Cast<DataRow>().Select(r => r["grdName"] + "=" + r["Version"]).OrderBy(s => s)));
                 Assert.Equal("PM-UpdateManagerR9", File.ReadAllText(Path.Combine(sandbox.Root, "installer-started.txt")).Trim());
             }
         }
