@@ -26,6 +26,21 @@ namespace BRANODEX.Tests.Domain
         }
 
         [Fact]
+        public void WholeEntityValidationChecksEveryRuleAndACurrencyOfABankAccountValidates()
+        {
+            var adres = new Adres { Plaats = new string('x', 256), Land = new Land() };
+
+            Assert.False(adres.IsValid);
+            Assert.NotNull(adres["VolledigeNaam"]);
+
+            var bank = new KlantBank { Bank = new Bank(), Valuta = new Valuta { Code = "EUR" } };
+            Assert.Null(bank["Valuta"]);
+            Assert.True(bank.IsValid);
+            bank.ValutaCode = new string('E', 51);
+            Assert.False(bank.IsValid);
+        }
+
+        [Fact]
         public void KvkNumberIsCheckedOnlyForDutchRelations()
         {
             var leverancier = new Leverancier { Relatie = new Relatie(), KvkNummer = "123" };
