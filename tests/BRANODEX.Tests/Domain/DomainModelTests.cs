@@ -41,6 +41,15 @@ namespace BRANODEX.Tests.Domain
         }
 
         [Fact]
+        public void AnEndDateOfASubscriptionLineWithoutAStartIsReportedInvalid()
+        {
+            var regel = new Fd.Abonnementregel { Einddatum = new DateTime(2024, 12, 31) };
+
+            Assert.NotNull(regel["Einddatum"]);
+            Assert.False(regel.IsValid);
+        }
+
+        [Fact]
         public void KvkNumberIsCheckedOnlyForDutchRelations()
         {
             var leverancier = new Leverancier { Relatie = new Relatie(), KvkNummer = "123" };
