@@ -43,5 +43,16 @@ namespace BRANODEX.Tests.Connect
                 Assert.Equal("Geen toegang tot administratie 12", Assert.Throws<ServiceClientException>(() => client.GetLedgerAccountClassificationMappings(12)).Message);
             }
         }
+
+        [Fact]
+        public void AnErrorPageWithoutJsonRaisesTheHttpStatus()
+        {
+            using (var service = new LocalService((request, body) => (503, "<html><body>Service Unavailable</body></html>")))
+            {
+                var client = new RestClient(new HttpClient(), new RestUriProvider(service.Uri.ToString()));
+
+                Assert.Throws<HttpRequestException>(() => client.GetLedgerAccountClassificationMappings(12));
+            }
+        }
     }
 }
