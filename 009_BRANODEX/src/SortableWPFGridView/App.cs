@@ -42,7 +42,7 @@ public class NaturalSort : IComparable {
   /// Set once per instance from the first two letters of the current culture name; it only decides
   /// the day/month order used when comparing dates.
   /// </summary>
-  private bool dutch = (System.Globalization.CultureInfo.CurrentCulture.ToString().ToLower().Substring(0, 2) == "nl") ? true : false;
+  private bool dutch = (System.Globalization.CultureInfo.CurrentCulture.ToString().ToLower().StartsWith("nl")) ? true : false;
   public NaturalSort(Object sortObject) {
     try
     {
@@ -57,14 +57,14 @@ public class NaturalSort : IComparable {
         this.Value = sortObject.ToString();
         this.obj = sortObject;
 
-        if (this.obj is double || this.obj is decimal)
+        if (this.obj is double || this.obj is decimal || this.obj is float)
         {
           // Decimal values take the double path and are compared after conversion to double.
           this.type = typeof(double);
           return;
         }
 
-        if (this.obj is long)
+        if (this.obj is long || this.obj is short || this.obj is byte)
         {
           this.type = typeof(long);
           return;
@@ -76,7 +76,7 @@ public class NaturalSort : IComparable {
           return;
         }
 
-        if (this.obj is string)
+        if (this.obj is string || this.obj is bool)
         {
           this.type = typeof(string);
           return;
@@ -167,7 +167,12 @@ public class NaturalSort : IComparable {
       if (this.type == typeof(DateTime))
       {
         DateTime date1 = (DateTime)this.obj;
-        // The other value is read back from its text. It must split on '-', ' ' and ':' into
+        object other = that is NaturalSort ? ((NaturalSort)that).obj : that;
+        if (other is DateTime)
+        {
+          return date1.CompareTo((DateTime)other);
+        }
+        // Any other value is read back from its text. It must split on '-', ' ' and ':' into
         // exactly six numeric fields: day-month-year hour:minute:second under a Dutch culture,
         // with day and month swapped otherwise. For example, "05-03-2020 14:30:00" is 5 March
         // under Dutch and 3 May elsewhere. Any parse failure lands in the catch below and falls
@@ -869,7 +874,6 @@ namespace SortableWPFGridView
       dataTable.AllowEdit = true;
       try
       {
-        theSortDataTable.Constraints.Clear();
         foreach (DataRow dr in dataTable.Table.Rows)
         {
           // Each row's value in the sort property is wrapped. A missing value becomes empty text,

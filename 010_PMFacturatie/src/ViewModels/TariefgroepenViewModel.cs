@@ -252,7 +252,7 @@ namespace PM_Facturatie.ViewModels
             this.Relaties = this.DbContext.Relaties.Where(r => !r.Klant.IsVervallen)
                                                     .Where(r => relatieID == 0 || r.ID == relatieID)
                                                     .Where(r => entiteitID == 0 || r.EntiteitID == entiteitID)
-                                                    .Where(r => this.IsParticulier == null || r.Klant.IsParticulier == this.IsParticulier.Value)
+                                                    .Where(r => this.IsParticulier == null || r.Klant.IsParticulier == this.IsParticulier)
                                                     .Include(r => r.Klant)
                                                     .OrderBy(r => r.Zoekcode)
                                                     .ToList();
@@ -394,9 +394,9 @@ namespace PM_Facturatie.ViewModels
                 return;
             }
 
-            // If the chosen relation is not in the current filtered list, this yields null and
-            // clears the relation filter.
-            this.Relatie = this.Relaties.SingleOrDefault(r => r.ID == dialog.CurrentRelatie.ID);
+            // The chosen relation is looked up in the context rather than in the current filtered
+            // list.
+            this.Relatie = this.DbContext.Relaties.SingleOrDefault(r => r.ID == dialog.CurrentRelatie.ID);
         }
 
         private void SelectEntiteit()

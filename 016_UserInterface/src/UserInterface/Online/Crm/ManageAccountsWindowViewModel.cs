@@ -480,9 +480,21 @@ namespace UserInterface.Online.Crm
 			// User input stays disabled while the synchronization runs synchronously on this
 			// thread.
 			WindowService.Current.DisableUserInput();
-			ISynchronizationService synchronizationService = PmOnlineCrmSynchronizationServiceFactory.Create();
-			SynchronizationResult result = AsyncUtility.RunSync(() => synchronizationService.SynchronizeAsync(commands));
-			WindowService.Current.EnableUserInput();
+			SynchronizationResult result;
+			try
+			{
+				ISynchronizationService synchronizationService = PmOnlineCrmSynchronizationServiceFactory.Create();
+				result = AsyncUtility.RunSync(() => synchronizationService.SynchronizeAsync(commands));
+			}
+			catch (Exception ex)
+			{
+				WindowService.Current.ShowErrorDialog(ex);
+				return;
+			}
+			finally
+			{
+				WindowService.Current.EnableUserInput();
+			}
 			if (!result.Succeeded)
 			{
 				string message = result.Failure.GetPmCrmOnlineAggregatedErrorMessage(false);
@@ -806,7 +818,10 @@ namespace UserInterface.Online.Crm
 				relaties = relaties.Where(r => r.PmOnlineCrmAccountId != relatie.PmOnlineCrmAccountId.Value);
 			}
 
-			Guid[] mappedAccountIds = relaties.Select(r => r.PmOnlineCrmAccountId.Value).ToArray();
+			Guid[] mappedAccountIds = relaties.Select(r => r.PmOnlineCrmAccountId.Value).ToArray()
+			                                  .Concat(DbContext.Relaties.Local.Where(r => r.EntiteitID == Entiteit.ID && r.PmOnlineCrmAccountId != null && r.PmOnlineCrmAccountId != relatie?.PmOnlineCrmAccountId).Select(r => r.PmOnlineCrmAccountId.Value))
+			                                  .Distinct()
+			                                  .ToArray();
 			return mappedAccountIds;
 		}
 
