@@ -69,17 +69,17 @@ namespace PM_Facturatie.Payments
             }
 
             TValue value;
+            // Converts to the underlying type of a Nullable<T>, because ChangeType rejects
+            // Nullable targets. The result is boxed and then cast back to TValue.
+            var targetType = Nullable.GetUnderlyingType(typeof(TValue)) ?? typeof(TValue);
             // Enums are parsed by name ignoring case, because Convert.ChangeType cannot produce an
             // enum. An unknown name throws ArgumentException.
-            if ((Nullable.GetUnderlyingType(typeof(TValue)) ?? typeof(TValue)).IsEnum)
+            if (targetType.IsEnum)
             {
-                value = (TValue)Enum.Parse(Nullable.GetUnderlyingType(typeof(TValue)) ?? typeof(TValue), setting.Value, true);
+                value = (TValue)Enum.Parse(targetType, setting.Value, true);
             }
             else
             {
-                // Converts to the underlying type of a Nullable<T>, because ChangeType rejects
-                // Nullable targets. The result is boxed and then cast back to TValue.
-                var targetType = Nullable.GetUnderlyingType(typeof(TValue)) ?? typeof(TValue);
                 // Invariant culture mirrors SetValueOf, so "1.5" reads the same on every machine's
                 // regional settings.
                 value = (TValue)Convert.ChangeType(setting.Value, targetType, CultureInfo.InvariantCulture);

@@ -137,15 +137,15 @@ namespace BRANODEX.Configuration.XmlConfiguration
                 {
                     return value;
                 }
-                if ((Nullable.GetUnderlyingType(typeof(T)) ?? typeof(T)).IsEnum)
+                // For a nullable T the underlying type is converted, so int? reads "5" as 5.
+                Type type = Nullable.GetUnderlyingType(typeof(T)) ?? typeof(T);
+                if (type.IsEnum)
                 {
                     // Enum names are matched case-insensitively, and numeric text is accepted as
                     // well.
-                    value = (T)Enum.Parse(Nullable.GetUnderlyingType(typeof(T)) ?? typeof(T), storedValue, true);
+                    value = (T)Enum.Parse(type, storedValue, true);
                     return value;
                 }
-                // For a nullable T the underlying type is converted, so int? reads "5" as 5.
-                Type type = Nullable.GetUnderlyingType(typeof(T)) ?? typeof(T);
                 value = (T)Convert.ChangeType(storedValue, type, CultureInfo.InvariantCulture);
             }
             return value;
