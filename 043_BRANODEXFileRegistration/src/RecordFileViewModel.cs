@@ -339,12 +339,13 @@ namespace BRANODEX.File.Registration
 
             var file = new FileInfo(path);
             var relativePath = GetDossierRelativePath(GetDossierPath(GetDossierBasePath(), relation), file.DirectoryName);
+            var baseRelativePath = GetDossierRelativePath(GetDossierBasePath(), file.DirectoryName).RemoveLeadingDirectorySeparator();
             // Matching records are taken newest import first. The file on disk is therefore moved
             // under the name dated with the latest import. After that move File.Exists(path) is
             // false, so older records only get a new name.
             var documents = _dbContext.Documenten.Where(document =>
                 document.RelatieID == relation.ID &&
-                (document.Pad == file.DirectoryName || document.Pad == relativePath) &&
+                (document.Pad == file.DirectoryName || document.Pad == relativePath || document.Pad == baseRelativePath) &&
                 document.Naam == file.Name)
                 .OrderByDescending(document => document.DatumImport)
                 .ToList();
@@ -549,9 +550,9 @@ namespace BRANODEX.File.Registration
                         return;
                     }
 
-                    // Revisions are only made when a record exists. CreateRevision then moves the
+                    // Revisions are made when a file or a record exists. CreateRevision then moves the
                     // existing file aside, which leaves the target free for the copy below.
-                    if (GetDocumentExists(Document.Relation, Document.Path))
+                    if (fileExists || GetDocumentExists(Document.Relation, Document.Path))
                     {
                         CreateRevision(Document.Relation, Document.Path);
                     }
