@@ -488,7 +488,7 @@ namespace BRANODEX.File.Registration
                     if (defaultPath.IndexOf("\\Jaar\\", StringComparison.InvariantCultureIgnoreCase) > -1)
                         defaultPath = defaultPath.Replace(defaultPath.Substring(defaultPath.IndexOf("\\Jaar\\", StringComparison.InvariantCultureIgnoreCase), 6), string.Format("{0}{1}\\", defaultPath.Substring(defaultPath.IndexOf("\\Jaar\\", StringComparison.InvariantCultureIgnoreCase), 6), DateTime.Today.Year));
                     else if (defaultPath.EndsWith("\\Jaar") && defaultPath.LastIndexOf("\\Jaar", StringComparison.InvariantCultureIgnoreCase) > -1)
-                        defaultPath = defaultPath.Replace(defaultPath.Substring(defaultPath.LastIndexOf("\\Jaar", StringComparison.InvariantCultureIgnoreCase), 5), string.Format("{0}\\{1}\\", defaultPath.Substring(defaultPath.LastIndexOf("\\Jaar", StringComparison.InvariantCultureIgnoreCase), 5), DateTime.Today.Year));
+                        defaultPath = string.Format("{0}\\{1}\\", defaultPath, DateTime.Today.Year);
 
                     return defaultPath;
                 }
