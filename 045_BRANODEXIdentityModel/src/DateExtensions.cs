@@ -1,6 +1,7 @@
 namespace BRANODEX.IdentityModel
 {
     using System;
+    using System.Globalization;
     using System.Linq;
 
     /// <summary>
@@ -34,9 +35,9 @@ namespace BRANODEX.IdentityModel
             var value = response.GetHeader("Date")
                                 .FirstOrDefault();
 
-            // Unparseable text also returns null instead of throwing. Parsing uses the current
+            // Unparseable text also returns null instead of throwing. Parsing uses the invariant
             // culture.
-            return DateTimeOffset.TryParse(value, out var result) ? result : (DateTimeOffset?) null;
+            return DateTimeOffset.TryParse(value, CultureInfo.InvariantCulture, DateTimeStyles.None, out var result) ? result : (DateTimeOffset?) null;
         }
     }
 }
