@@ -53,13 +53,14 @@ namespace BRANODEX.IdentityModel
                 throw new ArgumentNullException(nameof(query));
             }
             // Splits each pair at the first '=' only and its value on ','; "a=1,2&b" gives a →
-            // ["1","2"] and b → no values. A repeated key makes ToDictionary throw.
+            // ["1","2"] and b → no values. A repeated key has its values merged in order.
             return new Query(query.TrimStart('?').Split('&')
                 .Select(p => p.Contains("=")
                     ? new KeyValuePair<string, IEnumerable<string>>(p.Substring(0, p.IndexOf('=')),
                         p.Substring(p.IndexOf('=') + 1).Split(','))
                     : new KeyValuePair<string, IEnumerable<string>>(p, Enumerable.Empty<string>()))
-                .ToDictionary(p => p.Key, p => p.Value.Select(WebUtility.UrlDecode)));
+                .GroupBy(p => p.Key)
+                .ToDictionary(g => g.Key, g => g.SelectMany(p => p.Value).Select(WebUtility.UrlDecode)));
         }
 
         public override string ToString()
