@@ -21,9 +21,9 @@ namespace BRANODEX.Online.Crm
                 throw new ArgumentNullException(nameof(content));
             }
 
-            // ContentType is read without a null check, so content that carries no Content-Type
-            // header throws NullReferenceException rather than returning false.
-            return string.Equals(content.Headers.ContentType.MediaType, "application/json",
+            // ContentType may be absent, so content that carries no Content-Type
+            // header returns false.
+            return string.Equals(content.Headers.ContentType?.MediaType, "application/json",
                 StringComparison.OrdinalIgnoreCase);
         }
     }
