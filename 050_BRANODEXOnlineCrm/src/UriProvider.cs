@@ -456,7 +456,7 @@ namespace BRANODEX.Online.Crm
 				throw new ArgumentNullException(nameof(salutationId));
 			}
 
-			return new Uri(this._baseUri, $"_api/salutations/{salutationId}");
+			return new Uri(this._baseUri, $"_api/masterdata/salutations/{salutationId}");
 		}
 
 		#endregion
