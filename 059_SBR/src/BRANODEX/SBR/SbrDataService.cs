@@ -697,9 +697,8 @@ namespace BRANODEX.SBR
                     count++;
             }
 
-            // The count returned is the number of requested specifications, not the valid-count
-            // tallied in the loop.
-            return sbrSpecificaties.Count.ToString();
+            // The count returned is the valid-count tallied in the loop.
+            return count.ToString();
         }
 
 
@@ -2076,8 +2075,7 @@ SELECT {0} FROM {1} WHERE RelatieID = {2}"
 
         /// <summary>
         /// Maps the INFORMATION_SCHEMA type name to a CLR type, nullable when the column allows
-        /// NULL; an unknown name gives string, because a failed TryParse leaves the first enum
-        /// value.
+        /// NULL; an unknown name gives string.
         /// </summary>
         private Type GetDataType(SqlDataTypeView sqlDataTypeView)
         {
@@ -2087,6 +2085,8 @@ SELECT {0} FROM {1} WHERE RelatieID = {2}"
             bool isNullable = (sqlDataTypeView.IsNullable == "YES") ? true : false;
             SqlDbType dbType = new SqlDbType();
             bool isSucceeded = Enum.TryParse<SqlDbType>(sqlDataTypeView.DataType, true, out dbType);
+            if (!isSucceeded)
+                return typeof(String);
             switch (dbType)
             {
                 case SqlDbType.BigInt:   // System.Int64
