@@ -199,11 +199,11 @@ public class DetachedSignatureChecker
                     switch (assurancebijlage)
                     {
                         case AssuranceBijlagen.SignedInstance:
-                            this.identifierJaarrekening = ofjectReference.InnerText;
+                            this.identifierJaarrekening = ofjectReference?.InnerText;
                             foundReference = true;
                             break;
                         case AssuranceBijlagen.VerklaringInstance:
-                            this.identifierVerklaring = ofjectReference.InnerText;
+                            this.identifierVerklaring = ofjectReference?.InnerText;
                             foundReference = true;
                             break;
                         default:
@@ -293,7 +293,7 @@ public class DetachedSignatureChecker
                             // The reference is stored with a leading '#', while the Id attribute
                             // has none. For example, "#ref-1" matches Id "ref-1". If no reference
                             // was found, the identifier is null at this point.
-                            if (attribuut.Value == identifierJaarrekening.TrimStart('#'))
+                            if (attribuut.Value == identifierJaarrekening?.TrimStart('#'))
                             {
                                 foreach (XmlAttribute attribuuturi in listuri.Attributes)
                                 {
@@ -305,7 +305,7 @@ public class DetachedSignatureChecker
                             }
                             break;
                         case AssuranceBijlagen.VerklaringInstance:
-                            if (attribuut.Value == identifierVerklaring.TrimStart('#'))
+                            if (attribuut.Value == identifierVerklaring?.TrimStart('#'))
                             {
                                 foreach (XmlAttribute attribuuturi in listuri.Attributes)
                                 {
