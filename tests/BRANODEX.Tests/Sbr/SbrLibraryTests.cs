@@ -145,7 +145,7 @@ namespace BRANODEX.Tests.Sbr
         public void SwitchingConsolidationOffClearsTheCombinedFlag()
         {
             var parameters = new SbrReportParameters { IsGeconsolideerd = true, IsGeconsolideerdEnEnkelvoudig = true };
-            Assert.Equal(3, parameters.JaarrekeningType);
+            Assert.Equal(2, parameters.JaarrekeningType);
 
             parameters.IsGeconsolideerd = false;
 

@@ -32,7 +32,7 @@ namespace BRANODEX.SBR
                 }
 
                 // Verkorte Jaarrekening
-                if (!this.IsGeconsolideerdEnEnkelvoudig)
+                if (this.IsGeconsolideerdEnEnkelvoudig)
                 {
                     return 2;
                 }
