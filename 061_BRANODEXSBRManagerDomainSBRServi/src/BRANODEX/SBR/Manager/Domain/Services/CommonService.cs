@@ -198,7 +198,7 @@ namespace BRANODEX.SBR.Manager.Domain.Services
                         // and throws when the user has no active role.
                         RefreshMedewerkers();
 
-                        if (Medewerkers.Count > 0)
+                        if (Medewerkers.Count > 0 && AangemeldeGebruiker != null)
                         {
                             ActivePersoonBedrijfsRol = Data.Service.LoadBedrijfsRollen(CommonService.Current.AangemeldeGebruiker.PersoonId, ServicePersoonBedrijfsRolType.Intermediair, false).FirstOrDefault();
                         }
