@@ -257,7 +257,8 @@ namespace BRANODEX.Services
 
             // bepaal positie eerste niet witte letter
             int iPos = 0;
-            while(char.IsWhiteSpace(Value[iPos])) iPos++;
+            while(iPos < Value.Length && char.IsWhiteSpace(Value[iPos])) iPos++;
+            if (iPos >= Value.Length) return Value;
             // iPos is set to 3 rather than iPos + 3, so this assumes the apostrophe is the first
             // character; it also needs at least three characters.
             if (Value[iPos]== 39 && (Value[iPos+2] == 45  // gaat om de t in 't-
