@@ -52,8 +52,8 @@ namespace BRANODEX.Services
             }
             else
             {
-                // Credentials are inserted into the form data as they are stored.
-                string postData = $"Gebruikersnaam={aoicGebruikersnaam}&Wachtwoord={aoicWachtwoord}&Aoic={aoicKlantcode}";
+                // Credentials are URL-encoded before they are inserted into the form data.
+                string postData = $"Gebruikersnaam={Uri.EscapeDataString(aoicGebruikersnaam)}&Wachtwoord={Uri.EscapeDataString(aoicWachtwoord)}&Aoic={Uri.EscapeDataString(aoicKlantcode)}";
                 Navigate(@"https://login.aoic.nl", postData);
             }
         }
