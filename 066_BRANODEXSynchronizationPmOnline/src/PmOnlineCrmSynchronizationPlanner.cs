@@ -170,9 +170,9 @@ namespace BRANODEX.Synchronization.PmOnline
             {
                 foreach (var contactpersoon in relatie.RelatieContactpersonen)
                 {
-                    // A link that is only added has no stored rows, so loading from the database
+                    // A person that is only added has no stored rows, so loading from the database
                     // is skipped.
-                    if (contactpersoon.IsAdded)
+                    if (contactpersoon.Persoon.IsAdded)
                         continue;
 
                     dbContext.Entry(contactpersoon.Persoon).Collection(p => p.RelatieContactpersonen).Query().Include(rc => rc.Relatie).Load();
