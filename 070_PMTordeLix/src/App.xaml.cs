@@ -66,6 +66,7 @@ namespace PM_TordeLix
 
 				// Default fallback
 				Show.Dialog.Error("Er is de volgende fout opgetreden: " + Environment.NewLine + Environment.NewLine + "Technische storing.", args.Exception.ToString());
+				args.Handled = true;
 			};
 
 			// Declare local variabled
@@ -134,11 +135,12 @@ namespace PM_TordeLix
             toegang = AuthorizationService.Current.HeeftToegang(AutorisatieObjectID.DossierMutatiesBalansbase);
             toegangBeheer = AuthorizationService.Current.HeeftToegang(AutorisatieObjectID.DataBeheerBalansbase);
             // The user needs at least one of the two rights to continue. Shutdown only queues the
-            // shutdown, so the code below still runs.
+            // shutdown, so startup returns here.
             if (!toegang && !toegangBeheer)
             {
                 Show.Dialog.Information("U heeft geen toegang tot deze module. Pas eventueel uw toegangsrechten aan in de autorisatiemodule.");
                 Shutdown();
+                return;
             }
 
 			// Check database version and compatibilty
@@ -146,8 +148,9 @@ namespace PM_TordeLix
 			{
 				// Show message.
 				Show.Dialog.Error("Deze versie kan niet samenwerken met de huidige versie van uw database. Neem contact op met uw systeembeheerder uw beheerder.");
-				// Shutdown is requested here, but execution continues past this point.
+				// Shutdown is requested here and startup stops.
 				Shutdown();
+				return;
 			}
 
             // Set shutdown back to default.
@@ -203,8 +206,9 @@ namespace PM_TordeLix
                 if (!toegangBeheer)
                 {
                     Show.Dialog.Information("U heeft geen toegang tot het beheer van deze module. Pas eventueel uw toegangsrechten aan in de autorisatiemodule.");
-                    // Shutdown is requested, but the maintenance window is still created below.
+                    // Shutdown is requested and startup stops before the maintenance window is created.
                     Shutdown();
+                    return;
                 }
 
                 // Crreate maintenance
@@ -505,9 +509,8 @@ namespace PM_TordeLix
             
             // Assign local variables.
             AccountScheme = new ObservableCollection<AccountSchemeData>(accountScheme);
-            // The unused list is only filled when AccountScheme changes. Until the first change
-            // UnUsedSubCodes stays null, even though AccountScheme already holds the passed
-            // accounts.
+            // The unused list is filled at the end of construction and refreshed whenever
+            // AccountScheme changes.
             AccountScheme.CollectionChanged += AccountScheme_CollectionChanged;
 
             //Laden alle kolommen
@@ -529,6 +532,8 @@ namespace PM_TordeLix
                 unRow.Group = BBHelpers.Current.FullBridgeScheme.Where(f => f.BridgeCode == unRow.SubGroup).FirstOrDefault().Parent;
             }
 
+            AccountScheme_CollectionChanged(this.AccountScheme, null);
+
         }
 
         /// <summary>
@@ -536,7 +541,7 @@ namespace PM_TordeLix
         /// </summary>
         private void AccountScheme_CollectionChanged(object sender, System.Collections.Specialized.NotifyCollectionChangedEventArgs e)
         {
-            // On the first change the unused list is built from scratch. After that it is updated
+            // If no unused list exists yet it is built from scratch. Otherwise it is updated
             // in place, so the same collection instance and any bindings to it stay valid.
             if (this.unUsedSubCodes == null)
             {

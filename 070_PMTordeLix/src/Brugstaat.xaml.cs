@@ -175,9 +175,6 @@ namespace PM_TordeLix
 				return;
 			}
 			ongebruikt = new UnUsedSubCodesDialog(Accounts.ToList()) { Owner = this };
-			// The dialog builds its list on the first change of its accounts, so that comes before its binding.
-			if (Accounts.Count > 0)
-				BijwerkenOngebruikt(Accounts[0]);
 			ongebruikt.DataContext = ongebruikt;
 			ongebruikt.Closed += (s, args) => ongebruikt = null;
 			ongebruikt.Show();
