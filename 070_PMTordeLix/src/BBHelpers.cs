@@ -457,8 +457,9 @@ namespace PM_TordeLix
                     }
                 }
             }
-            // The ExecuteBatch result is ignored, and this method always returns null.
-            database.ExecuteBatch(null);
+            // Returns the database error text when the batch fails, otherwise null.
+            if (!database.ExecuteBatch(null))
+                return database.GetErrorMessages();
             return null;
         }
     }
