@@ -122,6 +122,8 @@ namespace PM_TordeLix
             }
             catch (Exception ex)
             {
+                try { oAppl.DisplayAlerts = false; oAppl.Quit(); } catch (COMException) { }
+                Marshal.ReleaseComObject(oAppl);
                 Dialog.Error($"Er is een fout opgetreden bij het gebruik van PM-Report.", ex.ToString(), this);
             }
             // The cursor is reset outside the try, so it is restored after both success and error.
@@ -143,7 +145,7 @@ namespace PM_TordeLix
 
         private void CanInstellingenBudget(object sender, CanExecuteRoutedEventArgs e)
         {
-            e.CanExecute = true;
+            e.CanExecute = selRow != null;
         }
 
         private void ExecuteInstellingenBudget(object sender, ExecutedRoutedEventArgs e)
@@ -277,14 +279,14 @@ Selecteer eerst een FDF via de knop 'Wijzig instellingen (FDF)' en probeer daarn
                 // import connector runs.
                 if( ofBudget.RealBased.GetValueOrDefault() || ofBudget.BudgetBased.GetValueOrDefault())
                 {
+                    // This check comes before the busy cursor and progress bar are switched on.
+                    // Returning here leaves them untouched.
+                    if (iJaarKopie == 0 || iPeriodeKopie == 0) return;
                     pbImport.IsIndeterminate = true;
                     pbImport.Visibility = Visibility.Visible;
                     Mouse.OverrideCursor = Cursors.Wait;
                     MC.DoEvents();
 
-                    // This check comes after the busy cursor and progress bar are switched on.
-                    // Returning here leaves them in that state.
-                    if (iJaarKopie == 0 || iPeriodeKopie == 0) return;
                     // The old budget rows are deleted first, so running the copy again does not
                     // double the amounts.
                     DB.ExecSQL($"DELETE FROM bb_balance WHERE RBE = 'B' AND CompanyID = {relationId} AND [Year] = {iJaar} AND Period = {iPeriode}");
@@ -409,12 +411,26 @@ Selecteer eerst een FDF via de knop 'Wijzig instellingen (FDF)' en probeer daarn
                 // The connector call runs on a worker thread to keep the UI responsive. The UI is
                 // restored before the response is checked, so it is also restored when the call
                 // fails.
-                responseGetAuditFile resp = await Task.Run(() => callSnelstartGetSaldibalansAsync(relationId, globalGebruiker, false, aanvangsDatum, eindDatum));
+                responseGetAuditFile resp = null;
+                Exception gatewayFout = null;
+                try
+                {
+                    resp = await Task.Run(() => callSnelstartGetSaldibalansAsync(relationId, globalGebruiker, false, aanvangsDatum, eindDatum));
+                }
+                catch (Exception ex)
+                {
+                    gatewayFout = ex;
+                }
                 pbText.Text = "";
                 pbText.Visibility = Visibility.Collapsed;
                 pbImport.Visibility = Visibility.Collapsed;
                 IsEnabled = true;
                 Cursor = Cursors.Arrow;
+                if (gatewayFout != null)
+                {
+                    Dialog.Error("Er is een fout opgetreden bij het communiceren met de Snelstart Gateway.", gatewayFout.ToString(), this);
+                    return;
+                }
                 if (!string.IsNullOrEmpty(resp.FoutMelding))
                 {
                     Dialog.Error(resp.FoutMelding, this);
