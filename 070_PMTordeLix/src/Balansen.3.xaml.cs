@@ -356,6 +356,7 @@ namespace PM_TordeLix
             {
                 BRANODEX.CompositeControls.Show.Dialog.Question("Er is een probleem met de database connectie. Selecteer een database.", MessageBoxButton.OK, this);
                 BRANODEX.CompositeControls.Show.Dialog.ConfigureerDatabase(this);
+                DB = new DataBase(ConfigService.Current.OdbcConnectionString);
                 drSettings = DB.GetRecord("Select * from bb_settings");
             }
             // als er nog steeds een fout op zit dan maar dichtgooien
