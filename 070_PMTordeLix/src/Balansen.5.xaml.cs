@@ -46,6 +46,7 @@ namespace PM_TordeLix
                 cmbJaar.SelectedIndex = -1;
                 cmbJaar.DataContext = null;
                 cmbPeriode.DataContext = null;
+                return;
             }
             if (drGeselecteerd == null)
             {
@@ -743,6 +744,7 @@ namespace PM_TordeLix
             {
                 double totVorder = 0;
                 double totBetaal = 0;
+                foreach (Label lb in new Label[] { Vorder30, Betaal30, Vorder60, Betaal60, Vorder90, Betaal90, Vorder_1, Betaal_1 }) lb.Content = "";
                 foreach (DataRow dr in dtAmounts.Rows)
                 {
                     Double amount = Convert.ToDouble(dr["Amount"]);
