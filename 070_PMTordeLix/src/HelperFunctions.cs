@@ -347,8 +347,7 @@ namespace PM_TordeLix
 
         /// <summary>
         /// An empty or null list counts as success and writes nothing. When the name already
-        /// exists, every template with that name is deleted before the insert, across all
-        /// companies, because the filter has Name only.
+        /// exists, every template with that name for this company is deleted before the insert.
         /// </summary>
         public static bool BewaarSjabloon(string sjabloonNaam, int relatieId, System.Collections.ObjectModel.ObservableCollection<BoekingRecord> boekingen)
         {
@@ -365,6 +364,7 @@ namespace PM_TordeLix
                     Hashtable filterFieldsDelete = new Hashtable();
 
                     filterFieldsDelete["Name"] = sjabloonNaam;
+                    filterFieldsDelete["CompanyID"] = relatieId;
                     var delete = new BRANODEX.DataBase.BatchStatement(BRANODEX.DataBase.Actions.Delete, "bb_journaaltemplates", false, false, null, filterFieldsDelete);
                     db.BatchStatements.Add(delete);
 
@@ -465,7 +465,10 @@ namespace PM_TordeLix
                 BewaarBoekingRegel(relatieId, jaar, periode, code, priority, recat, boeking, volgnummer);
                 // Each line is committed before the next one so the next max(priority) query sees
                 // it; two lines on the same account then get consecutive priorities.
-                CommitDataBaseActions();
+                if (!CommitDataBaseActions())
+                {
+                    return false;
+                }
             }
             // The batch is already empty after the per-line commits, so this final call mainly
             // reports the result of executing an empty batch.
