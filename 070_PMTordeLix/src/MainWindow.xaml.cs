@@ -316,9 +316,8 @@ namespace PM_TordeLix
             dtTmpBalance.DefaultView.RowFilter = "JournalCode = '" + code + "' AND ( Herrub IS NOT NULL OR Journaal IS NOT NULL )";
             if (rbFiscaal.IsChecked.GetValueOrDefault())
             {
-                // The OR is added without parentheses, so every Fiscaal row in the table matches,
-                // whatever its JournalCode.
-                dtTmpBalance.DefaultView.RowFilter += " OR Fiscaal IS NOT NULL";
+                // Fiscaal rows are added within the same JournalCode.
+                dtTmpBalance.DefaultView.RowFilter = "JournalCode = '" + code + "' AND ( Herrub IS NOT NULL OR Journaal IS NOT NULL OR Fiscaal IS NOT NULL )";
             }
             dtTmpBalance.DefaultView.Sort = "Code Asc, Priority Asc";
 
@@ -654,8 +653,7 @@ namespace PM_TordeLix
         {
             MessageBoxResult dr = BRANODEX.CompositeControls.Show.Dialog.Question("Deze periode bestaat al. Overschrijven?", MessageBoxButton.YesNo, this);
 
-            // Declining the overwrite does not stop the operation. The copy or move below still
-            // runs against the existing target rows.
+            // Declining the overwrite stops the operation.
             if (dr == MessageBoxResult.OK || dr == MessageBoxResult.Yes)
             {
                 // Overschrijven eerst de periode opruimen.
@@ -665,6 +663,10 @@ namespace PM_TordeLix
                 htBalanceDel.Add("RBE", RBE);
                 htBalanceDel.Add("Period", doel.iMaand);
                 DB.DeleteRecords("bb_balance", htBalanceDel);
+            }
+            else
+            {
+                return;
             }
         }
 
