@@ -1058,7 +1058,7 @@ private void ExecuteStop(object sender, ExecutedRoutedEventArgs e)
 private void ExecuteOk(object sender, ExecutedRoutedEventArgs e)
 {
     StringBuilder sSQL = new StringBuilder("");
-    DataRow newRow = dt.NewRow();
+    DataRow newRow = LinkOnly ? ((System.Data.DataRowView)lvwManualInput.SelectedItem).Row : dt.NewRow();
     if (!LinkOnly)
     {
         if (UpdateText)
@@ -1092,7 +1092,7 @@ private void ExecuteOk(object sender, ExecutedRoutedEventArgs e)
         }
     }
 
-    if (!UpdateText && subCodeLijst.SelectedIndex >= 0)
+    if (!UpdateText && subCodeLijst.SelectedIndex >= 0 && (UpdateLink || Convert.ToInt32(subCodeLijst.SelectedValue) != 0))
     {
         if (UpdateLink)
         {
@@ -1103,6 +1103,8 @@ private void ExecuteOk(object sender, ExecutedRoutedEventArgs e)
                 JournalCode.Text.ToString().Replace("'", ""),
                 sCompany
                 );
+                newRow["BridgeCode"] = System.DBNull.Value;
+                newRow["BCDescription"] = System.DBNull.Value;
             }
             else
             {
@@ -1214,14 +1216,14 @@ private void window_MouseDown(object sender, MouseButtonEventArgs e)
 
 private void chkSubCode_Checked(object sender, RoutedEventArgs e)
 {
-    lvwDescription.Width = 0;
     lvwManualInput_SizeChanged(null, null);
+    lvwDescription.Width = 0;
 }
 
 private void chkSubCode_Unchecked(object sender, RoutedEventArgs e)
 {
-    lvwBCDescription.Width = 0;
     lvwManualInput_SizeChanged(null, null);
+    lvwBCDescription.Width = 0;
 }
 
 /// <summary>
