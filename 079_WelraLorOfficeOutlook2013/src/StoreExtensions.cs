@@ -379,9 +379,12 @@ namespace WelraLor.Office.Outlook2013
                 folder = store.GetDefaultFolder(defaultFolder);
                 if (folder != null)
                 {
-                    // A plain prefix test on FolderPath, ignoring case. The default folder itself
+                    // A prefix test on FolderPath up to a path separator, ignoring case. The default folder itself
                     // also gives true.
-                    return currentFolder.FolderPath.StartsWith(folder.FolderPath, StringComparison.InvariantCultureIgnoreCase);
+                    string defaultFolderPath = folder.FolderPath;
+                    string currentFolderPath = currentFolder.FolderPath;
+                    return currentFolderPath.Equals(defaultFolderPath, StringComparison.InvariantCultureIgnoreCase)
+                           || currentFolderPath.StartsWith(defaultFolderPath + "\\", StringComparison.InvariantCultureIgnoreCase);
                 }
             }
             catch (System.Runtime.InteropServices.COMException)
