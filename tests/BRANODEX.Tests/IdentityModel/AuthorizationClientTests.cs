@@ -127,6 +127,14 @@ namespace BRANODEX.Tests.IdentityModel
         }
 
         [Fact]
+        public void ACallbackThatRepeatsAParameterKeepsItsValuesInOrder()
+        {
+            var callback = new ResponseMessage(new Uri("pmoidc://callback/?code=c1&scope=openid&scope=api"));
+
+            Assert.Equal(new[] { "openid", "api" }, callback.Query.Parameters["scope"]);
+        }
+
+        [Fact]
         public void LoginKeysATokenWhoseAnswerLeavesScopeOutByTheAskedScope()
         {
             var configuration = new IdentityModelConfiguration(new Uri("https://sts.example"), "Test", ClientAuthenticationMethod.Parameters, new Uri("pmoidc://callback/"),
