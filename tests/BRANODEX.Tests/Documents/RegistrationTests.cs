@@ -55,6 +55,20 @@ namespace BRANODEX.Tests.Documents
             Assert.Equal(Path.Combine("ABC", "In", "Brief.pdf"), file.RelativePathTo(dossier).RemoveLeadingDirectorySeparator());
             Assert.Equal("elders", "elders".RelativePathTo(dossier));
         }
+
+        [Fact]
+        public void TheDefaultFolderEndingInTheYearFolderGetsTheYearAppendedOnlyThere()
+        {
+            using (var sandbox = new ConfigSandbox())
+            {
+                sandbox.Server(("RegisterDocument.DefaultPaths.Bestand", "2:Jaarstukken\\Jaar"));
+
+                using (var settings = new SettingsViewModel())
+                {
+                    Assert.Equal($"\\Jaarstukken\\Jaar\\{DateTime.Today.Year}\\", settings.GetDefaultDirectoryPath(new Relatie { DossierSchemaNr = 2 }, MailFlow.File, true));
+                }
+            }
+        }
     }
 
     [Collection("ConfigService")]
