@@ -59,6 +59,19 @@ namespace BRANODEX.Tests.Sbr
             Assert.Equal(expected, checker.ResponseCheckAssurancePackage);
         }
 
+        [Theory]
+        [InlineData("<x:ObjectReference>#r-1</x:ObjectReference>", "<x:AllSignedDataObjects/>")]
+        [InlineData("proof-of-integrity-of-the-object-for-which-the-practitioner-expresses-an-opinion", "other")]
+        [InlineData("proof-of-intent-of-practitioner-to-add-a-copy-of-the-opinion", "other")]
+        public void ASignatureThatPointsAtNoReferenceOfAFileIsRefused(string part, string replacement)
+        {
+            var checker = new DetachedSignatureChecker(Signature("urn:sbr:signature-policy:xml:2.0", "",
+                "<Reference Id='r-1' URI='a.xbrl'/><Reference Id='r-2' URI='b.xbrl'/>").Replace(part, replacement));
+
+            Assert.False(checker.IsValid);
+            Assert.Equal(ResponseCheckSetAssurancePackage.CheckFailedDetachedSignatureInvalidFilename, checker.ResponseCheckAssurancePackage);
+        }
+
         [Fact]
         public void WusStatusTableSeparatesFinalCodes()
         {
