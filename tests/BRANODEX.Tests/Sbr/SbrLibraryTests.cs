@@ -155,6 +155,29 @@ namespace BRANODEX.Tests.Sbr
         }
 
         [Fact]
+        public void TheNumberOfSpecificationsCountsOnlyThoseValidInTheReportYear()
+        {
+            // Two specifications of type 13; the second ended before the report year 2023.
+            var specificaties = new List<SbrSpecificatie> { new SbrSpecificatie { TypeID = 13, Volgnummer = 1 }, new SbrSpecificatie { TypeID = 13, Volgnummer = 2, Einddatum = new DateTime(2022, 12, 31) } };
+            const BindingFlags Intern = BindingFlags.NonPublic | BindingFlags.Instance;
+            var gegevens = typeof(SbrDataService).GetNestedType("SbrDataServiceParameters", BindingFlags.NonPublic).GetConstructors(Intern).Single();
+            var waarden = gegevens.GetParameters().Select(p =>
+                p.Name == "sbrReportParameters" ? Parameters(UitvragendePartij.KvK) :
+                p.Name == "relatie" ? new Relatie() :
+                p.Name == "sbrSpecificaties" ? specificaties :
+                p.ParameterType.IsValueType || p.ParameterType.IsGenericType ? Activator.CreateInstance(p.ParameterType) : null).ToArray();
+            var service = (SbrDataService)typeof(SbrDataService).GetConstructors(Intern).Single().Invoke(new[] { gegevens.Invoke(waarden) });
+
+            var aantal = service.GetPmSbrElementenInstance(new List<PmSbrElement> { new PmSbrElement
+            {
+                SbrType = SbrType.Element, PmType = PmType.Overige, OverigParameters = new OverigParameters { OverigID = 1 },
+                SbrSpecificatieParameters = new SbrSpecificatieParameters { TypeID = 13 }
+            } }).Single();
+
+            Assert.Equal("1", aantal.ValuePeriod1);
+        }
+
+        [Fact]
         public void SwitchingConsolidationOffClearsTheCombinedFlag()
         {
             var parameters = new SbrReportParameters { IsGeconsolideerd = true, IsGeconsolideerdEnEnkelvoudig = true };
