@@ -138,5 +138,14 @@ namespace BRANODEX.Tests.Services
         {
             Assert.Equal(new[] { 53, 52, 52, 53 }, new[] { 2020, 2021, 2023, 2026 }.Select(DateService.GetMaxWeekNumber));
         }
+
+        [Theory]
+        [InlineData("jan", "Jan")]
+        [InlineData("", "")]
+        [InlineData("   ", "   ")]
+        public void CapitalizeFirstCapitalizesTheFirstLetterAndLeavesBlankTextAsItIs(string waarde, string verwacht)
+        {
+            Assert.Equal(verwacht, HelperService.CapitalizeFirst(waarde));
+        }
     }
 }
