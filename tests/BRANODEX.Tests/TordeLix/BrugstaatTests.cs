@@ -65,6 +65,19 @@ namespace BRANODEX.Tests.TordeLix
         }
 
         [Fact]
+        public void ASaveThatTheDatabaseRefusesIsReportedAndWritesNothing()
+        {
+            // The server's account number column holds 20 characters; the test database is told so.
+            var db = TordeLixDatabase.Create("CREATE TRIGGER breedte BEFORE INSERT ON bb_accountscheme WHEN length(NEW.JournalCode) > 20 " +
+                "BEGIN SELECT RAISE(ABORT, 'String or binary data would be truncated'); END");
+            var helpers = Helpers(db);
+            var nieuw = new AccountSchemeData { IsAdded = true, JournalCode = "1234567890123456789012345", Description = "Te lang", BridgeCode = "101" };
+
+            Assert.Contains("truncated", helpers.SaveAccountRecords(7, new List<AccountSchemeData> { nieuw }));
+            Assert.Equal(0, db.GetCount("bb_accountscheme", "JournalCode = '1234567890123456789012345'") + db.GetCount("bb_bridge", "JournalCode = '1234567890123456789012345'"));
+        }
+
+        [Fact]
         public void AnAccountNumberOrSubCodeThatCannotBeLinkedIsAnError()
         {
             var helpers = Helpers(TordeLixDatabase.Create());
