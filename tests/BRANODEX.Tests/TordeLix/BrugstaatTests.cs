@@ -96,6 +96,21 @@ namespace BRANODEX.Tests.TordeLix
         }
 
         [Fact]
+        public void TheUnusedSubCodesAreListedAsSoonAsTheDialogOpens()
+        {
+            var helpers = Helpers(TordeLixDatabase.Create());
+            helpers.FullBridgeScheme = new List<BridgeSchemeData>
+            {
+                new BridgeSchemeData { BridgeCode = "10", Parent = "1", LastLevel = "N" }, new BridgeSchemeData { BridgeCode = "101", Parent = "10", LastLevel = "Y" },
+                new BridgeSchemeData { BridgeCode = "102", Parent = "10", LastLevel = "Y" }
+            };
+
+            var dialog = Venster.Maak<UnUsedSubCodesDialog>(new List<AccountSchemeData> { Account(helpers, "1000", "101") });
+
+            Assert.Equal(new[] { "102" }, dialog.UnUsedSubCodes.Select(c => c.SubCode));
+        }
+
+        [Fact]
         public void TheUnusedSubCodesAreTheLeavesNoAccountIsLinkedToAndFollowTheLinks()
         {
             var helpers = Helpers(TordeLixDatabase.Create());
