@@ -7,6 +7,9 @@ namespace BRANODEX.Tests.TordeLix
 {
     public class ManualInputTests
     {
+        private static void Zet(ManualInput window, string veld, object waarde) =>
+            typeof(ManualInput).GetField(veld, System.Reflection.BindingFlags.NonPublic | System.Reflection.BindingFlags.Instance).SetValue(window, waarde);
+
         [Fact]
         public void AManualBalanceIsSavedOnlyWhenItBalancesAndKeepsAZeroLineWhereCorrectionsExist()
         {
@@ -34,6 +37,43 @@ namespace BRANODEX.Tests.TordeLix
             Assert.Equal(new[] { "1000 9 0 B  ", "1000 700 0 R geteld Y", "1100 0 0 R  N", "1100 40 1 R  ", "8000 -700 0 R  N" },
                 ImportTests.Rows(db, "SELECT JournalCode, Amount, Priority, RBE, Remark, Visited FROM bb_balance ORDER BY 1, 3, 4"));
             Assert.False(window.SomethingHasChanged);
+        }
+
+        [Fact]
+        public void AnAccountLeftUnlinkedGetsNoSubcodeAndTheListShowsTheLinkThatIsLaterMadeOrRemoved()
+        {
+            var db = TordeLixDatabase.Create();
+            var lijst = new DataTable();
+            foreach (string kolom in new[] { "JournalCode", "Description", "BridgeCode", "BCDescription" })
+                lijst.Columns.Add(kolom);
+            lijst.Columns.Add("Amount", typeof(double));
+            var subcodes = new DataTable();
+            subcodes.Columns.Add("subcode", typeof(int));
+            subcodes.Rows.Add(0);
+            subcodes.Rows.Add(102);
+            var subCodeLijst = new System.Windows.Controls.ComboBox { SelectedValuePath = "subcode" };
+            foreach (DataRowView subcode in subcodes.DefaultView)
+                subCodeLijst.Items.Add(subcode);
+            var rekeningen = new SortableWPFGridView.SortableListView();
+            var window = Venster.Zonder<ManualInput>(("db", db), ("dt", lijst), ("sCompany", "7"), ("sLanguage", "NL"), ("subCodeLijst", subCodeLijst), ("lvwManualInput", rekeningen),
+                ("JournalCode", new System.Windows.Controls.TextBox { Text = "1300" }), ("JournalDescription", new System.Windows.Controls.TextBox { Text = "Kruisposten" }),
+                ("PopupNewLedger", new System.Windows.Controls.Primitives.Popup()));
+            string Koppeling() => string.Join(" ", ImportTests.Rows(db, "SELECT BridgeCode FROM bb_bridge WHERE JournalCode = '1300'")) + "|" + lijst.Rows[0]["BridgeCode"] + " " + lijst.Rows[0]["BCDescription"];
+
+            subCodeLijst.SelectedValue = 0;
+            Venster.Roep(window, "ExecuteOk", null, null);
+            Assert.Equal("| ", Koppeling());
+
+            ((System.Windows.Controls.ItemCollection)Venster.Roep(rekeningen, "get_Items")).Add(lijst.DefaultView[0]);
+            Venster.Roep(rekeningen, "set_SelectedIndex", 0);
+            foreach (var (updateLink, subcode, koppeling) in new[] { (false, 102, "102|102 Bank"), (true, 0, "| ") })
+            {
+                Zet(window, "LinkOnly", true);
+                Zet(window, "UpdateLink", updateLink);
+                subCodeLijst.SelectedValue = subcode;
+                Venster.Roep(window, "ExecuteOk", null, null);
+                Assert.Equal(koppeling, Koppeling());
+            }
         }
     }
 }
