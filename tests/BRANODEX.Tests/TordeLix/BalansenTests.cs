@@ -67,6 +67,32 @@ namespace BRANODEX.Tests.TordeLix
         }
 
         [Fact]
+        public void ACopyOntoAPeriodThatHoldsDataAndIsNotOverwrittenLeavesBothPeriodsAlone()
+        {
+            var db = TordeLixDatabase.Create("INSERT INTO bb_balance (CompanyID, JournalCode, Year, Period, Amount, CurrencyValue, RBE, Priority) VALUES " +
+                "(7, '1000', 2024, 5, 150, 1, 'R', 0), (7, '1000', 2024, 6, 80, 1, 'R', 0)");
+            var gekozen = new System.Data.DataTable();
+            foreach (string kolom in new[] { "RelatieID", "Jaar", "Periode" })
+                gekozen.Columns.Add(kolom, typeof(int));
+            gekozen.Rows.Add(7, 2024, 5);
+            ComboBox Keuze(object item)
+            {
+                var keuze = new ComboBox();
+                keuze.Items.Add(item);
+                keuze.SelectedIndex = 0;
+                return keuze;
+            }
+            var window = Venster.Zonder<Balansen>(("DB", db), ("MC", new Miscelaneous()), ("tbMain", new TabControl()), ("tabReal", new TabItem { IsSelected = true }),
+                ("tabBudget", new TabItem()), ("tabEstimated", new TabItem()), ("cmbJaar", Keuze(gekozen.DefaultView[0])), ("cmbPeriode", Keuze(gekozen.DefaultView[0])),
+                ("cbJCopy", Keuze(new ComboBoxItem { Content = "2024" })), ("cbPCopy", Keuze(new ComboBoxItem { Content = "6" })));
+            Venster.Roep(window, "set_selRow", gekozen.Rows[0]);
+
+            Venster.Roep(window, "btnMnuWijzig_Click", new Button { Name = "btnMnuCopieer" }, null);
+
+            Assert.Equal(new[] { "5 150", "6 80" }, BBLibrary.ImportTests.Rows(db, "SELECT Period, Amount FROM bb_balance ORDER BY 1"));
+        }
+
+        [Fact]
         public void ThePeriodsOfAClientAreWalkedInOrderWithinItsNumberOfPeriods()
         {
             var perioden = System.Activator.CreateInstance(typeof(Balansen).GetNestedType("TordeLixPerioden", System.Reflection.BindingFlags.NonPublic), true);
