@@ -240,7 +240,7 @@ namespace PM_TordeLix
 		{
 			if (string.IsNullOrEmpty(originalCode))
 				return;
-			if (Dialog.Question("Deze boeking verwijderen?", MessageBoxButton.YesNo, this) != MessageBoxResult.Yes)
+			if (Dialog.Question("Deze boeking verwijderen?", MessageBoxButton.YesNo, this) != MessageBoxResult.OK)
 				return;
 			HelperFunctions.VerwijderBoeking(relatieId, jaar, periode, originalCode);
 			if (!HelperFunctions.CommitDataBaseActions())

@@ -155,7 +155,7 @@ namespace PM_TordeLix
 			var account = dgRekeningen.SelectedItem as AccountSchemeData;
 			if (account == null)
 				return;
-			if (account.IsReadOnly && Dialog.Question("Op deze rekening staan saldi. Die worden met de rekening verwijderd. Doorgaan?", MessageBoxButton.YesNo, this) != MessageBoxResult.Yes)
+			if (account.IsReadOnly && Dialog.Question("Op deze rekening staan saldi. Die worden met de rekening verwijderd. Doorgaan?", MessageBoxButton.YesNo, this) != MessageBoxResult.OK)
 				return;
 			Accounts.Remove(account);
 			if (!account.IsAdded)
@@ -215,7 +215,7 @@ namespace PM_TordeLix
 			if (!Accounts.Concat(verwijderd).Any(a => a.IsModified))
 				return;
 			MessageBoxResult antwoord = Dialog.Question("De koppelingen zijn gewijzigd. Wilt u ze opslaan?", MessageBoxButton.YesNoCancel, this);
-			if (antwoord == MessageBoxResult.Cancel || (antwoord == MessageBoxResult.Yes && !Opslaan()))
+			if (antwoord == MessageBoxResult.Cancel || (antwoord == MessageBoxResult.OK && !Opslaan()))
 				e.Cancel = true;
 		}
 
