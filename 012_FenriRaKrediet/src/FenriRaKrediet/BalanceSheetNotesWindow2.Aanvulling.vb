@@ -130,7 +130,7 @@ Partial Public Class BalanceSheetNotesWindow2
         txtOperatingIncome.Text = (AlgemeneOpTelling(txtNetRevenue.Text, txtChangesConstructionContracts.Text, txtChangesInventoriesWorkInProgress.Text, txtCapitalisedProductionCosts.Text, txtOperatingIncomeOther.Text, txtPrivateUseOwnBusiness.Text)).ToString
     End Sub
 
-    ' CreditReportWindow (CreditReportWindow.3.vb)
+    ' CreditReportWindow (CreditReportWindow.TordeLixEnOpslaan.vb)
     Private Function CheckOpslaan() As Boolean
 
         ' The result is True when there is no active report or after Yes or No. It is False only
@@ -301,7 +301,7 @@ Partial Public Class BalanceSheetNotesWindow2
         txtFinancialAssets.Text = AlgemeneOpTelling(txtReceivablesShareholdersParticipatingInterestsNoncurrent.Text, txtReceivablesFromGroupCompaniesNoncurrent.Text, txtReceivablesOtherRelatedPartiesNoncurrent.Text, txtInvestmentsInParticipatingInterestsInGroupCompanies.Text, txtInvestmentsOtherRelatedParties.Text, txtInvestmentsOther.Text, txtSecuritiesOtherNoncurrent.Text, txtFinancialFixedAssetsOther.Text)
     End Sub
 
-    ' CreditReportWindow (CreditReportWindow.3.vb)
+    ' CreditReportWindow (CreditReportWindow.TordeLixEnOpslaan.vb)
     Private Function HaalSaldoUitTordeLixElement(ByVal sElement As String,
                                                     Optional ByVal bExplicietVorigePeriodeIndienHuidigePeriode As Boolean = False) As String
 
@@ -405,7 +405,7 @@ Partial Public Class BalanceSheetNotesWindow2
 
     End Function
 
-    ' CreditReportWindow (CreditReportWindow.3.vb)
+    ' CreditReportWindow (CreditReportWindow.TordeLixEnOpslaan.vb)
     Private Function HaalSaldoUitTordeLixSubcodes(ByVal sSubcodes As String) As String
 
         '  Bepaal daartoe de relatienr.
@@ -715,7 +715,7 @@ Partial Public Class BalanceSheetNotesWindow2
         End If
     End Sub
 
-    ' CreditReportWindow2 (CreditReportWindow2.2.xaml.vb)
+    ' CreditReportWindow2 (CreditReportWindow2.TordeLixEnOpslaan.vb)
     Private Sub ImportRecordOverigeGegevens()
         'Functies
         If pub_iRelatieID = 0 Then Exit Sub
@@ -746,7 +746,7 @@ Partial Public Class BalanceSheetNotesWindow2
         oRdr.Close()
     End Sub
 
-    ' CreditReportWindow2 (CreditReportWindow2.2.xaml.vb)
+    ' CreditReportWindow2 (CreditReportWindow2.TordeLixEnOpslaan.vb)
     Private Sub ImportRecordOverigeToelichtingen()
         'Functies  
         If pub_iRelatieID = 0 Then Exit Sub
@@ -890,7 +890,7 @@ Partial Public Class BalanceSheetNotesWindow2
 
     End Sub
 
-    ' CreditReportWindow (CreditReportWindow.3.vb)
+    ' CreditReportWindow (CreditReportWindow.TordeLixEnOpslaan.vb)
     Private Sub ImportTordeLixBalansWenV()
 
         ' The loop bound must match the number of branches. A grid added without raising the bound
@@ -943,7 +943,7 @@ Partial Public Class BalanceSheetNotesWindow2
 
     End Sub
 
-    ' CreditReportWindow (CreditReportWindow.3.vb)
+    ' CreditReportWindow (CreditReportWindow.TordeLixEnOpslaan.vb)
     Private Sub ImportTordeLixPriveOpnamesEnStortingen()
 
         ' Bepaal object
@@ -964,7 +964,7 @@ Partial Public Class BalanceSheetNotesWindow2
 
     End Sub
 
-    ' CreditReportWindow2 (CreditReportWindow2.2.xaml.vb)
+    ' CreditReportWindow2 (CreditReportWindow2.TordeLixEnOpslaan.vb)
     ''' <summary>
     ''' The dataset is cleared before reading, so a report without stored data leaves it empty and
     ''' the function returns False.
@@ -1121,7 +1121,7 @@ Partial Public Class BalanceSheetNotesWindow2
         txtLandAndBuildings.Text = AlgemeneOpTelling(txtBuildings.Text, txtLand.Text)
     End Sub
 
-    ' CreditReportWindow2 (CreditReportWindow2.2.xaml.vb)
+    ' CreditReportWindow2 (CreditReportWindow2.TordeLixEnOpslaan.vb)
     Private Sub OpslaanDataXML(ByVal iRapportID As Integer)
 
         Mouse.OverrideCursor = Cursors.Wait
@@ -1166,7 +1166,7 @@ Partial Public Class BalanceSheetNotesWindow2
         Mouse.OverrideCursor = Nothing
     End Sub
 
-    ' CreditReportWindow (CreditReportWindow.3.vb)
+    ' CreditReportWindow (CreditReportWindow.TordeLixEnOpslaan.vb)
     Private Sub OpslaanInDatabase()
 
         If iActieveRapportage <> 0 Then
@@ -1855,7 +1855,7 @@ Partial Public Class BalanceSheetNotesWindow2
 
     End Sub
 
-    ' CreditReportWindow (CreditReportWindow.3.vb)
+    ' CreditReportWindow (CreditReportWindow.TordeLixEnOpslaan.vb)
     Private Function HaalSubcodesVanElement(ByVal sElement As String) As String
 
         ' The ID is quoted into the filter expression, so it must not contain a single quote.
@@ -1866,7 +1866,7 @@ Partial Public Class BalanceSheetNotesWindow2
         Return dr.First.Item("Subcodes").ToString
     End Function
 
-    ' CreditReportWindow (CreditReportWindow.3.vb)
+    ' CreditReportWindow (CreditReportWindow.TordeLixEnOpslaan.vb)
     Private Function HaalTordeLixArgs(ByRef iRelatieID As Integer, ByRef iJaar As Integer, ByRef iPeriode As Integer,
                                          Optional ByVal bExplicietVorigePeriodeIndienVorigePeriode As Boolean = False,
                                          Optional ByVal bExplicietVorigePeriodeIndienHuidigePeriode As Boolean = False) As Boolean
@@ -1885,7 +1885,7 @@ Partial Public Class BalanceSheetNotesWindow2
         Return True
     End Function
 
-    ' CreditReportWindow (CreditReportWindow.3.vb)
+    ' CreditReportWindow (CreditReportWindow.TordeLixEnOpslaan.vb)
     Private Sub HaalSubcodeGegevensVanElement(ByVal sElement As String,
                                               ByRef sSubcodesAf As String,
                                               ByRef iOmrekenfactor As Integer,

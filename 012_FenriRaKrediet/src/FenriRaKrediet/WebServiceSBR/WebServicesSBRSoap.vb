@@ -1,8 +1,8 @@
 Option Strict On
 Option Explicit On
 
-' The WebServicesSBR service contract and the message and data types that Reference.vb, Reference.2.vb and
-' Reference.3.vb lack, as WebServicesSBRSoapClient uses them.
+' The WebServicesSBR service contract and the message and data types that Reference.vb,
+' Reference.KlantEnIntermediair.vb and Reference.CertificaatEnBericht.vb lack, as WebServicesSBRSoapClient uses them.
 
 Namespace FenriRaKrediet.WebServiceSBR
 
