@@ -78,7 +78,6 @@ Partial Public Class CreditReportWindow4
       sZichtbaarheidRapportsoort = " AND Verzonden=0"
     End If
 
-    'Voor bestaande situatie ISSUE 839
     'maken nieuwe methode voor vullen opgebouwd xbrl-klantenlijst. SQL voor vullen zit nu in methode haalsql in clsfuncties.xbrfunctieis
     'hetzelfde sql wordt gebruikt voor vullen vanuit PMxbrl, maar zonder weergave veld verzonden dus diverse aanpassingen in proc ook voor opbouw velden op klantenscherm
     Dim sSQL As String = PMfuncties.HaalSqlVullenKlantenLijst(iRapportageJaar, sBerichtsoort, sZichtbaarheidRapportsoort)
