@@ -190,28 +190,27 @@ Partial Public Class CreditReportWindow
                 ' Stored so that the flag survives closing and reopening the report.
                 dataRow("KeuzesGewijzigdMaarVorigePeriodeNogNiet") = bKeuzesGewijzigdMaarVorigePeriodeNogNiet
                 dataRow("FinancialReportingPeriodDifferentThanAnnualStatusVorigePeriode") = chkFinancialReportingPeriodDifferentThanAnnualStatusVorigePeriode.IsChecked
-                ' The txt-named date fields are DatePicker controls. If one is not, the cast
-                ' throws and the rest of the save is skipped.
-                If DirectCast(txtStartDateForFinancialPeriodVorigePeriode, System.Windows.Controls.DatePicker).SelectedDate.HasValue = True Then
+                ' The txt-named date fields are DatePicker controls.
+                If txtStartDateForFinancialPeriodVorigePeriode.SelectedDate.HasValue = True Then
                     ' No selected date is stored as DBNull, and the load branch turns DBNull back
                     ' into an empty picker.
-                    dataRow("StartDateForFinancialPeriodVorigePeriode") = DirectCast(txtStartDateForFinancialPeriodVorigePeriode, System.Windows.Controls.DatePicker).SelectedDate
+                    dataRow("StartDateForFinancialPeriodVorigePeriode") = txtStartDateForFinancialPeriodVorigePeriode.SelectedDate
                 Else
                     dataRow("StartDateForFinancialPeriodVorigePeriode") = DBNull.Value
                 End If
-                If DirectCast(txtEndDateForFinancialPeriodVorigePeriode, System.Windows.Controls.DatePicker).SelectedDate.HasValue = True Then
-                    dataRow("EndDateForFinancialPeriodVorigePeriode") = DirectCast(txtEndDateForFinancialPeriodVorigePeriode, System.Windows.Controls.DatePicker).SelectedDate
+                If txtEndDateForFinancialPeriodVorigePeriode.SelectedDate.HasValue = True Then
+                    dataRow("EndDateForFinancialPeriodVorigePeriode") = txtEndDateForFinancialPeriodVorigePeriode.SelectedDate
                 Else
                     dataRow("EndDateForFinancialPeriodVorigePeriode") = DBNull.Value
                 End If
-                If DirectCast(txtDocumentCreationDateVorigePeriode, System.Windows.Controls.DatePicker).SelectedDate.HasValue = True Then
-                    dataRow("DocumentCreationDateVorigePeriode") = DirectCast(txtDocumentCreationDateVorigePeriode, System.Windows.Controls.DatePicker).SelectedDate
+                If txtDocumentCreationDateVorigePeriode.SelectedDate.HasValue = True Then
+                    dataRow("DocumentCreationDateVorigePeriode") = txtDocumentCreationDateVorigePeriode.SelectedDate
                 Else
                     dataRow("DocumentCreationDateVorigePeriode") = DBNull.Value
                 End If
                 dataRow("DocumentAdoptionStatusVorigePeriode") = chkDocumentAdoptionStatusVorigePeriode.IsChecked
-                If DirectCast(txtDocumentAdoptionDateVorigePeriode, System.Windows.Controls.DatePicker).SelectedDate.HasValue = True Then
-                    dataRow("DocumentAdoptionDateVorigePeriode") = DirectCast(txtDocumentAdoptionDateVorigePeriode, System.Windows.Controls.DatePicker).SelectedDate
+                If txtDocumentAdoptionDateVorigePeriode.SelectedDate.HasValue = True Then
+                    dataRow("DocumentAdoptionDateVorigePeriode") = txtDocumentAdoptionDateVorigePeriode.SelectedDate
                 Else
                     dataRow("DocumentAdoptionDateVorigePeriode") = DBNull.Value
                 End If
@@ -240,29 +239,29 @@ Partial Public Class CreditReportWindow
 
                 chkFinancialReportingPeriodDifferentThanAnnualStatusVorigePeriode.IsChecked = dataRow("FinancialReportingPeriodDifferentThanAnnualStatusVorigePeriode")
                 If dataRow("StartDateForFinancialPeriodVorigePeriode") IsNot DBNull.Value Then
-                    DirectCast(txtStartDateForFinancialPeriodVorigePeriode, System.Windows.Controls.DatePicker).SelectedDate = dataRow("StartDateForFinancialPeriodVorigePeriode")
+                    txtStartDateForFinancialPeriodVorigePeriode.SelectedDate = dataRow("StartDateForFinancialPeriodVorigePeriode")
                 Else
-                    DirectCast(txtStartDateForFinancialPeriodVorigePeriode, System.Windows.Controls.DatePicker).SelectedDate = Nothing
+                    txtStartDateForFinancialPeriodVorigePeriode.SelectedDate = Nothing
 
                 End If
                 If dataRow("EndDateForFinancialPeriodVorigePeriode") IsNot DBNull.Value Then
-                    DirectCast(txtEndDateForFinancialPeriodVorigePeriode, System.Windows.Controls.DatePicker).SelectedDate = dataRow("EndDateForFinancialPeriodVorigePeriode")
+                    txtEndDateForFinancialPeriodVorigePeriode.SelectedDate = dataRow("EndDateForFinancialPeriodVorigePeriode")
                 Else
-                    DirectCast(txtEndDateForFinancialPeriodVorigePeriode, System.Windows.Controls.DatePicker).SelectedDate = Nothing
+                    txtEndDateForFinancialPeriodVorigePeriode.SelectedDate = Nothing
 
 
                 End If
                 If dataRow("DocumentCreationDateVorigePeriode") IsNot DBNull.Value Then
-                    DirectCast(txtDocumentCreationDateVorigePeriode, System.Windows.Controls.DatePicker).SelectedDate = dataRow("DocumentCreationDateVorigePeriode")
+                    txtDocumentCreationDateVorigePeriode.SelectedDate = dataRow("DocumentCreationDateVorigePeriode")
                 Else
-                    DirectCast(txtDocumentCreationDateVorigePeriode, System.Windows.Controls.DatePicker).SelectedDate = Nothing
+                    txtDocumentCreationDateVorigePeriode.SelectedDate = Nothing
 
                 End If
                 chkDocumentAdoptionStatusVorigePeriode.IsChecked = dataRow("DocumentAdoptionStatusVorigePeriode")
                 If dataRow("DocumentAdoptionDateVorigePeriode") IsNot DBNull.Value Then
-                    DirectCast(txtDocumentAdoptionDateVorigePeriode, System.Windows.Controls.DatePicker).SelectedDate = dataRow("DocumentAdoptionDateVorigePeriode")
+                    txtDocumentAdoptionDateVorigePeriode.SelectedDate = dataRow("DocumentAdoptionDateVorigePeriode")
                 Else
-                    DirectCast(txtDocumentAdoptionDateVorigePeriode, System.Windows.Controls.DatePicker).SelectedDate = Nothing
+                    txtDocumentAdoptionDateVorigePeriode.SelectedDate = Nothing
 
                 End If
 

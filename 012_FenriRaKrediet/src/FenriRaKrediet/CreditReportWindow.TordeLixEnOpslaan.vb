@@ -171,11 +171,11 @@ Partial Public Class CreditReportWindow
                     ' throws into the Catch below and stops the loop. The first flag set wins,
                     ' each row read overrides the last, and no flag leaves the selection
                     ' unchanged.
-                    If CStr(rdr.Item("chkRappSamVerkl").ToString) = True Then
+                    If rdr.Item("chkRappSamVerkl").ToString = True Then
                         Me.cmbIntermediaryReportType.SelectedIndex = 0
-                    ElseIf CStr(rdr.Item("chkRappAccVerkl").ToString) = True Then
+                    ElseIf rdr.Item("chkRappAccVerkl").ToString = True Then
                         Me.cmbIntermediaryReportType.SelectedIndex = 1
-                    ElseIf CStr(rdr.Item("chkRappBeoordVerkl").ToString) = True Then
+                    ElseIf rdr.Item("chkRappBeoordVerkl").ToString = True Then
                         Me.cmbIntermediaryReportType.SelectedIndex = 2
                     End If
                 Loop
