@@ -292,7 +292,7 @@ Partial Public Class CreditReportWindow
         Dim sSubcodesAf As String = ""
         Dim iFactor As Integer = 1
         ' Kind 0 selects the combined total in the Else branch below.
-        Dim iSoortTelling As BRANODEX.Accountancy.SoortTelling = 0
+        Dim iSoortTelling As BRANODEX.Accountancy.SoortTelling = BRANODEX.Accountancy.SoortTelling.NVT
         Dim sOmschrijving As String = ""
         HaalSubcodeGegevensVanElement(sElement, sSubcodesAf, iFactor, iSoortTelling, sOmschrijving)
         ZetToolTipEnOmschrijvingTordeLixElement(sSubcodes, sSubcodesAf, iFactor, iSoortTelling, sOmschrijving)
@@ -303,7 +303,7 @@ Partial Public Class CreditReportWindow
             aSubcodesAf = Split(sSubcodesAf, ";")
         End If
 
-        If iSoortTelling <> 0 Then
+        If iSoortTelling <> BRANODEX.Accountancy.SoortTelling.NVT Then
             ' Bepaal het saldo per subcode
             If PMacc.dtDetails IsNot Nothing Then
                 ' Earlier details are discarded before the per-subcode calls.

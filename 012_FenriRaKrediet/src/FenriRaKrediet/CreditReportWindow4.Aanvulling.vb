@@ -486,7 +486,7 @@ Partial Public Class CreditReportWindow4
       'Haal relevante gegevens van subcode op
       Dim sSubcodesAf As String = ""
       Dim iOmrekenFactor As Integer = 1
-      Dim iSoortTelling As BRANODEX.Accountancy.SoortTelling = 0
+      Dim iSoortTelling As BRANODEX.Accountancy.SoortTelling = BRANODEX.Accountancy.SoortTelling.NVT
       Dim sOmschrijving As String = ""
       HaalSubcodeGegevensVanElement(sElement, sSubcodesAf, iOmrekenFactor, iSoortTelling, sOmschrijving)
       ZetToolTipEnOmschrijvingTordeLixElement(sSubcodes, sSubcodesAf, iOmrekenFactor, iSoortTelling, sOmschrijving)
