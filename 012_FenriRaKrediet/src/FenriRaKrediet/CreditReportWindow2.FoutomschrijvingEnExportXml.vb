@@ -383,8 +383,7 @@ Partial Public Class CreditReportWindow2
             Dim stempPad As String = System.IO.Path.GetTempPath()
             ' The file name carries only hours and minutes, so two exports within the same minute
             ' write to the same file.
-            Dim stextApen As String = "_" & Format(Now(), "HHmm")
-            Dim sbestandsnaam As String = "BRANODEX-Krediet" & stextApen & ".xml"
+            Dim sbestandsnaam As String = "BRANODEX-Krediet_" & Format(Now(), "HHmm") & ".xml"
 
             sVolledigPadSemansysExportXML = stempPad & "\" & sbestandsnaam
 
