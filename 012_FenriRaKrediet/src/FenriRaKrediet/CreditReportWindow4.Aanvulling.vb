@@ -1038,12 +1038,12 @@ Partial Public Class CreditReportWindow4
                     If Me.txtLegalReserves.Text <> "" Then sToelichtingEquity = sToelichtingEquity & " " & sHulp
                     sHulp = dR("Statutaire reserves_Tekst").ToString.Trim
                     If Me.txtStatutoryReserves.Text <> "" Then sToelichtingEquity = sToelichtingEquity & " " & sHulp
-                    Dim dg As String = Me.txtRetainedEarnings.Text
+                    Dim sRetainedEarnings As String = Me.txtRetainedEarnings.Text
                     ' An empty or non-numeric retained earnings value adds no reserve text. A negative
                     ' value selects the negative text; for example, -1500 picks "Algemene reserve
                     ' Negatief_Tekst", while 0 or 1500 pick the normal one.
-                    If dg <> "" And IsNumeric(dg) Then
-                        If CDbl(dg) < 0 Then
+                    If sRetainedEarnings <> "" And IsNumeric(sRetainedEarnings) Then
+                        If CDbl(sRetainedEarnings) < 0 Then
                             sHulp = dR("Algemene reserve Negatief_Tekst").ToString.Trim
                         Else
                             sHulp = dR("Algemene reserve_Tekst").ToString.Trim

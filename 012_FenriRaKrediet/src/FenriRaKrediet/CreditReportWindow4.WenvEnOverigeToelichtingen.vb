@@ -411,10 +411,10 @@ Partial Public Class CreditReportWindow4
                 If Not drBestaatAl And Not sFamilyNamepersonnalCircumstances = "" Then
                     'Toelichting Balans niet aanwezig dus toevoegen
                     Dim dr As DataRow = pmDatatabletje.NewRow
-                    Dim sGui As String = Guid.NewGuid.ToString
+                    Dim sGUID As String = Guid.NewGuid.ToString
 
                     dr.Item("ID") = sIDEquity
-                    dr.Item("GUID") = sGui
+                    dr.Item("GUID") = sGUID
                     dr.Item("nlcd_FamilyName") = sFamilyNamepersonnalCircumstances
 
                     pmDatatabletje.Rows.Add(dr)
