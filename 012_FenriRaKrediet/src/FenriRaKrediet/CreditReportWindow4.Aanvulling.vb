@@ -220,8 +220,8 @@ Partial Public Class CreditReportWindow4
 
       Dim sMessage As String = "Wilt u de huidige rapportage opslaan?" + Environment.NewLine + Environment.NewLine + "Indien u voor 'Nee' kiest gaan alle gewijzigde gegevens, nadat u de laatste keer heeft opgeslagen, verloren."
       Dim bxMessageBoxButton As MessageBoxButton = MessageBoxButton.YesNoCancel
-      Dim XbrlReportViewerMB As MessageBoxResult = PMmisc.Question(sMessage, bxMessageBoxButton, Me)
-      Select Case XbrlReportViewerMB
+      Dim oResult As MessageBoxResult = PMmisc.Question(sMessage, bxMessageBoxButton, Me)
+      Select Case oResult
         Case MessageBoxResult.No
           'Geen opslaan dus reeks acties = True
         Case MessageBoxResult.Yes
