@@ -76,8 +76,8 @@ Partial Class CreditReportWindow
 
             oAcceptDataTransport.KvkNummer = HaalKvknummer()
 
-            Dim dStartDateForFinancialPeriod As DateTime = CType(Me.txtStartDateForFinancialPeriod, System.Windows.Controls.DatePicker).SelectedDate.Value
-            Dim dEndDateForFinancialPeriod As DateTime = CType(Me.txtEndDateForFinancialPeriod, System.Windows.Controls.DatePicker).SelectedDate.Value
+            Dim dStartDateForFinancialPeriod As DateTime = Me.txtStartDateForFinancialPeriod.SelectedDate.Value
+            Dim dEndDateForFinancialPeriod As DateTime = Me.txtEndDateForFinancialPeriod.SelectedDate.Value
             Dim xSbr_AcceptCommonData As XmlElement = oAcceptDataTransport.MaakAcceptCommonDataGroup(
                         dStartDateForFinancialPeriod, dEndDateForFinancialPeriod, True)
 

@@ -674,9 +674,9 @@ Partial Public Class CreditReportWindow4
                     ' A null, empty or unparsable date clears the picker instead of failing the
                     ' import.
                     Dim dDatumOpgericht As DateTime = Convert.ToDateTime(dR("DatumOpgericht").ToString)
-                    CType(Me.txtDateEstablishmentEntity, DatePicker).SelectedDate = dDatumOpgericht
+                    Me.txtDateEstablishmentEntity.SelectedDate = dDatumOpgericht
                 Catch ex As Exception
-                    CType(Me.txtDateEstablishmentEntity, DatePicker).SelectedDate = Nothing
+                    Me.txtDateEstablishmentEntity.SelectedDate = Nothing
                 End Try
                 'Kvk-nummer vnl ouderwets blijven halen uit PART4 - PersonalInfo
                 Me.txtAlgemeenKvknummer.Text = dR("Kvknummer").ToString.Trim
@@ -705,9 +705,9 @@ Partial Public Class CreditReportWindow4
 
                 Try
                     Dim dodocumentAdoptieDatum As DateTime = Convert.ToDateTime(dR("txtRappSubDatumVerg").ToString)
-                    CType(Me.txtDocumentAdoptionDate, DatePicker).SelectedDate = dodocumentAdoptieDatum
+                    Me.txtDocumentAdoptionDate.SelectedDate = dodocumentAdoptieDatum
                 Catch ex As Exception
-                    CType(Me.txtDocumentAdoptionDate, DatePicker).SelectedDate = Nothing
+                    Me.txtDocumentAdoptionDate.SelectedDate = Nothing
                 End Try
 
                 ' These three values are copied without trimming.
@@ -783,9 +783,9 @@ Partial Public Class CreditReportWindow4
         ' 31 December Y.
         Dim dBegin As New DateTime(iRapportageJaar, 1, 1)
         Dim dEind As New DateTime(iRapportageJaar, 12, 31)
-        CType(Me.txtStartDateForFinancialPeriod, DatePicker).SelectedDate = dBegin
-        CType(Me.txtEndDateForFinancialPeriod, DatePicker).SelectedDate = dEind
-        CType(Me.txtDocumentCreationDate, DatePicker).SelectedDate = Today
+        Me.txtStartDateForFinancialPeriod.SelectedDate = dBegin
+        Me.txtEndDateForFinancialPeriod.SelectedDate = dEind
+        Me.txtDocumentCreationDate.SelectedDate = Today
 
         Me.chkDocumentAdoptionStatus.IsChecked = bDocumentAdoptionStatus
         Me.cmbFinancialStatementType.SelectedIndex = 0

@@ -153,7 +153,7 @@ Partial Public Class CreditReportWindow4
         If chkDocumentAdoptionStatus.IsChecked Then
             lVisibility = Visibility.Visible
         End If
-        CType(txtDocumentAdoptionDate, UIElement).Visibility = lVisibility
+        txtDocumentAdoptionDate.Visibility = lVisibility
         Dim VisibleAfwijkendePeriode As System.Windows.Visibility = Visibility.Hidden
         If chkFinancialPeriodDifferentThanAnnualStatus.IsChecked Then
             VisibleAfwijkendePeriode = Visibility.Visible
