@@ -201,14 +201,14 @@ Partial Public Class TimeRegistrationWindow
                 End If
                 ' A non-zero quantity marks the sub as linked; stepping back to exactly zero
                 ' unlinks it.
-                If CDbl(vaantal) <> 0 Then
+                If vaantal <> 0 Then
                     r("IsGekoppeldJN") = "True"
                 Else
                     r("IsGekoppeldJN") = "False"
                 End If
                 ' Stored rounded to two decimals. For example, 1.00 plus a 15-minute step is
                 ' stored as 1.25.
-                r("Aantal") = String.Format("{0:#0.00}", Convert.ToDouble(vaantal))
+                r("Aantal") = String.Format("{0:#0.00}", vaantal)
             Next
             ' Marks the edited rows as Unchanged, so these quantity steps are not tracked as
             ' pending DataTable changes.
@@ -243,7 +243,7 @@ Partial Public Class TimeRegistrationWindow
                 Else
                     r("IsGekoppeldJN") = "False"
                 End If
-                r("Aantal") = String.Format("{0:#0.00}", Convert.ToDouble(vaantal))
+                r("Aantal") = String.Format("{0:#0.00}", vaantal)
             Next
             dt.AcceptChanges()
         Catch ex As Exception

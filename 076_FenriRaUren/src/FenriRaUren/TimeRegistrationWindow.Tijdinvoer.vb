@@ -324,7 +324,7 @@ Partial Public Class TimeRegistrationWindow
                 If Me.priv_bBeginEnEindtijdOPnemenJN = True Then
                     Call BerekenKlokTijden(Me.txtTot, iMinuten)
                 Else
-                    Me.txtUren.Text = String.Format("{0:#0.00}", Convert.ToDouble(dUren))
+                    Me.txtUren.Text = String.Format("{0:#0.00}", dUren)
                     Call CountUrenAnaloog()
                 End If
 
@@ -389,7 +389,7 @@ Partial Public Class TimeRegistrationWindow
                 If Me.priv_bBeginEnEindtijdOPnemenJN = True Then
                     Call BerekenKlokTijden(Me.txtTot, iMinuten)
                 Else
-                    Me.txtUren.Text = String.Format("{0:#0.00}", Convert.ToDouble(dUren))
+                    Me.txtUren.Text = String.Format("{0:#0.00}", dUren)
                     Call CountUrenAnaloog()
                 End If
 

@@ -299,9 +299,9 @@ Partial Public Class TariffRecalcWindow
                         dNieuweTarief = CDec(rTarief.Item("Uurtarief").ToString)
                     Next
                 End If
-                drRow.Item("JuisteTariefcodeID") = CStr(sNieuweTariefcodeID)
+                drRow.Item("JuisteTariefcodeID") = sNieuweTariefcodeID
             Else
-                drRow.Item("JuisteTariefcodeID") = CStr("Geen tarief gevonden!")
+                drRow.Item("JuisteTariefcodeID") = "Geen tarief gevonden!"
             End If
             drRow.Item("TariefNieuw") = dNieuweTarief
             ' For example, Aantal 2.5 at a rate of 85.00 gives BedragNieuw 212.50.
@@ -559,7 +559,7 @@ Partial Public Class TariffRecalcWindow
                 drItem.Delete()
             Else
 
-                drItem.Item("TariefNieuw") = CDec(dJuisteTarief)
+                drItem.Item("TariefNieuw") = dJuisteTarief
                 ' For example, Aantal 3 at 12.50 gives BedragNieuw 37.50.
                 drItem.Item("BedragNieuw") = CDec(drItem.Item("Aantal")) * dJuisteTarief
 

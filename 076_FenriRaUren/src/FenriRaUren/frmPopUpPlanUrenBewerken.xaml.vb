@@ -740,7 +740,7 @@ Verder:
 			' The new value is written back rounded to two decimals, so the next step starts from
 			' the rounded text. Example with 1-minute steps: 0,00 becomes 0,02, and 0,02 plus 1/60
 			' becomes 0,04.
-			UrenDagBox.text = String.Format("{0:#0.00}", (Convert.ToDouble(iUren)))
+			UrenDagBox.text = String.Format("{0:#0.00}", iUren)
 
         Catch ex As Exception
             ' Text that can't be read as a number is replaced by "###" and selected so the user
@@ -769,7 +769,7 @@ Verder:
 			Else
 				iUren = iUren - 0.016666666666666666 '1/60
 			End If
-			UrenDagBox.text = String.Format("{0:#0.00}", (Convert.ToDouble(iUren)))
+			UrenDagBox.text = String.Format("{0:#0.00}", iUren)
         Catch ex As Exception
             UrenDagBox.text = "###"
             UrenDagBox.Focus()
@@ -903,8 +903,8 @@ Verder:
             ' The fraction is not rounded first here, so all its decimals go into the minutes.
             ' Example: 37,5 hours shows as 37 uur, 30 minuten.
             dblMinuten = dblMinuten * 60
-            txtAnaloogTotaal.text = "Totaal deze regel: " & String.Format("{0:#0.00}", ((Convert.ToDouble(dbUrenTotaal)))) & "  (= " & strUren & " uur, " & dblMinuten.ToString & " minuten)"
-            txtAnaloogTotaal.ToolTip = "Totaal aantal planuren in deze regel: " & String.Format("{0:#0.00}", ((Convert.ToDouble(dbUrenTotaal)))) & "  (= " & strUren & " uur, " & dblMinuten.ToString & " minuten)"
+            txtAnaloogTotaal.text = "Totaal deze regel: " & String.Format("{0:#0.00}", dbUrenTotaal) & "  (= " & strUren & " uur, " & dblMinuten.ToString & " minuten)"
+            txtAnaloogTotaal.ToolTip = "Totaal aantal planuren in deze regel: " & String.Format("{0:#0.00}", dbUrenTotaal) & "  (= " & strUren & " uur, " & dblMinuten.ToString & " minuten)"
 
             If blNweWeekregel Then
                 Dim dbTotaal As Double = 0
@@ -937,9 +937,9 @@ Verder:
                     dblMinuten = CDbl(strMinuten)
                     dblMinuten = dblMinuten * 60
                     If iTeller = 1 Then
-                        txtPlanReeksInfoTotaal.Text = "De ingevoerde waarden leiden tot: " & String.Format("{0:#0.00}", ((Convert.ToDouble(dbTotaal)))) & "  planuren (= " & strUren & " uur, " & dblMinuten.ToString & " minuten) in 1 week"
+                        txtPlanReeksInfoTotaal.Text = "De ingevoerde waarden leiden tot: " & String.Format("{0:#0.00}", dbTotaal) & "  planuren (= " & strUren & " uur, " & dblMinuten.ToString & " minuten) in 1 week"
                     Else
-                        txtPlanReeksInfoTotaal.Text = "De ingevoerde waarden leiden tot: " & String.Format("{0:#0.00}", ((Convert.ToDouble(dbTotaal)))) & "  planuren (= " & strUren & " uur, " & dblMinuten.ToString & " minuten) in " & iTeller & " weken"
+                        txtPlanReeksInfoTotaal.Text = "De ingevoerde waarden leiden tot: " & String.Format("{0:#0.00}", dbTotaal) & "  planuren (= " & strUren & " uur, " & dblMinuten.ToString & " minuten) in " & iTeller & " weken"
                     End If
                 Catch ex As Exception
                     ' Reached when the series end week isn't a number.

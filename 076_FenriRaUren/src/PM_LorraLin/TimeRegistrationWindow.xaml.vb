@@ -592,7 +592,7 @@ Verdergaan:
                 End If
 
                 ' Aantal is written back as a two-decimal string in the current culture.
-                drSub("Aantal") = String.Format("{0:#0.00}", CDbl(dAantal))
+                drSub("Aantal") = String.Format("{0:#0.00}", dAantal)
             Next
 
             ' The rows lose their modified state here. SchrijfSubsNaarDB decides by
