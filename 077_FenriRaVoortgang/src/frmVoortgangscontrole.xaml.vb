@@ -43,7 +43,7 @@ Partial Public Class ProgressWindow
             Dim dtPlanBoekjaar As DateTime
             ' A missing or non-date value throws and clears the date picker instead of showing a
             ' stale date.
-            dtPlanBoekjaar = CDate(_mainDatabase.GetValue("PlanDatumJaarrekening", "Klanten", "RelatieID=" & CInt(relID) & ""))
+            dtPlanBoekjaar = CDate(_mainDatabase.GetValue("PlanDatumJaarrekening", "Klanten", "RelatieID=" & relID & ""))
             dpDatumJaarrekening.SelectedDate = dtPlanBoekjaar
         Catch ex As Exception
             dpDatumJaarrekening.SelectedDate = Nothing
@@ -52,7 +52,7 @@ Partial Public Class ProgressWindow
 
         Try
             Dim dtPlanIBAangifte As DateTime
-            dtPlanIBAangifte = CDate(_mainDatabase.GetValue("PlanDatumIBAangifte", "Klanten", "RelatieID=" & CInt(relID) & ""))
+            dtPlanIBAangifte = CDate(_mainDatabase.GetValue("PlanDatumIBAangifte", "Klanten", "RelatieID=" & relID & ""))
             dpDatumIBAangifte.SelectedDate = dtPlanIBAangifte
         Catch ex As Exception
             dpDatumIBAangifte.SelectedDate = Nothing
