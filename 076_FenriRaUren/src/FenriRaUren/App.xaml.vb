@@ -263,9 +263,8 @@ Partial Public Class App
 
         ConfigService.Current.ServerSettings.ThrowIfDatabaseErrors()
 
-        Dim ci = New CultureInfo("nl-NL")
         'Apply new culture to thread
-        SetCulture(ci)
+        SetCulture(New CultureInfo("nl-NL"))
 
         EventManager.RegisterClassHandler(GetType(Windows.Controls.TextBox), UIElement.GotFocusEvent, New RoutedEventHandler(AddressOf OnTextBoxGotFocus))
         ' Class handlers apply to every TextBox in the process, including ones created later, and

@@ -38,8 +38,7 @@ Partial Public Class ClsDatatables
                      ZoAantal,
                      TotaalAantal)
 
-        Dim dtLinqtemp As DataTable = LINQToDataTable(query)
-        Return dtLinqtemp
+        Return LINQToDataTable(query)
     End Function
 
     Function dtLINQGetWeekTotalenUrenAlles(ByVal dt As DataTable) As DataTable
@@ -66,8 +65,7 @@ Partial Public Class ClsDatatables
                      ZoAantal,
                      TotaalAantal)
 
-        Dim dtLinqtemp As DataTable = LINQToDataTable(query)
-        Return dtLinqtemp
+        Return LINQToDataTable(query)
     End Function
 
     Function dtLINQGetWeekoverzichtUren_WAlgU1(ByVal dt As DataTable) As DataTable
@@ -89,8 +87,7 @@ Partial Public Class ClsDatatables
                  v.WerkUrenTotaal
                  })
 
-        Dim dtLinqtemp As DataTable = LINQToDataTable(query_temp)
-        Return dtLinqtemp
+        Return LINQToDataTable(query_temp)
 
     End Function
 

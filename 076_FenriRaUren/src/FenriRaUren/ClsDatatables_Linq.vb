@@ -22,8 +22,7 @@ Partial Public Class ClsDatatables
                    Select New With {kst.Jaar, kst.Week, kst.WeekSort, kst.Van, kst.TM, kst.DatumMa, kst.DatumDi, kst.DatumWo, kst.DatumDo, kst.DatumVr, kst.DatumZa, kst.DatumZo, kst.Zoekcode, kst.KlantNr, kst.BedrijfsNaam, kst.Verslagjaar, kst.Werkcode, kst.Omschrijving, kst.Direct, kst.Tariefcode, kst.NaamPersoneel, kst.PersoonID, kst.PersoneelsID, .UrenMa = grp.Sum(Function(v) v.Field(Of Decimal)("MaAantal")), .UrenDi = grp.Sum(Function(v) v.Field(Of Decimal)("DiAantal")), .UrenWo = grp.Sum(Function(v) v.Field(Of Decimal)("WoAantal")), .UrenDo = grp.Sum(Function(v) v.Field(Of Decimal)("DoAantal")), .UrenVr = grp.Sum(Function(v) v.Field(Of Decimal)("VrAantal")), .UrenZa = grp.Sum(Function(v) v.Field(Of Decimal)("ZaAantal")), .UrenZo = grp.Sum(Function(v) v.Field(Of Decimal)("ZoAantal"))}).OrderByDescending(Function(b) b.Jaar).ThenByDescending(Function(b) b.Week).ThenBy(Function(b) b.Zoekcode).ThenBy(Function(b) b.PersoneelsID)
                        Select New With {Key w.Jaar, Key w.Week, Key w.WeekSort, w.Van, w.TM, w.DatumMa, w.DatumDi, w.DatumWo, w.DatumDo, w.DatumVr, w.DatumZa, w.DatumZo, w.Zoekcode, w.KlantNr, w.BedrijfsNaam, w.Verslagjaar, w.Werkcode, w.Omschrijving, w.Direct, w.Tariefcode, w.PersoonID, w.NaamPersoneel, w.PersoneelsID, w.UrenMa, w.UrenDi, w.UrenWo, w.UrenDo, w.UrenVr, w.UrenZa, w.UrenZo}
 
-        Dim dta As DataTable = LINQToDataTable(bas)
-        Return dta
+        Return LINQToDataTable(bas)
     End Function
 
 End Class

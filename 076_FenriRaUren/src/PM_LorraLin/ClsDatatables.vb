@@ -17,9 +17,8 @@ Partial Public Class ClsDatatables
                      Order By Datum Descending, Jaar Descending, Week Descending
                      Select Datum, Jaar, Week, WeekSort, Jaarcode, Van, TM, ArtikelCode, Omschrijving, KlantNr, Zoekcode, BedrijfsNaam, NaamPersoneel, PersoneelsID, Tarief, Aantal
 
-        Dim oDT As Object = LINQToDataTable(result)
 
-        Return oDT
+        Return LINQToDataTable(result)
 
     End Function
 
@@ -98,9 +97,8 @@ Partial Public Class ClsDatatables
                      Order By Datum Descending, Jaar Descending, Week Descending
                      Select ID, BasisregistratieID, Datum, Jaar, Week, WeekSort, Jaarcode, Van, TM, ArtikelCode, WerkcodeID, Omschrijving, Toelichting, KlantNr, Zoekcode, BedrijfsNaam, NaamPersoneel, PersoneelsID, Aantal, Tarief
 
-        Dim oDT As Object = LINQToDataTable(result)
 
-        Return oDT
+        Return LINQToDataTable(result)
 
 
     End Function
