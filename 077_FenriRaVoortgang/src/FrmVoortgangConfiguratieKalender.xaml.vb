@@ -191,8 +191,7 @@ Partial Public Class ProgressWindow
                                 ' padded text also starts the tag.
                                 If sDatumkoptekst.Length < 2 Then sDatumkoptekst = " " & sDatumkoptekst
 
-                                Dim SolidBrush As SolidColorBrush = New SolidColorBrush(Colors.Black)
-                                chkBox.Foreground = SolidBrush
+                                chkBox.Foreground = New SolidColorBrush(Colors.Black)
                                 chkBox.Content = sDatumkoptekst
 
                                 ' The tag is the cell's date key, e.g. " 5-3-2025". The tooltip
@@ -416,8 +415,7 @@ Partial Public Class ProgressWindow
                             ' does not matter. Cells with an empty tag are blank padding and are
                             ' skipped.
                             If CDate(chkBox.Tag) = CDate(sPeriodeDatum) Then
-                                Dim SolidBrush As SolidColorBrush = New SolidColorBrush(Colors.White)
-                                chkBox.Foreground = SolidBrush
+                                chkBox.Foreground = New SolidColorBrush(Colors.White)
                                 Dim backgroundColor As Style = CType(FindResource("PMCheckBoxAgendaStyle"), Style)
                                 chkBox.Style = backgroundColor
                                 chkBox.IsChecked = True
@@ -576,8 +574,7 @@ skip4:
                             Dim chkBox As CheckBox = ch
                             If chkBox.Tag.ToString <> "" Then
                                 If CDate(chkBox.Tag) = CDate(sDeadlineDatum) Then
-                                    Dim SolidBrush As SolidColorBrush = New SolidColorBrush(Colors.White)
-                                    chkBox.Foreground = SolidBrush
+                                    chkBox.Foreground = New SolidColorBrush(Colors.White)
                                     Dim backgroundColor As Style = CType(FindResource(If(sBackgroundStyleResource, "")), Style)
                                     chkBox.Style = backgroundColor
                                     chkBox.IsChecked = True

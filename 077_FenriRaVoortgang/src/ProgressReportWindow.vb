@@ -169,8 +169,7 @@ Partial Public Class ProgressReportWindow
                 dg.DataBind()
                 ' Slashes in the short date would be read as folders in the file name. Exports on
                 ' the same day reuse the name, and StreamWriter overwrites the earlier file.
-                Dim d As String = DateTime.Now.ToShortDateString().Replace("/", "-").Replace("\", "-")
-                Dim sFileName As String = ConfigService.Current.TempPath & "\" & "Export" & "_" & d & ".xls"
+                Dim sFileName As String = ConfigService.Current.TempPath & "\" & "Export" & "_" & DateTime.Now.ToShortDateString().Replace("/", "-").Replace("\", "-") & ".xls"
                 Using sw As New System.IO.StreamWriter(sFileName)
                     Using hw As New System.Web.UI.HtmlTextWriter(sw)
                         dg.RenderControl(hw)

@@ -186,8 +186,7 @@ Partial Public Class ProgressWindow
 
         ' The grouped view reads from the GroupSource resource, so it has to be pointed at the new
         ' table after every reload.
-        Dim vw = CType(Me.Resources("GroupSource"), CollectionViewSource)
-        vw.Source = pub_PMdtGeselecteerdeWerkcodes
+        CType(Me.Resources("GroupSource"), CollectionViewSource).Source = pub_PMdtGeselecteerdeWerkcodes
         lvwGeselecteerdeWerkcodes.DataContext = pub_PMdtGeselecteerdeWerkcodes
 
         cmbNieuweWerkcode.DataContext = pub_PMdtGeselecteerdeWerkcodes

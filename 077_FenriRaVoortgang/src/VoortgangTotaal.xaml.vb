@@ -352,10 +352,8 @@ Partial Public Class ProgressWindow2
                 PMdb.UpdateRecords("tblProgress", htUpdate, htWhereArguments)
                 If PMdb.ErrorCount > 0 Then PMdb.GetErrorText(1)
 
-                Dim style As Style = CType(FindResource("PMPeriodeButtonDone"), Style)
-                btn.Style = style
-                Dim b As SolidColorBrush = New SolidColorBrush(Colors.White)
-                btn.Foreground = b
+                btn.Style = CType(FindResource("PMPeriodeButtonDone"), Style)
+                btn.Foreground = New SolidColorBrush(Colors.White)
                 VerversVenster(sContent, dtAfvinkdatum, sDeadlineAfvinkdatum, iID, sVeldNaam)
             Else    ' = "Singleclick"
                 ' The handler is detached, so clearing the previous date here is not handled as a
@@ -446,10 +444,8 @@ Partial Public Class ProgressWindow2
             PMdb.UpdateRecords("tblProgress", htUpdate, htWhereArguments)
             If PMdb.ErrorCount > 0 Then PMdb.GetErrorText(1)
             If chkActiveerDeactiveerWeeklijst.IsChecked Then VulMainDataTable()
-            Dim style As Style = CType(FindResource("PMPeriodeButton"), Style)
-            pub_SelectedDeadlineButton.Style = style
-            Dim b As SolidColorBrush = New SolidColorBrush(Colors.White)
-            pub_SelectedDeadlineButton.Foreground = b
+            pub_SelectedDeadlineButton.Style = CType(FindResource("PMPeriodeButton"), Style)
+            pub_SelectedDeadlineButton.Foreground = New SolidColorBrush(Colors.White)
         End If
         VerversVenster(sContent, dtAfvinkdatum, sDeadlineAfvinkdatum, iID, sVeldnaam)
         Cursor = Cursors.Arrow

@@ -282,8 +282,7 @@ Partial Public Class ProgressWindow2
                     Dim btn As Button = CType(c, Button)
                     ' Reapplying the plain style clears any highlight that SelectButton left from
                     ' an earlier selection.
-                    Dim sd As Style = CType(Me.FindResource("PMPeriodeButton"), Style)
-                    btn.Style = sd
+                    btn.Style = CType(Me.FindResource("PMPeriodeButton"), Style)
                     btn.Content = ""
                     btn.Tag = iID 'Tag = FaseID
 
@@ -419,8 +418,7 @@ Partial Public Class ProgressWindow2
                 If TypeOf c Is Button Then
                     Dim btn As Button = CType(c, Button)
                     If btn.Name = sButtonName Then
-                        Dim sd As Style = CType(Me.FindResource("PMPeriodeButtonSelected"), Style)
-                        btn.Style = sd
+                        btn.Style = CType(Me.FindResource("PMPeriodeButtonSelected"), Style)
 
                         ' A local Foreground takes precedence over a Foreground setter in the
                         ' style.
@@ -455,8 +453,7 @@ Partial Public Class ProgressWindow2
                     Dim btn As Button = CType(c, Button)
 
                     'Knoppen leegmaken en uitschakelen
-                    Dim sd As Style = CType(Me.FindResource("PMPeriodeButton"), Style)
-                    btn.Style = sd
+                    btn.Style = CType(Me.FindResource("PMPeriodeButton"), Style)
                     btn.ToolTip = ""
                     btn.Content = ""
                     btn.IsEnabled = False

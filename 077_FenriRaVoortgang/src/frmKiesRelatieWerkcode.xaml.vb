@@ -459,8 +459,7 @@ Partial Public Class KiesRelatieWerkcodeWindow
 
                     'verantwoordelijke 2 toevoegen...
                     Try
-                        Dim tmpIndex As Integer = CInt(PMmisc.GetValueFromSelectedRow(PMmisc.GetSelectedDataRowFromCombo(cmbUitvoerder2), "PersoonID"))
-                        strSql = " UPDATE tblProgress SET Verantw2 =" & tmpIndex & _
+                        strSql = " UPDATE tblProgress SET Verantw2 =" & CInt(PMmisc.GetValueFromSelectedRow(PMmisc.GetSelectedDataRowFromCombo(cmbUitvoerder2), "PersoonID")) & _
                                  " WHERE Werkzaamheid='" & strWerkcodeSql & "' AND relatieID=" & intRlId & " AND Jaar=" & intYear & ""
                         PMdb.ExecSQL(strSql)
                     Catch ex As Exception

@@ -10,8 +10,7 @@ Partial Public Class ProgressReportWindow
 
         ' Only rows with Aangevinkt True contribute, each RelatieID followed by a comma.
         For Each r As DataRow In PMdtVoortgangsKlantenTab3.Select("Aangevinkt=True")
-            Dim rrelid As String = r("RelatieID").ToString
-            SSQLTemp &= rrelid & ","
+            SSQLTemp &= r("RelatieID").ToString & ","
         Next
 
         ' Drops the trailing comma, so checked IDs 12 and 40 give " And Klanten.RelatieID In
