@@ -593,15 +593,15 @@ Partial Public Class TimeRegistrationWindow
         AndAlso chkKLantenParticulieren.IsChecked = True _
         OrElse (chkKlantenOrganisaties.IsChecked = False _
                 AndAlso chkKLantenParticulieren.IsChecked = False) Then
-            iKlantenType = 0
+            iKlantenType = KlantenType.Beide
             priv_KlantenTypeValue = KlantenType.Beide
         ElseIf chkKlantenOrganisaties.IsChecked = True _
         AndAlso chkKLantenParticulieren.IsChecked = False Then
-            iKlantenType = 1
+            iKlantenType = KlantenType.Organisaties
             priv_KlantenTypeValue = KlantenType.Organisaties
         ElseIf chkKlantenOrganisaties.IsChecked = False _
         AndAlso chkKLantenParticulieren.IsChecked = True Then
-            iKlantenType = 2
+            iKlantenType = KlantenType.Particulieren
             priv_KlantenTypeValue = KlantenType.Particulieren
         End If
 

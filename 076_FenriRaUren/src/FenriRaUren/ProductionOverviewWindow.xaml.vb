@@ -23,11 +23,11 @@ Partial Public Class ProductionOverviewWindow
             ' private persons only. A value that is not a number throws and lands in the Catch,
             ' which falls back to both.
             Select Case CType(BRANODEX.Configuration.ConfigService.Current.GetVariable(Of String)("PM-Record", "frmDagRegistratie", "KlantenType", "0"), Integer)
-                Case 0
+                Case KlantenType.Beide
                     priv_KlantenTypeValue = KlantenType.Beide
                     chkKlantenOrganisaties.IsChecked = True
                     chkKLantenParticulieren.IsChecked = True
-                Case 1
+                Case KlantenType.Organisaties
                     priv_KlantenTypeValue = KlantenType.Organisaties
                     chkKlantenOrganisaties.IsChecked = True
                     chkKLantenParticulieren.IsChecked = False

@@ -298,11 +298,11 @@ Partial Public Class TimeRegistrationWindow
             ' -1, gives KlantenType.Particulieren. An unparsable value falls to the Catch and
             ' shows both.
             Dim iKlantType = CInt(BRANODEX.Configuration.ConfigService.Current.GetVariable(Of String)("PM-Record", "frmDagRegistratie", "KlantenType", "0"))
-            If iKlantType = 0 Then
+            If iKlantType = KlantenType.Beide Then
                 priv_KlantenTypeValue = KlantenType.Beide
                 chkKlantenOrganisaties.IsChecked = True 'Deze functies zijn enablers / disablers dus niet veranderen
                 chkKLantenParticulieren.IsChecked = True   'Alle
-            ElseIf iKlantType = 1 Then
+            ElseIf iKlantType = KlantenType.Organisaties Then
                 priv_KlantenTypeValue = KlantenType.Organisaties
                 chkKlantenOrganisaties.IsChecked = True
                 chkKLantenParticulieren.IsChecked = False

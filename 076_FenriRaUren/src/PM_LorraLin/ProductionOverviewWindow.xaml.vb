@@ -28,13 +28,13 @@ Partial Public Class ProductionOverviewWindow
     ' Both checked maps to 0 (Beide), only organisations to 1, only private customers to 2. The
     ' both-unchecked case also maps to Beide.
     If (Me.chkKlantenOrganisaties.IsChecked = True AndAlso Me.chkKLantenParticulieren.IsChecked = True) OrElse (Me.chkKlantenOrganisaties.IsChecked = False AndAlso Me.chkKLantenParticulieren.IsChecked = False) Then
-      xx = 0
+      xx = KlantenType.Beide
       Me.priv_KlantenTypeValue = KlantenType.Beide
     ElseIf Me.chkKlantenOrganisaties.IsChecked = True AndAlso Me.chkKLantenParticulieren.IsChecked = False Then
-      xx = 1
+      xx = KlantenType.Organisaties
       Me.priv_KlantenTypeValue = KlantenType.Organisaties
     ElseIf Me.chkKlantenOrganisaties.IsChecked = False AndAlso Me.chkKLantenParticulieren.IsChecked = True Then
-      xx = 2
+      xx = KlantenType.Particulieren
       Me.priv_KlantenTypeValue = KlantenType.Particulieren
     End If
 
