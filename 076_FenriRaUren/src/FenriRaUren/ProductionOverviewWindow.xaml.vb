@@ -207,8 +207,7 @@ Partial Public Class ProductionOverviewWindow
                         txtDatumVan.Text = k.Tag.ToString
                     Else
                         k.IsChecked = False
-                        Dim brush As New SolidColorBrush(Colors.Black)
-                        k.Foreground = brush
+                        k.Foreground = New SolidColorBrush(Colors.Black)
                     End If
 
                 Next
@@ -266,8 +265,7 @@ Partial Public Class ProductionOverviewWindow
                             txtDatumTot.Text = k.Tag.ToString
                         Else
                             k.IsChecked = False
-                            Dim brush As New SolidColorBrush(Colors.Black)
-                            k.Foreground = brush
+                            k.Foreground = New SolidColorBrush(Colors.Black)
                         End If
                     End If
 
@@ -461,8 +459,7 @@ Partial Public Class ProductionOverviewWindow
                     If s2.Length < 2 Then
                         s2 = "0" & s2
                     End If
-                    Dim brush1 As New SolidColorBrush(Colors.Black)
-                    chk.Foreground = brush1
+                    chk.Foreground = New SolidColorBrush(Colors.Black)
                     chk.Tag = s1 & "-" & s2 & "-" & lDatum.Year
                     chk.ToolTip = chk.Tag.ToString()
                     chk.IsChecked = False
@@ -477,8 +474,7 @@ Partial Public Class ProductionOverviewWindow
                             txtDatumVan.Text = chk.Tag.ToString()
                         End If
                     ElseIf nr = 6 Then
-                        Dim brush As New SolidColorBrush(Colors.White)
-                        chk.Foreground = brush
+                        chk.Foreground = New SolidColorBrush(Colors.White)
 
                         chk.IsChecked = True
                         txtDatumTot.Text = chk.Tag.ToString()
@@ -511,8 +507,7 @@ Partial Public Class ProductionOverviewWindow
             If k.Tag IsNot chk.Tag Then
                 k.IsChecked = False
 
-                Dim brush As New SolidColorBrush(Colors.Black)
-                k.Foreground = brush
+                k.Foreground = New SolidColorBrush(Colors.Black)
             End If
         Next
 
