@@ -60,9 +60,8 @@ Partial Public Class ProgressWindow2
         pub_SelectedDeadlineButton.Style = SelectedStyle
 
         '' ## Reset the foreground (zoals te zien was in de XAML)
-        Dim BackBrush As New SolidColorBrush(Colors.White)
         ' The local Foreground overrides any Foreground setter in the style just applied.
-        pub_SelectedDeadlineButton.Foreground = BackBrush
+        pub_SelectedDeadlineButton.Foreground = New SolidColorBrush(Colors.White)
 
         ' dDate is left at its default and sDate is empty, so VerversVenster treats this as a
         ' cleared deadline in the list tables.
@@ -345,10 +344,9 @@ Partial Public Class ProgressWindow2
                     btn.Style = SelectedStyle
 
                     ' ## Reset the foreground (zoals te zien was in de XAML)
-                    Dim BackBrush As New SolidColorBrush(Colors.White)
                     ' A local value outranks the style, so the caption stays white whatever the
                     ' new style sets.
-                    btn.Foreground = BackBrush
+                    btn.Foreground = New SolidColorBrush(Colors.White)
 
                 End If
             End If

@@ -422,8 +422,7 @@ Partial Public Class ProgressWindow2
 
                         ' A local Foreground takes precedence over a Foreground setter in the
                         ' style.
-                        Dim myBrush As New SolidColorBrush(Colors.White)
-                        btn.Foreground = myBrush
+                        btn.Foreground = New SolidColorBrush(Colors.White)
 
                         btn.ToolTip = "Geselecteerde deadline: klik hier om een datum in te voeren en deze deadline af te vinken"
 

@@ -446,11 +446,10 @@ Partial Public Class KiesRelatieWerkcodeWindow
 
                     'verantwoordelijke 1 toevoegen
                     Try
-                        Dim tmpIndex As Integer = CInt(PMmisc.GetValueFromSelectedRow(PMmisc.GetSelectedDataRowFromCombo(cmbUitvoerder1), "PersoonID"))
                         ' Finds the row just inserted by Werkzaamheid, RelatieID and Jaar. With no
                         ' responsible picked, or a value that CInt cannot convert, the catch skips
                         ' this update and Verantw1 stays as the insert left it.
-                        strSql = " UPDATE tblProgress SET Verantw1 =" & tmpIndex & _
+                        strSql = " UPDATE tblProgress SET Verantw1 =" & CInt(PMmisc.GetValueFromSelectedRow(PMmisc.GetSelectedDataRowFromCombo(cmbUitvoerder1), "PersoonID")) & _
                                  " WHERE Werkzaamheid='" & strWerkcodeSql & "' AND relatieID=" & intRlId & " AND Jaar=" & intYear & ""
                         PMdb.ExecSQL(strSql)
                     Catch ex As Exception
