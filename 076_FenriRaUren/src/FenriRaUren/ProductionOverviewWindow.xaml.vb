@@ -444,23 +444,23 @@ Partial Public Class ProductionOverviewWindow
 
                     lDatum = dDate.AddDays(nr)
                     chk.IsEnabled = True
-                    Dim s1 As String
-                    Dim s2 As String
+                    Dim sDag As String
+                    Dim sMaand As String
                     ' Content shows the day unpadded. The Tag is padded to dd-MM-yyyy, so day 5 of
                     ' month 3 becomes "05-03-" followed by the year, matching the format used in
                     ' cmdEindDatum_Click.
-                    s1 = lDatum.Day
+                    sDag = lDatum.Day
 
-                    chk.Content = s1
-                    If s1.Length < 2 Then
-                        s1 = "0" & s1
+                    chk.Content = sDag
+                    If sDag.Length < 2 Then
+                        sDag = "0" & sDag
                     End If
-                    s2 = lDatum.Month
-                    If s2.Length < 2 Then
-                        s2 = "0" & s2
+                    sMaand = lDatum.Month
+                    If sMaand.Length < 2 Then
+                        sMaand = "0" & sMaand
                     End If
                     chk.Foreground = New SolidColorBrush(Colors.Black)
-                    chk.Tag = s1 & "-" & s2 & "-" & lDatum.Year
+                    chk.Tag = sDag & "-" & sMaand & "-" & lDatum.Year
                     chk.ToolTip = chk.Tag.ToString()
                     chk.IsChecked = False
                     ' The start calendar preselects its first day. Any other panel is treated as

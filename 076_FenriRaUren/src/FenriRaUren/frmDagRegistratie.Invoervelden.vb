@@ -781,11 +781,11 @@ Partial Public Class TimeRegistrationWindow
         'De door de gebruiker gekozen werkdag accorderen
         '**********************************************************************
 
-        Dim sDatumClockxx As String = System.DateTime.Now.ToShortDateString.Replace("/", "-").Replace("\", "-")
+        Dim sDatumVandaag As String = System.DateTime.Now.ToShortDateString.Replace("/", "-").Replace("\", "-")
 
         ' Because the left side is today's date, this test in practice asks for confirmation
         ' whenever bEdit is True.
-        If bEdit = True AndAlso sDatumClockxx <> "1-1-1600" Then
+        If bEdit = True AndAlso sDatumVandaag <> "1-1-1600" Then
             '"User click" van toevoeging geaccordeerde werkdag
 
             If PMmisc.msgBoxInfo("U staat op het punt " & dDate.ToString("dddd d MMMM yyyy") & " te accorderen. Na accordering kunt u op deze dag geen registraties meer vastleggen of bewerken (de dag is geblokkeerd)." _

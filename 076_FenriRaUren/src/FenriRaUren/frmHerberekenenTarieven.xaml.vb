@@ -115,8 +115,8 @@ Partial Public Class TariffRecalcWindow
             ' period and its hourly rate.
             Dim sTariefcode = PMmisc.GetValueFromSelectedRow(PMmisc.GetSelectedDataRowFromCombo(cmbTariefcode), "TariefcodeID").ToString
             Dim dStartdatum As Date = CDate(PMmisc.GetValueFromSelectedRow(PMmisc.GetSelectedDataRowFromCombo(cmbTariefcode), "Startdatum"))
-            Dim iTariefcode = CDec(PMmisc.GetValueFromSelectedRow(PMmisc.GetSelectedDataRowFromCombo(cmbTariefcode), "Uurtarief"))
-            Me.GetRelevanteDagregelsUren(sGekozenTariefcode:=sTariefcode, dStartdatum:=dStartdatum, iGekozenTarief:=iTariefcode)
+            Dim dUurtarief = CDec(PMmisc.GetValueFromSelectedRow(PMmisc.GetSelectedDataRowFromCombo(cmbTariefcode), "Uurtarief"))
+            Me.GetRelevanteDagregelsUren(sGekozenTariefcode:=sTariefcode, dStartdatum:=dStartdatum, iGekozenTarief:=dUurtarief)
         Catch ex As Exception
         End Try
     End Sub

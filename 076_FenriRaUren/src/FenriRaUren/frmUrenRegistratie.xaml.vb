@@ -331,22 +331,22 @@ Partial Public Class UrenRegistratieWindow
 
     Private Sub VulAfdelingLijst_en_Autorisatie(iPersoonID As Integer)
         Dim sSQLafd As String
-        Dim sSQLafdTemp As String = ""
+        Dim sAutorisatie As String = ""
         txtAutorisatie.Text = ""
         Try
             If priv_bAlleAfdelingen Then
                 sSQLafd = " SELECT Afdeling AS Naam, AfdelingID FROM tblAfdelingen ORDER BY Naam"
-                sSQLafdTemp = "beheerder; u ziet alle registraties van alle afdelingen"
+                sAutorisatie = "beheerder; u ziet alle registraties van alle afdelingen"
             Else
                 sSQLafd = "SELECT Afdeling AS Naam, AfdelingID FROM tblAfdelingen WHERE Afdelingshoofd=" & iPersoonID & " ORDER BY Naam"
-                sSQLafdTemp = "afdelingshoofd/gebruiker; u ziet alle registraties van uw afdeling(en) en van uzelf"
+                sAutorisatie = "afdelingshoofd/gebruiker; u ziet alle registraties van uw afdeling(en) en van uzelf"
             End If
             PMdtAfdelingen = New DataTable
             PMdb.GetData(sSQLafd, PMdtAfdelingen)
 
             If PMdtAfdelingen.Rows.Count = 0 AndAlso priv_bAlleAfdelingen = False Then
                 priv_bAfdelingshoofd = False
-                sSQLafdTemp = "gebruiker; u ziet alle registraties van uzelf"
+                sAutorisatie = "gebruiker; u ziet alle registraties van uzelf"
             Else
                 priv_bAfdelingshoofd = True
             End If
@@ -385,7 +385,7 @@ Partial Public Class UrenRegistratieWindow
                 btnHerberekenen.IsEnabled = False
             End If
 
-            txtAutorisatie.Text = "U bent geautoriseerd als " & sSQLafdTemp
+            txtAutorisatie.Text = "U bent geautoriseerd als " & sAutorisatie
 
         Catch ex As Exception
         End Try

@@ -12,7 +12,7 @@ Partial Public Class ProductionOverviewWindow
   Private Sub chkKlantenOrganisaties_Click(sender As Object, e As System.Windows.RoutedEventArgs)
 
     Dim rb As System.Windows.Controls.CheckBox = CType(sender, System.Windows.Controls.CheckBox)
-    Dim xx As Integer
+    Dim iKlantenType As Integer
 
     If rb.Name = "chkKlantenOrganisaties" Then
       If Not rb.IsChecked Then
@@ -24,23 +24,23 @@ Partial Public Class ProductionOverviewWindow
       End If
     End If
 
-    xx = 0
+    iKlantenType = 0
     ' Both checked maps to 0 (Beide), only organisations to 1, only private customers to 2. The
     ' both-unchecked case also maps to Beide.
     If (Me.chkKlantenOrganisaties.IsChecked = True AndAlso Me.chkKLantenParticulieren.IsChecked = True) OrElse (Me.chkKlantenOrganisaties.IsChecked = False AndAlso Me.chkKLantenParticulieren.IsChecked = False) Then
-      xx = KlantenType.Beide
+      iKlantenType = KlantenType.Beide
       Me.priv_KlantenTypeValue = KlantenType.Beide
     ElseIf Me.chkKlantenOrganisaties.IsChecked = True AndAlso Me.chkKLantenParticulieren.IsChecked = False Then
-      xx = KlantenType.Organisaties
+      iKlantenType = KlantenType.Organisaties
       Me.priv_KlantenTypeValue = KlantenType.Organisaties
     ElseIf Me.chkKlantenOrganisaties.IsChecked = False AndAlso Me.chkKLantenParticulieren.IsChecked = True Then
-      xx = KlantenType.Particulieren
+      iKlantenType = KlantenType.Particulieren
       Me.priv_KlantenTypeValue = KlantenType.Particulieren
     End If
 
     ' The stored integer uses the 0/1/2 mapping above, so any code that reads this setting back
     ' must use the same numbers.
-    BRANODEX.Configuration.ConfigService.Current.SetVariable(Of Integer)("PM-Record", "frmDagRegistratie", "KlantenType", xx)
+    BRANODEX.Configuration.ConfigService.Current.SetVariable(Of Integer)("PM-Record", "frmDagRegistratie", "KlantenType", iKlantenType)
 
     ' Changing the customer type changes the query filter, so every selection list is reloaded.
     VulCriteriaLijstjes()
