@@ -111,8 +111,8 @@ Partial Public Class ProgressWindow2
             chkTab3FilterOpKlant.IsEnabled = False
             cmbKlantenfilterTab3.IsEnabled = False
             _brush = New SolidColorBrush(System.Windows.Media.Colors.LightGray)
-            Dim _style1 As System.Windows.Data.CollectionViewSource = CType(Resources("GroupSourceVoortgang"), System.Windows.Data.CollectionViewSource)  'System.Windows.Data.CollectionViewSource
-            If _style1.Source IsNot Nothing Then _style1.Source = Nothing
+            Dim groupSource As System.Windows.Data.CollectionViewSource = CType(Resources("GroupSourceVoortgang"), System.Windows.Data.CollectionViewSource)  'System.Windows.Data.CollectionViewSource
+            If groupSource.Source IsNot Nothing Then groupSource.Source = Nothing
         Else
             cmbJarenWerkzaamheden.IsEnabled = True
             cmbWerkzaamheden.IsEnabled = True
@@ -173,10 +173,10 @@ Partial Public Class ProgressWindow2
 
     Private Sub ChkTab3FilterOpKlant_Click(ByVal sender As Object, ByVal e As RoutedEventArgs)
         If chkTab3FilterOpKlant.IsChecked = True Then
-            Dim _style1 As System.Windows.Data.CollectionViewSource = CType(Resources("GroupSourceVoortgang"), System.Windows.Data.CollectionViewSource)  'System.Windows.Data.CollectionViewSource
+            Dim groupSource As System.Windows.Data.CollectionViewSource = CType(Resources("GroupSourceVoortgang"), System.Windows.Data.CollectionViewSource)  'System.Windows.Data.CollectionViewSource
             ' Takes a copy of the loaded work list as a table for the client filter. The list must
             ' be loaded first, because Source is cast to a DataView here.
-            priv_PMdtLijstKlanten_Tab3 = CType(_style1.Source, DataView).ToTable
+            priv_PMdtLijstKlanten_Tab3 = CType(groupSource.Source, DataView).ToTable
             cmbKlantenfilterTab3.IsEnabled = True
             cmbKlantenfilterTab3.SelectedIndex = 0
             stackKlantenZoekKeuzeTab3.IsEnabled = True
@@ -220,8 +220,8 @@ Partial Public Class ProgressWindow2
             cmbWerkzaamhedenUitvoerders.IsEnabled = False
             cmbKlantenfilterTab3.IsEnabled = False
             _brush = New SolidColorBrush(System.Windows.Media.Colors.LightGray)
-            Dim _style1 As System.Windows.Data.CollectionViewSource = CType(Resources("GroupSourceUitvoerders"), System.Windows.Data.CollectionViewSource)  'System.Windows.Data.CollectionViewSource
-            If _style1.Source IsNot Nothing Then _style1.Source = Nothing
+            Dim groupSource As System.Windows.Data.CollectionViewSource = CType(Resources("GroupSourceUitvoerders"), System.Windows.Data.CollectionViewSource)  'System.Windows.Data.CollectionViewSource
+            If groupSource.Source IsNot Nothing Then groupSource.Source = Nothing
         Else
             cmbJarenUitvoerders.IsEnabled = True
             cmbUitvoerders.IsEnabled = True
@@ -287,8 +287,8 @@ Partial Public Class ProgressWindow2
             stackJRIB.IsEnabled = False
             cmbPlandatums.IsEnabled = False
             _brush = New SolidColorBrush(System.Windows.Media.Colors.LightGray)
-            Dim _style1 As System.Windows.Data.CollectionViewSource = CType(Resources("GroupSourcePlandatums"), System.Windows.Data.CollectionViewSource)  'System.Windows.Data.CollectionViewSource
-            If _style1.Source IsNot Nothing Then _style1.Source = Nothing
+            Dim groupSource As System.Windows.Data.CollectionViewSource = CType(Resources("GroupSourcePlandatums"), System.Windows.Data.CollectionViewSource)  'System.Windows.Data.CollectionViewSource
+            If groupSource.Source IsNot Nothing Then groupSource.Source = Nothing
         Else
             cmbJarenPlandatums.IsEnabled = True
             stackJRIB.IsEnabled = True
