@@ -679,7 +679,7 @@ Partial Public Class BalanceSheetNotesWindow
         End Select
     End Sub
 
-    ' From the older copy of this window (PM_CalnoTec/BalanceSheetNotesWindow.2.vb).
+    ' From the older copy of this window (PM_CalnoTec/BalanceSheetNotesWindow.Popups.vb).
     ''' <summary>
     ''' Acts only for the two specification IDs below; for any other ID the count boxes are left
     ''' untouched.
