@@ -37,7 +37,7 @@ Partial Public Class BalanceSheetNotesWindow2
         Dim dSom As Double = HaalWaarde(aBreedInkomen(0).ToString)
 
         For iTeller = 1 To iAantalInkomen
-            Dim sInkomen As String = CType(aBreedInkomen(iTeller).ToString, String)
+            Dim sInkomen As String = aBreedInkomen(iTeller).ToString
             If sInkomen = "" Then
                 'nothing to do
             Else
@@ -45,7 +45,7 @@ Partial Public Class BalanceSheetNotesWindow2
             End If
         Next
 
-        Return CType(dSom.ToString, String)
+        Return dSom.ToString
     End Function
 
     ' CreditReportWindow (MainWindow.Tellingen.vb)
@@ -88,7 +88,7 @@ Partial Public Class BalanceSheetNotesWindow2
 
         ' TOTALISEREN
         For iTeller = 0 To iAantalInkomen
-            Dim sInkomen As String = CType(aBreedInkomen(iTeller).ToString, String)
+            Dim sInkomen As String = aBreedInkomen(iTeller).ToString
             If sInkomen = "" Then
                 'nothing to do
             Else
@@ -98,7 +98,7 @@ Partial Public Class BalanceSheetNotesWindow2
 
         ' The sum is returned as text in the current culture. Callers feed it back through
         ' HaalWaarde, so the formatting and the parsing must use the same culture.
-        Return CType(dSom.ToString, String)
+        Return dSom.ToString
     End Function
 
     ' CreditReportWindow (MainWindow.Tellingen.vb)

@@ -223,7 +223,7 @@ Partial Public Class BalanceSheetNotesWindow2
                 ' the outer Catch.
                 chkAlgemeenPostbusAdres.IsChecked = CBool(rwKrediet.Item("AlgemeenPostbusAdres"))
                 chkAlgemeenBuitenlandsAdres.IsChecked = CBool(rwKrediet.Item("AlgemeenBuitenlandsAdres"))
-                cmbAlgemeenGrondslagType.Text = CType(rwKrediet.Item("AlgemeenGrondslagType").ToString, String)
+                cmbAlgemeenGrondslagType.Text = rwKrediet.Item("AlgemeenGrondslagType").ToString
                 iTordeLixJaar = CType(rwKrediet.Item("TordeLixJaar"), Integer)
                 iTordeLixPeriode = CType(rwKrediet.Item("TordeLixPeriode"), Integer)
                 iTordeLixJaarVorig = CType(rwKrediet.Item("TordeLixJaarVorig"), Integer)
