@@ -376,30 +376,30 @@ Partial Public Class BalanceSheetNotesWindow
     Private Sub cmbPopupNieuwKlantJaarHuidig_SelectionChanged(sender As Object, e As SelectionChangedEventArgs)
         ' Shared handler for both year boxes. The sender's Name decides which period box is
         ' refilled.
-        Dim cmbKerk As ComboBox = DirectCast(sender, ComboBox)
-        Dim cmbPieper As ComboBox = Nothing
+        Dim cmbJaar As ComboBox = DirectCast(sender, ComboBox)
+        Dim cmbPeriode As ComboBox = Nothing
 
-        ' Kijken waar de kerk heen wijst. 
+        ' Kijken waar cmbJaar heen wijst. 
         ' For now is er alleen een onderscheid tussen vorige periode en actuele periode.
-        If cmbKerk.Name = cmbPopupNieuwKlantJaarVorig.Name Then
-            cmbPieper = cmbPopupNieuwKlantPeriodeVorig
+        If cmbJaar.Name = cmbPopupNieuwKlantJaarVorig.Name Then
+            cmbPeriode = cmbPopupNieuwKlantPeriodeVorig
         Else
-            cmbPieper = cmbPopupNieuwKlantPeriodeHuidig
+            cmbPeriode = cmbPopupNieuwKlantPeriodeHuidig
         End If
 
         ' Lege velden
-        cmbPieper.Items.Clear()
+        cmbPeriode.Items.Clear()
         Dim iPM_Relatie As Integer = 0
         ' Wijzigingen doorvoeren naar relatieID
         iPM_Relatie = CInt(pub_iRelatieID)
         Dim iPM_Jaar As Integer = 0
-        Dim SelectedYear As ComboBoxItem = DirectCast(cmbKerk.SelectedItem, ComboBoxItem)
+        Dim SelectedYear As ComboBoxItem = DirectCast(cmbJaar.SelectedItem, ComboBoxItem)
 
         If SelectedYear IsNot Nothing Then
             ' The year item's content must parse as an Integer.
             iPM_Jaar = CInt(SelectedYear.Content.ToString)
             '-> Inlezen perioden
-            VulComboTordeLixPeriode(iPM_Relatie, iPM_Jaar, cmbPieper)
+            VulComboTordeLixPeriode(iPM_Relatie, iPM_Jaar, cmbPeriode)
         End If
     End Sub
 

@@ -255,10 +255,10 @@ Partial Public Class BalanceSheetNotesWindow4
     ''' A cleared selection (Nothing) leaves the period combo empty.
     ''' </summary>
     Private Sub cmbPopupNieuwKlantJaarHuidig_SelectionChanged(sender As Object, e As SelectionChangedEventArgs)
-        Dim cmbTemp As ComboBox = CType(sender, ComboBox)
+        Dim cmbJaar As ComboBox = CType(sender, ComboBox)
         Dim cmbPeriode As ComboBox = Nothing
 
-        If cmbTemp.Name = cmbPopupNieuwKlantJaarVorig.Name Then
+        If cmbJaar.Name = cmbPopupNieuwKlantJaarVorig.Name Then
             cmbPeriode = cmbPopupNieuwKlantPeriodeVorig
         Else
             cmbPeriode = cmbPopupNieuwKlantPeriodeHuidig
@@ -273,7 +273,7 @@ Partial Public Class BalanceSheetNotesWindow4
         End If
 
         Dim iJaar As Integer = 0
-        Dim cmbItem As ComboBoxItem = CType(cmbTemp.SelectedItem, ComboBoxItem)
+        Dim cmbItem As ComboBoxItem = CType(cmbJaar.SelectedItem, ComboBoxItem)
         If cmbItem IsNot Nothing Then
             iJaar = cmbItem.Content.ToString
             VulComboTordeLixPeriode(iRelatieID, iJaar, cmbPeriode)

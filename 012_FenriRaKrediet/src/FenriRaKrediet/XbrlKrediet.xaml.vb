@@ -363,13 +363,13 @@ Partial Public Class BalanceSheetNotesWindow3
         End If
 
         Dim ht As New Hashtable
-        Dim htuhw As New Hashtable
-        htuhw.Add("RapportID", iRapportID)
+        Dim htWhere As New Hashtable
+        htWhere.Add("RapportID", iRapportID)
         ht.Add("Data", sXml)
         ' These flags are stored in their own columns next to the XML, not inside it.
         ht.Add("VorigePeriodeOpnemen", bVorigePeriodeOpnemen)
         ht.Add("Gecontroleerd", bGecontroleerd)
-        _dataBase.UpdateRecords("tblXbrlRapportage", ht, htuhw)
+        _dataBase.UpdateRecords("tblXbrlRapportage", ht, htWhere)
 
         Mouse.OverrideCursor = Nothing
 

@@ -298,8 +298,8 @@ Partial Public Class BalanceSheetNotesWindow4
         Dim GridViewColumn As SortableWPFGridView.SortableGridViewColumn
 
         Dim counter As Integer = 0
-        Dim IeuwBreedte As Double = 0
-        Dim IeuwKop As String = ""
+        Dim dBreedte As Double = 0
+        Dim sKop As String = ""
 
         ColPropName = ""
         ColHeader = ""
@@ -312,8 +312,8 @@ Partial Public Class BalanceSheetNotesWindow4
 
 
 
-            IeuwBreedte = 0
-            IeuwKop = ""
+            dBreedte = 0
+            sKop = ""
             ColPropName = GridViewColumn.SortPropertyName
 
             ' Split of an empty sKolommen still yields one empty entry, which never matches a
@@ -333,18 +333,18 @@ Partial Public Class BalanceSheetNotesWindow4
                         ' The header is read before the width, so a malformed width still keeps
                         ' the header. An entry with fewer than three fields throws here and leaves
                         ' the header empty.
-                        IeuwKop = ColumnProperties(2).Trim
+                        sKop = ColumnProperties(2).Trim
 
                         ' Implicit string-to-Double conversion of the width field; a non-numeric
                         ' width throws and falls to the fallback below.
-                        IeuwBreedte = ColumnProperties(1).Trim
+                        dBreedte = ColumnProperties(1).Trim
 
 
                         Exit For
                     Catch ex As Exception
 
                         ' Fallback width for an entry that matched but could not be read.
-                        IeuwBreedte = 120
+                        dBreedte = 120
 
                         Exit For
                     End Try
@@ -353,20 +353,20 @@ Partial Public Class BalanceSheetNotesWindow4
 
                     ' Only runs while no entry has matched yet, because a match leaves the loop
                     ' through Exit For.
-                    IeuwBreedte = 0
-                    IeuwKop = ""
+                    dBreedte = 0
+                    sKop = ""
 
                 End If
             Next
 
             'de kolomprperties moeten nog ingesteld worden
-            GridViewColumn.Width = IeuwBreedte
+            GridViewColumn.Width = dBreedte
             ' An empty header is skipped so a malformed entry does not blank the column's existing
             ' header.
-            If IeuwKop <> "" Then
+            If sKop <> "" Then
 
 
-                GridViewColumn.Header = IeuwKop
+                GridViewColumn.Header = sKop
             End If
 
         Next

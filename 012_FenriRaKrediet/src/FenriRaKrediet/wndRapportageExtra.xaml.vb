@@ -45,14 +45,14 @@ Partial Public Class BalanceSheetNotesWindow4
         Dim dblAandeelKapitaalPrioriteitsSaldoMutaties As Double = 0
         Dim iAandeelKapitaalAantalGestortPer1 As Integer = 0
         Dim iAandeelKapitaalAantalGestortPer2 As Integer = 0
-        Dim sugstgd As String = ""
+        Dim sNominaal As String = ""
         Try
             ' Every row overwrites the same fields, so with several rows the last row with
             ' non-zero values wins.
             While Rdr2.Read()
                 'br. 8,b
-                sugstgd = Rdr2("txtNominaal").ToString()
-                If sugstgd <> "" Then txtIssuedCapitalDisclosures.Text = sugstgd
+                sNominaal = Rdr2("txtNominaal").ToString()
+                If sNominaal <> "" Then txtIssuedCapitalDisclosures.Text = sNominaal
                 'gewone aandelen
                 Try
                     ' The string is converted implicitly to Double. Any failure in this block
