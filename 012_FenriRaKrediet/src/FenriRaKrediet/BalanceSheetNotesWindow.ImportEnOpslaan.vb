@@ -300,7 +300,7 @@ Partial Public Class BalanceSheetNotesWindow
         ' Stays 1 when the element has no usable Omrekenfactor in the mapping, so amounts keep the
         ' ledger sign.
         Dim iOmrekenfactor As Integer = 1 '- teken bij aftrekkend, 1 bij positief
-        Dim iSoortTelling As BRANODEX.Accountancy.SoortTelling = 0
+        Dim iSoortTelling As BRANODEX.Accountancy.SoortTelling = BRANODEX.Accountancy.SoortTelling.NVT
 
         Dim sOmschrijving As String = ""
         '- Haal negatieve subcodes uit mapping-tabel
@@ -316,7 +316,7 @@ Partial Public Class BalanceSheetNotesWindow
             aTeAftrekkenSubcodes = Split(sSubcodesAftrek, ";")
         End If
 
-        If iSoortTelling <> 0 Then
+        If iSoortTelling <> BRANODEX.Accountancy.SoortTelling.NVT Then
             'idem maar dan met GetSaldoGroup
             If Not PMacc.dtDetails Is Nothing Then
                 PMacc.dtDetails.Dispose()

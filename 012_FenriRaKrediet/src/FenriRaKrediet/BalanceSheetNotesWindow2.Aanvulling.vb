@@ -331,7 +331,7 @@ Partial Public Class BalanceSheetNotesWindow2
         Dim sSubcodesAf As String = ""
         Dim iFactor As Integer = 1
         ' Kind 0 selects the combined total in the Else branch below.
-        Dim iSoortTelling As BRANODEX.Accountancy.SoortTelling = 0
+        Dim iSoortTelling As BRANODEX.Accountancy.SoortTelling = BRANODEX.Accountancy.SoortTelling.NVT
         Dim sOmschrijving As String = ""
         HaalSubcodeGegevensVanElement(sElement, sSubcodesAf, iFactor, iSoortTelling, sOmschrijving)
         ZetToolTipEnOmschrijvingTordeLixElement(sSubcodes, sSubcodesAf, iFactor, iSoortTelling, sOmschrijving)
@@ -342,7 +342,7 @@ Partial Public Class BalanceSheetNotesWindow2
             aSubcodesAf = Split(sSubcodesAf, ";")
         End If
 
-        If iSoortTelling <> 0 Then
+        If iSoortTelling <> BRANODEX.Accountancy.SoortTelling.NVT Then
             ' Bepaal het saldo per subcode
             If PMacc.dtDetails IsNot Nothing Then
                 ' Earlier details are discarded before the per-subcode calls.
@@ -359,7 +359,7 @@ Partial Public Class BalanceSheetNotesWindow2
                     Case "20410", "20420", "20510", "20910", "20920", "20930", "20940", "20950", "20960", "300370", "20370", "300700"
                         Try
                             saldo += PMacc.GetSaldo(iRelatieID, iJaar, iPeriode, New String() {subcode}, aSubcodesAf,
-                                                    0, bTordeLixGrondslagFiscaal, 0, iSoortTelling, True)
+                                                    BRANODEX.Accountancy.RBE.Real, bTordeLixGrondslagFiscaal, 0, iSoortTelling, True)
                             If saldo <> 0 Then
                                 aantal += 1
                             End If
@@ -371,7 +371,7 @@ Partial Public Class BalanceSheetNotesWindow2
                     Case Else
                         Try
                             saldo += PMacc.GetSaldo(iRelatieID, iJaar, iPeriode, New String() {subcode}, aSubcodesAf,
-                                                    0, bTordeLixGrondslagFiscaal, 0, 0, True)
+                                                    BRANODEX.Accountancy.RBE.Real, bTordeLixGrondslagFiscaal, 0, BRANODEX.Accountancy.SoortTelling.NVT, True)
                             aantal += 1
                         Catch ex As NoDataException
 
@@ -393,7 +393,7 @@ Partial Public Class BalanceSheetNotesWindow2
                 ' Kind 0 totals all subcodes in one call. Any exception gives "" instead of a
                 ' figure.
                 saldo = PMacc.GetSaldo(iRelatieID, iJaar, iPeriode, aSubcodes, aSubcodesAf,
-                                       0, bTordeLixGrondslagFiscaal, 0, 0, False)
+                                       BRANODEX.Accountancy.RBE.Real, bTordeLixGrondslagFiscaal, 0, BRANODEX.Accountancy.SoortTelling.NVT, False)
                 sSaldo = Format(saldo * iFactor, "0")
             Catch ex As NoDataException
                 sSaldo = ""
