@@ -336,7 +336,7 @@ Partial Public Class BalanceSheetNotesWindow
                             dValue += PMacc.GetSaldo(iAdmID, iJaar, iPeriode, {str}, aTeAftrekkenSubcodes,
                                                                     BRANODEX.Accountancy.RBE.Real, bTordeLixGrondslagFiscaal, 0, iSoortTelling, True)
                             ' Only these subcodes are summed with the mapped SoortTelling; all
-                            ' others use SoortTelling.Geen. A listed subcode counts as having data
+                            ' others use SoortTelling.NVT. A listed subcode counts as having data
                             ' when the running total is non-zero, not when its own amount is, so
                             ' once the total is non-zero every later listed subcode also counts.
                             If dValue <> 0 Then
