@@ -301,9 +301,7 @@ Partial Public Class BalanceSheetNotesWindow2
     End Sub
     Private Sub txtTurnoverOperationVorigePeriode_LostFocus(sender As Object, e As RoutedEventArgs)
         Dim result As Integer
-        Dim pID = sToelichtingWenvMeervoudigID
-
-        currentID = pID
+        currentID = sToelichtingWenvMeervoudigID
         currentTextBox = DirectCast(sender, TextBox)
 
         ' The previous-period field passes the previous-period popup and list view. The

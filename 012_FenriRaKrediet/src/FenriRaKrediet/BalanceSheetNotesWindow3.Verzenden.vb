@@ -294,8 +294,7 @@ Partial Public Class BalanceSheetNotesWindow3
       Dim st As Stream = PMfuncties.HaalStreamMapXML(iRapportageJaar)
 
       Dim fs As New FileStream(sVolledigPadSemansysMapXML, FileMode.Create)
-      Dim r As Integer = CInt(st.Length)
-      For z As Integer = 1 To r
+      For z As Integer = 1 To CInt(st.Length)
         fs.WriteByte(CType(st.ReadByte(), Byte))
       Next
       fs.Close()

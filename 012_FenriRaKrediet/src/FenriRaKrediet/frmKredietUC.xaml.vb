@@ -227,8 +227,7 @@ Partial Public Class BalanceSheetNotesWindow4
         ' Trailing backslashes are doubled so they do not escape the closing quote, e.g. C:\map\
         ' is passed as "C:\map\\".
         sTekst = Regex.Replace(sTekst, "(\\+)$", "$1$1")
-        Dim s As String = Chr(34) & sTekst & Chr(34)
-        WrapInQuotes = s
+        WrapInQuotes = Chr(34) & sTekst & Chr(34)
     End Function
 
     Private Function XbrlKlantDataGenerate() As String

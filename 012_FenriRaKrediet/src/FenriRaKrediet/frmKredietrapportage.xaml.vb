@@ -628,11 +628,9 @@ Partial Public Class BalanceSheetNotesWindow3
                 Dim oResult As MessageBoxButton = MessageBoxButton.YesNo
                 Dim sMessage As String = "Weet u zeker dat u financiële gegevens wilt inlezen? De huidige rapportage heeft namelijk de status 'Gecontroleerd'." & Environment.NewLine & Environment.NewLine & _
                     "Indien u voor 'Ja' kiest wordt de gecontroleerde status opgeheven en worden de betreffende tabbladen weer vrijgegeven."
-                Dim oTest = PMmisc.Question(sMessage, oResult, Me)
-
                 ' Only an explicit No cancels. Going ahead lifts the Gecontroleerd status, as the
                 ' message states.
-                If oTest = MessageBoxResult.No Then Exit Sub
+                If PMmisc.Question(sMessage, oResult, Me) = MessageBoxResult.No Then Exit Sub
             End If
 
             ImportRecordEnOfTordeLix(True)
