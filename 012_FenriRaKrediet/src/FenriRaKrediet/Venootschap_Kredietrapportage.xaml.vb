@@ -9,7 +9,6 @@ Partial Public Class BalanceSheetNotesWindow2
 
     ' Voor pop-up schermen
 
-    ' R0007680 N0020234 N0020073 proj3
     ' Toelichtingen in de balans en in de winst- en verliesrekening (bancair richtlijn 271)
 
     ''' <summary>
@@ -279,7 +278,7 @@ Partial Public Class BalanceSheetNotesWindow2
             fm.txtMsg.Text = "Importeren van vaste gegevens..."
             PMmisc.DoEvents()
 
-            ImportRecordAlgemeen() 'R0006562.
+            ImportRecordAlgemeen()
             ImportRecordToelichtingBalans()
             ImportRecordOverigeToelichtingen()
             ImportRecordOverigeGegevens()
@@ -319,11 +318,8 @@ Partial Public Class BalanceSheetNotesWindow2
         ZichtbaarheidRechtsvorm()
 
         ZichtbaarheidJaarrekeningType()
-        'end R0757, R0776
 
-        'R0778
         ZichtbaarheidGrondslagType()
-        'end R0778
 
         ' Toelichtingen balans wenv
 
@@ -444,7 +440,6 @@ Partial Public Class BalanceSheetNotesWindow2
         End If
 
         '--------------------------------
-        'R0007680 N0020234 N0020073 proj3
         'Toelichtingen in de balans en in de winst- en verliesrekening (bancair richtlijn 271)
         Dim dt As DataTable
 
@@ -515,7 +510,6 @@ Partial Public Class BalanceSheetNotesWindow2
         ' virtualPMdtToelichtingBalansMeervoudig.
         sToelichtingBalansMeervoudigID = "RentContractsSpecification"
 
-        'end R0007680 N0020234 N0020073 proj3
         '--------------------------------
 
         'current datatable bepalen via deze procedure
