@@ -146,10 +146,10 @@ Partial Public Class BalanceSheetNotesWindow3
     ''' </summary>
     Public Function GetObjectFromName(ByRef grd As Grid, ByVal name As String) As Object
         Try
-            For Each stuff As Object In grd.Children
+            For Each control As Object In grd.Children
 
-                If TypeOf stuff Is TextBox AndAlso stuff.Name.ToUpper.Trim = name.ToUpper.Trim Then
-                    Return stuff
+                If TypeOf control Is TextBox AndAlso control.Name.ToUpper.Trim = name.ToUpper.Trim Then
+                    Return control
                 End If
 
             Next
