@@ -625,12 +625,12 @@ Partial Public Class BalanceSheetNotesWindow3
         If (Not bVorigePeriode And iTordeLixJaar <> 0 And iTordeLixPeriode <> 0) _
             Or (bVorigePeriode And iTordeLixJaarVorig <> 0 And iTordeLixPeriodeVorig <> 0) Then
             If bGecontroleerd Then
-                Dim oResult As MessageBoxButton = MessageBoxButton.YesNo
+                Dim oButtons As MessageBoxButton = MessageBoxButton.YesNo
                 Dim sMessage As String = "Weet u zeker dat u financiële gegevens wilt inlezen? De huidige rapportage heeft namelijk de status 'Gecontroleerd'." & Environment.NewLine & Environment.NewLine & _
                     "Indien u voor 'Ja' kiest wordt de gecontroleerde status opgeheven en worden de betreffende tabbladen weer vrijgegeven."
                 ' Only an explicit No cancels. Going ahead lifts the Gecontroleerd status, as the
                 ' message states.
-                If PMmisc.Question(sMessage, oResult, Me) = MessageBoxResult.No Then Exit Sub
+                If PMmisc.Question(sMessage, oButtons, Me) = MessageBoxResult.No Then Exit Sub
             End If
 
             ImportRecordEnOfTordeLix(True)
