@@ -258,7 +258,7 @@ Partial Public Class CreditReportWindow3
         ContextMenuOpen()
     End Sub
 
-    '#11071: zet de totalen van de toelichtingen op de balans.
+    ' Zet de totalen van de toelichtingen op de balans.
     Private Sub PopupToelichtingBalans_Closed(sender As Object, e As System.EventArgs)
         ' Disclosure totals are recalculated on every close of the popup, whether or not a value
         ' changed.

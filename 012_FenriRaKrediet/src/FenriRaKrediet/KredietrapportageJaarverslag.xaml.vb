@@ -197,11 +197,9 @@ Partial Public Class CreditReportWindow
                 iStartIndex = 19
                 iEindIndex = 21
 
-                '#51765Start
             Case "SecuritiesNotRegisterBoundGoodsSpecification"
                 iStartIndex = 22
                 iEindIndex = 23
-                '#51765End 
 
             Case "RentContractsSpecification"
                 iStartIndex = 24
