@@ -1,7 +1,0 @@
-Namespace FenriRaUren
-Partial Public Class ProductionOverviewWindow
-
-    Inherits System.Windows.Window
-
-End Class
-End Namespace
