@@ -4,8 +4,9 @@ Imports Xunit
 Namespace GaldaRioTests
 
     ''' <summary>
-    ''' The depreciation engine (TallanoMain.6-8) on asset rows filled by the test. The engine keeps
-    ''' its settings (pPeriode) in the module, so the GaldaRio tests run one after another.
+    ''' The depreciation engine (TallanoMain.Afschrijfmethoden.vb, .Afschrijvingstabel.vb and
+    ''' .AfschrijfregelsEnPerioden.vb) on asset rows filled by the test. The engine keeps its settings
+    ''' (pPeriode) in the module, so the GaldaRio tests run one after another.
     ''' </summary>
     <Collection("GaldaRio")>
     Public Class AfschrijvingTests
