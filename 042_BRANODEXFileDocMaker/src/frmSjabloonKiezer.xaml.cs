@@ -908,7 +908,7 @@ namespace BRANODEX.File.DocMaker
                 }
 
                 //********************************
-                // Issue #342 Required to put registration file outside DigiDossier
+                // Required to put registration file outside DigiDossier
                 bool wasDigiRecordEnabledBeforeOpeningRegistration = SettingAccessorExtensions.IsDigiRecordEnabled(ConfigService.Current.UserSettings);
                 if ( !bOpslaanInDR )
                 {
