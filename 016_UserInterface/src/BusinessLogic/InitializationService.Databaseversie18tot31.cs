@@ -54,7 +54,6 @@ SET IDENTITY_INSERT [dbo].[tblAutorisatieobjecten] ON
     END
 SET IDENTITY_INSERT [dbo].[tblAutorisatieobjecten] OFF");
 
-            // PZ-16222
             tempDataBase.ExecSQL(@"
                 SET IDENTITY_INSERT tblAutorisatieobjecten ON
                 -- delete autorisatie object Dossiermanager (6001)
@@ -65,7 +64,7 @@ SET IDENTITY_INSERT [dbo].[tblAutorisatieobjecten] OFF");
                 END
                 SET IDENTITY_INSERT tblAutorisatieobjecten OFF");
 
-            // PZ-16207 Delete record in bb_fdf where FDFName = "Exact online webservices"
+            // Delete record in bb_fdf where FDFName = "Exact online webservices"
             tempDataBase.ExecSQL(@"
 -- Delete 'Exact online webservices' from bb_fdf
 IF EXISTS(SELECT * FROM bb_fdf WHERE FDFName = 'Exact online webservices')
@@ -80,7 +79,6 @@ END");
 
             DataBase tempDataBase = new DataBase(ConfigService.Current.OdbcConnectionString);
 
-            // PZ-16241
             tempDataBase.ExecSQL(@"
             IF NOT EXISTS (SELECT * FROM sys.indexes WHERE object_id = OBJECT_ID(N'[dbo].[tblPersonen]') AND name = N'IX_tblPersonen_Geboortedatum')
             CREATE NONCLUSTERED INDEX [IX_tblPersonen_Geboortedatum] ON [dbo].[tblPersonen]
@@ -236,7 +234,6 @@ BEGIN
 	ALTER TABLE tblPersonen ADD Geboorteplaats [nvarchar](256)      
 END");
 
-            // PZ-17235
             tempDataBase.ExecSQL(@"ALTER TABLE [dbo].[tblPersoneelEigenVerlofAanvragen] ALTER COLUMN [AantalUren] [DECIMAL](5, 2)");
         }
 
@@ -564,7 +561,7 @@ UPDATE bb_bridgescheme SET Description = REPLACE(Description,'Opgevraagd kapitaa
         }
 
         /// <summary>
-        /// Database aanpassen van Kolommen t.b.v. LT-528
+        /// Database aanpassen van Kolommen
         /// </summary>
         private void UpdateToDatabaseversie_30()
         {
@@ -631,7 +628,7 @@ BEGIN
 END";
             database.ExecSQL(cmd);
 
-            // PZ-29715. Insert "Geachte familie" in de aanhef lijst.
+            // Insert "Geachte familie" in de aanhef lijst.
             database.ExecSQL(@"IF NOT EXISTS(SELECT Aanhef FROM tblAanhef WHERE Aanhef = 'Geachte familie')
                         BEGIN
                             INSERT INTO tblAanhef (Aanhef) VALUES ('Geachte familie')

@@ -29,7 +29,7 @@ namespace BusinessLogic
         /// </summary>
         /// <remarks>
         /// LETOP: Onderstaande code moet minimaal éénmaal draaien 
-        /// na release van dit nummer (bron: TFS Id 13037)
+        /// na release van dit nummer
         /// </remarks>
         private void UpdateToDatabaseversie_2()
         {
@@ -47,7 +47,7 @@ namespace BusinessLogic
                 CloseApplication();
             }
 
-            // BEGIN TFS 15072 : Afspraken diversen rapporten - adjust tblFaktuurAfspraken
+            // BEGIN Afspraken diversen rapporten - adjust tblFaktuurAfspraken
             if (!DB.ColumnExists("tblFaktuurAfspraken", "Verslagjaar"))
             {
                 // The DEFAULT 0 is what lets a NOT NULL column be added to a table that already
@@ -58,9 +58,9 @@ namespace BusinessLogic
                 // keeps its type and data.
                 DB.ExecSQL(SQL);
             }
-            // END TFS 15072
+            // END Afspraken diversen rapporten
 
-            // TFS 16630 : Tabel 'tblDocTrefwoorden' aanmaken (waarvan [Naam] uniek is)
+            // Tabel 'tblDocTrefwoorden' aanmaken (waarvan [Naam] uniek is)
             if (!DB.TableExists("tblDocTrefwoorden"))
             {
                 // The table is created empty, with ID as an identity starting at 1 and stepping by
@@ -87,7 +87,7 @@ ADD CONSTRAINT IX_tblDocTrefwoorden_Naam_Unique UNIQUE NONCLUSTERED
 ( Naam )");
             }
 
-            #region TFS 16375 : Establish a changed tblIsoLanden
+            #region Establish a changed tblIsoLanden
             // Geef 'INSERT' toegang tot tblIsoLanden.ID
             DB.ExecSQL(@"
 SET IDENTITY_INSERT [dbo].[tblIsoLanden] ON
@@ -109,7 +109,7 @@ END
 SET IDENTITY_INSERT [dbo].[tblIsoLanden] OFF");
             #endregion
 
-            #region TFS 19640: Establish a changed tblDocumenttypen
+            #region Establish a changed tblDocumenttypen
             // Configureer de type documenten in BRANODEX-Record
             DB.ExecSQL(@"
 -- Rename 'Identiteitsbewijs' to 'Ander identiteitsbewijs'
@@ -127,7 +127,7 @@ BEGIN
 END");
             #endregion
 
-            #region TFS 21156 : bb_bridgescheme - remove column Versie
+            #region bb_bridgescheme - remove column Versie
             // Veld met naam 'Versie' bij tabel bb_bridgescheme is niet nodig.
             DB.ExecSQL(@"
 -- Remove column bb_bridgescheme.Versie
@@ -138,7 +138,7 @@ BEGIN
 END");
             #endregion
 
-            #region TFS 21210 : Inconsistenties bb_bridge bijwerken
+            #region Inconsistenties bb_bridge bijwerken
             // Zorg voor juiste uitgangssituatie bb_bridge tbv het toekennen van de primary key...
             // ...allereerst verwijdering huidige primary key van de tabel bb_bridge
             DB.ExecSQL(@"
@@ -188,7 +188,7 @@ BEGIN
 END");
             #endregion  
 
-            #region TFS 21275 : Verlengen Ref bij tabel tblDocs
+            #region Verlengen Ref bij tabel tblDocs
             // Veld met naam Ref bij tabel tblDocs verlengen naar 1024
             DB.ExecSQL(@"
 -- Alter column tblDocs.Ref (lengte vergroten naar 1024)
@@ -199,7 +199,7 @@ BEGIN
 END");
             #endregion
 
-            #region TFS 26594 : Duplicate entries at table 'tblInstellingen' 
+            #region Duplicate entries at table 'tblInstellingen' 
             // Zorg dat tabel tblInstellingen(tblInstellingen.Naam) uniek wordt ...
             // ...allereerst verwijdering duplicate rijen
             DB.ExecSQL(@"
@@ -221,7 +221,7 @@ BEGIN
 END");
             #endregion
 
-            #region TFS 24715: Relatiebeheer: Liggende streep door naam
+            #region Relatiebeheer: Liggende streep door naam
             // Herstel VolledigeNaam voor Persoon
             DB.ExecSQL(@"
 -- Repair script: Update tblPersonen.VolledigeNaam
@@ -234,7 +234,7 @@ SET VolledigeNaam =
 WHERE NULLIF(Achternaam, '') IS NOT NULL");
             #endregion
 
-            #region TFS 26540: Tabel aanmaken met feestdagen
+            #region Tabel aanmaken met feestdagen
             // ID is not an identity column here, so every insert must supply its own ID. The fill
             // below uses the year as the ID, one row per year.
             DB.ExecSQL(@"
@@ -286,7 +286,7 @@ END");
             #endregion
             #endregion
 
-            #region TFS 32871 : Aanpassen lengte Tariefcode
+            #region Aanpassen lengte Tariefcode
             // This runs on every upgrade without checking the current length. Repeating it is
             // harmless because the target type does not change. It does need every stored
             // Tariefcode to fit in 4 characters, otherwise SQL Server refuses the ALTER.
@@ -295,18 +295,18 @@ END");
 ALTER TABLE tblPersoneelEigen ALTER COLUMN Tariefcode nvarchar (4) NULL");
             #endregion
 
-            #region TFS 27521: Adressen in 'tblEntiteiten' kan over nummers gaan
+            #region Adressen in 'tblEntiteiten' kan over nummers gaan
             // The address repair works on tblEntiteiten before the Email column and the Plaats
             // cleanup below.
             RepairAdressen(DB);
             #endregion
 
-            #region TFS 39894 : Functionaliteit: Persoonlijke velden
+            #region Functionaliteit: Persoonlijke velden
             // The tables for the personal relation fields are created through the same connection.
             CreateRelatieVrijeVeldenTables(DB);
             #endregion
 
-            #region TFS 41026 : tblEntiteiten uitbreiden en reparatie lege plaatsnamen
+            #region tblEntiteiten uitbreiden en reparatie lege plaatsnamen
             // Checking first keeps the ALTER from failing with a duplicate column name on a rerun.
             if (!DB.ColumnExists("tblEntiteiten", "Email"))
             {
@@ -319,7 +319,7 @@ ALTER TABLE tblPersoneelEigen ALTER COLUMN Tariefcode nvarchar (4) NULL");
 UPDATE tblEntiteiten SET Plaats = '' WHERE Plaats IS NULL");
             #endregion
 
-            #region TFS 40796 : Set Jaarstukken Port referentiecodes (tblKoppelklant) Langere referentiecode
+            #region Set Jaarstukken Port referentiecodes (tblKoppelklant) Langere referentiecode
             // ReportingCode verlengen naar nvarchar(50)
             DB.ExecSQL(@"
 -- Alter column bb_leadsheet_documents.ReportingCode (lengte vergroten naar 50)
@@ -345,7 +345,7 @@ BEGIN
 END");
             #endregion
 
-            #region TDMC-472 : Verhoging dbversie tot 15
+            #region Verhoging dbversie tot 15
             // Aanleg index tbv. dbversie up van 14 naar 15  
             DB.ExecSQL(@"
 -- Add index tblFakturenKop.Gefaktureerd
@@ -356,23 +356,23 @@ CREATE NONCLUSTERED INDEX [IX_tblFakturenKop_Gefaktureerd] ON [dbo].[tblFakturen
 )WITH (PAD_INDEX = OFF, STATISTICS_NORECOMPUTE = OFF, SORT_IN_TEMPDB = OFF, DROP_EXISTING = OFF, ONLINE = OFF, ALLOW_ROW_LOCKS = ON, ALLOW_PAGE_LOCKS = ON)");
             #endregion
 
-            #region TFS 47234 : Richting DB zorgen voor actualiteit BRANODEX-Reporting(gegevens)
+            #region Richting DB zorgen voor actualiteit BRANODEX-Reporting(gegevens)
             // The Reporting data update uses the schema changes made above on the same connection.
             UpdateDatabasePMReportgegevens(DB);
             #endregion
-            #region TDMC-629 : verhoging dbversie tot 17 
+            #region verhoging dbversie tot 17 
             // SBI-codes 2014 en 2015 bijwerken
             UpdateDatabaseSbiCodes2014(DB);
             // The 2015 SBI-code update runs after the 2014 update, in that order.
             UpdateDatabaseSbiCodes2015(DB);
             #endregion
 
-            #region TFS 48200 : Reporting: implementatie SBI-codes 2016
+            #region Reporting: implementatie SBI-codes 2016
             // The SBI-code 2016 Reporting step comes after both SBI-code updates above.
             UpdateDatabasePMReport10(DB);
             #endregion
 
-            #region TFS 49130 : DBG: Inconsistentie privacy
+            #region DBG: Inconsistentie privacy
             #region BRANODEX-Record: BSN maskering verrouping per persoon
             // Toegevoegde kolom voor BSN maskering instellingen per persoon
             DB.ExecSQL(@"
@@ -385,7 +385,7 @@ END");
             #endregion
             #endregion
 
-            #region Task 53960 - Support for new facturation process MyAccount
+            #region Support for new facturation process MyAccount
             #region Added fields to facturation process model tables
 
             // The fields for the facturation process are added through the shared connection,
@@ -395,13 +395,11 @@ END");
             #endregion
             #endregion
 
-            #region Task 55070
             #region Update 'Autorisatieobjecten'
 
             // Updating the authorisation objects is the last step of this upgrade.
             UpdateAutorisatieobjecten(DB);
 
-            #endregion
             #endregion
 
         }
