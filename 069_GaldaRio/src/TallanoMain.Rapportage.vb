@@ -49,8 +49,8 @@ Partial Module TallanoMain
         Dim selectString As String = "SELECT * FROM Tallano WHERE Groepcode IS NOT NULL "
         ' Materieel "M" keeps group codes below 10 and "I" keeps those above 9. Any other value
         ' keeps every row with a group code.
-        If Materieel = "M" Then selectString = "SELECT * FROM Tallano WHERE Groepcode < 10 " 'Bug Mantis 1563
-        If Materieel = "I" Then selectString = "SELECT * FROM Tallano WHERE Groepcode > 9 " 'Bug Mantis 1563
+        If Materieel = "M" Then selectString = "SELECT * FROM Tallano WHERE Groepcode < 10 "
+        If Materieel = "I" Then selectString = "SELECT * FROM Tallano WHERE Groepcode > 9 "
 
         selectString &= SubselectString & " ORDER BY " & cOrder
 
@@ -218,7 +218,7 @@ Partial Module TallanoMain
                 Dim AfvoerDatumAfsluitDatum As Date = DateTime.MaxValue
                 If Not IsDBNull(atvRow("AfvoerDatum")) Then
                     AfvoerDatumAfsluitDatum = CType(atvRow("AfvoerDatum"), DateTime)
-                    AstaatRestwaarde = 0 'Mantis 1926: Fiscale restwaarde mag niet nadeliger uitpakken i.g.v. verkoop met verlies : 
+                    AstaatRestwaarde = 0 'Fiscale restwaarde mag niet nadeliger uitpakken i.g.v. verkoop met verlies : 
                 End If
                 Dim BoekwaardeBegin As Double = 0
                 Dim BoekwaardeEind As Double = 0
@@ -257,7 +257,7 @@ Partial Module TallanoMain
 
                 CalcRow("AfschrijfBoekJaar") = AfschrijfBoekJaar
 
-                'Voor verkochte en gehele vervangen tallano (Taak 1775)
+                'Voor verkochte en gehele vervangen tallano
                 Dim AanpassingBoekwaardeEindGelijkAfschrijfperiode As Boolean = False
                 Dim AanpassingRestWaarde As Boolean = False
 
@@ -271,7 +271,7 @@ Partial Module TallanoMain
                     If AfvoerDatumAfsluitDatum >= dtum1 And AfvoerDatumAfsluitDatum <= dtum2 Then
                         'dit moet de waarde betreffen uit de afschrijftabel, dus niet de initiele waarde
                         'en niet de restwaarde uit van het afschrtabel-laatste record !!
-                        'dus taak 1772 verkeerd;  verkeerd ook = onthouden van afschrijving voorgaand boekjaar 
+                        'dus de eerdere uitwerking verkeerd;  verkeerd ook = onthouden van afschrijving voorgaand boekjaar 
                         If AfschrijfBoekJaar > 0 Then
                             CalcRow("AfschrijfBoekJaar") = AfschrijfBoekJaar
                             ' This keeps Restwaarde at the 0 set below instead of letting the
@@ -281,17 +281,17 @@ Partial Module TallanoMain
                         Else
                             CalcRow("BoekWaardeBegin") = atvRow("Restwaarde")
                         End If
-                        'Taak 1926.  Geen WinstVerliesFiscaal gebruiken (slaat nergens op, waarom langszij ontheffingspercentage)
+                        'Geen WinstVerliesFiscaal gebruiken (slaat nergens op, waarom langszij ontheffingspercentage)
                         'ik gebruik het BoekwWinstFiscaal wat altijd anders uitpakt dan onder Winstverlies.  Dit klopt wel
                         BoekWinst = atvRow("BoekWinstFiscaal")
                         CalcRow("Restwaarde") = 0
                         AanpassingBoekwaardeEindGelijkAfschrijfperiode = True
-                        'Mantis 1474 Items die fiscaal in voorgaand boekjaar uit beeld zijn geraakt, maar fin in lopend boekjaar nog loopt
+                        'Items die fiscaal in voorgaand boekjaar uit beeld zijn geraakt, maar fin in lopend boekjaar nog loopt
                         'dit geldt zowel indien li in w.o.o. zit als buiten w.o.o.
                         'maak ook lege tabelregels
                     ElseIf atvRow("EindDatumFiscaal") <= dtum1 And atvRow("Methode") <> 4 Then
-                        CalcRow("BoekWaardeBegin") = atvRow("Restwaarde")   'Taak 1926.  Uitzondering voor niet meer te verantwoorden (stap 1).  Raad: Bij voorgaand boekjaar reeds ingebracht (stap 2). 
-                        CalcRow("BoekWaardeEind") = atvRow("Restwaarde")    'Taak 1926.  Uitzondering voor niet meer te verantwoorden (stap 1). 
+                        CalcRow("BoekWaardeBegin") = atvRow("Restwaarde")   'Uitzondering voor niet meer te verantwoorden (stap 1).  Raad: Bij voorgaand boekjaar reeds ingebracht (stap 2). 
+                        CalcRow("BoekWaardeEind") = atvRow("Restwaarde")    'Uitzondering voor niet meer te verantwoorden (stap 1). 
                         CalcRow("Restwaarde") = atvRow("Restwaarde")
                         AanpassingBoekwaardeEindGelijkAfschrijfperiode = True
                     End If
@@ -308,15 +308,15 @@ Partial Module TallanoMain
                         BoekWinst = atvRow("BoekWinst")
                         CalcRow("Restwaarde") = 0
                         AanpassingBoekwaardeEindGelijkAfschrijfperiode = True
-                        'Mantis 1474 in niet-fiscaal, maak ook lege tabelregels
+                        'in niet-fiscaal, maak ook lege tabelregels
                     ElseIf atvRow("EindDatum") <= dtum1 And atvRow("Methode") <> 4 Then
-                        CalcRow("BoekWaardeBegin") = atvRow("Restwaarde")   'Taak 1926.  Uitzondering voor niet meer te verantwoorden (stap 1).  Raad: Bij voorgaand boekjaar reeds ingebracht (stap 2). 
-                        CalcRow("BoekWaardeEind") = atvRow("Restwaarde")    'Taak 1926.  Uitzondering voor niet meer te verantwoorden (stap 1). 
+                        CalcRow("BoekWaardeBegin") = atvRow("Restwaarde")   'Uitzondering voor niet meer te verantwoorden (stap 1).  Raad: Bij voorgaand boekjaar reeds ingebracht (stap 2). 
+                        CalcRow("BoekWaardeEind") = atvRow("Restwaarde")    'Uitzondering voor niet meer te verantwoorden (stap 1). 
                         CalcRow("Restwaarde") = atvRow("Restwaarde")
                         AanpassingBoekwaardeEindGelijkAfschrijfperiode = True
                     End If
                 End If
-                'nieuw 1926; indien nog niet gegevens zijn meegegeven: bv niet meer te verantwoorden, dan gebruik de gegevens uit de afschrijftabel.
+                'indien nog niet gegevens zijn meegegeven: bv niet meer te verantwoorden, dan gebruik de gegevens uit de afschrijftabel.
                 If Not AanpassingBoekwaardeEindGelijkAfschrijfperiode Then
                     CalcRow("BoekWaardeBegin") = BoekwaardeBegin
                     CalcRow("BoekwaardeEind") = BoekwaardeEind
@@ -327,7 +327,7 @@ Partial Module TallanoMain
                 ' later year would show their acquisition again.
                 CalcRow("AanschafBoekJaar") = AanschafBoekJaar
 
-                'Voor verschafte tallano (Taak 1775)
+                'Voor verschafte tallano
                 'Indien de datum aanschaf < dan datum ingebruik nog geen aanschafwaarde weergeven (dat gebeurt eerst in de juiste periode)
                 If DatumAanschaf.Year < DatumIngebruik.Year Then
                     CalcRow("AanschafBoekJaar") = 0
