@@ -500,7 +500,7 @@ Public Class frmHerBeheer
         Dim trans As OleDb.OleDbTransaction = Conn1.BeginTransaction
         bedrag = txtSaldo.Text
         row = grdActHer.SelectedRows(0)
-        r = CType(CType(row.DataBoundItem, DataRowView).Row, DataRow)
+        r = CType(row.DataBoundItem, DataRowView).Row
         ' The restored saldo is the current saldo plus the removed amount. For example, 2000 +
         ' 3000 gives 5000, rounded to two decimals before it is stored.
         bedrag = bedrag + r("Bedrag")

@@ -341,7 +341,7 @@ Partial Public Class frmKeuze
             dia.ReportGroup = ReportGroup.Groepen
         End If
         ' The report year is the current calendar year, not pBoekjaar.
-        dia.Boekjaar = CInt(Now.Year.ToString)
+        dia.Boekjaar = Now.Year
 
         dia.ShowDialog()
     End Sub
@@ -404,7 +404,7 @@ Partial Public Class frmKeuze
     Private Sub VerwachteAfschrijvingenToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles VerwachteAfschrijvingenToolStripMenuItem.Click
         checkConversie()
         Dim dia As New frmReport2
-        dia.lblJaar.Text = CInt(Now.Year.ToString)
+        dia.lblJaar.Text = Now.Year.ToString
         dia.Show()
 
     End Sub

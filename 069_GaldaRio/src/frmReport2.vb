@@ -14,7 +14,7 @@ Public Class frmReport2
         ' lblJaar is Public, so a caller can preset the year before showing the form. If it is
         ' left empty, the current year is used.
         If Len(Trim(lblJaar.Text)) = 0 Then
-            lblJaar.Text = CInt(Now.Year.ToString)
+            lblJaar.Text = Now.Year.ToString
         End If
 
         rbHuidigJaar.Text = lblJaar.Text

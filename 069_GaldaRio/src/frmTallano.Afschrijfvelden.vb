@@ -127,7 +127,7 @@ Partial Public Class frmTallano
                     nAantal = Math.Round(CDbl(100 * pPeriode) / nPercent, 2)
                 End If
 
-                nNJaren = Math.Round(CDbl(nAantal) / pPeriode, 4)
+                nNJaren = Math.Round(nAantal / pPeriode, 4)
             Else
                 ' A count of 0 means everything is written off in one year at 100%. Otherwise 48
                 ' monthly periods give 4 years and 25.00%.
@@ -135,7 +135,7 @@ Partial Public Class frmTallano
                     nPercent = 100.0
                     nNJaren = 1
                 ElseIf nAantal <> 0.0 Then
-                    nNJaren = Math.Round(CDbl(nAantal) / pPeriode, 4)
+                    nNJaren = Math.Round(nAantal / pPeriode, 4)
                     nPercent = Format(100.0 / nNJaren, "Standard")
                 End If
             End If
@@ -222,8 +222,8 @@ Partial Public Class frmTallano
             ' amount per period. With 12 periods, purchase 12000 and 2400 a year (200 per period),
             ' a book value of 7200 leaves 36 of 60 periods. The start date is then 24 months
             ' before the book date.
-            wellicht_nog_te_gebruiken = CInt(Math.Round((boekwaarde / (CDbl(periodieke_afschrijving) / GaldaRio.TallanoMain.pPeriode)), 0))
-            TallanoMonths = CInt(Math.Round((CType(txtAanschaf.Text, Double) / (CDbl(periodieke_afschrijving) / GaldaRio.TallanoMain.pPeriode)), 0))
+            wellicht_nog_te_gebruiken = CInt(Math.Round((boekwaarde / (periodieke_afschrijving / GaldaRio.TallanoMain.pPeriode)), 0))
+            TallanoMonths = CInt(Math.Round((CType(txtAanschaf.Text, Double) / (periodieke_afschrijving / GaldaRio.TallanoMain.pPeriode)), 0))
             'Werk met het aantal nog te gebruiken perioden en het model totale aantal perioden.
             If pPeriode = 1 Then
                 aanvangs_datum = datum.AddYears(-(TallanoMonths - wellicht_nog_te_gebruiken))
