@@ -624,9 +624,9 @@ ORDER BY dbo.bb_balance.JournalCode,
                 }
             }
 
-            int af = MC.Null2Int(drKlant["AantalPerioden"], 12);
+            int aantalPerioden = MC.Null2Int(drKlant["AantalPerioden"], 12);
             // 12 and 13 periods each have their own option. Any other count is treated as weekly.
-            if (af == 12)
+            if (aantalPerioden == 12)
             {
                 rb12.IsChecked = true;
                 rb13.IsChecked = false;
@@ -634,7 +634,7 @@ ORDER BY dbo.bb_balance.JournalCode,
             }
             else
             {
-                if(af == 13)
+                if(aantalPerioden == 13)
                 {
                     rb12.IsChecked = false;
                     rb13.IsChecked = true;
@@ -648,9 +648,9 @@ ORDER BY dbo.bb_balance.JournalCode,
                 }
             }
 
-            int vc = MC.Null2Int(drKlant["VerslagCyclus"], 1);
+            int verslagCyclus = MC.Null2Int(drKlant["VerslagCyclus"], 1);
             // A cycle of 1 means yearly and 4 means quarterly. Every other value means per period.
-            switch (vc)
+            switch (verslagCyclus)
             {
                 case 1:
                     rbPerPeriode.IsChecked = false;
@@ -823,12 +823,12 @@ ORDER BY dbo.bb_balance.JournalCode,
 
                     string[] maanden = {"Januari","Februari","Maart","April","Mei","Juni","Juli","Augustus","September","Oktober","November","December"};
                     int startFY = MC.Null2Int(selRow["BoekhoudPeriode"], 1);
-                    int numPO = MC.Null2Int(selRow["AantalPerioden"], 12);
+                    int aantalPerioden = MC.Null2Int(selRow["AantalPerioden"], 12);
 
                     // A start period of 1 shows no notice.
                     if (startFY > 1)
                     {
-                        if (numPO == 12)
+                        if (aantalPerioden == 12)
                         {
                             // The month list is indexed from zero, so period 4 shows "April". A
                             // start period above 12 is out of range for the list.
