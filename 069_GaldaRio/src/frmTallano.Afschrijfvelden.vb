@@ -199,7 +199,7 @@ Partial Public Class frmTallano
         Dim datum As Date
         Dim nju As Date
         Dim boekwaarde As Double
-        Dim TallanoMonths As Integer
+        Dim totaalPerioden As Integer
         Dim nAantal As Integer
 
         Dim periodieke_afschrijving As Double = txtAfschrijving.Text
@@ -217,22 +217,22 @@ Partial Public Class frmTallano
         If nAantal = 0 Or boekwaarde = 0 Or periodieke_afschrijving = 0 Then
             nju = Date.Now
         Else
-            Dim wellicht_nog_te_gebruiken As Integer
+            Dim nogTeGebruikenPerioden As Integer
             ' Remaining periods = book value / amount per period; total periods = purchase /
             ' amount per period. With 12 periods, purchase 12000 and 2400 a year (200 per period),
             ' a book value of 7200 leaves 36 of 60 periods. The start date is then 24 months
             ' before the book date.
-            wellicht_nog_te_gebruiken = CInt(Math.Round((boekwaarde / (periodieke_afschrijving / GaldaRio.TallanoMain.pPeriode)), 0))
-            TallanoMonths = CInt(Math.Round((CType(txtAanschaf.Text, Double) / (periodieke_afschrijving / GaldaRio.TallanoMain.pPeriode)), 0))
+            nogTeGebruikenPerioden = CInt(Math.Round((boekwaarde / (periodieke_afschrijving / GaldaRio.TallanoMain.pPeriode)), 0))
+            totaalPerioden = CInt(Math.Round((CType(txtAanschaf.Text, Double) / (periodieke_afschrijving / GaldaRio.TallanoMain.pPeriode)), 0))
             'Werk met het aantal nog te gebruiken perioden en het model totale aantal perioden.
             If pPeriode = 1 Then
-                aanvangs_datum = datum.AddYears(-(TallanoMonths - wellicht_nog_te_gebruiken))
+                aanvangs_datum = datum.AddYears(-(totaalPerioden - nogTeGebruikenPerioden))
             ElseIf pPeriode = 4 Then
-                aanvangs_datum = datum.AddMonths(-(TallanoMonths - wellicht_nog_te_gebruiken) * 4)
+                aanvangs_datum = datum.AddMonths(-(totaalPerioden - nogTeGebruikenPerioden) * 4)
             ElseIf pPeriode = 12 Then
-                aanvangs_datum = datum.AddMonths(-(TallanoMonths - wellicht_nog_te_gebruiken))
+                aanvangs_datum = datum.AddMonths(-(totaalPerioden - nogTeGebruikenPerioden))
             ElseIf pPeriode = 13 Then
-                aanvangs_datum = datum.AddDays(-(TallanoMonths - wellicht_nog_te_gebruiken) * 28)
+                aanvangs_datum = datum.AddDays(-(totaalPerioden - nogTeGebruikenPerioden) * 28)
             End If
             ' As a side effect, the purchase and in-use dates are overwritten with the derived
             ' start date.
