@@ -1,4 +1,0 @@
-Partial Class frmKeuze
-    Inherits System.Windows.Forms.Form
-
-End Class
