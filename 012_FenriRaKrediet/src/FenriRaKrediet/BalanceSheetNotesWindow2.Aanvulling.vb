@@ -15,7 +15,7 @@ Partial Public Class BalanceSheetNotesWindow2
     ' The specification records behind TaxatieVerslagRegels (written from that property, its only user).
     Private _taxatieverslaglabels As New List(Of BRANODEX.Domain.PmReportSpecificatie)
 
-    ' CreditReportWindow (MainWindow.Tellingen.vb)
+    ' CreditReportWindow (CreditReportWindow.Tellingen.vb)
     Private Function AlgemeneAfTrekking(
         sWaarde1 As String,
         sWaarde2 As String,
@@ -48,7 +48,7 @@ Partial Public Class BalanceSheetNotesWindow2
         Return dSom.ToString
     End Function
 
-    ' CreditReportWindow (MainWindow.Tellingen.vb)
+    ' CreditReportWindow (CreditReportWindow.Tellingen.vb)
     Private Function AlgemeneOpTelling(
         sWaarde1 As String,
         sWaarde2 As String,
@@ -101,7 +101,7 @@ Partial Public Class BalanceSheetNotesWindow2
         Return dSom.ToString
     End Function
 
-    ' CreditReportWindow (MainWindow.Tellingen.vb)
+    ' CreditReportWindow (CreditReportWindow.Tellingen.vb)
     Private Sub BedrijfslastenTellingWenV()
         txtCostsOutsourcedWorkOtherExternalExpenses.Text = AlgemeneOpTelling(txtOutsourcedWork.Text, txtExternalCostOther.Text)
         txtToelichtingWenvKostenUitbesteedWerkTotaal.Text = txtCostsOutsourcedWorkOtherExternalExpenses.Text
@@ -123,7 +123,7 @@ Partial Public Class BalanceSheetNotesWindow2
         txtOperatingExpenses.Text = AlgemeneOpTelling(txtCostsRawMaterialsConsumables.Text, txtWagesSalariesSocialSecurityCharges.Text, txtCostsOutsourcedWorkOtherExternalExpenses.Text, txtDepreciationPropertyPlantEquipmentAmortisationIntangibleAssets.Text, txtChangesInValueIntangibleAssetsPropertyPlantEquipment.Text, txtImpairmentCurrentAssets.Text, txtOperatingExpensesOther.Text)
     End Sub
 
-    ' CreditReportWindow (MainWindow.Tellingen.vb)
+    ' CreditReportWindow (CreditReportWindow.Tellingen.vb)
     Private Sub BedrijfsopbrengstenTellingWenV()
         txtOperatingIncomeOther.Text = AlgemeneOpTelling(txtRevenuesConstructionContracts.Text, txtRentalRevenues.Text, txtRemainingOperatingIncome.Text)
         txtToelichtingWenvOverigeBedrijfsopbrengstenTotaal.Text = txtOperatingIncomeOther.Text
@@ -285,7 +285,7 @@ Partial Public Class BalanceSheetNotesWindow2
 
     End Function
 
-    ' CreditReportWindow (MainWindow.Tellingen.vb)
+    ' CreditReportWindow (CreditReportWindow.Tellingen.vb)
     Private Sub EigenVermogenTellingBalans()
         txtShareCapital.Text = AlgemeneOpTelling(txtOrdinaryShares.Text, txtPriorityShares.Text, txtPreferentShares.Text)
         txtToelichtingBalansAandelenkapitaalTotaal.Text = txtShareCapital.Text
@@ -294,7 +294,7 @@ Partial Public Class BalanceSheetNotesWindow2
         txtEquity.Text = AlgemeneOpTelling(txtShareCapital.Text, txtEquityBusinessNaturalPersons.Text, txtSharePremium.Text, txtRevaluationReserve.Text, txtStatutoryReserves.Text, txtLegalReserves.Text, txtReinvestmentReserve.Text, txtReservesOther.Text, txtRetainedEarnings.Text, txtResultForTheYear.Text)
     End Sub
 
-    ' CreditReportWindow (MainWindow.Tellingen.vb)
+    ' CreditReportWindow (CreditReportWindow.Tellingen.vb)
     Private Sub FvaTellingBalans()
         txtSecuritiesOtherNoncurrent.Text = AlgemeneOpTelling(txtSecuritiesListed.Text, txtSecuritiesNonListed.Text)
         txtToelichtingBalansOverigeEffectenTotaal.Text = txtSecuritiesOtherNoncurrent.Text
@@ -436,7 +436,7 @@ Partial Public Class BalanceSheetNotesWindow2
 
     End Function
 
-    ' CreditReportWindow (MainWindow.Tellingen.vb)
+    ' CreditReportWindow (CreditReportWindow.Tellingen.vb)
     ''' <summary>
     ''' An empty string counts as zero. Any other text must parse with CDbl in the current culture,
     ''' or an InvalidCastException is thrown.
@@ -996,7 +996,7 @@ Partial Public Class BalanceSheetNotesWindow2
 
     End Function
 
-    ' CreditReportWindow (MainWindow.Tellingen.vb)
+    ' CreditReportWindow (CreditReportWindow.Tellingen.vb)
     Private Sub IvaTellingBalans()
         txtIntangibleAssets.Text = AlgemeneOpTelling(txtResearchAndDevelopmentCosts.Text, txtCostsIncorporationShareIssue.Text, txtGoodwill.Text, txtPatentsTrademarksOtherRights.Text, txtPrepaymentsIntangibleAssets.Text, txtIntangibleFixedAssetsOther.Text)
     End Sub
@@ -1088,7 +1088,7 @@ Partial Public Class BalanceSheetNotesWindow2
         Next
     End Sub
 
-    ' CreditReportWindow (MainWindow.Tellingen.vb)
+    ' CreditReportWindow (CreditReportWindow.Tellingen.vb)
     Private Sub KortlopendeSchuldenTellingBalans()
         txtTradePayablesCurrent.Text = AlgemeneOpTelling(txtTradePayablesThirtyDays.Text, txtTradePayablesSixtyDays.Text, txtTradePayablesNinetyDays.Text, txtTradePayablesAboveNinetyDays.Text)
         txtToelichtingBalansHandelscrediteurenTotaal.Text = txtTradePayablesCurrent.Text
@@ -1103,17 +1103,17 @@ Partial Public Class BalanceSheetNotesWindow2
         txtLiabilitiesCurrent.Text = AlgemeneOpTelling(txtTradePayablesCurrent.Text, txtConstructionContractsLiabilities.Text, txtSubordinatedLoansCurrent.Text, txtPayablesShareholdersParticipatingInterestsCurrent.Text, txtPayablesGroupCompaniesCurrent.Text, txtPayablesOtherRelatedPartiesCurrent.Text, txtPayablesCreditInstitutionsCurrent.Text, txtPensionPayablesCurrent.Text, txtTaxesSocialSecurityContributionsPayableCurrent.Text, txtReceivedAdvancePaymentsWorkInProgress.Text, txtDividendsPayables.Text, txtAccrualsAndDeferredIncomeCurrent.Text, txtPayablesOtherCurrent.Text)
     End Sub
 
-    ' CreditReportWindow (MainWindow.Tellingen.vb)
+    ' CreditReportWindow (CreditReportWindow.Tellingen.vb)
     Private Sub LanglopendeSchuldenTellingBalans()
         txtLiabilitiesNoncurrent.Text = AlgemeneOpTelling(txtSubordinatedLoansNoncurrent.Text, txtPayablesShareholdersParticipatingInterestsNoncurrent.Text, txtPayablesGroupCompaniesNoncurrent.Text, txtPayablesOtherRelatedPartiesNoncurrent.Text, txtPayablesCreditInstitutionsNoncurrent.Text, txtPensionPayablesNoncurrent.Text, txtTaxesSocialSecurityContributionsPayableNoncurrent.Text, txtPayablesOtherNoncurrent.Text)
     End Sub
 
-    ' CreditReportWindow (MainWindow.Tellingen.vb)
+    ' CreditReportWindow (CreditReportWindow.Tellingen.vb)
     Private Sub LiquideMiddelenTellingBalans()
         txtCashAndCashEquivalents.Text = AlgemeneOpTelling(txtCashInHand.Text, txtCreditBalancesOnBankAccounts.Text, txtBillsExchangeCheques.Text)
     End Sub
 
-    ' CreditReportWindow (MainWindow.Tellingen.vb)
+    ' CreditReportWindow (CreditReportWindow.Tellingen.vb)
     Private Sub MvaTellingBalans()
         txtPropertyPlantEquipmentUnderConstructionPrepaymentsPropertyPlantEquipment.Text = AlgemeneOpTelling(txtConstructionInProgress.Text, txtPrepaymentsOfPropertyPlantAndEquipment.Text)
         txtToelichtingBalansVasteBedrijfsmiddelenTotaal.Text = txtPropertyPlantEquipmentUnderConstructionPrepaymentsPropertyPlantEquipment.Text
@@ -1178,7 +1178,7 @@ Partial Public Class BalanceSheetNotesWindow2
 
     End Sub
 
-    ' CreditReportWindow (MainWindow.Tellingen.vb)
+    ' CreditReportWindow (CreditReportWindow.Tellingen.vb)
     Private Sub ResultaatTellingWenV(Optional bTelOokAlleSubTellingen As Boolean = False)
         ' LOCAL VARIABLES
         Dim sNetResultAfterTax As String = ""
@@ -1281,7 +1281,7 @@ Partial Public Class BalanceSheetNotesWindow2
             pPopup.IsOpen = True
         End Sub
 
-    ' CreditReportWindow (MainWindow.Tellingen.vb)
+    ' CreditReportWindow (CreditReportWindow.Tellingen.vb)
     ''' <summary>
     ''' Without the flag, only the top-level totals are rebuilt, from whatever the subtotal fields
     ''' currently hold. Pass True when any detail field may have changed.
@@ -1313,19 +1313,19 @@ Partial Public Class BalanceSheetNotesWindow2
         End If
     End Sub
 
-    ' CreditReportWindow (MainWindow.Tellingen.vb)
+    ' CreditReportWindow (CreditReportWindow.Tellingen.vb)
     Private Sub VoorradenTellingBalans()
         txtInventories.Text = AlgemeneOpTelling(txtWorkInProgress.Text, txtInventoryRawMaterialsConsumables.Text, txtInventoryFinishedTradeGoods.Text, txtPrepaymentsInventories.Text)
     End Sub
 
-    ' CreditReportWindow (MainWindow.Tellingen.vb)
+    ' CreditReportWindow (CreditReportWindow.Tellingen.vb)
     Private Sub VoorzieningenTellingBalans()
         txtProvisionsOther.Text = AlgemeneOpTelling(txtOperationalProvisionsOther.Text, txtNotOperationalProvisionsOther.Text)
         txtToelichtingBalansOverigeVoorzieningenTotaal.Text = txtProvisionsOther.Text
         txtProvisions.Text = AlgemeneOpTelling(txtProvisionPensionObligations.Text, txtProvisionTaxLiabilities.Text, txtProvisionsOther.Text)
     End Sub
 
-    ' CreditReportWindow (MainWindow.Tellingen.vb)
+    ' CreditReportWindow (CreditReportWindow.Tellingen.vb)
     Private Sub VorderingenTellingBalans()
         txtTradeReceivables.Text = AlgemeneOpTelling(txtTradeReceivablesNominal.Text, txtTradeReceivablesIntercompany.Text, txtTradeReceivablesProvisionBadDebts.Text)
         txtToelichtingBalansHandelsvorderingenTotaal1.Text = txtTradeReceivables.Text

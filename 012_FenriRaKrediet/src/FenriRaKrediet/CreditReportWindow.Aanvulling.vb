@@ -107,7 +107,7 @@ Partial Public Class CreditReportWindow
 
         End Sub
 
-    ' BalanceSheetNotesWindow (FenriRaKrediet.DataElementcontrole.vb)
+    ' BalanceSheetNotesWindow (BalanceSheetNotesWindow.DataElementcontrole.vb)
     Private Sub CheckIndividueelDataElement(ByVal dt As DataTable, ByVal dRow As DataRow, ByVal sKolom As String, ByVal sOnderdeel As String)
         If dt.Columns(sKolom).DataType Is GetType(String) Then dRow(sKolom) = dRow(sKolom).ToString.Trim
         Dim sWaarde As String = dRow(sKolom).ToString
