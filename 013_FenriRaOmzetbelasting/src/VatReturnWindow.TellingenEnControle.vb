@@ -141,7 +141,6 @@ Partial Public Class VatReturnWindow
                         End If
                     End If
 
-                    '#1463
                     If IsObVoor2022 Then
                         'OK
                     Else
@@ -155,12 +154,10 @@ Partial Public Class VatReturnWindow
                     ' Depending on IsObVoor2015, either the new/old totals or the two estimate
                     ' fields are left out.
                     If IsObVoor2015 Then
-                        '#1102/#1198 
                         If txt.Name = txtValueAddedTaxAmountTotalNew.Name Or txt.Name = txtValueAddedTaxAmountTotalOld.Name Then
                             Continue For
                         End If
                     Else
-                        '#1198
                         If txt.Name = txtEstimateFromPreviousReturns.Name Or txt.Name = txtEstimateOnThisReturn.Name Then
                             Continue For
                         End If

@@ -16,7 +16,6 @@ Partial Public Class VatReturnWindow
 
     Dim pub_iRelatiePickerAangifteID As Long
 
-    'Taak 2194
 #End Region
 
     Friend WithEvents mnuOpslaan As System.Windows.Controls.MenuItem

@@ -10,7 +10,7 @@ Partial Public Class clsOnderhoud
     ''' passed in and is neither opened nor closed by this method.
     ''' </summary>
     Private Sub NieuweFormulieren_dec2021(ByVal PMdbConnClone1 As BRANODEX.DataBase)
-        'TFS 176882: het maken van een nieuw formulier
+        'Het maken van een nieuw formulier
         'Nieuwe formulieren kunnen worden toegevoegd welke niet onder de geleide JR vallen, toevoegen nieuwe kolom in database ten behoeve van de toelichting
 
         Dim SQLString1 As String = " ALTER TABLE tblGeleideJRFormulieren ADD [Toelichting] [nvarchar](MAX) NULL"
@@ -71,7 +71,7 @@ Partial Public Class clsOnderhoud
     ''' 'nee'. IDs 27 and 28 share the S4.01 prefix but have different names.
     ''' </summary>
     Private Sub NieuweFormulieren_maart2023(ByVal PMdbConnClone1 As BRANODEX.DataBase)
-        'TFS 212809: Basisset uitvoering omzetten naar Standaard Onderhoudsdossier SO-2022
+        'Basisset uitvoering omzetten naar Standaard Onderhoudsdossier SO-2022
         Dim SQLString1 As String
         'Toevoegen nieuwe formulieren
         SQLString1 = "SET IDENTITY_INSERT tblGeleideJRFormulieren ON
@@ -97,7 +97,7 @@ Partial Public Class clsOnderhoud
     ''' delimits a T-SQL string, so replacing them with straight quotes would break the statement.
     ''' </summary>
     Private Sub NieuwFormulier_maart2024(ByVal PMdbConnClone1 As BRANODEX.DataBase)
-        'TFS 238257: Concreet produceerbare wijziging irt artikel 160 ROW: Wwft-formulieren
+        'Concreet produceerbare wijziging irt artikel 160 ROW: Wwft-formulieren
         Dim SQLString1 As String
 
         'Toevoegen nieuwe formulieren
