@@ -342,14 +342,14 @@ Partial Public Class ClientWorkProgramsWindow
                 ' "4 - <IDRubr>-2", for example "4 - 123-2".
                 If (RubSjabloon = "") And (RubOmschrijvingicatie = "") Then
 
-                    SelectedTviInstructie.Header = CType(InstructieOmschrijvingOverdracht & " - " & InstructieTekstOverdracht.Trim, String)
+                    SelectedTviInstructie.Header = InstructieOmschrijvingOverdracht & " - " & InstructieTekstOverdracht.Trim
 
                 Else
-                    SelectedTviInstructie.Header = CType(InstructieOmschrijvingOverdracht, String)
+                    SelectedTviInstructie.Header = InstructieOmschrijvingOverdracht
                     Dim tviLeadsheetCodeDetail As String = "4 - " & tviInstructieRubriekIDRubr.ToString & "-2"
 
                     Dim tviLeadsheetCodeDetailRubriek As TreeViewItem = PMtvRubrieken.FindTreeViewItem(tvWerkinstructiesKlant, tviLeadsheetCodeDetail, True)
-                    tviLeadsheetCodeDetailRubriek.Header = CType(InstructieTekstOverdracht, String)
+                    tviLeadsheetCodeDetailRubriek.Header = InstructieTekstOverdracht
 
                     tviLeadsheetCodeDetailRubriek.ToolTip = PMfuncties.SplitToolTip(InstructieTekstOverdracht)
 

@@ -606,14 +606,14 @@ Partial Public Class AuditPlanWindow
 
                 ' Listview paths may be shortened. Without the priv_sDigDos root, the full path is
                 ' rebuilt so it matches the node names in tvDocs.
-                Dim sFullLocatie As String = CStr(CStr(sFullBestandspadwithfile) & "\" & sBestand)
+                Dim sFullLocatie As String = sFullBestandspadwithfile & "\" & sBestand
 
                 If Not sFullLocatie.Contains(priv_sDigDos) Then
-                    sFullLocatie = PMmisc.SCreateFullFilePath(CStr(sFullBestandspadwithfile), CStr(sBestand))
+                    sFullLocatie = PMmisc.SCreateFullFilePath(sFullBestandspadwithfile, sBestand)
                 End If
                 ' An empty path or file name in the selected row means there is nothing to select
                 ' in tvDocs.
-                If CStr(sFullBestandspadwithfile) = "" OrElse CStr(sBestand) = "" Then
+                If sFullBestandspadwithfile = "" OrElse sBestand = "" Then
                     Exit Sub
                 Else
                     ' The folder holding the file is refilled before selecting. The node is then

@@ -715,8 +715,8 @@ Public Class ClsTreeviewRubrieken
                 ' First visual child is the Decorator
                 Dim decorator As DependencyObject = VisualTreeHelper.GetChild(tv, 0)
                 If Not (decorator Is Nothing) Then
-                    decorator = TryCast(VisualTreeHelper.GetChild(CType(decorator, DependencyObject), 0), Border)
-                    m_scrollViewer = TryCast(VisualTreeHelper.GetChild(CType(decorator, DependencyObject), 0), ScrollViewer)
+                    decorator = TryCast(VisualTreeHelper.GetChild(decorator, 0), Border)
+                    m_scrollViewer = TryCast(VisualTreeHelper.GetChild(decorator, 0), ScrollViewer)
                 End If
             End If
             Return m_scrollViewer

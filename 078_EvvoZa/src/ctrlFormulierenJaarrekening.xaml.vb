@@ -1291,7 +1291,7 @@ RestOppeleiding:
                         End If
 
                         For Each drOpdate As DataRow In drlRows
-                            drOpdate("ID") = CInt(iDetailID)
+                            drOpdate("ID") = iDetailID
                         Next
                     End If
 

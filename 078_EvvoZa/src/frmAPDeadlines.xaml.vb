@@ -252,7 +252,7 @@ Partial Public Class DeadlinesWindow
         'Opent het geselecteerde WP, gekoppeld aan de relatie
         Dim frmMain As New AuditPlanWindow With {
             .pub_iRelatieID = iSelectedRelatieID,
-            .pub_iSelectieJaar = CInt(iSelectedJaar),
+            .pub_iSelectieJaar = iSelectedJaar,
             .pub_iInstructieID = iSelectedInstructieID,
             .pub_sZoekCode = sSelectedZoekCode
         }

@@ -308,8 +308,8 @@ ExitSub:
 
 			If strNiveauSelectItem = "4" Then  '"Instructie"
 				strRubriekSjabloonID = strSelectedTag.Substring(4)
-				strHuidigeID = PMdb.GetValue("SubSubRubriekID", "tblRubrieken", "ID=" & CLng(strRubriekSjabloonID)).ToString
-				strHuidigeOmschrijving = PMdb.GetValue("SubSubOmschrijving", "tblRubrieken", "ID=" & CLng(strRubriekSjabloonID)).ToString
+				strHuidigeID = PMdb.GetValue("SubSubRubriekID", "tblRubrieken", "ID=" & strRubriekSjabloonID).ToString
+				strHuidigeOmschrijving = PMdb.GetValue("SubSubOmschrijving", "tblRubrieken", "ID=" & strRubriekSjabloonID).ToString
 			ElseIf strNiveauSelectItem = "3" Then  '"Subrubriek"
 				strHuidigeID = strSelectedTag.Substring(4)
 				If strHuidigeID <> "" Then 'Correctie toegevoegd op 14-6-2014
@@ -361,7 +361,7 @@ ExitSub:
 					objSelectedSubItem.Header = strNieuwItemOmschrijving
 					objSelectedSubItem.ToolTip = PMfuncties.SplitToolTip(strNieuwItemOmschrijving)
 					Dim SQL As String = " UPDATE tblRubrieken SET" & " SubSubRubriekID='" & strNieuwItemID & "', SubSubOmschrijving='" & strNieuwItemOmschrijving.Trim & "'" & _
-					" WHERE ID=" & CLng(strRubriekSjabloonID) & ""
+					" WHERE ID=" & strRubriekSjabloonID & ""
 					PMdb.ExecSQL(SQL)
 
 					objSelectedSubItem = PMtvRubrieken.FindTreeViewItem(tvInstructies, strFindTag, True)
