@@ -1590,7 +1590,7 @@ Partial Public Class DigitalDossierWindow
     Private Sub cmdSelectAll_Click(ByVal sender As Object, ByVal e As RoutedEventArgs)
         Try
             For Each datarij As DataRow In PMdtKlanten.Select
-                datarij("Koppelen") = CBool(True)
+                datarij("Koppelen") = True
             Next
         Catch ex As Exception
         End Try
@@ -1598,7 +1598,7 @@ Partial Public Class DigitalDossierWindow
     Private Sub cmdDeSelectAll_Click(ByVal sender As Object, ByVal e As RoutedEventArgs)
         Try
             For Each datarij As DataRow In PMdtKlanten.Select
-                datarij("Koppelen") = CBool(False)
+                datarij("Koppelen") = False
             Next
         Catch ex As Exception
         End Try
