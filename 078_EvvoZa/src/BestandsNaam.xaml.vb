@@ -413,8 +413,7 @@ Partial Public Class AuditPlanWindow
         ' When the last counted window closes, Kill ends the process at once, so no further
         ' shutdown code runs after this point.
         If App.app_iNumberOfOpenedWindows = 0 Then
-            Dim oProcess As Process = Process.GetCurrentProcess()
-            oProcess.Kill()
+            Process.GetCurrentProcess().Kill()
         End If
 
     End Sub

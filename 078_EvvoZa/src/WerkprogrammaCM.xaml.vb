@@ -80,8 +80,7 @@ Partial Public Class AuditPlanWindow
             ' plus the ID, so ID 123 looks for "4 - 123".
             If pub_iInstructieID <> 0 AndAlso pub_iFormulierID = 0 Then
                 'Kies eerste werkprogramma+'4 - instructie'  
-                Dim sStr As String = "4 - " + pub_iInstructieID.ToString
-                Dim itm As TreeViewItem = PMtvRubrieken.FindTreeViewItem(tvWerkinstructiesKlant, sStr, True)
+                Dim itm As TreeViewItem = PMtvRubrieken.FindTreeViewItem(tvWerkinstructiesKlant, "4 - " + pub_iInstructieID.ToString, True)
                 If itm IsNot Nothing Then
                     itm.IsSelected = True
                     ExpandToTop(itm)

@@ -297,8 +297,7 @@ Partial Public Class AuditPlanWindow
             ' priv_bWPgeaccordeerdJN stays False, so BlokkeerDeblokkeerWP below re-reads the date
             ' and sets the flag.
             If Not priv_bWPgeaccordeerdJN Then
-                Dim str As String = String.Format("UPDATE tblGeleideAccControle SET AccordeerDatum = '{0}' WHERE RelatieID = {1} AND Jaar={2}", Date.Today.ToString("yyyy-MM-dd"), pub_iRelatieID, pub_iSelectieJaar)
-                _database.ExecSQL(str)
+                _database.ExecSQL(String.Format("UPDATE tblGeleideAccControle SET AccordeerDatum = '{0}' WHERE RelatieID = {1} AND Jaar={2}", Date.Today.ToString("yyyy-MM-dd"), pub_iRelatieID, pub_iSelectieJaar))
             End If
 
         Else
@@ -306,8 +305,7 @@ Partial Public Class AuditPlanWindow
             ' The sign-off can be removed from the database only on the same day it was set. On a
             ' later day the database is left unchanged.
             If priv_bWPgeaccordeerdJN AndAlso Date.Compare(priv_dAccordeerDatumWP, Date.Today) = 0 Then
-                Dim str As String = String.Format("UPDATE tblGeleideAccControle SET AccordeerDatum=NULL WHERE RelatieID = {0} AND Jaar = {1}", pub_iRelatieID, pub_iSelectieJaar)
-                _database.ExecSQL(str)
+                _database.ExecSQL(String.Format("UPDATE tblGeleideAccControle SET AccordeerDatum=NULL WHERE RelatieID = {0} AND Jaar = {1}", pub_iRelatieID, pub_iSelectieJaar))
                 priv_bWPgeaccordeerdJN = False
                 ' This Date literal equals the default Date, 1 January of year 1, midnight.
                 priv_dAccordeerDatumWP = #12:00:00 AM#

@@ -56,8 +56,7 @@ Partial Public Class RubriekenBeheerWindow
         If App.app_iNumberOfOpenedWindows = 0 Then
             ' Kill ends the whole process at once, with no normal application shutdown. Any other
             ' window that is still open, but not reflected in the counter, is ended along with it.
-            Dim loResult As System.Diagnostics.Process = System.Diagnostics.Process.GetCurrentProcess
-            loResult.Kill()
+            System.Diagnostics.Process.GetCurrentProcess.Kill()
         End If
     End Sub
 End Class

@@ -78,8 +78,7 @@ Partial Public Class RubriekenBeheerWindow
     Private Sub cmbRubriekenschema_SelectionChanged(ByVal sender As Object, ByVal e As System.Windows.Controls.SelectionChangedEventArgs)
         ' The schema name comes from the RubriekSjabloon column of the row selected in the combo.
         Dim objRow As DataRow = PMmisc.GetSelectedDataRowFromCombo(cmbRubriekenschema)
-        Dim sTemp As String = PMmisc.GetValueFromSelectedRow(objRow, "RubriekSjabloon").ToString
-        Call VulRubriekenLijst(sTemp)
+        Call VulRubriekenLijst(PMmisc.GetValueFromSelectedRow(objRow, "RubriekSjabloon").ToString)
     End Sub
 
     Private Sub VulRubriekenLijst(ByVal sRubriekenschema As String)
