@@ -240,8 +240,7 @@ Partial Public Class FolderStructureWindow
                     Try
                         jaartal = HoofdMapnaam.Substring(6, 4)
                     Catch ex As Exception
-                        Dim btjd As DateTime = DateTime.Now
-                        jaartal = btjd.Year.ToString
+                        jaartal = DateTime.Now.Year.ToString
                     End Try
 
                     HoofdMapnaam = "Jaar"

@@ -200,8 +200,7 @@ Partial Public Class frmRelatieDossier
                 ' Regex.Escape makes the search text literal, and the capture group makes Split
                 ' keep the matched pieces, e.g. "(ab)" on "xabyAB" gives "x", "ab", "y", "AB", "".
                 ' Highlighting uses the untrimmed text, unlike the filter.
-                Dim S = Regex.Escape(myTxtBox.Text)
-                zoekRegex = New Regex("(" + S + ")", RegexOptions.IgnoreCase)
+                zoekRegex = New Regex("(" + Regex.Escape(myTxtBox.Text) + ")", RegexOptions.IgnoreCase)
 
                 Dim txt As TextBlock = TryCast(itx, TextBlock)
                 Dim s1 As String
@@ -351,9 +350,8 @@ Partial Public Class frmRelatieDossier
             'Last x days
 
             Dim nu As DateTime = DateTime.Today
-            Dim x As DateTime = nu.AddDays(priv_iAantalDagenTerug)
 
-            sWhere += " AND (CAST(DatumImport AS DATE) >= '" & String.Format("{0:yyyy-MM-dd}", x) & "')"
+            sWhere += " AND (CAST(DatumImport AS DATE) >= '" & String.Format("{0:yyyy-MM-dd}", nu.AddDays(priv_iAantalDagenTerug)) & "')"
 
         End If
 
