@@ -505,8 +505,8 @@ REGISTRATIONSCREEN:
                 End If
                 ' The same registration form edits an existing document when a DocID is passed
                 ' instead of a path.
-                Dim GereedschapsAVGaccordScermMetag As New frmRegistratieControl() With {.Title = "Geregistreerd bestand: metagegevens inzien/bijwerken", .pub_iDoorgegevenDocID = iDocumentID, .Owner = (Me)}
-                GereedschapsAVGaccordScermMetag.ShowDialog()
+                Dim frmMetagegevens As New frmRegistratieControl() With {.Title = "Geregistreerd bestand: metagegevens inzien/bijwerken", .pub_iDoorgegevenDocID = iDocumentID, .Owner = (Me)}
+                frmMetagegevens.ShowDialog()
                 If digiRecordToolEnabled Then
                     If Not DigiRecordAccess.IsRegistrationEnabled Then
                         ConfigService.Current.UserSettings.EnableDigiRecord()

@@ -330,8 +330,8 @@ Partial Public Class ClientWorkProgramsWindow
             End If
 
             tviInstructieRubriekIDRubr = CType(tviInstructieTag.Substring(4), Integer)
-            Dim RubSjabloon = _database.GetValue("SubRubriekID", "tblGeleideAccContrRubrieken", "IDRubr=" & tviInstructieRubriekIDRubr & "").ToString
-            Dim RubOmschrijvingicatie = _database.GetValue("SubRubriekOmschrijving", "tblGeleideAccContrRubrieken", "IDRubr=" & tviInstructieRubriekIDRubr & "").ToString
+            Dim sSubRubriekID = _database.GetValue("SubRubriekID", "tblGeleideAccContrRubrieken", "IDRubr=" & tviInstructieRubriekIDRubr & "").ToString
+            Dim sSubRubriekOmschrijving = _database.GetValue("SubRubriekOmschrijving", "tblGeleideAccContrRubrieken", "IDRubr=" & tviInstructieRubriekIDRubr & "").ToString
             Dim InstructieIDaanduiding = _database.GetValue("SubSubRubriekID", "tblGeleideAccContrRubrieken", "IDRubr=" & tviInstructieRubriekIDRubr & "").ToString
             Dim InstructieOmschrijvingAanduiding = _database.GetValue("Instructie", "tblGeleideAccContrRubrieken", "IDRubr=" & tviInstructieRubriekIDRubr & "").ToString
 
@@ -340,7 +340,7 @@ Partial Public Class ClientWorkProgramsWindow
                 ' Rows without a SubRubriekID and SubRubriekOmschrijving show as a single node "ID
                 ' - text". Other rows show the ID on the node and the text on a detail node tagged
                 ' "4 - <IDRubr>-2", for example "4 - 123-2".
-                If (RubSjabloon = "") And (RubOmschrijvingicatie = "") Then
+                If (sSubRubriekID = "") And (sSubRubriekOmschrijving = "") Then
 
                     SelectedTviInstructie.Header = InstructieOmschrijvingOverdracht & " - " & InstructieTekstOverdracht.Trim
 

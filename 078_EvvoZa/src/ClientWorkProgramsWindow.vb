@@ -56,7 +56,7 @@ Partial Public Class ClientWorkProgramsWindow
             End Try
 
             Dim iVerantwoordelijkeID As Integer = CInt(PMmisc.GetValueFromSelectedRow(PMmisc.GetSelectedDataRowFromCombo(cmbNieuweWPVerantwoordelijkenToevoegen), "PersoonID"))
-            Dim iGekozenAacount As Integer = 0
+            Dim iGekozenAantal As Integer = 0
             Dim sVerantwoordelijkeType As String = ""
             For Each dtRow As DataRow In PMdtMain.Rows
                 If CBool(dtRow("Aangevinkt")) = True Then
@@ -94,7 +94,7 @@ Partial Public Class ClientWorkProgramsWindow
                         If _database.GetCount("PersoonID", "tblGeleideAccControleVerantwoordelijken", "WPID=" & iWPID & " AND PersoonID=" & iVerantwoordelijkeID & " AND Type='" & sVerantwoordelijkeType & "'") = 0 Then
                             frmStatusInfo.txtMsg.Text = "Toevoegen verantwoordelijke aan werkprogramma van " & dtRow("BedrijfsNaam").ToString & "..."
                             PMmisc.DoEvents()
-                            iGekozenAacount += 1
+                            iGekozenAantal += 1
                             ' The count is raised before the insert, so a failing insert still
                             ' counts; the outer Catch then ends the loop.
                             UitvoerenQueryVerantwoordelijkeToevoegen(iWPID, iVerantwoordelijkeID, sVerantwoordelijkeType)
@@ -121,7 +121,7 @@ Partial Public Class ClientWorkProgramsWindow
                 End If
             End If
 
-            frmStatusInfo.txtMsg.Text = "Geselecteerde verantwoordelijke toegevoegd aan " & iGekozenAacount.ToString & " werkprogramma('s)..."
+            frmStatusInfo.txtMsg.Text = "Geselecteerde verantwoordelijke toegevoegd aan " & iGekozenAantal.ToString & " werkprogramma('s)..."
             PMmisc.DoEvents()
             ' Keeps the final count visible for two seconds before the status form closes. The
             ' UI thread is blocked for that time.
@@ -167,7 +167,7 @@ Partial Public Class ClientWorkProgramsWindow
             End Try
 
             Dim iVerantwoordelijkeID As Integer = CInt(PMmisc.GetValueFromSelectedRow(PMmisc.GetSelectedDataRowFromCombo(cmbWPVerantwoordelijkenVerwijderen), "PersoonID"))
-            Dim iGekozenAacount As Integer = 0
+            Dim iGekozenAantal As Integer = 0
             Dim sVerantwoordelijkeType As String = ""
             ' Only rows with Aangevinkt true are processed. With none checked, the message
             ' reports 0.
@@ -202,7 +202,7 @@ Partial Public Class ClientWorkProgramsWindow
                         If _database.GetCount("PersoonID", "tblGeleideAccControleVerantwoordelijken", "WPID=" & iWPID & " AND PersoonID=" & iVerantwoordelijkeID & " AND Type='" & sVerantwoordelijkeType & "'") <> 0 Then
                             frmStatusInfo.txtMsg.Text = "Verwijderen verantwoordelijke uit werkprogramma van " & dtRow("BedrijfsNaam").ToString & "..."
                             PMmisc.DoEvents()
-                            iGekozenAacount += 1
+                            iGekozenAantal += 1
                             ' The count is raised before the delete, so a failing delete still
                             ' counts; the outer Catch then ends the loop.
                             UitvoerenQueryVerantwoordelijkeVerwijderen(iWPID, iVerantwoordelijkeID, sVerantwoordelijkeType)
@@ -230,7 +230,7 @@ Partial Public Class ClientWorkProgramsWindow
 
             ' The count covers the programs where the person was found for this type, one per
             ' checked client.
-            frmStatusInfo.txtMsg.Text = "Geselecteerde verantwoordelijke verwijderd uit " & iGekozenAacount.ToString & " werkprogramma('s)..."
+            frmStatusInfo.txtMsg.Text = "Geselecteerde verantwoordelijke verwijderd uit " & iGekozenAantal.ToString & " werkprogramma('s)..."
             PMmisc.DoEvents()
             System.Threading.Thread.Sleep(2000)
         Catch eX As Exception

@@ -21,14 +21,14 @@ Partial Public Class ClientWorkProgramsWindow
       Dim sTag As String = oTvi.Tag.ToString        'hele werkprogrammaregel
 
       'de SubSubRoep haal ik uit de tag... tag="instr09999"
-      Dim sSubSubroep As String = ""
+      Dim sSubSubRubriekID As String = ""
       Dim sInstructie As String = ""
       ' The instruction ID is read from the tag after its first four characters. A tag that does
       ' not parse ends the method through the catch.
       iInstructieID = CInt(sTag.Substring(4))
-      sSubSubroep = _database.GetValue("SubSubRubriekID", "tblGeleideAccContrRubrieken", "IDRubr=" & iInstructieID).ToString
+      sSubSubRubriekID = _database.GetValue("SubSubRubriekID", "tblGeleideAccContrRubrieken", "IDRubr=" & iInstructieID).ToString
       sInstructie = _database.GetValue("Instructie", "tblGeleideAccContrRubrieken", "IDRubr=" & iInstructieID).ToString
-      txtInfoInstructieID.Text = "Instructie " & sSubSubroep & ": verantwoordelijken op instructie-niveau"
+      txtInfoInstructieID.Text = "Instructie " & sSubSubRubriekID & ": verantwoordelijken op instructie-niveau"
       txtInfoInstructieID.ToolTip = PMfuncties.SplitToolTip(sInstructie)
     Catch ex As Exception
       Exit Sub

@@ -166,14 +166,14 @@ Afsluiten:
         DsBronRubrieken.Tables.Add(TabSubSubOmschrijving)
 
         ' de bomenstructuur opbouwen
-        Dim iellenge As Integer = 0
+        Dim iRubriekTeller As Integer = 0
 
         Try
             ' loopen door de datatable
             For Each Row As DataRow In DsBronRubrieken.Tables("Rubrieken").Rows
 
-                iellenge += 1
-                oApp.txtMsg.Text = "Bezig met samenstellen van boomstructuur: rubriek " & iellenge.ToString & "..."
+                iRubriekTeller += 1
+                oApp.txtMsg.Text = "Bezig met samenstellen van boomstructuur: rubriek " & iRubriekTeller.ToString & "..."
                 PMmisc.DoEvents()
 
                 If Row("RubriekId") IsNot System.DBNull.Value Then

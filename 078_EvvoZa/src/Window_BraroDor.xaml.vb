@@ -452,7 +452,7 @@ Partial Public Class AuditPlanWindow
 
         Dim omsRubriekTotaal As String = ""
         ' Only documents with RBE = 'R' are listed.
-        Dim ommetting As String = "R"
+        Dim sRBE As String = "R"
 
         Try
             'Maak het SQL-statement
@@ -463,7 +463,7 @@ Partial Public Class AuditPlanWindow
                 " FROM (bb_leadsheet_documents INNER JOIN tblDocs ON bb_leadsheet_documents.doc_id = tblDocs.Doc_id) LEFT OUTER JOIN tblPersoneelEigen ON tblDocs.Registrant = tblPersoneelEigen.PersoonID WHERE " &
                 " CompanyID = " & pub_iRelatieID & " " &
                 " And Year = " & pub_iSelectieJaar & " " &
-                " And RBE = '" & ommetting & "' "
+                " And RBE = '" & sRBE & "' "
 
             'ook 'lijst met alle documentatie' vullen
 

@@ -287,7 +287,7 @@ ExitSub:
 			End If
 
 			'Als velden niet ingevuld zijn geweest
-			Dim strRubriekSjabloonID As Long = 0
+			Dim lRubriekSjabloonID As Long = 0
 			Dim strHuidigeID As String = ""
 			Dim strHuidigeOmschrijving As String = ""
 
@@ -307,9 +307,9 @@ ExitSub:
 			End If
 
 			If strNiveauSelectItem = "4" Then  '"Instructie"
-				strRubriekSjabloonID = strSelectedTag.Substring(4)
-				strHuidigeID = PMdb.GetValue("SubSubRubriekID", "tblRubrieken", "ID=" & strRubriekSjabloonID).ToString
-				strHuidigeOmschrijving = PMdb.GetValue("SubSubOmschrijving", "tblRubrieken", "ID=" & strRubriekSjabloonID).ToString
+				lRubriekSjabloonID = strSelectedTag.Substring(4)
+				strHuidigeID = PMdb.GetValue("SubSubRubriekID", "tblRubrieken", "ID=" & lRubriekSjabloonID).ToString
+				strHuidigeOmschrijving = PMdb.GetValue("SubSubOmschrijving", "tblRubrieken", "ID=" & lRubriekSjabloonID).ToString
 			ElseIf strNiveauSelectItem = "3" Then  '"Subrubriek"
 				strHuidigeID = strSelectedTag.Substring(4)
 				If strHuidigeID <> "" Then 'Correctie toegevoegd op 14-6-2014
@@ -356,18 +356,18 @@ ExitSub:
 			If strNiveauSelectItem = "4" Then  '"Instructie"
 				Try
 					objSelectedItem.Header = strNieuwItemID  'Geef de nieuwe omschrijving aan het geselecteerde item
-					Dim strFindTag As String = "4 - " & strRubriekSjabloonID.ToString & "-2"
+					Dim strFindTag As String = "4 - " & lRubriekSjabloonID.ToString & "-2"
 					Dim objSelectedSubItem As System.Windows.Controls.TreeViewItem = PMtvRubrieken.FindTreeViewItem(tvRubrieken, strFindTag, True)
 					objSelectedSubItem.Header = strNieuwItemOmschrijving
 					objSelectedSubItem.ToolTip = PMfuncties.SplitToolTip(strNieuwItemOmschrijving)
 					Dim SQL As String = " UPDATE tblRubrieken SET" & " SubSubRubriekID='" & strNieuwItemID & "', SubSubOmschrijving='" & strNieuwItemOmschrijving.Trim & "'" & _
-					" WHERE ID=" & strRubriekSjabloonID & ""
+					" WHERE ID=" & lRubriekSjabloonID & ""
 					PMdb.ExecSQL(SQL)
 
 					objSelectedSubItem = PMtvRubrieken.FindTreeViewItem(tvInstructies, strFindTag, True)
 					objSelectedSubItem.Header = strNieuwItemOmschrijving
 					objSelectedSubItem.ToolTip = PMfuncties.SplitToolTip(strNieuwItemOmschrijving)
-					strFindTag = "4 - " & strRubriekSjabloonID.ToString
+					strFindTag = "4 - " & lRubriekSjabloonID.ToString
 					objSelectedSubItem = PMtvRubrieken.FindTreeViewItem(tvInstructies, strFindTag, True)
 					objSelectedSubItem.Header = strNieuwItemID
 					objSelectedSubItem.ToolTip = PMfuncties.SplitToolTip(strNieuwItemOmschrijving)
