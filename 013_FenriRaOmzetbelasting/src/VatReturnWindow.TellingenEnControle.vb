@@ -81,7 +81,7 @@ Partial Public Class VatReturnWindow
         ' More than two category rows returns without any message.
         If PMdtTotalenPerCategorie.Rows.Count > 2 Then Exit Sub
 
-        Dim sAfstuderen As String
+        Dim sVerschil As String
 
         Select Case PMdtTotalenPerCategorie.Rows.Count
 
@@ -191,9 +191,9 @@ Partial Public Class VatReturnWindow
 
                         ' Difference = ledger minus returns. Any result other than "" or "0" marks
                         ' the analysis as relevant.
-                        sAfstuderen = AlgemeneAfTrekking(sGrootboekTotaal, sTotaal)
+                        sVerschil = AlgemeneAfTrekking(sGrootboekTotaal, sTotaal)
 
-                        If sAfstuderen <> "" And sAfstuderen <> "0" Then
+                        If sVerschil <> "" And sVerschil <> "0" Then
                             bIsBoverschot = True
                         End If
 
@@ -212,7 +212,7 @@ Partial Public Class VatReturnWindow
                         hashCodeAlfanumeric &= "Code" & vbTab & vbTab & sCode & System.Environment.NewLine
                         hashCodeAlfanumeric &= "Aangiftes" & vbTab & vbTab & sTotaal & System.Environment.NewLine
                         hashCodeAlfanumeric &= "Grootboek" & vbTab & vbTab & sGrootboekTotaal & System.Environment.NewLine
-                        hashCodeAlfanumeric &= "Verschil" & vbTab & vbTab & sAfstuderen & System.Environment.NewLine
+                        hashCodeAlfanumeric &= "Verschil" & vbTab & vbTab & sVerschil & System.Environment.NewLine
                         hashCodeAlfanumeric &= "Suppleties" & vbTab & vbTab & sPerSuppleties & System.Environment.NewLine
                         hashCodeAlfanumeric &= System.Environment.NewLine
 
