@@ -260,7 +260,7 @@ Partial Public Class VatReturnWindow
                 Dim msgButtons As MessageBoxButton = MessageBoxButton.YesNoCancel
                 ' Category 1 is a supplementary return, so the question says "suppletie aangifte"
                 ' for it.
-                Dim sMsg As String = "Wilt u de huidige " & IIf(iActieveCategorie = 1, "suppletie ", "") & "aangifte opslaan?" & _
+                Dim sMsg As String = "Wilt u de huidige " & IIf(iActieveCategorie = ECategorie.Suppletie, "suppletie ", "") & "aangifte opslaan?" & _
                                      Environment.NewLine & Environment.NewLine & _
                                      "Indien u voor 'Nee' kiest gaan alle gewijzigde gegevens, nadat u de laatste keer heeft opgeslagen, verloren."
                 Dim msgResult As MessageBoxResult = PMmisc.Question(sMsg, msgButtons, Me)
@@ -669,7 +669,7 @@ Partial Public Class VatReturnWindow
         ' appears for category 2.
         Dim txtMyBox As TextBox = CType(sender, TextBox)
 
-        If iActieveCategorie <> 2 Then
+        If iActieveCategorie <> ECategorie.Grootboek Then
             txtMyBox.ToolTip = Nothing
         Else
 
@@ -704,9 +704,9 @@ Partial Public Class VatReturnWindow
 
                         ' Category 0 holds the returns and 1 the supplementary returns. If a
                         ' category has several rows, the last one wins.
-                        If iCategorie = 0 Then
+                        If iCategorie = ECategorie.Aangifte Then
                             sTotalenBedragAangiftes = sVerzonden
-                        ElseIf iCategorie = 1 Then
+                        ElseIf iCategorie = ECategorie.Suppletie Then
                             sTotalenBedragSuppleties = sVerzonden
                         End If
                     Next

@@ -120,7 +120,7 @@ Partial Public Class VatReturnWindow
         If dRowSelected IsNot Nothing Then
             ' Categories 0 and 1 are unsent returns and get dates, a message reference and a
             ' payment reference. Other categories show summed totals and leave these fields empty.
-            If iActieveCategorie = 0 Or iActieveCategorie = 1 Then
+            If iActieveCategorie = ECategorie.Aangifte Or iActieveCategorie = ECategorie.Suppletie Then
                 'Alle aangiftes niet verzonden
                 txtAangifteBegindatum.SelectedDate = CDate(dRowSelected.Item("Begindatum"))
                 txtAangifteEinddatum.SelectedDate = CDate(dRowSelected.Item("Einddatum"))
@@ -227,7 +227,7 @@ Partial Public Class VatReturnWindow
         ' one.
         grdBedragen.ToolTip = Nothing
 
-        If iActieveCategorie = 0 Or iActieveCategorie = 1 Then
+        If iActieveCategorie = ECategorie.Aangifte Or iActieveCategorie = ECategorie.Suppletie Then
             ' "Verzenden" knop enkel zichtbaar bij niet verzonden aangifte
             If bVerzonden Then
                 cmdNaarVerzenden.Visibility = Windows.Visibility.Collapsed
@@ -247,7 +247,7 @@ Partial Public Class VatReturnWindow
                 cmdNaarVerzenden.IsEnabled = True
                 ' A category 1 return that is not an SBR supplementary still shows the button, but
                 ' it is disabled and the tooltip explains why.
-                If iActieveCategorie = 1 And Not IsSuppletieSbr Then    'Suppletie aangifte
+                If iActieveCategorie = ECategorie.Suppletie And Not IsSuppletieSbr Then    'Suppletie aangifte
                     cmdNaarVerzenden.IsEnabled = False
                     grdBedragen.ToolTip = "Verzenden van suppletie aangiftes via de module SBR Omzetbelasting is pas mogelijk vanaf aangiftejaar 2015." & _
                                         Environment.NewLine & Environment.NewLine & _
@@ -321,13 +321,13 @@ Partial Public Class VatReturnWindow
                 sOmschrijving1b = sOmschrijving1b & " (9%)"
             End If
         End If
-        If iActieveCategorie = 2 Then   'Verzonden aangifte
+        If iActieveCategorie = ECategorie.Grootboek Then   'Verzonden aangifte
             sAangifteID = "Cumulatieve grootboek gegevens " & iAangifteJaar.ToString
             cColor = Colors.DarkRed
             sBetaalTekst = "Schuld"
             txtAangifteBetalingskenmerk.Visibility = Windows.Visibility.Hidden
         Else
-            If iActieveCategorie = 1 Then
+            If iActieveCategorie = ECategorie.Suppletie Then
                 sAangifteID = "Suppletie aangifte"
             Else
                 sAangifteID = "Aangifte"
@@ -358,7 +358,7 @@ Partial Public Class VatReturnWindow
         End If
 
         Dim sBetaaldOmschrijving As String
-        If iActieveCategorie = 2 Then
+        If iActieveCategorie = ECategorie.Grootboek Then
             sBetaaldOmschrijving = "Grootboekdatum en betaald bedrag"
         Else
             sBetaaldOmschrijving = "Betaaldatum en betaald bedrag"

@@ -35,9 +35,9 @@ Partial Public Class VatReturnWindow
         ' Categorie 0, 1 and 2 are shown as return, supplementary return and ledger row. With an
         ' empty list the generic word is used.
         If lvwAangiftes.Items.Count <> 0 Then
-            If iActieveCategorie = 1 Then
+            If iActieveCategorie = ECategorie.Suppletie Then
                 sItem = "suppletie aangifte"
-            ElseIf iActieveCategorie = 2 Then
+            ElseIf iActieveCategorie = ECategorie.Grootboek Then
                 sItem = "grootboekregel"
             End If
         End If
@@ -49,7 +49,7 @@ Partial Public Class VatReturnWindow
         Dim bEnabledConform As Boolean = False
         If lvwAangiftes.Items.Count = 0 Then
             bEnabled = False
-        ElseIf lvwAangiftes.Items.Count = 1 And iActieveCategorie = 2 Then
+        ElseIf lvwAangiftes.Items.Count = 1 And iActieveCategorie = ECategorie.Grootboek Then
             bEnabledConform = True
         Else
             ' If the selected row can't be read, sID stays empty and every item remains disabled.
@@ -59,7 +59,7 @@ Partial Public Class VatReturnWindow
             Catch ex As Exception
             End Try
             If sID <> "" Then
-                If iActieveCategorie <> 2 Then
+                If iActieveCategorie <> ECategorie.Grootboek Then
                     bEnabled = True
                 End If
                 ' When the active return is submitted, the delete item reverses the submission
@@ -81,7 +81,7 @@ Partial Public Class VatReturnWindow
         mnuVerzonden.Header = sHeaderVerzonden
         ' "Mark as created" appears only outside the ledger view and only while the active return
         ' is not yet submitted.
-        If iActieveCategorie <> 2 And bVerzonden = False Then
+        If iActieveCategorie <> ECategorie.Grootboek And bVerzonden = False Then
             mnuVerzonden.Visibility = Visibility.Visible
         Else
             mnuVerzonden.Visibility = Visibility.Collapsed
@@ -192,9 +192,9 @@ Partial Public Class VatReturnWindow
 
         Else
             Dim sItem As String = "aangifte"
-            If iActieveCategorie = 1 Then
+            If iActieveCategorie = ECategorie.Suppletie Then
                 sItem = "suppletie aangifte"
-            ElseIf iActieveCategorie = 2 Then
+            ElseIf iActieveCategorie = ECategorie.Grootboek Then
                 sItem = "grootboekregel"
             End If
             Dim sMsg As String = "U staat op het punt de geselecteerde " & sItem & " te verwijderen. Hiermee worden alle gegevens met betrekking tot deze " & sItem & " definitief uit de database verwijderd!" & Environment.NewLine & Environment.NewLine & "U kunt deze handeling achteraf niet meer ongedaan maken." & Environment.NewLine & Environment.NewLine & "Weet u zeker dat u door wilt gaan?"
@@ -224,7 +224,7 @@ Partial Public Class VatReturnWindow
         If CheckOpslaan() = False Then Exit Sub
 
 		Dim sMsg As String = "U staat op het punt de geselecteerde " + IIf(IsSuppletieSbr, "suppletie ", "") + "aangifte uit administratief oogpunt als 'SBR aangemaakt' aan te merken!"
-        If iActieveCategorie = 1 Then
+        If iActieveCategorie = ECategorie.Suppletie Then
             If IsSuppletieSbr = False Then
                 sMsg &= Environment.NewLine & Environment.NewLine & "Deze suppletie aangifte is niet via SBR verzonden. Verzenden van suppletie aangiftes via de module SBR Omzetbelasting is pas mogelijk vanaf aangiftejaar 2015." &
                     Environment.NewLine & Environment.NewLine & "Verschillen van meer dan 1000 euro in aangegeven omzetbelasting dient u verplicht te melden via een speciaal suppletieformulier."
@@ -334,9 +334,9 @@ Partial Public Class VatReturnWindow
 		PMfuncties.HaalBeginEnEinddatumTijdvak(iAangifteJaar, iAangiftePeriode, iTijdvak, dBegin, dEind)
 		Dim sTijdvak As String = HaalTijdvakOmschrijving(iAangiftePeriode, iTijdvak)
 		Dim sCategorie As String = "Aangifte"
-		If iCategorie = 1 Then
+		If iCategorie = ECategorie.Suppletie Then
 			sCategorie = "Suppletie aangifte"
-		ElseIf iCategorie = 2 Then
+		ElseIf iCategorie = ECategorie.Grootboek Then
 			sCategorie = "Grootboek gegevens"
 			' Ledger data always starts on 1 January of the return year, whatever the period
 			' lookup gave.

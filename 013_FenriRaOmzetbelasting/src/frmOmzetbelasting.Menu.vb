@@ -127,9 +127,9 @@ Partial Public Class VatReturnWindow
             mnuOverzichtHuidigTijdvak.IsEnabled = False
         Else
             mnuOpslaan.IsEnabled = True
-            mnuImport.IsEnabled = Not bVerzonden And iActieveCategorie = 0
+            mnuImport.IsEnabled = Not bVerzonden And iActieveCategorie = ECategorie.Aangifte
             mnuOverzichtHuidigeRegel.IsEnabled = True
-            If iActieveCategorie = 2 Then
+            If iActieveCategorie = ECategorie.Grootboek Then
                 mnuOverzichtHuidigTijdvak.IsEnabled = False
             Else
                 mnuOverzichtHuidigTijdvak.IsEnabled = True

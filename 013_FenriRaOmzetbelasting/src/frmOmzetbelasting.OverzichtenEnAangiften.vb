@@ -46,7 +46,7 @@ Partial Class VatReturnWindow
             ' These start from the active return and its category. The supplementary lookup
             ' below may replace both.
             Dim iHuidigActieveAangifte As Integer = iActieveAangifte
-            Dim bIsActieveAangifteSuppletie As Boolean = (iActieveCategorie = 1)
+            Dim bIsActieveAangifteSuppletie As Boolean = (iActieveCategorie = ECategorie.Suppletie)
 
             If (bAlleenHuidigeRegel = True) Or (bAangifteOfSuppletiesHuidigTijdvak = True) Then
 
@@ -99,7 +99,7 @@ Partial Class VatReturnWindow
                 End If
 
 
-                If iActieveCategorie = 2 Then ' Grootboek
+                If iActieveCategorie = ECategorie.Grootboek Then ' Grootboek
 
                     sTitle = "Cumulatieve grootboek gegevens " & iAangifteJaar.ToString
 
@@ -119,7 +119,7 @@ Partial Class VatReturnWindow
                     ' The title says "Aangifte" only for a regular return that was not
                     ' replaced by a supplementary one above. Category 1, or a supplementary
                     ' found above, gives the supplementary title.
-                    If (iActieveCategorie = 0) And Not bIsActieveAangifteSuppletie Then
+                    If (iActieveCategorie = ECategorie.Aangifte) And Not bIsActieveAangifteSuppletie Then
 
                         ' Alleen in geval van gewone aangifte en niet in geval van suppletie
                         ' "Aangifte omzetbelasting" aan de Title toevoegen
@@ -385,7 +385,7 @@ Partial Class VatReturnWindow
 
             ' Suppletie-aangiftes zijn alleen mogelijk vanaf aangiftejaar 2015
             ' Vanwege verzending aangiftes voor 2015 via PM 8.2 (of PM 8.1)
-            If (iActieveCategorie = 1) And (Not IsObVoor2015) Then
+            If (iActieveCategorie = ECategorie.Suppletie) And (Not IsObVoor2015) Then
                 IsSuppletieSbr = True
             Else
                 IsSuppletieSbr = False
@@ -490,13 +490,13 @@ Partial Class VatReturnWindow
         ' Maak een nieuwe aangifte (met type = iCategorieID) van tijdvak = iTijdvakID
         ' en typ aangifteperiode = iAangifteperiodeID
 
-        If ((iCategorieID <> 1)) Then
+        If ((iCategorieID <> ECategorie.Suppletie)) Then
             ' Aanmaken van een aangifte na opzoeken of er al eerder een aangifte is aangemaakt van dit TvTp
 
             Dim sCriteria As String = ""
             Dim sAangifte As String = ""
 
-            If iCategorieID = 2 Then
+            If iCategorieID = ECategorie.Grootboek Then
                 ' Categorie=2 is grootboek gegevens
                 sCriteria = "RelatieID=" & pub_iRelatieID & " AND " & _
                             "Jaar=" & iAangifteJaar & " AND " & _
@@ -528,7 +528,7 @@ Partial Class VatReturnWindow
 
         End If
 
-        If iCategorieID = 1 Then
+        If iCategorieID = ECategorie.Suppletie Then
             ' Categorie=1 is suppletie
             Dim sVanafDatum As String = ""
             Dim sTotDatum As String = ""

@@ -278,7 +278,7 @@ Partial Public Class VatReturnWindow
             CheckDataVoorExport = False
             sTekstCheckData = "De volgende velden / waarden voldoen niet aan de juiste specificaties:" & Environment.NewLine &
                                sTekstCheckData & Environment.NewLine & Environment.NewLine &
-                               "Wijzig eerst de waarden alvorens u deze " & IIf(iActieveCategorie = 1, "suppletie ", "") & "aangifte kunt afronden."
+                               "Wijzig eerst de waarden alvorens u deze " & IIf(iActieveCategorie = ECategorie.Suppletie, "suppletie ", "") & "aangifte kunt afronden."
             ' StaysOpen is set so the popup does not close while focus moves to the message box.
             PopupSBR.StaysOpen = True
             PMmisc.Information(sTekstCheckData, Me)
