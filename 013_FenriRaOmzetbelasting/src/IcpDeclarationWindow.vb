@@ -27,7 +27,7 @@ Partial Public Class IcpDeclarationWindow
         cmbPopupNieuwTijdvak.Items.Clear()
         'Ophalen van de waarden voor de gegevens voor de combobox cmbAangifteTijdvak
         Dim sWaarden As String = ""
-        Dim iAangifteperiode As Integer = 0 'Default = Maand
+        Dim iAangifteperiode As Integer = PMspecials.Aangifteperiode.Maand 'Default = Maand
         If chkPopupNieuwMaand.IsChecked.GetValueOrDefault Then
             sWaarden = sWaardenMaand
             iAangifteperiode = PMspecials.Aangifteperiode.Maand
@@ -176,7 +176,7 @@ Partial Public Class IcpDeclarationWindow
             Mouse.OverrideCursor = Nothing
             Exit Sub
         End If
-        Dim iPeriodeType As Integer = 0
+        Dim iPeriodeType As Integer = PMspecials.Aangifteperiode.Maand
         If chkPopupNieuwMaand.IsChecked.GetValueOrDefault Then
             iPeriodeType = PMspecials.Aangifteperiode.Maand 'Default = Maand
         ElseIf chkPopupNieuwKwartaal.IsChecked.GetValueOrDefault Then

@@ -108,7 +108,7 @@ Partial Public Class VatReturnWindow
 
 		If CheckOpslaan() = False Then Exit Sub
 
-		Dim iAangiftePeriode As Integer = 1
+		Dim iAangiftePeriode As Integer = PMspecials.Aangifteperiode.Kwartaal
 		Try
 			' The default period type comes from the highest-ID regular return (Categorie 0) for
 			' this year and relation. With no such row, or on any error, it stays 1 (quarter).
@@ -118,10 +118,10 @@ Partial Public Class VatReturnWindow
 		End Try
 
 		Dim chk As RadioButton = chkPopupNieuwKwartaal
-		If iAangiftePeriode = 0 Then chk = chkPopupNieuwMaand
-		If iAangiftePeriode = 1 Then chk = chkPopupNieuwKwartaal
-		If iAangiftePeriode = 2 Then chk = chkPopupNieuwJaar
-		If iAangiftePeriode = 3 Then chk = chkPopupNieuwBoekjaarKwartaal
+		If iAangiftePeriode = PMspecials.Aangifteperiode.Maand Then chk = chkPopupNieuwMaand
+		If iAangiftePeriode = PMspecials.Aangifteperiode.Kwartaal Then chk = chkPopupNieuwKwartaal
+		If iAangiftePeriode = PMspecials.Aangifteperiode.Jaar Then chk = chkPopupNieuwJaar
+		If iAangiftePeriode = PMspecials.Aangifteperiode.Boekjaarkwartaal Then chk = chkPopupNieuwBoekjaarKwartaal
 
 		' Clearing the radio button first makes its Checked event fire even when it was already
 		' checked.
@@ -370,13 +370,13 @@ Partial Public Class VatReturnWindow
 		Dim sResult As String = ""
 		Dim sWaarden As String = ""
 
-		If iAangiftePeriode = 0 Then
+		If iAangiftePeriode = PMspecials.Aangifteperiode.Maand Then
 			sWaarden = sWaardenMaand
-		ElseIf iAangiftePeriode = 1 Then
+		ElseIf iAangiftePeriode = PMspecials.Aangifteperiode.Kwartaal Then
 			sWaarden = sWaardenKwartaal
-		ElseIf iAangiftePeriode = 2 Then
+		ElseIf iAangiftePeriode = PMspecials.Aangifteperiode.Jaar Then
 			sWaarden = iAangifteJaar.ToString
-		ElseIf iAangiftePeriode = 3 Then
+		ElseIf iAangiftePeriode = PMspecials.Aangifteperiode.Boekjaarkwartaal Then
 			sWaarden = sWaardenBoekjaarkwartaal
 		End If
 
@@ -385,7 +385,7 @@ Partial Public Class VatReturnWindow
 		Dim sSplit As String() = sWaarden.Split(";")
 		Try
 			sResult = sSplit(iTijdvak - 1).ToString
-			If iAangiftePeriode = 3 Then
+			If iAangiftePeriode = PMspecials.Aangifteperiode.Boekjaarkwartaal Then
 				sResult &= " (boekjaarkwartaal)"
 			End If
 		Catch ex As Exception
@@ -402,11 +402,11 @@ Partial Public Class VatReturnWindow
 	Private Function HaalAangifteperiodeOmschrijving(iAangiftePeriode As Integer) As String
 
 		Dim sResult As String = "Maand"
-		If iAangiftePeriode = 1 Then
+		If iAangiftePeriode = PMspecials.Aangifteperiode.Kwartaal Then
 			sResult = "Kwartaal"
-		ElseIf iAangiftePeriode = 2 Then
+		ElseIf iAangiftePeriode = PMspecials.Aangifteperiode.Jaar Then
 			sResult = "Jaar"
-		ElseIf iAangiftePeriode = 3 Then
+		ElseIf iAangiftePeriode = PMspecials.Aangifteperiode.Boekjaarkwartaal Then
 			sResult = "Boekjaarkwartaal"
 		End If
 
@@ -433,16 +433,16 @@ Partial Public Class VatReturnWindow
 		Dim iAangiftePeriode As Integer = 0
 		If chkPopupNieuwMaand.IsChecked = True Then
 			sWaarden = sWaardenMaand
-			iAangiftePeriode = 0
+			iAangiftePeriode = PMspecials.Aangifteperiode.Maand
 		ElseIf chkPopupNieuwKwartaal.IsChecked = True Then
 			sWaarden = sWaardenKwartaal
-			iAangiftePeriode = 1
+			iAangiftePeriode = PMspecials.Aangifteperiode.Kwartaal
 		ElseIf chkPopupNieuwJaar.IsChecked = True Then
 			sWaarden = iAangifteJaar.ToString
-			iAangiftePeriode = 2
+			iAangiftePeriode = PMspecials.Aangifteperiode.Jaar
 		ElseIf chkPopupNieuwBoekjaarKwartaal.IsChecked = True Then
 			sWaarden = sWaardenBoekjaarkwartaal
-			iAangiftePeriode = 3
+			iAangiftePeriode = PMspecials.Aangifteperiode.Boekjaarkwartaal
 		End If
 
 		Dim sSplit As String() = sWaarden.Split(";")
@@ -551,13 +551,13 @@ Partial Public Class VatReturnWindow
 		If iTijdvak <> -1 Then
 			Dim iAangiftePeriode As Integer = 0
 			If chkPopupNieuwMaand.IsChecked = True Then
-				iAangiftePeriode = 0
+				iAangiftePeriode = PMspecials.Aangifteperiode.Maand
 			ElseIf chkPopupNieuwKwartaal.IsChecked = True Then
-				iAangiftePeriode = 1
+				iAangiftePeriode = PMspecials.Aangifteperiode.Kwartaal
 			ElseIf chkPopupNieuwJaar.IsChecked = True Then
-				iAangiftePeriode = 2
+				iAangiftePeriode = PMspecials.Aangifteperiode.Jaar
 			ElseIf chkPopupNieuwBoekjaarKwartaal.IsChecked = True Then
-				iAangiftePeriode = 3
+				iAangiftePeriode = PMspecials.Aangifteperiode.Boekjaarkwartaal
 			End If
 
 			PMfuncties.HaalBeginEnEinddatumTijdvak(iAangifteJaar, iAangiftePeriode, iTijdvak, dBegin, dEind)
@@ -587,13 +587,13 @@ Partial Public Class VatReturnWindow
 
 		Dim iAangiftePeriode As Integer = 0
 		If chkPopupNieuwMaand.IsChecked = True Then
-			iAangiftePeriode = 0
+			iAangiftePeriode = PMspecials.Aangifteperiode.Maand
 		ElseIf chkPopupNieuwKwartaal.IsChecked = True Then
-			iAangiftePeriode = 1
+			iAangiftePeriode = PMspecials.Aangifteperiode.Kwartaal
 		ElseIf chkPopupNieuwJaar.IsChecked = True Then
-			iAangiftePeriode = 2
+			iAangiftePeriode = PMspecials.Aangifteperiode.Jaar
 		ElseIf chkPopupNieuwBoekjaarKwartaal.IsChecked = True Then
-			iAangiftePeriode = 3
+			iAangiftePeriode = PMspecials.Aangifteperiode.Boekjaarkwartaal
 		End If
 
 		Dim iID As Long = 0

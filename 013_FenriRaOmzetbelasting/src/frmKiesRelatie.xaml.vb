@@ -364,16 +364,16 @@ Partial Public Class RelationPickerWindow
                 Dim iAangifteperiode As Integer = 0
                 Dim sAangifteperiode As String = ""
                 If Me.optAangifteperiodeMaand.IsChecked Then
-                    iAangifteperiode = 0
+                    iAangifteperiode = PMspecials.Aangifteperiode.Maand
                     sAangifteperiode = "maand"
                 ElseIf Me.optAangifteperiodeKwartaal.IsChecked Then
-                    iAangifteperiode = 1
+                    iAangifteperiode = PMspecials.Aangifteperiode.Kwartaal
                     sAangifteperiode = "kwartaal"
                 ElseIf Me.optAangifteperiodeJaar.IsChecked Then
-                    iAangifteperiode = 2
+                    iAangifteperiode = PMspecials.Aangifteperiode.Jaar
                     sAangifteperiode = "jaar"
                 ElseIf Me.optAangifteperiodeBoekjaarkwartaal.IsChecked Then
-                    iAangifteperiode = 3
+                    iAangifteperiode = PMspecials.Aangifteperiode.Boekjaarkwartaal
                     sAangifteperiode = "boekjaarkwartaal"
                 End If
 

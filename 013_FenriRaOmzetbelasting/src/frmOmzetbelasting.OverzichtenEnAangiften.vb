@@ -132,7 +132,7 @@ Partial Class VatReturnWindow
 
                     ' When Aangifteperiode is 3 the period description is put before the
                     ' Tijdvak label. Otherwise only the Tijdvak label follows the year.
-                    sTitle = sTitle & " " & iAangifteJaar.ToString & " - " & IIf(iAangifteperiode = 3, sAangifteperiode.ToLower & " ", "") & sTijdvak.ToLower
+                    sTitle = sTitle & " " & iAangifteJaar.ToString & " - " & IIf(iAangifteperiode = PMspecials.Aangifteperiode.Boekjaarkwartaal, sAangifteperiode.ToLower & " ", "") & sTijdvak.ToLower
 
                     sCriteria = sCriteria & Environment.NewLine & _
                                 "Tijdvak : " & sTijdvak & Environment.NewLine & _
@@ -616,12 +616,12 @@ Partial Class VatReturnWindow
 
 
                 ' Periods 0 and 3 match only rows with exactly the same period and Tijdvak.
-                If (iAangifteperiodeID = 0) Or (iAangifteperiodeID = 3) Then
+                If (iAangifteperiodeID = PMspecials.Aangifteperiode.Maand) Or (iAangifteperiodeID = PMspecials.Aangifteperiode.Boekjaarkwartaal) Then
 
                     sLaatsteAangifteValueAddedTaxOwedToBePaidBack = sLaatsteAangifteValueAddedTaxOwedToBePaidBack & _
                                                                     "(Aangifteperiode = " & iAangifteperiodeID & " AND Tijdvak = " & iTijdvakID & ")"
 
-                ElseIf iAangifteperiodeID = 1 Then
+                ElseIf iAangifteperiodeID = PMspecials.Aangifteperiode.Kwartaal Then
 
                     ' For a period-1 return, the sum also takes period-0 rows whose Tijdvak
                     ' falls in the matching block of three. Tijdvak 1 gives 1 to 3, 2 gives 4
@@ -643,7 +643,7 @@ Partial Class VatReturnWindow
                     sLaatsteAangifteValueAddedTaxOwedToBePaidBack = sLaatsteAangifteValueAddedTaxOwedToBePaidBack & _
                         "((Aangifteperiode = 1 AND Tijdvak = " & iTijdvakID & ") OR (Aangifteperiode = 0 AND Tijdvak >= " & iVanTijdvakAangifteperiod & " AND Tijdvak <= " & iTotTijdvakAangifteperiod & "))"
 
-                ElseIf iAangifteperiodeID = 2 Then
+                ElseIf iAangifteperiodeID = PMspecials.Aangifteperiode.Jaar Then
 
                     ' A period-2 return covers rows of every period 0 to 3 of the year, so the
                     ' whole year is summed.

@@ -404,13 +404,13 @@ Partial Class IcpDeclarationWindow
         Dim oCheckbox As RadioButton = chkPopupCorrectiePeriodeKwartaal
         ' Aangifteperiode codes are 0 month, 1 quarter, 2 year and 4 two months. Any other value
         ' falls back to quarter. ZetBeginEinddatumPopupCorrectie uses the same codes.
-        If iAangifteperiode = 0 Then
+        If iAangifteperiode = PMspecials.Aangifteperiode.Maand Then
             oCheckbox = chkPopupCorrectiePeriodeMaand
-        ElseIf iAangifteperiode = 1 Then
+        ElseIf iAangifteperiode = PMspecials.Aangifteperiode.Kwartaal Then
             oCheckbox = chkPopupCorrectiePeriodeKwartaal
-        ElseIf iAangifteperiode = 2 Then
+        ElseIf iAangifteperiode = PMspecials.Aangifteperiode.Jaar Then
             oCheckbox = chkPopupCorrectiePeriodeJaar
-        ElseIf iAangifteperiode = 4 Then
+        ElseIf iAangifteperiode = PMspecials.Aangifteperiode.TweeMaands Then
             oCheckbox = chkPopupCorrectiePeriode2Maands
         End If
         ' Clearing first makes Checked fire again even when this button was already selected, so
@@ -530,13 +530,13 @@ Partial Class IcpDeclarationWindow
         If iTijdvak <> -1 And iJaar <> -1 Then
             Dim iTypeTijdvak As Integer = 0
             If chkPopupCorrectiePeriodeMaand.IsChecked = True Then
-                iTypeTijdvak = 0
+                iTypeTijdvak = PMspecials.Aangifteperiode.Maand
             ElseIf chkPopupCorrectiePeriodeKwartaal.IsChecked = True Then
-                iTypeTijdvak = 1
+                iTypeTijdvak = PMspecials.Aangifteperiode.Kwartaal
             ElseIf chkPopupCorrectiePeriodeJaar.IsChecked = True Then
-                iTypeTijdvak = 2
+                iTypeTijdvak = PMspecials.Aangifteperiode.Jaar
             ElseIf chkPopupCorrectiePeriode2Maands.IsChecked = True Then
-                iTypeTijdvak = 4
+                iTypeTijdvak = PMspecials.Aangifteperiode.TweeMaands
             End If
 
             PMfuncties.HaalBeginEnEinddatumTijdvak(iJaar, iTypeTijdvak, iTijdvak, dBegindatum, dEinddatum)
