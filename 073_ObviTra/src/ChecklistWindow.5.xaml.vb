@@ -1,6 +1,0 @@
-Imports System.Windows
-
-Partial Public Class ChecklistWindow
-    Inherits Window
-
-End Class

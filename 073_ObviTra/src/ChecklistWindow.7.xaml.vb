@@ -1,4 +1,0 @@
-Partial Public Class ChecklistWindow
-    Inherits System.Windows.Window
-
-End Class

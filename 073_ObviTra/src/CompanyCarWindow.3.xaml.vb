@@ -1,4 +1,0 @@
-Partial Public Class CompanyCarWindow
-    Inherits System.Windows.Window
-
-End Class

@@ -1,4 +1,0 @@
-Partial Public Class PersonnelCardWindow
-    Inherits System.Windows.Window
-
-End Class

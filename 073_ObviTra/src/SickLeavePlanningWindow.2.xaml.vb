@@ -1,4 +1,0 @@
-Partial Public Class SickLeavePlanningWindow
-    Inherits System.Windows.Window
-
-End Class

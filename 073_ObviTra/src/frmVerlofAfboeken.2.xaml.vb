@@ -1,3 +1,0 @@
-Partial Public Class LeaveBookingWindow
-    Inherits System.Windows.Window
-End Class
