@@ -101,7 +101,7 @@ Partial Public Class ChecklistWindow
             ' leave row's text.
             UrenInPlannen += CDbl(r("Uren"))
             ht_UrenPerDagValues.Add("" & dag & "", UrenInPlannen)
-            ht_UrenPerDagValues.Add("Omschrijving", CStr(r("Omschrijving").ToString))
+            ht_UrenPerDagValues.Add("Omschrijving", r("Omschrijving").ToString)
             _dataBase.UpdateRecords("tblUrenPlanningPerDag", ht_UrenPerDagValues, ht_UrenPerDag)
             ' Leaving here stops the loop partway through. The handled status and any days booked
             ' before this one stay saved.

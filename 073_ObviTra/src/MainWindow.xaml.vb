@@ -327,7 +327,7 @@ Partial Class SickLeavePlanningWindow
         ' A date already present in the year-1 list is not added again. The cursor is reset before
         ' leaving, because the wait cursor is already set.
         For Each row As DataRow In virtualPMdtJaar1.Rows
-            If CDate(row("Datum")) = CDate(vdate) Then
+            If CDate(row("Datum")) = vdate Then
                 Me.Cursor = Cursors.Arrow
                 Mouse.OverrideCursor = Nothing
                 Exit Sub

@@ -81,7 +81,7 @@ Partial Public Class SickLeavePlanningWindow
             If TypeOf (ctrl) Is Grid Then
                 grdName = CType(ctrl, Grid)
                 If grdName.Name = "grd" & sWelke Then
-                    grdWrap = CType(grdName, Grid)
+                    grdWrap = grdName
                 End If
             End If
         Next

@@ -85,7 +85,7 @@ Partial Public Class LeaveBookingWindow
                                 MyCheckBox.Content = p
                                 ' The Tag holds the day as text, and CDate reads it back under the
                                 ' current culture. The holiday pass converts the same text again.
-                                MyCheckBox.Tag = CStr(p) & "-" & CStr(iMonth) & "-" & CStr(iYear)
+                                MyCheckBox.Tag = p & "-" & CStr(iMonth) & "-" & CStr(iYear)
                                 Dim da As Date = CDate(MyCheckBox.Tag)
                                 Select Case da.DayOfWeek
                                     ' 6 and 0 are Saturday and Sunday.

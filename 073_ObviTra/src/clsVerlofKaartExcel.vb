@@ -117,11 +117,11 @@ Public Class clsVerlofKaartExcel
 
             Dim sSQL As String = ""
 
-            Dim pub_VakantieCodeID As String = CStr(PMdbConnClone1.GetValue("VakantieCode", "Systeem", "ID=1").ToString)
-            Dim pub_ATVCodeID As String = CStr(PMdbConnClone1.GetValue("ATVCode", "Systeem", "ID=1").ToString)
-            Dim pub_BijzonderCodeID As String = CStr(PMdbConnClone1.GetValue("BijzonderCode", "Systeem", "ID=1").ToString)
-            Dim pub_StudieCodeID As String = CStr(PMdbConnClone1.GetValue("StudieCode", "Systeem", "ID=1").ToString)
-            Dim pub_ZiekteCodeID As String = CStr(PMdbConnClone1.GetValue("ZiekteCode", "Systeem", "ID=1").ToString)
+            Dim pub_VakantieCodeID As String = PMdbConnClone1.GetValue("VakantieCode", "Systeem", "ID=1").ToString
+            Dim pub_ATVCodeID As String = PMdbConnClone1.GetValue("ATVCode", "Systeem", "ID=1").ToString
+            Dim pub_BijzonderCodeID As String = PMdbConnClone1.GetValue("BijzonderCode", "Systeem", "ID=1").ToString
+            Dim pub_StudieCodeID As String = PMdbConnClone1.GetValue("StudieCode", "Systeem", "ID=1").ToString
+            Dim pub_ZiekteCodeID As String = PMdbConnClone1.GetValue("ZiekteCode", "Systeem", "ID=1").ToString
 
             Dim sOptieOmschr As String = "Alle"
 
@@ -562,11 +562,11 @@ Public Class clsVerlofKaartExcel
     ''' </summary>
     Private Sub MaakVirtueelWeekRecord(ByVal PMdbConnClone1 As BRANODEX.DataBase, ByVal iJaar As Integer, ByVal iWeek As Integer, ByVal iPersoonID As Integer, ByVal sNaam As String)
 
-        Dim pub_VakantieCodeID As String = CStr(PMdbConnClone1.GetValue("VakantieCode", "Systeem", "ID=1").ToString)
-        Dim pub_ATVCodeID As String = CStr(PMdbConnClone1.GetValue("ATVCode", "Systeem", "ID=1").ToString)
-        Dim pub_BijzonderCodeID As String = CStr(PMdbConnClone1.GetValue("BijzonderCode", "Systeem", "ID=1").ToString)
-        Dim pub_StudieCodeID As String = CStr(PMdbConnClone1.GetValue("StudieCode", "Systeem", "ID=1").ToString)
-        Dim pub_ZiekteCodeID As String = CStr(PMdbConnClone1.GetValue("ZiekteCode", "Systeem", "ID=1").ToString)
+        Dim pub_VakantieCodeID As String = PMdbConnClone1.GetValue("VakantieCode", "Systeem", "ID=1").ToString
+        Dim pub_ATVCodeID As String = PMdbConnClone1.GetValue("ATVCode", "Systeem", "ID=1").ToString
+        Dim pub_BijzonderCodeID As String = PMdbConnClone1.GetValue("BijzonderCode", "Systeem", "ID=1").ToString
+        Dim pub_StudieCodeID As String = PMdbConnClone1.GetValue("StudieCode", "Systeem", "ID=1").ToString
+        Dim pub_ZiekteCodeID As String = PMdbConnClone1.GetValue("ZiekteCode", "Systeem", "ID=1").ToString
 
         Dim sWerkcode As String = ""
         Dim sOmschrijving As String = ""

@@ -78,7 +78,7 @@ Public Class ResponsibilitiesWindow
       Dim drvGridSelection As DataRowView = TryCast(dgVerantwoordelijkheden.SelectedItem, DataRowView)
       ' With no selection, drvGridSelection is Nothing and the exception is swallowed, so the
       ' delete button keeps its previous state.
-      If CStr(drvGridSelection("code").ToString) <> "" Then
+      If drvGridSelection("code").ToString <> "" Then
         grdNaamVerwijderen.IsEnabled = False
         grdNaamVerwijderen.Opacity = 0.5
       Else
@@ -194,14 +194,14 @@ Public Class ResponsibilitiesWindow
 
               ' An empty description stops the whole save. Rows handled earlier in this loop are
               ' already written but remain marked as changed.
-              If drTemp(CStr(dcTemp.ColumnName & "")).ToString = "" AndAlso dcTemp.ColumnName = "omschrijving" Then
+              If drTemp(dcTemp.ColumnName & "").ToString = "" AndAlso dcTemp.ColumnName = "omschrijving" Then
                 PMmisc.msgBoxError("U kunt geen lege verantwoordelijkheidsomschrijving opslaan!", "", Me)
                 Exit Sub
               End If
 
               If dcTemp.ColumnName = "code" Then
-                If drTemp(CStr(dcTemp.ColumnName & "")) Is DBNull.Value Then
-                  drTemp(CStr(dcTemp.ColumnName & "")) = ""
+                If drTemp(dcTemp.ColumnName & "") Is DBNull.Value Then
+                  drTemp(dcTemp.ColumnName & "") = ""
                 End If
               End If
 
@@ -226,16 +226,16 @@ Public Class ResponsibilitiesWindow
           Dim PMhshChangeValues As New Hashtable
           For Each dcTemp As DataColumn In PMdtVerantwoordelijkheden.Columns
             If dcTemp.ColumnName <> "ID" AndAlso dcTemp.ColumnName <> "TempID" AndAlso dcTemp.ColumnName <> "Module" AndAlso dcTemp.ColumnName <> "IsEditable" Then
-              If drTemp(CStr(dcTemp.ColumnName & "")).ToString = "" AndAlso dcTemp.ColumnName = "omschrijving" Then
+              If drTemp(dcTemp.ColumnName & "").ToString = "" AndAlso dcTemp.ColumnName = "omschrijving" Then
                 PMmisc.msgBoxError("U kunt geen lege verantwoordelijkheidsomschrijving opslaan!", "", Me)
                 Exit Sub
               End If
               If dcTemp.ColumnName = "code" Then
-                If drTemp(CStr(dcTemp.ColumnName & "")) Is DBNull.Value Then
-                  drTemp(CStr(dcTemp.ColumnName & "")) = ""
+                If drTemp(dcTemp.ColumnName & "") Is DBNull.Value Then
+                  drTemp(dcTemp.ColumnName & "") = ""
                 End If
               End If
-              PMhshChangeValues.Add(dcTemp.ColumnName, drTemp(CStr(dcTemp.ColumnName & "")))
+              PMhshChangeValues.Add(dcTemp.ColumnName, drTemp(dcTemp.ColumnName & ""))
             End If
           Next
 
