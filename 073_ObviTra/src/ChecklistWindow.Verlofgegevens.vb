@@ -451,8 +451,7 @@ Partial Public Class ChecklistWindow
 
             ' The week number comes from PMFuncties.GetWeekNumber, which is given the
             ' database, and not from DateTime.
-            Dim value As Integer = PMFuncties.GetWeekNumber(_dataBase, dDatum)
-            row("Week") = value.ToString
+            row("Week") = PMFuncties.GetWeekNumber(_dataBase, dDatum).ToString
             ' DayOfWeek.ToString returns the English enum name whatever the current culture
             ' is. The comparison chain below depends on that, and any unmatched name would be
             ' shown unchanged.

@@ -264,8 +264,7 @@ Partial Public Class CompanyCarWindow
                 If IO.File.Exists(ihlDossierPersoneel & "\" & iGekozenBestand) = True Then
                     Dim iExtension As String = IO.Path.GetExtension(iGekozenBestand)
                     Dim ilen As Integer = iExtension.Length
-                    Dim lenght As Integer = iGekozenBestand.Length
-                    Dim sBestandsNaamZonderExtention As String = iGekozenBestand.Substring(0, lenght - ilen)
+                    Dim sBestandsNaamZonderExtention As String = iGekozenBestand.Substring(0, iGekozenBestand.Length - ilen)
                     Dim sToeTeVoegen As String = Date.Now.ToShortDateString & "_" & Date.Now.ToShortTimeString
                     sToeTeVoegen = sToeTeVoegen.Replace(":", "").Replace("/", "-").Replace("\", "-")
                     iGekozenBestand = sBestandsNaamZonderExtention & "_" & sToeTeVoegen & iExtension

@@ -179,14 +179,12 @@ Partial Public Class LeaveBookingWindow
                                         ' cancel out and leave the box untouched.
                                         If iUrenVV + iUrenBV + iUrenTVT + iUrenSV <> 0 Then
 
-                                            Dim SB As SolidColorBrush = New SolidColorBrush(Colors.White)
-                                            oBox.Foreground = SB
+                                            oBox.Foreground = New SolidColorBrush(Colors.White)
 
                                             Dim sText As String = oBox.Tag.ToString
                                             ' FindResource throws if the style key cannot be
                                             ' found in the resources in scope.
-                                            Dim newStyle As Style = CType(FindResource("PMCheckBoxAgendaStyleGreen"), Style)
-                                            oBox.Style = newStyle
+                                            oBox.Style = CType(FindResource("PMCheckBoxAgendaStyleGreen"), Style)
                                             oBox.IsChecked = True
 
                                             ' The new lines are appended to the existing
@@ -301,15 +299,13 @@ Partial Public Class LeaveBookingWindow
                                         ' its date is skipped here.
                                         If oBox.Tag.ToString <> oBox.ToolTip.ToString Then
 
-                                            Dim SB As SolidColorBrush = New SolidColorBrush(Colors.White)
-                                            oBox.Foreground = SB
+                                            oBox.Foreground = New SolidColorBrush(Colors.White)
 
                                             ' Voeg achtergrond toe
-                                            Dim newStyle As Style = CType(FindResource("PMCheckBoxAgendaStyle_AlternateColor"), Style)
                                             ' This style replaces any style set earlier,
                                             ' including the green planning style. The
                                             ' planned-hours lines stay in the tooltip.
-                                            oBox.Style = newStyle
+                                            oBox.Style = CType(FindResource("PMCheckBoxAgendaStyle_AlternateColor"), Style)
                                             oBox.IsChecked = True
 
                                             ' The booked-hours lines are appended after any

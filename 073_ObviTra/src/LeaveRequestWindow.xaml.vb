@@ -93,10 +93,9 @@ Partial Public Class LeaveRequestWindow
                                     ' alternate style and is checked, which the click handler
                                     ' later treats as booked.
                                     If dUrenVV + dUrenBV + dUrenATV + dUrenSV + dUrenZV + dUrenANDERS <> 0 Then
-                                        Dim scbTemp As New System.Windows.Media.SolidColorBrush(Media.Colors.White)
                                         ' Foreground is set as a local value, so it overrides any
                                         ' Foreground the style sets.
-                                        chkTemp.Foreground = scbTemp
+                                        chkTemp.Foreground = New System.Windows.Media.SolidColorBrush(Media.Colors.White)
                                         Dim styleAgenda As Style = FindResource("PMCheckBoxAgendaStyle_AlternateColor")
                                         chkTemp.Style = styleAgenda
                                         chkTemp.IsChecked = True
@@ -206,8 +205,7 @@ Partial Public Class LeaveRequestWindow
                                     ' A day with any pending hours becomes yellow and checked. The
                                     ' click handler then refuses to change it.
                                     If dUrenVV + dUrenBV + dUrenATV + dUrenSV <> 0 Then
-                                        Dim scbTemp As New System.Windows.Media.SolidColorBrush(Media.Colors.White)
-                                        chkTemp.Foreground = scbTemp
+                                        chkTemp.Foreground = New System.Windows.Media.SolidColorBrush(Media.Colors.White)
                                         Dim styleAgenda As Style = FindResource("PMCheckBoxAgendaStyleYellow")
                                         chkTemp.Style = styleAgenda
                                         chkTemp.IsChecked = True

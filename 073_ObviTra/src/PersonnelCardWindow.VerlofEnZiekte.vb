@@ -124,14 +124,12 @@ Partial Public Class PersonnelCardWindow
 
                             ' Foreground is set as a local value, which WPF ranks above style
                             ' setters, so the white text stays after the style below is applied.
-                            Dim frgrSolidBrush As New SolidColorBrush(System.Windows.Media.Colors.White)
-                            chk.Foreground = frgrSolidBrush
+                            chk.Foreground = New SolidColorBrush(System.Windows.Media.Colors.White)
 
                             ' FindResource throws if the key is not found anywhere up the resource
                             ' tree.
-                            Dim stl As Style = FindResource("PMCheckBoxAgendaStyle_AlternateColor")
+                            chk.Style = FindResource("PMCheckBoxAgendaStyle_AlternateColor")
 
-                            chk.Style = stl
                             chk.IsChecked = True
 
                             ' The hour lines are appended to the existing tooltip, so running this
@@ -238,14 +236,12 @@ Partial Public Class PersonnelCardWindow
 
                             If dVV + dBV + dTvT + dSV = 0 Then Continue For ' Op geen enkel moment in aanvraag!
 
-                            Dim frgrSolidBrush As New SolidColorBrush(System.Windows.Media.Colors.White)
-                            chk.Foreground = frgrSolidBrush
+                            chk.Foreground = New SolidColorBrush(System.Windows.Media.Colors.White)
 
                             ' Both fills set a style, so on a day marked by both, the fill that
                             ' runs last decides its look.
-                            Dim stl As Style = FindResource("PMCheckBoxAgendaStyleYellow")
+                            chk.Style = FindResource("PMCheckBoxAgendaStyleYellow")
 
-                            chk.Style = stl
                             chk.IsChecked = True
                             chk.ToolTip = chk.ToolTip.ToString & Environment.NewLine _
                             & "Uren VV in aanvraag: " & dVV.ToString & Environment.NewLine _

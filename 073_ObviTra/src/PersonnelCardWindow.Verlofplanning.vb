@@ -208,13 +208,11 @@ Partial Public Class PersonnelCardWindow
                             ' has vacation with Plan3 = 4 and ATV with Plan3 = 2. That gives VV 4
                             ' and ATV 2, a total of 6, so the day is marked.
                             If sngUrenVV + sngUrenBV + sngUrenATV + sngUrenSV + sngUrenZV <> 0 Then
-                                Dim Br As New SolidColorBrush(Colors.White)
-                                CheckBox.Foreground = Br
+                                CheckBox.Foreground = New SolidColorBrush(Colors.White)
                                 ' FindResource throws if no resource with this key is in scope.
                                 ' The style must be defined in the window or application
                                 ' resources.
-                                Dim Style As Style = FindResource("PMCheckBoxAgendaStyleGreen")
-                                CheckBox.Style = Style
+                                CheckBox.Style = FindResource("PMCheckBoxAgendaStyleGreen")
                                 CheckBox.IsChecked = True
                                 ' The text is appended to the existing tooltip, so filling the
                                 ' same panel again adds a second block. ATV hours are shown under

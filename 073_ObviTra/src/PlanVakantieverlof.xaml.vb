@@ -426,10 +426,8 @@ Partial Public Class LeaveRequestWindow
                             ' (checked and disabled) stay untouched. The tooltip goes back to the
                             ' bare date held in Tag.
                             If oCheck.IsChecked And oCheck.IsEnabled = True Then
-                                Dim mySolidColorBrush As New SolidColorBrush(Colors.Black)
-                                oCheck.Foreground = mySolidColorBrush
-                                Dim sStyle As Style = FindResource("PMCheckBoxAgendaStyle")
-                                oCheck.Style = sStyle
+                                oCheck.Foreground = New SolidColorBrush(Colors.Black)
+                                oCheck.Style = FindResource("PMCheckBoxAgendaStyle")
                                 oCheck.ToolTip = oCheck.Tag
                                 oCheck.IsChecked = False
                             End If

@@ -209,15 +209,13 @@ Partial Public Class SickLeavePlanningWindow
                                     If (Not pub_bIsPlanningVerwijderenJN AndAlso dTotaalIPlanning <> 0) OrElse (pub_bIsPlanningVerwijderenJN AndAlso dGeplandeUrenZV <> 0) Then
 
                                         ' Enkel de planning tonen
-                                        Dim sb As New SolidColorBrush(Colors.White)
                                         ' A locally set Foreground takes precedence over a
                                         ' Foreground setter in the style assigned next, so the
                                         ' text stays white.
-                                        objChkKnop.Foreground = sb
+                                        objChkKnop.Foreground = New SolidColorBrush(Colors.White)
                                         ' FindResource throws if this style key cannot be found
                                         ' from this window.
-                                        Dim st As Style = DirectCast(FindResource("PMCheckBoxAgendaStyleGreen"), Style)
-                                        objChkKnop.Style = st
+                                        objChkKnop.Style = DirectCast(FindResource("PMCheckBoxAgendaStyleGreen"), Style)
                                         ' The checked state is what shows the day as having
                                         ' planned hours.
                                         objChkKnop.IsChecked = True
@@ -339,14 +337,12 @@ Partial Public Class SickLeavePlanningWindow
                                     ' with both planned and booked hours, whichever method runs
                                     ' last decides the style, and both tooltip blocks are kept.
                                     If (dTotaalIUren <> 0) Then
-                                        Dim sb As New SolidColorBrush(Colors.White)
                                         ' A locally set Foreground takes precedence over the
                                         ' style's Foreground setter.
-                                        objChkKnop.Foreground = sb
+                                        objChkKnop.Foreground = New SolidColorBrush(Colors.White)
                                         ' FindResource throws if this style key cannot be found
                                         ' from this window.
-                                        Dim st As Style = DirectCast(FindResource("PMCheckBoxAgendaStyle_AlternateColor"), Style)
-                                        objChkKnop.Style = st
+                                        objChkKnop.Style = DirectCast(FindResource("PMCheckBoxAgendaStyle_AlternateColor"), Style)
                                         objChkKnop.IsChecked = True
                                         ' Appends to the existing tooltip, which must not be
                                         ' Nothing. Repeated runs keep adding lines.

@@ -307,8 +307,7 @@ Partial Public Class ChecklistWindow
                             ' them, with the tooltip set to the date text.
                             If (chkValue.IsChecked And chkValue.IsEnabled) Then
                                 'De achtergrond
-                                Dim myBrush As New SolidColorBrush(Colors.Black)
-                                chkValue.Foreground = myBrush
+                                chkValue.Foreground = New SolidColorBrush(Colors.Black)
 
                                 Dim chkStyle As Style = FindResource("PMCheckBoxAgendaStyle")
                                 chkValue.Style = chkStyle
@@ -546,8 +545,7 @@ Partial Public Class ChecklistWindow
                                 ' up. The space also ends up in the Tag, for example " 5-3-2024".
                                 If sContent.Length < 2 Then sContent = " " & sContent
 
-                                Dim myBrush As New SolidColorBrush(Colors.Black)
-                                chkControl.Foreground = myBrush
+                                chkControl.Foreground = New SolidColorBrush(Colors.Black)
 
                                 chkControl.Content = sContent
                                 ' The Tag is a day-month-year string. It is read back with CDate

@@ -183,11 +183,10 @@ Partial Public Class LeaveRequestWindow
                                     ' +4 and -4, leave the day unmarked.
                                     Dim dTotaaluren As Double = dPlanneduurenVV + dPlanneduurenBV + dPlanneduurenTvT + dPlanneduurenSV + dPlanneduurenZV + dPlanneduurenAV
                                     If dTotaaluren <> 0 Then
-                                        Dim brush As New Media.SolidColorBrush(Media.Colors.White)
                                         ' A local Foreground value takes precedence over a setter
                                         ' in the style set below, so the text stays white whatever
                                         ' the style says.
-                                        oChild.Foreground = brush
+                                        oChild.Foreground = New Media.SolidColorBrush(Media.Colors.White)
                                         ' FindResource throws when the key is not found in the
                                         ' window or application resources, so this style must
                                         ' exist there.

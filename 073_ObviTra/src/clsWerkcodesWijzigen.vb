@@ -90,8 +90,7 @@ Public Class clsWerkcodesWijzigen
             PMdbConnClone1.GetData(sSQL, dt)
 
             For Each objRow As System.Data.DataRow In dt.Rows
-                Dim oTableRow As System.Data.DataRow = CType(objRow, System.Data.DataRow)
-                Dim sTabelNaam As String = oTableRow("name").ToString
+                Dim sTabelNaam As String = objRow("name").ToString
 
                 '-- Not all tables are relevant:
                 If Not sTabelNaam.Contains("~") AndAlso sTabelNaam <> "tblWerkcodes" AndAlso sTabelNaam <> "tblBTWWerkcodes" AndAlso sTabelNaam <> "tblVoortgangscontrolePersonen" Then
@@ -104,8 +103,7 @@ Public Class clsWerkcodesWijzigen
                     PMdbConnClone1.GetData(sSQLcolumns, dtColumns)
 
                     For Each objRowColumns As System.Data.DataRow In dtColumns.Rows
-                        Dim oColumn As System.Data.DataRow = CType(objRowColumns, System.Data.DataRow)
-                        Dim sVeldnaam As String = oColumn("column_name").ToString
+                        Dim sVeldnaam As String = objRowColumns("column_name").ToString
 
                         If sVeldnaam = "Werkcode" OrElse sVeldnaam = "WerkzaamheidID" OrElse sVeldnaam = "Werkzaamheid" Then
                             ' CheckWerkcodeInTabellen sets the count only on a match, so it is

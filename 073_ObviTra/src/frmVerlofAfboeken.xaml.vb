@@ -398,10 +398,8 @@ Partial Public Class LeaveBookingWindow
                             ' boxes keep their state. IsChecked is nullable, so an indeterminate
                             ' box is skipped too.
                             If chk.IsChecked And chk.IsEnabled Then
-                                Dim sb As New SolidColorBrush(Colors.Black)
-                                chk.Foreground = sb
-                                Dim s As Style = DirectCast(FindResource("PMCheckBoxAgendaStyle"), Style)
-                                chk.Style = s
+                                chk.Foreground = New SolidColorBrush(Colors.Black)
+                                chk.Style = DirectCast(FindResource("PMCheckBoxAgendaStyle"), Style)
                                 ' The Tag holds the tooltip to restore once the pending selection
                                 ' is cleared.
                                 chk.ToolTip = chk.Tag
