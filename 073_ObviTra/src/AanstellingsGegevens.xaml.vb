@@ -96,13 +96,13 @@ Partial Public Class PersonnelCardWindow
 
             For Each oRow As DataRow In PersonnelTable.Rows
 
-                Dim dattie As Date = oRow.Item("DatumVerlof")
+                Dim dVerlofDatum As Date = oRow.Item("DatumVerlof")
                 ' DayOfWeek.ToString gives the English enum name, so each date maps to one of
                 ' Plan1 (Monday) to Plan7 (Sunday).
-                Dim sDag As String = dattie.DayOfWeek.ToString
+                Dim sDag As String = dVerlofDatum.DayOfWeek.ToString
                 Dim sPlanWaar As String = ""
-                Dim iWeek As Integer = PMfuncties.GetWeekNumber(_database, dattie)
-                Dim iJaar As Integer = PMfuncties.GetJaarNumber(_database, dattie)
+                Dim iWeek As Integer = PMfuncties.GetWeekNumber(_database, dVerlofDatum)
+                Dim iJaar As Integer = PMfuncties.GetJaarNumber(_database, dVerlofDatum)
                 Dim sWerkcode As String = oRow.Item("Werkcode").ToString
 
                 If sDag = "Maandag" OrElse sDag = "Monday" Then
@@ -225,10 +225,10 @@ Partial Public Class PersonnelCardWindow
             _database.GetData(sSQL, PersonnelTable)
 
             For Each oRow As DataRow In PersonnelTable.Rows
-                Dim dattie As Date = oRow.Item("DatumVerlof")
-                Dim sDatumGewoon As String = dattie.ToString("dd-MM-yyyy")
-                Dim sDagnaam As String = dattie.DayOfWeek.ToString
-                Dim iWeek As Integer = PMfuncties.GetWeekNumber(_database, dattie)
+                Dim dVerlofDatum As Date = oRow.Item("DatumVerlof")
+                Dim sDatumGewoon As String = dVerlofDatum.ToString("dd-MM-yyyy")
+                Dim sDagnaam As String = dVerlofDatum.DayOfWeek.ToString
+                Dim iWeek As Integer = PMfuncties.GetWeekNumber(_database, dVerlofDatum)
                 Dim decUren As Decimal = oRow.Item("Uren")
 
                 ' The English enum name from DayOfWeek is translated to Dutch for display only.

@@ -24,18 +24,18 @@ Partial Public Class CompanyCarWindow
         pub_bNieuwDocument = False
         Try
             'Ophalen geselecteerde regel
-            Dim iBestandsPad As String = PMmisc.GetValueFromSelectedRow(PMmisc.GetSelectedDataRowFromListView(lvwDocumentatie), "BestandsPad").ToString()
-            Dim iBestandsNaam As String = PMmisc.GetValueFromSelectedRow(PMmisc.GetSelectedDataRowFromListView(lvwDocumentatie), "BestandsNaam").ToString()
-            Dim iBestandsPadTotaal As String = pub_sPersDosPad & iBestandsPad & "\" & iBestandsNaam
-            txtBestandsPad.Inlines.AddRange(ConvertToHyperlinkedText(iBestandsPadTotaal))
+            Dim sBestandsPad As String = PMmisc.GetValueFromSelectedRow(PMmisc.GetSelectedDataRowFromListView(lvwDocumentatie), "BestandsPad").ToString()
+            Dim sBestandsNaam As String = PMmisc.GetValueFromSelectedRow(PMmisc.GetSelectedDataRowFromListView(lvwDocumentatie), "BestandsNaam").ToString()
+            Dim sBestandsPadTotaal As String = pub_sPersDosPad & sBestandsPad & "\" & sBestandsNaam
+            txtBestandsPad.Inlines.AddRange(ConvertToHyperlinkedText(sBestandsPadTotaal))
             ' When the path did not become a hyperlink, the Text is still empty, so the plain path
             ' is shown instead.
-            If txtBestandsPad.Text = "" Then txtBestandsPad.Text = iBestandsPadTotaal
+            If txtBestandsPad.Text = "" Then txtBestandsPad.Text = sBestandsPadTotaal
             txtToewijzingDetailsTitel.Text = "Bestandsregistratie bewerken"
-            Dim iDatumRegistratie As Date = CDate(PMmisc.GetValueFromSelectedRow(PMmisc.GetSelectedDataRowFromListView(lvwDocumentatie), "DatumRegistratie"))
-            dpDatumPopUp.SelectedDate = iDatumRegistratie
-            Dim iOnderwerp As String = PMmisc.GetValueFromSelectedRow(PMmisc.GetSelectedDataRowFromListView(lvwDocumentatie), "Onderwerp").ToString()
-            txtOmschrijvingPopUp.Text = iOnderwerp
+            Dim dDatumRegistratie As Date = CDate(PMmisc.GetValueFromSelectedRow(PMmisc.GetSelectedDataRowFromListView(lvwDocumentatie), "DatumRegistratie"))
+            dpDatumPopUp.SelectedDate = dDatumRegistratie
+            Dim sOnderwerp As String = PMmisc.GetValueFromSelectedRow(PMmisc.GetSelectedDataRowFromListView(lvwDocumentatie), "Onderwerp").ToString()
+            txtOmschrijvingPopUp.Text = sOnderwerp
             ' The combo lists must be loaded before SelectedValue is set, or the selection finds
             ' no item.
             GetPersoneelGekoppeldAanPeriodes()
@@ -106,15 +106,15 @@ Partial Public Class CompanyCarWindow
         Try
             Dim idtID As Integer = CInt(PMmisc.GetValueFromSelectedRow(PMmisc.GetSelectedDataRowFromListView(lvwDocumentatie), "ID"))
             If idtID <> "0" Then
-                Dim iAntwoord As Windows.Forms.DialogResult = PMmisc.msgBoxInfo("Weet u heel zeker, dat u deze documentregistratie wilt verwijderen?", MessageBoxButton.YesNo, Me)
-                If iAntwoord = Windows.Forms.DialogResult.No Then Exit Sub
-                Dim iSQLstring As String
+                Dim antwoord As Windows.Forms.DialogResult = PMmisc.msgBoxInfo("Weet u heel zeker, dat u deze documentregistratie wilt verwijderen?", MessageBoxButton.YesNo, Me)
+                If antwoord = Windows.Forms.DialogResult.No Then Exit Sub
+                Dim sSQL As String
 
                 ' Only the registration is removed; the file copied into the dossier folder stays
                 ' on disk.
-                iSQLstring = "DELETE FROM tblDocsPersoneel WHERE ID=" & idtID & ""
+                sSQL = "DELETE FROM tblDocsPersoneel WHERE ID=" & idtID & ""
 
-                _database.ExecSQL(iSQLstring)
+                _database.ExecSQL(sSQL)
                 GetDocumentatieLijst()
             End If
         Catch ex As Exception
@@ -124,10 +124,10 @@ Partial Public Class CompanyCarWindow
     Private Sub cmdZoekBestand_Click(sender As Object, e As System.Windows.RoutedEventArgs)
         Dim ofdBestand As New Microsoft.Win32.OpenFileDialog With {.Filter = "Files|*.pdf;*.gif;*.pdf;*.bmp;*.jpg;*.png;*.doc;*.docx;*.txt;*.csv;*.ini;*.xls;*.xlsx;*.xml;*.ppt;*.pptx;*.ico;*.wma;*.mp3;*.flac"}
         ofdBestand.ShowDialog()
-        Dim iGekozenbestand = ofdBestand.FileName
+        Dim sGekozenBestand = ofdBestand.FileName
 
         ' FileName stays empty when the dialog is cancelled.
-        If iGekozenbestand = "" Then Exit Sub
+        If sGekozenBestand = "" Then Exit Sub
 
         PopupToewijzingDocumentatie.Placement = Primitives.PlacementMode.Mouse
         PopupToewijzingDocumentatie.IsOpen = True
@@ -146,8 +146,8 @@ Partial Public Class CompanyCarWindow
             txtBestandsPad.Inlines.Clear()
         End If
 
-        txtBestandsPad.Inlines.AddRange(ConvertToHyperlinkedText(iGekozenbestand))
-        If txtBestandsPad.Text = "" Then txtBestandsPad.Text = iGekozenbestand
+        txtBestandsPad.Inlines.AddRange(ConvertToHyperlinkedText(sGekozenBestand))
+        If txtBestandsPad.Text = "" Then txtBestandsPad.Text = sGekozenBestand
         txtOmschrijvingPopUp.Focus()
     End Sub
 
@@ -205,22 +205,22 @@ Partial Public Class CompanyCarWindow
             PMmisc.msgBoxInfo("Er is geen datum ingevuld. Doe dit alsnog s.v.p.", MessageBoxButton.OK, Me)
             Exit Sub
         End If
-        Dim ihlDossierPersoneel As String = pub_sPersDosPad
+        Dim sDossierPersoneel As String = pub_sPersDosPad
         PopupToewijzingDocumentatie.IsOpen = False
-        Dim idtPersoneelID As Integer = 0
-        Dim iPersoneelsDossier As String = ""
+        Dim iPersoneelID As Integer = 0
+        Dim sPersoneelsDossier As String = ""
         Dim iBestandsID As Integer = 0
         ' Text returns the full path, whether it came from the hyperlink or from the plain
         ' fallback.
-        Dim iGekozenBestand As String = IO.Path.GetFileName(txtBestandsPad.Text)
-        Dim iGekozenBestandPadLegeMap As String = ""
+        Dim sGekozenBestand As String = IO.Path.GetFileName(txtBestandsPad.Text)
+        Dim sGekozenBestandPadLegeMap As String = ""
         Dim iPeriodeID As Integer = 0
 
         ' Without a selected employee, the ID stays 0 and the file goes to the general folder. A
         ' period of 0 is left out of the record.
         Try
-            idtPersoneelID = CInt(PMmisc.GetValueFromSelectedRow(PMmisc.GetSelectedDataRowFromCombo(cmbPersoneelPopUp), "PersoonID"))
-            iPersoneelsDossier = PMmisc.GetValueFromSelectedRow(PMmisc.GetSelectedDataRowFromCombo(cmbPersoneelPopUp), "PersoneelsId").ToString()
+            iPersoneelID = CInt(PMmisc.GetValueFromSelectedRow(PMmisc.GetSelectedDataRowFromCombo(cmbPersoneelPopUp), "PersoonID"))
+            sPersoneelsDossier = PMmisc.GetValueFromSelectedRow(PMmisc.GetSelectedDataRowFromCombo(cmbPersoneelPopUp), "PersoneelsId").ToString()
         Catch ex As Exception
         End Try
 
@@ -229,51 +229,51 @@ Partial Public Class CompanyCarWindow
         Catch ex As Exception
         End Try
 
-        If iGekozenBestand <> "" Then
-            If idtPersoneelID <> 0 Then
+        If sGekozenBestand <> "" Then
+            If iPersoneelID <> 0 Then
                 ' Folder layout is "<root>\<PersoonID> - <PersoneelsId>\ID-Bescheiden in PDF".
                 ' Only the part from the first "\" onward goes into BestandsPad, and the root is
                 ' prepended again when a row is read.
-                ihlDossierPersoneel = ihlDossierPersoneel & "\" & idtPersoneelID.ToString() & " - " & iPersoneelsDossier & "\ID-Bescheiden in PDF"
-                iGekozenBestandPadLegeMap = "\" & idtPersoneelID.ToString() & " - " & iPersoneelsDossier & "\ID-Bescheiden in PDF"
-                If IO.Directory.Exists(ihlDossierPersoneel) = False Then FunctiesLocal.MaakDossier(ConfigService.Current.PersoneelsDossier & "\" & idtPersoneelID.ToString() & " - " & iPersoneelsDossier)
+                sDossierPersoneel = sDossierPersoneel & "\" & iPersoneelID.ToString() & " - " & sPersoneelsDossier & "\ID-Bescheiden in PDF"
+                sGekozenBestandPadLegeMap = "\" & iPersoneelID.ToString() & " - " & sPersoneelsDossier & "\ID-Bescheiden in PDF"
+                If IO.Directory.Exists(sDossierPersoneel) = False Then FunctiesLocal.MaakDossier(ConfigService.Current.PersoneelsDossier & "\" & iPersoneelID.ToString() & " - " & sPersoneelsDossier)
             Else
                 ' With no employee chosen (ID 0), the file goes to the general folder "0 -
                 ' Bedrijfsmiddelenmap".
-                ihlDossierPersoneel += "\0 - Bedrijfsmiddelenmap\ID-Bescheiden in PDF"
-                iGekozenBestandPadLegeMap = "\0 - Bedrijfsmiddelenmap\ID-Bescheiden in PDF"
-                If IO.Directory.Exists(ihlDossierPersoneel) = False Then FunctiesLocal.MaakDossier(ConfigService.Current.PersoneelsDossier & "\0 - Bedrijfsmiddelenmap")
+                sDossierPersoneel += "\0 - Bedrijfsmiddelenmap\ID-Bescheiden in PDF"
+                sGekozenBestandPadLegeMap = "\0 - Bedrijfsmiddelenmap\ID-Bescheiden in PDF"
+                If IO.Directory.Exists(sDossierPersoneel) = False Then FunctiesLocal.MaakDossier(ConfigService.Current.PersoneelsDossier & "\0 - Bedrijfsmiddelenmap")
             End If
 
-            Dim iNieuwPad As Boolean = True
+            Dim bNieuwPad As Boolean = True
 
             If pub_bNieuwDocument = False Then
-                Dim iGekozenBestandPad As String = PMmisc.GetValueFromSelectedRow(PMmisc.GetSelectedDataRowFromListView(lvwDocumentatie), "BestandsPad").ToString()
-                Dim iGekozenBestandNaam As String = PMmisc.GetValueFromSelectedRow(PMmisc.GetSelectedDataRowFromListView(lvwDocumentatie), "BestandsNaam").ToString()
+                Dim sGekozenBestandPad As String = PMmisc.GetValueFromSelectedRow(PMmisc.GetSelectedDataRowFromListView(lvwDocumentatie), "BestandsPad").ToString()
+                Dim sGekozenBestandNaam As String = PMmisc.GetValueFromSelectedRow(PMmisc.GetSelectedDataRowFromListView(lvwDocumentatie), "BestandsNaam").ToString()
                 ' When editing, the file is copied only if the new full path differs from the
                 ' stored one, which happens when the file was swapped or moved to another dossier.
                 ' An unchanged path means the file is already in place.
-                If pub_sPersDosPad & iGekozenBestandPad & "\" & iGekozenBestandNaam = ihlDossierPersoneel & "\" & iGekozenBestand Then iNieuwPad = False
+                If pub_sPersDosPad & sGekozenBestandPad & "\" & sGekozenBestandNaam = sDossierPersoneel & "\" & sGekozenBestand Then bNieuwPad = False
             End If
 
-            If iNieuwPad = True Then
+            If bNieuwPad = True Then
                 ' On a name clash, the time of the copy is added before the extension, with ":"
                 ' removed and "/" and "\" turned into "-" so the name stays valid. For example,
                 ' "offerte.pdf" at 14:07 becomes "offerte_<short date>_1407.pdf". The date format
                 ' follows the current culture.
-                If IO.File.Exists(ihlDossierPersoneel & "\" & iGekozenBestand) = True Then
-                    Dim iExtension As String = IO.Path.GetExtension(iGekozenBestand)
-                    Dim ilen As Integer = iExtension.Length
-                    Dim sBestandsNaamZonderExtention As String = iGekozenBestand.Substring(0, iGekozenBestand.Length - ilen)
+                If IO.File.Exists(sDossierPersoneel & "\" & sGekozenBestand) = True Then
+                    Dim sExtension As String = IO.Path.GetExtension(sGekozenBestand)
+                    Dim ilen As Integer = sExtension.Length
+                    Dim sBestandsNaamZonderExtention As String = sGekozenBestand.Substring(0, sGekozenBestand.Length - ilen)
                     Dim sToeTeVoegen As String = Date.Now.ToShortDateString & "_" & Date.Now.ToShortTimeString
                     sToeTeVoegen = sToeTeVoegen.Replace(":", "").Replace("/", "-").Replace("\", "-")
-                    iGekozenBestand = sBestandsNaamZonderExtention & "_" & sToeTeVoegen & iExtension
+                    sGekozenBestand = sBestandsNaamZonderExtention & "_" & sToeTeVoegen & sExtension
                 End If
 
                 Try
                     ' File.Copy does not overwrite. A second clash within the same minute
                     ' therefore throws IOException and lands in the first Catch.
-                    IO.File.Copy(txtBestandsPad.Text, ihlDossierPersoneel & "\" & iGekozenBestand)
+                    IO.File.Copy(txtBestandsPad.Text, sDossierPersoneel & "\" & sGekozenBestand)
                 Catch ex As IO.IOException
                     PMmisc.msgBoxError("Het geselecteerde bestand is reeds op deze locatie aangetroffen!" & Environment.NewLine & Environment.NewLine &
                             "De procedure is afgebroken.", "", Nothing)
@@ -288,11 +288,11 @@ Partial Public Class CompanyCarWindow
             Dim htbFields As Hashtable
             htbFields = New Hashtable
             If pub_bNieuwDocument = True Then
-                htbFields.Add("BestandsPad", iGekozenBestandPadLegeMap)
-                htbFields.Add("BestandsNaam", iGekozenBestand)
+                htbFields.Add("BestandsPad", sGekozenBestandPadLegeMap)
+                htbFields.Add("BestandsNaam", sGekozenBestand)
                 htbFields.Add("Onderwerp", txtOmschrijvingPopUp.Text)
                 ' Zero IDs are not written, so those columns keep whatever the table supplies.
-                If idtPersoneelID <> 0 Then htbFields.Add("DossierVan", idtPersoneelID)
+                If iPersoneelID <> 0 Then htbFields.Add("DossierVan", iPersoneelID)
                 If iPeriodeID <> 0 Then htbFields.Add("Periode", iPeriodeID)
                 htbFields.Add("Registrant", App.PersoonID)
                 htbFields.Add("DatumRegistratie", dpDatumPopUp.SelectedDate.Value)
@@ -301,15 +301,15 @@ Partial Public Class CompanyCarWindow
 
             Else
                 iBestandsID = CInt(PMmisc.GetValueFromSelectedRow(PMmisc.GetSelectedDataRowFromListView(lvwDocumentatie), "ID"))
-                Dim iSelectCriteria As New Hashtable
-                iSelectCriteria.Add("ID", iBestandsID)
-                htbFields.Add("BestandsPad", iGekozenBestandPadLegeMap)
-                htbFields.Add("BestandsNaam", iGekozenBestand)
+                Dim htSelectCriteria As New Hashtable
+                htSelectCriteria.Add("ID", iBestandsID)
+                htbFields.Add("BestandsPad", sGekozenBestandPadLegeMap)
+                htbFields.Add("BestandsNaam", sGekozenBestand)
                 htbFields.Add("DatumRegistratie", dpDatumPopUp.SelectedDate.Value)
                 htbFields.Add("Onderwerp", txtOmschrijvingPopUp.Text)
-                If idtPersoneelID <> 0 Then htbFields.Add("DossierVan", idtPersoneelID)
+                If iPersoneelID <> 0 Then htbFields.Add("DossierVan", iPersoneelID)
                 If iPeriodeID <> 0 Then htbFields.Add("Periode", iPeriodeID)
-                _database.UpdateRecords("tblDocsPersoneel", htbFields, iSelectCriteria)
+                _database.UpdateRecords("tblDocsPersoneel", htbFields, htSelectCriteria)
                 If _database.ErrorCount > 0 Then
                     Dim SQLerror As String = _database.GetErrorText(1)
                     PMmisc.msgBoxError("Er is een fout opgetreden bij het wegschrijven naar SQL Server!" & Environment.NewLine & Environment.NewLine &

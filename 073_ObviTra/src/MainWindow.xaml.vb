@@ -200,7 +200,7 @@ Partial Class SickLeavePlanningWindow
 
         ' Enum ToString gives English day names whatever the culture, which the Select Case below
         ' relies on.
-        Dim iWeekDag As String = dDate.DayOfWeek.ToString
+        Dim sWeekDagNaam As String = dDate.DayOfWeek.ToString
         Dim iWeekNr As Integer = PMFuncties.GetWeekNumber(_mainDb, dDate)
 
         Dim sOnEven As String = ""
@@ -213,7 +213,7 @@ Partial Class SickLeavePlanningWindow
             sOnEven = "Even"
         End If
 
-        Select Case iWeekDag
+        Select Case sWeekDagNaam
             Case "Monday"
                 sDag = "txtMa" & sOnEven
             Case "Tuesday"
@@ -334,15 +334,15 @@ Partial Class SickLeavePlanningWindow
             End If
         Next
 
-        Dim bIst As Boolean = False
+        Dim bGeboekt As Boolean = False
 
         ' A tooltip containing "Geboekt" marks the day as already booked. The hours then come from
         ' the day registrations, excluding article rows, instead of from the planned ZV view.
         If chkBox.ToolTip.ToString.Contains("Geboekt") Then
-            bIst = True
+            bGeboekt = True
         End If
 
-        If bIst Then
+        If bGeboekt Then
             sSQL = " SELECT SUM(Aantal) AS Uren FROM tblDagregistraties WHERE PersoonID=" & pub_iPersoonID & _
                    " AND Datum='" & sDatum & "'" & " AND ArtikelID Is Null"
 
@@ -372,7 +372,7 @@ Partial Class SickLeavePlanningWindow
         ' against 9 booked gives -6, clamped to 0. Withdrawal: 8 planned hours give -8, and the
         ' result is never positive.
         If Not pub_bIsPlanningVerwijderenJN Then
-            If bIst Then
+            If bGeboekt Then
                 dPlanUren = Math.Round(dTotaleWerkuren - dBoekUren, 2)
             Else
                 dPlanUren = Math.Round(dTotaleWerkuren, 2)

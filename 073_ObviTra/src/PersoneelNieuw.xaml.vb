@@ -37,13 +37,13 @@ Partial Public Class PersonnelCardWindow
     End Sub
 
     Sub GetKindGegevens()
-        Dim bMocht As Boolean
+        Dim bKinderenAangevinkt As Boolean
         If chkKinderen.IsChecked = True Then
-            bMocht = True
+            bKinderenAangevinkt = True
         Else
-            bMocht = False
+            bKinderenAangevinkt = False
         End If
-        If bMocht Then
+        If bKinderenAangevinkt Then
             ' Only an administrator gets the children grid enabled. For anyone else its enabled
             ' state and opacity stay as they were.
             If pub_bBeheerder Then

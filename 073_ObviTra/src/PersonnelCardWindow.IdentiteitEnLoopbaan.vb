@@ -392,20 +392,20 @@ Partial Public Class PersonnelCardWindow
 #Region "Functiegegevens"
 	Private Sub cmdNieuweFunctie_Click(sender As Object, e As RoutedEventArgs)
 		Try
-			Dim mac As Decimal = 0D
-			Dim cdi As Decimal = 0D
-			Dim cwo As Decimal = 0D
-			Dim cdo As Decimal = 0D
-			Dim cvr As Decimal = 0D
-			Dim cza As Decimal = 0D
-			Dim czo As Decimal = 0D
-			Dim mao As Decimal = 0D
-			Dim cdio As Decimal = 0D
-			Dim cwoo As Decimal = 0D
-			Dim cdoo As Decimal = 0D
-			Dim cvro As Decimal = 0D
-			Dim czao As Decimal = 0D
-			Dim czoo As Decimal = 0D
+			Dim decMaEven As Decimal = 0D
+			Dim decDiEven As Decimal = 0D
+			Dim decWoEven As Decimal = 0D
+			Dim decDoEven As Decimal = 0D
+			Dim decVrEven As Decimal = 0D
+			Dim decZaEven As Decimal = 0D
+			Dim decZoEven As Decimal = 0D
+			Dim decMaOneven As Decimal = 0D
+			Dim decDiOneven As Decimal = 0D
+			Dim decWoOneven As Decimal = 0D
+			Dim decDoOneven As Decimal = 0D
+			Dim decVrOneven As Decimal = 0D
+			Dim decZaOneven As Decimal = 0D
+			Dim decZoOneven As Decimal = 0D
 			' 1-1-1900 marks that no earlier period was found. Day and month are both 1, so
 			' the culture's date order does not change it.
 			Dim dBeginDatumFunctie As Date = CDate("1-1-1900")
@@ -433,20 +433,20 @@ Partial Public Class PersonnelCardWindow
 					' A null hour column makes CDec throw here, after the open period already
 					' has its end date. The Catch then adds no new row, but that end date
 					' stays.
-					mac = CDec(oFunctieDataRow("MaEven"))
-					cdi = CDec(oFunctieDataRow("DiEven"))
-					cwo = CDec(oFunctieDataRow("WoEven"))
-					cdo = CDec(oFunctieDataRow("DoEven"))
-					cvr = CDec(oFunctieDataRow("VrEven"))
-					cza = CDec(oFunctieDataRow("ZaEven"))
-					czo = CDec(oFunctieDataRow("ZoEven"))
-					mao = CDec(oFunctieDataRow("MaOneven"))
-					cdio = CDec(oFunctieDataRow("DiOneven"))
-					cwoo = CDec(oFunctieDataRow("WoOneven"))
-					cdoo = CDec(oFunctieDataRow("DoOneven"))
-					cvro = CDec(oFunctieDataRow("VrOneven"))
-					czao = CDec(oFunctieDataRow("ZaOneven"))
-					czoo = CDec(oFunctieDataRow("ZoOneven"))
+					decMaEven = CDec(oFunctieDataRow("MaEven"))
+					decDiEven = CDec(oFunctieDataRow("DiEven"))
+					decWoEven = CDec(oFunctieDataRow("WoEven"))
+					decDoEven = CDec(oFunctieDataRow("DoEven"))
+					decVrEven = CDec(oFunctieDataRow("VrEven"))
+					decZaEven = CDec(oFunctieDataRow("ZaEven"))
+					decZoEven = CDec(oFunctieDataRow("ZoEven"))
+					decMaOneven = CDec(oFunctieDataRow("MaOneven"))
+					decDiOneven = CDec(oFunctieDataRow("DiOneven"))
+					decWoOneven = CDec(oFunctieDataRow("WoOneven"))
+					decDoOneven = CDec(oFunctieDataRow("DoOneven"))
+					decVrOneven = CDec(oFunctieDataRow("VrOneven"))
+					decZaOneven = CDec(oFunctieDataRow("ZaOneven"))
+					decZoOneven = CDec(oFunctieDataRow("ZoOneven"))
 					' Only the first open period is closed and copied; later rows are not
 					' examined. Its hours replace any taken from closed rows before it.
 					Exit For
@@ -456,20 +456,20 @@ Partial Public Class PersonnelCardWindow
 					' gives a begin of 1 January. On equal end dates the first row wins.
 					If Not oFunctieDataRow("Einddatum") Is DBNull.Value AndAlso dBeginDatumFunctie < CDate(oFunctieDataRow("Einddatum")) Then
 						dBeginDatumFunctie = CDate(oFunctieDataRow("Einddatum")).AddDays(1)
-						mac = CDec(oFunctieDataRow("MaEven"))
-						cdi = CDec(oFunctieDataRow("DiEven"))
-						cwo = CDec(oFunctieDataRow("WoEven"))
-						cdo = CDec(oFunctieDataRow("DoEven"))
-						cvr = CDec(oFunctieDataRow("VrEven"))
-						cza = CDec(oFunctieDataRow("ZaEven"))
-						czo = CDec(oFunctieDataRow("ZoEven"))
-						mao = CDec(oFunctieDataRow("MaOneven"))
-						cdio = CDec(oFunctieDataRow("DiOneven"))
-						cwoo = CDec(oFunctieDataRow("WoOneven"))
-						cdoo = CDec(oFunctieDataRow("DoOneven"))
-						cvro = CDec(oFunctieDataRow("VrOneven"))
-						czao = CDec(oFunctieDataRow("ZaOneven"))
-						czoo = CDec(oFunctieDataRow("ZoOneven"))
+						decMaEven = CDec(oFunctieDataRow("MaEven"))
+						decDiEven = CDec(oFunctieDataRow("DiEven"))
+						decWoEven = CDec(oFunctieDataRow("WoEven"))
+						decDoEven = CDec(oFunctieDataRow("DoEven"))
+						decVrEven = CDec(oFunctieDataRow("VrEven"))
+						decZaEven = CDec(oFunctieDataRow("ZaEven"))
+						decZoEven = CDec(oFunctieDataRow("ZoEven"))
+						decMaOneven = CDec(oFunctieDataRow("MaOneven"))
+						decDiOneven = CDec(oFunctieDataRow("DiOneven"))
+						decWoOneven = CDec(oFunctieDataRow("WoOneven"))
+						decDoOneven = CDec(oFunctieDataRow("DoOneven"))
+						decVrOneven = CDec(oFunctieDataRow("VrOneven"))
+						decZaOneven = CDec(oFunctieDataRow("ZaOneven"))
+						decZoOneven = CDec(oFunctieDataRow("ZoOneven"))
 					End If
 				End If
 			Next
@@ -498,23 +498,23 @@ Partial Public Class PersonnelCardWindow
 			oNewPerDataRow("ID") = "0"
 			oNewPerDataRow("TempID") = Date.Now
 			oNewPerDataRow("PersoonID") = txtPersoonID.Text
-			oNewPerDataRow("MaEven") = mac
-			oNewPerDataRow("DiEven") = cdi
-			oNewPerDataRow("WoEven") = cwo
-			oNewPerDataRow("DoEven") = cdo
-			oNewPerDataRow("VrEven") = cvr
-			oNewPerDataRow("ZaEven") = cza
-			oNewPerDataRow("ZoEven") = czo
+			oNewPerDataRow("MaEven") = decMaEven
+			oNewPerDataRow("DiEven") = decDiEven
+			oNewPerDataRow("WoEven") = decWoEven
+			oNewPerDataRow("DoEven") = decDoEven
+			oNewPerDataRow("VrEven") = decVrEven
+			oNewPerDataRow("ZaEven") = decZaEven
+			oNewPerDataRow("ZoEven") = decZoEven
 			' Each total is the sum of its seven days, e.g. 8+8+8+8+4+0+0 = 36.
-			oNewPerDataRow("TotaalEven") = mac + cdi + cwo + cdo + cvr + cza + czo
-			oNewPerDataRow("MaOneven") = mao
-			oNewPerDataRow("DiOneven") = cdio
-			oNewPerDataRow("WoOneven") = cwoo
-			oNewPerDataRow("DoOneven") = cdoo
-			oNewPerDataRow("VrOneven") = cvro
-			oNewPerDataRow("ZaOneven") = czao
-			oNewPerDataRow("ZoOneven") = czoo
-			oNewPerDataRow("TotaalOneven") = mao + cdio + cwoo + cdoo + cvro + czao + czoo
+			oNewPerDataRow("TotaalEven") = decMaEven + decDiEven + decWoEven + decDoEven + decVrEven + decZaEven + decZoEven
+			oNewPerDataRow("MaOneven") = decMaOneven
+			oNewPerDataRow("DiOneven") = decDiOneven
+			oNewPerDataRow("WoOneven") = decWoOneven
+			oNewPerDataRow("DoOneven") = decDoOneven
+			oNewPerDataRow("VrOneven") = decVrOneven
+			oNewPerDataRow("ZaOneven") = decZaOneven
+			oNewPerDataRow("ZoOneven") = decZoOneven
+			oNewPerDataRow("TotaalOneven") = decMaOneven + decDiOneven + decWoOneven + decDoOneven + decVrOneven + decZaOneven + decZoOneven
 			oNewPerDataRow("BeginDatum") = dBeginDatumFunctie
 			PMdtFunctiegegevens.Rows.Add(oNewPerDataRow)
 

@@ -104,7 +104,7 @@ Partial Public Class ChecklistWindow
         ' BeginDatum and EindDatum, or the row has started and has no EindDatum. Weekgemiddelde
         ' averages the even and odd week totals. For example, 38 hours even and 30 hours odd give
         ' 34.
-        Dim fils As String = " " _
+        Dim sSQL As String = " " _
         & "SELECT" _
         & " SUM(MaEven) As MaEven," _
         & " SUM(DiEven) As DiEven," _
@@ -127,7 +127,7 @@ Partial Public Class ChecklistWindow
         & " WHERE persoonID=" & iPersoonID & " AND (('" & sDatum & "' BETWEEN BeginDatum AND EindDatum) OR (BeginDatum<='" & sDatum & "' AND EindDatum Is Null))"
 
         Dim dtVerlofGegevens As New DataTable
-        _dataBase.GetData(fils, dtVerlofGegevens)
+        _dataBase.GetData(sSQL, dtVerlofGegevens)
 
         grdContractUren.DataContext = dtVerlofGegevens
         Dim sDagUitgewerkt As String = dDate.DayOfWeek.ToString
@@ -203,7 +203,7 @@ Partial Public Class ChecklistWindow
     End Sub
 
     Private Sub VulLijstOpenstaandeAanvragen()
-        Dim iFils1 As String = " " _
+        Dim sSQL As String = " " _
      & "SELECT" _
      & " tblPersoneelEigen.PersoonID," _
      & " tblPersoneelEigen.PersoneelsID," _
@@ -220,7 +220,7 @@ Partial Public Class ChecklistWindow
 
         _dataTable = New DataTable
         'Deze tabel dient ook als parent datasource
-        _dataBase.GetData(iFils1, _dataTable)
+        _dataBase.GetData(sSQL, _dataTable)
 
         ' With no open requests the cursor override is cleared before closing, otherwise the wait
         ' cursor set elsewhere would stay behind.

@@ -191,16 +191,16 @@ Partial Public Class CompanyCarWindow
         ' The tab is saved before reloading because GetAutoRecord can collapse the lease tab
         ' (index 1) or the ownership tab (index 2). In that case the first tab is selected
         ' instead.
-        Dim sActiveTab As Integer = tabCtrl.SelectedIndex
+        Dim iActiveTab As Integer = tabCtrl.SelectedIndex
 
         GetAutoRecord()
 
-        If tabLease.Visibility = Visibility.Collapsed AndAlso sActiveTab = 1 Then
+        If tabLease.Visibility = Visibility.Collapsed AndAlso iActiveTab = 1 Then
             tabCtrl.SelectedIndex = 0
-        ElseIf tabEigendom.Visibility = Visibility.Collapsed AndAlso sActiveTab = 2 Then
+        ElseIf tabEigendom.Visibility = Visibility.Collapsed AndAlso iActiveTab = 2 Then
             tabCtrl.SelectedIndex = 0
         Else
-            tabCtrl.SelectedIndex = sActiveTab
+            tabCtrl.SelectedIndex = iActiveTab
         End If
 
         Me.Cursor = Cursors.Arrow
@@ -222,9 +222,9 @@ Partial Public Class CompanyCarWindow
         Dim dvRow As DataRowView
         dvRow = TryCast(lvwWagenpark.SelectedItem, DataRowView)
 
-        Dim sFotoSource As Object
-        sFotoSource = PMfoto.GetBitmap(dvRow.Item("Foto"))
-        imgPhotoLarge.Source = sFotoSource
+        Dim oFotoSource As Object
+        oFotoSource = PMfoto.GetBitmap(dvRow.Item("Foto"))
+        imgPhotoLarge.Source = oFotoSource
 
         PopupFoto.Placement = System.Windows.Controls.Primitives.PlacementMode.Mouse
         PopupFoto.IsOpen = True

@@ -38,11 +38,11 @@ Public Class clsFuncties
 
         ' This is minus the number of days from the end date to the same day of the next month, so
         ' it is always negative (for example -31).
-        Dim iSpreuk As Double = (dEinddatum - dEinddatum.AddMonths(1)).Days
+        Dim iDagenInMaandNegatief As Double = (dEinddatum - dEinddatum.AddMonths(1)).Days
         ' Because the divider is negative, a start day later than the end day removes a fraction
         ' of a month. Example: start on day 15, end on day 14 one month later → 1 + (1 / -30) ≈
         ' 0.97, which shows as 1.0.
-        Dim iDivider As Double = ((dBegindatum.Day) - dEinddatum.Day) / iSpreuk
+        Dim iDivider As Double = ((dBegindatum.Day) - dEinddatum.Day) / iDagenInMaandNegatief
 
         ' The result is rounded to one decimal, and ToString then uses the current culture's
         ' decimal separator.

@@ -1925,11 +1925,11 @@ Public Class clsOnderhoud
 
                 ' Rows with Doc_id 0 are skipped.
                 If iDocID <> 0 Then
-                    Dim sWhere As New Hashtable
-                    sWhere.Add("ID", iDocID)
-                    Dim sDetails As New Hashtable
-                    sDetails.Add("BestandsNaam", sCleanFilename & sExtension)
-                    PMdbConnClone1.UpdateRecords("tblDocsPersoneel", sDetails, sWhere)
+                    Dim htWhere As New Hashtable
+                    htWhere.Add("ID", iDocID)
+                    Dim htDetails As New Hashtable
+                    htDetails.Add("BestandsNaam", sCleanFilename & sExtension)
+                    PMdbConnClone1.UpdateRecords("tblDocsPersoneel", htDetails, htWhere)
                 End If
             End If
 

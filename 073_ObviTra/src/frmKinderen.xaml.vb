@@ -180,15 +180,15 @@ Partial Public Class ChildCardWindow
             Me.Cursor = System.Windows.Input.Cursors.Arrow
             Mouse.OverrideCursor = Nothing
             '
-            Dim bChanges As DataTable = PMdtKinderen?.GetChanges()
+            Dim dtChanges As DataTable = PMdtKinderen?.GetChanges()
             '
-            If bChanges IsNot Nothing Then
+            If dtChanges IsNot Nothing Then
                 '
-                For Each row As DataRow In bChanges.Rows
+                For Each row As DataRow In dtChanges.Rows
                     ' A row edited back to its old values is still Modified. It only counts when
                     ' some column actually differs.
                     If row.RowState = DataRowState.Modified Then
-                        For Each column As System.Data.DataColumn In bChanges.Columns
+                        For Each column As System.Data.DataColumn In dtChanges.Columns
                             If row(column, DataRowVersion.Original).Equals(row(column, DataRowVersion.Current)) = False Then
                                 amount = True     '   er zijn (correcte) wijzigingen aangebracht
                                 Exit For

@@ -221,9 +221,9 @@ Partial Public Class PersoneelsOverzichtenWindow
         Dim htPMdtePersoneelTab1 As New Hashtable
 
         For Each row As DataRow In PMdtPersoneelTab1.Rows
-            Dim iPersoonID As String
-            iPersoonID = row("PersoonID").ToString()
-            htPMdtePersoneelTab1.Add(iPersoonID, row)
+            Dim sPersoonID As String
+            sPersoonID = row("PersoonID").ToString()
+            htPMdtePersoneelTab1.Add(sPersoonID, row)
         Next
 
         ' 2) Zet personeelsgegevens die wél van specifieke datum afhankelijk zijn in PMdtPersoneelTab1
@@ -255,13 +255,13 @@ Partial Public Class PersoneelsOverzichtenWindow
         ' -----------------------------------------------------------------
         For Each row As DataRow In dtPersoneelAfdeling.Rows
             'Uitlezen Key value pair: PersoonID en PersoonsDatarow
-            Dim iPersoonID As String
+            Dim sPersoonID As String
             Dim drPersoon As DataRow = Nothing
-            iPersoonID = row("PersoonID").ToString()
+            sPersoonID = row("PersoonID").ToString()
 
             'Samennemen afdelingen en functies per persoon in PMdtPersoneelTab1
-            If htPMdtePersoneelTab1.ContainsKey(iPersoonID) Then
-                drPersoon = TryCast(htPMdtePersoneelTab1(iPersoonID), DataRow)
+            If htPMdtePersoneelTab1.ContainsKey(sPersoonID) Then
+                drPersoon = TryCast(htPMdtePersoneelTab1(sPersoonID), DataRow)
                 ' The first value replaces the '-' placeholder, and later values are appended with
                 ' ' + ', e.g. 'Sales' then 'Support' gives 'Sales + Support'. The order of the
                 ' parts follows the order in which the grouped rows come back, and this query sets
@@ -310,13 +310,13 @@ Partial Public Class PersoneelsOverzichtenWindow
 
         For Each row As DataRow In dtPersoneelContract.Rows
             'Uitlezen Key value pair: PersoonID en PersoonsDatarow
-            Dim iPersoonID As String
+            Dim sPersoonID As String
             Dim drPersoon As DataRow = Nothing
-            iPersoonID = row("PersoonID").ToString()
+            sPersoonID = row("PersoonID").ToString()
 
             'Samennemen contractsoort en personeelssoort per persoon in PMdtPersoneelTab1
-            If htPMdtePersoneelTab1.ContainsKey(iPersoonID) Then
-                drPersoon = TryCast(htPMdtePersoneelTab1(iPersoonID), DataRow)
+            If htPMdtePersoneelTab1.ContainsKey(sPersoonID) Then
+                drPersoon = TryCast(htPMdtePersoneelTab1(sPersoonID), DataRow)
                 If drPersoon("ContractSoort").ToString = "-" Then
                     'Standaard waarde "-" vervangen door eerste waarde
                     drPersoon("ContractSoort") = row("ContractSoort")

@@ -612,21 +612,21 @@ Partial Public Class LeaveOverviewWindow
                 DTa3(strJaarcolumn & "") = CBool(dr(strColumnNameGJN & ""))
                 '//Jaarweek
                 strWeekColumn = sDagColumn & "Week"
-                Dim sDatum As Date = Nothing
+                Dim dDatum As Date = Nothing
                 Try
                     ' A day-first string is tried first, and the month-first form is used if the
                     ' current culture rejects it. Day 5 of March 2024 gives "5-03-2024", then
                     ' "03-5-2024".
-                    sDatum = icntDag.ToString & sMM & "-" & sYY
+                    dDatum = icntDag.ToString & sMM & "-" & sYY
                 Catch ex As Exception
-                    sDatum = sMM.Substring(1, 2) & "-" & icntDag.ToString & "-" & sYY
+                    dDatum = sMM.Substring(1, 2) & "-" & icntDag.ToString & "-" & sYY
                 End Try
-                Dim sWeekNr As String = PMFuncties.GetWeekNumber(PMdb, sDatum)
+                Dim sWeekNr As String = PMFuncties.GetWeekNumber(PMdb, dDatum)
                 DTa3(strWeekColumn & "") = sWeekNr
 
                 '//Dag M,W enz.
                 strWeekColumn = sDagColumn & "Dag"
-                Dim sDag As String = sDatum.DayOfWeek.ToString
+                Dim sDag As String = dDatum.DayOfWeek.ToString
                 ' Tuesday and Thursday both map to D, and Saturday and Sunday both map to Z.
                 If sDag = "Monday" OrElse sDag = "Maandag" Then
                     sDag = "M"
