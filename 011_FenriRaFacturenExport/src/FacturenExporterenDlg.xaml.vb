@@ -186,14 +186,14 @@ ErrExit:
         Dim cTotaal As Double
         Dim lAantal As Long
 
-        Dim y As Double
-        Dim yy As Double
-        Dim yyy As Double
+        Dim dTotaalNetto As Double
+        Dim dTotaalBTW As Double
+        Dim dTotaalBruto As Double
 
         lAantal = 0
-        y = 0.0
-        yy = 0.0
-        yyy = 0.0
+        dTotaalNetto = 0.0
+        dTotaalBTW = 0.0
+        dTotaalBruto = 0.0
         ' With an empty list the count and all totals show as zero.
         If lvwTab1FacturenLijst.HasItems = True Then
             sSQL = "ExportJN=1"
@@ -204,11 +204,11 @@ ErrExit:
                 lAantal = lAantal + 1
                 Try
                     cBedrag = Convert.ToDouble(row("Netto"))
-                    y = y + cBedrag
+                    dTotaalNetto = dTotaalNetto + cBedrag
                     cBTW = Convert.ToDouble(row("BTW"))
-                    yy = yy + cBTW
+                    dTotaalBTW = dTotaalBTW + cBTW
                     cTotaal = Convert.ToDouble(row("Bruto"))
-                    yyy = yyy + cTotaal
+                    dTotaalBruto = dTotaalBruto + cTotaal
                 Catch ex As Exception
 
                 End Try
@@ -217,7 +217,7 @@ ErrExit:
         End If
         txtInfoTab1Aantal.Text = "Aantal gemarkeerde facturen voor export: " & lAantal.ToString
         ' The "c" format uses the current culture's currency symbol and decimals.
-        txtInfoTab1Bedragen.Text = "Netto: " & y.ToString("c") & " | BTW: " & yy.ToString("c") & " | Bruto: " & yyy.ToString("c")
+        txtInfoTab1Bedragen.Text = "Netto: " & dTotaalNetto.ToString("c") & " | BTW: " & dTotaalBTW.ToString("c") & " | Bruto: " & dTotaalBruto.ToString("c")
 
     End Sub
 
