@@ -444,13 +444,13 @@ Partial Public Class PersonnelCardWindow
     Private Sub mnuToewijzingBedrijfsmiddelen_Click(sender As Object, e As RoutedEventArgs)
         Me.Cursor = Cursors.Wait
         Mouse.OverrideCursor = Me.Cursor
-        Dim sf2 As New AssetAssignmentWindow
-        sf2.parentFormPersoneelsKaart = Me
-        sf2.pub_sPersDosPad = pub_sPersDos
+        Dim frmToewijzingen As New AssetAssignmentWindow
+        frmToewijzingen.parentFormPersoneelsKaart = Me
+        frmToewijzingen.pub_sPersDosPad = pub_sPersDos
         ' The open-window counter is raised before Show. The window gets this card and the
         ' personnel-file path.
         App.app_iNumberOfOpenedWindows += 1
-        sf2.Show()
+        frmToewijzingen.Show()
         Me.Cursor = Cursors.Arrow
         Mouse.OverrideCursor = Nothing
     End Sub
@@ -458,10 +458,10 @@ Partial Public Class PersonnelCardWindow
     Private Sub mnuToewijzingWagenpark_Click(sender As Object, e As RoutedEventArgs)
         Me.Cursor = Cursors.Wait
         Mouse.OverrideCursor = Me.Cursor
-        Dim sf2 As New CompanyCarWindow
+        Dim frmWagenpark As New CompanyCarWindow
         ' Unlike the asset window, this one receives no parent card or personnel-file path.
         App.app_iNumberOfOpenedWindows += 1
-        sf2.Show()
+        frmWagenpark.Show()
         Me.Cursor = Cursors.Arrow
         Mouse.OverrideCursor = Nothing
     End Sub

@@ -208,25 +208,25 @@ Partial Public Class LeaveBookingWindow
         ' comparisons below do not depend on culture.
         Dim sDag As String = dDate.DayOfWeek.ToString()
         Dim iWeek As Integer = PMFuncties.GetWeekNumber(PMdb, dDate)
-        Dim sEO As String = ""
+        Dim sEvenOneven As String = ""
         Dim sControl As String = ""
         ' The Integer is converted to Boolean, so any odd week number is True. Week 13 selects the
         ' "Oneven" columns and week 14 the "Even" ones.
-        If iWeek Mod 2 Then sEO = "Oneven" Else sEO = "Even"
+        If iWeek Mod 2 Then sEvenOneven = "Oneven" Else sEvenOneven = "Even"
         If sDag = "Monday" Then
-            sControl = "txtMa" & sEO
+            sControl = "txtMa" & sEvenOneven
         ElseIf sDag = "Tuesday" Then
-            sControl = "txtDi" & sEO
+            sControl = "txtDi" & sEvenOneven
         ElseIf sDag = "Wednesday" Then
-            sControl = "txtWo" & sEO
+            sControl = "txtWo" & sEvenOneven
         ElseIf sDag = "Thursday" Then
-            sControl = "txtDo" & sEO
+            sControl = "txtDo" & sEvenOneven
         ElseIf sDag = "Friday" Then
-            sControl = "txtVr" & sEO
+            sControl = "txtVr" & sEvenOneven
         ElseIf sDag = "Saturday" Then
-            sControl = "txtZa" & sEO
+            sControl = "txtZa" & sEvenOneven
         ElseIf sDag = "Sunday" Then
-            sControl = "txtZo" & sEO
+            sControl = "txtZo" & sEvenOneven
         End If
 
         Dim UseBrushConverter As New System.Windows.Media.BrushConverter()

@@ -288,8 +288,8 @@ Class VerzekeringDetailsForm
         Try
 
             Dim iDocID As Integer = 0
-            Dim sPADZ As String = ""
-            Dim sDOCZ As String = ""
+            Dim sDocPad As String = ""
+            Dim sDocNaam As String = ""
 
             For Each row As DataRow In PMdtVerzekeringgegevens.Rows
                 ' A policy without a document has DBNull here. The conversion then fails and
@@ -297,12 +297,12 @@ Class VerzekeringDetailsForm
                 iDocID = row.Item("VerzekeringDocID")
             Next
 
-            sPADZ = PMdb.GetValue("Pad", "tblDocs", "Doc_id = " & iDocID & "").ToString
-            sDOCZ = PMdb.GetValue("Naam", "tblDocs", "Doc_id = " & iDocID & "").ToString
+            sDocPad = PMdb.GetValue("Pad", "tblDocs", "Doc_id = " & iDocID & "").ToString
+            sDocNaam = PMdb.GetValue("Naam", "tblDocs", "Doc_id = " & iDocID & "").ToString
 
             ' The full file name is the folder from tblDocs, a backslash, and the stored file
             ' name.
-            FunctiesLocal.OpenPDFinExterneViewer(sPADZ & "\" & sDOCZ)
+            FunctiesLocal.OpenPDFinExterneViewer(sDocPad & "\" & sDocNaam)
 
         Catch ex As Exception
             ' doe niets
