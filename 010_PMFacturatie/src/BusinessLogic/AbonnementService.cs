@@ -59,7 +59,7 @@ namespace PM_Facturatie.BusinessLogic
             DateTime? datum, Relatie relatie, Entiteit entiteit)
         {
             // Agreements with AfspraaktypeID 1 are never returned by any query in this service.
-            var queryAbonnementen = dbContext.Factuurafspraken.Where(a => a.AfspraaktypeID != 1)
+            var queryAbonnementen = dbContext.Factuurafspraken.Where(a => a.AfspraaktypeID != (int)Afspraaktype.Factuurafspraak)
                 .Where(a => isOpen == null || a.IsAfgesloten != isOpen)
                 .Where(a => heeftFacturen == null || a.Facturen.Any() == heeftFacturen) //Krijgt EF naar SQL te vertalen
                 .Where(a => string.IsNullOrEmpty(zoektekst) || (!string.IsNullOrEmpty(a.Naam) &&

@@ -83,7 +83,7 @@ namespace PM_Facturatie.ViewModels
             {
                 // Status 1 counts as a draft invoice here. A subscription may only be closed while
                 // none exist.
-                var heeftConceptFacturen = ParentDbContext.Facturen.Any(f => f.AfspraakID == Afspraak.ID && f.FactuurstatusID == 1);
+                var heeftConceptFacturen = ParentDbContext.Facturen.Any(f => f.AfspraakID == Afspraak.ID && f.FactuurstatusID == (int)Factuurstatus.Concept);
 
                 if (heeftConceptFacturen)
                 {

@@ -341,7 +341,7 @@ namespace PM_Facturatie.ViewModels
             var query =
                 from r in this.DbContext.Abonnementregels.Include(a => a.Factuurafspraak.Relatie.Klant)
                 where
-                    r.Factuurafspraak.AfspraaktypeID != 1 &&
+                    r.Factuurafspraak.AfspraaktypeID != (int)Afspraaktype.Factuurafspraak &&
                     (this.isOpen == null || r.Factuurafspraak.IsAfgesloten != this.isOpen.Value) &&
                     (datum == null || datum >= r.Startdatum) &&
                     (datum == null || r.Einddatum == null || datum <= r.Einddatum) &&
@@ -370,7 +370,7 @@ namespace PM_Facturatie.ViewModels
                         Klant = g.Key.Relatie.Klant,
                         Entiteit = g.Key.Relatie.Entiteit,
                         Afspraaktype = (Afspraaktype)g.Key.AfspraaktypeID,
-                        FacturatieIntervalInMaanden = g.Key.PeriodeEenheidID == 5 ? 12 * g.Key.PeriodeAantalEenheden : g.Key.PeriodeEenheidID == 4 ? 3 * g.Key.PeriodeAantalEenheden : g.Key.PeriodeAantalEenheden,
+                        FacturatieIntervalInMaanden = g.Key.PeriodeEenheidID == (int)PeriodeEenheid.Jaar ? 12 * g.Key.PeriodeAantalEenheden : g.Key.PeriodeEenheidID == (int)PeriodeEenheid.Kwartaal ? 3 * g.Key.PeriodeAantalEenheden : g.Key.PeriodeAantalEenheden,
                         PeriodiekBedrag = g.Sum(a => a.Aantal * a.PeriodiekBedrag)
                     })
                 .OrderBy(r => r.Relatie.Zoekcode)

@@ -301,7 +301,7 @@ namespace PM_Facturatie.ViewModels
 
             // AbonnementFactuurtypeID 1 marks lines that already have a one-off invoice. The
             // remaining lines are grouped per start date, and each group becomes one invoice.
-            return this.Afspraak.Abonnementregels.Where(r => r.IsActief && !r.SkipEenmaligeFactuur).Where(r => !r.AbonnementregelFacturen.Any(rf => rf.Factuur.AbonnementFactuurtypeID == 1)).GroupBy(r => r.Startdatum.Value).ToDictionary(g => g.Key, g => g.ToList());
+            return this.Afspraak.Abonnementregels.Where(r => r.IsActief && !r.SkipEenmaligeFactuur).Where(r => !r.AbonnementregelFacturen.Any(rf => rf.Factuur.AbonnementFactuurtypeID == (int)AbonnementFactuurtype.Eenmalig)).GroupBy(r => r.Startdatum.Value).ToDictionary(g => g.Key, g => g.ToList());
         }
 
         private void CreateEenmaligeFacturen()

@@ -286,10 +286,10 @@ namespace PM_Facturatie.ViewModels
             // PeriodeEenheidID 3 and 5 select the monthly and yearly groups shown in the
             // statistics. Closed agreements are excluded by != true.
             this.ArticleStats.MonthSubscriptionsCount = (from ar in base.DbContext.Abonnementregels.Include((Abonnementregel ar) => ar.Factuurafspraak)
-            where ar.ArtikelID == this.Artikel.ID && ar.IsActief == true && ar.Factuurafspraak.IsAfgesloten != true && ar.Factuurafspraak.PeriodeEenheidID == 3
+            where ar.ArtikelID == this.Artikel.ID && ar.IsActief == true && ar.Factuurafspraak.IsAfgesloten != true && ar.Factuurafspraak.PeriodeEenheidID == (int)PeriodeEenheid.Maand
             select ar).Count<Abonnementregel>();
             this.ArticleStats.YearSubscriptionsCount = (from ar in base.DbContext.Abonnementregels.Include((Abonnementregel ar) => ar.Factuurafspraak)
-            where ar.ArtikelID == this.Artikel.ID && ar.IsActief == true && ar.Factuurafspraak.IsAfgesloten != true && ar.Factuurafspraak.PeriodeEenheidID == 5
+            where ar.ArtikelID == this.Artikel.ID && ar.IsActief == true && ar.Factuurafspraak.IsAfgesloten != true && ar.Factuurafspraak.PeriodeEenheidID == (int)PeriodeEenheid.Jaar
             select ar).Count<Abonnementregel>();
             // This query only keeps lines whose agreement end date lies before today, and a null
             // amount sum becomes 0. The loop below then adds further lines on top of this total.

@@ -180,10 +180,10 @@ namespace PM_Facturatie.ViewModels
                 .Where(ar => ar.ArtikelID == Id && (ar.IsActief == true && ar.Factuurafspraak.IsAfgesloten != true && ar.Einddatum > DateTime.Today)).Count();
 
             stats.MonthSubscriptionsCount = DbContext.Abonnementregels.Include(ar => ar.Factuurafspraak)
-                .Where(ar => ar.ArtikelID == Id && (ar.IsActief == true && ar.Factuurafspraak.IsAfgesloten != true && ar.Factuurafspraak.PeriodeEenheidID == 3)).Count();
+                .Where(ar => ar.ArtikelID == Id && (ar.IsActief == true && ar.Factuurafspraak.IsAfgesloten != true && ar.Factuurafspraak.PeriodeEenheidID == (int)PeriodeEenheid.Maand)).Count();
 
             stats.YearSubscriptionsCount = DbContext.Abonnementregels.Include(ar => ar.Factuurafspraak)
-               .Where(ar => ar.ArtikelID == Id && (ar.IsActief == true && ar.Factuurafspraak.IsAfgesloten != true && ar.Factuurafspraak.PeriodeEenheidID == 5)).Count();
+               .Where(ar => ar.ArtikelID == Id && (ar.IsActief == true && ar.Factuurafspraak.IsAfgesloten != true && ar.Factuurafspraak.PeriodeEenheidID == (int)PeriodeEenheid.Jaar)).Count();
 
             // Starts from the summed periodic amount of rows whose agreement ended before today; a
             // null sum becomes 0.

@@ -321,7 +321,7 @@ namespace PM_Facturatie.ViewModels
     {
       // Base invoices are excluded, so an agreement whose only draft is its base invoice can still
       // be closed.
-      return this.ParentDbContext.Facturen.Any(factuur => factuur.AfspraakID == this.Afspraak.ID && factuur.FactuurstatusID == 1 && factuur.IsAfspraakBasisfactuur == false);
+      return this.ParentDbContext.Facturen.Any(factuur => factuur.AfspraakID == this.Afspraak.ID && factuur.FactuurstatusID == (int)Factuurstatus.Concept && factuur.IsAfspraakBasisfactuur == false);
     }
 
     #endregion Methods

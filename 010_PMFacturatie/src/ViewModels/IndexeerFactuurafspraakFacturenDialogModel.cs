@@ -88,7 +88,7 @@ namespace PM_Facturatie.ViewModels
 					.Where(factuurafspraak =>
 							factuurafspraak.IsAfgesloten == false
 							&& _factuurafsprakenIds.Contains(factuurafspraak.ID)
-							&& factuurafspraak.Facturen.Any(factuur => factuur.IsAfspraakBasisfactuur == false && factuur.FactuurstatusID == 1 && factuur.AfspraakStartdatum != null && factuur.AfspraakEinddatum != null))
+							&& factuurafspraak.Facturen.Any(factuur => factuur.IsAfspraakBasisfactuur == false && factuur.FactuurstatusID == (int)Factuurstatus.Concept && factuur.AfspraakStartdatum != null && factuur.AfspraakEinddatum != null))
 					.ToArray();
 			Factuurafspraken.AddRange(factuurafspraken);
 		}
@@ -111,7 +111,7 @@ namespace PM_Facturatie.ViewModels
 					.Include(factuur => factuur.OpslagKortingRegels.Select(opslagKortingRegel => opslagKortingRegel.BtwCode))
 					.Include(factuur => factuur.OpslagKortingRegels.Select(opslagKortingRegel => opslagKortingRegel.BtwRekening))
 					.Include(factuur => factuur.OpslagKortingRegels.Select(opslagKortingRegel => opslagKortingRegel.Omzetrekening))
-					.Where(factuur => factuur.IsAfspraakBasisfactuur == false && factuur.FactuurstatusID == 1 && factuur.AfspraakStartdatum != null && factuur.AfspraakEinddatum != null)
+					.Where(factuur => factuur.IsAfspraakBasisfactuur == false && factuur.FactuurstatusID == (int)Factuurstatus.Concept && factuur.AfspraakStartdatum != null && factuur.AfspraakEinddatum != null)
 					.Load();
 			}
 		}
@@ -217,7 +217,7 @@ namespace PM_Facturatie.ViewModels
 				var facturenToebeIndexeren =
 					factuurafspraak
 						.Facturen
-						.Where(factuur => factuur.IsAfspraakBasisfactuur == false && factuur.FactuurstatusID == 1 && factuur.AfspraakStartdatum != null && factuur.AfspraakEinddatum != null)
+						.Where(factuur => factuur.IsAfspraakBasisfactuur == false && factuur.FactuurstatusID == (int)Factuurstatus.Concept && factuur.AfspraakStartdatum != null && factuur.AfspraakEinddatum != null)
 						.OrderBy(factuur => factuur.AfspraakStartdatum)
 						.ToArray();
 				// Agreements without matching invoices get no indexation label records. Their

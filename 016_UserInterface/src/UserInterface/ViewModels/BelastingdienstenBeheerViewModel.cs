@@ -23,7 +23,7 @@ namespace UserInterface.ViewModels
             return DbContext.Relaties.AsNoTracking()
                 .Where(r => r.Belastingdienst != null && r.Belastingdienst.IsVervallen != IsActief
                     && (string.IsNullOrEmpty(Zoektekst) || r.Zoekcode.Contains(Zoektekst)
-                     || r.Naam.Contains(Zoektekst) || r.RelatieAdressen.Any(ra => ra.AdresTypeID == 1 && ra.Adres.Plaats.Contains(Zoektekst))))
+                     || r.Naam.Contains(Zoektekst) || r.RelatieAdressen.Any(ra => ra.AdresTypeID == (int)AdresType.Vestiging && ra.Adres.Plaats.Contains(Zoektekst))))
                 .Include(r => r.Belastingdienst)
                 .Include(r => r.RelatieAdressen.Select(ra => ra.Adres.Land))
                 .OrderBy(r => r.Zoekcode)
