@@ -29,7 +29,7 @@ namespace BRANODEX
         public static readonly DependencyProperty ContentProperty;
         public object Content
         {
-            get { return (object)GetValue(ContentProperty); }
+            get { return GetValue(ContentProperty); }
             set { SetValue(ContentProperty, value); }
         }
 

@@ -947,7 +947,7 @@ namespace BRANODEX
             dataRecord = dt.Rows[0];
             foreach (DataColumn dc in dt.Columns)
             {
-                HT.Add(dc.ColumnName, (object)dataRecord[dc]);
+                HT.Add(dc.ColumnName, dataRecord[dc]);
             }
             return dataRecord;
         }

@@ -34,21 +34,21 @@ namespace BRANODEX
         public static readonly DependencyProperty SubTitleProperty;
         public object SubTitle
         {
-            get { return (object)GetValue(SubTitleProperty); }
+            get { return GetValue(SubTitleProperty); }
             set { SetValue(SubTitleProperty, value);}
         }
 
         public static readonly DependencyProperty HeaderContentProperty;
         public object HeaderContent
         {
-            get { return (object)GetValue(HeaderContentProperty); }
+            get { return GetValue(HeaderContentProperty); }
             set { SetValue(HeaderContentProperty, value); }
         }
 
         public static readonly DependencyProperty BarContentProperty;
         public object BarContent
         {
-            get { return (object)GetValue(BarContentProperty); }
+            get { return GetValue(BarContentProperty); }
             set { SetValue(BarContentProperty, value); }
         }
 

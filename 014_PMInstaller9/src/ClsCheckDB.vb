@@ -39,7 +39,7 @@ Public Class ClsCheckDB
                 spwd = Convert.ToString(PMReccordSubKey.GetValue("PWD"))
 
             Catch ex As Exception
-                Return CBool(False)
+                Return False
             End Try
 
             'De sub PMConStringRecord is ontleend aan Application.pub_sODBCconnectionString

@@ -178,7 +178,7 @@ namespace BRANODEX.CompositeControls
                     // so callers must expect a null entry.
                     directories = new List<DirectoryInfo>();
 
-                    (directories as List<DirectoryInfo>).Add(null);
+                    directories.Add(null);
                 }
             }
             else if (directory is String)

@@ -272,7 +272,7 @@ where  ParSoort in (10,20) /* Soort 10 = Debiteuren, 20 = Crediteuren */
             OdbcDataReader queryReader = queryCommand.ExecuteReader();
             while (queryReader.Read()) {
                 if (queryReader[0] != null && !DBNull.Value.Equals(queryReader[0]))
-                    boekjaarID = (int?)(int)queryReader[0];
+                    boekjaarID = (int)queryReader[0];
             }
 
             queryReader.Close();

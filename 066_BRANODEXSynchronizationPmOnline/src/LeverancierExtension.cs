@@ -41,7 +41,7 @@ namespace BRANODEX.Synchronization.PmOnline
         if (dbEntityEntry.Property((BRANODEX.Domain.Leverancier p) => p.Relatienummer).IsModified)
         {
           // The supplier number is sent as text, and null clears the CRM account number.
-          account.AccountNumber = leverancier.Relatienummer == null ? (string)null : leverancier.Relatienummer.ToString();
+          account.AccountNumber = leverancier.Relatienummer == null ? null : leverancier.Relatienummer.ToString();
         }
       }
     }
@@ -54,7 +54,7 @@ namespace BRANODEX.Synchronization.PmOnline
       if (leverancier.Relatie.IsKlant == false)
       {
         account.ChamberOfCommerceNumber = leverancier.KvkNummer;
-        account.AccountNumber = leverancier.Relatienummer == null ? (string)null : leverancier.Relatienummer.ToString();
+        account.AccountNumber = leverancier.Relatienummer == null ? null : leverancier.Relatienummer.ToString();
       }
     }
   }

@@ -785,7 +785,7 @@ namespace BRANODEX
 
       RowInFile += 1;
       if (_func != null)
-        _func.DynamicInvoke((object)RowInFile, (object)TotalRowsInFile);
+        _func.DynamicInvoke(RowInFile, TotalRowsInFile);
 
       return result;
     }

@@ -693,13 +693,13 @@ namespace PM_Facturatie.BusinessLogic
                         // Eerst uren
                         foreach (var werkcodegroepGroep in facturaties.Where(facturatie => !facturatie.Dagregistratie.IsArtikel).GroupBy(facturatie => facturatie.Dagregistratie.Werkcode.Werkcodegroep).OrderBy(facturatieGrouping => facturatieGrouping.Key.Factuuromschrijving))
                         {
-                            Werkcodegroep werkcodegroepKey = werkcodegroepGroep.Key as Werkcodegroep;
+                            Werkcodegroep werkcodegroepKey = werkcodegroepGroep.Key;
                             CreateUrenregels(factory, relatie, werkcodegroepKey.Factuuromschrijving, factuurniveauID, werkcodegroepGroep.ToList());
                         }
                         // dan artikelen
                         foreach (var werkcodegroepGroep in facturaties.Where(facturatie => facturatie.Dagregistratie.IsArtikel).GroupBy(facturatie => facturatie.Dagregistratie.Artikel.Werkcodegroep).OrderBy(facturatieGrouping => facturatieGrouping.Key.Factuuromschrijving))
                         {
-                            Werkcodegroep werkcodegroepKey = werkcodegroepGroep.Key as Werkcodegroep;
+                            Werkcodegroep werkcodegroepKey = werkcodegroepGroep.Key;
                             CreateArtikelRegels(factory, relatie, werkcodegroepKey.Factuuromschrijving, factuurniveauID, werkcodegroepGroep.ToList());
                         }
                         break;
@@ -854,7 +854,7 @@ namespace PM_Facturatie.BusinessLogic
                         for (int i = 0; i < groupings.Count; i++)
                         {
                             var grouping = groupings[i];
-                            Werkcodegroep werkcodegroepKey = grouping.Key.Werkcodegroep as Werkcodegroep;
+                            Werkcodegroep werkcodegroepKey = grouping.Key.Werkcodegroep;
                             decimal aantal = grouping.Sum(facturatie => facturatie.Aantal);
                             decimal totaalbedrag = grouping.Sum(facturatie => facturatie.Bedrag);
                             decimal eenheidsprijs = aantal != 0 ? totaalbedrag / aantal : 0;
@@ -914,14 +914,14 @@ namespace PM_Facturatie.BusinessLogic
                 // Eerst uren
                 foreach (var werkcodegroepGroep in Factuur.Afspraak.Afspraakregels.Where(r => r.Werkcode != null).GroupBy(r => r.Werkcode.Werkcodegroep).OrderBy(g => g.Key.Factuuromschrijving))
                 {
-                    Werkcodegroep werkcodegroepKey = werkcodegroepGroep.Key as Werkcodegroep;
+                    Werkcodegroep werkcodegroepKey = werkcodegroepGroep.Key;
                     CreateAfspraakUrenregels(factory, subrelatie, werkcodegroepKey.Factuuromschrijving, Factuur.FactuurniveauID, werkcodegroepGroep.ToList());
                 }
 
                 // dan artikelen
                 foreach (var werkcodegroepGroep in Factuur.Afspraak.Afspraakregels.Where(r => r.Artikel != null).GroupBy(r => r.Artikel.Werkcodegroep).OrderBy(g => g.Key.Factuuromschrijving))
                 {
-                    Werkcodegroep werkcodegroepKey = werkcodegroepGroep.Key as Werkcodegroep;
+                    Werkcodegroep werkcodegroepKey = werkcodegroepGroep.Key;
                     CreateAfspraakArtikelRegels(factory, subrelatie, werkcodegroepKey.Factuuromschrijving, Factuur.FactuurniveauID, werkcodegroepGroep.ToList());
                 }
             }
@@ -1033,7 +1033,7 @@ namespace PM_Facturatie.BusinessLogic
                         var werkcodegroepen = afspraakUrenregels.Where(r => r.Werkcode != null).Select(r => r.Werkcode).Distinct().GroupBy(w => w.Werkcodegroep).OrderBy(g => g.Key.Factuuromschrijving).ToList();
                         for (int i = 0; i < werkcodegroepen.Count; i++)
                         {
-                            Werkcodegroep werkcodegroepKey = werkcodegroepen[i].Key as Werkcodegroep;
+                            Werkcodegroep werkcodegroepKey = werkcodegroepen[i].Key;
                             var btwCodePlusPercentage = btwService.GetBtwCodePlusPercentage(werkcodegroepKey, Factuur, DateTime.Today);
                             // The group text is passed as null here, unlike the other levels, so
                             // the work code group description stands on its own.
@@ -1092,7 +1092,7 @@ namespace PM_Facturatie.BusinessLogic
             {
                 foreach (var bundelGroep in abonnementregels.GroupBy(r => r.Bundel).OrderBy(g => g.Key.Factuuromschrijving))
                 {
-                    Abonnementbundel bundelKey = bundelGroep.Key as Abonnementbundel;
+                    Abonnementbundel bundelKey = bundelGroep.Key;
                     CreateAbonnementArtikelRegels(factory, subrelatie, bundelKey.Factuuromschrijving, Factuur.FactuurniveauID, bundelGroep.ToList());
                 }
             }

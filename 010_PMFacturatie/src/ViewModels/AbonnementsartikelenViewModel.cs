@@ -279,7 +279,7 @@ namespace PM_Facturatie.ViewModels
             {
                 foreach (var deletedEntity in DbContext.ChangeTracker.Entries<Abonnementsartikel>().Where(e => e.State == EntityState.Deleted).ToList())
                 {
-                    var entity = deletedEntity.Entity as Abonnementsartikel;
+                    var entity = deletedEntity.Entity;
                     ValidateDelete(entity);
                 }
             }

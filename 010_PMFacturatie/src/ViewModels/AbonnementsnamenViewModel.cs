@@ -107,7 +107,7 @@ namespace PM_Facturatie.ViewModels
                                       where e.State == System.Data.Entity.EntityState.Deleted
                                       select e)
                 {
-                    Abonnementsnaam abonnementsnaam = entry.Entity as Abonnementsnaam;
+                    Abonnementsnaam abonnementsnaam = entry.Entity;
                     ValidateDelete(abonnementsnaam);
                 }
             }

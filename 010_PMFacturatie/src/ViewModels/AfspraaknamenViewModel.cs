@@ -107,7 +107,7 @@ namespace PM_Facturatie.ViewModels
                                       where e.State == System.Data.Entity.EntityState.Deleted
                                       select e)
                 {
-                    Afspraaknaam afspraaknaam = entry.Entity as Afspraaknaam;
+                    Afspraaknaam afspraaknaam = entry.Entity;
                     ValidateDelete(afspraaknaam);
                 }
             }

@@ -104,7 +104,7 @@ namespace PM_Facturatie.ViewModels
                 var deletedEntries = DbContext.ChangeTracker.Entries<Artikeleenheid>().Where(e => e.State == EntityState.Deleted).ToList();
                 foreach (var entry in deletedEntries)
                 {
-                    var entity = entry.Entity as Artikeleenheid;
+                    var entity = entry.Entity;
                     ValidateDelete(entity);
                 }
             }

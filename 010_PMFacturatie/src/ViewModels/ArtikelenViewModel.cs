@@ -204,7 +204,7 @@ namespace PM_Facturatie.ViewModels
                 var deletedEntries = DbContext.ChangeTracker.Entries<Artikel>().Where(e => e.State == EntityState.Deleted).ToList();
                 foreach (var entry in deletedEntries)
                 {
-                    var entity = entry.Entity as Artikel;
+                    var entity = entry.Entity;
                     ValidateDelete(entity);
                 }
             }

@@ -116,7 +116,7 @@ namespace PM_Facturatie.ViewModels
                 // ServiceException shows its message, and the save gets false.
                 foreach (Indexatielabel indexatielabel in DbContext.ChangeTracker.Entries<Indexatielabel>()
                                                                             .Where(e => e.State == EntityState.Deleted)
-                                                                            .Select(e => e.Entity as Indexatielabel)
+                                                                            .Select(e => e.Entity)
                                                                             .ToList())
                 {
                     ValidateDelete(indexatielabel);

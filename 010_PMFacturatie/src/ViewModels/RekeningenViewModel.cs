@@ -400,7 +400,7 @@ namespace PM_Facturatie.ViewModels
 					.ToList()
 					.ForEach(e =>
 					{
-						var debiteurrekening = e.Entity as Debiteurrekening;
+						var debiteurrekening = e.Entity;
 						this.ValidateDeleteDebiteurrekening(debiteurrekening);
 					});
 
@@ -410,7 +410,7 @@ namespace PM_Facturatie.ViewModels
 					.ToList()
 					.ForEach(e =>
 					{
-						var omzetrekening = e.Entity as Omzetrekening;
+						var omzetrekening = e.Entity;
 						this.ValidateDeleteOmzetrekening(omzetrekening);
 					});
 
@@ -420,7 +420,7 @@ namespace PM_Facturatie.ViewModels
 					.ToList()
 					.ForEach(e =>
 					{
-						var btwRekening = e.Entity as BtwRekening;
+						var btwRekening = e.Entity;
 						this.ValidateDeleteBtwRekening(btwRekening);
 					});
 			}

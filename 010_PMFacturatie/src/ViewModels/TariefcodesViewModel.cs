@@ -152,7 +152,7 @@ namespace PM_Facturatie.ViewModels
 				// query the context.
 				foreach (var entry in DbContext.ChangeTracker.Entries<Tariefcode>().Where(e => e.State == System.Data.Entity.EntityState.Deleted).ToList())
 				{
-					var entity = entry.Entity as Tariefcode;
+					var entity = entry.Entity;
 					ValidateDelete(entity);
 				}
 			}

@@ -37,7 +37,7 @@ namespace PM_Facturatie.ViewModels
         // The access check is done once per dialog and then cached.
         if (!this.heeftFacturatiegegevensToegang.HasValue)
           this.heeftFacturatiegegevensToegang
-            = (bool?)new WerkcodeService().HeeftFacturatiegegevensToegang();
+            = new WerkcodeService().HeeftFacturatiegegevensToegang();
 
         return this.heeftFacturatiegegevensToegang.Value;
       }
@@ -181,10 +181,10 @@ namespace PM_Facturatie.ViewModels
 
     protected override void LoadReadOnlyData()
     {
-      this.Artikeleenheden = (List<Artikeleenheid>)this.DbContext.Artikeleenheden.OrderBy(a => a.Naam).ToList();
-      this.Werkcodegroepen = (List<Werkcodegroep>)this.DbContext.Werkcodegroepen.OrderBy(w => w.Naam).ToList();
-      this.Werkcodesoorten = (List<Werkcodesoort>)Enum.GetValues(typeof(Werkcodesoort)).Cast<Werkcodesoort>().OrderBy(w => w.ToString()).ToList();
-      this.Tariefcodes = (List<Tariefcode>)this.DbContext.Tariefcodes.OrderBy(w => w.ID).ToList();
+      this.Artikeleenheden = this.DbContext.Artikeleenheden.OrderBy(a => a.Naam).ToList();
+      this.Werkcodegroepen = this.DbContext.Werkcodegroepen.OrderBy(w => w.Naam).ToList();
+      this.Werkcodesoorten = Enum.GetValues(typeof(Werkcodesoort)).Cast<Werkcodesoort>().OrderBy(w => w.ToString()).ToList();
+      this.Tariefcodes = this.DbContext.Tariefcodes.OrderBy(w => w.ID).ToList();
       this.BtwCodes = (List<BtwCode>)this.DbContext.BtwCodes.OrderBy(b => b.TypeID).ThenBy(b => b.Naam).ToList();
       this.BtwTypen = (List<BtwType>)this.DbContext.BtwTypen.OrderBy(b => b.Naam).ToList();
       this.Omzetrekeningen = (List<Omzetrekening>)this.DbContext.Omzetrekeningen.OrderBy(r => r.ID).ToList();

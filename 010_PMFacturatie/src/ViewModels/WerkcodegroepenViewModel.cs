@@ -152,7 +152,7 @@ namespace PM_Facturatie.ViewModels
                 var deletedItems = DbContext.ChangeTracker.Entries<Werkcodegroep>().Where(e => e.State == System.Data.Entity.EntityState.Deleted).ToList();
                 foreach (var item in deletedItems)
                 {
-                    var deleteWerkcodegroep = item.Entity as Werkcodegroep;
+                    var deleteWerkcodegroep = item.Entity;
                     ValidateDelete(deleteWerkcodegroep);
                 }
             }

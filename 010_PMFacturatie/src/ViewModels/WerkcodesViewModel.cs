@@ -306,7 +306,7 @@ namespace PM_Facturatie.ViewModels
 			{
 				foreach (var entry in DbContext.ChangeTracker.Entries<Werkcode>().Where(e => e.State == System.Data.Entity.EntityState.Deleted).ToList())
 				{
-					var entity = entry.Entity as Werkcode;
+					var entity = entry.Entity;
 					ValidateDelete(entity);
 				}
 			}

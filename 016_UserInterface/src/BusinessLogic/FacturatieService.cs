@@ -134,7 +134,7 @@ SELECT MIN(Jaar) AS MinJaar, MAX(Jaar) AS MaxJaar FROM (
             // year.
             if (jaarInfo == null || !jaarInfo.MinJaar.HasValue || !jaarInfo.MaxJaar.HasValue)
             {
-                jaarInfo = new JaarInfo() { MinJaar = (int?)DateTime.Today.Year, MaxJaar = (int?)DateTime.Today.Year };
+                jaarInfo = new JaarInfo() { MinJaar = DateTime.Today.Year, MaxJaar = DateTime.Today.Year };
             }
 
             // Always runs up to next year; with invoices from 2019 and today in 2024 the list is

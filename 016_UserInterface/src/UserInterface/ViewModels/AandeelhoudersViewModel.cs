@@ -55,7 +55,7 @@ namespace UserInterface.ViewModels
 		public AandeelhoudersViewModel()
 		{
 			WindowTitle = "Aandeelhouders";
-			WindowSubTitle = ((Entities.Relatie)ApplicationState.Current.Relatie!).ToString();
+			WindowSubTitle = ApplicationState.Current.Relatie!.ToString();
 			WindowSubSubTitle = ApplicationState.Current.Relatie?.RelatieTypeInformatie;
 
 			// Without edit rights for shareholders the window opens read-only.

@@ -855,7 +855,7 @@ namespace UserInterface.ViewModels
 
             foreach (var verwijderdVrijVeld in verwijderdeVrijeVeldWaarden)
             {
-                var relatieVrijVeld = verwijderdVrijVeld.Entity as RelatieVrijVeld;
+                var relatieVrijVeld = verwijderdVrijVeld.Entity;
 
                 var verwijderdeWaarden = this.DbContext.RelatieVrijeVeldWaarden
                     .Where(v => v.VrijVeldID == relatieVrijVeld.ID)
