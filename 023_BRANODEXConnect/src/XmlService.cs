@@ -25,8 +25,7 @@ public class XmlService
             XmlSerializer ser = new XmlSerializer(typeof(T));
             // Any failure, including a root element not matching T, returns null rather than
             // throwing.
-            T result = (ser.Deserialize(stm) as T);
-            return result;
+            return (ser.Deserialize(stm) as T);
         }
         catch
         {

@@ -310,11 +310,10 @@ namespace PM_Facturatie.ViewModels
 
     private bool HeeftPeriodiekeFacturen()
     {
-      var result = this.ParentDbContext.Facturen
+      return this.ParentDbContext.Facturen
         .Where(factuur => factuur.AfspraakID == this._afspraak.ID)
         .WhereIsAfspraakPeriodiekeFactuur()
         .Any();
-      return result;
     }
 
     private bool HeeftConceptFacturen()

@@ -165,8 +165,7 @@ namespace BRANODEX.Connect.Visma.Services
             // Running on the thread pool keeps the blocking wait from deadlocking on the WPF
             // synchronisation context.
             async Task<HttpResponseMessage> TaskAction() => await HttpClient.GetAsync(requestUri);
-            var result = Task.Run(TaskAction).GetAwaiter().GetResult();
-            return result;
+            return Task.Run(TaskAction).GetAwaiter().GetResult();
         }
 
         private static string GetContent(HttpResponseMessage response)
@@ -176,8 +175,7 @@ namespace BRANODEX.Connect.Visma.Services
                 throw new ArgumentNullException(nameof(response));
             }
             async Task<string> TaskAction() => await response.Content.ReadAsStringAsync();
-            var result = Task.Run(TaskAction).GetAwaiter().GetResult();
-            return result;
+            return Task.Run(TaskAction).GetAwaiter().GetResult();
         }
 
         private static void ThrowOnNotAuthorized(HttpResponseMessage response)
@@ -224,8 +222,7 @@ namespace BRANODEX.Connect.Visma.Services
             // Properties are matched in camel case, so the JSON name "accountNumber" binds to
             // AccountNumber.
             var jsonSerializerOptions = new JsonSerializerOptions { PropertyNamingPolicy = JsonNamingPolicy.CamelCase };
-            var result = (TResult)JsonSerializer.Deserialize(content, typeof(TResult), jsonSerializerOptions);
-            return result;
+            return (TResult)JsonSerializer.Deserialize(content, typeof(TResult), jsonSerializerOptions);
         }
     }
 }

@@ -99,8 +99,7 @@ namespace BRANODEX.Services.Statistics
         public string getServerTimeToken()
         {
             string encToken = System.Convert.ToBase64String(System.Text.Encoding.UTF8.GetBytes(this.sender.ToString()));
-            string tmp = statisticsClient.GetServerTimeToken(encToken);
-            return tmp;
+            return statisticsClient.GetServerTimeToken(encToken);
         }
         private string getWindowsVersion()
         {

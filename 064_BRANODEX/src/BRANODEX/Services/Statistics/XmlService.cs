@@ -19,8 +19,7 @@ namespace BRANODEX.Services.Statistics
             try
             {
                 XmlSerializer ser = new System.Xml.Serialization.XmlSerializer(typeof(T));
-                T result = (ser.Deserialize(stm) as T);
-                return result;
+                return (ser.Deserialize(stm) as T);
             }
             catch
             {
