@@ -348,10 +348,10 @@ namespace BRANODEX
                     bAction.condition.Add("CompanyID", Convert.ToInt32(companyId));
                     this.Database.BatchStatements.Add(bAction);
 
-                    int x2 = 0;
+                    int rowIndex = 0;
                     foreach (DataRow schemeRow in exportBuffer.Rows)
                     {
-                        func.DynamicInvoke(x2++, exportBuffer.Rows.Count);
+                        func.DynamicInvoke(rowIndex++, exportBuffer.Rows.Count);
                         if (schemeRow["JournalCode"] == DBNull.Value || schemeRow["Description"] == DBNull.Value) continue;
                         foreach (DataRow row in talen.Rows)
                         {
@@ -384,10 +384,10 @@ namespace BRANODEX
                             this.Database.BatchStatements.Add(bAction);
                         }
                     }
-                    x2 = 0;
+                    rowIndex = 0;
                     foreach (DataRow dataRow1 in bridgeSchemeImport.Rows)
                     {
-                        func.DynamicInvoke(x2++, bridgeSchemeImport.Rows.Count);
+                        func.DynamicInvoke(rowIndex++, bridgeSchemeImport.Rows.Count);
                         if (exportBuffer.Select("JournalCode = '" + dataRow1["JournalCode"].ToString().Replace("'", "''") + "'").Length != 0)
                         {
                             bAction = new DataBase.BatchStatement(DataBase.Actions.Insert, "bb_bridge");
@@ -395,10 +395,10 @@ namespace BRANODEX
                             this.Database.BatchStatements.Add(bAction);
                         }
                     }
-                    x2 = 0;
+                    rowIndex = 0;
                     foreach (DataRow dataRow2 in balanceImport.Rows)
                     {
-                        func.DynamicInvoke(x2++, balanceImport.Rows.Count);
+                        func.DynamicInvoke(rowIndex++, balanceImport.Rows.Count);
                         if (exportBuffer.Select("JournalCode = '" + dataRow2["JournalCode"].ToString().Replace("'", "''") + "'").Length != 0)
                         {
                             bAction = new DataBase.BatchStatement(DataBase.Actions.Insert, "bb_balance");
@@ -444,10 +444,10 @@ namespace BRANODEX
                     bAction.condition.Add("CompanyID", Convert.ToInt32(companyId));
                     this.Database.BatchStatements.Add(bAction);
 
-                    x2 = 0;
+                    rowIndex = 0;
                     foreach (DataRow bRow in exportBuffer.Rows)
                     {
-                        func.DynamicInvoke(x2++, exportBuffer.Rows.Count);
+                        func.DynamicInvoke(rowIndex++, exportBuffer.Rows.Count);
                         if (bRow["JournalCode"] == DBNull.Value || bRow["BridgeCode"] == DBNull.Value)
                             continue;
                         bAction = new DataBase.BatchStatement(DataBase.Actions.Insert, "bb_bridge");

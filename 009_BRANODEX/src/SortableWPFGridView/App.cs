@@ -136,13 +136,13 @@ public class NaturalSort : IComparable {
       {
         // The other side is normally another NaturalSort, whose ToString returns its original
         // text, so both sides are parsed from text with the current culture.
-        double num = Convert.ToDouble(this.obj.ToString());
-        double num2 = Convert.ToDouble(that.ToString());
-        if (num == num2)
+        double thisNumber = Convert.ToDouble(this.obj.ToString());
+        double thatNumber = Convert.ToDouble(that.ToString());
+        if (thisNumber == thatNumber)
         {
           return 0;
         }
-        if (num < num2)
+        if (thisNumber < thatNumber)
         {
           return -1;
         }
@@ -152,13 +152,13 @@ public class NaturalSort : IComparable {
 
       if (this.type == typeof(int) || this.type == typeof(long))
       {
-        long num = Convert.ToInt64(this.obj.ToString());
-        long num2 = Convert.ToInt64(that.ToString());
-        if (num == num2)
+        long thisNumber = Convert.ToInt64(this.obj.ToString());
+        long thatNumber = Convert.ToInt64(that.ToString());
+        if (thisNumber == thatNumber)
         {
           return 0;
         }
-        if (num < num2)
+        if (thisNumber < thatNumber)
         {
           return -1;
         }

@@ -303,36 +303,36 @@ namespace UserInterface.ViewModels
 			}
 			// Counts expired contacts, deceased persons and contacts whose relation is inactive,
 			// all within the current filtered list.
-			int num = FilteredContactpersonen.Count((RelatieContactpersoon r) => r.IsVervallen);
-			int num2 = FilteredContactpersonen.Count((RelatieContactpersoon r) => r.Persoon.Overlijdensdatum.HasValue);
-			int num3 = FilteredContactpersonen.Count((RelatieContactpersoon r) => !r.Relatie.IsActieveRelatie);
+			int aantalVervallenContacten = FilteredContactpersonen.Count((RelatieContactpersoon r) => r.IsVervallen);
+			int aantalOverledenPersonen = FilteredContactpersonen.Count((RelatieContactpersoon r) => r.Persoon.Overlijdensdatum.HasValue);
+			int aantalVervallenRelaties = FilteredContactpersonen.Count((RelatieContactpersoon r) => !r.Relatie.IsActieveRelatie);
 			// Example: 12 contacts, 2 expired and 1 deceased give "Uw mailcode selectie bevat 12
 			// contactpersonen (2 vervallen contacten, 1 overleden persoon)."
 			StringBuilder stringBuilder = new StringBuilder($"Uw mailcode selectie bevat {FilteredContactpersonen.Count()} contactpersonen");
-			if (num > 0 || num3 > 0 || num2 > 0)
+			if (aantalVervallenContacten > 0 || aantalVervallenRelaties > 0 || aantalOverledenPersonen > 0)
 			{
 				stringBuilder.Append(" (");
-				if (num > 0)
+				if (aantalVervallenContacten > 0)
 				{
-					stringBuilder.Append($"{num} vervallen {((num > 1) ? "contacten" : "contact")}");
+					stringBuilder.Append($"{aantalVervallenContacten} vervallen {((aantalVervallenContacten > 1) ? "contacten" : "contact")}");
 				}
-				if (num3 > 0)
+				if (aantalVervallenRelaties > 0)
 				{
 					// A comma goes in only when an earlier part was written, so the list never
 					// starts with a separator.
-					if (num > 0)
+					if (aantalVervallenContacten > 0)
 					{
 						stringBuilder.Append(", ");
 					}
-					stringBuilder.Append($"{num3} vervallen {((num3 > 1) ? "relaties" : "relatie")}");
+					stringBuilder.Append($"{aantalVervallenRelaties} vervallen {((aantalVervallenRelaties > 1) ? "relaties" : "relatie")}");
 				}
-				if (num2 > 0)
+				if (aantalOverledenPersonen > 0)
 				{
-					if (num > 0 || num3 > 0)
+					if (aantalVervallenContacten > 0 || aantalVervallenRelaties > 0)
 					{
 						stringBuilder.Append(", ");
 					}
-					stringBuilder.Append($"{num2} overleden {((num2 > 1) ? "personen" : "persoon")}");
+					stringBuilder.Append($"{aantalOverledenPersonen} overleden {((aantalOverledenPersonen > 1) ? "personen" : "persoon")}");
 				}
 				stringBuilder.Append(")");
 			}

@@ -705,9 +705,9 @@ namespace BRANODEX.SBR.Manager.Domain.Services
             {
                 // If another '<' comes before the first "/>", the opening tag is not self-closing
                 // and has no close, so nothing is returned.
-                int tmp = Data.IndexOf("<", tag1start + 1);
+                int nextTagStart = Data.IndexOf("<", tag1start + 1);
                 tag2end = Data.IndexOf("/>", tag1start) + 1;
-                if (tmp < tag2end)
+                if (nextTagStart < tag2end)
                     return null;
                 rettaglen = (tag2end - tag1start) + 1;
             }
