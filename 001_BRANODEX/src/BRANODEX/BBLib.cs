@@ -309,7 +309,7 @@ namespace BRANODEX
             }
 
             var talen = new DataTable();
-            var x1 = this.Database.GetData("SELECT LanguageID FROM bb_languages", talen);
+            this.Database.GetData("SELECT LanguageID FROM bb_languages", talen);
             var languageID = (string)this.Database.GetValue("LanguageID", "bb_settings", (object)"NL");
 
             this.Database.ClearBatch();
