@@ -82,7 +82,7 @@ namespace UserInterface.ViewModels
         /// True only when the line is available in the BRANODEX report and BedrijfstypeID is 1;
         /// IsSbrSpecificatiesVisible repeats the same test.
         /// </summary>
-        public bool IsColumnTypeAvailableInPmReport => IsAvailableInPmReport && BedrijfstypeID == 1;
+        public bool IsColumnTypeAvailableInPmReport => IsAvailableInPmReport && BedrijfstypeID == (int)BRANODEX.Domain.Bedrijfstype.AF;
 
         /// <summary>
         /// In column mode the basis also has to be available in the BRANODEX report; otherwise
@@ -91,7 +91,7 @@ namespace UserInterface.ViewModels
         public bool HasGrondslag => PmReportSpecificatie != null && PmReportSpecificatie.HasGrondslag && (!IsColumnTypeAvailableInPmReport || PmReportSpecificatie.IsGrondslagAvailableInPmReport);
 
         public bool IsSbrSpecificatiesVisible => (PmReportSpecificatie != null && PmReportSpecificatie.HasSbrSpecificaties)
-            && !(IsAvailableInPmReport && BedrijfstypeID == 1);
+            && !(IsAvailableInPmReport && BedrijfstypeID == (int)BRANODEX.Domain.Bedrijfstype.AF);
 
         public ICommand SelectPmReportSpecificatieCommand { get; private set; }
 

@@ -433,7 +433,7 @@ public class PmReportSpecificatieKlantenViewModel : WindowViewModel
             // The warning is cleared first and set again only while some item with a basis text
             // still breaks a length limit. This way it disappears as soon as the last over-long
             // text is shortened.
-            UserMessage = $"Let op: één of meedere tekstvakken bevat(ten) meer dan {2400} tekens. \r\nIn BRANODEX-Report wordt mogelijk niet alle tekst overgenomen. Dit heeft te maken met een beperking van het aantal tekens per cel binnen Excel. U krijgt hier ook een melding van binnen BRANODEX-Report.";
+            UserMessage = $"Let op: één of meedere tekstvakken bevat(ten) meer dan {PmReportSpecificatie.MaxTekstvakLength} tekens. \r\nIn BRANODEX-Report wordt mogelijk niet alle tekst overgenomen. Dit heeft te maken met een beperking van het aantal tekens per cel binnen Excel. U krijgt hier ook een melding van binnen BRANODEX-Report.";
         }
     }
 }

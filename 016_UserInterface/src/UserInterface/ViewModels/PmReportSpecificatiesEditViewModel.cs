@@ -43,7 +43,7 @@ namespace UserInterface.ViewModels
     /// Column types are offered only when the node is available in the report and the company type
     /// ID is 1.
     /// </summary>
-    public bool IsColumnTypeAvailableInPmReport { get { return IsAvailableInPmReport && BedrijfstypeID == 1; } }
+    public bool IsColumnTypeAvailableInPmReport { get { return IsAvailableInPmReport && BedrijfstypeID == (int)BRANODEX.Domain.Bedrijfstype.AF; } }
     public ICommand SelectCommand { get; private set; }
     public ICommand OpenPmReportSpecificatiesCommand { get; private set; }
 

@@ -368,7 +368,7 @@ namespace UserInterface.ViewModels
             // therefore stays up even when the row at fault is hidden by a filter.
             if (DbContext.PmReportSpecificaties.Local.Any(p => p.HasGrondslag && (p.HasInvalidGrondslagCommercieelLength || p.HasInvalidGrondslagFiscaalLength)))
             {
-                UserMessage = $"Let op: één of meedere tekstvakken bevat(ten) meer dan {2400} tekens. " +
+                UserMessage = $"Let op: één of meedere tekstvakken bevat(ten) meer dan {PmReportSpecificatie.MaxTekstvakLength} tekens. " +
                     $"\r\nIn BRANODEX-Report wordt mogelijk niet alle tekst overgenomen. Dit heeft te maken met een beperking van het aantal tekens per cel binnen Excel. " +
                     $"U krijgt hier ook een melding van binnen BRANODEX-Report.";
             }

@@ -129,14 +129,14 @@ namespace UserInterface.ViewModels
         /// The availability column only makes sense for company type 1 with the filter on. It is
         /// raised again whenever either of the two values changes.
         /// </summary>
-        public bool IsColumnTypeAvailableInPmReport => IsAvailableInPmReport && BedrijfstypeID == 1;
+        public bool IsColumnTypeAvailableInPmReport => IsAvailableInPmReport && BedrijfstypeID == (int)BRANODEX.Domain.Bedrijfstype.AF;
 
         /// <summary>
         /// Only when the availability filter is on and the company type is not 4 does a row need
         /// its own availability flag.
         /// </summary>
-        bool filterIsAvailableInPmReport(PmReportSpecificatie p) => !IsAvailableInPmReport || BedrijfstypeID == 4 || p.IsAvailableInPmReport;
-        bool filterIsGrondslagAvailableInPmReport(PmReportSpecificatie p) => !IsAvailableInPmReport || BedrijfstypeID == 4 || p.IsGrondslagAvailableInPmReport;
+        bool filterIsAvailableInPmReport(PmReportSpecificatie p) => !IsAvailableInPmReport || BedrijfstypeID == (int)BRANODEX.Domain.Bedrijfstype.WoningCorporatie || p.IsAvailableInPmReport;
+        bool filterIsGrondslagAvailableInPmReport(PmReportSpecificatie p) => !IsAvailableInPmReport || BedrijfstypeID == (int)BRANODEX.Domain.Bedrijfstype.WoningCorporatie || p.IsGrondslagAvailableInPmReport;
         /// <summary>
         /// A row whose BedrijfstypeIDs does not contain the current type is hidden from every list
         /// and from the metadata.
