@@ -325,8 +325,8 @@ namespace BRANODEX
         }
 
         /// <summary>
-        /// Recursively sums file lengths in bytes. Despite their names, subfolders holds the files
-        /// and files holds the directories. Errors from unreadable folders propagate to the caller.
+        /// Recursively sums file lengths in bytes. Errors from unreadable folders propagate to the
+        /// caller.
         /// </summary>
         public double GetFolderSize(string physicalPath)
         {
@@ -336,12 +336,12 @@ namespace BRANODEX
             DirectoryInfo info = new DirectoryInfo(physicalPath);
 
             //*haalt de subfolders en bestanden uit het bezette pad
-            Array subfolders = info.GetFiles();
-            Array files = info.GetDirectories();
+            Array files = info.GetFiles();
+            Array subfolders = info.GetDirectories();
 
             //*tel de grootte van elk bestand op
             FileInfo fo = null;
-            foreach (Object value in subfolders)
+            foreach (Object value in files)
             {
                 fo = (FileInfo)value;
                 totalBytes += fo.Length;
@@ -349,7 +349,7 @@ namespace BRANODEX
             //*als er subfolders uit de verkregen array vervat zijn roep dan de GetFolderSize voor van elke subfolder
             //de grootte op met een recursieve methode
             DirectoryInfo di = null;
-            foreach (Object value in files)
+            foreach (Object value in subfolders)
             {
                 di = (DirectoryInfo)value;
                 totalBytes += GetFolderSize(di.FullName);

@@ -106,9 +106,9 @@ namespace PM_Facturatie.BusinessLogic
 
             #region Calculations like the cents differences due to rounding issues are not limited to total invoice margin anymore 
 
-            // Running total of discount shares, despite the name; the last code takes the
+            // Running total of discount shares; the last code takes the
             // remainder.
-            var sumOfOpslagBedrag = default(decimal);
+            var sumOfKortingBedrag = default(decimal);
             #endregion
 
             foreach (var totaalBedragPerBtw in totaalBedragenPerBtwCode)
@@ -117,8 +117,8 @@ namespace PM_Facturatie.BusinessLogic
 
                 // Same spread as the markup: rounded shares, with the rounding cents on the last
                 // VAT code.
-                var opslagKortingBedrag = !totaalBedragPerBtw.Key.Equals(totaalBedragenPerBtwCode.Last().Key) ? Afgerond(totaalBedragPerBtw.Value / factuur.Bedrag * factuur.Kortingsbedrag) : Afgerond(factuur.Kortingsbedrag - sumOfOpslagBedrag);
-                sumOfOpslagBedrag += opslagKortingBedrag;
+                var opslagKortingBedrag = !totaalBedragPerBtw.Key.Equals(totaalBedragenPerBtwCode.Last().Key) ? Afgerond(totaalBedragPerBtw.Value / factuur.Bedrag * factuur.Kortingsbedrag) : Afgerond(factuur.Kortingsbedrag - sumOfKortingBedrag);
+                sumOfKortingBedrag += opslagKortingBedrag;
 
                 var kortingRegel = factuur.OpslagKortingRegels.SingleOrDefault(opslagKortingRegel => opslagKortingRegel.IsKorting && opslagKortingRegel.BtwCodePlusPercentage.Equals(btwCodePlusPercentage));
                 if (kortingRegel == null)

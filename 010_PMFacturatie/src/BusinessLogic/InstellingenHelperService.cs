@@ -106,13 +106,11 @@ namespace PM_Facturatie.BusinessLogic
         /// </summary>
         public static bool GetIsAbonnementenEnabled()
         {
-            // The stored value is read from the IsAbonnementenEnabled setting, despite the
-            // variable name.
-            var negatiefSaldoFacturerenInstelling = InstellingenService.Current.GetInstelling(IsAbonnementenEnabledInstelling);
-            if (string.IsNullOrWhiteSpace(negatiefSaldoFacturerenInstelling))
+            var abonnementenInstelling = InstellingenService.Current.GetInstelling(IsAbonnementenEnabledInstelling);
+            if (string.IsNullOrWhiteSpace(abonnementenInstelling))
                 return false;
 
-            if (!bool.TryParse(negatiefSaldoFacturerenInstelling, out bool isAbonnementenEnabled))
+            if (!bool.TryParse(abonnementenInstelling, out bool isAbonnementenEnabled))
                 return false;
 
             return isAbonnementenEnabled;

@@ -22,12 +22,12 @@ namespace PM_Facturatie.ViewModels
         }
 
         /// <summary>
-        /// The parameter holds the customer VAT type ID, even though its name suggests a rate ID.
+        /// The parameter holds the customer VAT type ID.
         /// </summary>
-        public BtwTypeEditViewModel(int btwCodeID)
+        public BtwTypeEditViewModel(int btwTypeID)
             : this()
         {
-            this.btwTypeID = btwCodeID;
+            this.btwTypeID = btwTypeID;
             this.WindowTitle = "Klant BTW-type";
         }
 

@@ -364,16 +364,16 @@ namespace UserInterface.Online.Crm
 
 						stringBuilder.Append("\r\n\r\nPM-Record relatie: " + relatie.Naam + " en BRANODEX CRM account: " + account.FullName + " gekoppeld o.b.v.");
 
-						// Despite its name, this flag records whether any reason has been written
+						// This flag records whether any reason has been written
 						// yet, so the next reason gets " en". For a registration number and a name
 						// match the text becomes " kvk-nummer (X) en naam".
-						bool chamberOfCommerceFound = false;
+						bool anyReasonWritten = false;
 						if (!string.IsNullOrEmpty(account.ChamberOfCommerceNumber)
 						    && ((relatie.Klant != null && account.ChamberOfCommerceNumber == relatie.Klant.KvkNummer)
 						        || (relatie.Klant == null && relatie.Leverancier != null && account.ChamberOfCommerceNumber == relatie.Leverancier.KvkNummer)))
 						{
 							stringBuilder.Append(" kvk-nummer (" + account.ChamberOfCommerceNumber + ")");
-							chamberOfCommerceFound = true;
+							anyReasonWritten = true;
 						}
 
 						if (!string.IsNullOrEmpty(account.AccountNumber)
@@ -381,26 +381,26 @@ namespace UserInterface.Online.Crm
 						        || (relatie.Klant == null && relatie.Leverancier != null && relatie.Leverancier.Relatienummer.HasValue && account.AccountNumber == relatie.Leverancier.Relatienummer.ToString())
 						        || (relatie.Klant == null && relatie.Leverancier == null && relatie.Adviseur != null && account.AccountNumber.Equals(relatie.Adviseur.Relatienummer, StringComparison.OrdinalIgnoreCase))))
 						{
-							stringBuilder.Append((chamberOfCommerceFound ? " en" : string.Empty) + " accountnummer (" + account.AccountNumber + ")");
-							chamberOfCommerceFound = true;
+							stringBuilder.Append((anyReasonWritten ? " en" : string.Empty) + " accountnummer (" + account.AccountNumber + ")");
+							anyReasonWritten = true;
 						}
 
 						if (!string.IsNullOrEmpty(account.FullName) && !string.IsNullOrEmpty(relatie.Naam) && account.FullName.ToLower() == relatie.Naam.ToLower())
 						{
-							stringBuilder.Append((chamberOfCommerceFound ? " en" : string.Empty) + " volledige naam");
-							chamberOfCommerceFound = true;
+							stringBuilder.Append((anyReasonWritten ? " en" : string.Empty) + " volledige naam");
+							anyReasonWritten = true;
 						}
 
 						if (!string.IsNullOrEmpty(account.Name) && !string.IsNullOrEmpty(relatie.Naam) && account.Name.ToLower() == relatie.Naam.ToLower())
 						{
-							stringBuilder.Append((chamberOfCommerceFound ? " en" : string.Empty) + " naam");
-							chamberOfCommerceFound = true;
+							stringBuilder.Append((anyReasonWritten ? " en" : string.Empty) + " naam");
+							anyReasonWritten = true;
 						}
 
 						if (!string.IsNullOrEmpty(account.Name) && !string.IsNullOrEmpty(relatie.Zoekcode) && account.Name.ToLower() == relatie.Zoekcode.ToLower())
 						{
-							stringBuilder.Append((chamberOfCommerceFound ? " en" : string.Empty) + " zoekcode (" + account.Name + ")");
-							chamberOfCommerceFound = true;
+							stringBuilder.Append((anyReasonWritten ? " en" : string.Empty) + " zoekcode (" + account.Name + ")");
+							anyReasonWritten = true;
 						}
 
 						break;
