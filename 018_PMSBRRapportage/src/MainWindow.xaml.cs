@@ -491,7 +491,7 @@ namespace PM_SBRRapportage
                     }
                 }
                 //Categorisatie niet gewenst bij een eenmanszaak
-                if (SbrReportParameters.UitvragendePartij == BRANODEX.SBR.UitvragendePartij.BqSimplify && sbrReportParameters.SbrEntrypoint.RechtsvormType == 2
+                if (SbrReportParameters.UitvragendePartij == BRANODEX.SBR.UitvragendePartij.BqSimplify && sbrReportParameters.SbrEntrypoint.RechtsvormType == (int)BRANODEX.SBR.RechtsvormType.Natuurlijkpersoon
                     && sbrReportParameters.SbrEntrypoint.PmSbrDefinitionFile != null && sbrReportParameters.SbrEntrypoint.PmSbrDefinitionFile.ToLower().Contains("beperkt"))
                 {
                     return false;
@@ -971,7 +971,7 @@ namespace PM_SBRRapportage
                             }
 
                             //Categorisatie niet gewenst bij een eenmanszaak
-                            if (sbrReportParameters.UitvragendePartij == BRANODEX.SBR.UitvragendePartij.BqSimplify && sbrReportParameters.SbrEntrypoint.RechtsvormType == 2
+                            if (sbrReportParameters.UitvragendePartij == BRANODEX.SBR.UitvragendePartij.BqSimplify && sbrReportParameters.SbrEntrypoint.RechtsvormType == (int)BRANODEX.SBR.RechtsvormType.Natuurlijkpersoon
                                 && sbrReportParameters.SbrEntrypoint.PmSbrDefinitionFile != null && sbrReportParameters.SbrEntrypoint.PmSbrDefinitionFile.ToLower().Contains("beperkt"))
                             {
                                 sbrReportParameters.IsGeconsolideerd = false;
