@@ -40,14 +40,14 @@ namespace BusinessLogic
         /// </summary>
         public List<KlantUrenbesteding> GetUrenbestedingen(Relatie relatie)
         {
-            List<KlantUrenbesteding> list = new List<KlantUrenbesteding>();
+            List<KlantUrenbesteding> urenbestedingen = new List<KlantUrenbesteding>();
             int year = System.DateTime.Today.Year;
             for (int jaar = year - 2;jaar <= year;jaar++)
             {
                 KlantUrenbesteding urenbesteding = GetUrenbesteding(relatie, jaar);
-                list.Add(urenbesteding);
+                urenbestedingen.Add(urenbesteding);
             }
-            return list;
+            return urenbestedingen;
         }
 
         private KlantUrenbesteding GetUrenbesteding(Relatie relatie, int jaar)
@@ -92,31 +92,31 @@ namespace BusinessLogic
             // The even or odd column set is chosen by the year the week belongs to, not by a week
             // number.
             DateService.GetWeekNumber(startdatum, out int year, out int _);
-            string text = ((year % 2 != 0) ? "MaOneven AS Ma, DiOneven AS Di, WoOneven AS Wo, DoOneven AS Do, VrOneven AS Vr, ZaOneven AS Za, ZoOneven AS Zo" : "MaEven AS Ma, DiEven AS Di, WoEven AS Wo, DoEven AS Do, VrEven AS Vr, ZaEven AS Za, ZoEven AS Zo");
+            string dagkolommen = ((year % 2 != 0) ? "MaOneven AS Ma, DiOneven AS Di, WoOneven AS Wo, DoOneven AS Do, VrOneven AS Vr, ZaOneven AS Za, ZoOneven AS Zo" : "MaEven AS Ma, DiEven AS Di, WoEven AS Wo, DoEven AS Do, VrEven AS Vr, ZaEven AS Za, ZoEven AS Zo");
             // Selects every contract row that overlaps the week at any point; an open EindDatum
             // means the contract has no end date.
-            string sql = $"\r\nSELECT BeginDatum AS Startdatum, Einddatum, {text} \r\nFROM tblPersoneelEigenFuncties\r\nWHERE PersoonID = {personeelslid.ID} AND \r\n'{einddatum.ToString("yyyyMMdd")}' >= BeginDatum AND \r\n(EindDatum IS NULL OR '{startdatum.ToString("yyyyMMdd")}' <= EindDatum)";
-            IEnumerable<DagenView> enumerable = this.dbContext.Database.SqlQuery<DagenView>(sql);
-            if (enumerable == null || !enumerable.Any())
+            string sql = $"\r\nSELECT BeginDatum AS Startdatum, Einddatum, {dagkolommen} \r\nFROM tblPersoneelEigenFuncties\r\nWHERE PersoonID = {personeelslid.ID} AND \r\n'{einddatum.ToString("yyyyMMdd")}' >= BeginDatum AND \r\n(EindDatum IS NULL OR '{startdatum.ToString("yyyyMMdd")}' <= EindDatum)";
+            IEnumerable<DagenView> contractregels = this.dbContext.Database.SqlQuery<DagenView>(sql);
+            if (contractregels == null || !contractregels.Any())
             {
                 return 0;
             }
             // Overlapping contract rows are added together, so two rows covering the same day
             // count that day twice.
-            decimal num = 0;
-            foreach (DagenView item in enumerable)
+            decimal aantalContractUren = 0;
+            foreach (DagenView item in contractregels)
             {
                 // Each weekday column counts only on the days the row's own date range covers. For
                 // a row starting on Wednesday, its Monday and Tuesday hours add nothing.
-                num += this.GetContracturen(startdatum, item.Ma, item);
-                num += this.GetContracturen(startdatum.AddDays(1.0), item.Di, item);
-                num += this.GetContracturen(startdatum.AddDays(2.0), item.Wo, item);
-                num += this.GetContracturen(startdatum.AddDays(3.0), item.Do, item);
-                num += this.GetContracturen(startdatum.AddDays(4.0), item.Vr, item);
-                num += this.GetContracturen(startdatum.AddDays(5.0), item.Za, item);
-                num += this.GetContracturen(startdatum.AddDays(6.0), item.Zo, item);
+                aantalContractUren += this.GetContracturen(startdatum, item.Ma, item);
+                aantalContractUren += this.GetContracturen(startdatum.AddDays(1.0), item.Di, item);
+                aantalContractUren += this.GetContracturen(startdatum.AddDays(2.0), item.Wo, item);
+                aantalContractUren += this.GetContracturen(startdatum.AddDays(3.0), item.Do, item);
+                aantalContractUren += this.GetContracturen(startdatum.AddDays(4.0), item.Vr, item);
+                aantalContractUren += this.GetContracturen(startdatum.AddDays(5.0), item.Za, item);
+                aantalContractUren += this.GetContracturen(startdatum.AddDays(6.0), item.Zo, item);
             }
-            return num;
+            return aantalContractUren;
         }
 
         private decimal GetContracturen(System.DateTime datum, decimal aantalUren, DagenView view)

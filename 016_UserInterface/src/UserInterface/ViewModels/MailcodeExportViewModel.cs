@@ -284,14 +284,14 @@ namespace UserInterface.ViewModels
 			// IsOverleden null skips the deceased check; true keeps only contacts with a death
 			// date and false keeps only those without. Name search is case-insensitive on full
 			// name or first name.
-			IEnumerable<RelatieContactpersoon> enumerable = relatieContactpersonen.Where((RelatieContactpersoon r) => ((IsActief && !r.IsVervallen) || (IsVervallen && r.IsVervallen)) && ((IsRelatieActief && r.Relatie.IsActieveRelatie) || (IsRelatieVervallen && !r.Relatie.IsActieveRelatie)) && (string.IsNullOrEmpty(Zoektekst) || (!string.IsNullOrEmpty(r.Persoon.VolledigeNaam) && r.Persoon.VolledigeNaam.Contains(Zoektekst, StringComparison.OrdinalIgnoreCase)) || (!string.IsNullOrEmpty(r.Persoon.Roepnaam) && r.Persoon.Roepnaam.Contains(Zoektekst, StringComparison.OrdinalIgnoreCase))) && (!IsOverleden.HasValue || (IsOverleden == true && r.Persoon.Overlijdensdatum.HasValue) || (!IsOverleden.Value && !r.Persoon.Overlijdensdatum.HasValue))).ToList();
+			IEnumerable<RelatieContactpersoon> gefilterdeContactpersonen = relatieContactpersonen.Where((RelatieContactpersoon r) => ((IsActief && !r.IsVervallen) || (IsVervallen && r.IsVervallen)) && ((IsRelatieActief && r.Relatie.IsActieveRelatie) || (IsRelatieVervallen && !r.Relatie.IsActieveRelatie)) && (string.IsNullOrEmpty(Zoektekst) || (!string.IsNullOrEmpty(r.Persoon.VolledigeNaam) && r.Persoon.VolledigeNaam.Contains(Zoektekst, StringComparison.OrdinalIgnoreCase)) || (!string.IsNullOrEmpty(r.Persoon.Roepnaam) && r.Persoon.Roepnaam.Contains(Zoektekst, StringComparison.OrdinalIgnoreCase))) && (!IsOverleden.HasValue || (IsOverleden == true && r.Persoon.Overlijdensdatum.HasValue) || (!IsOverleden.Value && !r.Persoon.Overlijdensdatum.HasValue))).ToList();
 			// IsDoorsnede requires every selected code on the contact; otherwise one selected code
 			// is enough. Contains compares Mailcode instances, so it relies on the selected items
 			// and the joined codes being the same tracked entities from this DbContext.
-			enumerable = ((!IsDoorsnede) ? enumerable.Where((RelatieContactpersoon r) => SelectedMailcodes.Cast<Mailcode>().ToList().Any((Mailcode m) => r.ContactpersoonMailcodes.Select((ContactpersoonMailcode cm) => cm.Mailcode).Contains(m))) : enumerable.Where((RelatieContactpersoon r) => SelectedMailcodes.Cast<Mailcode>().ToList().All((Mailcode m) => r.ContactpersoonMailcodes.Select((ContactpersoonMailcode cm) => cm.Mailcode).Contains(m))));
+			gefilterdeContactpersonen = ((!IsDoorsnede) ? gefilterdeContactpersonen.Where((RelatieContactpersoon r) => SelectedMailcodes.Cast<Mailcode>().ToList().Any((Mailcode m) => r.ContactpersoonMailcodes.Select((ContactpersoonMailcode cm) => cm.Mailcode).Contains(m))) : gefilterdeContactpersonen.Where((RelatieContactpersoon r) => SelectedMailcodes.Cast<Mailcode>().ToList().All((Mailcode m) => r.ContactpersoonMailcodes.Select((ContactpersoonMailcode cm) => cm.Mailcode).Contains(m))));
 			// The result is sorted by full name again because the filter output is built from a
 			// new sequence.
-			return enumerable.OrderBy((RelatieContactpersoon r) => r.Persoon.VolledigeNaam).ToList();
+			return gefilterdeContactpersonen.OrderBy((RelatieContactpersoon r) => r.Persoon.VolledigeNaam).ToList();
 		}
 
 		private string CreateMailcodeUserMessage()
