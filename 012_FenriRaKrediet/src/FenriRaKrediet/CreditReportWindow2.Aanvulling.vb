@@ -876,7 +876,7 @@ Partial Public Class CreditReportWindow2
 
     Private Sub SubTellingBalansWenV()
 
-        'N.a.v. PBI 1350 Balanstelling voortaan van toepassing op alle velden op de balans; verder navolgend in code 1350
+        'Balanstelling voortaan van toepassing op alle velden op de balans
         Dim isBalansVeld As Boolean = True
 
         Dim strCurrentTextBox As String = ""

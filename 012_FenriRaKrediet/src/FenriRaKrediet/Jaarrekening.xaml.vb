@@ -82,7 +82,7 @@ Partial Public Class CreditReportWindow
             For Each oItem As PmReportSpecificatie In lstGrondslagen
 
                 '-- Skip dat hele suffert voor rubrieken die een keuze Grondslag zijn EN geen Grondslag bevatten.
-                '-- Nav DM3 task 14480 kunnen voor een dergelijke rubriek geen toelichtingen max grondslagen meer worden ingevoerd.
+                '-- Voor een dergelijke rubriek kunnen geen toelichtingen max grondslagen meer worden ingevoerd.
                 If oItem.IsKeuzeGrondslag = True And oItem.IsGrondslag = False Then Continue For
                 '--
 
@@ -180,7 +180,6 @@ Partial Public Class CreditReportWindow
                                         txt = txtSecuritiesOtherNoncurrent
                                     Case 11 '-- Belegging in deelnemingen in groepsmaatschappijen
                                         txt = txtInvestmentsInParticipatingInterestsInGroupCompanies
-                                        'DM3 Task 4929
                                         VullenOfLeegmakenToelichtingOfGrondslag(txtShareInResultsParticipatingInterests, txtShareInResultsParticipatingInterestsPolicy, sPolicy, bLeegmakenBijGeenBedrag)
                                     Case 12 '-- Vorderingen op groepsmaatschappijen
                                         txt = txtReceivablesFromGroupCompaniesNoncurrent
@@ -266,7 +265,6 @@ Partial Public Class CreditReportWindow
                                 ElseIf oItem.SubID = 7 Then
                                     txt = txtStatutoryReserves
                                 ElseIf oItem.SubID = 8 Then
-                                    '-- task 10886 11-06-2020
                                     If txtRetainedEarnings.Text <> "" And IsNumeric(txtRetainedEarnings.Text) Then
                                         If CType(txtRetainedEarnings.Text, Double) >= 0 Then
                                             sGrondslagenBalansPassivaResultaat = sGrondslagenBalansPassivaResultaat & " " & sPolicy
@@ -511,15 +509,13 @@ Volgt:
 
         sGrondslagenBalansTallanoMateriele = sGrondslagenBalansTallanoMateriele.Replace("  ", " ")
         VullenOfLeegmakenToelichtingOfGrondslag(txtPropertyPlantEquipment, txtPropertyPlantEquipmentPolicy, sGrondslagenBalansTallanoMateriele.Trim, bLeegmakenBijGeenBedrag)
-        'DM3 task 13246
         sGrondslagenBalansTallanoFinancieel = sGrondslagenBalansTallanoFinancieel.Replace("  ", " ")
         VullenOfLeegmakenToelichtingOfGrondslag(txtFinancialAssets, txtFinancialAssetsPolicy, sGrondslagenBalansTallanoFinancieel.Trim, bLeegmakenBijGeenBedrag)
-        'DM3 task 13246 inventories
+        'inventories
         sGrondslagenBalansTallanoVoorraden = sGrondslagenBalansTallanoVoorraden.Replace("  ", " ")
         VullenOfLeegmakenToelichtingOfGrondslag(txtInventories, txtInventoriesPolicy, sGrondslagenBalansTallanoVoorraden.Trim, bLeegmakenBijGeenBedrag)
 
         sGrondslagenBalansPassivaResultaat = sGrondslagenBalansPassivaResultaat.Replace("  ", " ")
-        '-- 26-04-2017 task 11332
         sGrondslagenVaststellingResultaat = sGrondslagenVaststellingResultaat.Replace("  ", " ")
         sGrondslagenVaststellingResultaat = sGrondslagenVaststellingResultaat.Trim
         If sGrondslagenVaststellingResultaat <> "" Then
@@ -543,7 +539,6 @@ Volgt:
         sGrondslagenBogResultaatKosten = sGrondslagenBogResultaatKosten.Replace("  ", " ")
         VullenOfLeegmakenToelichtingOfGrondslag(txtOperatingExpenses, txtOperatingExpensesPolicy, sGrondslagenBogResultaatKosten.Trim, bLeegmakenBijGeenBedrag)
 
-        'DM3 task 4929
         VullenOfLeegmakenToelichtingOfGrondslag(txtAccruedIncome, txtAccruedIncomePolicy, "", bLeegmakenBijGeenBedrag)
 
     End Sub

@@ -10,7 +10,7 @@ Partial Public Class CreditReportWindow3
     'In deze sub worden de subtotalen van de balans of de winst-en-verliesrekening bijgewerkt voor het veld dat de focus verloor.
     Private Sub SubTellingBalansWenV()
 
-        'N.a.v. PBI 1350 Balanstelling voortaan van toepassing op alle velden op de balans; verder navolgend in code 1350
+        'Balanstelling voortaan van toepassing op alle velden op de balans
         Dim isBalansVeld As Boolean = True
 
         Dim strCurrentTextBox As String = ""

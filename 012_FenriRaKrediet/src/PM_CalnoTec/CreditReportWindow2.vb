@@ -437,7 +437,7 @@ Partial Public Class CreditReportWindow2
 
                     ' The equity checks below are for legal forms other than BV and NV. An empty
                     ' legal form also runs them.
-                    If sActieveRechtsvorm <> "Besloten vennootschap" And sActieveRechtsvorm <> "Naamloze vennootschap" Then ' TASK 3122
+                    If sActieveRechtsvorm <> "Besloten vennootschap" And sActieveRechtsvorm <> "Naamloze vennootschap" Then
                         'NIET uitvoeren van check bij de rechtvormen Bv en Nv
                         'Eigen vermogen onderneming van natuurlijke personen
                         If CheckOpGelijkheidSamenstellendeDelen(bVorigePeriode,
@@ -512,7 +512,7 @@ Partial Public Class CreditReportWindow2
                     End If
 
                     'Voorziening dubieuze debiteuren moet altijd een negatief bedrag zijn
-                    If HaalWaarde(drToelichtingBalans("TradeReceivablesProvisionBadDebts").ToString) > 0 Then ' TASK 3123
+                    If HaalWaarde(drToelichtingBalans("TradeReceivablesProvisionBadDebts").ToString) > 0 Then
                         sTekst = sPeriodeTekst & "Voorziening dubieuze debiteuren moet altijd een negatief bedrag zijn"
                         VulTekstCheckData(sTekst, sOnderdeel)
                     End If
@@ -892,7 +892,7 @@ Partial Public Class CreditReportWindow2
                 Dim drToelichtingBalans As DataRow = virtualPMdtToelichtingBalans.Rows(0)
 
                 'Voorziening incourante voorraden moet altijd een negatief bedrag zijn
-                If HaalWaarde(drToelichtingBalans("ProvisionUnmarketableInventories").ToString) > 0 Then ' TASK 3123
+                If HaalWaarde(drToelichtingBalans("ProvisionUnmarketableInventories").ToString) > 0 Then
                     sTekst = "Voorziening incourante voorraden moet altijd een negatief bedrag zijn"
                     VulTekstCheckData(sTekst, sOnderdeel)
                 End If
@@ -986,7 +986,7 @@ Partial Public Class CreditReportWindow2
                     ' Rows with an empty KvK registration are treated as natural persons and need
                     ' first name, family name and date of birth. The next check takes the rows
                     ' with a filled registration.
-                    If CheckOpVerplichtAanwezigeWaardenInDataTable(False, virtualPMdtOverigeToelichtingenMeervoudig, "ManagingSupervisoryDirectorsSpecification", "FirstName", "FamilyName", "DateOfBirth", "", " AND ManagingSupervisoryDirectorsRegistrationChamberOfCommerce=''") = False Then  'Task 3114
+                    If CheckOpVerplichtAanwezigeWaardenInDataTable(False, virtualPMdtOverigeToelichtingenMeervoudig, "ManagingSupervisoryDirectorsSpecification", "FirstName", "FamilyName", "DateOfBirth", "", " AND ManagingSupervisoryDirectorsRegistrationChamberOfCommerce=''") = False Then
                         sTekst = "Per bestuurder of commissaris dient de voor- en achternaam en de geboortedatum gevuld te zijn (alleen bij natuurlijke personen)"
                         VulTekstCheckData(sTekst, sOnderdeel)
                     End If

@@ -257,7 +257,7 @@ namespace UserInterface.ViewModels
             }
         }
 
-        // De titel van het verlof panel (met Ticket 2478 kan deze meerdere maanden omvatten)).
+        // De titel van het verlof panel (deze kan meerdere maanden omvatten).
         private String verlofTitle;
         public String VerlofTitle
         {
@@ -401,7 +401,7 @@ namespace UserInterface.ViewModels
                 // error.
                 if (eventArgs.Error != null)
                 {
-                    // [Ticket 7013] Geen foutmelding tonen aan de gebruiker (kan incidenteel voorkomen en is maar een extra informatie).
+                    // Geen foutmelding tonen aan de gebruiker (kan incidenteel voorkomen en is maar een extra informatie).
                     return;
                 }
 

@@ -20,7 +20,7 @@ namespace BRANODEX.SBR
         DAEBActivitiesMember, // foi-dim:DAEBActivitiesMember
         NonDAEBActivitiesMember, // foi-dim:NonDAEBActivitiesMember
         CombinedMember, // foi-dim:Combined {2019_v2.1}
-        CompoundNonDAEBActivitiesMember // foi-dim:CompoundNonDAEBActivities {ticket 75004}
+        CompoundNonDAEBActivitiesMember // foi-dim:CompoundNonDAEBActivities
     }
 
     public enum RapportRelatieOnderdeel
