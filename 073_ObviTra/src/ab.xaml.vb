@@ -1,4 +1,0 @@
-Partial Public Class LeaveRequestWindow
-	Inherits System.Windows.Window
-
-End Class
