@@ -104,7 +104,7 @@ Partial Public Class ChecklistWindow
         ' BeginDatum and EindDatum, or the row has started and has no EindDatum. Weekgemiddelde
         ' averages the even and odd week totals. For example, 38 hours even and 30 hours odd give
         ' 34.
-        Dim fils As String = " " _
+        Dim sSQL As String = " " _
         & "SELECT" _
         & " SUM(MaEven) As MaEven," _
         & " SUM(DiEven) As DiEven," _
@@ -127,7 +127,7 @@ Partial Public Class ChecklistWindow
         & " WHERE persoonID=" & iPersoonID & " AND (('" & sDatum & "' BETWEEN BeginDatum AND EindDatum) OR (BeginDatum<='" & sDatum & "' AND EindDatum Is Null))"
 
         Dim dtVerlofGegevens As New DataTable
-        _dataBase.GetData(fils, dtVerlofGegevens)
+        _dataBase.GetData(sSQL, dtVerlofGegevens)
 
         grdContractUren.DataContext = dtVerlofGegevens
         Dim sDagUitgewerkt As String = dDate.DayOfWeek.ToString
@@ -203,7 +203,7 @@ Partial Public Class ChecklistWindow
     End Sub
 
     Private Sub VulLijstOpenstaandeAanvragen()
-        Dim iFils1 As String = " " _
+        Dim sSQL As String = " " _
      & "SELECT" _
      & " tblPersoneelEigen.PersoonID," _
      & " tblPersoneelEigen.PersoneelsID," _
@@ -220,7 +220,7 @@ Partial Public Class ChecklistWindow
 
         _dataTable = New DataTable
         'Deze tabel dient ook als parent datasource
-        _dataBase.GetData(iFils1, _dataTable)
+        _dataBase.GetData(sSQL, _dataTable)
 
         ' With no open requests the cursor override is cleared before closing, otherwise the wait
         ' cursor set elsewhere would stay behind.
@@ -307,8 +307,7 @@ Partial Public Class ChecklistWindow
                             ' them, with the tooltip set to the date text.
                             If (chkValue.IsChecked And chkValue.IsEnabled) Then
                                 'De achtergrond
-                                Dim myBrush As New SolidColorBrush(Colors.Black)
-                                chkValue.Foreground = myBrush
+                                chkValue.Foreground = New SolidColorBrush(Colors.Black)
 
                                 Dim chkStyle As Style = FindResource("PMCheckBoxAgendaStyle")
                                 chkValue.Style = chkStyle
@@ -546,8 +545,7 @@ Partial Public Class ChecklistWindow
                                 ' up. The space also ends up in the Tag, for example " 5-3-2024".
                                 If sContent.Length < 2 Then sContent = " " & sContent
 
-                                Dim myBrush As New SolidColorBrush(Colors.Black)
-                                chkControl.Foreground = myBrush
+                                chkControl.Foreground = New SolidColorBrush(Colors.Black)
 
                                 chkControl.Content = sContent
                                 ' The Tag is a day-month-year string. It is read back with CDate

@@ -310,18 +310,17 @@ namespace PM_Facturatie.ViewModels
 
     private bool HeeftPeriodiekeFacturen()
     {
-      var result = this.ParentDbContext.Facturen
+      return this.ParentDbContext.Facturen
         .Where(factuur => factuur.AfspraakID == this._afspraak.ID)
         .WhereIsAfspraakPeriodiekeFactuur()
         .Any();
-      return result;
     }
 
     private bool HeeftConceptFacturen()
     {
       // Base invoices are excluded, so an agreement whose only draft is its base invoice can still
       // be closed.
-      return this.ParentDbContext.Facturen.Any(factuur => factuur.AfspraakID == this.Afspraak.ID && factuur.FactuurstatusID == 1 && factuur.IsAfspraakBasisfactuur == false);
+      return this.ParentDbContext.Facturen.Any(factuur => factuur.AfspraakID == this.Afspraak.ID && factuur.FactuurstatusID == (int)Factuurstatus.Concept && factuur.IsAfspraakBasisfactuur == false);
     }
 
     #endregion Methods

@@ -15,7 +15,7 @@ Partial Public Class BalanceSheetNotesWindow2
     ' The specification records behind TaxatieVerslagRegels (written from that property, its only user).
     Private _taxatieverslaglabels As New List(Of BRANODEX.Domain.PmReportSpecificatie)
 
-    ' CreditReportWindow (MainWindow.2.xaml.vb)
+    ' CreditReportWindow (CreditReportWindow.Tellingen.vb)
     Private Function AlgemeneAfTrekking(
         sWaarde1 As String,
         sWaarde2 As String,
@@ -37,7 +37,7 @@ Partial Public Class BalanceSheetNotesWindow2
         Dim dSom As Double = HaalWaarde(aBreedInkomen(0).ToString)
 
         For iTeller = 1 To iAantalInkomen
-            Dim sInkomen As String = CType(aBreedInkomen(iTeller).ToString, String)
+            Dim sInkomen As String = aBreedInkomen(iTeller).ToString
             If sInkomen = "" Then
                 'nothing to do
             Else
@@ -45,10 +45,10 @@ Partial Public Class BalanceSheetNotesWindow2
             End If
         Next
 
-        Return CType(dSom.ToString, String)
+        Return dSom.ToString
     End Function
 
-    ' CreditReportWindow (MainWindow.2.xaml.vb)
+    ' CreditReportWindow (CreditReportWindow.Tellingen.vb)
     Private Function AlgemeneOpTelling(
         sWaarde1 As String,
         sWaarde2 As String,
@@ -88,7 +88,7 @@ Partial Public Class BalanceSheetNotesWindow2
 
         ' TOTALISEREN
         For iTeller = 0 To iAantalInkomen
-            Dim sInkomen As String = CType(aBreedInkomen(iTeller).ToString, String)
+            Dim sInkomen As String = aBreedInkomen(iTeller).ToString
             If sInkomen = "" Then
                 'nothing to do
             Else
@@ -98,10 +98,10 @@ Partial Public Class BalanceSheetNotesWindow2
 
         ' The sum is returned as text in the current culture. Callers feed it back through
         ' HaalWaarde, so the formatting and the parsing must use the same culture.
-        Return CType(dSom.ToString, String)
+        Return dSom.ToString
     End Function
 
-    ' CreditReportWindow (MainWindow.2.xaml.vb)
+    ' CreditReportWindow (CreditReportWindow.Tellingen.vb)
     Private Sub BedrijfslastenTellingWenV()
         txtCostsOutsourcedWorkOtherExternalExpenses.Text = AlgemeneOpTelling(txtOutsourcedWork.Text, txtExternalCostOther.Text)
         txtToelichtingWenvKostenUitbesteedWerkTotaal.Text = txtCostsOutsourcedWorkOtherExternalExpenses.Text
@@ -123,14 +123,14 @@ Partial Public Class BalanceSheetNotesWindow2
         txtOperatingExpenses.Text = AlgemeneOpTelling(txtCostsRawMaterialsConsumables.Text, txtWagesSalariesSocialSecurityCharges.Text, txtCostsOutsourcedWorkOtherExternalExpenses.Text, txtDepreciationPropertyPlantEquipmentAmortisationIntangibleAssets.Text, txtChangesInValueIntangibleAssetsPropertyPlantEquipment.Text, txtImpairmentCurrentAssets.Text, txtOperatingExpensesOther.Text)
     End Sub
 
-    ' CreditReportWindow (MainWindow.2.xaml.vb)
+    ' CreditReportWindow (CreditReportWindow.Tellingen.vb)
     Private Sub BedrijfsopbrengstenTellingWenV()
         txtOperatingIncomeOther.Text = AlgemeneOpTelling(txtRevenuesConstructionContracts.Text, txtRentalRevenues.Text, txtRemainingOperatingIncome.Text)
         txtToelichtingWenvOverigeBedrijfsopbrengstenTotaal.Text = txtOperatingIncomeOther.Text
         txtOperatingIncome.Text = (AlgemeneOpTelling(txtNetRevenue.Text, txtChangesConstructionContracts.Text, txtChangesInventoriesWorkInProgress.Text, txtCapitalisedProductionCosts.Text, txtOperatingIncomeOther.Text, txtPrivateUseOwnBusiness.Text)).ToString
     End Sub
 
-    ' CreditReportWindow (CreditReportWindow.3.vb)
+    ' CreditReportWindow (CreditReportWindow.TordeLixEnOpslaan.vb)
     Private Function CheckOpslaan() As Boolean
 
         ' The result is True when there is no active report or after Yes or No. It is False only
@@ -285,7 +285,7 @@ Partial Public Class BalanceSheetNotesWindow2
 
     End Function
 
-    ' CreditReportWindow (MainWindow.2.xaml.vb)
+    ' CreditReportWindow (CreditReportWindow.Tellingen.vb)
     Private Sub EigenVermogenTellingBalans()
         txtShareCapital.Text = AlgemeneOpTelling(txtOrdinaryShares.Text, txtPriorityShares.Text, txtPreferentShares.Text)
         txtToelichtingBalansAandelenkapitaalTotaal.Text = txtShareCapital.Text
@@ -294,14 +294,14 @@ Partial Public Class BalanceSheetNotesWindow2
         txtEquity.Text = AlgemeneOpTelling(txtShareCapital.Text, txtEquityBusinessNaturalPersons.Text, txtSharePremium.Text, txtRevaluationReserve.Text, txtStatutoryReserves.Text, txtLegalReserves.Text, txtReinvestmentReserve.Text, txtReservesOther.Text, txtRetainedEarnings.Text, txtResultForTheYear.Text)
     End Sub
 
-    ' CreditReportWindow (MainWindow.2.xaml.vb)
+    ' CreditReportWindow (CreditReportWindow.Tellingen.vb)
     Private Sub FvaTellingBalans()
         txtSecuritiesOtherNoncurrent.Text = AlgemeneOpTelling(txtSecuritiesListed.Text, txtSecuritiesNonListed.Text)
         txtToelichtingBalansOverigeEffectenTotaal.Text = txtSecuritiesOtherNoncurrent.Text
         txtFinancialAssets.Text = AlgemeneOpTelling(txtReceivablesShareholdersParticipatingInterestsNoncurrent.Text, txtReceivablesFromGroupCompaniesNoncurrent.Text, txtReceivablesOtherRelatedPartiesNoncurrent.Text, txtInvestmentsInParticipatingInterestsInGroupCompanies.Text, txtInvestmentsOtherRelatedParties.Text, txtInvestmentsOther.Text, txtSecuritiesOtherNoncurrent.Text, txtFinancialFixedAssetsOther.Text)
     End Sub
 
-    ' CreditReportWindow (CreditReportWindow.3.vb)
+    ' CreditReportWindow (CreditReportWindow.TordeLixEnOpslaan.vb)
     Private Function HaalSaldoUitTordeLixElement(ByVal sElement As String,
                                                     Optional ByVal bExplicietVorigePeriodeIndienHuidigePeriode As Boolean = False) As String
 
@@ -331,7 +331,7 @@ Partial Public Class BalanceSheetNotesWindow2
         Dim sSubcodesAf As String = ""
         Dim iFactor As Integer = 1
         ' Kind 0 selects the combined total in the Else branch below.
-        Dim iSoortTelling As BRANODEX.Accountancy.SoortTelling = 0
+        Dim iSoortTelling As BRANODEX.Accountancy.SoortTelling = BRANODEX.Accountancy.SoortTelling.NVT
         Dim sOmschrijving As String = ""
         HaalSubcodeGegevensVanElement(sElement, sSubcodesAf, iFactor, iSoortTelling, sOmschrijving)
         ZetToolTipEnOmschrijvingTordeLixElement(sSubcodes, sSubcodesAf, iFactor, iSoortTelling, sOmschrijving)
@@ -342,7 +342,7 @@ Partial Public Class BalanceSheetNotesWindow2
             aSubcodesAf = Split(sSubcodesAf, ";")
         End If
 
-        If iSoortTelling <> 0 Then
+        If iSoortTelling <> BRANODEX.Accountancy.SoortTelling.NVT Then
             ' Bepaal het saldo per subcode
             If PMacc.dtDetails IsNot Nothing Then
                 ' Earlier details are discarded before the per-subcode calls.
@@ -359,7 +359,7 @@ Partial Public Class BalanceSheetNotesWindow2
                     Case "20410", "20420", "20510", "20910", "20920", "20930", "20940", "20950", "20960", "300370", "20370", "300700"
                         Try
                             saldo += PMacc.GetSaldo(iRelatieID, iJaar, iPeriode, New String() {subcode}, aSubcodesAf,
-                                                    0, bTordeLixGrondslagFiscaal, 0, iSoortTelling, True)
+                                                    BRANODEX.Accountancy.RBE.Real, bTordeLixGrondslagFiscaal, 0, iSoortTelling, True)
                             If saldo <> 0 Then
                                 aantal += 1
                             End If
@@ -371,7 +371,7 @@ Partial Public Class BalanceSheetNotesWindow2
                     Case Else
                         Try
                             saldo += PMacc.GetSaldo(iRelatieID, iJaar, iPeriode, New String() {subcode}, aSubcodesAf,
-                                                    0, bTordeLixGrondslagFiscaal, 0, 0, True)
+                                                    BRANODEX.Accountancy.RBE.Real, bTordeLixGrondslagFiscaal, 0, BRANODEX.Accountancy.SoortTelling.NVT, True)
                             aantal += 1
                         Catch ex As NoDataException
 
@@ -393,7 +393,7 @@ Partial Public Class BalanceSheetNotesWindow2
                 ' Kind 0 totals all subcodes in one call. Any exception gives "" instead of a
                 ' figure.
                 saldo = PMacc.GetSaldo(iRelatieID, iJaar, iPeriode, aSubcodes, aSubcodesAf,
-                                       0, bTordeLixGrondslagFiscaal, 0, 0, False)
+                                       BRANODEX.Accountancy.RBE.Real, bTordeLixGrondslagFiscaal, 0, BRANODEX.Accountancy.SoortTelling.NVT, False)
                 sSaldo = Format(saldo * iFactor, "0")
             Catch ex As NoDataException
                 sSaldo = ""
@@ -405,7 +405,7 @@ Partial Public Class BalanceSheetNotesWindow2
 
     End Function
 
-    ' CreditReportWindow (CreditReportWindow.3.vb)
+    ' CreditReportWindow (CreditReportWindow.TordeLixEnOpslaan.vb)
     Private Function HaalSaldoUitTordeLixSubcodes(ByVal sSubcodes As String) As String
 
         '  Bepaal daartoe de relatienr.
@@ -436,7 +436,7 @@ Partial Public Class BalanceSheetNotesWindow2
 
     End Function
 
-    ' CreditReportWindow (MainWindow.2.xaml.vb)
+    ' CreditReportWindow (CreditReportWindow.Tellingen.vb)
     ''' <summary>
     ''' An empty string counts as zero. Any other text must parse with CDbl in the current culture,
     ''' or an InvalidCastException is thrown.
@@ -715,7 +715,7 @@ Partial Public Class BalanceSheetNotesWindow2
         End If
     End Sub
 
-    ' CreditReportWindow2 (CreditReportWindow2.2.xaml.vb)
+    ' CreditReportWindow2 (CreditReportWindow2.TordeLixEnOpslaan.vb)
     Private Sub ImportRecordOverigeGegevens()
         'Functies
         If pub_iRelatieID = 0 Then Exit Sub
@@ -746,7 +746,7 @@ Partial Public Class BalanceSheetNotesWindow2
         oRdr.Close()
     End Sub
 
-    ' CreditReportWindow2 (CreditReportWindow2.2.xaml.vb)
+    ' CreditReportWindow2 (CreditReportWindow2.TordeLixEnOpslaan.vb)
     Private Sub ImportRecordOverigeToelichtingen()
         'Functies  
         If pub_iRelatieID = 0 Then Exit Sub
@@ -890,7 +890,7 @@ Partial Public Class BalanceSheetNotesWindow2
 
     End Sub
 
-    ' CreditReportWindow (CreditReportWindow.3.vb)
+    ' CreditReportWindow (CreditReportWindow.TordeLixEnOpslaan.vb)
     Private Sub ImportTordeLixBalansWenV()
 
         ' The loop bound must match the number of branches. A grid added without raising the bound
@@ -943,7 +943,7 @@ Partial Public Class BalanceSheetNotesWindow2
 
     End Sub
 
-    ' CreditReportWindow (CreditReportWindow.3.vb)
+    ' CreditReportWindow (CreditReportWindow.TordeLixEnOpslaan.vb)
     Private Sub ImportTordeLixPriveOpnamesEnStortingen()
 
         ' Bepaal object
@@ -964,7 +964,7 @@ Partial Public Class BalanceSheetNotesWindow2
 
     End Sub
 
-    ' CreditReportWindow2 (CreditReportWindow2.2.xaml.vb)
+    ' CreditReportWindow2 (CreditReportWindow2.TordeLixEnOpslaan.vb)
     ''' <summary>
     ''' The dataset is cleared before reading, so a report without stored data leaves it empty and
     ''' the function returns False.
@@ -996,7 +996,7 @@ Partial Public Class BalanceSheetNotesWindow2
 
     End Function
 
-    ' CreditReportWindow (MainWindow.2.xaml.vb)
+    ' CreditReportWindow (CreditReportWindow.Tellingen.vb)
     Private Sub IvaTellingBalans()
         txtIntangibleAssets.Text = AlgemeneOpTelling(txtResearchAndDevelopmentCosts.Text, txtCostsIncorporationShareIssue.Text, txtGoodwill.Text, txtPatentsTrademarksOtherRights.Text, txtPrepaymentsIntangibleAssets.Text, txtIntangibleFixedAssetsOther.Text)
     End Sub
@@ -1088,7 +1088,7 @@ Partial Public Class BalanceSheetNotesWindow2
         Next
     End Sub
 
-    ' CreditReportWindow (MainWindow.2.xaml.vb)
+    ' CreditReportWindow (CreditReportWindow.Tellingen.vb)
     Private Sub KortlopendeSchuldenTellingBalans()
         txtTradePayablesCurrent.Text = AlgemeneOpTelling(txtTradePayablesThirtyDays.Text, txtTradePayablesSixtyDays.Text, txtTradePayablesNinetyDays.Text, txtTradePayablesAboveNinetyDays.Text)
         txtToelichtingBalansHandelscrediteurenTotaal.Text = txtTradePayablesCurrent.Text
@@ -1103,17 +1103,17 @@ Partial Public Class BalanceSheetNotesWindow2
         txtLiabilitiesCurrent.Text = AlgemeneOpTelling(txtTradePayablesCurrent.Text, txtConstructionContractsLiabilities.Text, txtSubordinatedLoansCurrent.Text, txtPayablesShareholdersParticipatingInterestsCurrent.Text, txtPayablesGroupCompaniesCurrent.Text, txtPayablesOtherRelatedPartiesCurrent.Text, txtPayablesCreditInstitutionsCurrent.Text, txtPensionPayablesCurrent.Text, txtTaxesSocialSecurityContributionsPayableCurrent.Text, txtReceivedAdvancePaymentsWorkInProgress.Text, txtDividendsPayables.Text, txtAccrualsAndDeferredIncomeCurrent.Text, txtPayablesOtherCurrent.Text)
     End Sub
 
-    ' CreditReportWindow (MainWindow.2.xaml.vb)
+    ' CreditReportWindow (CreditReportWindow.Tellingen.vb)
     Private Sub LanglopendeSchuldenTellingBalans()
         txtLiabilitiesNoncurrent.Text = AlgemeneOpTelling(txtSubordinatedLoansNoncurrent.Text, txtPayablesShareholdersParticipatingInterestsNoncurrent.Text, txtPayablesGroupCompaniesNoncurrent.Text, txtPayablesOtherRelatedPartiesNoncurrent.Text, txtPayablesCreditInstitutionsNoncurrent.Text, txtPensionPayablesNoncurrent.Text, txtTaxesSocialSecurityContributionsPayableNoncurrent.Text, txtPayablesOtherNoncurrent.Text)
     End Sub
 
-    ' CreditReportWindow (MainWindow.2.xaml.vb)
+    ' CreditReportWindow (CreditReportWindow.Tellingen.vb)
     Private Sub LiquideMiddelenTellingBalans()
         txtCashAndCashEquivalents.Text = AlgemeneOpTelling(txtCashInHand.Text, txtCreditBalancesOnBankAccounts.Text, txtBillsExchangeCheques.Text)
     End Sub
 
-    ' CreditReportWindow (MainWindow.2.xaml.vb)
+    ' CreditReportWindow (CreditReportWindow.Tellingen.vb)
     Private Sub MvaTellingBalans()
         txtPropertyPlantEquipmentUnderConstructionPrepaymentsPropertyPlantEquipment.Text = AlgemeneOpTelling(txtConstructionInProgress.Text, txtPrepaymentsOfPropertyPlantAndEquipment.Text)
         txtToelichtingBalansVasteBedrijfsmiddelenTotaal.Text = txtPropertyPlantEquipmentUnderConstructionPrepaymentsPropertyPlantEquipment.Text
@@ -1121,7 +1121,7 @@ Partial Public Class BalanceSheetNotesWindow2
         txtLandAndBuildings.Text = AlgemeneOpTelling(txtBuildings.Text, txtLand.Text)
     End Sub
 
-    ' CreditReportWindow2 (CreditReportWindow2.2.xaml.vb)
+    ' CreditReportWindow2 (CreditReportWindow2.TordeLixEnOpslaan.vb)
     Private Sub OpslaanDataXML(ByVal iRapportID As Integer)
 
         Mouse.OverrideCursor = Cursors.Wait
@@ -1166,7 +1166,7 @@ Partial Public Class BalanceSheetNotesWindow2
         Mouse.OverrideCursor = Nothing
     End Sub
 
-    ' CreditReportWindow (CreditReportWindow.3.vb)
+    ' CreditReportWindow (CreditReportWindow.TordeLixEnOpslaan.vb)
     Private Sub OpslaanInDatabase()
 
         If iActieveRapportage <> 0 Then
@@ -1178,7 +1178,7 @@ Partial Public Class BalanceSheetNotesWindow2
 
     End Sub
 
-    ' CreditReportWindow (MainWindow.2.xaml.vb)
+    ' CreditReportWindow (CreditReportWindow.Tellingen.vb)
     Private Sub ResultaatTellingWenV(Optional bTelOokAlleSubTellingen As Boolean = False)
         ' LOCAL VARIABLES
         Dim sNetResultAfterTax As String = ""
@@ -1281,7 +1281,7 @@ Partial Public Class BalanceSheetNotesWindow2
             pPopup.IsOpen = True
         End Sub
 
-    ' CreditReportWindow (MainWindow.2.xaml.vb)
+    ' CreditReportWindow (CreditReportWindow.Tellingen.vb)
     ''' <summary>
     ''' Without the flag, only the top-level totals are rebuilt, from whatever the subtotal fields
     ''' currently hold. Pass True when any detail field may have changed.
@@ -1313,19 +1313,19 @@ Partial Public Class BalanceSheetNotesWindow2
         End If
     End Sub
 
-    ' CreditReportWindow (MainWindow.2.xaml.vb)
+    ' CreditReportWindow (CreditReportWindow.Tellingen.vb)
     Private Sub VoorradenTellingBalans()
         txtInventories.Text = AlgemeneOpTelling(txtWorkInProgress.Text, txtInventoryRawMaterialsConsumables.Text, txtInventoryFinishedTradeGoods.Text, txtPrepaymentsInventories.Text)
     End Sub
 
-    ' CreditReportWindow (MainWindow.2.xaml.vb)
+    ' CreditReportWindow (CreditReportWindow.Tellingen.vb)
     Private Sub VoorzieningenTellingBalans()
         txtProvisionsOther.Text = AlgemeneOpTelling(txtOperationalProvisionsOther.Text, txtNotOperationalProvisionsOther.Text)
         txtToelichtingBalansOverigeVoorzieningenTotaal.Text = txtProvisionsOther.Text
         txtProvisions.Text = AlgemeneOpTelling(txtProvisionPensionObligations.Text, txtProvisionTaxLiabilities.Text, txtProvisionsOther.Text)
     End Sub
 
-    ' CreditReportWindow (MainWindow.2.xaml.vb)
+    ' CreditReportWindow (CreditReportWindow.Tellingen.vb)
     Private Sub VorderingenTellingBalans()
         txtTradeReceivables.Text = AlgemeneOpTelling(txtTradeReceivablesNominal.Text, txtTradeReceivablesIntercompany.Text, txtTradeReceivablesProvisionBadDebts.Text)
         txtToelichtingBalansHandelsvorderingenTotaal1.Text = txtTradeReceivables.Text
@@ -1855,7 +1855,7 @@ Partial Public Class BalanceSheetNotesWindow2
 
     End Sub
 
-    ' CreditReportWindow (CreditReportWindow.3.vb)
+    ' CreditReportWindow (CreditReportWindow.TordeLixEnOpslaan.vb)
     Private Function HaalSubcodesVanElement(ByVal sElement As String) As String
 
         ' The ID is quoted into the filter expression, so it must not contain a single quote.
@@ -1866,7 +1866,7 @@ Partial Public Class BalanceSheetNotesWindow2
         Return dr.First.Item("Subcodes").ToString
     End Function
 
-    ' CreditReportWindow (CreditReportWindow.3.vb)
+    ' CreditReportWindow (CreditReportWindow.TordeLixEnOpslaan.vb)
     Private Function HaalTordeLixArgs(ByRef iRelatieID As Integer, ByRef iJaar As Integer, ByRef iPeriode As Integer,
                                          Optional ByVal bExplicietVorigePeriodeIndienVorigePeriode As Boolean = False,
                                          Optional ByVal bExplicietVorigePeriodeIndienHuidigePeriode As Boolean = False) As Boolean
@@ -1885,7 +1885,7 @@ Partial Public Class BalanceSheetNotesWindow2
         Return True
     End Function
 
-    ' CreditReportWindow (CreditReportWindow.3.vb)
+    ' CreditReportWindow (CreditReportWindow.TordeLixEnOpslaan.vb)
     Private Sub HaalSubcodeGegevensVanElement(ByVal sElement As String,
                                               ByRef sSubcodesAf As String,
                                               ByRef iOmrekenfactor As Integer,

@@ -220,8 +220,8 @@ Partial Public Class CreditReportWindow4
 
       Dim sMessage As String = "Wilt u de huidige rapportage opslaan?" + Environment.NewLine + Environment.NewLine + "Indien u voor 'Nee' kiest gaan alle gewijzigde gegevens, nadat u de laatste keer heeft opgeslagen, verloren."
       Dim bxMessageBoxButton As MessageBoxButton = MessageBoxButton.YesNoCancel
-      Dim XbrlReportViewerMB As MessageBoxResult = PMmisc.Question(sMessage, bxMessageBoxButton, Me)
-      Select Case XbrlReportViewerMB
+      Dim oResult As MessageBoxResult = PMmisc.Question(sMessage, bxMessageBoxButton, Me)
+      Select Case oResult
         Case MessageBoxResult.No
           'Geen opslaan dus reeks acties = True
         Case MessageBoxResult.Yes
@@ -486,7 +486,7 @@ Partial Public Class CreditReportWindow4
       'Haal relevante gegevens van subcode op
       Dim sSubcodesAf As String = ""
       Dim iOmrekenFactor As Integer = 1
-      Dim iSoortTelling As BRANODEX.Accountancy.SoortTelling = 0
+      Dim iSoortTelling As BRANODEX.Accountancy.SoortTelling = BRANODEX.Accountancy.SoortTelling.NVT
       Dim sOmschrijving As String = ""
       HaalSubcodeGegevensVanElement(sElement, sSubcodesAf, iOmrekenFactor, iSoortTelling, sOmschrijving)
       ZetToolTipEnOmschrijvingTordeLixElement(sSubcodes, sSubcodesAf, iOmrekenFactor, iSoortTelling, sOmschrijving)
@@ -674,9 +674,9 @@ Partial Public Class CreditReportWindow4
                     ' A null, empty or unparsable date clears the picker instead of failing the
                     ' import.
                     Dim dDatumOpgericht As DateTime = Convert.ToDateTime(dR("DatumOpgericht").ToString)
-                    CType(Me.txtDateEstablishmentEntity, DatePicker).SelectedDate = dDatumOpgericht
+                    Me.txtDateEstablishmentEntity.SelectedDate = dDatumOpgericht
                 Catch ex As Exception
-                    CType(Me.txtDateEstablishmentEntity, DatePicker).SelectedDate = Nothing
+                    Me.txtDateEstablishmentEntity.SelectedDate = Nothing
                 End Try
                 'Kvk-nummer vnl ouderwets blijven halen uit PART4 - PersonalInfo
                 Me.txtAlgemeenKvknummer.Text = dR("Kvknummer").ToString.Trim
@@ -705,9 +705,9 @@ Partial Public Class CreditReportWindow4
 
                 Try
                     Dim dodocumentAdoptieDatum As DateTime = Convert.ToDateTime(dR("txtRappSubDatumVerg").ToString)
-                    CType(Me.txtDocumentAdoptionDate, DatePicker).SelectedDate = dodocumentAdoptieDatum
+                    Me.txtDocumentAdoptionDate.SelectedDate = dodocumentAdoptieDatum
                 Catch ex As Exception
-                    CType(Me.txtDocumentAdoptionDate, DatePicker).SelectedDate = Nothing
+                    Me.txtDocumentAdoptionDate.SelectedDate = Nothing
                 End Try
 
                 ' These three values are copied without trimming.
@@ -783,9 +783,9 @@ Partial Public Class CreditReportWindow4
         ' 31 December Y.
         Dim dBegin As New DateTime(iRapportageJaar, 1, 1)
         Dim dEind As New DateTime(iRapportageJaar, 12, 31)
-        CType(Me.txtStartDateForFinancialPeriod, DatePicker).SelectedDate = dBegin
-        CType(Me.txtEndDateForFinancialPeriod, DatePicker).SelectedDate = dEind
-        CType(Me.txtDocumentCreationDate, DatePicker).SelectedDate = Today
+        Me.txtStartDateForFinancialPeriod.SelectedDate = dBegin
+        Me.txtEndDateForFinancialPeriod.SelectedDate = dEind
+        Me.txtDocumentCreationDate.SelectedDate = Today
 
         Me.chkDocumentAdoptionStatus.IsChecked = bDocumentAdoptionStatus
         Me.cmbFinancialStatementType.SelectedIndex = 0
@@ -1038,12 +1038,12 @@ Partial Public Class CreditReportWindow4
                     If Me.txtLegalReserves.Text <> "" Then sToelichtingEquity = sToelichtingEquity & " " & sHulp
                     sHulp = dR("Statutaire reserves_Tekst").ToString.Trim
                     If Me.txtStatutoryReserves.Text <> "" Then sToelichtingEquity = sToelichtingEquity & " " & sHulp
-                    Dim dg As String = CStr(Me.txtRetainedEarnings.Text)
+                    Dim sRetainedEarnings As String = Me.txtRetainedEarnings.Text
                     ' An empty or non-numeric retained earnings value adds no reserve text. A negative
                     ' value selects the negative text; for example, -1500 picks "Algemene reserve
                     ' Negatief_Tekst", while 0 or 1500 pick the normal one.
-                    If dg <> "" And IsNumeric(dg) Then
-                        If CDbl(dg) < 0 Then
+                    If sRetainedEarnings <> "" And IsNumeric(sRetainedEarnings) Then
+                        If CDbl(sRetainedEarnings) < 0 Then
                             sHulp = dR("Algemene reserve Negatief_Tekst").ToString.Trim
                         Else
                             sHulp = dR("Algemene reserve_Tekst").ToString.Trim
@@ -1153,7 +1153,6 @@ Partial Public Class CreditReportWindow4
         sZichtbaarheidRapportsoort = " AND Verzonden=0"
       End If
 
-      'Voor bestaande situatie ISSUE 839
       'maken nieuwe methode voor vullen opgebouwd xbrl-klantenlijst. SQL voor vullen zit nu in methode haalsql in clsfuncties.xbrfunctieis
       'hetzelfde sql wordt gebruikt voor vullen vanuit PMxbrl, maar zonder weergave veld verzonden dus diverse aanpassingen in proc ook voor opbouw velden op klantenscherm
       Dim sSQL As String = PMfuncties.HaalSqlVullenKlantenLijst(iRapportageJaar, sBerichtsoort, sZichtbaarheidRapportsoort)

@@ -23,11 +23,11 @@ Partial Public Class ProductionOverviewWindow
             ' private persons only. A value that is not a number throws and lands in the Catch,
             ' which falls back to both.
             Select Case CType(BRANODEX.Configuration.ConfigService.Current.GetVariable(Of String)("PM-Record", "frmDagRegistratie", "KlantenType", "0"), Integer)
-                Case 0
+                Case KlantenType.Beide
                     priv_KlantenTypeValue = KlantenType.Beide
                     chkKlantenOrganisaties.IsChecked = True
                     chkKLantenParticulieren.IsChecked = True
-                Case 1
+                Case KlantenType.Organisaties
                     priv_KlantenTypeValue = KlantenType.Organisaties
                     chkKlantenOrganisaties.IsChecked = True
                     chkKLantenParticulieren.IsChecked = False
@@ -207,8 +207,7 @@ Partial Public Class ProductionOverviewWindow
                         txtDatumVan.Text = k.Tag.ToString
                     Else
                         k.IsChecked = False
-                        Dim brush As New SolidColorBrush(Colors.Black)
-                        k.Foreground = brush
+                        k.Foreground = New SolidColorBrush(Colors.Black)
                     End If
 
                 Next
@@ -266,8 +265,7 @@ Partial Public Class ProductionOverviewWindow
                             txtDatumTot.Text = k.Tag.ToString
                         Else
                             k.IsChecked = False
-                            Dim brush As New SolidColorBrush(Colors.Black)
-                            k.Foreground = brush
+                            k.Foreground = New SolidColorBrush(Colors.Black)
                         End If
                     End If
 
@@ -446,24 +444,23 @@ Partial Public Class ProductionOverviewWindow
 
                     lDatum = dDate.AddDays(nr)
                     chk.IsEnabled = True
-                    Dim s1 As String
-                    Dim s2 As String
+                    Dim sDag As String
+                    Dim sMaand As String
                     ' Content shows the day unpadded. The Tag is padded to dd-MM-yyyy, so day 5 of
                     ' month 3 becomes "05-03-" followed by the year, matching the format used in
                     ' cmdEindDatum_Click.
-                    s1 = lDatum.Day
+                    sDag = lDatum.Day
 
-                    chk.Content = s1
-                    If s1.Length < 2 Then
-                        s1 = "0" & s1
+                    chk.Content = sDag
+                    If sDag.Length < 2 Then
+                        sDag = "0" & sDag
                     End If
-                    s2 = lDatum.Month
-                    If s2.Length < 2 Then
-                        s2 = "0" & s2
+                    sMaand = lDatum.Month
+                    If sMaand.Length < 2 Then
+                        sMaand = "0" & sMaand
                     End If
-                    Dim brush1 As New SolidColorBrush(Colors.Black)
-                    chk.Foreground = brush1
-                    chk.Tag = s1 & "-" & s2 & "-" & lDatum.Year
+                    chk.Foreground = New SolidColorBrush(Colors.Black)
+                    chk.Tag = sDag & "-" & sMaand & "-" & lDatum.Year
                     chk.ToolTip = chk.Tag.ToString()
                     chk.IsChecked = False
                     ' The start calendar preselects its first day. Any other panel is treated as
@@ -477,8 +474,7 @@ Partial Public Class ProductionOverviewWindow
                             txtDatumVan.Text = chk.Tag.ToString()
                         End If
                     ElseIf nr = 6 Then
-                        Dim brush As New SolidColorBrush(Colors.White)
-                        chk.Foreground = brush
+                        chk.Foreground = New SolidColorBrush(Colors.White)
 
                         chk.IsChecked = True
                         txtDatumTot.Text = chk.Tag.ToString()
@@ -511,8 +507,7 @@ Partial Public Class ProductionOverviewWindow
             If k.Tag IsNot chk.Tag Then
                 k.IsChecked = False
 
-                Dim brush As New SolidColorBrush(Colors.Black)
-                k.Foreground = brush
+                k.Foreground = New SolidColorBrush(Colors.Black)
             End If
         Next
 
