@@ -78,6 +78,11 @@ internal class SelectPersonDialogViewModel : DialogViewModel
 		                                     p.EmailContains(SearchCriteria, StringComparison.OrdinalIgnoreCase));
 			}
 
+			if (IsActief)
+			{
+				persons = persons.Where(p => p.Status == (int)PersonStatus.Active);
+			}
+
 			var filteredPersons = persons.ToArray();
 			Persons.AddRange(filteredPersons);
 		}
