@@ -560,7 +560,8 @@ namespace BRANODEX.Facturatie.Domain
 
         public bool HeeftPeriodiekeFactuur(DateTime startdatum, DateTime einddatum)
         {
-            return this.AbonnementregelFacturen.Any(rf => rf.Factuur.AfspraakEinddatum == einddatum);
+            return this.AbonnementregelFacturen.Any(rf => rf.Factuur.AfspraakEinddatum == einddatum
+                && rf.Factuur.AbonnementFactuurtype != AbonnementFactuurtype.Eenmalig);
         }
 
         /// <summary>
