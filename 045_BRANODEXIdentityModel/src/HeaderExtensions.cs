@@ -77,9 +77,9 @@ namespace BRANODEX.IdentityModel
                 throw new ArgumentNullException(nameof(key));
             }
 
-            // Add, not the indexer, is used here; for Message a second set of the same header
-            // throws ArgumentException.
-            message.Headers.Add(key, values);
+            // The indexer is used here; for Message a second set of the same header
+            // replaces the earlier values.
+            message.Headers[key] = values;
 
             return message;
         }
