@@ -140,10 +140,17 @@ Partial Public Class InvoiceExportWindow
     Private Sub AanpassenDB()
         ' in gebruik gebracht op 20150810 (i.v.m. probleem UNIT4 sinv12)
         Dim sSQL As String = ""
+        ' ExecSQL throws nothing: it keeps the error (ErrorCount). Every step still runs, and the
+        ' steps that failed are named in one message at the end.
+        Dim sFouten As String = ""
+        Dim uitvoeren = Sub()
+                            PMdb.ExecSQL(sSQL)
+                            If PMdb.ErrorCount > 0 Then sFouten &= Environment.NewLine & sSQL & Environment.NewLine & PMdb.GetErrorText(1) & Environment.NewLine
+                        End Sub
         ' One-time upgrade that widens FaktuurNr to nvarchar(100) in tblExportCalcKop and
         ' tblExportCalcSub. The length check below is what keeps it one-time: once the column is
         ' 100 wide, later starts skip the whole block. Any exception stops the remaining steps
-        ' without a message, and the window opens normally.
+        ' and is shown in a message, after which the window opens normally.
         Try
             ' controleren of het nog niet eerder is uitgevoerd
             If CInt(PMdb.GetValue("CHARACTER_MAXIMUM_LENGTH", "INFORMATION_SCHEMA.COLUMNS", "TABLE_NAME = 'tblExportCalcKop' AND COLUMN_NAME = 'FaktuurNr'")) < 100 Then
@@ -153,36 +160,39 @@ Partial Public Class InvoiceExportWindow
                 ' Both export tables are emptied before their keys are touched, so every row in
                 ' them is lost on the run that performs the upgrade. The Sub table goes first
                 ' because it refers to the Kop table.
-                PMdb.ExecSQL(sSQL)
+                uitvoeren()
                 sSQL = " TRUNCATE TABLE tblExportCalcKop"
-                PMdb.ExecSQL(sSQL)
+                uitvoeren()
                 ' aflassen v.d. overgebleven keys en constraints die verwijzen naar tblExportCalcKop
                 sSQL = " ALTER TABLE tblExportCalcKop DROP CONSTRAINT aaaaatblExportCalcKop_PK"
-                PMdb.ExecSQL(sSQL)
+                uitvoeren()
                 sSQL = " ALTER TABLE tblExportCalcKop DROP CONSTRAINT DF__tblExport__Faktu__76969D2E"
-                PMdb.ExecSQL(sSQL)
+                uitvoeren()
                 sSQL = " ALTER TABLE tblExportCalcSub DROP CONSTRAINT DF__tblExport__Faktu__6E01572D"
-                PMdb.ExecSQL(sSQL)
+                uitvoeren()
                 ' disable alle constraints
                 sSQL = " EXEC sp_msforeachtable @command1='ALTER TABLE tblExportCalcSub NOCHECK CONSTRAINT all'"
-                PMdb.ExecSQL(sSQL)
+                uitvoeren()
                 sSQL = " EXEC sp_msforeachtable @command1='ALTER TABLE tblExportCalcKop NOCHECK CONSTRAINT all'"
-                PMdb.ExecSQL(sSQL)
+                uitvoeren()
                 ' wijzigen van de velden in de een na laatste tabel
                 sSQL = " ALTER TABLE tblExportCalcSub ALTER COLUMN FaktuurNr [nvarchar] (100) NOT NULL"
-                PMdb.ExecSQL(sSQL)
+                uitvoeren()
                 ' wijzigen van de velden in de laatste tabel
                 sSQL = " ALTER TABLE tblExportCalcKop ALTER COLUMN FaktuurNr [nvarchar] (100) NOT NULL"
-                PMdb.ExecSQL(sSQL)
+                uitvoeren()
                 sSQL = " ALTER TABLE tblExportCalcKop ADD CONSTRAINT [PK_tblExportCalcKop] PRIMARY KEY CLUSTERED ([FaktuurNr]) ON [PRIMARY]"
-                PMdb.ExecSQL(sSQL)
+                uitvoeren()
                 ' enable alle constraints
                 sSQL = " exec sp_msforeachtable @command1='ALTER TABLE tblExportCalcSub WITH CHECK CHECK CONSTRAINT all'"
-                PMdb.ExecSQL(sSQL)
+                uitvoeren()
                 sSQL = " exec sp_msforeachtable @command1='ALTER TABLE tblExportCalcKop WITH CHECK CHECK CONSTRAINT all'"
-                PMdb.ExecSQL(sSQL)
+                uitvoeren()
+                If sFouten <> "" Then PMmisc.Information("De eenmalige aanpassing van de exporttabellen is mislukt bij de opdracht:" & Environment.NewLine & sFouten, Nothing)
             End If
         Catch ex As Exception
+            PMmisc.Information("De eenmalige aanpassing van de exporttabellen is mislukt bij de opdracht:" &
+                Environment.NewLine & sSQL & Environment.NewLine & Environment.NewLine & ex.Message, Nothing)
         End Try
     End Sub
     ''' <summary>
