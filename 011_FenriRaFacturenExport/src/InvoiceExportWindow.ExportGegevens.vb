@@ -14,7 +14,7 @@ Partial Public Class InvoiceExportWindow
 
     ''' <summary>
     ''' Rebuilds tblExportCalcSub and tblExportCalcKop for the selected invoices, fills the VAT code
-    ''' list and then the export tables. It returns False only when VullenPMdtExport fails.
+    ''' list and then the export tables. It returns False when the invoice line insert or VullenPMdtExport fails.
     ''' </summary>
     Private Function DataCollectionForExport() As Boolean
         DataCollectionForExport = True
@@ -73,9 +73,11 @@ Partial Public Class InvoiceExportWindow
         SQLwhere = SQLwhere & strWhereFIDs & "') AND (tblFacturen.EntiteitID=" & pub_iEntiteitID & ")"
         sSQL = SQLinsert & SQLselect & SQLfrom & SQLwhere
         PMdb.ExecSQL(sSQL)
-        ' A failed insert does not stop the following steps and does not change the return value.
+        ' A failed insert is shown, stops the following steps and makes the function return False.
         If PMdb.ErrorCount > 0 Then
-            PMdb.GetErrorText(1)
+            PMmisc.msgBoxError(PMdb.GetErrorText(1), "", Me)
+            DataCollectionForExport = False
+            Exit Function
         End If
 
         'Sub regels opslagen/kortingen
