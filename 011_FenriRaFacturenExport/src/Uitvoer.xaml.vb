@@ -299,14 +299,14 @@ Partial Public Class InvoiceExportWindow
 
                 ' The database is updated before the list row, so a failed update leaves the row
                 ' showing its old status.
-                PMdb.UpdateRecords("tblFakturenKop", valuesToReset, valuesToSelect)
+                If PMdb.UpdateRecords("tblFakturenKop", valuesToReset, valuesToSelect) < 0 Then Throw New Exception(PMdb.GetErrorText(1))
 
                 ' The list row is changed in place so the list reflects the reset without
                 ' searching again.
                 drFacturen("Geexporteerd") = False
                 drFacturen("ExportJN") = True
             Catch ex As Exception
-
+                PMmisc.msgBoxError(ex.Message, "", Me)
             End Try
         End If
 
