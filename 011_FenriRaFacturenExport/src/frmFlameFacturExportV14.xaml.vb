@@ -99,9 +99,15 @@ Partial Public Class InvoiceExportWindow
             ' Breek de WPF databinding eerst weer af
             viewTab2Export.Source = Nothing
 
-            ' In a single-line If both the Close and the Exit Sub belong to the Then part, so on
-            ' failure the wait dialog closes and nothing is written.
-            If ActualiseerInstellingenPMdtExport(False) = False Then frmMsgBox.Close() : Exit Sub
+            ' On failure the wait dialog closes, the view source is set back to PMdtExport and
+            ' nothing is written.
+            If ActualiseerInstellingenPMdtExport(False) = False Then
+                frmMsgBox.Close()
+                RemoveHandler lvwTab2Export.SelectionChanged, AddressOf lvwTab2Export_SelectionChanged
+                viewTab2Export.Source = PMdtExport
+                AddHandler lvwTab2Export.SelectionChanged, AddressOf lvwTab2Export_SelectionChanged
+                Exit Sub
+            End If
 
             ' Setting Source below can raise SelectionChanged. Detaching the handler first keeps
             ' it from running on the reassigned view; it is attached again right after.
