@@ -338,6 +338,9 @@ Partial Public Class BalanceSheetNotesWindow4
                 pmWindowHeader.SubTitle = ""
             End Try
         Catch ex As Exception
+            Mouse.OverrideCursor = Nothing
+            VulKlantenLijst(False, False)
+            PMmisc.Information("De rapportage kon niet worden ingelezen." & Environment.NewLine & Environment.NewLine & ex.Message, Me)
         End Try
     End Sub
     ''' <summary>
