@@ -46,9 +46,10 @@ Partial Public Class CreditReportWindow
                     txtAccountNumberBank.Text = PMdr.Item("Bankrekeningnummer").ToString.Trim.Replace(" ", "").Replace(".", "")
                     sBankName = PMdr.Item("Banknaam").ToString.Trim
 
-                    ' CBool on an empty or non-boolean string throws. The outer Catch then ends
-                    ' the loop without a message, and every field after that point stays unfilled.
-                    If Not CBool(PMdr.Item("KeuzeWinstverdelingVoor").ToString) Then
+                    ' An empty flag counts as False. CBool on a non-boolean string throws. The
+                    ' outer Catch then ends the loop and shows a message, and every field after
+                    ' that point stays unfilled.
+                    If PMdr.Item("KeuzeWinstverdelingVoor").ToString.Trim = "" OrElse Not CBool(PMdr.Item("KeuzeWinstverdelingVoor").ToString) Then
                         cmbBalanceSheetBeforeAfterAppropriationResults.Text = "Na"
                     Else
                         cmbBalanceSheetBeforeAfterAppropriationResults.Text = "Voor"
@@ -88,7 +89,7 @@ Partial Public Class CreditReportWindow
 
                     sLegalFormFromImport = PMdr.Item("Rechtsvorm").ToString.Trim
 
-                    bComplianceStatement = CBool(PMdr.Item("chkRappSubAVA").ToString)
+                    bComplianceStatement = PMdr.Item("chkRappSubAVA").ToString.Trim <> "" AndAlso CBool(PMdr.Item("chkRappSubAVA").ToString)
                     Try
                         Dim dRelevantDate = Convert.ToDateTime(PMdr.Item("txtRappSubDatumVerg").ToString)
                         txtDocumentAdoptionDate.SelectedDate = dRelevantDate
@@ -103,7 +104,7 @@ Partial Public Class CreditReportWindow
 
                 End While
             Catch ex As System.Exception
-
+                PMmisc.msgBoxError("De algemene gegevens van de klant konden niet volledig worden ingelezen." & Environment.NewLine & Environment.NewLine & ex.Message, "", Me)
             End Try
 
             ' The Catch is inside, so the reader is closed even when reading stopped early.
