@@ -230,7 +230,7 @@ Public Class AcceptDataTransport
         xmlAttribuut.Value = dataTransportURL
         AcceptRoot.Attributes.Append(xmlAttribuut)
 
-        xmlAttribuut = AcceptDoc.CreateAttribute("xsi:schemaLocation")
+        xmlAttribuut = AcceptDoc.CreateAttribute("xsi:schemaLocation", xsiURL)
         xmlAttribuut.Value = schemeURL
         AcceptRoot.Attributes.Append(xmlAttribuut)
     End Sub 'MaakAcceptRoot
