@@ -117,6 +117,14 @@ Public Class AcceptService
             acceptSBRresponse = acceptChannel.GenerateSBR(acceptSBRrequest)
         Catch ex As Exception
             Throw New Exception(ex.Message)
+        Finally
+            Try
+                CType(acceptChannel, IClientChannel).Close()
+                acceptFactory.Close()
+            Catch
+                CType(acceptChannel, IClientChannel).Abort()
+                acceptFactory.Abort()
+            End Try
         End Try
         acceptSBRresult = Convert.FromBase64String(acceptSBRresponse.Result)
         Return Encoding.UTF8.GetString(acceptSBRresult).Replace("<!--[Accept Development B.V.][version=1.1.01.0050][date=02-07-2015]-->", "")
