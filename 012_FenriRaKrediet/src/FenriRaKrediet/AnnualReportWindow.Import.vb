@@ -201,7 +201,7 @@ Partial Public Class AnnualReportWindow
                 txtAlgemeenKvknummer.Text = oRead("Kvknummer").ToString.Trim
 
                 'Vóór of ná winstverdeling
-                If Not CBool(oRead("KeuzeWinstverdelingVoor").ToString) Then cmbBalanceSheetBeforeAfterAppropriationResults.Text = "Na" Else cmbBalanceSheetBeforeAfterAppropriationResults.Text = "Voor"
+                If oRead("KeuzeWinstverdelingVoor").ToString.Trim = "" OrElse Not CBool(oRead("KeuzeWinstverdelingVoor").ToString) Then cmbBalanceSheetBeforeAfterAppropriationResults.Text = "Na" Else cmbBalanceSheetBeforeAfterAppropriationResults.Text = "Voor"
 
                 'Bedrijfsactiviteit
                 sBusinessActivity = oRead("Bedrijfsactiviteit").ToString.Trim
@@ -214,7 +214,7 @@ Partial Public Class AnnualReportWindow
 
                 txtGroupStructureUltimateParentName.Text = oRead("Groepsnaam").ToString.Trim
                 sLegalForm = oRead("Rechtsvorm").ToString.Trim
-                bRappSubAVA = CBool(oRead("chkRappSubAVA").ToString)
+                bRappSubAVA = oRead("chkRappSubAVA").ToString.Trim <> "" AndAlso CBool(oRead("chkRappSubAVA").ToString)
                 sRappSubDatumVerg = oRead("txtRappSubDatumVerg").ToString
 
                 txtSBICode.Text = oRead("SbiCode").ToString
