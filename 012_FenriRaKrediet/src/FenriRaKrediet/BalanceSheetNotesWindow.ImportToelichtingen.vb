@@ -82,7 +82,7 @@ Partial Public Class BalanceSheetNotesWindow
                     ElseIf iSubID = 6 Then
                         ' Construction contracts have two amount fields, so this disclosure is
                         ' written here directly instead of through the shared helper.
-                        If txtConstructionContractsAssets.Text <> "" Or txtConstructionContractsLiabilities.Text <> "" And sPM_Tekst <> "" Then
+                        If (txtConstructionContractsAssets.Text <> "" Or txtConstructionContractsLiabilities.Text <> "") And sPM_Tekst <> "" Then
                             txtConstructionContractsDisclosure.Text = sPM_Tekst
                         ElseIf txtConstructionContractsAssets.Text = "" And txtConstructionContractsLiabilities.Text = "" Then
                             If bLeegmakenBijGeenBedrag Then
