@@ -344,6 +344,7 @@ Partial Public Class BalanceSheetNotesWindow
                             End If
                         Catch ex As Accountancy.NoDataException
                         Catch ex As Exception
+                            Return ""
                         End Try
 
                     Case Else
