@@ -172,7 +172,7 @@ Partial Public Class BalanceSheetNotesWindow
                 MaakXmlRowIndividueelElement(adt, parentScenario, "venjbw2i_ChamberOfCommerceRegistrationNumber", txtvenjbw2i_ChamberOfCommerceRegistrationNumber.Text)
                 'Datum oprichting rechtspersoon
                 'DateEstablishmentLegalEntity
-                MaakXmlRowIndividueelElement(adt, parentScenario, "DateEstablishmentLegalEntity", txtDateEstablishmentLegalEntity.SelectedDate.ToString)
+                MaakXmlRowIndividueelElement(adt, parentScenario, "DateEstablishmentLegalEntity", If(txtDateEstablishmentLegalEntity.SelectedDate.HasValue, Format(txtDateEstablishmentLegalEntity.SelectedDate.Value, sXbrlDatum), ""))
                 'Postcode statutair gevestigd
                 'PostalCodeLegalEntityRegisteredOffice
                 MaakXmlRowIndividueelElement(adt, parentScenario, "PostalCodeLegalEntityRegisteredOffice", txtPostalCodeLegalEntityRegisteredOffice.Text)
