@@ -534,6 +534,8 @@ Partial Public Class BalanceSheetNotesWindow
 
             Catch ex As Exception
                 ' Geen rapportage aanwezig
+                Call ZichtbaarheidAllesVerbergen()
+                PMmisc.msgBoxError("De rapportage kon niet volledig worden ingelezen." & Environment.NewLine & Environment.NewLine & ex.Message, "", Me)
             End Try
         Else
 
@@ -738,9 +740,12 @@ Partial Public Class BalanceSheetNotesWindow
                     bVerzonden = True
                     Call ZichtbaarheidRapportageVerzenden()
                 Catch ex As Exception
+                    Mouse.OverrideCursor = Nothing
+                    PMmisc.msgBoxError("De rapportage kon niet worden verwijderd." & Environment.NewLine & Environment.NewLine & ex.Message, "", Me)
+                    Return
                 End Try
-                ' This runs whether or not the deletion failed, because the Catch above swallows
-                ' every error.
+                ' This runs after a successful deletion. The Catch above resets the cursor itself
+                ' before it returns.
                 Mouse.OverrideCursor = Nothing
 
                 ' pub_iRelatieID was set to 0 above, so choosing the same client again counts as a
@@ -836,11 +841,12 @@ Partial Public Class BalanceSheetNotesWindow
             ' Haal uitgekozen RelatieID in de Mainmodule-variabele
             If ShowEnHaalWaardeUitRelatiePicker() Then
                 ' This runs only when the picker returned a different relation. Otherwise it runs
-                ' again only when neither side knows a report ID and a relation is set.
+                ' again only when a relation is set and the picker chose another report than the
+                ' active one, or neither side knows a report ID.
                 WijzigenKlant()
             Else
                 ' Wissel van rapportage ID indien in Relatiepicker nog een anders jaar is/wordt vermeld/uitgekozen
-                If pub_iRelatiePickerRapportID = 0 AndAlso iActieveRapportage = 0 And pub_iRelatieID <> 0 Then
+                If (pub_iRelatiePickerRapportID <> 0 AndAlso pub_iRelatiePickerRapportID <> iActieveRapportage OrElse pub_iRelatiePickerRapportID = 0 AndAlso iActieveRapportage = 0) AndAlso pub_iRelatieID <> 0 Then
                     ' Voor verder gegevens bewerken, afgeleid van wijzigingen van menu-items
                     WijzigenKlant()
                 End If
