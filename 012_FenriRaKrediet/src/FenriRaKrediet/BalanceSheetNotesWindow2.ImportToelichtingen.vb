@@ -76,7 +76,7 @@ Partial Class BalanceSheetNotesWindow2
 
                     ElseIf iSubID = 6 Then
                         'Constructioncontracts ook liabilities maken
-                        If txtConstructionContractsAssets.Text <> "" _
+                        If (txtConstructionContractsAssets.Text <> "" And sTekst <> "") _
                         Or (txtConstructionContractsLiabilities.Text <> "" And sTekst <> "") Then
                             txtConstructionContractsDisclosure.Text = sTekst
                         ElseIf txtConstructionContractsAssets.Text = "" _
