@@ -40,13 +40,14 @@ Partial Public Class BalanceSheetNotesWindow2
             If sStandaard = "0,00" And IsNumeric(sHuidigeData) Then
                 Dim dResult As Double = 0.0
                 Dim deCultureInfo As CultureInfo = CultureInfo.GetCultureInfo("nl-NL")
-                ' Dots become commas before the nl-NL parse, so "12.5" is read as 12.5. If parsing
-                ' fails, dResult is 0.
-                Double.TryParse(Replace(sHuidigeData, ".", ","), NumberStyles.Any, deCultureInfo, dResult) ' typecast sHuidigeData naar Double
-                ' For example, 12.5 becomes "12,50". A value of 0 becomes "0,00", equals the
-                ' default, and is skipped below.
-                sHuidigeData = Replace(Format(dResult, "0.00"), ".", ",")
-                dRow.Item(sKolom) = sHuidigeData
+                ' Without a comma, dots become commas before the nl-NL parse, so "12.5" is read as 12.5.
+                ' With a comma, dots are thousands separators. If parsing fails, the value is kept.
+                If Double.TryParse(If(sHuidigeData.Contains(","), sHuidigeData, Replace(sHuidigeData, ".", ",")), NumberStyles.Any, deCultureInfo, dResult) Then ' typecast sHuidigeData naar Double
+                    ' For example, 12.5 becomes "12,50". A value of 0 becomes "0,00", equals the
+                    ' default, and is skipped below.
+                    sHuidigeData = Replace(Format(dResult, "0.00"), ".", ",")
+                    dRow.Item(sKolom) = sHuidigeData
+                End If
             End If
             If sHuidigeData <> sStandaard Then
                 ' sKolom aanpassen omdat alle veldnamen inclusief VorigePeriode hebben maar in PMfuncties.TypeArray staan zonder VorigePeriode
