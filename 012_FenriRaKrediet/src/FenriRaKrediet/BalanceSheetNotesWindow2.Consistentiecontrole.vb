@@ -243,7 +243,7 @@ Partial Public Class BalanceSheetNotesWindow2
                         End If
 
                         'Als er aan Jaarrekening vastgesteld? ja is geantwoord, dan moet de datum van vaststelling van de jaarrekening na de einddatum van de rapportage liggen
-                        If .Item("DocumentAdoptionStatus").ToString Then
+                        If .Item("DocumentAdoptionStatus").ToString <> "" AndAlso CBool(.Item("DocumentAdoptionStatus").ToString) Then
                             If .Item("DocumentAdoptionDate") Is DBNull.Value Then
                                 sCheckTekst = "De datum van vaststelling ontbreekt. Dit is een verplicht veld als de jaarrekening is vastgesteld."
                                 VulTekstCheckData(sCheckTekst, sOnderdeel)
@@ -297,7 +297,7 @@ Partial Public Class BalanceSheetNotesWindow2
                             End If
 
                             'Als er aan Jaarrekening vastgesteld? vorige periode = ja geantwoord, dan moet de datum van vaststelling van de jaarrekening na de einddatum van de rapportage liggen
-                            If rKrediet.Item("DocumentAdoptionStatusVorigePeriode").ToString Then
+                            If rKrediet.Item("DocumentAdoptionStatusVorigePeriode").ToString <> "" AndAlso CBool(rKrediet.Item("DocumentAdoptionStatusVorigePeriode").ToString) Then
                                 If rKrediet.Item("DocumentAdoptionDateVorigePeriode") Is DBNull.Value Then
                                     sCheckTekst = "De datum van vaststelling van de vorige periode ontbreekt. Dit is een verplicht veld als de jaarrekening is vastgesteld."
                                     VulTekstCheckData(sCheckTekst, sOnderdeel)
