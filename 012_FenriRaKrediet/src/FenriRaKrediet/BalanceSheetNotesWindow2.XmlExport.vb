@@ -150,7 +150,7 @@ Partial Public Class BalanceSheetNotesWindow2
                 MaakXmlRowIndividueelElement(accept, xelScenarioVorigePeriode, "BusinessNames", txtBusinessNames.Text)
                 MaakXmlRowIndividueelElement(accept, xelScenarioVorigePeriode, "venjbw2i_LegalEntityName", txtvenjbw2i_LegalEntityName.Text)
                 MaakXmlRowIndividueelElement(accept, xelScenarioVorigePeriode, "venjbw2i_ChamberOfCommerceRegistrationNumber", txtvenjbw2i_ChamberOfCommerceRegistrationNumber.Text)
-                MaakXmlRowIndividueelElement(accept, xelScenarioVorigePeriode, "DateEstablishmentLegalEntity", txtDateEstablishmentLegalEntity.SelectedDate.ToString)
+                MaakXmlRowIndividueelElement(accept, xelScenarioVorigePeriode, "DateEstablishmentLegalEntity", If(txtDateEstablishmentLegalEntity.SelectedDate.HasValue, Format(txtDateEstablishmentLegalEntity.SelectedDate.Value, sXbrlDatum), ""))
                 MaakXmlRowIndividueelElement(accept, xelScenarioVorigePeriode, "PostalCodeLegalEntityRegisteredOffice", txtPostalCodeLegalEntityRegisteredOffice.Text)
                 MaakXmlRowIndividueelElement(accept, xelScenarioVorigePeriode, "LegalEntityRegisteredOffice", txtLegalEntityRegisteredOffice.Text)
                 MaakXmlRowIndividueelElement(accept, xelScenarioVorigePeriode, "SbiBusinessCode", txtSbiBusinessCode.Text)
