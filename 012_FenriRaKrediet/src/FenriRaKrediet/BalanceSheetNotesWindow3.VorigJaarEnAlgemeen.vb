@@ -152,9 +152,9 @@ Partial Public Class BalanceSheetNotesWindow3
             Dim sBranche As String = ""
             Dim bDeclaration As Boolean = False
 
-            ' Any error while reading, such as a missing column or CBool on empty text, ends the
-            ' loop silently. Fields filled before it keep their values, and the rest stay as they
-            ' were.
+            ' Any error while reading, such as a missing column, ends the loop silently. An empty
+            ' flag counts as False. Fields filled before the error keep their values, and the
+            ' rest stay as they were.
             Try
                 ' If the query returns several rows, the last row wins for every field.
                 While dr.Read
@@ -175,7 +175,7 @@ Partial Public Class BalanceSheetNotesWindow3
                     txtEmailAddressFull.Text = dr("Email").ToString.Trim
                     txtAccountNumberBank.Text = dr("Bankrekeningnummer").ToString.Trim
                     'Keuze winstverdeling voor -> vooraf, anders achteraf
-                    If Not CBool(dr("KeuzeWinstverdelingVoor").ToString) Then
+                    If dr("KeuzeWinstverdelingVoor").ToString.Trim = "" OrElse Not CBool(dr("KeuzeWinstverdelingVoor").ToString) Then
                         cmbBalanceSheetBeforeAfterAppropriationResults.Text = "Na"
                     Else
                         cmbBalanceSheetBeforeAfterAppropriationResults.Text = "Voor"
@@ -193,7 +193,7 @@ Partial Public Class BalanceSheetNotesWindow3
                     sRechtsvorm = dr("Rechtsvorm").ToString.Trim
 
                     'tabpage Overig
-                    bDeclaration = CBool(dr("chkRappSubAVA").ToString)
+                    bDeclaration = dr("chkRappSubAVA").ToString.Trim <> "" AndAlso CBool(dr("chkRappSubAVA").ToString)
 
                     Try
                         Dim dAVAdate As Date = Convert.ToDateTime(dr("txtRappSubDatumVerg").ToString)
