@@ -198,7 +198,9 @@ Leegmaken_Grondslagen:
                     If txtAssetsNotUsedInOperations.Text <> "" Then
                         sMaterVasteTallanoImportGrondslagen = sMaterVasteTallanoImportGrondslagen & " " & sTekstVeldInhoud
                     End If
-                    sMaterVasteTallanoImportGrondslagen = sMaterVasteTallanoImportGrondslagen.Replace("  ", " ")
+                    ' Six texts can leave a run of five spaces, which the three- and two-space passes used
+                    ' elsewhere do not bring back to one, so every run is collapsed at once.
+                    sMaterVasteTallanoImportGrondslagen = System.Text.RegularExpressions.Regex.Replace(sMaterVasteTallanoImportGrondslagen, " {2,}", " ")
                     ' Tangible fixed assets collect the texts for land and buildings, investment
                     ' property, machinery, fixtures, transport means and non-operating assets,
                     ' each guarded by its own amount field.
@@ -267,13 +269,13 @@ Leegmaken_Grondslagen:
                     'Onderhanden projecten (regel 248-265)
                     Dim sOnderhAanneemDeelImportGrondslagen As String = ""
                     ' A missing column leaves the construction-contract text empty, so the
-                    ' assignment below sets an empty text, and reading continues.
+                    ' assignment below is skipped, and reading continues.
                     Try
                         sOnderhAanneemDeelImportGrondslagen = drReaderGrondslagen("Onderhanden projecten_Tekst").ToString().Trim()
                     Catch
                     End Try
                     'Hiermee aanzetten als er gewerkt wordt met aanneem-/onderhoudscontracten.
-                    If txtConstructionContractsAssets.Text <> "" Or txtConstructionContractsLiabilities.Text <> "" And sOnderhAanneemDeelImportGrondslagen <> "" Then
+                    If (txtConstructionContractsAssets.Text <> "" Or txtConstructionContractsLiabilities.Text <> "") And sOnderhAanneemDeelImportGrondslagen <> "" Then
                         txtConstructionContractsPolicy.Text = sOnderhAanneemDeelImportGrondslagen
                     ElseIf txtConstructionContractsAssets.Text = "" And txtConstructionContractsLiabilities.Text = "" Then
                         If bLeegmakenBijGeenBedrag = True Then
