@@ -383,8 +383,8 @@ Partial Public Class BalanceSheetNotesWindow3
             End If
             Try
                 ' The implicit String to Double conversion uses the current culture and throws on
-                ' empty or non-numeric text. The catch then replaces the target with the result
-                ' alone, e.g. target "" and result "5000" give "5000", while target "1000" and
+                ' empty or non-numeric text. The catch then replaces a non-numeric target with the
+                ' result alone, e.g. target "" and result "5000" give "5000", while target "1000" and
                 ' result "250" give "1250".
                 Dim dBalanstotaal As Double = txtTextBox.Text
                 Dim dResultaat As Double = sResultaat
@@ -393,7 +393,9 @@ Partial Public Class BalanceSheetNotesWindow3
                 ' result twice.
                 txtResultForTheYear.Text = ""
             Catch ex As Exception
-                txtTextBox.Text = sResultaat
+                If Not IsNumeric(txtTextBox.Text) Then
+                    txtTextBox.Text = sResultaat
+                End If
                 txtResultForTheYear.Text = ""
             End Try
         End If
