@@ -190,14 +190,20 @@ Partial Public Class CreditReportWindow
 				htCriteria.Add("RapportID", iActieveRapportage)
 				htParams.Add("Verzonden", True)
 				htParams.Add("VerzondenDoor", Application.PersoonID)
-				' Records the sender and the send time in the report record. Any failure here is
-				' swallowed, so the report can stay unsent without a message.
+				' Records the sender and the send time in the report record. If this fails, the
+				' report stays unsent and the user is told.
 				htParams.Add("VerzendDatum", Now)
-				PMdb.UpdateRecords("tblXbrlRapportage", htParams, htCriteria)
-				bVerzonden = True
-				ZichtbaarheidRapportageVerzenden()
+				Try
+					PMdb.UpdateRecords("tblXbrlRapportage", htParams, htCriteria)
+				Catch ex As Exception
+					sMsg = "De gegevens zijn verzonden, maar de verzendstatus kon niet worden opgeslagen." & Environment.NewLine & Environment.NewLine & ex.Message & Environment.NewLine & Environment.NewLine & "Neem eventueel contact op met de afdeling Helpdesk."
+				End Try
+				If sMsg = "" Then
+					bVerzonden = True
+					ZichtbaarheidRapportageVerzenden()
 
-				CheckStatus500()
+					CheckStatus500()
+				End If
 			End If
 		Catch ex As Exception
 		End Try
@@ -507,16 +513,18 @@ LabelSluiten:
 			Dim sWaarde As String = dRow(iIndex).ToString
 			If sWaarde <> "" Then
 				Dim sDefaultValue As String = String.Format("{0}", dt.Columns(iIndex).DefaultValue)
-				' Amount columns are recognised by a default value of "0,00". Dots become commas
-				' before parsing with nl-NL, and the value is written back with a comma, so
-				' "1234.5" is stored as "1234,50" and then compared against the default.
+				' Amount columns are recognised by a default value of "0,00". When the value has no
+				' comma, dots become commas before parsing with nl-NL, and the value is written back with a comma, so
+				' "1234.5" is stored as "1234,50" and then compared against the default. A value
+				' that does not parse is kept as it is.
 				If sDefaultValue = "0,00" And IsNumeric(sWaarde) = True Then
 					'Waarde opmaken
 					Dim dWaarde As Double = 0
 					Dim ci As CultureInfo = CultureInfo.GetCultureInfo("nl-NL")
-					Double.TryParse(Replace(sWaarde, ".", ",", , , CompareMethod.Binary), NumberStyles.Any, ci, dWaarde)
-					sWaarde = Replace(Format(dWaarde, "0.00"), ".", ",", , , CompareMethod.Binary)
-					dRow(iIndex) = sWaarde
+					If Double.TryParse(If(sWaarde.Contains(","), sWaarde, Replace(sWaarde, ".", ",", , , CompareMethod.Binary)), NumberStyles.Any, ci, dWaarde) Then
+						sWaarde = Replace(Format(dWaarde, "0.00"), ".", ",", , , CompareMethod.Binary)
+						dRow(iIndex) = sWaarde
+					End If
 				End If
 				' A value left at its column default counts as not filled in and is never
 				' validated.
