@@ -136,7 +136,7 @@ Partial Public Class CreditReportWindow
                 MaakXmlRowIndividueelElement(myAdt, xeScenarioDataGroupVorigePeriode, "venjbw2i_ChamberOfCommerceRegistrationNumber", txtvenjbw2i_ChamberOfCommerceRegistrationNumber.Text)
                 ' An unset date gives an empty string here, so the element is skipped by
                 ' MaakXmlRowIndividueelElement.
-                MaakXmlRowIndividueelElement(myAdt, xeScenarioDataGroupVorigePeriode, "DateEstablishmentLegalEntity", txtDateEstablishmentLegalEntity.SelectedDate.ToString)
+                MaakXmlRowIndividueelElement(myAdt, xeScenarioDataGroupVorigePeriode, "DateEstablishmentLegalEntity", If(txtDateEstablishmentLegalEntity.SelectedDate.HasValue, Format(txtDateEstablishmentLegalEntity.SelectedDate.Value, sXbrlDatum), ""))
                 MaakXmlRowIndividueelElement(myAdt, xeScenarioDataGroupVorigePeriode, "PostalCodeLegalEntityRegisteredOffice", txtPostalCodeLegalEntityRegisteredOffice.Text)
                 MaakXmlRowIndividueelElement(myAdt, xeScenarioDataGroupVorigePeriode, "LegalEntityRegisteredOffice", txtLegalEntityRegisteredOffice.Text)
                 MaakXmlRowIndividueelElement(myAdt, xeScenarioDataGroupVorigePeriode, "SbiBusinessCode", txtSbiBusinessCode.Text)
@@ -238,6 +238,7 @@ Partial Public Class CreditReportWindow
         Catch ex As Exception
             myMsg.Close()
             Mouse.OverrideCursor = Nothing
+            PMmisc.msgBoxError(ex.Message, "", Me)
             Return False
         End Try
 
