@@ -121,6 +121,7 @@ Partial Class CreditReportWindow
         Catch ex As Exception
             frmInfo.Close()
             Mouse.OverrideCursor = Nothing
+            PMmisc.Information("Er is een fout opgetreden bij het genereren van de instance: " & ex.Message, Me)
             Return False
         End Try
 
@@ -249,8 +250,10 @@ Partial Class CreditReportWindow
                 txtDoel.Text = (dWaardeDoel + dWaardeBron).ToString
                 txtResultForTheYear.Text = ""
             Catch ex As Exception
-                txtDoel.Text = sWaarde
-                txtResultForTheYear.Text = ""
+                If Not IsNumeric(txtDoel.Text) Then
+                    txtDoel.Text = sWaarde
+                    txtResultForTheYear.Text = ""
+                End If
             End Try
         End If
 
@@ -308,7 +311,9 @@ Partial Class CreditReportWindow
             Try
                 bStatus500Retrieved = wsSBR.GetStatusPeriodeAanlevering(auth500, sKvkNummer, berichtSoort500, iRapportageJaar,
                                                                         dStartDateForFinancialPeriod, dEndDateForFinancialPeriod)
+                wsSBR.Close()
             Catch ex As Exception
+                wsSBR.Abort()
                 Return
             End Try
 
