@@ -155,14 +155,15 @@ Partial Public Class CreditReportWindow
         Dim sWaardeSchermInitieel As String = String.Format("{0}", dt.Columns.Item(sElement).DefaultValue)
 
         tb.Text = tb.Text.Trim
-        ' A default of "0,00" marks a two-decimal amount field. A point is turned into a comma
-        ' before parsing with nl-NL, where the comma is the decimal separator. The value is then
-        ' rewritten with two decimals, so "12.5" becomes "12,50".
+        ' A default of "0,00" marks a two-decimal amount field. When no comma is present, a point
+        ' is turned into a comma before parsing with nl-NL, where the comma is the decimal
+        ' separator. The value is then rewritten with two decimals, so "12.5" becomes "12,50".
         If sWaardeSchermInitieel = "0,00" And IsNumeric(tb.Text) Then
             Dim tekst As Double = 0
             Dim nlBE = System.Globalization.CultureInfo.GetCultureInfo("nl-NL")
-            Double.TryParse(Replace(tb.Text, ".", ","), Globalization.NumberStyles.Any, nlBE, tekst)
-            tb.Text = Replace(Format(tekst, "0.00"), ".", ",")
+            If Double.TryParse(If(tb.Text.Contains(","), tb.Text, Replace(tb.Text, ".", ",")), Globalization.NumberStyles.Any, nlBE, tekst) Then
+                tb.Text = Replace(Format(tekst, "0.00"), ".", ",")
+            End If
         End If
         sWaarde = tb.Text
         ' Previous-period fields share the data type and description of their current-period
@@ -366,11 +367,10 @@ Partial Public Class CreditReportWindow
                                         End If
                                     End If
                                     If sMinimum <> "" Then
-                                        ' The minimum is compared after conversion to whole
-                                        ' numbers, which rounds, so with a minimum of 0 a value of
-                                        ' -0,4 becomes 0 and passes.
-                                        Dim lMinimum As Long = CLng(CDbl(sMinimum))
-                                        Dim sWaardeXL As Long = CLng(CDbl(sWaarde))
+                                        ' The minimum is compared with the decimals kept, so
+                                        ' with a minimum of 0 a value of -0,4 is rejected.
+                                        Dim lMinimum As Double = CDbl(sMinimum)
+                                        Dim sWaardeXL As Double = CDbl(sWaarde)
                                         If sWaardeXL < lMinimum Then
                                             bIsOK = False
                                         End If
