@@ -115,12 +115,16 @@ Partial Public Class CreditReportWindow
         myMsgBoxForm.txtMsg.Text = "Opstarten PM-TordeLix..."
         myMsgBoxForm.txtProcedureInfo.Text = "De applicatie start PM-TordeLix op zodat u de achterliggende financiële data kunt bewerken/inzien. Een ogenblik geduld s.v.p."
         myMsgBoxForm.Show()
-        ' Blocks this thread for three seconds while the notice is shown. The wait cursor is
+        ' Closes the notice after three seconds without blocking this thread. The wait cursor is
         ' cleared only afterwards.
-        System.Threading.Thread.Sleep(3000)
-        myMsgBoxForm.Close()
+        Dim tmrSluiten As New System.Windows.Threading.DispatcherTimer With {.Interval = TimeSpan.FromSeconds(3)}
+        AddHandler tmrSluiten.Tick, Sub(s, ev)
+                                        tmrSluiten.Stop()
+                                        myMsgBoxForm.Close()
 
-        Mouse.OverrideCursor = Nothing
+                                        Mouse.OverrideCursor = Nothing
+                                    End Sub
+        tmrSluiten.Start()
 
     End Sub
 
@@ -236,7 +240,7 @@ Partial Public Class CreditReportWindow
         ' stores its own text here for the caller.
         sTekstCheckElfProef = ""
 
-        If Not IsNumeric(sWaarde) Then
+        If Not IsNumeric(sWaarde) OrElse Not System.Text.RegularExpressions.Regex.IsMatch(sWaarde, "\A[0-9]+\z") Then
             sTekstCheckElfProef = "De ingegeven waarde is geen nummer. Wijzig dit eerst."
             isSucces = False
         Else
