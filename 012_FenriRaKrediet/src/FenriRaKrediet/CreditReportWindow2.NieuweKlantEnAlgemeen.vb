@@ -88,9 +88,12 @@ Partial Public Class CreditReportWindow2
                     If bOpslaan Then
                         dRow.Item(sDatabasekolom) = ctrl.IsChecked
                     Else
-                        ' A DBNull value makes this cast throw, which is caught, so the checkbox
-                        ' keeps its previous state.
-                        ctrl.IsChecked = CType(dRow.Item(sDatabasekolom), Boolean)
+                        ' A DBNull value is shown as unchecked.
+                        If dRow.Item(sDatabasekolom) IsNot DBNull.Value Then
+                            ctrl.IsChecked = CType(dRow.Item(sDatabasekolom), Boolean)
+                        Else
+                            ctrl.IsChecked = False
+                        End If
                     End If
                 Catch ex As Exception
                 End Try
@@ -324,13 +327,16 @@ Partial Public Class CreditReportWindow2
 
                 Dim _lPMRecID As Long = _database.InsertRecord("tblXbrlRapportage", PMInsertRecord)
 
-                ' Database errors are only reported and exceptions are swallowed. WijzigenKlant
-                ' below runs even when the insert failed.
+                ' Database errors are only reported. WijzigenKlant below runs even when the
+                ' insert reported errors.
                 If _database.ErrorCount > 0 Then
                     _database.GetErrorMessages(True)
                 End If
 
             Catch ex As Exception
+                System.Windows.Input.Mouse.OverrideCursor = Nothing
+                PMmisc.msgBoxInfo(ex.Message, MessageBoxButton.OK, Me)
+                Exit Sub
             End Try
 
             WijzigenKlant()
