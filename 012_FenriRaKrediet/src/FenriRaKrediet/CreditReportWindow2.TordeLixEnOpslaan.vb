@@ -291,6 +291,7 @@ Partial Public Class CreditReportWindow2
                             If dblSaldo <> 0 Then iExceptionCounter += 1
                         Catch exNodata As BRANODEX.Accountancy.NoDataException
                         Catch ex As Exception
+                            Return ""
 
                         End Try
 
@@ -302,6 +303,7 @@ Partial Public Class CreditReportWindow2
                             iExceptionCounter += 1
                         Catch exNodata As BRANODEX.Accountancy.NoDataException
                         Catch ex As Exception
+                            Return ""
 
                         End Try
 
