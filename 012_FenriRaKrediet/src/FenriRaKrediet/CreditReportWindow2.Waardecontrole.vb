@@ -39,10 +39,10 @@ Partial Public Class CreditReportWindow2
         End If
         Meerv = HaalSpecifiekTotaalBedragUitDataTable(dtMeervoudig, sIdMeervoudig, sKolomMeervoudig, bBetreftVorigePeriode)
 
-        ' The comparison is on text, not on number, so both sides must come out in the same
-        ' notation to count as equal. When there is no single row and no numeric part, both sides
-        ' are empty and the check passes.
-        If Enk <> Meerv Then
+        ' Two numeric sides are compared by amount, so a different notation still counts as equal.
+        ' When there is no single row and no numeric part, both sides are empty and the check
+        ' passes.
+        If Enk <> Meerv AndAlso Not (IsNumeric(Enk) AndAlso IsNumeric(Meerv) AndAlso CDec(Enk) = CDec(Meerv)) Then
             ' Example: a single value of 500 with no numeric parts gives "(500<>leeg)".
             sTekstCheckGelijkheid = "(" + IIf(Enk = "", "leeg", Enk) + "<>" + IIf(Meerv = "", "leeg", Meerv) + ")"
             CheckOpGelijkheidSamenstellendeDelen = False
@@ -104,7 +104,7 @@ Partial Public Class CreditReportWindow2
     ''' </summary>
     Private Function HaalSpecifiekTotaalBedragUitDataTable(dt As DataTable, sID As String, sKolom As String, bBetreftVorigePeriode As Boolean) As String
 
-        Dim TotWaarde As Double = 0
+        Dim TotWaarde As Decimal = 0
         Dim nTeller As Integer = 0
 
         For Each dr As DataRow In dt.Select("ID='" & sID & "' AND IsVorigePeriode=" & IIf(bBetreftVorigePeriode, "1", "0"))
@@ -115,7 +115,7 @@ Partial Public Class CreditReportWindow2
 
             If sWaarde <> "" Then
                 If IsNumeric(sWaarde) Then
-                    TotWaarde += CDbl(sWaarde)
+                    TotWaarde += CDec(sWaarde)
                     nTeller += 1
                 End If
             End If
@@ -146,11 +146,14 @@ Partial Public Class CreditReportWindow2
         If sWaardeDatabankBeiStart = "0,00" And IsNumeric(tbHuidig.Text) Then
             Dim dbl As Double = 0
             Dim nlCultureInfo As CultureInfo = CultureInfo.GetCultureInfo("nl-NL")
-            ' Dots become commas before parsing as nl-NL, so "1.5" reads as 1,5. If parsing fails,
-            ' dbl stays 0 and the box shows "0,00".
-            Double.TryParse(Replace(tbHuidig.Text, ".", ","), NumberStyles.Any, nlCultureInfo, dbl)
-            ' Forces a comma whatever the current culture, for example 1.5 becomes "1,50".
-            tbHuidig.Text = Replace(Format(dbl, "0.00"), ".", ",")
+            ' Without a comma, dots become commas before parsing as nl-NL, so "1.5" reads as 1,5.
+            ' If parsing fails, the box keeps its text.
+            Dim sTekst As String = tbHuidig.Text
+            If sTekst.IndexOf(",") = -1 Then sTekst = Replace(sTekst, ".", ",")
+            If Double.TryParse(sTekst, NumberStyles.Any, nlCultureInfo, dbl) Then
+                ' Forces a comma whatever the current culture, for example 1.5 becomes "1,50".
+                tbHuidig.Text = Replace(Format(dbl, "0.00"), ".", ",")
+            End If
         End If
         Dim sWaardeEffectief As String = tbHuidig.Text
         ' This runs after the DefaultValue lookup, which needs the full column name. A
@@ -324,12 +327,10 @@ Partial Public Class CreditReportWindow2
                                     End If
                                 End If
                                 If sMin <> "" Then
-                                    ' Both sides are rounded to whole numbers before comparing.
-                                    ' For example, with a minimum of 0, the value -0,4 rounds to 0
-                                    ' and passes.
-                                    Dim lMin As Long = CLng(CDbl(sMin))
-                                    Dim lWaarde As Long = CLng(CDbl(sWaarde))
-                                    If lWaarde < lMin Then
+                                    ' Both sides are compared with their decimals.
+                                    Dim dblMin As Double = CDbl(sMin)
+                                    Dim dblWaarde As Double = CDbl(sWaarde)
+                                    If dblWaarde < dblMin Then
                                         bGeldigeWaarde = False
                                     End If
                                 End If
