@@ -2,6 +2,7 @@ Imports BRANODEX.Domain.Kredietverlening.Aangifte.Entities
 Imports BRANODEX.Services
 Imports System.IO
 Imports System.Globalization
+Imports System.Text.RegularExpressions
 Imports System.Windows
 Imports System.Windows.Controls
 Imports System.Windows.Input
@@ -158,15 +159,17 @@ ControleerEnd:
         Try
             Dim sPadTemper As String = Path.GetTempPath()
             sVolledigPadSemansysMapXML = sPadTemper & "\" & "BRANODEX-Map.xml"
-            Dim stmMapXML As Stream = PMfuncties.HaalStreamMapXML(iRapportageJaar)
-            ' The loop copies exactly Length bytes, so the stream must start at position 0.
-            ' ReadByte past the end returns -1, which CByte rejects with an overflow exception.
-            Dim iMaxMapXML As Integer = CInt(stmMapXML.Length)
-            Dim fsMapXML As FileStream = New FileStream(sVolledigPadSemansysMapXML, FileMode.Create)
-            For i As Integer = 1 To iMaxMapXML
-                fsMapXML.WriteByte(CByte(stmMapXML.ReadByte))
-            Next
-            fsMapXML.Close()
+            Using stmMapXML As Stream = PMfuncties.HaalStreamMapXML(iRapportageJaar)
+                ' The loop copies exactly Length bytes, so the stream must start at position 0.
+                ' ReadByte past the end returns -1, which CByte rejects with an overflow exception.
+                Dim iMaxMapXML As Integer = CInt(stmMapXML.Length)
+                Using fsMapXML As FileStream = New FileStream(sVolledigPadSemansysMapXML, FileMode.Create)
+                    For i As Integer = 1 To iMaxMapXML
+                        fsMapXML.WriteByte(CByte(stmMapXML.ReadByte))
+                    Next
+                    fsMapXML.Close()
+                End Using
+            End Using
         Catch ex As Exception
         End Try
         ' Any exception while writing the map file is swallowed above, so this existence check is
@@ -207,7 +210,7 @@ ControleerEnd:
         ' Start verzendproces
         Dim prcVerzendenMetSemansys As New Process
         prcVerzendenMetSemansys.StartInfo.FileName = sVolledigPadPMSBRManagerKredietVerstrekken
-        ' ZetChr34 adds quotes without escaping, so no argument may itself contain a double quote.
+        ' ZetChr34 adds quotes and escapes any double quote inside an argument.
         ' This matters most for sXbrlKlantData, which carries the company name and address.
         prcVerzendenMetSemansys.StartInfo.Arguments = "-m " & ZetChr34(sVolledigPadSemansysMapXML) & " -t " & ZetChr34(sInstanceXSD) & " -p " & ZetChr34(sXbrlKlantData) & " -x " & ZetChr34(sVolledigPadSemansysExportXML) & " -b " & ZetChr34(sBerichtsoortSBRManager)
         ' The UI thread blocks in WaitForExit until the submission program closes. The cursor is
@@ -258,6 +261,7 @@ ControleerEnd:
 EndSub:
 
         Catch ex As Exception
+            sFoutmeldingVerzenden = "Er is een fout opgetreden bij het verwerken van de verzending: " & ex.Message & Environment.NewLine & Environment.NewLine & "Neem eventueel contact op met de afdeling Helpdesk."
         End Try
 
         Mouse.OverrideCursor = Nothing
@@ -267,7 +271,7 @@ EndSub:
     End Sub
 
     Private Function ZetChr34(ByVal sTekst As String) As String
-        Dim sResultaatTekst As String = """" & sTekst & """"
+        Dim sResultaatTekst As String = """" & Regex.Replace(Regex.Replace(sTekst, "(\\*)""", "$1$1\"""), "(\\+)$", "$1$1") & """"
         Return sResultaatTekst
     End Function
 
