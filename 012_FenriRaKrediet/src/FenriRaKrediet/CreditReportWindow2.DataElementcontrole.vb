@@ -23,11 +23,12 @@ Partial Public Class CreditReportWindow2
         If sWaardeDefault = "0,00" And IsNumeric(sWaarde) Then
             Dim dWaarde As Double = 0
             Dim cultNL As System.Globalization.CultureInfo = CultureInfo.GetCultureInfo("nl-NL")
-            ' Dots become commas before the nl-NL parse, so "12.5" is read as 12,5 and written
-            ' back as "12,50".
-            Double.TryParse(Replace(sWaarde, ".", ","), NumberStyles.Any, cultNL, dWaarde)
-            sWaarde = Replace(Format(dWaarde, "0.00"), ".", ",")
-            dRow(sKolom) = sWaarde
+            ' Without a comma, dots become commas before the nl-NL parse, so "12.5" is read as 12,5
+            ' and written back as "12,50". A value that does not parse is kept as it is.
+            If Double.TryParse(If(sWaarde.Contains(","), sWaarde, Replace(sWaarde, ".", ",")), NumberStyles.Any, cultNL, dWaarde) Then
+                sWaarde = Replace(Format(dWaarde, "0.00"), ".", ",")
+                dRow(sKolom) = sWaarde
+            End If
         End If
         ' Values equal to the column default, such as "0,00", are not checked.
         If sWaarde = sWaardeDefault Then Exit Sub
