@@ -522,10 +522,11 @@ VolgendeWaarde:
             End If
 
         Catch ex As Exception
-            ' Any failure closes the message window and resets the cursor, then returns False
-            ' without telling the user why.
+            ' Any failure closes the message window and resets the cursor, shows the reason to the
+            ' user, then returns False.
             msg.Close()
             Mouse.OverrideCursor = Nothing
+            PMmisc.Information("Het aanmaken van de instance is mislukt: " & ex.Message, Me)
             Return False
         End Try
 
