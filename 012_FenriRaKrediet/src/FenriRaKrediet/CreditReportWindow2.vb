@@ -395,7 +395,7 @@ Partial Public Class CreditReportWindow2
         If sActieveJaarrekeningType = "Enkelvoudig" Then sRechtsvorm = "C"
         If sRechtsvorm <> "" Then
             For Each row As DataRow In PMfuncties.PMdtElementen.Select("JaarrekeningTypeID='" + sRechtsvorm + "'")
-                If sCode = txtEquityGroup.Name.Substring(3) Or sCode = txtNoncontrollingInterest.Name.Substring(3) And (sActieveRechtsvorm <> "Besloten vennootschap" And sActieveRechtsvorm <> "Naamloze vennootschap") Then
+                If (sCode = txtEquityGroup.Name.Substring(3) Or sCode = txtNoncontrollingInterest.Name.Substring(3)) And (sActieveRechtsvorm <> "Besloten vennootschap" And sActieveRechtsvorm <> "Naamloze vennootschap") Then
                     Continue For
                 End If
                 If row.Item("ID").ToString = sCode Then Return False
