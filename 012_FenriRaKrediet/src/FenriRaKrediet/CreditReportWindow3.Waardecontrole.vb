@@ -143,8 +143,9 @@ Partial Public Class CreditReportWindow3
             'vooraf afronden
             Dim dOutput As Double = 0
             Dim ci As CultureInfo = System.Globalization.CultureInfo.GetCultureInfo("nl-NL")
-            Double.TryParse(Replace(tb.Text, ".", ","), System.Globalization.NumberStyles.Any, ci, dOutput)
-            tb.Text = Replace(Format(dOutput, "0.00"), ".", ",")
+            If Double.TryParse(If(tb.Text.Contains(","), tb.Text, Replace(tb.Text, ".", ",")), System.Globalization.NumberStyles.Any, ci, dOutput) Then
+                tb.Text = Replace(Format(dOutput, "0.00"), ".", ",")
+            End If
         End If
         Dim sWaarde As String = tb.Text
 
@@ -326,8 +327,8 @@ Partial Public Class CreditReportWindow3
                                     End If
                                 End If
                                 If sMin <> "" Then
-                                    Dim lMin As Long = CLng(CDbl(sMin))
-                                    If CLng(CDbl(sWaarde)) < lMin Then
+                                    Dim dMin As Double = CDbl(sMin)
+                                    If CDbl(sWaarde) < dMin Then
                                         bValidation = False
                                     End If
                                 End If
