@@ -201,11 +201,11 @@ Partial Public Class CreditReportWindow3
 
                 End While
             Catch ex As Exception
-
+                PMmisc.Information(ex.Message, Me)
             End Try
 
             ' The reader is closed after the loop even when a field failed, because the outer
-            ' Catch swallows the error.
+            ' Catch reports the error and continues.
             dtRelaties.Close()
 
             ' 2. Haal adres gegevens uit tblAdressen
