@@ -62,7 +62,7 @@ Partial Public Class CreditReportWindow3
                         ' a liability amount. That is why this sub-item is written here and not
                         ' through the common helper. It is cleared only when both amounts are
                         ' empty and clearing is requested.
-                        If txtConstructionContractsAssets.Text <> "" Or (txtConstructionContractsLiabilities.Text <> "" And sTekst <> "") Then
+                        If (txtConstructionContractsAssets.Text <> "" Or txtConstructionContractsLiabilities.Text <> "") And sTekst <> "" Then
                             txtConstructionContractsDisclosure.Text = sTekst
                         ElseIf txtConstructionContractsAssets.Text = "" And txtConstructionContractsLiabilities.Text = "" And bLeegmakenBijGeenBedrag Then
                             txtConstructionContractsDisclosure.Text = ""
