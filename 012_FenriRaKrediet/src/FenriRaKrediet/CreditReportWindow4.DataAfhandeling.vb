@@ -219,16 +219,16 @@ Partial Public Class CreditReportWindow4
                 dr.Item("RechtsvormGewijzigdVorigePeriodeNogNiet") = bRechtsvormGewijzigdVorigePeriodeNogNiet
             Else
                 ' Loading stops at the first field that cannot be converted, such as DBNull given
-                ' to CBool or CInt. The fields after it keep their current values, and the empty
+                ' to CInt. The fields after it keep their current values, and the empty
                 ' Catch reports nothing.
-                If CBool(dr.Item("AlgemeenBuitenlandsAdres")) Then chkAlgemeenBuitenlandsAdres.IsChecked = True Else chkAlgemeenBuitenlandsAdres.IsChecked = False
+                If dr.Item("AlgemeenBuitenlandsAdres").ToString <> "" AndAlso CBool(dr.Item("AlgemeenBuitenlandsAdres")) Then chkAlgemeenBuitenlandsAdres.IsChecked = True Else chkAlgemeenBuitenlandsAdres.IsChecked = False
                 txtAlgemeenKvknummer.Text = dr.Item("AlgemeenKvknummer").ToString
 
                 iTordeLixJaar = CInt(dr.Item("TordeLixJaar"))
                 iTordeLixPeriode = CInt(dr.Item("TordeLixPeriode"))
                 iTordeLixJaarVorig = CInt(dr.Item("TordeLixJaarVorig"))
                 iTordeLixPeriodeVorig = CInt(dr.Item("TordeLixPeriodeVorig"))
-                bRechtsvormGewijzigdVorigePeriodeNogNiet = CBool(dr.Item("RechtsvormGewijzigdVorigePeriodeNogNiet"))
+                bRechtsvormGewijzigdVorigePeriodeNogNiet = dr.Item("RechtsvormGewijzigdVorigePeriodeNogNiet").ToString <> "" AndAlso CBool(dr.Item("RechtsvormGewijzigdVorigePeriodeNogNiet"))
             End If
 
         Catch ex As Exception
@@ -412,9 +412,10 @@ Partial Public Class CreditReportWindow4
                         If bOpslaan = True Then
                             dRow.Item(sFieldDB) = c.IsChecked
                         Else
-                            ' A stored value that CBool cannot convert, such as the empty string
-                            ' left in a new row, throws here, and the box keeps its current state.
-                            c.IsChecked = CBool(dRow.Item(sFieldDB))
+                            ' An empty or null stored value clears the box. Any other value that
+                            ' CBool cannot convert throws here, and the box keeps its current state.
+                            Dim oWaarde As Object = dRow.Item(sFieldDB)
+                            c.IsChecked = oWaarde.ToString <> "" AndAlso CBool(oWaarde)
                         End If
 
                     Catch ExcCbx As Exception
