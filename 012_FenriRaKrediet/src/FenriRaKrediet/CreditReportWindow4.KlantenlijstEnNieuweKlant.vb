@@ -80,7 +80,7 @@ Partial Public Class CreditReportWindow4
 
 
         Try
-            Dim myImageResourceVerwijderen As ImageSource = New BitmapImage(New Uri(sMnuVerwijderenImageURI, UriKind.Relative))
+            Dim myImageResourceVerwijderen As ImageSource = New BitmapImage(New Uri(sMnuVerwijderenImageURI, UriKind.Absolute))
 
             ' If Icon is not an Image, the cast throws and the old icon and opacity stay.
             Dim myImageControlVerwijderen As Image = mnuVerwijderen.Icon
@@ -231,11 +231,15 @@ Partial Public Class CreditReportWindow4
 
                 _database.DeleteRecords("tblXbrlRapportage", hshWhere)
 
+                If _database.ErrorCount > 0 Then
+                    _database.GetErrorMessages(True)
+                End If
 
                 VulKlantenLijst(False, False)
 
             Catch ex As Exception
-
+                PMmisc.Information("De rapportage kon niet worden verwijderd." & System.Environment.NewLine &
+                                   System.Environment.NewLine & ex.Message, Me)
             End Try
 
             Mouse.OverrideCursor = Nothing
