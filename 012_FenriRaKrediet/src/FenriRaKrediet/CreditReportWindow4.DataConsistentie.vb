@@ -135,7 +135,7 @@ Partial Public Class CreditReportWindow4
                     End Try
 
                     'Wanneer wel vaststelling heeft plaatsgevonden moet datum vaststelling gevuld zijn---------------------
-                    If CBool(drAlgemeen.Item("DocumentAdoptionStatus").ToString) = True Then
+                    If drAlgemeen.Item("DocumentAdoptionStatus").ToString <> "" AndAlso CBool(drAlgemeen.Item("DocumentAdoptionStatus").ToString) = True Then
                         Dim sVaststellingsDatum As String = drAlgemeen.Item("DocumentAdoptionDate").ToString
                         If sVaststellingsDatum = "" Then
                             sFoutmelding = "De datum van vaststelling ontbreekt. Dit is een verplicht veld als de jaarrekening is vastgesteld."
