@@ -256,10 +256,12 @@ Partial Public Class CreditReportWindow4
                 End If
             Loop
         Catch ex As Exception
-
+            myReader.Close()
+            PMmisc.Information(ex.Message, Me)
+            Exit Sub
         End Try
 
-        ' This point is reached after a full read or after an exception ended the loop. Boxes
+        ' This point is reached only after a full read. Boxes
         ' already written in the loop keep their new text.
         myReader.Close()
 
