@@ -190,81 +190,88 @@ Partial Public Class CreditReportWindow4
         ' or the wait cursor and the window remain.
         Mouse.OverrideCursor = Cursors.Wait
         Dim frmMelding As New frmMsgBox
-        If bAlleenTordeLix Then
-            frmMelding.txtProcedureInfo.Text = "De applicatie importeert beschikbare financiële data. Een ogenblik geduld s.v.p."
-        Else
-            frmMelding.txtProcedureInfo.Text = "De applicatie importeert beschikbare vaste en financiële data. Een ogenblik geduld s.v.p."
-        End If
+        Try
+            If bAlleenTordeLix Then
+                frmMelding.txtProcedureInfo.Text = "De applicatie importeert beschikbare financiële data. Een ogenblik geduld s.v.p."
+            Else
+                frmMelding.txtProcedureInfo.Text = "De applicatie importeert beschikbare vaste en financiële data. Een ogenblik geduld s.v.p."
+            End If
 
-        frmMelding.txtMsg.Text = "Voorbereiden..."
-        frmMelding.Show()
-        ' This is called after each status text change so the new text can appear before the next
-        ' step, which runs on the UI thread.
-        PMmisc.DoEvents()
-        If Not bAlleenTordeLix Then
-            frmMelding.txtMsg.Text = "Importeren van vaste gegevens..."
+            frmMelding.txtMsg.Text = "Voorbereiden..."
+            frmMelding.Show()
+            ' This is called after each status text change so the new text can appear before the next
+            ' step, which runs on the UI thread.
             PMmisc.DoEvents()
-            ImportRecordAlgemeen()
-            ImportRecordToelichtingBalans()
-            ImportRecordOverigeToelichtingen()
-            ImportRecordOverigeGegevens()
-        End If
-        ' Comparing an Integer with Nothing compares it with 0, so a year or period of 0 counts as
-        ' not set. Which pair is checked depends on bVorigePeriode.
-        If (Not bVorigePeriode And iTordeLixJaar <> Nothing And iTordeLixPeriode <> Nothing) Or _
-            (bVorigePeriode And iTordeLixJaarVorig <> Nothing And iTordeLixPeriodeVorig <> Nothing) Then
-            frmMelding.txtMsg.Text = "Importeren van financiële gegevens..."
-            PMmisc.DoEvents()
-            ' A new financial import resets the checked state and enables both the balance sheet
-            ' grid and the profit and loss grid.
-            bGecontroleerd = False
-            grdBalans.IsEnabled = True
-            grdWenv.IsEnabled = True
-            ImportTordeLixBalansWenV()
-        End If
+            If Not bAlleenTordeLix Then
+                frmMelding.txtMsg.Text = "Importeren van vaste gegevens..."
+                PMmisc.DoEvents()
+                ImportRecordAlgemeen()
+                ImportRecordToelichtingBalans()
+                ImportRecordOverigeToelichtingen()
+                ImportRecordOverigeGegevens()
+            End If
+            ' Comparing an Integer with Nothing compares it with 0, so a year or period of 0 counts as
+            ' not set. Which pair is checked depends on bVorigePeriode.
+            If (Not bVorigePeriode And iTordeLixJaar <> Nothing And iTordeLixPeriode <> Nothing) Or _
+                (bVorigePeriode And iTordeLixJaarVorig <> Nothing And iTordeLixPeriodeVorig <> Nothing) Then
+                frmMelding.txtMsg.Text = "Importeren van financiële gegevens..."
+                PMmisc.DoEvents()
+                ' A new financial import resets the checked state and enables both the balance sheet
+                ' grid and the profit and loss grid.
+                bGecontroleerd = False
+                grdBalans.IsEnabled = True
+                grdWenv.IsEnabled = True
+                ImportTordeLixBalansWenV()
+            End If
 
-        ' Legal form visibility is set in both modes, after the financial data and before
-        ' principles and notes are imported.
-        ZichtbaarheidRechtsvorm()
+            ' Legal form visibility is set in both modes, after the financial data and before
+            ' principles and notes are imported.
+            ZichtbaarheidRechtsvorm()
 
-        If Not bAlleenTordeLix Then
-            frmMelding.txtMsg.Text = "Importeren van grondslagen en toelichtingen..."
-            PMmisc.DoEvents()
-            ImportRecordGrondslagen(False)
-            ImportRecordToelichtingen(True, True, False)
-        End If
+            If Not bAlleenTordeLix Then
+                frmMelding.txtMsg.Text = "Importeren van grondslagen en toelichtingen..."
+                PMmisc.DoEvents()
+                ImportRecordGrondslagen(False)
+                ImportRecordToelichtingen(True, True, False)
+            End If
 
-        ' The offer to import from last year is only made for a full import with an active
-        ' relation other than 0.
-        If Not bAlleenTordeLix And iActieveRelatieID <> Nothing Then
-            Dim sXMLVorigJaar As String
-            Try
-                ' Single quotes in the message type are doubled so the value stays inside the SQL
-                ' string literal. The query reads the stored report XML for the same relation and
-                ' message type, one year before iRapportageJaar.
-                sXMLVorigJaar = _database.GetValue("Data", "tblXbrlRapportage", "BerichtSoort='" & Replace(sBerichtsoort, "'", "''") & "'" _
-                    & "AND RelatieID=" & iActieveRelatieID & " AND Jaar=" & iRapportageJaar - 1, "")
-                If sXMLVorigJaar <> "" Then
-                    ' The wait cursor and progress window are taken away so the user can answer
-                    ' the question. They come back only when the answer is Yes.
-                    Mouse.OverrideCursor = Nothing
-                    frmMelding.Hide()
-                    If PMmisc.Question("Vorig jaar heeft u voor dezelfde klant ook een kredietrapportage opgesteld. U heeft de mogelijkheid om o.a. de bancaire toelichtingen te importeren uit de kredietrapportage van vorig jaar." + Environment.NewLine + Environment.NewLine + _
-                                       "De gegevens betreffen de specificaties van vorderingen, schulden, registergoederen, zekerheden, huur- en pachtcontracten en operationele leasecontracten." + Environment.NewLine + Environment.NewLine + _
-                                        "Wenst u deze gegevens over te nemen uit de kredietrapportage van vorig jaar?", MessageBoxButton.YesNo, Me) = MessageBoxResult.Yes Then
-                        Mouse.OverrideCursor = Cursors.Wait
-                        frmMelding.txtMsg.Text = "Importeren van diverse specificaties van vorig kaar..."
-                        frmMelding.Show()
-                        PMmisc.DoEvents()
-                        ImportBancaireToelichtingVorigJaar(sXMLVorigJaar)
+            ' The offer to import from last year is only made for a full import with an active
+            ' relation other than 0.
+            If Not bAlleenTordeLix And iActieveRelatieID <> Nothing Then
+                Dim sXMLVorigJaar As String
+                Try
+                    ' Single quotes in the message type are doubled so the value stays inside the SQL
+                    ' string literal. The query reads the stored report XML for the same relation and
+                    ' message type, one year before iRapportageJaar.
+                    sXMLVorigJaar = _database.GetValue("Data", "tblXbrlRapportage", "BerichtSoort='" & Replace(sBerichtsoort, "'", "''") & "'" _
+                        & "AND RelatieID=" & iActieveRelatieID & " AND Jaar=" & iRapportageJaar - 1, "")
+                    If sXMLVorigJaar <> "" Then
+                        ' The wait cursor and progress window are taken away so the user can answer
+                        ' the question. They come back only when the answer is Yes.
+                        Mouse.OverrideCursor = Nothing
+                        frmMelding.Hide()
+                        If PMmisc.Question("Vorig jaar heeft u voor dezelfde klant ook een kredietrapportage opgesteld. U heeft de mogelijkheid om o.a. de bancaire toelichtingen te importeren uit de kredietrapportage van vorig jaar." + Environment.NewLine + Environment.NewLine + _
+                                           "De gegevens betreffen de specificaties van vorderingen, schulden, registergoederen, zekerheden, huur- en pachtcontracten en operationele leasecontracten." + Environment.NewLine + Environment.NewLine + _
+                                            "Wenst u deze gegevens over te nemen uit de kredietrapportage van vorig jaar?", MessageBoxButton.YesNo, Me) = MessageBoxResult.Yes Then
+                            Mouse.OverrideCursor = Cursors.Wait
+                            frmMelding.txtMsg.Text = "Importeren van diverse specificaties van vorig kaar..."
+                            frmMelding.Show()
+                            PMmisc.DoEvents()
+                            Try
+                                ImportBancaireToelichtingVorigJaar(sXMLVorigJaar)
+                            Catch exImport As Exception
+                                PMmisc.Information("De specificaties van vorig jaar konden niet volledig worden geïmporteerd." & Environment.NewLine & exImport.Message, Me)
+                            End Try
+                        End If
                     End If
-                End If
-            Catch ex As Exception
-                'Geen bestaand document gevonden
-            End Try
-        End If
-        frmMelding.Close()
-        Mouse.OverrideCursor = Nothing
+                Catch ex As Exception
+                    'Geen bestaand document gevonden
+                End Try
+            End If
+        Finally
+            frmMelding.Close()
+            Mouse.OverrideCursor = Nothing
+        End Try
     End Sub
 
     Private Sub ImportBancaireToelichtingVorigJaar(sXMLVorigJaar As String)
