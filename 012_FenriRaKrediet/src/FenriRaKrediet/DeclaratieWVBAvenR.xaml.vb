@@ -121,16 +121,18 @@ Partial Public Class BalanceSheetNotesWindow3
         Try
             If bBetreftVorigePeriode Then dRow = dt.Rows(1) Else dRow = dt.Rows(0)
         Catch ex As Exception
-            dRow = dt.NewRow
-            dt.Rows.Add(dRow)
-            ' A new row's defaults that render as 0 or 0,00 are blanked, so the fields show empty
-            ' instead of zero.
-            For i = 0 To dt.Columns.Count - 1
-                Select Case dRow(i).ToString
-                    Case "0", "0,00"
-                        dRow(i) = ""
-                End Select
-            Next
+            Do
+                dRow = dt.NewRow
+                dt.Rows.Add(dRow)
+                ' A new row's defaults that render as 0 or 0,00 are blanked, so the fields show empty
+                ' instead of zero.
+                For i = 0 To dt.Columns.Count - 1
+                    Select Case dRow(i).ToString
+                        Case "0", "0,00"
+                            dRow(i) = ""
+                    End Select
+                Next
+            Loop While bBetreftVorigePeriode AndAlso dt.Rows.Count < 2
             bNewRow = True
         End Try
 
