@@ -388,8 +388,8 @@ Partial Public Class CreditReportWindow4
                                         End If
                                     End If
                                     If sMin <> "" Then
-                                        Dim dblMini As Long = CType(sMin, Double)
-                                        Dim dblWaarde As Long = CType(sWaarde, Double)
+                                        Dim dblMini As Double = CType(sMin, Double)
+                                        Dim dblWaarde As Double = CType(sWaarde, Double)
                                         If dblWaarde < dblMini Then
                                             bDataOK = False
                                         End If
