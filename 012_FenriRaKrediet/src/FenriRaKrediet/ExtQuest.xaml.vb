@@ -187,10 +187,11 @@ EindeFunctie:
             'VOORAL DEZE IF TOEGEVOEGD OM PROBLEMEN TE VERMIJDEN MET DE DTB SERVER CULTUREINFO
             Dim dVal As Double = 0.0
             Dim frmt As CultureInfo = CultureInfo.GetCultureInfo("nl-NL")
-            ' Dots become commas before parsing as nl-NL, so "1.5" is read as 1,5 and shown as
-            ' "1,50".
-            Double.TryParse(Replace(txt.Text, ".", ","), NumberStyles.Any, frmt, dVal)
-            txt.Text = Replace(Format(dVal, "0.00"), ".", ",")
+            ' When the text has no comma, dots become commas before parsing as nl-NL, so "1.5" is
+            ' read as 1,5 and shown as "1,50". Text that does not parse is kept.
+            If Double.TryParse(If(txt.Text.Contains(","), txt.Text, Replace(txt.Text, ".", ",")), NumberStyles.Any, frmt, dVal) Then
+                txt.Text = Replace(Format(dVal, "0.00"), ".", ",")
+            End If
         End If
 
         Dim sValueNieuw As String = txt.Text
@@ -412,10 +413,10 @@ EindeFunctie:
                                     End If
                                 End If
                                 If sMin <> "" Then
-                                    ' Both sides are rounded to whole numbers first, so with a
-                                    ' minimum of 10 the value 9,6 passes.
-                                    Dim lMinimum As Long = CLng(CDbl(sMin))
-                                    If CLng(CDbl(sWaarde)) < lMinimum Then
+                                    ' Both sides are compared as decimal numbers, so with a
+                                    ' minimum of 10 the value 9,6 fails.
+                                    Dim dMinimum As Double = CDbl(sMin)
+                                    If CDbl(sWaarde) < dMinimum Then
                                         bDataTypeVoldoet = False
                                     End If
                                 End If
