@@ -246,12 +246,14 @@ Partial Public Class AnnualReportWindow
                 Try
                     Dim sTmpPad As String = System.IO.Path.GetTempPath()  'Tijdelijke map ophalen
                     sVolledigPadSemansysMapXML = sTmpPad & "\" & "PM-Map.xml"
-                    Dim streamFrom As Stream = PMfuncties.HaalStreamMapXML(iRapportageJaar)
-                    Dim streamTo As New System.IO.FileStream(sVolledigPadSemansysMapXML, FileMode.Create)
-                    For i As Integer = 1 To streamFrom.Length
-                        streamTo.WriteByte(CType(streamFrom.ReadByte(), Byte))
-                    Next
-                    streamTo.Close()
+                    Using streamFrom As Stream = PMfuncties.HaalStreamMapXML(iRapportageJaar)
+                        Using streamTo As New System.IO.FileStream(sVolledigPadSemansysMapXML, FileMode.Create)
+                            For i As Integer = 1 To streamFrom.Length
+                                streamTo.WriteByte(CType(streamFrom.ReadByte(), Byte))
+                            Next
+                            streamTo.Close()
+                        End Using
+                    End Using
                 Catch ex As Exception
                 End Try
 
