@@ -221,6 +221,7 @@ Partial Public Class BalanceSheetNotesWindow
                 CheckStatus500()
             End If
         Catch Exc As Exception
+            sFoutmelding = "Er is een fout opgetreden bij het afronden van de verzending: " & Exc.Message & Environment.NewLine & Environment.NewLine & "Neem eventueel contact op met de afdeling Helpdesk."
         End Try
         Mouse.OverrideCursor = Nothing
         If sFoutmelding <> "" Then
@@ -548,10 +549,11 @@ Grens: PMmisc.DoEvents()
                 ' Even een correctie: xbrl gebruikt [.] als decimaal. Het bestand moet dus ook nog gecontroleerd worden op xml-conformiteit.
                 Dim dOutputNumeric As Double = 0
                 Dim ciNL As CultureInfo = CultureInfo.GetCultureInfo("nl-NL")
-                Double.TryParse(Replace(sValue, ".", ","), NumberStyles.Any, ciNL, dOutputNumeric)
-                ' Output van de conversie moet in NL-taalinstelling staan
-                sValue = Replace(Format(dOutputNumeric, "0.00"), ".", ",")
-                dRow.Item(iKolom) = sValue
+                If Double.TryParse(If(sValue.Contains(","), sValue, Replace(sValue, ".", ",")), NumberStyles.Any, ciNL, dOutputNumeric) Then
+                    ' Output van de conversie moet in NL-taalinstelling staan
+                    sValue = Replace(Format(dOutputNumeric, "0.00"), ".", ",")
+                    dRow.Item(iKolom) = sValue
+                End If
             End If
             ' A value equal to the column default counts as not filled in and is never validated.
             If sValue <> sEmptyValue Then
