@@ -329,8 +329,8 @@ Partial Public Class BalanceSheetNotesWindow4
                             End If
 
                             If sMin <> "" Then
-                                Dim lMin As Long = CLng(CDbl(sMin))
-                                Dim lWaarde As Long = CLng(CDbl(sWaarde))
+                                Dim lMin As Double = CDbl(sMin)
+                                Dim lWaarde As Double = CDbl(sWaarde)
 
                                 If lWaarde < lMin Then bWaardeCorrect = False
                             End If
@@ -525,7 +525,7 @@ Partial Public Class BalanceSheetNotesWindow4
                             sVanTot = "-" & sVanTot
                         ElseIf Not bPositief And bNegatief Then
                             For i As Integer = 1 To iLengte
-                                sVanTot = "9" & sVanTot & "0"
+                                sVanTot = "9" & sVanTot
                             Next
                             sVanTot = "-" & sVanTot & "0"
                         End If
