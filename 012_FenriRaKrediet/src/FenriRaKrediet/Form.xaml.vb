@@ -268,6 +268,9 @@ Partial Public Class CreditReportWindow3
 				pub_GebruikerPersoonID = pub_iPersoonID
 				' On a first start without a client, cancelling the picker closes the window.
 				ShowEnHaalWaardeUitRelatiePicker()
+				If Application.args_iRelatieID = 0 Then
+					Exit Sub
+				End If
 			Catch ex As Exception
 				Environment.Exit(Environment.ExitCode)
 			End Try
@@ -341,7 +344,10 @@ Partial Public Class CreditReportWindow3
 					OpslaanDataXML(iActieveRapportage)
 				End If
 			Catch ex As Exception
-
+				iActieveRapportage = 0
+				bVerzonden = True
+				ZichtbaarheidAllesVerbergen()
+				PMmisc.msgBoxError("De kredietrapportage kon niet worden ingelezen." & System.Environment.NewLine & System.Environment.NewLine & ex.Message, "", Me)
 			End Try
 		Else
 			' Voor de gekozen klant is nog geen kredietrapportage aanwezig.
@@ -492,10 +498,12 @@ Partial Public Class CreditReportWindow3
 				bVerzonden = True
 				ZichtbaarheidRapportageVerzenden()
 			Catch ex As Exception
-
+				Mouse.OverrideCursor = Nothing
+				PMmisc.msgBoxError("De rapportage kon niet worden verwijderd." & System.Environment.NewLine & System.Environment.NewLine & ex.Message, "", Me)
+				Exit Sub
 			End Try
 
-			' Placed after the Try so the wait cursor is reset even when the delete throws.
+			' Resets the wait cursor after a successful delete; the Catch resets it itself.
 			Mouse.OverrideCursor = Nothing
 
 			If ShowEnHaalWaardeUitRelatiePicker() Then
