@@ -415,7 +415,7 @@ Partial Public Class BalanceSheetNotesWindow3
 
                     'part 93 - nt_fl15b
                     If CheckOpVerplichtAanwezigeWaardenInDataTable(bVorigeJaar, virtualPMdtToelichtingBalansBancairRegistergoederenMeervoudig, "ShipsSpecification", "RegistryNumberRegisterBoundGood", "BalanceSheetValueRegisterBoundGood", "", "", "") = False Then
-                        sTekstCheck = sTekstPeriode & "Indien het registernummer schepen is ingevuld, dient de boekwaarde onroerend goed ook ingevuld te zijn"
+                        sTekstCheck = sTekstPeriode & "Indien het registernummer schepen is ingevuld, dient de boekwaarde schepen ook ingevuld te zijn"
                         VulTekstCheckData(sTekstCheck, sOnderdeel)
                     End If
 
