@@ -209,7 +209,7 @@ Partial Module InterneBeheerCode 'zodoende is het mogelijk om de code over meerd
                     & "Saint Kitts en Nevis|Saint Kitts and Nevis|KNA|KN|1~" _
                     & "Saint Lucia|Saint Lucia|LCA|LC|1~" _
                     & "Sint Maarten (Frans deel)|Saint Martin (French part)|MAF|MF|1~" _
-                    & "Saint-Pierre en Miquelon|Saint Pierre and Miquelon|SPM|BRANODEX|1~" _
+                    & "Saint-Pierre en Miquelon|Saint Pierre and Miquelon|SPM|PM|1~" _
                     & "Saint Vincent en de Grenadines|Saint Vincent and the Grenadines|VCT|VC|1~" _
                     & "Samoa|Samoa|WSM|WS|1~" _
                     & "San Marino|San Marino|SMR|SM|1~" _
