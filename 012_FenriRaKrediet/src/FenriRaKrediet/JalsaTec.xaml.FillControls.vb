@@ -383,82 +383,88 @@ Partial Public Class BalanceSheetNotesWindow4
 
         Mouse.OverrideCursor = Cursors.Wait
 
-        Dim frmInfo As frmMsgBox
+        Dim frmInfo As frmMsgBox = Nothing
 
-        frmInfo = New frmMsgBox
+        Try
 
-        If bAlleenTordeLix Then
+            frmInfo = New frmMsgBox
 
-            frmInfo.txtProcedureInfo.Text = "De applicatie importeert beschikbare financiële data. Een ogenblik geduld s.v.p."
+            If bAlleenTordeLix Then
 
-        Else
+                frmInfo.txtProcedureInfo.Text = "De applicatie importeert beschikbare financiële data. Een ogenblik geduld s.v.p."
 
-            frmInfo.txtProcedureInfo.Text = "De applicatie importeert beschikbare vaste en financiële data. Een ogenblik geduld s.v.p."
+            Else
 
-        End If
-
-        frmInfo.txtMsg.Text = "Voorbereiden..."
-        frmInfo.Show()
-
-        ' Lets the info window paint before the imports, which run on the UI thread.
-        PMmisc.DoEvents()
-
-        If bAlleenTordeLix = False Then
-
-            ' Lees en verwerk alle vaste data.
-
-            frmInfo.txtMsg.Text = "Importeren van vaste gegevens..."
-            PMmisc.DoEvents()
-
-            ImportRecordAlgemeen()
-            ImportRecordGrondslagen()
-            ImportRecordToelichtingBalans()
-            ImportRecordToelichtingWenv()
-            ImportRecordOverigeToelichtingen()
-            ImportRecordOverigeGegevens()
-
-        End If
-
-        ' VB's And binds tighter than Or, so this reads as (current period and both its year and
-        ' period non-zero) or (prior period and both its prior year and period non-zero). If the
-        ' chosen period has a zero year or period, the financial import is skipped entirely.
-        If Not bVorigePeriode And (iTordeLixJaar <> 0 And iTordeLixPeriode <> 0) Or bVorigePeriode And (iTordeLixJaarVorig <> 0 And iTordeLixPeriodeVorig <> 0) Then
-
-            ' Lees en verwerk alle financiële data.
-
-            frmInfo.txtMsg.Text = "Importeren van financiële gegevens..."
-            PMmisc.DoEvents()
-
-            ' Fresh financial data marks the screen as not yet checked.
-            bGecontroleerd = False
-
-            grdBalans.IsEnabled = True
-            grdWenv.IsEnabled = True
-
-            ImportTordeLixBalansWenV()
-
-            ' For the prior period only the balance sheet and profit-and-loss figures are
-            ' imported; the notes grids keep their state.
-            If Not bVorigePeriode Then
-
-                grdToelichtingBalans.IsEnabled = True
-                grdToelichtingWenv.IsEnabled = True
-
-                ImportTordeLixToelichtingBalans()
-                ImportTordeLixToelichtingWenv()
+                frmInfo.txtProcedureInfo.Text = "De applicatie importeert beschikbare vaste en financiële data. Een ogenblik geduld s.v.p."
 
             End If
 
-        End If
+            frmInfo.txtMsg.Text = "Voorbereiden..."
+            frmInfo.Show()
 
-        ' This runs after every import. Fields that do not belong to the active legal form are
-        ' therefore cleared again even if an import just filled them, and the totals are
-        ' recalculated.
-        ZichtbaarheidRechtsvorm()
+            ' Lets the info window paint before the imports, which run on the UI thread.
+            PMmisc.DoEvents()
 
-        frmInfo.Close()
+            If bAlleenTordeLix = False Then
 
-        Mouse.OverrideCursor = Nothing
+                ' Lees en verwerk alle vaste data.
+
+                frmInfo.txtMsg.Text = "Importeren van vaste gegevens..."
+                PMmisc.DoEvents()
+
+                ImportRecordAlgemeen()
+                ImportRecordGrondslagen()
+                ImportRecordToelichtingBalans()
+                ImportRecordToelichtingWenv()
+                ImportRecordOverigeToelichtingen()
+                ImportRecordOverigeGegevens()
+
+            End If
+
+            ' VB's And binds tighter than Or, so this reads as (current period and both its year and
+            ' period non-zero) or (prior period and both its prior year and period non-zero). If the
+            ' chosen period has a zero year or period, the financial import is skipped entirely.
+            If Not bVorigePeriode And (iTordeLixJaar <> 0 And iTordeLixPeriode <> 0) Or bVorigePeriode And (iTordeLixJaarVorig <> 0 And iTordeLixPeriodeVorig <> 0) Then
+
+                ' Lees en verwerk alle financiële data.
+
+                frmInfo.txtMsg.Text = "Importeren van financiële gegevens..."
+                PMmisc.DoEvents()
+
+                ' Fresh financial data marks the screen as not yet checked.
+                bGecontroleerd = False
+
+                grdBalans.IsEnabled = True
+                grdWenv.IsEnabled = True
+
+                ImportTordeLixBalansWenV()
+
+                ' For the prior period only the balance sheet and profit-and-loss figures are
+                ' imported; the notes grids keep their state.
+                If Not bVorigePeriode Then
+
+                    grdToelichtingBalans.IsEnabled = True
+                    grdToelichtingWenv.IsEnabled = True
+
+                    ImportTordeLixToelichtingBalans()
+                    ImportTordeLixToelichtingWenv()
+
+                End If
+
+            End If
+
+            ' This runs after every import. Fields that do not belong to the active legal form are
+            ' therefore cleared again even if an import just filled them, and the totals are
+            ' recalculated.
+            ZichtbaarheidRechtsvorm()
+
+        Finally
+
+            If frmInfo IsNot Nothing Then frmInfo.Close()
+
+            Mouse.OverrideCursor = Nothing
+
+        End Try
 
     End Sub
 
@@ -501,14 +507,16 @@ Partial Public Class BalanceSheetNotesWindow4
                 End Try
 
                 txtAlgemeenKvknummer.Text = dtrReader.Item("Kvknummer").ToString.Trim
-                ' CBool throws on a value it cannot convert, such as an empty string. The Catch
-                ' below then skips every later field of this record, so sRechtsvorm stays empty
-                ' and the legal-form combo is set from an empty string.
-                If CBool(dtrReader.Item("KeuzeWinstverdelingVoor").ToString) = False Then
-                    cmbBalanceSheetBeforeAfterAppropriationResults.Text = "Na"
-                Else
-                    cmbBalanceSheetBeforeAfterAppropriationResults.Text = "Voor"
-                End If
+                ' CBool throws on a value it cannot convert, such as an empty string. The combo
+                ' is then left as it is and the later fields of this record are still read.
+                Try
+                    If CBool(dtrReader.Item("KeuzeWinstverdelingVoor").ToString) = False Then
+                        cmbBalanceSheetBeforeAfterAppropriationResults.Text = "Na"
+                    Else
+                        cmbBalanceSheetBeforeAfterAppropriationResults.Text = "Voor"
+                    End If
+                Catch ex2 As Exception
+                End Try
                 txtDescriptionMostImportantActivitiesLegalEntity.Text = dtrReader.Item("Bedrijfsactiviteit").ToString.Trim
                 txtNameIntermediary.Text = dtrReader.Item("Entiteit").ToString.Trim
                 txtDomicileIntermediary.Text = dtrReader.Item("EntiteitPlaats").ToString.Trim
