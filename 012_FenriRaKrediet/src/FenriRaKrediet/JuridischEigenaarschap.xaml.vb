@@ -123,7 +123,7 @@ Partial Public Class BalanceSheetNotesWindow4
         ' (cmdPartners' name minus its three-letter prefix) and the active legal form differs from
         ' both compared strings.
         If currentID = cmdPartners.Name.Substring(3) AndAlso sActieveRechtsvorm <> "Besloten vennootschap" And _
-            sActieveRechtsvorm <> "Naamloze vennnootschap" Then  'Verwijder Partners die niet in Partners voorkomen
+            sActieveRechtsvorm <> "Naamloze vennootschap" Then  'Verwijder Partners die niet in Partners voorkomen
             ' Equity rows are stored under the name of the equity specification button minus its
             ' three-letter prefix.
             Dim sKey As String = cmdEquityBusinessNaturalPersonSpecification.Name.Substring(3)
