@@ -24,9 +24,10 @@ Partial Public Class CreditReportWindow2
             Else
                 txtbox = Me.txtRetainedEarnings
             End If
-            ' If either text cannot be converted to a number, for example an empty equity field,
-            ' the equity field is overwritten with the result text as it stands. Either way the
-            ' result field is cleared, so a second click does nothing.
+            ' If the equity text cannot be converted to a number, for example an empty equity field,
+            ' the equity field is overwritten with the result text as it stands. The result field
+            ' is then cleared, so a second click does nothing. A result that cannot be converted
+            ' while the equity is a number leaves both fields as they are.
             Try
                 Dim dEigenVermogen As Double = CDbl(txtbox.Text)
                 Dim dResultaat As Double = CDbl(sResult)
@@ -35,6 +36,9 @@ Partial Public Class CreditReportWindow2
                 txtbox.Text = (dEigenVermogen + dResultaat).ToString
                 Me.txtResultForTheYear.Text = ""
             Catch ex As Exception
+                If IsNumeric(txtbox.Text) Then
+                    Return
+                End If
                 txtbox.Text = sResult
                 Me.txtResultForTheYear.Text = ""
             End Try
@@ -90,42 +94,50 @@ Partial Public Class CreditReportWindow2
     Private Sub SetSBRStatus500()
 
         Dim ws As New WebServiceSBR.WebServicesSBRSoapClient
-        Dim authentication As WebServiceSBR.Authenticate = New WebServiceSBR.Authenticate
-        With authentication
-            .EMail = "sbrwebapp@service.example"
-            .Password = "<PASSWORD>"
-            .Licentie = "<LICENSE>"
-            .IsChecked = True
-        End With
+        Try
+            Dim authentication As WebServiceSBR.Authenticate = New WebServiceSBR.Authenticate
+            With authentication
+                .EMail = "sbrwebapp@service.example"
+                .Password = "<PASSWORD>"
+                .Licentie = "<LICENSE>"
+                .IsChecked = True
+            End With
 
-        ' Haal de waarden op die we nodig hebben.
-        Dim rowCurrentRecord As DataRow = Me.virtualPMdtAlgemeen.Rows(0)
-        Dim kvknummer As String = HaalKvknummer()
-        Dim dDateStart As Date = rowCurrentRecord.Item("StartDateForFinancialPeriod")
-        Dim dDateEnd As Date = rowCurrentRecord.Item("EndDateForFinancialPeriod")
+            ' Haal de waarden op die we nodig hebben.
+            Dim rowCurrentRecord As DataRow = Me.virtualPMdtAlgemeen.Rows(0)
+            Dim kvknummer As String = HaalKvknummer()
+            Dim dDateStart As Date = rowCurrentRecord.Item("StartDateForFinancialPeriod")
+            Dim dDateEnd As Date = rowCurrentRecord.Item("EndDateForFinancialPeriod")
 
-        ' The Alle default is never sent. If the text does not parse (case-sensitive), no request
-        ' is made and HasStatus500 keeps its previous value.
-        Dim eBerichtSoortSBRManager As BerichtSoort = BerichtSoort.Alle
-        If [Enum].TryParse(sBerichtsoortSBRManager, eBerichtSoortSBRManager) Then
+            ' The Alle default is never sent. If the text does not parse (case-sensitive), no request
+            ' is made and HasStatus500 keeps its previous value.
+            Dim eBerichtSoortSBRManager As BerichtSoort = BerichtSoort.Alle
+            If [Enum].TryParse(sBerichtsoortSBRManager, eBerichtSoortSBRManager) Then
 
-            Dim bResult As Boolean = False
+                Dim bResult As Boolean = False
 
-            ' Haal de status op.
+                ' Haal de status op.
+                Try
+                    ' A failed call also returns early, so HasStatus500 is not reset to False.
+                    bResult = ws.GetStatusPeriodeAanlevering( _
+                                    authentication, kvknummer, eBerichtSoortSBRManager, _
+                                    iRapportageJaar, dDateStart, dDateEnd)
+                Catch ex As Exception
+                    ' De status kon niet worden opgehaald.
+                    Return
+                End Try
+
+                ' Zet de variabele die de status500 aangeeft.
+                HasStatus500 = bResult
+
+            End If
+        Finally
             Try
-                ' A failed call also returns early, so HasStatus500 is not reset to False.
-                bResult = ws.GetStatusPeriodeAanlevering( _
-                                authentication, kvknummer, eBerichtSoortSBRManager, _
-                                iRapportageJaar, dDateStart, dDateEnd)
+                ws.Close()
             Catch ex As Exception
-                ' De status kon niet worden opgehaald.
-                Return
+                ws.Abort()
             End Try
-
-            ' Zet de variabele die de status500 aangeeft.
-            HasStatus500 = bResult
-
-        End If
+        End Try
 
     End Sub
 
