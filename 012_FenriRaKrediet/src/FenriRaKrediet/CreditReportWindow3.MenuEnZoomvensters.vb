@@ -79,12 +79,14 @@ Partial Public Class CreditReportWindow3
         progress.txtMsg.Text = "Opstarten BRANODEX-TordeLix..."
         progress.txtProcedureInfo.Text = "De applicatie start BRANODEX-TordeLix op zodat u de achterliggende financiële data kunt bewerken/inzien. Een ogenblik geduld s.v.p."
         progress.Show()
-        ' Does not wait for the started process. The UI thread is blocked for a fixed 3 seconds,
-        ' then the message is closed.
-        System.Threading.Thread.Sleep(3000)
-        progress.Close()
-
-        Mouse.OverrideCursor = Nothing
+        ' Does not wait for the started process. The message is closed after a fixed 3 seconds.
+        Dim sluitTimer As New System.Windows.Threading.DispatcherTimer With {.Interval = TimeSpan.FromSeconds(3)}
+        AddHandler sluitTimer.Tick, Sub(s As Object, a As EventArgs)
+                                        sluitTimer.Stop()
+                                        progress.Close()
+                                        Mouse.OverrideCursor = Nothing
+                                    End Sub
+        sluitTimer.Start()
     End Sub
 
     Private Sub mnuSBRManager_Click(sender As Object, e As System.Windows.RoutedEventArgs)
@@ -184,7 +186,7 @@ Partial Public Class CreditReportWindow3
         ' Cleared first so a passing value leaves no message behind from an earlier call.
         sTekstCheckElfProef = ""
         'Begin met enkele check over correctheid lengte waarde
-        If Not IsNumeric(sWaarde) Then
+        If Not IsNumeric(sWaarde) OrElse sWaarde.Trim("0123456789".ToCharArray()) <> "" Then
             sTekstCheckElfProef = "De ingegeven waarde is geen nummer. Wijzig dit eerst."
             bReturn = False
         ElseIf sWaarde.Length <> iMaxLengte Then
