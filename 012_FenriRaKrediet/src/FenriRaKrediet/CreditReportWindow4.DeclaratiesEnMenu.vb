@@ -402,7 +402,7 @@ Partial Public Class CreditReportWindow4
         'Initialisatie
         sTekstCheckElfProef = ""
 
-        If Not IsNumeric(sWaarde) Then
+        If Not IsNumeric(sWaarde) OrElse sWaarde Like "*[!0-9]*" Then
 
             'De ingegeven waarde is geen nummer
             sTekstCheckElfProef = "De ingegeven waarde is geen nummer. Wijzig dit eerst."
@@ -759,16 +759,21 @@ Partial Public Class CreditReportWindow4
 
             Mouse.OverrideCursor = Cursors.Wait
             procInfo.Start()
+            procInfo.Dispose()
 
             Dim objMsgBox As New frmMsgBox
             objMsgBox.txtMsg.Text = "Opstarten BRANODEX-TordeLix..."
             objMsgBox.txtProcedureInfo.Text = "De applicatie start BRANODEX-TordeLix op zodat u de achterliggende financiële data kunt bewerken/inzien. Een ogenblik geduld s.v.p."
             objMsgBox.Show()
 
-            ' This blocks the UI thread for three seconds while the start message is shown.
-            System.Threading.Thread.Sleep(3000)
-            objMsgBox.Close()
-            Mouse.OverrideCursor = Nothing
+            ' The start message is shown for three seconds without blocking the UI thread.
+            Dim tmrSluiten As New System.Windows.Threading.DispatcherTimer With {.Interval = TimeSpan.FromSeconds(3)}
+            AddHandler tmrSluiten.Tick, Sub(s As Object, a As EventArgs)
+                                            tmrSluiten.Stop()
+                                            objMsgBox.Close()
+                                            Mouse.OverrideCursor = Nothing
+                                        End Sub
+            tmrSluiten.Start()
 
         End If
 
