@@ -385,11 +385,14 @@ Partial Public Class CreditReportWindow
                     End If
                 End If
             Catch ex As Exception
-                ' doe niets
+                ' Melden dat de import van vorig jaar niet (volledig) is gelukt
+                Mouse.OverrideCursor = Nothing
+                MsgBox.Hide()
+                PMmisc.msgBoxError("Het importeren uit de kredietrapportage van vorig jaar is niet (volledig) gelukt. Controleer de overgenomen specificaties." & Environment.NewLine & Environment.NewLine & ex.Message, "", Me)
             End Try
         End If
 
-        ' The Try above swallows failures of the previous-year import, so this point is still
+        ' The Try above catches failures of the previous-year import, so this point is still
         ' reached and the window and cursor are reset.
         MsgBox.Close()
 
