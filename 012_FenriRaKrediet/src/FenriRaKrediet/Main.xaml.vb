@@ -388,6 +388,9 @@ Partial Public Class BalanceSheetNotesWindow2
                 CheckStatus500()
 
             Catch ex As Exception
+                ZichtbaarheidAllesVerbergen()
+                bVerzonden = True
+                PMmisc.msgBoxError("De kredietrapportage kon niet worden ingelezen." & System.Environment.NewLine & System.Environment.NewLine & ex.Message, "", Me)
             End Try
 
         Else                                        'Rapportage is nog niet bekend
@@ -569,10 +572,13 @@ Partial Public Class BalanceSheetNotesWindow2
                     bVerzonden = True
                     ZichtbaarheidRapportageVerzenden()
                 Catch ex As Exception
+                    Mouse.OverrideCursor = Nothing
+                    PMmisc.msgBoxError("De rapportage kon niet worden verwijderd." & System.Environment.NewLine & System.Environment.NewLine & ex.Message, "", Me)
+                    Exit Sub
                 End Try
 
-                ' This sits outside the Try, so the wait cursor is cleared even when the delete
-                ' fails.
+                ' This runs after a successful delete. The Catch above clears the wait cursor
+                ' itself before it leaves.
                 Mouse.OverrideCursor = Nothing
 
                 ' pub_iRelatieID was reset to 0, so any relation chosen here counts as new and
