@@ -171,7 +171,7 @@ blablablablablabla:
                             For i = 1 To iLengte
                                 sTekst = "9" & sTekst & "0"
                             Next
-                            sTekst = "-" & sTekst & "0"
+                            sTekst = "-" & sTekst
                         End If
                     Else
                         ' A missing minimum becomes full-width negative nines when negatives are
@@ -344,8 +344,8 @@ blablablablablabla:
                 MaakXmlRowIndividueelElement(xmlDoc, eCurrentGroupVorigePeriode, "StatutoryNameEntity", txtStatutoryNameEntity.Text, "")
                 MaakXmlRowIndividueelElement(xmlDoc, eCurrentGroupVorigePeriode, "bankcd_RegistrationChamberOfCommerce", txtbankcd_RegistrationChamberOfCommerce.Text, "")
                 MaakXmlRowIndividueelElement(xmlDoc, eCurrentGroupVorigePeriode, "EmailAddressFull", txtEmailAddressFull.Text, "")
-                MaakXmlRowIndividueelElement(xmlDoc, eCurrentGroupVorigePeriode, "DateEstablishmentEntity", txtDateEstablishmentEntity.SelectedDate.ToString, "")
-                MaakXmlRowIndividueelElement(xmlDoc, eCurrentGroupVorigePeriode, "DocumentCreationDate", txtDocumentCreationDate.SelectedDate.ToString, "")
+                MaakXmlRowIndividueelElement(xmlDoc, eCurrentGroupVorigePeriode, "DateEstablishmentEntity", If(txtDateEstablishmentEntity.SelectedDate.HasValue, Format(txtDateEstablishmentEntity.SelectedDate.Value, sXbrlDatum), ""), "")
+                MaakXmlRowIndividueelElement(xmlDoc, eCurrentGroupVorigePeriode, "DocumentCreationDate", If(txtDocumentCreationDate.SelectedDate.HasValue, Format(txtDocumentCreationDate.SelectedDate.Value, sXbrlDatum), ""), "")
                 MaakXmlRowIndividueelElement(xmlDoc, eCurrentGroupVorigePeriode, "AccountNumberBank", txtAccountNumberBank.Text, "")
                 MaakXmlRowIndividueelElement(xmlDoc, eCurrentGroupVorigePeriode, "PostalCodeStatutoryPlaceOfResidence", txtPostalCodeStatutoryPlaceOfResidence.Text, "")
                 MaakXmlRowIndividueelElement(xmlDoc, eCurrentGroupVorigePeriode, "StatutoryPlaceOfResidence", txtStatutoryPlaceOfResidence.Text, "")
