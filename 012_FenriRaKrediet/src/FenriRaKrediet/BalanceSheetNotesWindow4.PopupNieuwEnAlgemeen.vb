@@ -574,8 +574,8 @@ Partial Public Class BalanceSheetNotesWindow4
     End Sub
     ''' <summary>
     ''' The column name is the control name minus its three-letter prefix: "txtGoodwillFiscal" gives
-    ''' "GoodwillFiscal". The tooltip shows that column from the first row; an empty table leaves no
-    ''' tooltip.
+    ''' "GoodwillFiscal". The tooltip shows that column from the first row of the period that is not
+    ''' on screen, as in the other year windows; an empty table leaves no tooltip.
     ''' </summary>
     Private Sub txtGoodwillFiscal_MouseEnter(sender As Object, e As MouseEventArgs)
         Dim txt As TextBox = CType(sender, TextBox)
@@ -603,7 +603,7 @@ Partial Public Class BalanceSheetNotesWindow4
 
         Dim sColumName As String = (txt.Name).Substring(3)
         Dim vDt As DataTable = Nothing
-        If chkBalansVorige.IsChecked = True Then
+        If chkWenvVorige.IsChecked = True Then
             vDt = virtualPMdtWenv
         Else
             vDt = virtualPMdtWenvVorigePeriode
