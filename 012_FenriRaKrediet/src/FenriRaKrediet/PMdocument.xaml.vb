@@ -463,10 +463,10 @@ Partial Public Class BalanceSheetNotesWindow2
                                         End If
                                     End If
                                     If sMin <> "" Then
-                                        ' Min is compared after CLng rounds both sides. With Min
-                                        ' 1, the value 0,6 rounds to 1 and passes.
-                                        Dim lMin As Long = CLng(CDbl(sMin))
-                                        If CLng(CDbl(sWaarde)) < lMin Then
+                                        ' Min is compared without rounding. With Min 1, the value
+                                        ' 0,6 is below the minimum and fails.
+                                        Dim dMin As Double = CDbl(sMin)
+                                        If CDbl(sWaarde) < dMin Then
                                             bTypeOK = False
                                         End If
                                     End If
