@@ -222,10 +222,16 @@ Partial Public Class BalanceSheetNotesWindow2
 
         Mouse.OverrideCursor = Cursors.Wait
 
-        prcSBRManager.Start()
-        ' Blocks the UI thread until the filing tool is closed, so the window does not repaint
-        ' meanwhile.
-        prcSBRManager.WaitForExit()
+        Try
+            prcSBRManager.Start()
+            ' Blocks the UI thread until the filing tool is closed, so the window does not repaint
+            ' meanwhile.
+            prcSBRManager.WaitForExit()
+        Catch ex As Exception
+            Mouse.OverrideCursor = Nothing
+            PMmisc.Information("Het programma " & Me.sBestandsnaamSBRManager & " kan niet worden gestart." & Environment.NewLine & Environment.NewLine & "Neem eventueel contact op met de afdeling Helpdesk.", Me)
+            Exit Sub
+        End Try
 
         Dim sTekstInfo As String = ""
         Try
@@ -240,8 +246,8 @@ Partial Public Class BalanceSheetNotesWindow2
             ' "C:\Temp\export.log". This assumes a three-letter extension.
             Dim sVolledigPadExportLOG As String = sVolledigPadExportXML.Substring(0, sVolledigPadExportXML.Length - 3) & "log"
             ' A log file next to the export is the only failure signal. When it exists the report
-            ' is not marked as sent, and notepad shows the log. If notepad cannot start, no
-            ' message appears at all.
+            ' is not marked as sent, and notepad shows the log. If notepad cannot start, a
+            ' message still says that sending failed.
             If File.Exists(sVolledigPadExportLOG) Then
                 Dim process2 As New Process()
                 process2.StartInfo = New ProcessStartInfo("notepad.exe", sVolledigPadExportLOG)
@@ -249,7 +255,7 @@ Partial Public Class BalanceSheetNotesWindow2
                     process2.Start()
                     sTekstInfo = "Er is een fout opgetreden bij het verzenden van de gegevens. Het bestand met de foutmelding is geopend." & Environment.NewLine & Environment.NewLine & "Neem eventueel contact op met de afdeling Helpdesk."
                 Catch ex As Exception
-                    Exit Try
+                    sTekstInfo = "Er is een fout opgetreden bij het verzenden van de gegevens. Het bestand met de foutmelding staat in '" & sVolledigPadExportLOG & "'." & Environment.NewLine & Environment.NewLine & "Neem eventueel contact op met de afdeling Helpdesk."
                 End Try
             Else
                 ' Only reached without a log file. This marks the report as sent, by whom and
@@ -260,7 +266,11 @@ Partial Public Class BalanceSheetNotesWindow2
                 htWaarden.Add("Verzonden", True)
                 htWaarden.Add("VerzondenDoor", Application.PersoonID)
                 htWaarden.Add("VerzendDatum", Now)
-                _database.UpdateRecords("tblXbrlRapportage", htWaarden, htFilter)
+                Try
+                    _database.UpdateRecords("tblXbrlRapportage", htWaarden, htFilter)
+                Catch ex As Exception
+                    sTekstInfo = "De gegevens zijn verzonden, maar de verzendstatus van de rapportage kon niet worden opgeslagen." & Environment.NewLine & Environment.NewLine & "Neem eventueel contact op met de afdeling Helpdesk."
+                End Try
 
                 bVerzonden = True
                 ZichtbaarheidRapportageVerzenden()
@@ -268,8 +278,7 @@ Partial Public Class BalanceSheetNotesWindow2
 
             End If
         Catch ex As Exception
-            ' Any exception here is swallowed. The sent status may then go unrecorded with no
-            ' message, but the wait cursor is still reset below.
+            ' Any other exception here is swallowed, but the wait cursor is still reset below.
             Exit Try
         End Try
 
@@ -636,9 +645,10 @@ EINDE:
                 If strDefaultValue = "0,00" And IsNumeric(strString) = True Then
                     Dim datanumber As Double = 0.0
                     Dim ci As CultureInfo = CultureInfo.GetCultureInfo("nl-NL")
-                    Double.TryParse(Replace(strString, ".", ","), NumberStyles.Any, ci, datanumber)
-                    strString = Replace(Format(datanumber, "0.00"), ".", ",")
-                    dRow.Item(i) = strString
+                    If Double.TryParse(If(strString.Contains(","), strString, Replace(strString, ".", ",")), NumberStyles.Any, ci, datanumber) Then
+                        strString = Replace(Format(datanumber, "0.00"), ".", ",")
+                        dRow.Item(i) = strString
+                    End If
                 End If
 
                 ' A value equal to the column default is never validated or reported.
