@@ -313,8 +313,8 @@ Partial Public Class CreditReportWindow2
 			ImportRecordToelichtingenBalansWenv(True, True, False)
 		End If
 
-		' Any failure in the lookup or the copy is swallowed. Rows already copied stay, and the
-		' progress window is still closed below.
+		' Any failure in the lookup or the copy is reported to the user. Rows already copied stay,
+		' and the progress window is still closed below.
 		If Not bAlleenTordeLix And pub_iRelatieID <> 0 Then
 			Try
 				' This looks for last year's report (iRapportageJaar - 1) with the same message
@@ -337,7 +337,7 @@ Partial Public Class CreditReportWindow2
 					End If
 				End If
 			Catch ex As Exception
-
+				PMmisc.msgBoxError("Het importeren van de specificaties van vorig jaar is niet volledig gelukt: " & ex.Message, "", Me)
 			End Try
 		End If
 
@@ -377,7 +377,9 @@ Partial Public Class CreditReportWindow2
 			End If
 
 
-			chkDocumentAdoptionStatusVorigePeriode.IsChecked = PMrowTempAlgemeen.Item("DocumentAdoptionStatus")
+			If PMrowTempAlgemeen.Item("DocumentAdoptionStatus") IsNot DBNull.Value Then
+				chkDocumentAdoptionStatusVorigePeriode.IsChecked = PMrowTempAlgemeen.Item("DocumentAdoptionStatus")
+			End If
 
 			If PMrowTempAlgemeen.Item("DocumentAdoptionDate") IsNot DBNull.Value Then
 				txtDocumentAdoptionDateVorigePeriode.SelectedDate = PMrowTempAlgemeen.Item("DocumentAdoptionDate")
