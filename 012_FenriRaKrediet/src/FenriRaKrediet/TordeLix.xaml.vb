@@ -251,7 +251,7 @@ Partial Public Class AnnualReportWindow
         Try
             'Een image plus text of een image alleen is mogelijk, ook worden de tekst boven/onder een 
             'image weergegeven. Text alleen is dus niet mogelijk
-            Dim myImg As ImageSource = New BitmapImage(New Uri(sImageSource, UriKind.Relative))
+            Dim myImg As ImageSource = New BitmapImage(New Uri(sImageSource, UriKind.Absolute))
             Dim imgMnu As Image = CType(mnuVerwijderen.Icon, Image)
             DirectCast(imgMnu, Image).Source = myImg
             DirectCast(imgMnu, Image).Opacity = dOpacity
@@ -362,16 +362,19 @@ Partial Public Class AnnualReportWindow
                                 "definitief uit de database verwijderd!" & System.Environment.NewLine & System.Environment.NewLine &
                                 "U kunt deze handeling achteraf niet meer ongedaan maken." & System.Environment.NewLine & System.Environment.NewLine &
                                 "Weet u zeker dat u door wilt gaan?", MessageBoxButton.YesNo, Me) <> System.Windows.Forms.DialogResult.No Then
-                ' The Try swallows failures, so the cursor is always restored below.
+                ' The Try catches failures, so the cursor is always restored below.
                 Mouse.OverrideCursor = Cursors.Wait     'Busy-cursor
                 Try
                     Dim iRapportID As Long = PMmisc.GetValueFromSelectedRow(PMmisc.GetSelectedDataRowFromListView(lvwKlanten), "RapportID")
                     Dim colWhereDelete As New Hashtable
                     colWhereDelete.Add("RapportID", iActieveRapportage)
-                    PMdb.DeleteRecords("tblXbrlRapportage", colWhereDelete)
+                    ' DeleteRecords reports a database failure by returning -1, not by throwing.
+                    If PMdb.DeleteRecords("tblXbrlRapportage", colWhereDelete) < 0 Then Throw New Exception(PMdb.GetErrorMessages())
                     VulKlantenLijst(False, False)
                 Catch ex As Exception
-
+                    Mouse.OverrideCursor = Nothing
+                    PMmisc.Information("De geselecteerde rapportage kon niet worden verwijderd of de lijst kon niet worden vernieuwd." &
+                                       System.Environment.NewLine & System.Environment.NewLine & ex.Message, Me)
                 End Try
                 Mouse.OverrideCursor = Nothing          'Gewone cursor
             End If
