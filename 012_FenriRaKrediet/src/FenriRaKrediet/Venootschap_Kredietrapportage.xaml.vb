@@ -372,7 +372,8 @@ Partial Public Class BalanceSheetNotesWindow2
 
                 End If
             Catch ex As Exception
-
+                Mouse.OverrideCursor = Nothing
+                PMmisc.msgBoxError("Het importeren van de specificaties van vorig jaar is niet (volledig) gelukt." & Environment.NewLine & Environment.NewLine & ex.Message, "", Me)
             End Try
         End If
 
