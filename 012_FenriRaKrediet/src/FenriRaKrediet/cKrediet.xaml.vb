@@ -119,11 +119,15 @@ Partial Public Class BalanceSheetNotesWindow2
         f.txtProcedureInfo.Text = "De applicatie start PM-TordeLix op zodat u de achterliggende financiële data kunt bewerken/inzien. Een ogenblik geduld s.v.p."
         f.Show()
 
-        ' This blocks the UI thread for three seconds with the wait cursor set; the cursor is
-        ' reset only after the message box closes.
-        Thread.Sleep(3000)
-        f.Close()
-        Mouse.OverrideCursor = Nothing
+        ' The message box closes after three seconds with the wait cursor set; the cursor is
+        ' reset when the message box closes.
+        Dim t As New System.Windows.Threading.DispatcherTimer With {.Interval = TimeSpan.FromSeconds(3)}
+        AddHandler t.Tick, Sub()
+                               t.Stop()
+                               f.Close()
+                               Mouse.OverrideCursor = Nothing
+                           End Sub
+        t.Start()
 
     End Sub
     Private Sub mnuSBRManager_Click(sender As Object, e As RoutedEventArgs)
@@ -231,6 +235,12 @@ Partial Public Class BalanceSheetNotesWindow2
             sTekstCheckElfProef = "De ingegeven waarde is geen nummer. Wijzig dit eerst."
             Return False
         End If
+        For Each c As Char In sWaarde
+            If c < "0"c OrElse c > "9"c Then
+                sTekstCheckElfProef = "De ingegeven waarde is geen nummer. Wijzig dit eerst."
+                Return False
+            End If
+        Next
         If sWaarde.Length <> iMaxLengte Then
             sTekstCheckElfProef = "De ingegeven waarde bestaat niet uit de vereiste " & iMaxLengte.ToString() & " cijfers. Wijzig dit eerst."
             Return False
