@@ -79,6 +79,9 @@ Public Class clsFuncties
 
             Next
 
+            PMdtDataTypen.TableName = "DataType"
+            DsDatatypen.Tables.Add(PMdtDataTypen)
+
             'Lees de datatypen in
             myDatatypenStream = GetType(clsFuncties).Assembly.GetManifestResourceStream(Me.resourceAssemblyName & ".DataTypen.xml")
             DsDatatypen.ReadXml(myDatatypenStream)
