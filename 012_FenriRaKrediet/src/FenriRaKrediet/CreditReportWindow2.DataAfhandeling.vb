@@ -45,7 +45,8 @@ Partial Public Class CreditReportWindow2
         'tab Balans
         frmMsgBox.txtMsg.Text = "Ophalen data " & sBalans.ToLower & "..."
         PMmisc.DoEvents()
-        ' Loading always reads row 0. The prior-period row that save can write is not read here.
+        ' Loading always reads row 0: the caller opens a report on the current period, and the
+        ' period switch (chkBalansHuidige_Click) reads the prior-period row that save can write.
         DataAfhandelingEnkelvoudigeTabBladen(False, virtualPMdtBalans, grdBalans)
 
         PMmisc.DoEvents()
@@ -251,8 +252,8 @@ Partial Public Class CreditReportWindow2
         End Try
 
         Try
-            ' Any exception thrown below ends the copy at that field and is swallowed. Fields
-            ' after it keep their previous values, with no message shown.
+            ' Any exception thrown below ends the copy at that field and is reported in a
+            ' message. Fields after it keep their previous values.
             If (bSave = True) Then
                 'vanuit formulier in datatables plaatsen
                 R.Item("AlgemeenPostbusAdres") = chkAlgemeenPostbusAdres.IsChecked
@@ -304,7 +305,7 @@ Partial Public Class CreditReportWindow2
             End If
 
         Catch ex As Exception
-
+            PMmisc.msgBoxError(ex.Message, "", Me)
         End Try
 
     End Sub
