@@ -228,18 +228,22 @@ Partial Public Class AnnualReportWindow
                             ' 100,00 passes. The number of digits after it is limited only by the
                             ' overall length check.
                             If sWaarde.IndexOf(".") > -1 OrElse sWaarde.IndexOf(",") > -1 Then
+                                ' A single point without a comma is read as the decimal separator.
+                                Dim sWaardeDecimaal As String = sWaarde
+                                If sWaarde.IndexOf(",") = -1 AndAlso sWaarde.IndexOf(".") = sWaarde.LastIndexOf(".") Then
+                                    sWaardeDecimaal = sWaarde.Replace(".", System.Globalization.CultureInfo.CurrentCulture.NumberFormat.NumberDecimalSeparator)
+                                End If
                                 If sMax <> "" Then
                                     Dim iMax As Double = CDbl(sMax)
-                                    If CDbl(sWaarde) > iMax Then
+                                    If CDbl(sWaardeDecimaal) > iMax Then
                                         bIsCorrect = False
                                     End If
                                 End If
                                 If sMin <> "" Then
-                                    Dim iMin As Long = CDbl(sMin)
-                                    ' CLng rounds to the nearest whole number, with halves to
-                                    ' even, before the comparison. For example, -0,4 becomes 0 and
-                                    ' passes a Min of 0.
-                                    If CLng(CDbl(sWaarde)) < iMin Then
+                                    Dim iMin As Double = CDbl(sMin)
+                                    ' Both values are compared without rounding. For example,
+                                    ' -0,4 fails a Min of 0.
+                                    If CDbl(sWaardeDecimaal) < iMin Then
                                         bIsCorrect = False
                                     End If
                                 End If
@@ -411,7 +415,7 @@ Partial Public Class AnnualReportWindow
                             For i As Integer = 1 To iLengte
                                 sTekstTo = "9" & sTekstTo & "0"
                             Next
-                            sTekstTo = "-" & sTekstTo & "0"
+                            sTekstTo = "-" & sTekstTo
                         End If
                     Else
                         If sMin = "" And sMax <> "" Then
