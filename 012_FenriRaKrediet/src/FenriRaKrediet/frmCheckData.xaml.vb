@@ -165,7 +165,7 @@ Partial Public Class BalanceSheetNotesWindow2
                             sInterval = "-" & sInterval
                         ElseIf Not bPositief And bNegatief Then
                             For i = 1 To iLengte
-                                sInterval = "9" & sInterval & "0"
+                                sInterval = "9" & sInterval
                             Next
                             sInterval = "-" & sInterval & "0"
                         End If
