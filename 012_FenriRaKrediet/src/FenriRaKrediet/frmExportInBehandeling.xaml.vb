@@ -340,10 +340,10 @@ Partial Public Class CreditReportWindow4
 
                     Dim dtDateAccountValue As Date
 
-                    ' Any value that parses as a date under the current culture is rewritten in
-                    ' sXbrlDatum. This happens whatever the column holds, so text that happens to
-                    ' look like a date is reformatted too.
-                    If Date.TryParse(sElementText, dtDateAccountValue) Then
+                    ' Any non-numeric value that parses as a date under the current culture is
+                    ' rewritten in sXbrlDatum. Numeric columns are left as they are, but other text
+                    ' that happens to look like a date is reformatted too.
+                    If sAantalDecimaal = "" AndAlso Date.TryParse(sElementText, dtDateAccountValue) Then
                         sElementText = Format(dtDateAccountValue, sXbrlDatum)
                     End If
 
@@ -428,7 +428,7 @@ Partial Public Class CreditReportWindow4
 
         Dim dtDateAccountValue As Date
 
-        If Date.TryParse(sWaarde, dtDateAccountValue) Then
+        If sAantalDecimaal = "" AndAlso Date.TryParse(sWaarde, dtDateAccountValue) Then
             sWaarde = Format(dtDateAccountValue, sXbrlDatum)
         End If
 
