@@ -284,6 +284,9 @@ Partial Public Class CreditReportWindow2
                 pub_GebruikerPersoonID = CStr(pub_iPersoonID)
                 ' The picker may close this window itself when no client is chosen.
                 ShowEnHaalWaardeUitRelatiePicker()
+                If pub_iRelatieID = 0 Then
+                    Exit Sub
+                End If
             Catch ex As Exception
                 Environment.Exit(Environment.ExitCode)
             End Try
@@ -341,6 +344,7 @@ Partial Public Class CreditReportWindow2
                 End If
                 CheckStatus500()
             Catch ex As Exception
+                PMmisc.msgBoxError("De kredietrapportage kon niet volledig worden ingelezen." & Environment.NewLine & Environment.NewLine & ex.Message, "", Me)
             End Try
         Else
             ZichtbaarheidAllesVerbergen()
@@ -485,6 +489,9 @@ Partial Public Class CreditReportWindow2
                 bVerzonden = True
                 ZichtbaarheidRapportageVerzenden()
             Catch ex As Exception
+                Mouse.OverrideCursor = Nothing
+                PMmisc.msgBoxError("De rapportage kon niet worden verwijderd." & Environment.NewLine & Environment.NewLine & ex.Message, "", Me)
+                Return
             End Try
             ' Outside the Try, so the wait cursor is always cleared.
             Mouse.OverrideCursor = Nothing
