@@ -295,6 +295,9 @@ Partial Public Class BalanceSheetNotesWindow3
                 End If
 
             Catch ex As Exception
+                Mouse.OverrideCursor = Nothing
+                frmMsg.Hide()
+                PMmisc.Information("Het importeren van de gegevens van vorig jaar is niet volledig uitgevoerd. Controleer de specificaties." & Environment.NewLine & Environment.NewLine & ex.Message, Me)
 
             End Try
 
