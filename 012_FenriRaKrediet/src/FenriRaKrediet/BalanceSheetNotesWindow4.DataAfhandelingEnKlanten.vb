@@ -38,14 +38,17 @@ Partial Public Class BalanceSheetNotesWindow4
             dKrediet("TordeLixJaarVorig") = iTordeLixJaarVorig.ToString
             dKrediet("TordeLixPeriodeVorig") = iTordeLixPeriodeVorig.ToString
         End Try
-        ' Any failed conversion, such as CBool on a DBNull in a fresh row, ends every assignment
-        ' after it without notice. Fields already set keep their values.
+        ' Any failed conversion ends every assignment after it without notice. A null boolean
+        ' column loads as False. Fields already set keep their values. The DataSet of 2009 has no
+        ' Grondslagen columns, so those two check boxes are skipped there.
         Try
             If bSave Then ' Save data
                 dKrediet("AlgemeenBuitenlandsAdres") = chkAlgemeenBuitenlandsAdres.IsChecked
                 dKrediet("AlgemeenKvknummer") = txtAlgemeenKvknummer.Text.Trim
-                dKrediet("GrondslagenGoodwillMeerDan5Jaar") = chkGrondslagenGoodwillMeerDan5Jaar.IsChecked
-                dKrediet("GrondslagenMvaWilleKeurigeAfschrijving") = chkGrondslagenMvaWilleKeurigeAfschrijving.IsChecked
+                If dKrediet.Table.Columns.Contains("GrondslagenGoodwillMeerDan5Jaar") Then
+                    dKrediet("GrondslagenGoodwillMeerDan5Jaar") = chkGrondslagenGoodwillMeerDan5Jaar.IsChecked
+                    dKrediet("GrondslagenMvaWilleKeurigeAfschrijving") = chkGrondslagenMvaWilleKeurigeAfschrijving.IsChecked
+                End If
                 dKrediet("TordeLixJaar") = iTordeLixJaar.ToString
                 dKrediet("TordeLixPeriode") = iTordeLixPeriode.ToString
                 dKrediet("TordeLixJaarVorig") = iTordeLixJaarVorig.ToString
@@ -53,7 +56,7 @@ Partial Public Class BalanceSheetNotesWindow4
             Else ' Load data
                 ' Both radio buttons are set explicitly, so loading leaves exactly one of them
                 ' checked whatever their previous state was.
-                If CBool(dKrediet("AlgemeenBuitenlandsAdres")) Then
+                If Not dKrediet.IsNull("AlgemeenBuitenlandsAdres") AndAlso CBool(dKrediet("AlgemeenBuitenlandsAdres")) Then
                     chkAlgemeenBinnenlandsAdres.IsChecked = False
                     chkAlgemeenBuitenlandsAdres.IsChecked = True
                 Else
@@ -61,8 +64,10 @@ Partial Public Class BalanceSheetNotesWindow4
                     chkAlgemeenBuitenlandsAdres.IsChecked = False
                 End If
                 txtAlgemeenKvknummer.Text = dKrediet("AlgemeenKvknummer").ToString
-                chkGrondslagenGoodwillMeerDan5Jaar.IsChecked = CBool(dKrediet("GrondslagenGoodwillMeerDan5Jaar"))
-                chkGrondslagenMvaWilleKeurigeAfschrijving.IsChecked = CBool(dKrediet("GrondslagenMvaWilleKeurigeAfschrijving"))
+                If dKrediet.Table.Columns.Contains("GrondslagenGoodwillMeerDan5Jaar") Then
+                    chkGrondslagenGoodwillMeerDan5Jaar.IsChecked = Not dKrediet.IsNull("GrondslagenGoodwillMeerDan5Jaar") AndAlso CBool(dKrediet("GrondslagenGoodwillMeerDan5Jaar"))
+                    chkGrondslagenMvaWilleKeurigeAfschrijving.IsChecked = Not dKrediet.IsNull("GrondslagenMvaWilleKeurigeAfschrijving") AndAlso CBool(dKrediet("GrondslagenMvaWilleKeurigeAfschrijving"))
+                End If
                 iTordeLixJaar = CInt(dKrediet("TordeLixJaar"))
                 iTordeLixPeriode = CInt(dKrediet("TordeLixPeriode"))
                 iTordeLixJaarVorig = CInt(dKrediet("TordeLixJaarVorig"))
@@ -408,10 +413,11 @@ Partial Public Class BalanceSheetNotesWindow4
             VulKlantenLijst(False, False)
 
         Catch ex As Exception
-
+            Mouse.OverrideCursor = Nothing
+            PMmisc.Information("Het verwijderen van de rapportage is mislukt." & Environment.NewLine & Environment.NewLine & ex.Message, Me)
         End Try
 
-        ' The catch swallows every failure, so the wait cursor is always reset here.
+        ' The catch handles every failure, so the wait cursor is always reset here.
         Mouse.OverrideCursor = Nothing
     End Sub
 
