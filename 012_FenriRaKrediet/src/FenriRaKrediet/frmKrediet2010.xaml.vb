@@ -322,7 +322,7 @@ Partial Public Class AnnualReportWindow
     Private Function CheckElfProef(ByVal sWaarde As String, ByVal iMaxLengte As Integer) As Boolean
         Dim bElfProefGoed As Boolean = True
         sTekstCheckElfProef = ""
-        If Not IsNumeric(sWaarde) Then
+        If Not IsNumeric(sWaarde) OrElse Not System.Text.RegularExpressions.Regex.IsMatch(sWaarde, "^[0-9]*$") Then
             sTekstCheckElfProef = "De ingegeven waarde is geen nummer. Wijzig dit eerst."
             bElfProefGoed = False
         Else
@@ -555,9 +555,13 @@ Partial Public Class AnnualReportWindow
             frm.txtMsg.Text = "Opstarten BRANODEX-TordeLix..."
             frm.txtProcedureInfo.Text = "De applicatie start BRANODEX-TordeLix op zodat u de achterliggende financiële data kunt bewerken/inzien. Een ogenblik geduld s.v.p."
             frm.Show()
-            System.Threading.Thread.Sleep(3000)
-            frm.Close()
-            Input.Mouse.OverrideCursor = Nothing
+            Dim tmr As New System.Windows.Threading.DispatcherTimer With {.Interval = TimeSpan.FromSeconds(3)}
+            AddHandler tmr.Tick, Sub(s As Object, a As EventArgs)
+                                     tmr.Stop()
+                                     frm.Close()
+                                     Input.Mouse.OverrideCursor = Nothing
+                                 End Sub
+            tmr.Start()
         End If
     End Sub
 
