@@ -488,7 +488,7 @@ Namespace FenriRaKrediet
         ''' <summary>
         ''' Moves the year's result into equity. For a BV or NV it goes into retained earnings; for
         ''' every other legal form it goes into equity of natural persons. E.g. balance "1000" and
-        ''' result "250" give "1250". The result field is cleared on both paths, so a second click
+        ''' result "250" give "1250". The result field is cleared once it is posted, so a second click
         ''' adds nothing.
         ''' </summary>
         Private Sub cmdBalansVerwerkenResultaat_Click(sender As Object, e As Windows.RoutedEventArgs)
@@ -507,10 +507,12 @@ Namespace FenriRaKrediet
                     balansVeld.Text = ((dBalans + dResultaat)).ToString
                     txtResultForTheYear.Text = ""
                 Catch ex As Exception
-                    ' If either text fails to convert, e.g. an empty balance field, the balance
-                    ' field simply takes the result text.
-                    balansVeld.Text = sResultaat
-                    txtResultForTheYear.Text = ""
+                    ' If the balance text fails to convert, e.g. an empty balance field, the balance
+                    ' field simply takes the result text; a valid balance is kept.
+                    If Not IsNumeric(balansVeld.Text) Then
+                        balansVeld.Text = sResultaat
+                        txtResultForTheYear.Text = ""
+                    End If
                 End Try
             End If
         End Sub
