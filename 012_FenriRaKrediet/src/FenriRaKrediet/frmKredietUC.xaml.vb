@@ -108,15 +108,17 @@ Partial Public Class BalanceSheetNotesWindow4
                 Try
                     Dim sTempPath As String = System.IO.Path.GetTempPath()
                     sVolledigPadSemansysMapXML = sTempPath & "\BRANODEX-Map.xml"
-                    Dim istream As System.IO.Stream = PMfuncties.HaalStreamMapXML(iRapportageJaar)
-                    Dim fsTemp As New System.IO.FileStream(sVolledigPadSemansysMapXML, System.IO.FileMode.Create)
-                    ' Copies exactly Length bytes one at a time, so the stream must report its
-                    ' length. Any failure here is swallowed and is noticed only by the existence
-                    ' check below.
-                    For i As Integer = 1 To CInt(istream.Length)
-                        fsTemp.WriteByte(CType(istream.ReadByte(), Byte))
-                    Next
-                    fsTemp.Close()
+                    Using istream As System.IO.Stream = PMfuncties.HaalStreamMapXML(iRapportageJaar)
+                        Using fsTemp As New System.IO.FileStream(sVolledigPadSemansysMapXML, System.IO.FileMode.Create)
+                            ' Copies exactly Length bytes one at a time, so the stream must report its
+                            ' length. Any failure here is swallowed and is noticed only by the existence
+                            ' check below.
+                            For i As Integer = 1 To CInt(istream.Length)
+                                fsTemp.WriteByte(CType(istream.ReadByte(), Byte))
+                            Next
+                            fsTemp.Close()
+                        End Using
+                    End Using
                 Catch ex As Exception
                     'Do nothing
                 End Try
