@@ -498,7 +498,8 @@ Partial Public Class CreditReportWindow
                 CheckStatus500()
 
             Catch ex As Exception
-
+                ZichtbaarheidAllesVerbergen()
+                PMmisc.msgBoxError("De kredietrapportage kon niet volledig worden ingelezen." & Environment.NewLine & Environment.NewLine & ex.Message, "", Me)
             End Try
 
         End If
@@ -637,9 +638,11 @@ Partial Public Class CreditReportWindow
                     bVerzonden = True
                     ZichtbaarheidRapportageVerzenden()
                 Catch ex As Exception
-
+                    Mouse.OverrideCursor = Nothing
+                    PMmisc.msgBoxError("De rapportage kon niet worden verwijderd." & Environment.NewLine & Environment.NewLine & ex.Message, "", Me)
+                    Return
                 End Try
-                ' Clearing the cursor outside the Try restores it even when the delete failed.
+                ' Clearing the cursor outside the Try restores it after a successful delete.
                 Mouse.OverrideCursor = Nothing
 
                 ' pub_iRelatieID was just reset to 0, so picking any client, even the deleted
