@@ -322,6 +322,7 @@ Partial Public Class BalanceSheetNotesWindow3
             Try
                 pub_GebruikerPersoonID = pub_iPersoonID
                 ShowEnHaalWaardeUitRelatiePicker()
+                If My.Application.args_iRelatieID = 0 Then Exit Sub
             Catch ex As Exception
                 Environment.Exit(Environment.ExitCode)
             End Try
@@ -421,6 +422,7 @@ Partial Public Class BalanceSheetNotesWindow3
                 End If
 
             Catch ex As Exception
+                PMmisc.msgBoxError("De kredietrapportage kon niet volledig worden ingelezen." & Environment.NewLine & Environment.NewLine & ex.Message, "", Me)
             End Try
 
             'Leeg formulier
@@ -602,9 +604,12 @@ Partial Public Class BalanceSheetNotesWindow3
                 bVerzonden = True
                 ZichtbaarheidRapportageVerzenden()
             Catch ex As Exception
+                Mouse.OverrideCursor = Nothing
+                PMmisc.msgBoxError("De rapportage kon niet worden verwijderd." & Environment.NewLine & Environment.NewLine & ex.Message, "", Me)
+                Exit Sub
             End Try
-            ' This runs whether or not the delete succeeded, because exceptions above are
-            ' swallowed, so the wait cursor never stays on.
+            ' This runs after the delete succeeded; on an exception the Catch above resets the
+            ' cursor itself, so the wait cursor never stays on.
             Mouse.OverrideCursor = Nothing
 
             'Nieuw rapport kiezen (klant scherm tonen)
