@@ -68,11 +68,13 @@ Partial Public Class BalanceSheetNotesWindow3
         frmWait.Show()
         ' Fixed three-second pause while the program starts. The process is not waited on, and the
         ' wait cursor is reset only after this pause.
-        System.Threading.Thread.Sleep(3000)
-        frmWait.Close()
-
-
-        Mouse.OverrideCursor = Nothing
+        Dim tmrWait As New System.Windows.Threading.DispatcherTimer With {.Interval = TimeSpan.FromSeconds(3)}
+        AddHandler tmrWait.Tick, Sub(s As Object, ev As EventArgs)
+                                     tmrWait.Stop()
+                                     frmWait.Close()
+                                     Mouse.OverrideCursor = Nothing
+                                 End Sub
+        tmrWait.Start()
 
 
     End Sub
@@ -172,7 +174,7 @@ Partial Public Class BalanceSheetNotesWindow3
         ' rule only.
         sTekstCheckElfProef = ""
 
-        If Not IsNumeric(sWaarde) Then
+        If Not IsNumeric(sWaarde) OrElse Not Regex.IsMatch(sWaarde, "\A[0-9]+\z") Then
             sTekstCheckElfProef = "De ingegeven waarde is geen nummer. Wijzig dit eerst."
             CheckElfProef = False
             Exit Function
