@@ -152,10 +152,13 @@ Partial Public Class CreditReportWindow2
             .txtProcedureInfo.Text = "De applicatie start BRANODEX-TordeLix op zodat u de achterliggende financiële data kunt bewerken/inzien. Een ogenblik geduld s.v.p."
         End With
         frmMB.Show()
-        System.Threading.Thread.Sleep(3000)
-        frmMB.Close()
-
-        Mouse.OverrideCursor = Nothing
+        Dim tmrSluiten As New System.Windows.Threading.DispatcherTimer With {.Interval = TimeSpan.FromSeconds(3)}
+        AddHandler tmrSluiten.Tick, Sub(s As Object, a As EventArgs)
+                                        tmrSluiten.Stop()
+                                        frmMB.Close()
+                                        Mouse.OverrideCursor = Nothing
+                                    End Sub
+        tmrSluiten.Start()
 
     End Sub
 
@@ -242,7 +245,7 @@ Partial Public Class CreditReportWindow2
         sTekstCheckElfProef = ""
 
         ' | Bijkomende controle - sommatie ora-onora
-        If Not IsNumeric(sWaarde) Then
+        If Not IsNumeric(sWaarde) OrElse sWaarde.Trim("0123456789".ToCharArray()) <> "" Then
             sTekstCheckElfProef = "De ingegeven waarde is geen nummer. Wijzig dit eerst."
             bElfProefOK = False
         ElseIf sWaarde.Length <> iMaxLengte Then
