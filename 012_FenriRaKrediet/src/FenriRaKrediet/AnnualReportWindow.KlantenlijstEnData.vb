@@ -140,7 +140,7 @@ Partial Public Class AnnualReportWindow
             Try
 
                 ' The new id is set first because every later step keys on it. Any exception in
-                ' this block is swallowed and leaves the form partly loaded.
+                ' this block resets the form to having no active report.
                 iActieveRapportage = CInt(PMmisc.GetValueFromSelectedRow(PMmisc.GetSelectedDataRowFromListView(lvwKlanten), "RapportID"))
                 iActieveRelatieID = CInt(PMmisc.GetValueFromSelectedRow(PMmisc.GetSelectedDataRowFromListView(lvwKlanten), "RelatieID"))
 
@@ -199,7 +199,12 @@ Partial Public Class AnnualReportWindow
                 End Try
 
             Catch ex As Exception
-
+                OpschonenDataSet()
+                iActieveRapportage = 0
+                tbCtrl.Visibility = System.Windows.Visibility.Hidden
+                pmWindowHeader.SubTitle = ""
+                chkVorigePeriodeOpnemen.Visibility = System.Windows.Visibility.Hidden
+                txtInfoVorigePeriodeOpnemen.Visibility = System.Windows.Visibility.Hidden
             End Try
 
 
@@ -544,27 +549,26 @@ Partial Public Class AnnualReportWindow
 
             Else ' Load
 
-                ' The fields are read in order inside one Try. The first one that cannot be
-                ' converted, for example DBNull, stops the rest silently. If
-                ' GrondslagenGoodwillMeerDan5Jaar fails, the TordeLix fields keep their
-                ' previous values.
-                If dr("AlgemeenBuitenlandsAdres") Then
+                ' Each field is read on its own. A boolean that cannot be converted, for
+                ' example DBNull, reads as False. A TordeLix field that cannot be converted
+                ' reads as 0 (no period chosen), not as the value of the report shown before.
+                If LeesBoolUitRij(dr, "AlgemeenBuitenlandsAdres") Then
                     chkAlgemeenBuitenlandsAdres.IsChecked = True
                 Else
                     chkAlgemeenBuitenlandsAdres.IsChecked = False
                 End If
 
                 txtAlgemeenKvknummer.Text = dr("AlgemeenKvknummer").ToString
-                chkGrondslagenGoodwillMeerDan5Jaar.IsChecked = CBool(dr("GrondslagenGoodwillMeerDan5Jaar"))
-                chkGrondslagenMvaWilleKeurigeAfschrijving.IsChecked = CBool(dr("GrondslagenMvaWilleKeurigeAfschrijving"))
-                chkOverigeGegevensVerklaring.IsChecked = CBool(dr("OverigeGegevensVerklaring"))
+                chkGrondslagenGoodwillMeerDan5Jaar.IsChecked = LeesBoolUitRij(dr, "GrondslagenGoodwillMeerDan5Jaar")
+                chkGrondslagenMvaWilleKeurigeAfschrijving.IsChecked = LeesBoolUitRij(dr, "GrondslagenMvaWilleKeurigeAfschrijving")
+                chkOverigeGegevensVerklaring.IsChecked = LeesBoolUitRij(dr, "OverigeGegevensVerklaring")
 
-                iTordeLixJaar = CInt(dr("TordeLixJaar"))
-                iTordeLixPeriode = CInt(dr("TordeLixPeriode"))
-                iTordeLixJaarVorig = CInt(dr("TordeLixJaarVorig"))
-                iTordeLixPeriodeVorig = CInt(dr("TordeLixPeriodeVorig"))
+                iTordeLixJaar = LeesIntUitRij(dr, "TordeLixJaar")
+                iTordeLixPeriode = LeesIntUitRij(dr, "TordeLixPeriode")
+                iTordeLixJaarVorig = LeesIntUitRij(dr, "TordeLixJaarVorig")
+                iTordeLixPeriodeVorig = LeesIntUitRij(dr, "TordeLixPeriodeVorig")
 
-                bRechtsvormGewijzigdVorigePeriodeNogNiet = CBool(dr("RechtsvormGewijzigdVorigePeriodeNogNiet"))
+                bRechtsvormGewijzigdVorigePeriodeNogNiet = LeesBoolUitRij(dr, "RechtsvormGewijzigdVorigePeriodeNogNiet")
 
             End If
 
@@ -573,6 +577,22 @@ Partial Public Class AnnualReportWindow
         End Try
 
     End Sub
+
+    Private Shared Function LeesBoolUitRij(dr As DataRow, sKolom As String) As Boolean
+        Try
+            Return CBool(dr(sKolom))
+        Catch ex As Exception
+            Return False
+        End Try
+    End Function
+
+    Private Shared Function LeesIntUitRij(dr As DataRow, sKolom As String) As Integer
+        Try
+            Return CInt(dr(sKolom))
+        Catch ex As Exception
+            Return 0
+        End Try
+    End Function
 
     ''' <summary>
     ''' Each tab's DataTable holds one row, row 0, shared by every grid passed with that table. A
