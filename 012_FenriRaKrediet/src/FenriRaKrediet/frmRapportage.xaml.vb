@@ -285,21 +285,25 @@ Partial Public Class CreditReportWindow4
             '    tijdelijk weg in de Temp-map (sPathName)
             sVolledigPadSemansysMapXML = sPathName & "\BRANODEX-Map.xml"
             ' The mapping depends on the reporting year.
-            Dim Ms As Stream = PMfuncties.HaalStreamMapXML(iRapportageJaar)
-            ' FileMode.Create overwrites a mapping file left from an earlier send.
-            Dim FS As New FileStream(sVolledigPadSemansysMapXML, FileMode.Create)
+            Using Ms As Stream = PMfuncties.HaalStreamMapXML(iRapportageJaar)
+                ' FileMode.Create overwrites a mapping file left from an earlier send.
+                Using FS As New FileStream(sVolledigPadSemansysMapXML, FileMode.Create)
 
-            Dim length = Ms.Length
-            For i As Integer = 1 To length
-                FS.WriteByte(CByte(Ms.ReadByte()))
-            Next
+                    Dim length = Ms.Length
+                    For i As Integer = 1 To length
+                        FS.WriteByte(CByte(Ms.ReadByte()))
+                    Next
 
-            FS.Close()
+                    FS.Close()
+                End Using
+            End Using
         Catch ex As Exception
+            PMmisc.Information("Het tijdelijke bestand '" & sVolledigPadSemansysMapXML & "' kan niet worden aangemaakt." & Environment.NewLine & Environment.NewLine & "Neem contact op met de afdeling Helpdesk.", Me)
+            Exit Sub
         End Try
 
-        ' Errors while writing the mapping are swallowed above; this existence check is what stops
-        ' the send.
+        ' Errors while writing the mapping stop the send above; this existence check stops it
+        ' when the file is missing.
         If Not File.Exists(sVolledigPadSemansysMapXML) Then
             PMmisc.Information("Het tijdelijke bestand '" & sVolledigPadSemansysMapXML & "' kan niet worden gevonden." & Environment.NewLine & Environment.NewLine & "Neem contact op met de afdeling Helpdesk.", Me)
             Exit Sub
@@ -384,6 +388,8 @@ Partial Public Class CreditReportWindow4
 
             Else
 
+                sErr = "Er is een fout opgetreden bij het verzenden van de gegevens." & Environment.NewLine & Environment.NewLine & "Neem eventueel contact op met de afdeling Helpdesk."
+
                 If File.Exists(sExportLOG) Then
 
                     '   Open de logrecord
@@ -393,8 +399,8 @@ Partial Public Class CreditReportWindow4
 
                     Try
                         pr.Start()
-                        ' The message is only set once Notepad has started. It is shown after the
-                        ' cursor is reset.
+                        ' The message about the opened file is only set once Notepad has started. It
+                        ' is shown after the cursor is reset.
                         sErr = "Er is een fout opgetreden bij het verzenden van de gegevens. Het bestand met de foutmelding is geopend." & Environment.NewLine & Environment.NewLine & "Neem eventueel contact op met de afdeling Helpdesk."
                     Catch ex As Exception
                     End Try
