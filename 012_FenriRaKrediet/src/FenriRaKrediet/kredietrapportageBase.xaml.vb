@@ -93,10 +93,14 @@ Partial Public Class BalanceSheetNotesWindow
         frmInfoMsg.txtMsg.Text = "Opstarten BRANODEX-TordeLix..."
         frmInfoMsg.txtProcedureInfo.Text = "De applicatie start BRANODEX-TordeLix op zodat u de achterliggende financiële data kunt bewerken/inzien. Een ogenblik geduld s.v.p."
         frmInfoMsg.Show()
-        Thread.Sleep(3000)
-        frmInfoMsg.Close()
+        Dim timerInfoMsg As New System.Windows.Threading.DispatcherTimer With {.Interval = TimeSpan.FromSeconds(3)}
+        AddHandler timerInfoMsg.Tick, Sub(s, ev)
+                                          timerInfoMsg.Stop()
+                                          frmInfoMsg.Close()
 
-        Mouse.OverrideCursor = Nothing
+                                          Mouse.OverrideCursor = Nothing
+                                      End Sub
+        timerInfoMsg.Start()
 
     End Sub
 
@@ -219,7 +223,7 @@ Partial Public Class BalanceSheetNotesWindow
         Dim bElfProefGoed As Boolean = True
         sTekstCheckElfProef = ""
 
-        If Not IsNumeric(sWaarde) Then
+        If Not IsNumeric(sWaarde) OrElse sWaarde.Trim("0123456789".ToCharArray) <> "" Then
             'geen nummer
             sTekstCheckElfProef = "De ingegeven waarde is geen nummer. Wijzig dit eerst."
             bElfProefGoed = False
