@@ -152,8 +152,9 @@ Partial Public Class CreditReportWindow2
                     txtAccountNumberBank.Text = sdr_Algemeen("Bankrekeningnummer").ToString().Trim()
 
                     ' CBool on the text accepts True/False and numeric strings. An empty value
-                    ' throws, and the outer Catch then skips every field below it for this record.
-                    If Not CBool(sdr_Algemeen("KeuzeWinstverdelingVoor").ToString()) Then
+                    ' counts as False.
+                    Dim sKeuzeWinstverdelingVoor As String = sdr_Algemeen("KeuzeWinstverdelingVoor").ToString().Trim()
+                    If sKeuzeWinstverdelingVoor = "" OrElse Not CBool(sKeuzeWinstverdelingVoor) Then
                         cmbBalanceSheetBeforeAfterAppropriationResults.Text = "Na"
                     Else
                         cmbBalanceSheetBeforeAfterAppropriationResults.Text = "Voor"
@@ -172,9 +173,9 @@ Partial Public Class CreditReportWindow2
 
                     sRechtsvorm = sdr_Algemeen("Rechtsvorm").ToString().Trim()
 
-                    ' Same CBool rule as above: an empty value skips the adoption date, SBI code
-                    ' and sales fields that follow.
-                    bchkDocumentAdoptionStatus = CBool(sdr_Algemeen("chkRappSubAVA").ToString())
+                    ' Same CBool rule as above: an empty value counts as False.
+                    Dim sRappSubAVA As String = sdr_Algemeen("chkRappSubAVA").ToString().Trim()
+                    bchkDocumentAdoptionStatus = sRappSubAVA <> "" AndAlso CBool(sRappSubAVA)
 
                     Try
                         Dim dDocumentAdoptionDate As DateTime = Convert.ToDateTime(sdr_Algemeen("txtRappSubDatumVerg").ToString())
