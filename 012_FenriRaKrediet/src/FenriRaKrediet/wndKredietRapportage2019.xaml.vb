@@ -254,6 +254,9 @@ Namespace FenriRaKrediet
                         End If
                     End If
                 Catch ex As Exception
+                    Mouse.OverrideCursor = Nothing
+                    msgBox.Hide()
+                    PMmisc.msgBoxError("Het overnemen van gegevens uit de kredietrapportage van vorig jaar is niet (volledig) gelukt. Controleer de overgenomen specificaties." & Environment.NewLine & Environment.NewLine & ex.Message, "", Me)
                 End Try
             End If
 
