@@ -253,11 +253,11 @@ Partial Public Class BalanceSheetNotesWindow4
         If iActieveRelatieID = 0 Then Exit Sub
         Dim iRelatieID As Integer = iActieveRelatieID
         'AverageNumberOfEmployees
-        Dim iAantalMedewerkers As Integer = 0
+        Dim iAantalMedewerkers As Double = 0
         Try
-            ' A missing or unreadable value leaves 0. CInt rounds a fractional count to a whole
-            ' number before it is shown with two decimals, e.g. 12 becomes "12.00".
-            iAantalMedewerkers = CInt(PMdb.GetValue("AantalMedewJaar1", "tblPMReport", "RelatieID=" & iRelatieID, 0))
+            ' A missing or unreadable value leaves 0. The count keeps its fractional part and is
+            ' shown with two decimals, e.g. 12.6 becomes "12.60".
+            iAantalMedewerkers = CDbl(PMdb.GetValue("AantalMedewJaar1", "tblPMReport", "RelatieID=" & iRelatieID, 0))
         Catch ex As Exception
         End Try
         txtNumberOfEmployeesAverageOverPeriod.Text = Format(iAantalMedewerkers, "0.00").ToString
