@@ -182,11 +182,11 @@ Partial Public Class BalanceSheetNotesWindow2
             ' reading the remaining rows.
             While dr.Read
                 ' Intermediare accountancyverklaring
-                If CType(dr("chkRappSamVerkl").ToString, Boolean) = True Then
+                If LeesVlag(dr("chkRappSamVerkl")) = True Then
                     cmbIntermediaryReportType.SelectedIndex = 0
-                ElseIf CType(dr("chkRappAccVerkl").ToString, Boolean) = True Then
+                ElseIf LeesVlag(dr("chkRappAccVerkl")) = True Then
                     cmbIntermediaryReportType.SelectedIndex = 1
-                ElseIf CType(dr("chkRappBeoordVerkl").ToString, Boolean) = True Then
+                ElseIf LeesVlag(dr("chkRappBeoordVerkl")) = True Then
                     cmbIntermediaryReportType.SelectedIndex = 2
                 End If
             End While
@@ -198,6 +198,15 @@ Partial Public Class BalanceSheetNotesWindow2
         dr.Close()
 
     End Sub
+
+    Private Function LeesVlag(ByVal oWaarde As Object) As Boolean
+        ' Een lege of null vlag telt als niet gezet
+        Dim sWaarde As String = oWaarde.ToString
+        If sWaarde = "" Then
+            Return False
+        End If
+        Return CType(sWaarde, Boolean)
+    End Function
 
     Private Sub ImportTordeLixBalansWenV()
         ' Importeer gegevens van tordelix naar form
