@@ -217,82 +217,83 @@ Partial Public Class BalanceSheetNotesWindow2
             Dim sActiviteiten As String = ""
 
             Dim bRappSubAVA As Boolean = False
-            ' Any missing column or failed conversion ends the loop silently. Fields set before
-            ' the failing line keep their values, and the fields after it stay empty.
+            ' A column missing from the query is read as an empty value. Other failures still end
+            ' the loop silently.
             Try
                 ' If the query returns several rows, the values of the last row win.
                 While drAlgemeen.Read
-                    txtBusinessNames.Text = drAlgemeen.Item("BedrijfsNaam").ToString.Trim
-                    txtvenjbw2i_LegalEntityName.Text = drAlgemeen.Item("BedrijfsNaam").ToString.Trim
+                    txtBusinessNames.Text = LeesKolom(drAlgemeen, "BedrijfsNaam").Trim
+                    txtvenjbw2i_LegalEntityName.Text = LeesKolom(drAlgemeen, "BedrijfsNaam").Trim
 
                     Try
                         ' An empty or NULL date turns into "", which Convert.ToDateTime rejects,
                         ' so the date picker is cleared instead.
-                        Dim dt As Date = Convert.ToDateTime(drAlgemeen.Item("DatumOpgericht").ToString)
+                        Dim dt As Date = Convert.ToDateTime(LeesKolom(drAlgemeen, "DatumOpgericht"))
                         txtDateEstablishmentLegalEntity.SelectedDate = dt
                     Catch ex As Exception
                         txtDateEstablishmentLegalEntity.SelectedDate = Nothing
                     End Try
 
-                    txtvenjbw2i_ChamberOfCommerceRegistrationNumber.Text = drAlgemeen.Item("Kvknummer").ToString.Trim
+                    txtvenjbw2i_ChamberOfCommerceRegistrationNumber.Text = LeesKolom(drAlgemeen, "Kvknummer").Trim
 
                     ' Spaces and dots are stripped so the bank lookup below receives the plain
                     ' account number.
-                    txtAccountNumberBank.Text = drAlgemeen.Item("Bankrekeningnummer").ToString.Trim.Replace(" ", "").Replace(".", "")
-                    sBankNaam = drAlgemeen.Item("Banknaam").ToString.Trim
+                    txtAccountNumberBank.Text = LeesKolom(drAlgemeen, "Bankrekeningnummer").Trim.Replace(" ", "").Replace(".", "")
+                    sBankNaam = LeesKolom(drAlgemeen, "Banknaam").Trim
 
-                    ' The text is converted to Boolean. An empty value throws here and the outer
-                    ' Try then stops reading the rest of the row.
-                    Dim bKeuzeWinstverdeling As Boolean = drAlgemeen.Item("KeuzeWinstverdelingVoor").ToString
+                    ' The text is converted to Boolean. An empty value counts as False.
+                    Dim sKeuzeWinstverdeling As String = LeesKolom(drAlgemeen, "KeuzeWinstverdelingVoor").Trim
+                    Dim bKeuzeWinstverdeling As Boolean = (sKeuzeWinstverdeling <> "" AndAlso CBool(sKeuzeWinstverdeling))
                     If bKeuzeWinstverdeling = False Then
                         cmbBalanceSheetBeforeAfterAppropriationResults.Text = "Na"
                     Else
                         cmbBalanceSheetBeforeAfterAppropriationResults.Text = "Voor"
                     End If
 
-                    sActiviteiten = drAlgemeen.Item("Bedrijfsactiviteit").ToString.Trim
+                    sActiviteiten = LeesKolom(drAlgemeen, "Bedrijfsactiviteit").Trim
                     '**************** tussentijdse oplossing *******************
-                    txtNameIntermediary.Text = drAlgemeen.Item("Entiteit").ToString.Trim
-                    txtDomicileIntermediary.Text = drAlgemeen.Item("EntiteitPlaats").ToString.Trim
-                    txtTelephoneNumberIntermediary.Text = drAlgemeen.Item("EntiteitTelefoonNummer").ToString.Trim
-                    txtEmailAddressIntermediary.Text = drAlgemeen.Item("EntiteitEmail").ToString.Trim
+                    txtNameIntermediary.Text = LeesKolom(drAlgemeen, "Entiteit").Trim
+                    txtDomicileIntermediary.Text = LeesKolom(drAlgemeen, "EntiteitPlaats").Trim
+                    txtTelephoneNumberIntermediary.Text = LeesKolom(drAlgemeen, "EntiteitTelefoonNummer").Trim
+                    txtEmailAddressIntermediary.Text = LeesKolom(drAlgemeen, "EntiteitEmail").Trim
 
-                    sSamensteller = drAlgemeen.Item("Samensteller").ToString.Trim
+                    sSamensteller = LeesKolom(drAlgemeen, "Samensteller").Trim
 
                     Try
-                        Dim dt As Date = Convert.ToDateTime(drAlgemeen.Item("DatumRapport").ToString)
+                        Dim dt As Date = Convert.ToDateTime(LeesKolom(drAlgemeen, "DatumRapport"))
                         txtDocumentCreationDate.SelectedDate = dt
                     Catch ex As Exception
                         txtDocumentCreationDate.SelectedDate = Nothing
                     End Try
 
-                    sNaamPersoneel = drAlgemeen.Item("NaamPersoneel").ToString.Trim
-                    sVoorletters = drAlgemeen.Item("Voorletters").ToString.Trim
-                    sTussenvoegsels = drAlgemeen.Item("Tussenvoegsels").ToString.Trim
-                    sAchternaam = drAlgemeen.Item("Achternaam").ToString.Trim
+                    sNaamPersoneel = LeesKolom(drAlgemeen, "NaamPersoneel").Trim
+                    sVoorletters = LeesKolom(drAlgemeen, "Voorletters").Trim
+                    sTussenvoegsels = LeesKolom(drAlgemeen, "Tussenvoegsels").Trim
+                    sAchternaam = LeesKolom(drAlgemeen, "Achternaam").Trim
 
-                    txtOrganisationName.Text = drAlgemeen.Item("Entiteit").ToString.Trim
-                    txtTelephoneNumber.Text = drAlgemeen.Item("EntiteitTelefoonNummer").ToString.Trim
-                    txtEmailAddressFull.Text = drAlgemeen.Item("EntiteitEmail").ToString.Trim
+                    txtOrganisationName.Text = LeesKolom(drAlgemeen, "Entiteit").Trim
+                    txtTelephoneNumber.Text = LeesKolom(drAlgemeen, "EntiteitTelefoonNummer").Trim
+                    txtEmailAddressFull.Text = LeesKolom(drAlgemeen, "EntiteitEmail").Trim
 
-                    txtGroupStructureUltimateParentName.Text = drAlgemeen.Item("Groepsnaam").ToString.Trim
+                    txtGroupStructureUltimateParentName.Text = LeesKolom(drAlgemeen, "Groepsnaam").Trim
 
-                    sFamilieRechtsvorm = drAlgemeen.Item("Rechtsvorm").ToString.Trim
-                    ' Same rule as above: an empty value throws and ends the read of this row.
-                    bRappSubAVA = drAlgemeen.Item("chkRappSubAVA").ToString
+                    sFamilieRechtsvorm = LeesKolom(drAlgemeen, "Rechtsvorm").Trim
+                    ' Same rule as above: an empty value counts as False.
+                    Dim sRappSubAVA As String = LeesKolom(drAlgemeen, "chkRappSubAVA").Trim
+                    bRappSubAVA = (sRappSubAVA <> "" AndAlso CBool(sRappSubAVA))
 
                     Try
-                        Dim dtDocumentAdoptionDate As Date = Convert.ToDateTime(drAlgemeen.Item("txtRappSubDatumVerg").ToString)
+                        Dim dtDocumentAdoptionDate As Date = Convert.ToDateTime(LeesKolom(drAlgemeen, "txtRappSubDatumVerg"))
                         txtDocumentAdoptionDate.SelectedDate = dtDocumentAdoptionDate
                     Catch ex As Exception
                         txtDocumentAdoptionDate.SelectedDate = Nothing
                     End Try
 
-                    txtSbiBusinessCode.Text = drAlgemeen.Item("SbiCode").ToString
+                    txtSbiBusinessCode.Text = LeesKolom(drAlgemeen, "SbiCode")
 
-                    txtSquareMeterSalesSurface.Text = drAlgemeen.Item("Verkoopoppervlakte").ToString
+                    txtSquareMeterSalesSurface.Text = LeesKolom(drAlgemeen, "Verkoopoppervlakte")
 
-                    txtNumberLocations.Text = drAlgemeen.Item("AantalVerkooplocaties").ToString
+                    txtNumberLocations.Text = LeesKolom(drAlgemeen, "AantalVerkooplocaties")
                 End While
             Catch ex As Exception
                 'bepaalde velden zijn niet ingevuld dan wel bestaan niet
@@ -480,6 +481,15 @@ Partial Public Class BalanceSheetNotesWindow2
         End If
 
     End Sub
+
+    Private Function LeesKolom(ByVal dr As Odbc.OdbcDataReader, ByVal sKolom As String) As String
+        For i As Integer = 0 To dr.FieldCount - 1
+            If String.Equals(dr.GetName(i), sKolom, StringComparison.OrdinalIgnoreCase) Then
+                Return dr.Item(i).ToString
+            End If
+        Next
+        Return ""
+    End Function
 
 End Class
 End Namespace
