@@ -427,14 +427,15 @@ Partial Public Class BalanceSheetNotesWindow4
                         Dim sWaarden As String = nodeStartdatum.InnerText
                         Dim sWaarden2 As String = nodeEinddatum.InnerText
                         ' Both dates are read by fixed positions: characters 6 to 9 and 3 to 4,
-                        ' which fits a dd-mm-yyyy text. A value shorter than ten characters throws
-                        ' here. The empty Catch below absorbs it, no Record is imported, and the
-                        ' totals are still recalculated.
-                        Dim sDag_startboekjaar As String = sWaarden.Substring(6, 4)
-                        Dim sMaand_startboekjaar As String = sWaarden.Substring(3, 2)
-                        Dim sDag_einboekjaar As String = sWaarden2.Substring(6, 4)
-                        Dim sMaand_einboekjaar As String = sWaarden2.Substring(3, 2)
-                        Dim sBoekjaar As String = sDag_startboekjaar & sMaand_startboekjaar & sDag_einboekjaar & sMaand_einboekjaar
+                        ' which fits a dd-mm-yyyy text. A value shorter than ten characters is
+                        ' not read here, and the Records are still imported.
+                        If sWaarden.Length >= 10 And sWaarden2.Length >= 10 Then
+                            Dim sDag_startboekjaar As String = sWaarden.Substring(6, 4)
+                            Dim sMaand_startboekjaar As String = sWaarden.Substring(3, 2)
+                            Dim sDag_einboekjaar As String = sWaarden2.Substring(6, 4)
+                            Dim sMaand_einboekjaar As String = sWaarden2.Substring(3, 2)
+                            Dim sBoekjaar As String = sDag_startboekjaar & sMaand_startboekjaar & sDag_einboekjaar & sMaand_einboekjaar
+                        End If
                     End If
                 End If
             End If
@@ -465,10 +466,18 @@ Partial Public Class BalanceSheetNotesWindow4
                 End If
             Next
         Catch ex1 As XmlException
+            fm.Close()
+            Mouse.OverrideCursor = Nothing
+            MessageBox.Show("Inlezen van PM-Report data is mislukt: " & ex1.Message, "PM-Report", MessageBoxButton.OK, MessageBoxImage.Error)
+            Exit Sub
         Catch ex2 As Exception
+            fm.Close()
+            Mouse.OverrideCursor = Nothing
+            MessageBox.Show("Inlezen van PM-Report data is mislukt: " & ex2.Message, "PM-Report", MessageBoxButton.OK, MessageBoxImage.Error)
+            Exit Sub
         End Try
-        ' This is reached even when the XML failed to load, because both Catch blocks are empty.
-        ' The totals are then recalculated from whatever the fields already held.
+        ' This is reached only when the import completed; a failure is reported and leaves the
+        ' method above.
         fm.txtMsg.Text = "Herberekenen van gegevens..."
         PMmisc.DoEvents()
         TotaalTellingBalans(True)
