@@ -32,9 +32,19 @@ Partial Public Class CreditReportWindow
             If sDefault = "0,00" And IsNumeric(sValue) Then
                 Dim dSaldo As Double = 0D
                 Dim myCultureInfo As Globalization.CultureInfo = Globalization.CultureInfo.GetCultureInfo("nl-NL")
+                ' When both "." and "," occur, the last one is the decimal separator and the
+                ' other is thousands grouping, which is removed first.
+                Dim sGetal As String = sValue
+                If sGetal.Contains(".") And sGetal.Contains(",") Then
+                    If sGetal.LastIndexOf(".") > sGetal.LastIndexOf(",") Then
+                        sGetal = Replace(sGetal, ",", "")
+                    Else
+                        sGetal = Replace(sGetal, ".", "")
+                    End If
+                End If
                 ' Dots become commas so "12.5" parses as 12,5 under nl-NL. If parsing fails,
                 ' dSaldo stays 0.
-                Double.TryParse(Replace(sValue, ".", ","), Globalization.NumberStyles.Any, myCultureInfo, dSaldo)
+                Double.TryParse(Replace(sGetal, ".", ","), Globalization.NumberStyles.Any, myCultureInfo, dSaldo)
                 ' Example: 12.5 is written as "12,50" whichever separator Format produces.
                 sValue = Replace(Format(dSaldo, "0.00"), ".", ",")
                 dRow(sKolom) = sValue
