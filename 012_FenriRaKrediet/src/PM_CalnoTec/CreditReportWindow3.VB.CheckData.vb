@@ -56,14 +56,15 @@ Partial Public Class CreditReportWindow3
                     If defaultValue = "0,00" And IsNumeric(value) = True Then
                         Dim convertOK As Double = 0
                         Dim culture As System.Globalization.CultureInfo = System.Globalization.CultureInfo.GetCultureInfo("nl-NL")
-                        ' Dots become commas so nl-NL parsing reads them as decimal separators.
-                        ' The result is ignored: on failure convertOK stays 0, the value becomes
-                        ' "0,00", matches the default and is not reported.
-                        Double.TryParse(Replace(value, ".", ","), System.Globalization.NumberStyles.Any, culture, convertOK)
-                        ' For example, "12.5" becomes 12,5, then "12,50" whichever culture formats
-                        ' it.
-                        value = Replace(Format(convertOK, "0.00"), ".", ",")
-                        dRow.Item(iCounterCheckData) = value
+                        ' Without a comma, dots become commas so nl-NL parsing reads them as decimal separators;
+                        ' with one, the dots are group separators.
+                        ' On failure the value is left as entered and checked as it stands.
+                        If Double.TryParse(If(value.Contains(","), value, Replace(value, ".", ",")), System.Globalization.NumberStyles.Any, culture, convertOK) Then
+                            ' For example, "12.5" becomes 12,5, then "12,50" whichever culture formats
+                            ' it.
+                            value = Replace(Format(convertOK, "0.00"), ".", ",")
+                            dRow.Item(iCounterCheckData) = value
+                        End If
                     End If
 
                     ' A value equal to the column default counts as not entered.
@@ -132,9 +133,10 @@ Partial Public Class CreditReportWindow3
             If defaultValue = "0,00" And IsNumeric(value) = True Then
                 Dim convertOK As Double = 0
                 Dim culture As System.Globalization.CultureInfo = System.Globalization.CultureInfo.GetCultureInfo("nl-NL")
-                Double.TryParse(Replace(value, ".", ","), System.Globalization.NumberStyles.Any, culture, convertOK)
-                value = Replace(Format(convertOK, "0.00"), ".", ",")
-                dRow.Item(sKolom) = value
+                If Double.TryParse(If(value.Contains(","), value, Replace(value, ".", ",")), System.Globalization.NumberStyles.Any, culture, convertOK) Then
+                    value = Replace(Format(convertOK, "0.00"), ".", ",")
+                    dRow.Item(sKolom) = value
+                End If
             End If
 
             If value <> defaultValue Then
