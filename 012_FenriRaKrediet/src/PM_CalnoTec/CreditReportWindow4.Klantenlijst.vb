@@ -25,7 +25,7 @@ Partial Public Class CreditReportWindow4
           VulKlantenLijst(False, False)
         ' And binds tighter than Or. This case is reached when the open report still matches the
         ' chosen filter, so it stays open and is selected again.
-        Case bVerzonden And bSelectieRapportageVerzonden Or Not bVerzonden And Not bSelectieRapportageVerzonden
+        Case bVerzonden And chkToonAlle.IsChecked.GetValueOrDefault(), bVerzonden And bSelectieRapportageVerzonden Or Not bVerzonden And Not bSelectieRapportageVerzonden
           VulKlantenLijst(True, False)
         Case Else
           ' Here the open unsent report would leave the filtered list, so the user is asked to
@@ -177,6 +177,11 @@ Partial Public Class CreditReportWindow4
         pmWindowHeader.SubTitle = ""
       End Try
     Catch ex As Exception
+      Mouse.OverrideCursor = Nothing
+      Try
+        VulKlantenLijst(False, False)
+      Catch
+      End Try
     End Try
   End Sub
 
