@@ -141,7 +141,7 @@ Partial Public Class CreditReportWindow2
         Try
             ' Every field comes from the current record. If the query returns several rows, the
             ' last row wins for each field it sets. Any failure inside the loop ends the whole
-            ' import through the empty Catch, such as a missing column or a null in a chk column
+            ' import through the reporting Catch, such as a missing column or a null in a chk column
             ' that cannot become a Boolean. Fields already filled before the failure keep their
             ' new values, and the rest keep their old ones.
             Do While rsTblPMReports.Read
@@ -519,7 +519,8 @@ Partial Public Class CreditReportWindow2
                 sTekst = rsTblPMReports("Buitengewone baten en buitengewone lasten_Tekst").ToString
                 VullenOfLeegmakenToelichtingOfGrondslag(Me.txtExtraordinaryExpenses, Me.txtExtraordinaryExpensesPolicy, sTekst, bLeegmakenBijGeenBedrag)
             Loop
-        Catch
+        Catch ex As Exception
+            System.Windows.MessageBox.Show("Fout bij het importeren van de grondslagen: " & ex.Message)
         End Try
 
         ' Runs after the Catch, so the reader is closed whether or not reading failed.
