@@ -147,12 +147,13 @@ Partial Public Class BalanceSheetNotesWindow3
         stb.Text = stb.Text.Trim
         ' A "0,00" default marks an amount column. The entry is normalised to two decimals with a
         ' comma, e.g. "1234.5" becomes "1234,50". If TryParse rejects what IsNumeric accepted, the
-        ' box shows "0,00".
+        ' box keeps the entry as typed.
         If sNieuweDefaultWaarde = "0,00" And IsNumeric(stb.Text) Then
             Dim dBedrag As Double = 0
             Dim MijnCultuur = System.Globalization.CultureInfo.GetCultureInfo("nl-NL")
-            Double.TryParse(Replace(stb.Text, ".", ","), System.Globalization.NumberStyles.Any, MijnCultuur, dBedrag)
-            stb.Text = Replace(Format(dBedrag, "0.00"), ".", ",")
+            If Double.TryParse(If(stb.Text.Contains(","), stb.Text, Replace(stb.Text, ".", ",")), System.Globalization.NumberStyles.Any, MijnCultuur, dBedrag) Then
+                stb.Text = Replace(Format(dBedrag, "0.00"), ".", ",")
+            End If
         End If
 
         Dim sWaarde As String = stb.Text
@@ -340,8 +341,8 @@ Partial Public Class BalanceSheetNotesWindow3
                             End If
                         End If
                         If sMin <> "" Then
-                            Dim lMin As Long = CType(sMin, Double)
-                            If CLng(CType(sWaarde, Double)) < lMin Then
+                            Dim dMin As Double = CDbl(sMin)
+                            If CDbl(sWaarde) < dMin Then
                                 bWaardeOk = False
                             End If
                         End If
