@@ -112,6 +112,7 @@ Partial Public Class BalanceSheetNotesWindow3
             drCurrent("LoansAdvancesGuaranteesOnBehalfOfDirectorsTypeLoanAdvanceGuarantee") = sLoanType
 
         Catch ex As Exception
+            System.Windows.MessageBox.Show(ex.Message)
         End Try
     End Sub
 
