@@ -88,7 +88,7 @@ Partial Public Class VatReturnWindow
         ' Cleared on every call so a message from an earlier failed check is never left behind.
         sTekstCheckElfProef = ""
 
-        If Not IsNumeric(sWaarde) Then
+        If Not IsNumeric(sWaarde) OrElse Not sWaarde.All(Function(c) c >= "0"c AndAlso c <= "9"c) Then
 
             sTekstCheckElfProef = "De ingegeven waarde is geen nummer. Wijzig dit eerst."
             Return False
@@ -459,7 +459,7 @@ Partial Public Class VatReturnWindow
                             sTotMet = "-" & sTotMet
                         ElseIf Not bPositief And bNegatief Then
                             For iTeller As Integer = 1 To iLengte
-                                sTotMet = "9" & sTotMet & "0"
+                                sTotMet = "9" & sTotMet
                             Next
                             sTotMet = "-" & sTotMet & "0"
                         End If
