@@ -138,6 +138,7 @@ Partial Public Class IcpDeclarationWindow
             "Het programma kan niet worden geopend.", "", Me)
 
             Me.Close()
+            Exit Sub
         End Try
 
         VulComboJaren()
@@ -342,6 +343,8 @@ Partial Public Class IcpDeclarationWindow
         Next
         ' met behulp van xml resources
         Dim sDataTypenEmbeddedResource As Stream = GetType(VatReturnWindow).Assembly.GetManifestResourceStream("FenriRaOmzetbelasting.DataTypen.xml")
+        PMdtDataTypen.TableName = "DataType"
+        dsDataTypen.Tables.Add(PMdtDataTypen)
         dsDataTypen.ReadXml(sDataTypenEmbeddedResource)
         PMdtDataTypen = dsDataTypen.Tables("DataType")
 
