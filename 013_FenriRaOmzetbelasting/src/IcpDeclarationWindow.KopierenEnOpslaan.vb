@@ -189,8 +189,8 @@ Partial Public Class IcpDeclarationWindow
     End Sub
 
     Private Sub ZettenEnInlezenNieuweOpgaaf()
-        ' Any exception ends loading without a message, and the steps after the failing one are
-        ' skipped.
+        ' Any exception ends loading with a message when an opgaaf is selected, and the steps
+        ' after the failing one are skipped.
         Try
             ' ************************************
             '
@@ -220,6 +220,7 @@ Partial Public Class IcpDeclarationWindow
             ' De ICP-regels inlezen bij de opgaaf
             If Not InlezenDataXML(iActieveOpgaaf) Then
                 ' Opslaan van de datatabel en - setmap met ICP-regels. Dit is slechts een deel van de XBRL omzetbelastingaangifte en wordt opgeslagen bij de omzetbelastingmelding.
+                txtOpmerking.Text = CStr(PMdb.GetValue("Opmerking", "tblICP", "ID=" & iActieveOpgaaf, ""))
                 OpslaanDataXML(iActieveOpgaaf)
             End If
 
@@ -257,6 +258,11 @@ Partial Public Class IcpDeclarationWindow
                 pub_Opmerking = sOpmerking
             End If
         Catch ex As Exception
+            ' With no opgaaf selected (e.g. the selected one was deselected) the ID conversion
+            ' fails; that ends loading without a message.
+            If currentOpgaafDataRow IsNot Nothing Then
+                PMmisc.Information("Er is iets fout gegaan bij het inlezen van de opgaaf:" & Environment.NewLine & Environment.NewLine & ex.Message, Me)
+            End If
         End Try
 
     End Sub
@@ -376,8 +382,8 @@ Partial Public Class IcpDeclarationWindow
     End Sub
 
     ''' <summary>
-    ''' Returns False only on Cancel, which means the caller must stay on the current opgaaf. Yes
-    ''' saves first and No drops the changes.
+    ''' Returns False on Cancel or when saving fails, which means the caller must stay on the
+    ''' current opgaaf. Yes saves first and No drops the changes.
     ''' </summary>
     Private Function CheckOpslaan() As Boolean
         ' Controleren of er gegevens zijn die niet opgeslagen zijn.
@@ -403,6 +409,9 @@ Partial Public Class IcpDeclarationWindow
         ElseIf ResultNaarPage = MessageBoxResult.Yes Then
             ' Opslaan
             OpslaanDataXML(iActieveOpgaaf)
+            If PMdb.ErrorCount > 0 Then
+                Return False
+            End If
         ElseIf ResultNaarPage = MessageBoxResult.Cancel Then
             ' Terug naar de huidige pagina...
             Return False
@@ -654,6 +663,7 @@ Partial Public Class IcpDeclarationWindow
         ' Bepaal BTW-nummer en tijdvak en tel. Geef een melding als dat aantal tijdvak & BTW-nummer groter is dan één.
         Dim aNummers As New List(Of String)
         sMessage = ""
+        iCount = 0
         Dim aDataRows = virtualPMdtICPMeervoudig.Select("")
         For Each oDataRow In aDataRows
             ' The key is country, VAT number and both dates, compared as exact text. The first
@@ -668,14 +678,15 @@ Partial Public Class IcpDeclarationWindow
             If Not aNummers.Contains(sActueelNummer) Then
                 aNummers.Add(sActueelNummer)
             Else
+                iCount += 1
                 sMessage = sMessage & "- " & sActueelNummer & System.Environment.NewLine
             End If
         Next
 
         If sMessage <> "" Then
-            sMessage = "De volgende ICP regel" & IIf(aNummers.Count > 1, "s", "") &
+            sMessage = "De volgende ICP regel" & IIf(iCount > 1, "s", "") &
                                                          " (BTW-identificatienummer, periode) " &
-                                                         IIf(aNummers.Count > 1, "komen", "komt") &
+                                                         IIf(iCount > 1, "komen", "komt") &
                       " meerdere keren voor en dat is niet toegestaan:" & System.Environment.NewLine & System.Environment.NewLine &
                       sMessage &
                       System.Environment.NewLine & "Wijzig dit eerst alvorens u verder kunt."
