@@ -218,18 +218,17 @@ Partial Public Class IcpDeclarationWindow
                                 'Maximum
                                 If sMax <> "" Then
                                     Dim dMax As Double = sMax
-                                    Dim dWaarde As Double = sWaarde
+                                    Dim dWaarde As Double = HaalDecimaleWaarde(sWaarde)
                                     If dWaarde > dMax Then
                                         bWaardeIsDataTypeConform = False
                                     End If
                                 End If
                                 'Minimum
                                 If sMin <> "" Then
-                                    ' The minimum is compared after CLng rounds both values to
-                                    ' whole numbers, not on the exact decimals.
-                                    Dim iMin As Long = CLng(CDbl(sMin))
-                                    Dim iWaarde As Long = CLng(CDbl(sWaarde))
-                                    If iWaarde < iMin Then
+                                    ' The minimum is compared on the exact decimals.
+                                    Dim dMin As Double = CDbl(sMin)
+                                    Dim dWaarde As Double = HaalDecimaleWaarde(sWaarde)
+                                    If dWaarde < dMin Then
                                         bWaardeIsDataTypeConform = False
                                     End If
                                 End If
@@ -254,6 +253,13 @@ Partial Public Class IcpDeclarationWindow
         End If
 
         Return bReturn
+    End Function
+
+    Private Function HaalDecimaleWaarde(ByVal sWaarde As String) As Double
+        'Laatste punt of komma is het decimaalteken, overige tekens zijn duizendtallen
+        Dim sDecSep = System.Globalization.CultureInfo.CurrentCulture.NumberFormat.NumberDecimalSeparator
+        Dim iSep = sWaarde.LastIndexOfAny({"."c, ","c})
+        Return CDbl(sWaarde.Substring(0, iSep).Replace(".", "").Replace(",", "") & sDecSep & sWaarde.Substring(iSep + 1))
     End Function
 
     Private Function CheckContactgegevensCode(ByVal sCode As String) As Boolean
