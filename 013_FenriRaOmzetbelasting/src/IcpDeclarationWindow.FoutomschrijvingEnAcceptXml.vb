@@ -148,7 +148,7 @@ Partial Public Class IcpDeclarationWindow
                             sOmschrijving = "-" & sOmschrijving
                         ElseIf Not bPositief And bNegatief Then
                             For intCount As Integer = 1 To iLengte
-                                sOmschrijving = "9" & sOmschrijving & "0"
+                                sOmschrijving = "9" & sOmschrijving
                             Next
                             sOmschrijving = "-" & sOmschrijving & "0"
                         End If
@@ -361,7 +361,6 @@ Partial Public Class IcpDeclarationWindow
             MaakOfSkipAcceptElement(adt, parent, txtMessageReferenceSupplierICP)
             MaakOfSkipAcceptElement(adt, parent, txtDateTimeCreation)
 
-            MaakOfSkipAcceptElement(adt, parent, txtNameContactSupplierDeclarant)
             MaakAcceptMeervoudig(adt, parent)
 
             Dim sTempFolder As String = System.IO.Path.GetTempPath()
