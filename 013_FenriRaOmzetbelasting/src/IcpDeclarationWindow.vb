@@ -492,42 +492,45 @@ Partial Public Class IcpDeclarationWindow
             ' validated lines come first. Because only the first row per UniekeCombi is kept, each
             ' customer takes its data from the newest, preferably validated, line.
             For Each drICPMeervoudig As DataRow In dtICPMeervoudig.Select("")
-                Dim sXML As String = drICPMeervoudig("Data").ToString
-                If sXML <> "" Then
-                    Dim objDataset As New DatasetICP
-                    ' Create the StringReader
-                    Dim stream As New StringReader(sXML)
-                    ' DTDs are refused and no external resources are resolved while reading.
-                    ' IgnoreSchema reads the data into DatasetICP's own tables, and data that does
-                    ' not fit that schema is discarded.
-                    objDataset.ReadXml(XmlReader.Create(stream, New XmlReaderSettings With {.DtdProcessing = DtdProcessing.Prohibit, .XmlResolver = Nothing}), XmlReadMode.IgnoreSchema)
-                    Dim icpRows() As DataRow = objDataset.virtualPMdtICPMeervoudig.Select("CountryCodeISOEC<>'' AND VATIdentificationNumberNational<>''", "IsGevalideerd DESC")
-                    For Each icpRow As DataRow In icpRows
-                        Dim sVATIdentificationNumberNational As String = icpRow("VATIdentificationNumberNational").ToString
-                        Dim sCountryCodeISOEC As String = icpRow("CountryCodeISOEC").ToString
-                        ' The key is the country code followed by the number, e.g. "NL" and "123"
-                        ' give "NL123". Lines lacking either part are already excluded by the
-                        ' Select above.
-                        Dim sUniekeCombi As String = sCountryCodeISOEC & sVATIdentificationNumberNational
-                        Dim DataRows() As DataRow = PMdtKopieer.Select("UniekeCombi='" & sUniekeCombi & "'")
-                        If DataRows.Length = 0 Then
-                            Dim drNew As DataRow = PMdtKopieer.NewRow
+                Try
+                    Dim sXML As String = drICPMeervoudig("Data").ToString
+                    If sXML <> "" Then
+                        Dim objDataset As New DatasetICP
+                        ' Create the StringReader
+                        Dim stream As New StringReader(sXML)
+                        ' DTDs are refused and no external resources are resolved while reading.
+                        ' IgnoreSchema reads the data into DatasetICP's own tables, and data that does
+                        ' not fit that schema is discarded.
+                        objDataset.ReadXml(XmlReader.Create(stream, New XmlReaderSettings With {.DtdProcessing = DtdProcessing.Prohibit, .XmlResolver = Nothing}), XmlReadMode.IgnoreSchema)
+                        Dim icpRows() As DataRow = objDataset.virtualPMdtICPMeervoudig.Select("CountryCodeISOEC<>'' AND VATIdentificationNumberNational<>''", "IsGevalideerd DESC")
+                        For Each icpRow As DataRow In icpRows
+                            Dim sVATIdentificationNumberNational As String = icpRow("VATIdentificationNumberNational").ToString
+                            Dim sCountryCodeISOEC As String = icpRow("CountryCodeISOEC").ToString
+                            ' The key is the country code followed by the number, e.g. "NL" and "123"
+                            ' give "NL123". Lines lacking either part are already excluded by the
+                            ' Select above.
+                            Dim sUniekeCombi As String = sCountryCodeISOEC & sVATIdentificationNumberNational
+                            Dim DataRows() As DataRow = PMdtKopieer.Select("UniekeCombi='" & sUniekeCombi & "'")
+                            If DataRows.Length = 0 Then
+                                Dim drNew As DataRow = PMdtKopieer.NewRow
 
-                            drNew.Item("CountryCodeISOEC") = sCountryCodeISOEC
-                            drNew.Item("VATIdentificationNumberNational") = sVATIdentificationNumberNational
-                            drNew.Item("UniekeCombi") = sUniekeCombi
+                                drNew.Item("CountryCodeISOEC") = sCountryCodeISOEC
+                                drNew.Item("VATIdentificationNumberNational") = sVATIdentificationNumberNational
+                                drNew.Item("UniekeCombi") = sUniekeCombi
 
-                            drNew.Item("Afnemer") = icpRow.Item("Afnemer").ToString
-                            drNew.Item("AfnemerAdres") = icpRow.Item("AfnemerAdres").ToString
-                            drNew.Item("IsGevalideerd") = CType(icpRow.Item("IsGevalideerd"), Boolean)
-                            drNew.Item("DatumValidatie") = icpRow.Item("DatumValidatie")
+                                drNew.Item("Afnemer") = icpRow.Item("Afnemer").ToString
+                                drNew.Item("AfnemerAdres") = icpRow.Item("AfnemerAdres").ToString
+                                drNew.Item("IsGevalideerd") = Not IsDBNull(icpRow.Item("IsGevalideerd")) AndAlso CType(icpRow.Item("IsGevalideerd"), Boolean)
+                                drNew.Item("DatumValidatie") = icpRow.Item("DatumValidatie")
 
-                            'Toevoegen rij aan de Collectie
-                            PMdtKopieer.Rows.Add(drNew)
-                            iCounter = iCounter + 1
-                        End If
-                    Next
-                End If
+                                'Toevoegen rij aan de Collectie
+                                PMdtKopieer.Rows.Add(drNew)
+                                iCounter = iCounter + 1
+                            End If
+                        Next
+                    End If
+                Catch exRij As Exception
+                End Try
             Next
         Catch ex As Exception
 
@@ -578,6 +581,7 @@ Partial Public Class IcpDeclarationWindow
             ' If the row cannot take the value (for example when no line is selected), the
             ' checkbox is reset so it does not show a state that was never stored.
             chk.IsChecked = False
+            Exit Sub
         End Try
 
         Dim dCorrectieBegindatum As Object = Nothing
