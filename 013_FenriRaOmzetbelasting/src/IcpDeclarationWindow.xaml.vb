@@ -209,10 +209,13 @@ Partial Public Class IcpDeclarationWindow
         Dim sTekst As String = ""
 
         ' Any exception in this block skips all remaining steps, including the database updates.
-        ' sTekst then stays empty, so no message is shown.
+        ' The user is then shown a message with the error.
         Try
-            ' Verwijder het XML accept-bestand
-            IO.File.Delete(sVolledigPadExportXML)
+            ' Verwijder het XML accept-bestand; een fout hierbij houdt de verdere verwerking niet tegen
+            Try
+                IO.File.Delete(sVolledigPadExportXML)
+            Catch ex As Exception
+            End Try
 
             ' Sla nu eerst de omzetbelastingnummers op
             Dim myHash As New Hashtable
@@ -272,6 +275,9 @@ Partial Public Class IcpDeclarationWindow
                 End Try
             End If
         Catch ex As Exception
+            sTekst = "Er is een fout opgetreden bij het verwerken van de SBR aanlevering." & Environment.NewLine & Environment.NewLine & _
+                     ex.Message & Environment.NewLine & Environment.NewLine & _
+                     "Neem eventueel contact op met de afdeling Helpdesk."
         End Try
         Mouse.OverrideCursor = Nothing
         If sTekst <> "" Then
