@@ -50,11 +50,11 @@ Module InterneBeheerCode
 
         Try
             ' IgnoreSchema writes data only, so every value reads back as a string. DataSetName
-            ' and table name become the root and row elements. A failed write is swallowed,
-            ' leaving no file and raising no error.
+            ' and table name become the root and row elements. A failed write is passed on to
+            ' the caller.
             dsLandcodes.WriteXml("C:\Landen.xml", XmlWriteMode.IgnoreSchema)
         Catch ex As Exception
-
+            Throw
         End Try
 
     End Sub
@@ -138,7 +138,7 @@ Module InterneBeheerCode
         Try
             dsDataTypen.WriteXml("C:\DataTypen.xml", XmlWriteMode.IgnoreSchema)
         Catch ex As Exception
-
+            Throw
         End Try
 
 
@@ -193,7 +193,7 @@ Module InterneBeheerCode
 
         Next
 
-        ' As above, a failed write is swallowed.
+        ' Unlike above, a failed write is swallowed.
         Try
             If bICP Then
                 dsElementen.WriteXml("C:\ElementenICP.xml", XmlWriteMode.IgnoreSchema)
