@@ -29,6 +29,8 @@ Partial Public Class VatReturnWindow
         ' Lets the notice window render before the blocking save starts.
         PMmisc.DoEvents()
 
+        Dim exOpslaan As Exception = Nothing
+
         Try
             Dim ht As New Hashtable
             Dim sTemp1 As String = ""
@@ -184,7 +186,9 @@ Partial Public Class VatReturnWindow
             PMdb.UpdateRecords("tblOmzetbelasting", ht, htWhere)
 
         Catch ex As Exception
-
+            exOpslaan = ex
+            ' A baseline that never matches, so CheckZijnErWijzigingen keeps reporting the unsaved edits.
+            pub_Betaaldatum = "-"
         End Try
 
         ' These lines sit outside the Try, so the notice and the wait cursor are cleared even when
@@ -193,9 +197,15 @@ Partial Public Class VatReturnWindow
         formMelding.Close()
         Mouse.OverrideCursor = Nothing
 
-        ' The Catch above is empty, so the user is only told of failures that PMdb itself has
+        ' The user is told of an exception caught above, or else of failures that PMdb itself has
         ' counted in ErrorCount.
-        If PMdb.ErrorCount > 0 Then
+        If exOpslaan IsNot Nothing Then
+            PMmisc.Information("Er is iets fout gegaan bij het opslaan van de gegevens:" & _
+                               Environment.NewLine & Environment.NewLine & _
+                               exOpslaan.Message & _
+                               Environment.NewLine & Environment.NewLine & _
+                               "De gegevens zijn niet opgeslagen", Me)
+        ElseIf PMdb.ErrorCount > 0 Then
             PMmisc.Information("Er is iets fout gegaan bij het opslaan van de gegevens:" & _
                                Environment.NewLine & Environment.NewLine & _
                                PMdb.GetErrorMessages(False) & _
@@ -223,8 +233,8 @@ Partial Public Class VatReturnWindow
             ' added twice, raises an ArgumentException that reaches the caller.
             ht.Add(sKey, Nothing)
         Else
-            ' Text that cannot be converted to Int64 is dropped silently. The column is then left
-            ' out of the update, yet the text is still returned and used as the baseline.
+            ' Text that cannot be converted to Int64 raises an exception that reaches the caller,
+            ' so the save is not completed.
             Try
                 If bTypeString Then
                     ht.Add(sKey, sTemp)
@@ -232,7 +242,7 @@ Partial Public Class VatReturnWindow
                     ht.Add(sKey, CType(sTemp, System.Int64))
                 End If
             Catch ex As Exception
-
+                Throw
             End Try
         End If
 
