@@ -205,12 +205,19 @@ Partial Public Class VatReturnWindow
                     Dim htConditions As New Hashtable
                     htConditions.Add("ID", iActieveAangifte)
                     PMdb.DeleteRecords("tblOmzetbelasting", htConditions)
+                    ' DeleteRecords reports a database failure in ErrorCount instead of throwing.
+                    If PMdb.ErrorCount > 0 Then
+                        Mouse.OverrideCursor = Nothing
+                        PMmisc.msgBoxInfo("De geselecteerde " & sItem & " kon niet worden verwijderd." & Environment.NewLine & Environment.NewLine & PMdb.GetErrorMessages(False), MessageBoxButton.OK, Me)
+                    End If
 
                     ' The deleted row can't be reselected, so the list is reloaded with the active
                     ' return cleared.
                     VulAangifteLijst(False)
                     ZichtbaarheidAangifteVerzenden()
                 Catch ex As Exception
+                    Mouse.OverrideCursor = Nothing
+                    PMmisc.msgBoxInfo("De geselecteerde " & sItem & " kon niet worden verwijderd." & Environment.NewLine & Environment.NewLine & ex.Message, MessageBoxButton.OK, Me)
                 End Try
                 ' The cursor is reset outside the Try, so a failed delete still restores it.
                 Mouse.OverrideCursor = Nothing
