@@ -170,8 +170,8 @@ Public Class clsFuncties
             rpt.LocalReport.ReportEmbeddedResource = ""
             rpt.LocalReport.DataSources.Clear()
             rpt.LocalReport.DataSources.Add(New ReportDataSource(sReportDataSourceName, dt))
-            ' Here the report is looked up under the FenriRaUren prefix.
-            rpt.LocalReport.ReportEmbeddedResource = "FenriRaUren." & sReportName & ".rdlc"
+            ' Here the report is looked up under the FenriRaOmzetbelasting prefix.
+            rpt.LocalReport.ReportEmbeddedResource = "FenriRaOmzetbelasting." & sReportName & ".rdlc"
             Dim paramList As New List(Of ReportParameter)
             paramList.Clear()
             ' These four parameter names must exist in the report. The False makes them hidden.
