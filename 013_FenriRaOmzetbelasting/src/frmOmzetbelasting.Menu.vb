@@ -165,7 +165,7 @@ Partial Public Class VatReturnWindow
                 'do nothing
             Else
                 'Read xml file
-                Dim myFileStream As New FileStream(strXMLIniBestanden, FileMode.Open)
+                Dim myFileStream As New FileStream(strXMLIniBestanden, FileMode.Open, FileAccess.Read)
                 Dim myAangifteOmzetbelasting As New XmlSerializer(GetType(AangifteOmzetbelasting))
 
                 'Call the Deserialize method and cast to the object type.
