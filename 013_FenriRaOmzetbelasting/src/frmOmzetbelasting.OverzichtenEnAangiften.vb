@@ -79,8 +79,7 @@ Partial Class VatReturnWindow
 
                     ' Haal gegevens uit aangifte of max. suppletie van meegegeven aangifte gekozen in lvwAangiftes !!!
                     Dim sqlFilterAangOfSupl As String = "SELECT MAX(ID) AS ID FROM tblOmzetbelasting " & _
-                                                        "WHERE ID <> " & CStr(iActieveAangifte) & " AND " & _
-                                                              "Categorie=1 AND " & _
+                                                        "WHERE Categorie=1 AND " & _
                                                               "RelatieID=" & pub_iRelatieID & " AND " & _
                                                               "Jaar=" & iAangifteJaar & " AND " & _
                                                               "Tijdvak=" & iTijdvak & " AND " & _
