@@ -548,8 +548,8 @@ Partial Public Class VatReturnWindow
 
                                 ' datacontrole min
                                 If sMin <> "" Then
-                                    Dim dMin As Long = CDbl(sMin)
-                                    If CLng(CDbl(sWaarde)) < dMin Then
+                                    Dim dMin As Double = CDbl(sMin)
+                                    If CDbl(sWaarde) < dMin Then
                                         bDataTypeOK = False
                                     End If
                                 End If
