@@ -336,13 +336,15 @@ Partial Public Class VatReturnWindow
                 PMmisc.DoEvents()
                 PMmisc.msgBoxError("SBR Aangifte omzetbelasting heeft niet de juiste opstartparameters meegekregen!" & Environment.NewLine & Environment.NewLine & "Het programma kan niet worden geopend.", "", Me)
                 Me.Close()
+                Exit Sub
             End Try
         Else
             'Toon de RelatiePicker scherm
             Try
-                Call ShowEnHaalWaardeUitRelatiePicker()
+                If Not ShowEnHaalWaardeUitRelatiePicker() Then Exit Sub
             Catch ex As Exception
                 Me.Close()
+                Exit Sub
             End Try
         End If
 
@@ -576,7 +578,7 @@ Partial Public Class VatReturnWindow
             sEntryPointSuppletie = sEntryPointSuppletie_2023
         ElseIf iAangifteJaar = 2024 Then
             sEntryPointOmzetbelasting = sEntryPointOmzetbelasting_2024
-            sEntryPointSuppletie = sEntryPointSuppletie_2025
+            sEntryPointSuppletie = sEntryPointSuppletie_2024
         ElseIf iAangifteJaar = 2025 Then
             sEntryPointOmzetbelasting = sEntryPointOmzetbelasting_2025
             sEntryPointSuppletie = sEntryPointSuppletie_2025
