@@ -108,6 +108,7 @@ Public Class ClsDatabaseOptimalisatie
             If ConfigService.Current.DigitaalDossier IsNot Nothing Then
                 kenmerk = ConfigService.Current.DigitaalDossier
             Else
+                FormProgres.Close()
                 Exit Sub
             End If
 
@@ -202,6 +203,8 @@ Public Class ClsDatabaseOptimalisatie
                             End Select
                             formProgres.txtMsg.Text = ex.Message
                             PMmisc.DoEvents()
+                            conn.Close()
+                            Throw
                         End If
                     Catch ex As Exception
                         conn.Close()
