@@ -265,12 +265,10 @@ Public Class clsCheckConfig
                     If sysInfoProperty.GetIndexParameters.Length = 0 Then
                         objPropValue = sysInfoProperty.GetValue(Me, Nothing)
                         If Not objPropValue Is Nothing Then
-                            ' The loop exits after the first of the two names it meets, so only
-                            ' one line is appended. Which one depends on the order GetProperties
-                            ' returns.
+                            ' A line is appended for each of the two names, in the order
+                            ' GetProperties returns them.
                             If sysInfoProperty.Name = "Network" Or sysInfoProperty.Name = "TerminalServerSession" Then
                                 sReturn &= Environment.NewLine & " - " & sysInfoProperty.Name & ": " & objPropValue.ToString()
-                                Exit For
                             End If
                         End If
                     End If
@@ -312,14 +310,16 @@ Public Class clsCheckConfig
         Dim installedVersion As String
         ' Reads the 32-bit registry view. A missing key or a missing Release value gives the
         ' not-detected text.
-        Dim subKey As RegistryKey = RegistryKey.OpenBaseKey(RegistryHive.LocalMachine, RegistryView.Registry32) _
-                                                .OpenSubKey("SOFTWARE\Microsoft\NET Framework Setup\NDP\v4\Full\")
+        Using baseKey As RegistryKey = RegistryKey.OpenBaseKey(RegistryHive.LocalMachine, RegistryView.Registry32)
+            Using subKey As RegistryKey = baseKey.OpenSubKey("SOFTWARE\Microsoft\NET Framework Setup\NDP\v4\Full\")
 
-        If subKey IsNot Nothing AndAlso subKey.GetValue("Release") IsNot Nothing Then
-            installedVersion = CheckFor45DotVersion(CInt(subKey.GetValue("Release")))
-        Else
-            installedVersion = "Versie 4.5 of later is niet gedetecteerd."
-        End If
+                If subKey IsNot Nothing AndAlso subKey.GetValue("Release") IsNot Nothing Then
+                    installedVersion = CheckFor45DotVersion(CInt(subKey.GetValue("Release")))
+                Else
+                    installedVersion = "Versie 4.5 of later is niet gedetecteerd."
+                End If
+            End Using
+        End Using
 
         Return installedVersion
     End Function
@@ -339,7 +339,7 @@ Public Class clsCheckConfig
         End If
     End Function
     Function HKLM_GetString(ByVal path As String, ByVal key As String) As String
-        Dim rk As RegistryKey
+        Dim rk As RegistryKey = Nothing
         Try
             rk = Registry.LocalMachine.OpenSubKey(path)
             ' A missing key or any exception gives "". A missing value gives Nothing.
@@ -347,6 +347,8 @@ Public Class clsCheckConfig
             Return CStr(rk.GetValue(key))
         Catch ex As Exception
             Return ""
+        Finally
+            If rk IsNot Nothing Then rk.Close()
         End Try
     End Function
     Function GetWindowsFriendlyName() As String
@@ -388,22 +390,29 @@ Public Class clsCheckConfig
             Dim sLevel As String = DirectCast(keyWelraLor_PMRecord.GetValue("RegKeyLevel", ""), String)
             If String.IsNullOrEmpty(sLevel) Then
                 keyWelraLor_PMRecord.SetValue("RegKeyLevel", "HKEY_LOCAL_MACHINE")
+                sLevel = "HKEY_LOCAL_MACHINE"
             End If
-            ' The RegKeyLevel value written above only matters on later runs. In this run sLevel
-            ' is still empty, so this branch is taken and the HKCU keys are tried first.
+            ' When RegKeyLevel is not HKEY_LOCAL_MACHINE, the HKCU keys are tried first.
             If Not sLevel = "HKEY_LOCAL_MACHINE" Then
+                keyWelraLor?.Close()
+                keyWelraLor_PMRecord?.Close()
+                keyWelraLor_PMDocMaker?.Close()
                 keyWelraLor = Registry.CurrentUser.OpenSubKey("Software\\WelraLor", True)
                 keyWelraLor_PMRecord = Registry.CurrentUser.OpenSubKey(sRecordRegKey, True)
                 keyWelraLor_PMDocMaker = Registry.CurrentUser.OpenSubKey(sDocRegKey, True)
 
-                ServerDir = Convert.ToString(keyWelraLor.GetValue("DefaultPath"))
+                If keyWelraLor IsNot Nothing Then ServerDir = Convert.ToString(keyWelraLor.GetValue("DefaultPath"))
                 ' If HKCU has no DefaultPath, all three keys fall back to HKLM, and DefaultPath is
                 ' read again from that key further down.
                 If String.IsNullOrEmpty(ServerDir) Then
+                    keyWelraLor?.Close()
                     keyWelraLor = Registry.LocalMachine.OpenSubKey("Software\\WelraLor", True)
                 End If
 
                 If String.IsNullOrEmpty(ServerDir) Then
+                    keyWelraLor?.Close()
+                    keyWelraLor_PMRecord?.Close()
+                    keyWelraLor_PMDocMaker?.Close()
                     keyWelraLor = Registry.LocalMachine.OpenSubKey("Software\\WelraLor", True)
                     keyWelraLor_PMRecord = Registry.LocalMachine.OpenSubKey(sRecordRegKey, True)
                     keyWelraLor_PMDocMaker = Registry.LocalMachine.OpenSubKey(sDocRegKey, True)
@@ -544,6 +553,10 @@ Public Class clsCheckConfig
 
         Catch
 
+        Finally
+            keyWelraLor?.Close()
+            keyWelraLor_PMRecord?.Close()
+            keyWelraLor_PMDocMaker?.Close()
         End Try
 
         ' Reached even after any error, because every failure above is caught. This switches
