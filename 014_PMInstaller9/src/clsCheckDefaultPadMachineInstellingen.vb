@@ -78,7 +78,9 @@ Public Class clsCheckDefaultPadMachineInstellingen
         Dim sRegKey As String
         Try
 
-            sRegKey = Registry.LocalMachine.OpenSubKey(sKeyName, False).GetValue("RegKeyLevel", "")
+            Using oRegKey As RegistryKey = Registry.LocalMachine.OpenSubKey(sKeyName, False)
+                sRegKey = oRegKey.GetValue("RegKeyLevel", "")
+            End Using
 
             If sRegKey = "" Then
                 Return False
@@ -105,20 +107,22 @@ Public Class clsCheckDefaultPadMachineInstellingen
 
             Dim sRegistryKey As RegistryKey = Nothing
             sRegistryKey = Registry.LocalMachine.OpenSubKey(sKeyName, True)
-            sRegKeyValue = sRegistryKey.GetValue(sSubKeyName, "")
+            Using sRegistryKey
+                sRegKeyValue = sRegistryKey.GetValue(sSubKeyName, "")
 
-            If sRegKeyValue = "" Then
-                Return False
-            End If
+                If sRegKeyValue = "" Then
+                    Return False
+                End If
 
-            If sRegKeyValue = "HKEY_CURRENT_USER" Then
+                If sRegKeyValue = "HKEY_CURRENT_USER" Then
+                    Return True
+                End If
+
+                sRegistryKey.SetValue(sSubKeyName, "HKEY_LOCAL_MACHINE")
+
+
                 Return True
-            End If
-
-            sRegistryKey.SetValue(sSubKeyName, "HKEY_LOCAL_MACHINE")
-
-
-            Return True
+            End Using
 
         Catch ex As Exception
             Return False
