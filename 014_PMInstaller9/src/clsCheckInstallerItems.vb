@@ -24,18 +24,22 @@ Public Class clsCheckInstallerItems
                 Try
 
                     PMregkey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("Software\\WelraLor", True)
+                    InstallerRegkey = PMregkey
 
                     Dim sPMlevel As String = InstallerRegkey.GetValue("RegKeyLevel", "")
                     If String.IsNullOrEmpty(sPMlevel) = True Then
                         InstallerRegkey.SetValue("RegKeyLevel", "HKEY_LOCAL_MACHINE")
+                        sPMlevel = "HKEY_LOCAL_MACHINE"
                     End If
 
                     If sPMlevel <> "HKEY_LOCAL_MACHINE" Then
+                        InstallerRegkey.Close()
                         PMregkey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\\WelraLor", True)
                     End If
 
                 Catch
-
+                    If PMregkey IsNot Nothing Then PMregkey.Close()
+                    Return False
                 End Try
 
                 Dim sRegPath As String = Convert.ToString(PMregkey.GetValue("MachineInstellingen"))
@@ -47,6 +51,7 @@ Public Class clsCheckInstallerItems
                         Directory.CreateDirectory(sRegPath)
                     End If
                 Catch ex As Exception
+                    PMregkey.Close()
                     Return False
                 End Try
 
@@ -54,6 +59,7 @@ Public Class clsCheckInstallerItems
                 ' The folder above is created under MachineInstellingen, but the source XML is
                 ' looked up under DefaultPath, a separate registry value.
                 Dim sXMLPath As Object = Convert.ToString(PMregkey.GetValue("DefaultPath")) & "\BRANODEX-Installer\BRANODEX-Installed.xml"
+                PMregkey.Close()
                 sXMLPath = sXMLPath.replace("\\", "\")
                 If File.Exists(sXMLPath) Then
                     If sXMLPath <> sFileInstalledItems Then
@@ -91,6 +97,8 @@ Public Class clsCheckInstallerItems
 
             Return False
 
+        Finally
+            client.Dispose()
         End Try
 
     End Function
