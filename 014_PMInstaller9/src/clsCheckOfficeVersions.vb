@@ -6,6 +6,9 @@ Public Class clsCheckOfficeVersions
     <DllImport("kernel32.dll")>
     Public Shared Function GetBinaryType(ByVal lpApplicationName As String, ByRef lpBinaryType As Int64) As Int64
     End Function
+    <DllImport("kernel32.dll", EntryPoint:="GetBinaryType", CharSet:=CharSet.Ansi)>
+    Private Shared Function GetBinaryTypeNative(ByVal lpApplicationName As String, ByRef lpBinaryType As Int64) As <MarshalAs(UnmanagedType.Bool)> Boolean
+    End Function
     Private Const SCS_32BIT_BINARY As Integer = 0
     Private Const SCS_DOS_BINARY As Integer = 1
     Private Const SCS_OS216_BINARY As Integer = 5
@@ -70,9 +73,10 @@ Public Class clsCheckOfficeVersions
 
     End Function
     Public Function GetAccessClassName() As String
-        Dim ClassKey As RegistryKey = Registry.ClassesRoot.OpenSubKey("Access.Application\CurVer")
-        If ClassKey Is Nothing Then Return "None"
-        Return ClassKey.GetValue("")
+        Using ClassKey As RegistryKey = Registry.ClassesRoot.OpenSubKey("Access.Application\CurVer")
+            If ClassKey Is Nothing Then Return "None"
+            Return ClassKey.GetValue("")
+        End Using
         '     Access.Application.9 entspricht Access 2000
     End Function
 
@@ -83,11 +87,13 @@ Public Class clsCheckOfficeVersions
             Dim Retval As String = ""
             Dim lpBinaryType As Int64 = 100
             Dim TypeDescription As String = ""
-            Retval = Convert.ToString(Registry.LocalMachine.OpenSubKey(RegkeyWinWord, False).GetValue("Path"))
+            Using WordKey As RegistryKey = Registry.LocalMachine.OpenSubKey(RegkeyWinWord, False)
+                Retval = Convert.ToString(WordKey.GetValue("Path"))
+            End Using
             If Not String.IsNullOrEmpty(Retval) Then
                 ' The Path value has to end in a backslash, because the file name is appended
                 ' directly.
-                Dim Result As Int64 = GetBinaryType(Retval & "Winword.exe", lpBinaryType)
+                Dim Result As Int64 = If(GetBinaryTypeNative(Retval & "Winword.exe", lpBinaryType), 1, 0)
                 ' GetBinaryType returns nonzero on success, and only then is lpBinaryType valid.
                 If Not Result = 0 Then
                     Select Case lpBinaryType
