@@ -48,8 +48,11 @@ Public Class clsInstallWebview
         UnzippedFile = Path.Combine(assemblyPath, WebViewLocalFileName)
 
         ret += DownloadFile(WebViewInstallerUrl, DownloadedFile)
-        UnzipFile(DownloadedFile, assemblyPath)
-        ret += installApplication(UnzippedFile, "/install")
+        Dim unzipResult As String = UnzipFile(DownloadedFile, assemblyPath)
+        ret += unzipResult
+        If unzipResult = "" Then
+            ret += installApplication(UnzippedFile, "/install")
+        End If
 
         ' Ter afronding zorgen dat alle restanten worden opgeruimd
         CleanUp()
