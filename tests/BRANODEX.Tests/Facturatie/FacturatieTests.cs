@@ -208,6 +208,19 @@ namespace BRANODEX.Tests.Facturatie
         }
 
         [Fact]
+        public void A_subscription_line_counts_as_billed_for_a_period_only_by_a_periodic_invoice_ending_with_it()
+        {
+            var regel = new Abonnementregel();
+            var einde = new DateTime(2024, 3, 31);
+            regel.AbonnementregelFacturen.Add(new AbonnementregelFactuur { Factuur = new Factuur { AbonnementFactuurtype = AbonnementFactuurtype.Eenmalig, AfspraakEinddatum = einde } });
+            Assert.False(regel.HeeftPeriodiekeFactuur(new DateTime(2024, 1, 1), einde));
+
+            // An extra periodic invoice starts at the line's own billing start, and agreements other than Abonnement bill as Opslakend.
+            regel.AbonnementregelFacturen.Add(new AbonnementregelFactuur { Factuur = new Factuur { AbonnementFactuurtype = AbonnementFactuurtype.Opslakend, AfspraakStartdatum = new DateTime(2024, 2, 1), AfspraakEinddatum = einde } });
+            Assert.True(regel.HeeftPeriodiekeFactuur(new DateTime(2024, 1, 1), einde));
+        }
+
+        [Fact]
         public void Payment_link_is_valid_until_it_expires_or_the_amount_changes()
         {
             var factuur = new Factuur { Totaalbedrag = 121m };
