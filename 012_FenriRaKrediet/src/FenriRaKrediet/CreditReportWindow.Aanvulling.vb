@@ -113,14 +113,16 @@ Partial Public Class CreditReportWindow
         Dim sWaarde As String = dRow(sKolom).ToString
         If sWaarde = "" Then Exit Sub
         Dim sDefaultWaarde As String = String.Format("{0}", dt.Columns(sKolom).DefaultValue)
-        If sDefaultWaarde = "0,00" And IsNumeric(sWaarde) Then 'dit gaat alleen goed indien geen 1000-en teken
+        If sDefaultWaarde = "0,00" And IsNumeric(sWaarde) Then 'met een komma gelden punten als 1000-en teken
             Dim c As New Double
             Dim culture = Globalization.CultureInfo.GetCultureInfo("nl-NL")
-            ' A point is first turned into a decimal comma for nl-NL parsing, then the result is
-            ' written back with a comma, so "12.5" becomes "12,50".
-            Double.TryParse(Replace(sWaarde, ".", ","), Globalization.NumberStyles.Any, culture, c)
-            sWaarde = Replace(Format(c, "0.00"), ".", ",")
-            dRow(sKolom) = sWaarde
+            ' Without a comma, a point is first turned into a decimal comma for nl-NL parsing, then
+            ' the result is written back with a comma, so "12.5" becomes "12,50". A value that does
+            ' not parse is kept as it is.
+            If Double.TryParse(If(sWaarde.Contains(","), sWaarde, Replace(sWaarde, ".", ",")), Globalization.NumberStyles.Any, culture, c) Then
+                sWaarde = Replace(Format(c, "0.00"), ".", ",")
+                dRow(sKolom) = sWaarde
+            End If
         End If
         ' After rewriting, an amount equal to the "0,00" default counts as not filled in and is
         ' not checked.
