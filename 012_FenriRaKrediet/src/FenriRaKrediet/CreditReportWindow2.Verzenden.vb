@@ -547,13 +547,14 @@ ControleerEnd:
                         ' nagaan of sWaarde 0 is ingevuld in het formaat 0.00
                         Dim dWaarde As Double = 0
                         Dim formatProvider = CultureInfo.GetCultureInfo("nl-NL")
-                        Double.TryParse(Replace(sWaarde, ".", ","), NumberStyles.Any, formatProvider, dWaarde)
                         ' Format uses the current culture, and the Replace forces a comma, so
-                        ' "1.5" becomes "1,5", parses as 1.5 and is stored as "1,50". A value that
-                        ' nl-NL cannot parse, such as "1.234,56" after the dot is replaced, leaves
-                        ' dWaarde at 0. It becomes "0,00", equals the default and is not checked.
-                        sWaarde = Replace(Format(dWaarde, "0.00"), ".", ",")
-                        dRow.Item(i) = sWaarde
+                        ' "1.5" becomes "1,5", parses as 1.5 and is stored as "1,50". Dots are
+                        ' replaced only when there is no comma, so "1.234,56" is stored as
+                        ' "1234,56". A value that nl-NL cannot parse is kept as it is.
+                        If Double.TryParse(If(sWaarde.Contains(","), sWaarde, Replace(sWaarde, ".", ",")), NumberStyles.Any, formatProvider, dWaarde) Then
+                            sWaarde = Replace(Format(dWaarde, "0.00"), ".", ",")
+                            dRow.Item(i) = sWaarde
+                        End If
                     End If
                     If sWaarde <> sDefaultValue Then
                         Dim sCode As String = dt.Columns.Item(i).ColumnName
