@@ -342,7 +342,7 @@ Partial Public Class CreditReportWindow2
                 MaakXmlRowIndividueelElement(doc, tdeVp, "StatutoryNameEntity", txtStatutoryNameEntity.Text, "")
                 MaakXmlRowIndividueelElement(doc, tdeVp, "bankcd_RegistrationChamberOfCommerce", txtbankcd_RegistrationChamberOfCommerce.Text, "")
                 MaakXmlRowIndividueelElement(doc, tdeVp, "EmailAddressFull", txtEmailAddressFull.Text, "")
-                MaakXmlRowIndividueelElement(doc, tdeVp, "DateEstablishmentEntity", txtDateEstablishmentEntity.SelectedDate.ToString, "")
+                MaakXmlRowIndividueelElement(doc, tdeVp, "DateEstablishmentEntity", If(txtDateEstablishmentEntity.SelectedDate.HasValue, Format(txtDateEstablishmentEntity.SelectedDate.Value, sXbrlDatum), ""), "")
                 MaakXmlRowIndividueelElement(doc, tdeVp, "AccountNumberBank", txtAccountNumberBank.Text, "")
                 MaakXmlRowIndividueelElement(doc, tdeVp, "PostalCodeStatutoryPlaceOfResidence", txtPostalCodeStatutoryPlaceOfResidence.Text, "")
                 MaakXmlRowIndividueelElement(doc, tdeVp, "StatutoryPlaceOfResidence", txtStatutoryPlaceOfResidence.Text, "")
