@@ -1,3 +1,5 @@
+Imports System.Globalization
+Imports System.Threading
 Imports FenriRaKrediet
 Imports Xunit
 
@@ -83,6 +85,43 @@ Namespace Krediet.Vensters2015en2016
             Assert.Contains("Het Kvk-nummer ontbreekt. Dit is een verplicht veld.", tekst)
             Assert.Contains("De begindatum van de rapportage (31-12-" & jaar & ") mag niet voorbij de einddatum (01-01-" & jaar & ") liggen.", tekst)
             Assert.Contains("Huidige periode - Totaal tallano moet gelijk zijn aan totaal passiva (100<>90)", tekst)
+        End Sub
+
+        ''' <summary>
+        ''' The checks of the 2016 window on Dutch input: amounts with a thousands dot and a decimal comma keep their value in the
+        ''' send check and the element check, and a decimal below the minimum and a number with a sign for the eleven-test are refused.
+        ''' </summary>
+        <Fact>
+        Public Sub ControlesOpNederlandseInvoer2016()
+            Dim cultuur = Thread.CurrentThread.CurrentCulture
+            Thread.CurrentThread.CurrentCulture = New CultureInfo("nl-NL")
+            Try
+                Dim v = New Jaarvenster("CreditReportWindow", 2016)
+                v.Zet("sActieveRechtsvorm", "Besloten vennootschap") : v.Zet("sActieveGrondslagType", "Commercieel") : v.Zet("sActieveJaarrekeningType", "Enkelvoudig")
+                Dim kr = v.Rij("Krediet"), i = kr.Table.Columns.IndexOf("AverageNumberEmployeesVorigePeriode")
+                kr(i) = "1.234,56" : kr("AverageNumberEmployeesNetherlandsVorigePeriode") = "1.234,56"
+                v.Roep("CheckDataRow", kr.Table, kr, i, i, "Algemene gegevens", False)
+                v.Roep("CheckIndividueelDataElement", kr.Table, kr, "AverageNumberEmployeesNetherlandsVorigePeriode", "Algemene gegevens")
+                Assert.Equal("1234,56|1234,56", kr(i) & "|" & kr("AverageNumberEmployeesNetherlandsVorigePeriode"))
+
+                Dim typen = CType(v.Lees("PMfuncties"), clsFuncties).PMdtDataTypen, t = typen.NewRow()
+                t("ID") = "bedragVanafNul" : t("Type") = "N" : t("Lengte") = "9" : t("Decimalen") = "2" : t("Min") = "0"
+                typen.Rows.Add(t)
+                Assert.False(CBool(v.Roep("CheckWaardeObvDataType", "-0,40", "bedragVanafNul", False)))
+                Assert.False(CBool(v.Roep("CheckElfProef", "+12345678", 9)))
+            Finally
+                Thread.CurrentThread.CurrentCulture = cultuur
+            End Try
+        End Sub
+
+        ''' <summary>A result that is no number is not booked onto the retained earnings, which keep their amount.</summary>
+        <Fact>
+        Public Sub ResultaatDatGeenGetalIsLaatEigenVermogenStaan2016()
+            Dim v = New Jaarvenster("CreditReportWindow", 2016)
+            v.Zet("sActieveRechtsvorm", "Besloten vennootschap")
+            v("txtRetainedEarnings") = "1000" : v("txtResultForTheYear") = "n.v.t."
+            v.Roep("cmdBalansVerwerkenResultaat_Click", Nothing, Nothing)
+            Assert.Equal("1000", v("txtRetainedEarnings"))
         End Sub
 
     End Class

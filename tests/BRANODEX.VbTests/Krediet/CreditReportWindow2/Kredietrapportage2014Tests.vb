@@ -1,5 +1,7 @@
+Imports System.Globalization
 Imports System.IO
 Imports System.Text.RegularExpressions
+Imports System.Threading
 Imports FenriRaKrediet
 Imports BRANODEX.VbTests.Krediet.CreditReportWindow3
 Imports Xunit
@@ -80,6 +82,69 @@ Namespace Krediet.CreditReportWindow2
                 Dim pad = Regex.Match(view, ChrW(d(0).Length) & d(0) & "[\s\S]{0,80}?\x07\xAE\xFF[\s\S]{0,8}?\x03\xEC\xFF\x00\*\x10[\s\S]{2}(\w+)\+").Groups(1).Value
                 Assert.Contains(d(1), CType(v.Soort.GetProperty(pad).GetValue(v.W), IEnumerable(Of String)))
             Next
+        End Sub
+
+        ''' <summary>
+        ''' The checks on Dutch input: amounts with a thousands dot and a decimal comma keep their value in the element check
+        ''' and the send check, a total in two-decimal notation equals its parts, and a decimal below the minimum, a number
+        ''' with a sign for the eleven-test and group equity in the single accounts of a BV are refused.
+        ''' </summary>
+        <Fact>
+        Public Sub ControlesOpNederlandseInvoer()
+            Dim cultuur = Thread.CurrentThread.CurrentCulture
+            Thread.CurrentThread.CurrentCulture = New CultureInfo("nl-NL")
+            Try
+                Dim v = Venster()
+                v.Zet("sActieveRechtsvorm", "Besloten vennootschap") : v.Zet("sActieveJaarrekeningType", "Enkelvoudig") : v.Zet("sActieveGrondslagType", "Commercieel")
+                Dim kr = v.Rij("Krediet"), i = kr.Table.Columns.IndexOf("AverageNumberEmployeesVorigePeriode")
+                kr(i) = "1.234,56" : kr("AverageNumberEmployeesNetherlandsVorigePeriode") = "1.234,56"
+                v.Roep("CheckDataRow", kr.Table, kr, i, i, "Algemene gegevens", False)
+                v.Roep("CheckIndividueelDataElement", kr.Table, kr, "AverageNumberEmployeesNetherlandsVorigePeriode", "Algemene gegevens")
+                Assert.Equal("1234,56|1234,56", kr(i) & "|" & kr("AverageNumberEmployeesNetherlandsVorigePeriode"))
+
+                v.Rij("Balans")("LandAndBuildings") = "500,00"
+                Dim spec = CType(v.Lees("virtualPMdtToelichtingBalansBancairRegistergoederenMeervoudig"), DataTable)
+                For Each w In {"200", "300"}
+                    Dim r = spec.NewRow() : r("ID") = "LandAndBuildingsSpecification" : r("IsVorigePeriode") = False : r("BalanceSheetValueRegisterBoundGood") = w
+                    spec.Rows.Add(r)
+                Next
+                Assert.True(CBool(v.Roep("CheckOpGelijkheidSamenstellendeDelen", False, v.Lees("virtualPMdtBalans"), "LandAndBuildings", spec, "LandAndBuildingsSpecification", "BalanceSheetValueRegisterBoundGood", "")))
+
+                Dim typen = CType(v.Lees("PMfuncties"), clsFuncties).PMdtDataTypen, t = typen.NewRow()
+                t("ID") = "bedragVanafNul" : t("Type") = "N" : t("Lengte") = "9" : t("Decimalen") = "2" : t("Min") = "0"
+                typen.Rows.Add(t)
+                Assert.False(CBool(v.Roep("CheckWaardeObvDataType", "-0,40", "bedragVanafNul", False)))
+                Assert.False(CBool(v.Roep("CheckElfProef", "+12345678", 9)))
+                Assert.False(CBool(v.Roep("CheckRechtsvormEnConsolidatieEnCommFiscCode", "EquityGroup")))
+            Finally
+                Thread.CurrentThread.CurrentCulture = cultuur
+            End Try
+        End Sub
+
+        ''' <summary>A result that is no number is not booked onto the retained earnings, which keep their amount.</summary>
+        <Fact>
+        Public Sub ResultaatDatGeenGetalIsLaatEigenVermogenStaan()
+            Dim v = Venster()
+            v.Zet("sActieveRechtsvorm", "Besloten vennootschap")
+            v("txtRetainedEarnings") = "1000" : v("txtResultForTheYear") = "n.v.t."
+            v.Roep("cmdBalansVerwerkenResultaat_Click", Nothing, Nothing)
+            Assert.Equal("1000", v("txtRetainedEarnings"))
+        End Sub
+
+        ''' <summary>
+        ''' Last year's (2013) current payables to other related parties come over into this year's specification of
+        ''' payables to other parties when the notes of last year's report are imported.
+        ''' </summary>
+        <Fact>
+        Public Sub SchuldenAanOverigeVerbondenPartijenUitHetVorigeJaar()
+            Dim v = Venster()
+            Dim vorig As New DataSetKredietrapportage2013()
+            Dim r = vorig.virtualPMdtToelichtingBalansBancairVerplichtingenMeervoudig.NewRow()
+            r("ID") = "PayablesOtherRelatedPartiesCurrentSpecification" : r("GUID") = "g1" : r("IsVorigePeriode") = False : r("NameCounterpartyPayables") = "Bank Zuid"
+            vorig.virtualPMdtToelichtingBalansBancairVerplichtingenMeervoudig.Rows.Add(r)
+            v.Roep("ImportBancaireToelichtingVorigJaar", vorig.GetXml())
+            Dim rijen = CType(v.Lees("virtualPMdtToelichtingBalansBancairVerplichtingenMeervoudig"), DataTable).Select("NameCounterpartyPayables='Bank Zuid'", "IsVorigePeriode")
+            Assert.Equal({"PayablesOtherPartiesSpecification|False", "PayablesOtherPartiesSpecification|True"}, rijen.Select(Function(x) x("ID") & "|" & x("IsVorigePeriode")).ToArray())
         End Sub
 
     End Class
