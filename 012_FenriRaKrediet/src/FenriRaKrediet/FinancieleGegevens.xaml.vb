@@ -81,15 +81,15 @@ Partial Public Class CreditReportWindow3
 
             Else
 
-                chkAlgemeenPostbusAdres.IsChecked = CBool(drKrediet("AlgemeenPostbusAdres"))
-                chkAlgemeenBuitenlandsAdres.IsChecked = CBool(drKrediet("AlgemeenBuitenlandsAdres"))
+                chkAlgemeenPostbusAdres.IsChecked = drKrediet("AlgemeenPostbusAdres").ToString <> "" AndAlso CBool(drKrediet("AlgemeenPostbusAdres"))
+                chkAlgemeenBuitenlandsAdres.IsChecked = drKrediet("AlgemeenBuitenlandsAdres").ToString <> "" AndAlso CBool(drKrediet("AlgemeenBuitenlandsAdres"))
                 cmbAlgemeenGrondslagType.Text = drKrediet("AlgemeenGrondslagType").ToString
                 iTordeLixJaar = CInt(drKrediet("TordeLixJaar"))
                 iTordeLixPeriode = CInt(drKrediet("TordeLixPeriode"))
                 iTordeLixJaarVorig = CInt(drKrediet("TordeLixJaarVorig"))
                 iTordeLixPeriodeVorig = CInt(drKrediet("TordeLixPeriodeVorig"))
-                bTordeLixGrondslagFiscaal = CBool(drKrediet("TordeLixGrondslagFiscaal"))
-                bKeuzesGewijzigdMaarVorigePeriodeNogNiet = CBool(drKrediet("KeuzesGewijzigdMaarVorigePeriodeNogNiet"))
+                bTordeLixGrondslagFiscaal = drKrediet("TordeLixGrondslagFiscaal").ToString <> "" AndAlso CBool(drKrediet("TordeLixGrondslagFiscaal"))
+                bKeuzesGewijzigdMaarVorigePeriodeNogNiet = drKrediet("KeuzesGewijzigdMaarVorigePeriodeNogNiet").ToString <> "" AndAlso CBool(drKrediet("KeuzesGewijzigdMaarVorigePeriodeNogNiet"))
                 'datumgegevens
                 If drKrediet("StartDateForFinancialPeriodVorigePeriode") IsNot System.DBNull.Value Then
                     txtStartDateForFinancialPeriodVorigePeriode.SelectedDate = CDate(drKrediet("StartDateForFinancialPeriodVorigePeriode"))
@@ -101,7 +101,7 @@ Partial Public Class CreditReportWindow3
                 Else
                     txtEndDateForFinancialPeriodVorigePeriode.SelectedDate = Nothing
                 End If
-                chkDocumentAdoptionStatusVorigePeriode.IsChecked = CBool(drKrediet("DocumentAdoptionStatusVorigePeriode"))
+                chkDocumentAdoptionStatusVorigePeriode.IsChecked = drKrediet("DocumentAdoptionStatusVorigePeriode").ToString <> "" AndAlso CBool(drKrediet("DocumentAdoptionStatusVorigePeriode"))
                 If drKrediet("DocumentAdoptionDateVorigePeriode") IsNot System.DBNull.Value Then
                     txtDocumentAdoptionDateVorigePeriode.SelectedDate = CDate(drKrediet("DocumentAdoptionDateVorigePeriode"))
                 Else
@@ -283,8 +283,9 @@ Partial Public Class CreditReportWindow3
                         If bOpslaan Then
                             dRow.Item(strKolomnaam) = oCheck.IsChecked
                         Else
-                            ' CBool of DBNull throws and is caught, leaving the box unchanged.
-                            oCheck.IsChecked = CBool(dRow.Item(strKolomnaam))
+                            ' An empty or null stored value clears the box. Any other value that
+                            ' CBool cannot convert throws and is caught, leaving the box unchanged.
+                            oCheck.IsChecked = dRow.Item(strKolomnaam).ToString <> "" AndAlso CBool(dRow.Item(strKolomnaam))
                         End If
                     Catch ex As Exception
                     End Try
