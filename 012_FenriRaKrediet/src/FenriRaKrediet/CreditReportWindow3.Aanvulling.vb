@@ -651,11 +651,12 @@ Leegmaken_Grondslagen:
         If sWaardeDefault = "0,00" And IsNumeric(sWaarde) Then
             Dim dWaarde As Double = 0
             Dim cultNL As System.Globalization.CultureInfo = CultureInfo.GetCultureInfo("nl-NL")
-            ' Dots become commas before the nl-NL parse, so "12.5" is read as 12,5 and written
-            ' back as "12,50".
-            Double.TryParse(Replace(sWaarde, ".", ","), NumberStyles.Any, cultNL, dWaarde)
-            sWaarde = Replace(Format(dWaarde, "0.00"), ".", ",")
-            dRow(sKolom) = sWaarde
+            ' Without a comma, dots become commas before the nl-NL parse, so "12.5" is read as
+            ' 12,5 and written back as "12,50". A value that does not parse stays as entered.
+            If Double.TryParse(If(sWaarde.Contains(","), sWaarde, Replace(sWaarde, ".", ",")), NumberStyles.Any, cultNL, dWaarde) Then
+                sWaarde = Replace(Format(dWaarde, "0.00"), ".", ",")
+                dRow(sKolom) = sWaarde
+            End If
         End If
         ' Values equal to the column default, such as "0,00", are not checked.
         If sWaarde = sWaardeDefault Then Exit Sub
@@ -700,13 +701,14 @@ Leegmaken_Grondslagen:
                         ' nagaan of sWaarde 0 is ingevuld in het formaat 0.00
                         Dim dWaarde As Double = 0
                         Dim formatProvider = CultureInfo.GetCultureInfo("nl-NL")
-                        Double.TryParse(Replace(sWaarde, ".", ","), NumberStyles.Any, formatProvider, dWaarde)
                         ' Format uses the current culture, and the Replace forces a comma, so
-                        ' "1.5" becomes "1,5", parses as 1.5 and is stored as "1,50". A value that
-                        ' nl-NL cannot parse, such as "1.234,56" after the dot is replaced, leaves
-                        ' dWaarde at 0. It becomes "0,00", equals the default and is not checked.
-                        sWaarde = Replace(Format(dWaarde, "0.00"), ".", ",")
-                        dRow.Item(i) = sWaarde
+                        ' "1.5" becomes "1,5", parses as 1.5 and is stored as "1,50". With a comma
+                        ' the dots are group separators, so "1.234,56" is stored as "1234,56". A
+                        ' value that nl-NL cannot parse stays as entered and is checked as it is.
+                        If Double.TryParse(If(sWaarde.Contains(","), sWaarde, Replace(sWaarde, ".", ",")), NumberStyles.Any, formatProvider, dWaarde) Then
+                            sWaarde = Replace(Format(dWaarde, "0.00"), ".", ",")
+                            dRow.Item(i) = sWaarde
+                        End If
                     End If
                     If sWaarde <> sDefaultValue Then
                         Dim sCode As String = dt.Columns.Item(i).ColumnName
