@@ -185,10 +185,12 @@ Partial Public Class CreditReportWindow3
 VolgendeRecord:
             Loop
         Catch ex As Exception
-
+            rd.Close()
+            PMmisc.Information(ex.Message, Me)
+            Exit Sub
         End Try
-        ' The Catch swallows any read error, so reading stops at the failing record. The texts
-        ' gathered up to that point are still written below.
+        ' Reached only after a full read, so the combined texts below are never written from a
+        ' partial read.
         rd.Close()
         If bImportBalansvelden Then
             ' The combined disclosures are written once, after all records. With clearing
