@@ -112,96 +112,101 @@ Partial Public Class CreditReportWindow3
         Mouse.OverrideCursor = Cursors.Wait
 
         Dim diagMsgBox As New frmMsgBox
+        Try
+            If bAlleenTordeLix = True Then
+                diagMsgBox.txtProcedureInfo.Text = "De applicatie importeert beschikbare financiële data. Een ogenblik geduld s.v.p."
+            Else
+                diagMsgBox.txtProcedureInfo.Text = "De applicatie importeert beschikbare vaste en financiële data. Een ogenblik geduld s.v.p."
+            End If
+            diagMsgBox.txtMsg.Text = "Voorbereiden..."
 
-        If bAlleenTordeLix = True Then
-            diagMsgBox.txtProcedureInfo.Text = "De applicatie importeert beschikbare financiële data. Een ogenblik geduld s.v.p."
-        Else
-            diagMsgBox.txtProcedureInfo.Text = "De applicatie importeert beschikbare vaste en financiële data. Een ogenblik geduld s.v.p."
-        End If
-        diagMsgBox.txtMsg.Text = "Voorbereiden..."
-
-        diagMsgBox.Show()
-        PMmisc.DoEvents()
-
-        If bAlleenTordeLix = False Then
-
-            diagMsgBox.txtMsg.Text = "Importeren van vaste gegevens..."
+            diagMsgBox.Show()
             PMmisc.DoEvents()
 
-            ImportRecordAlgemeen()
-            ImportRecordToelichtingBalans()
-            ImportRecordOverigeToelichtingen()
-            ImportRecordOverigeGegevens()
+            If bAlleenTordeLix = False Then
 
-        End If
+                diagMsgBox.txtMsg.Text = "Importeren van vaste gegevens..."
+                PMmisc.DoEvents()
 
-        'Haal balansgegevens op als iTordeLix gevuld is
-        If (Not bVorigePeriode And iTordeLixJaar <> 0 And iTordeLixPeriode <> 0) Or (bVorigePeriode And iTordeLixJaarVorig <> 0 And iTordeLixPeriodeVorig <> 0) Then
-            ' Financial data is imported only when the year and the period of the selected pair
-            ' are both non-zero. The selected pair is the Vorig pair when bVorigePeriode is set.
-            ' Otherwise both grids keep IsEnabled="False" from the XAML.
-            diagMsgBox.txtMsg.Text = "Importeren van financiële gegevens..."
-            PMmisc.DoEvents()
+                ImportRecordAlgemeen()
+                ImportRecordToelichtingBalans()
+                ImportRecordOverigeToelichtingen()
+                ImportRecordOverigeGegevens()
 
-            'Altijd False, als gecontroleerd dan worden ze automatisch ingevuld 
-            'Wel als niet gecontroleerd, zodat je in het leeg blijft staan,
-            'Bij controle moet je enters worden scherm te veranderen, veranderingstrigger
-            'werkt pas bij tweede enter. Indien gecontroleerd gaat hij al trigger bij 1e enter
-            bGecontroleerd = False
+            End If
 
-            ' These grids start out disabled in the XAML and are enabled only here, once a balance
-            ' base is present.
-            grdBalans.IsEnabled = True
-            grdWenv.IsEnabled = True
+            'Haal balansgegevens op als iTordeLix gevuld is
+            If (Not bVorigePeriode And iTordeLixJaar <> 0 And iTordeLixPeriode <> 0) Or (bVorigePeriode And iTordeLixJaarVorig <> 0 And iTordeLixPeriodeVorig <> 0) Then
+                ' Financial data is imported only when the year and the period of the selected pair
+                ' are both non-zero. The selected pair is the Vorig pair when bVorigePeriode is set.
+                ' Otherwise both grids keep IsEnabled="False" from the XAML.
+                diagMsgBox.txtMsg.Text = "Importeren van financiële gegevens..."
+                PMmisc.DoEvents()
 
-            ImportTordeLixBalansWenV()
-        End If
+                'Altijd False, als gecontroleerd dan worden ze automatisch ingevuld 
+                'Wel als niet gecontroleerd, zodat je in het leeg blijft staan,
+                'Bij controle moet je enters worden scherm te veranderen, veranderingstrigger
+                'werkt pas bij tweede enter. Indien gecontroleerd gaat hij al trigger bij 1e enter
+                bGecontroleerd = False
 
-        ZichtbaarheidRechtsvorm()
-        ZichtbaarheidJaarrekeningType()
-        ZichtbaarheidGrondslagType()
+                ' These grids start out disabled in the XAML and are enabled only here, once a balance
+                ' base is present.
+                grdBalans.IsEnabled = True
+                grdWenv.IsEnabled = True
 
-        'Haal grondslagen / toelichtingen op
-        If bAlleenTordeLix = False Then
-            diagMsgBox.txtMsg.Text = "Importeren van grondslagen en toelichtingen..."
-            PMmisc.DoEvents()
+                ImportTordeLixBalansWenV()
+            End If
 
-            ImportRecordGrondslagen(False)
-            ImportRecordToelichtingen(True, True, False)
-        End If
+            ZichtbaarheidRechtsvorm()
+            ZichtbaarheidJaarrekeningType()
+            ZichtbaarheidGrondslagType()
 
-        ' om oude gegevens mee te nemen vanuit vorig jaar
-        If bAlleenTordeLix = False And pub_iRelatieID <> 0L Then
-            ' A failure anywhere in the lookup or the copy leaves the data imported so far in
-            ' place. The dialog is still closed and the cursor is still reset below.
-            Try
-                ' Looks up the stored report for the same message type and client in the year
-                ' before iRapportageJaar (year N looks at N - 1). Single quotes in sBerichtsoort
-                ' are doubled before they go into the filter.
-                Dim sXMLVorigJaar As String = _pmDatabase.GetValue("Data", "tblXbrlRapportage", "BerichtSoort='" & Replace(sBerichtsoort, "'", "''") & "'" & "AND RelatieID=" & pub_iRelatieID & " AND Jaar=" & (iRapportageJaar - 1), "")
-                If sXMLVorigJaar <> "" Then
-                    ' The wait cursor and the progress dialog are removed before the question so
-                    ' that neither covers it. Both are restored only when the user answers Yes.
-                    Mouse.OverrideCursor = Nothing
-                    diagMsgBox.Hide()
-                    If (PMmisc.Question("Vorig jaar heeft u voor dezelfde klant ook een kredietrapportage opgesteld. U heeft de mogelijkheid om o.a. de bancaire toelichtingen te importeren uit de kredietrapportage van vorig jaar." + Environment.NewLine + Environment.NewLine + "De gegevens betreffen de specificaties van vorderingen, schulden, registergoederen, zekerheden, huur- en pachtcontracten, operationele leasecontracten en leningen, garanties en voorschotten." + Environment.NewLine + Environment.NewLine + "Wenst u deze gegevens over te nemen uit de kredietrapportage van vorig jaar?",
-                                            MessageBoxButton.YesNo, Me) = MessageBoxResult.Yes) Then
-                        Mouse.OverrideCursor = Cursors.Wait
+            'Haal grondslagen / toelichtingen op
+            If bAlleenTordeLix = False Then
+                diagMsgBox.txtMsg.Text = "Importeren van grondslagen en toelichtingen..."
+                PMmisc.DoEvents()
 
-                        diagMsgBox.txtMsg.Text = "Importeren van diverse specificaties van vorig kaar..."
-                        diagMsgBox.Show()
-                        PMmisc.DoEvents()
-                        ImportBancaireToelichtingVorigJaar(sXMLVorigJaar)
+                ImportRecordGrondslagen(False)
+                ImportRecordToelichtingen(True, True, False)
+            End If
+
+            ' om oude gegevens mee te nemen vanuit vorig jaar
+            If bAlleenTordeLix = False And pub_iRelatieID <> 0L Then
+                ' A failure in the lookup leaves the data imported so far in place; a failure in the
+                ' copy is reported. The dialog is closed and the cursor reset in the Finally below.
+                Try
+                    ' Looks up the stored report for the same message type and client in the year
+                    ' before iRapportageJaar (year N looks at N - 1). Single quotes in sBerichtsoort
+                    ' are doubled before they go into the filter.
+                    Dim sXMLVorigJaar As String = _pmDatabase.GetValue("Data", "tblXbrlRapportage", "BerichtSoort='" & Replace(sBerichtsoort, "'", "''") & "'" & "AND RelatieID=" & pub_iRelatieID & " AND Jaar=" & (iRapportageJaar - 1), "")
+                    If sXMLVorigJaar <> "" Then
+                        ' The wait cursor and the progress dialog are removed before the question so
+                        ' that neither covers it. Both are restored only when the user answers Yes.
+                        Mouse.OverrideCursor = Nothing
+                        diagMsgBox.Hide()
+                        If (PMmisc.Question("Vorig jaar heeft u voor dezelfde klant ook een kredietrapportage opgesteld. U heeft de mogelijkheid om o.a. de bancaire toelichtingen te importeren uit de kredietrapportage van vorig jaar." + Environment.NewLine + Environment.NewLine + "De gegevens betreffen de specificaties van vorderingen, schulden, registergoederen, zekerheden, huur- en pachtcontracten, operationele leasecontracten en leningen, garanties en voorschotten." + Environment.NewLine + Environment.NewLine + "Wenst u deze gegevens over te nemen uit de kredietrapportage van vorig jaar?",
+                                                MessageBoxButton.YesNo, Me) = MessageBoxResult.Yes) Then
+                            Mouse.OverrideCursor = Cursors.Wait
+
+                            diagMsgBox.txtMsg.Text = "Importeren van diverse specificaties van vorig kaar..."
+                            diagMsgBox.Show()
+                            PMmisc.DoEvents()
+                            Try
+                                ImportBancaireToelichtingVorigJaar(sXMLVorigJaar)
+                            Catch exImport As Exception
+                                PMmisc.Information("De specificaties van vorig jaar konden niet volledig worden geïmporteerd." & Environment.NewLine & exImport.Message, Me)
+                            End Try
+                        End If
                     End If
-                End If
-            Catch ex As Exception
+                Catch ex As Exception
 
-            End Try
-        End If
+                End Try
+            End If
+        Finally
+            diagMsgBox.Close()
 
-        diagMsgBox.Close()
-
-        Mouse.OverrideCursor = Nothing
+            Mouse.OverrideCursor = Nothing
+        End Try
     End Sub
 
     ''' <summary>
