@@ -177,10 +177,9 @@ Partial Public Class CreditReportWindow3
                             VulTekstCheckData(sTekstCheck, sOnderdeel)
                         End If
                         ' CBool on a string accepts "True", "False" or a numeric text. A DBNull
-                        ' status turns into an empty string through ToString, and CBool("") throws
-                        ' InvalidCastException. DocumentAdoptionStatus must therefore always hold
-                        ' a value once the period dates are present.
-                        If CBool(.Item("DocumentAdoptionStatus").ToString) Then
+                        ' status turns into an empty string through ToString and counts as not
+                        ' adopted.
+                        If .Item("DocumentAdoptionStatus").ToString <> "" AndAlso CBool(.Item("DocumentAdoptionStatus").ToString) Then
                             If .Item("DocumentAdoptionDate") Is DBNull.Value Then
                                 sTekstCheck = "De datum van vaststelling ontbreekt. Dit is een verplicht veld als de jaarrekening is vastgesteld."
                                 VulTekstCheckData(sTekstCheck, sOnderdeel)
