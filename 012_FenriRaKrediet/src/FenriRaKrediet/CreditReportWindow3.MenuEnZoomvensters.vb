@@ -73,6 +73,7 @@ Partial Public Class CreditReportWindow3
         ' Runs only after the existence check above, so a missing file gets a message instead of
         ' an exception from Process.Start.
         RunTordeLix.Start()
+        RunTordeLix.Dispose()
 
         'Toon voortgangsmelding
         Dim progress As New frmMsgBox
