@@ -733,14 +733,17 @@ Partial Public Class CreditReportWindow4
             Dim dEigenVermogen As Double = CDbl(txtElementOmTeVullen.Text)
             Dim dResultaat As Double = CDbl(sResultaat)
             txtElementOmTeVullen.Text = (dEigenVermogen + dResultaat).ToString()
-            ' The result field is cleared on both paths, so the result cannot be added twice by
-            ' clicking again.
+            ' The result field is cleared once it is posted, so the result cannot be added twice
+            ' by clicking again.
             txtResultForTheYear.Text = ""
 
         Catch ex As Exception
             'waarde bevat euro; uitzondering
-            txtElementOmTeVullen.Text = sResultaat
-            txtResultForTheYear.Text = ""
+            ' Only a balance that is not a number takes the result text; a valid balance is kept.
+            If Not IsNumeric(txtElementOmTeVullen.Text) Then
+                txtElementOmTeVullen.Text = sResultaat
+                txtResultForTheYear.Text = ""
+            End If
         End Try
 
     End Sub
