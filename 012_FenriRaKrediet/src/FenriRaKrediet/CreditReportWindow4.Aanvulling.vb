@@ -1252,6 +1252,11 @@ Partial Public Class CreditReportWindow4
           pmWindowHeader.SubTitle = ""
         End Try
       Catch ex As Exception
+        Mouse.OverrideCursor = Nothing
+        Try
+          VulKlantenLijst(False, False)
+        Catch
+        End Try
       End Try
     End Sub
 
