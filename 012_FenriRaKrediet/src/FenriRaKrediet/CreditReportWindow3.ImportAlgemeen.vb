@@ -166,9 +166,10 @@ Partial Public Class CreditReportWindow3
                     txtEmailAddressFull.Text = dtRelaties("Email").ToString.Trim
                     txtAccountNumberBank.Text = dtRelaties("Bankrekeningnummer").ToString.Trim
 
-                    ' CBool on a string accepts "True", "False" or a number. A NULL gives "",
-                    ' which throws, and the outer Catch then skips every field after this one.
-                    If CBool(dtRelaties("KeuzeWinstverdelingVoor").ToString) = False Then
+                    ' CBool on a string accepts "True", "False" or a number. A NULL counts as
+                    ' False; any other unreadable value throws, and the outer Catch then skips
+                    ' every field after this one.
+                    If IsDBNull(dtRelaties("KeuzeWinstverdelingVoor")) OrElse CBool(dtRelaties("KeuzeWinstverdelingVoor").ToString) = False Then
                         cmbBalanceSheetBeforeAfterAppropriationResults.Text = "Na"
                     Else
                         cmbBalanceSheetBeforeAfterAppropriationResults.Text = "Voor"
@@ -183,9 +184,8 @@ Partial Public Class CreditReportWindow3
                     sNaamSamensteller = dtRelaties("Samensteller").ToString.Trim
                     txtGroupStructureUltimateParentName.Text = dtRelaties("Groepsnaam").ToString.Trim
                     sRechtsvorm = dtRelaties("Rechtsvorm").ToString.Trim
-                    ' Same rule as above: a NULL here leaves the adoption date, SBI code, sales
-                    ' surface and number of locations unfilled.
-                    bIsVST = CBool(dtRelaties("chkRappSubAVA").ToString)
+                    ' Same rule as above: a NULL counts as False.
+                    bIsVST = Not IsDBNull(dtRelaties("chkRappSubAVA")) AndAlso CBool(dtRelaties("chkRappSubAVA").ToString)
 
 
                     Try

@@ -683,7 +683,7 @@ Partial Public Class CreditReportWindow4
 
                 ' A value that CBool cannot convert throws. The outer catch then swallows it and
                 ' the later fields stay unset.
-                If Not CBool(dR("KeuzeWinstverdelingVoor").ToString) Then
+                If IsDBNull(dR("KeuzeWinstverdelingVoor")) OrElse Not CBool(dR("KeuzeWinstverdelingVoor").ToString) Then
                     Me.cmbBalanceSheetBeforeAfterAppropriationResults.Text = "Na"
                 Else
                     Me.cmbBalanceSheetBeforeAfterAppropriationResults.Text = "Voor"
@@ -701,7 +701,7 @@ Partial Public Class CreditReportWindow4
 
                 'checkbox die aangeeft of aandeelhouder heeft ingestemd met jaarrekening. De checkbox bevindt zich wederom
                 'op tabblad fondsenndotatie -> Algemeen. En wordt dus bij toelichting winst-/verliesverwerking gevuld.
-                bDocumentAdoptionStatus = CBool(dR("chkRappSubAVA").ToString)
+                bDocumentAdoptionStatus = Not IsDBNull(dR("chkRappSubAVA")) AndAlso CBool(dR("chkRappSubAVA").ToString)
 
                 Try
                     Dim dodocumentAdoptieDatum As DateTime = Convert.ToDateTime(dR("txtRappSubDatumVerg").ToString)
