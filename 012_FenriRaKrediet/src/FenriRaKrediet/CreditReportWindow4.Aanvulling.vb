@@ -716,7 +716,7 @@ Partial Public Class CreditReportWindow4
                 Me.txtNumberLocations.Text = dR("AantalVerkooplocaties").ToString
             End While
         Catch ex As Exception
-            MessageBox.Show(ex.Message, "ImportRecordAlgemeen", MessageBoxButton.OK, MessageBoxImage.Warning)
+            PMmisc.Information(ex.Message, Me)
         End Try
         ' The reader is closed after the Try, so this also happens when the loop ended with an
         ' exception.
