@@ -57,6 +57,42 @@ Namespace Krediet.CreditReportWindow3
             Assert.Contains("|Verslagjaar=2013|PeriodeStartDatum=2013-01-01|PeriodeEindDatum=2013-12-31|", CStr(v.Roep("XbrlKlantDataGenerate")))
         End Sub
 
+        ''' <summary>
+        ''' An amount typed with a thousands dot and a decimal comma keeps its value in the check of the field and in the
+        ''' check of the report, which both write it back as "12500,00".
+        ''' </summary>
+        <Fact>
+        Public Sub BedragMetDuizendtalpunt()
+            Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("nl-NL")
+            Dim v As New Jaarvenster("CreditReportWindow3", 2013)
+            Dim spec = CType(v.Lees("virtualPMdtToelichtingBalansMeervoudig"), DataTable)
+            Dim r = spec.NewRow() : r("ID") = "ParticipatingInterestsSpecification" : r("GUID") = "g1" : r("IsVorigePeriode") = False
+            r("EntityInterestInShareCapital") = "12.500,00"
+            spec.Rows.Add(r)
+            Dim i = spec.Columns("EntityInterestInShareCapital").Ordinal
+
+            v.Roep("CheckDataRow", spec, r, i, i, "Toelichting op de balans", False)
+            Assert.Equal("12500,00", r("EntityInterestInShareCapital"))
+
+            Dim tb = v.Lees("txtNameBusiness")
+            tb.Name = "txtEntityInterestInShareCapital" : tb.Text = "12.500,00"
+            v.Zet("currentTextBox", tb)
+            v.Roep("CheckDataIndividueleTextBox", spec, Nothing, Nothing, Nothing)
+            Assert.Equal("12500,00", tb.Text)
+        End Sub
+
+        ''' <summary>A result that is not a number is not posted to equity, and the equity amount stays.</summary>
+        <Fact>
+        Public Sub ResultaatZonderBedragLaatEigenVermogenStaan()
+            Dim v As New Jaarvenster("CreditReportWindow3", 2013)
+            v.Zet("sActieveRechtsvorm", "Besloten vennootschap")
+            v("txtRetainedEarnings") = "1000" : v("txtResultForTheYear") = "n.v.t."
+
+            v.Roep("cmdBalansVerwerkenResultaat_Click", Nothing, Nothing)
+
+            Assert.Equal("1000", v("txtRetainedEarnings"))
+        End Sub
+
     End Class
 
 End Namespace

@@ -52,6 +52,23 @@ Namespace Krediet.Vensters2011en2012
             Assert.Equal({"NumberOfDirectorsInFTEs=2", "Goodwill=90"}, groepen(1).Take(2))
         End Sub
 
+        ''' <summary>An amount with two decimals that reads like a day and month, such as 2,1 FTE, goes out as a number.</summary>
+        <Fact>
+        Public Sub BedragDatOpEenDatumLijktBlijftEenGetal()
+            Thread.CurrentThread.CurrentCulture = New CultureInfo("nl-NL")
+            Dim v As New Jaarvenster("CreditReportWindow4", 2011)
+            Dim alg = v.Rij("Algemeen")
+            alg("StartDateForFinancialPeriod") = "01-01-2011" : alg("EndDateForFinancialPeriod") = "31-12-2011"
+            Dim doc As New XmlDocument
+            v.Roep("MaakXmlDeclaration", doc)
+            Dim root = v.Roep("MaakXmlRoot", doc)
+            Dim groep = v.Roep("MaakXmlDataGroup", doc, v.Roep("MaakXmlDatasource", doc, root), False)
+
+            v.Roep("MaakXmlRowIndividueelElement", doc, groep, "NumberOfPartnersInFTEs", "2,1", "0,00")
+
+            Assert.Equal({"NumberOfPartnersInFTEs=2.1"}, Jaarvenster.Datagroepen(doc)(0))
+        End Sub
+
         ''' <summary>
         ''' A new report takes the bank specifications of the client's report of 2010 under the IDs of 2011, in this
         ''' period's table and in the previous period's; the rent contracts come as this period and give their total.
