@@ -229,16 +229,19 @@ Partial Public Class CreditReportWindow3
                     Dim sPadTemp As String
                     sPadTemp = Path.GetTempPath
                     sVolledigPadSemansysMapXML = sPadTemp & "\" & "BRANODEX-Map.xml"
-                    Dim istream As Stream = PMfuncties.HaalStreamMapXML(iRapportageJaar)
-                    Dim oFile As New FileStream(sVolledigPadSemansysMapXML, FileMode.Create)
-                    ' The stream is copied byte by byte, Length times. Any exception is swallowed,
-                    ' and the File.Exists check below decides whether to continue.
-                    For intIndex As Integer = 1 To istream.Length
-                        oFile.WriteByte(istream.ReadByte())
-                    Next
-                    oFile.Close()
+                    Using istream As Stream = PMfuncties.HaalStreamMapXML(iRapportageJaar)
+                        Using oFile As New FileStream(sVolledigPadSemansysMapXML, FileMode.Create)
+                            ' The stream is copied byte by byte, Length times. A failure stops the send
+                            ' here; the File.Exists check below stops it when the file is missing.
+                            For intIndex As Integer = 1 To istream.Length
+                                oFile.WriteByte(istream.ReadByte())
+                            Next
+                            oFile.Close()
+                        End Using
+                    End Using
                 Catch ex As Exception
-
+                    PMmisc.Information("Het tijdelijke bestand '" & sVolledigPadSemansysMapXML & "' kan niet worden aangemaakt." & Environment.NewLine & Environment.NewLine & "Neem contact op met de afdeling Helpdesk.", Me)
+                    Exit Sub
                 End Try
 
                 If Not IO.File.Exists(sVolledigPadSemansysMapXML) Then
@@ -314,8 +317,9 @@ Partial Public Class CreditReportWindow3
                         bVerzonden = True
                         ZichtbaarheidRapportageVerzenden()
                     Else
-                        ' On failure a message is shown only when the log file exists and Notepad
-                        ' starts. With neither an .xbrl nor a .log file, the user gets no message.
+                        ' On failure a message is always shown; it says the log file was opened
+                        ' only when the log file exists and Notepad starts.
+                        sMsg = "Er is een fout opgetreden bij het verzenden van de gegevens." & Environment.NewLine & Environment.NewLine & "Neem eventueel contact op met de afdeling Helpdesk."
                         If IO.File.Exists(sVolledigPadLOG) Then
                             Dim onProcess As New Process
                             onProcess.StartInfo = New ProcessStartInfo("notepad.exe", sVolledigPadLOG)
