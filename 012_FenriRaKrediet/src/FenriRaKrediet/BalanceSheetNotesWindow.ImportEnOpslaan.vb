@@ -356,6 +356,7 @@ Partial Public Class BalanceSheetNotesWindow
                             iTelSubCodesMetData += 1
                         Catch ex As Accountancy.NoDataException
                         Catch ex As Exception
+                            Return ""
                         End Try
 
                 End Select
