@@ -366,7 +366,7 @@ Partial Public Class BalanceSheetNotesWindow2
                         Catch ex As NoDataException
 
                         Catch ex As Exception
-
+                            Return ""
                         End Try
                     Case Else
                         Try
@@ -376,7 +376,7 @@ Partial Public Class BalanceSheetNotesWindow2
                         Catch ex As NoDataException
 
                         Catch ex As Exception
-
+                            Return ""
                         End Try
                 End Select
             Next
