@@ -665,9 +665,10 @@ Partial Public Class BalanceSheetNotesWindow2
             If ShowEnHaalWaardeUitRelatiePicker() Then      'Toon de relatie-picker en haal de geselecteerde waardes op naar lokale variabelen
                 WijzigenKlant()
             Else
-                ' The picker gave no new relation, and neither it nor the window has a report.
-                ' Reloading the current client brings the new-report popup back.
-                If pub_iRelatiePickerRapportID = 0 And iActieveRapportage = 0 Then
+                ' The picker gave no new relation. When it chose another report of the client, that
+                ' report is loaded; when neither it nor the window has a report, reloading the
+                ' current client brings the new-report popup back.
+                If pub_iRelatiePickerRapportID <> 0 AndAlso pub_iRelatiePickerRapportID <> iActieveRapportage OrElse pub_iRelatiePickerRapportID = 0 And iActieveRapportage = 0 Then
                     If pub_iRelatieID Then
                         WijzigenKlant()
                     End If
@@ -678,7 +679,7 @@ Partial Public Class BalanceSheetNotesWindow2
             If ShowEnHaalWaardeUitRelatiePicker() Then      'Toon de relatie-picker en haal de geselecteerde waardes op naar lokale variabelen
                 WijzigenKlant()
             Else
-                If pub_iRelatiePickerRapportID = 0 And iActieveRapportage = 0 Then
+                If pub_iRelatiePickerRapportID <> 0 AndAlso pub_iRelatiePickerRapportID <> iActieveRapportage OrElse pub_iRelatiePickerRapportID = 0 And iActieveRapportage = 0 Then
                     If pub_iRelatieID Then
                         WijzigenKlant()
                     End If
