@@ -219,8 +219,9 @@ Partial Public Class BalanceSheetNotesWindow2
         If sDefaultValue = "0,00" And IsNumeric(tb.Text) Then
             Dim ditbedrag As Double = 0
             Dim myCultureInfo As Globalization.CultureInfo = Globalization.CultureInfo.GetCultureInfo("nl-NL")
-            Double.TryParse(Replace(tb.Text, ".", ","), Globalization.NumberStyles.Any, myCultureInfo, ditbedrag)
-            tb.Text = Replace(Format(ditbedrag, "0.00"), ".", ",")
+            If Double.TryParse(If(tb.Text.Contains(","), tb.Text, Replace(tb.Text, ".", ",")), Globalization.NumberStyles.Any, myCultureInfo, ditbedrag) Then
+                tb.Text = Replace(Format(ditbedrag, "0.00"), ".", ",")
+            End If
         End If
 
         sNieuweWaarde = tb.Text
