@@ -219,9 +219,9 @@ Partial Public Class BalanceSheetNotesWindow
                         End If
                     End If
 
-                    ' CBool converts the column's text, so the status column must hold "True",
-                    ' "False" or a number. An empty value cannot be converted.
-                    If CBool(dRij("DocumentAdoptionStatus").ToString) Then
+                    ' CBool converts the column's text, "True", "False" or a number. An empty
+                    ' (unanswered) status counts as not adopted.
+                    If dRij("DocumentAdoptionStatus").ToString <> "" AndAlso CBool(dRij("DocumentAdoptionStatus").ToString) Then
                         'Als jaarrekening is vastgesteld....
                         If dRij("DocumentAdoptionDate") Is DBNull.Value Then
                             sTekstCheckData = "De datum van vaststelling ontbreekt. Dit is een verplicht veld als de jaarrekening is vastgesteld."
@@ -279,9 +279,9 @@ Partial Public Class BalanceSheetNotesWindow
                             End If
                         End If
 
-                        ' As for the current period, the previous-period status column must hold
-                        ' text that CBool can convert.
-                        If CBool(dRijK("DocumentAdoptionStatusVorigePeriode").ToString) Then
+                        ' As for the current period, an empty previous-period status counts as not
+                        ' adopted.
+                        If dRijK("DocumentAdoptionStatusVorigePeriode").ToString <> "" AndAlso CBool(dRijK("DocumentAdoptionStatusVorigePeriode").ToString) Then
                             'Als jaarrekening is vastgesteld....
                             If dRijK("DocumentAdoptionDateVorigePeriode") Is DBNull.Value Then
                                 sTekstCheckData = "De datum van vaststelling van de vorige periode ontbreekt. Dit is een verplicht veld als de jaarrekening is vastgesteld."
