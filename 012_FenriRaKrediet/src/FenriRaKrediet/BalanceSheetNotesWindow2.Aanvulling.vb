@@ -489,9 +489,9 @@ Partial Public Class BalanceSheetNotesWindow2
                     txtAccountNumberBank.Text = PMdr.Item("Bankrekeningnummer").ToString.Trim.Replace(" ", "").Replace(".", "")
                     sBankName = PMdr.Item("Banknaam").ToString.Trim
 
-                    ' CBool on an empty or non-boolean string throws. The outer Catch then ends
-                    ' the loop without a message, and every field after that point stays unfilled.
-                    If Not CBool(PMdr.Item("KeuzeWinstverdelingVoor").ToString) Then
+                    ' An empty choice counts as False. CBool on a non-boolean string throws; the
+                    ' outer Catch then ends the loop without a message.
+                    If Not (PMdr.Item("KeuzeWinstverdelingVoor").ToString <> "" AndAlso CBool(PMdr.Item("KeuzeWinstverdelingVoor").ToString)) Then
                         cmbBalanceSheetBeforeAfterAppropriationResults.Text = "Na"
                     Else
                         cmbBalanceSheetBeforeAfterAppropriationResults.Text = "Voor"
@@ -531,7 +531,7 @@ Partial Public Class BalanceSheetNotesWindow2
 
                     sLegalFormFromImport = PMdr.Item("Rechtsvorm").ToString.Trim
 
-                    bComplianceStatement = CBool(PMdr.Item("chkRappSubAVA").ToString)
+                    bComplianceStatement = PMdr.Item("chkRappSubAVA").ToString <> "" AndAlso CBool(PMdr.Item("chkRappSubAVA").ToString)
                     Try
                         Dim dRelevantDate = Convert.ToDateTime(PMdr.Item("txtRappSubDatumVerg").ToString)
                         txtDocumentAdoptionDate.SelectedDate = dRelevantDate
@@ -731,12 +731,13 @@ Partial Public Class BalanceSheetNotesWindow2
         Try
             While oRdr.Read
                 ' The first flag that is true decides the report type. A later row overwrites an
-                ' earlier one, and when no flag is true the selection is left unchanged.
-                If oRdr.Item("chkRappSamVerkl").ToString Then
+                ' earlier one, and when no flag is true (an empty flag counts as not set) the
+                ' selection is left unchanged.
+                If oRdr.Item("chkRappSamVerkl").ToString <> "" AndAlso CBool(oRdr.Item("chkRappSamVerkl").ToString) Then
                     cmbIntermediaryReportType.SelectedIndex = 0
-                ElseIf oRdr.Item("chkRappAccVerkl").ToString Then
+                ElseIf oRdr.Item("chkRappAccVerkl").ToString <> "" AndAlso CBool(oRdr.Item("chkRappAccVerkl").ToString) Then
                     cmbIntermediaryReportType.SelectedIndex = 1
-                ElseIf oRdr.Item("chkRappBeoordVerkl").ToString Then
+                ElseIf oRdr.Item("chkRappBeoordVerkl").ToString <> "" AndAlso CBool(oRdr.Item("chkRappBeoordVerkl").ToString) Then
                     cmbIntermediaryReportType.SelectedIndex = 2
                 End If
             End While
