@@ -171,16 +171,17 @@ Partial Public Class BalanceSheetNotesWindow
         Dim sSQL As String = PMfuncties.HaalSqlImportRecordOverigeGegevens(CInt(pub_iRelatieID))
         Dim dr1 As Odbc.OdbcDataReader = PMdb.GetReader(sSQL)
         Try
-            ' With more than one row, the last row with a checked box decides the report type.
+            ' With more than one row, the last row with a checked box decides the report type. An
+            ' empty flag counts as not checked.
             While dr1.Read
                 'rapporttype - maar een mogelijk
-                If dr1("chkRappSamVerkl").ToString Then
+                If dr1("chkRappSamVerkl").ToString <> "" AndAlso CBool(dr1("chkRappSamVerkl").ToString) Then
                     cmbIntermediaryReportType.SelectedIndex = 0
                 Else
-                    If dr1("chkRappAccVerkl").ToString Then
+                    If dr1("chkRappAccVerkl").ToString <> "" AndAlso CBool(dr1("chkRappAccVerkl").ToString) Then
                         cmbIntermediaryReportType.SelectedIndex = 1
                     Else
-                        If dr1("chkRappBeoordVerkl").ToString Then
+                        If dr1("chkRappBeoordVerkl").ToString <> "" AndAlso CBool(dr1("chkRappBeoordVerkl").ToString) Then
                             cmbIntermediaryReportType.SelectedIndex = 2
                         End If
                     End If
