@@ -52,9 +52,9 @@ Partial Public Class BalanceSheetNotesWindow
                 txtAccountNumberBank.Text = dataReader("Bankrekeningnummer").ToString().Trim().Replace(" ", "").Replace(".", "")
                 sBankNaam = dataReader("Banknaam").ToString.Trim
                 ' CBool on the text accepts "True"/"False" and numeric text such as "0" or "1". An
-                ' empty or other value throws, and the outer handler then skips every field after
-                ' this one for that row.
-                If Not CBool(dataReader("KeuzeWinstverdelingVoor").ToString) Then
+                ' empty value counts as False; any other value throws, and the outer handler then
+                ' skips every field after this one for that row.
+                If Not (dataReader("KeuzeWinstverdelingVoor").ToString <> "" AndAlso CBool(dataReader("KeuzeWinstverdelingVoor").ToString)) Then
                     cmbBalanceSheetBeforeAfterAppropriationResults.Text = "Na"
                 Else
                     cmbBalanceSheetBeforeAfterAppropriationResults.Text = "Voor"
@@ -80,7 +80,7 @@ Partial Public Class BalanceSheetNotesWindow
                 txtEmailAddressFull.Text = dataReader("EntiteitEmail").ToString.Trim()
                 txtGroupStructureUltimateParentName.Text = dataReader("Groepsnaam").ToString().Trim()
                 sRechtsvorm = dataReader("Rechtsvorm").ToString.Trim()
-                bDocumentVastgesteld = CBool(dataReader("chkRappSubAVA").ToString)
+                bDocumentVastgesteld = dataReader("chkRappSubAVA").ToString <> "" AndAlso CBool(dataReader("chkRappSubAVA").ToString)
                 Try
                     Dim dDatumVerg As DateTime = Convert.ToDateTime(dataReader("txtRappSubDatumVerg").ToString())
                     txtDocumentAdoptionDate.SelectedDate = dDatumVerg
