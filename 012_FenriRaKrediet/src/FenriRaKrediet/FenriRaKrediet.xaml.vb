@@ -180,10 +180,16 @@ Partial Public Class BalanceSheetNotesWindow
         ' volledig XBRL
         pr.StartInfo.Arguments = "-m " & ZetChr34("") & " -t " & ZetChr34(sArgument2_instance) & " -p " & ZetChr34(sArgument1_metadata) & " -x " & ZetChr34(sVolledigPadExportXML) & " -b " & ZetChr34(sBerichtsoortSBRManager)
         Mouse.OverrideCursor = Cursors.Wait
-        pr.Start()
-        ' Blocks the UI thread until the filing tool exits. The wait cursor is set just before and
-        ' cleared after the Try block, even when it throws.
-        pr.WaitForExit() ' Wachten totdat programma is afgesloten
+        Try
+            pr.Start()
+            ' Blocks the UI thread until the filing tool exits. The wait cursor is set just before and
+            ' cleared after the Try block below, even when it throws.
+            pr.WaitForExit() ' Wachten totdat programma is afgesloten
+        Catch Exc As Exception
+            Mouse.OverrideCursor = Nothing
+            PMmisc.Information("Het programma " & sBestandsnaamSBRManager & " kan niet worden gestart." & Environment.NewLine & Environment.NewLine & "Neem eventueel contact op met de afdeling Helpdesk.", Me)
+            Exit Sub
+        End Try
         Dim sFoutmelding As String = ""
         Try
             ' The export XML is deleted after every run, whether sending succeeded or not.
@@ -199,10 +205,11 @@ Partial Public Class BalanceSheetNotesWindow
                 Try
                     pp.Start()
                     sFoutmelding = "Er is een fout opgetreden bij het verzenden van de gegevens. Het bestand met de foutmelding is geopend." & Environment.NewLine & Environment.NewLine & "Neem eventueel contact op met de afdeling Helpdesk."
-                    ' The error message is only set when Notepad starts. If it does not start, no
-                    ' message appears and the report stays unsent.
+                    ' If Notepad does not start, the message names the log file instead. Either way
+                    ' the report stays unsent.
                     Exit Try
                 Catch Exc As Exception
+                    sFoutmelding = "Er is een fout opgetreden bij het verzenden van de gegevens. Het bestand met de foutmelding staat in '" & sVolledigPadExportLOG & "'." & Environment.NewLine & Environment.NewLine & "Neem eventueel contact op met de afdeling Helpdesk."
                     Exit Try
                 End Try
             Else
