@@ -144,6 +144,28 @@ Namespace Krediet.Jaar2017
         End Sub
 
         ''' <summary>
+        ''' Input with punctuation in the checks before sending: an amount with thousands separators and a decimal comma
+        ''' keeps its value (in the check of one element and in the check of a table's row), and a number of the right
+        ''' length with a sign fails the eleven test instead of stopping the check.
+        ''' </summary>
+        <Fact>
+        Public Sub ControleVanInvoerMetLeestekens()
+            Using v As New Venster2017
+                Dim krediet = v.Rij("Krediet")
+                krediet("AverageNumberEmployeesVorigePeriode") = "1.234,56"
+                v.Roep("CheckIndividueelDataElement", v.Ds.virtualPMdtKrediet, krediet, "AverageNumberEmployeesVorigePeriode", "Algemene gegevens")
+                Assert.Equal("1234,56", krediet("AverageNumberEmployeesVorigePeriode"))
+                krediet("AverageNumberEmployeesAbroadVorigePeriode") = "2.500,5"
+                v.Zet("sTekstCheckData", "")
+                v.Roep("CheckDataEnkelvoudig", v.Ds.virtualPMdtKrediet, "Algemene gegevens", False)
+                Assert.Equal("2500,50", krediet("AverageNumberEmployeesAbroadVorigePeriode"))
+
+                Assert.False(v.Roep("CheckElfProef", "-12345678", 9))
+                Assert.Equal("De ingegeven waarde is geen nummer. Wijzig dit eerst.", v.Lees("sTekstCheckElfProef"))
+            End Using
+        End Sub
+
+        ''' <summary>
         ''' The XBRL data for the banks: the elements of the report's tables with their prefixes (not those that do not
         ''' apply to the legal form), the bank specifications as tuples, and the client data SBR Manager gets with it.
         ''' </summary>
