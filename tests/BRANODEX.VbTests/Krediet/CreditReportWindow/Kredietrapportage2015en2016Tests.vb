@@ -88,6 +88,49 @@ Namespace Krediet.Vensters2015en2016
         End Sub
 
         ''' <summary>
+        ''' Input with punctuation in the checks of BalanceSheetNotesWindow2 before sending: an amount with thousands
+        ''' separators and a decimal comma keeps its value (in the check of one element and in the check of a table's row),
+        ''' and a number of the right length with a sign fails the eleven test instead of stopping the check.
+        ''' </summary>
+        <Fact>
+        Public Sub ControleVanInvoerMetLeestekens()
+            Dim cultuur = Threading.Thread.CurrentThread.CurrentCulture
+            Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("nl-NL")
+            Try
+                Dim v = New Jaarvenster("BalanceSheetNotesWindow2", 2015)
+                Dim krediet = v.Rij("Krediet")
+                krediet("AverageNumberEmployeesVorigePeriode") = "1.234,56"
+                v.Roep("CheckIndividueelDataElement", v.Lees("virtualPMdtKrediet"), krediet, "AverageNumberEmployeesVorigePeriode", "Algemene gegevens")
+                Assert.Equal("1234,56", krediet("AverageNumberEmployeesVorigePeriode"))
+                krediet("AverageNumberEmployeesAbroadVorigePeriode") = "2.500,5"
+                v.Roep("CheckDataEnkelvoudig", v.Lees("virtualPMdtKrediet"), "Algemene gegevens", False)
+                Assert.Equal("2500,50", krediet("AverageNumberEmployeesAbroadVorigePeriode"))
+
+                Assert.False(CBool(v.Roep("CheckElfProef", "-12345678", 9)))
+                Assert.Equal("De ingegeven waarde is geen nummer. Wijzig dit eerst.", v.Lees("sTekstCheckElfProef"))
+            Finally
+                Threading.Thread.CurrentThread.CurrentCulture = cultuur
+            End Try
+        End Sub
+
+        ''' <summary>
+        ''' The consistency check of the general data of BalanceSheetNotesWindow2 takes an unanswered adoption status as
+        ''' not adopted: it asks for no adoption date and goes on with its other checks.
+        ''' </summary>
+        <Fact>
+        Public Sub OnbeantwoordeVaststellingInDeConsistentiecontrole()
+            Dim v = New Jaarvenster("BalanceSheetNotesWindow2", 2015)
+            v.Rij("Krediet")
+            Dim alg = v.Rij("Algemeen")
+            alg("DateEstablishmentLegalEntity") = #1/1/2000# : alg("StartDateForFinancialPeriod") = #1/1/2015# : alg("EndDateForFinancialPeriod") = #12/31/2015#
+            alg("DocumentCreationDate") = #3/1/2016# : alg("DocumentAdoptionStatus") = DBNull.Value
+            v.Roep("CheckDataConsistentie", "Algemene gegevens")
+            Dim tekst = CStr(v.Lees("sTekstCheckData"))
+            Assert.Contains("De handelsnaam van de onderneming ontbreekt. Dit is een verplicht veld.", tekst)
+            Assert.DoesNotContain("De datum van vaststelling", tekst)
+        End Sub
+
+        ''' <summary>
         ''' The checks of the 2016 window on Dutch input: amounts with a thousands dot and a decimal comma keep their value in the
         ''' send check and the element check, and a decimal below the minimum and a number with a sign for the eleven-test are refused.
         ''' </summary>
