@@ -351,18 +351,17 @@ Partial Public Class AnnualReportWindow
                     End If
 
                     ' Only the first set flag counts, in this order. With no flag set, the result
-                    ' is index 0, the same as chkRappSamVerkl. An empty or null flag makes
-                    ' CBool("") throw, the Catch ends the loop, and the combobox keeps whatever it
-                    ' showed before.
-                    If CBool(rOverigeToelichting("chkRappSamVerkl").ToString) Then
+                    ' is index 0, the same as chkRappSamVerkl. An empty or null flag counts as not
+                    ' set.
+                    If rOverigeToelichting("chkRappSamVerkl").ToString.Trim <> "" AndAlso CBool(rOverigeToelichting("chkRappSamVerkl").ToString) Then
 
                         cmbAuditorsReportType.SelectedIndex = 0
 
-                    ElseIf CBool(rOverigeToelichting("chkRappAccVerkl").ToString) Then
+                    ElseIf rOverigeToelichting("chkRappAccVerkl").ToString.Trim <> "" AndAlso CBool(rOverigeToelichting("chkRappAccVerkl").ToString) Then
 
                         cmbAuditorsReportType.SelectedIndex = 1
 
-                    ElseIf CBool(rOverigeToelichting("chkRappBeoordVerkl").ToString) Then
+                    ElseIf rOverigeToelichting("chkRappBeoordVerkl").ToString.Trim <> "" AndAlso CBool(rOverigeToelichting("chkRappBeoordVerkl").ToString) Then
 
                         cmbAuditorsReportType.SelectedIndex = 2
 
