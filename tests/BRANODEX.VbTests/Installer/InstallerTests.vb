@@ -38,7 +38,7 @@ Namespace Installer
 
         <Fact>
         Public Sub MissingInstalledListIsCopiedFromTheDefaultPath()
-            Assert.Equal({"True", "<PM-Installed />", "True", "True", "False"}, CType(InEigenDomein(AddressOf KopieerInstallatielijst), String()))
+            Assert.Equal({"True", "<PM-Installed />", "True", "True", "False", "HKEY_LOCAL_MACHINE"}, CType(InEigenDomein(AddressOf KopieerInstallatielijst), String()))
         End Sub
 
         Private Shared Sub KopieerInstallatielijst()
@@ -57,7 +57,8 @@ Namespace Installer
             Dim gekopieerd As Boolean = items.CheckInstalledItemsFile(doel)
             File.Delete(bron)
             AppDomain.CurrentDomain.SetData("uitkomst", {gekopieerd.ToString, File.ReadAllText(doel), Directory.Exists(Path.Combine(map, "machine") & "\BRANODEX-Installer").ToString,
-                                                         items.CheckInstalledItemsFile(doel).ToString, items.CheckInstalledItemsFile(Path.Combine(map, "ander.xml")).ToString})
+                                                         items.CheckInstalledItemsFile(doel).ToString, items.CheckInstalledItemsFile(Path.Combine(map, "ander.xml")).ToString,
+                                                         CStr(Registry.LocalMachine.OpenSubKey("Software\\WelraLor").GetValue("RegKeyLevel"))}) ' the level the first run stores
         End Sub
 
         <Fact>

@@ -70,6 +70,55 @@ Namespace Krediet.Jaar2010
             End Using
         End Sub
 
+
+        ''' <summary>
+        ''' A stored report whose first fields are empty is read to its end: the TordeLix periods come from its own row, an
+        ''' empty one is 0, and none is kept from the report shown before.
+        ''' </summary>
+        <Fact>
+        Public Sub OpgeslagenRapportageMetLegeVelden()
+            Using v As New JaarVenster("AnnualReportWindow", 2010)
+                v.Zet("iTordeLixJaar", 2009) : v.Zet("iTordeLixPeriode", 12) : v.Zet("iTordeLixJaarVorig", 2008) : v.Zet("iTordeLixPeriodeVorig", 12)
+                Dim k = v.Rij("Krediet") : k("TordeLixJaar") = "2010" : k("TordeLixPeriode") = "6" : k("TordeLixJaarVorig") = "2009" : k("TordeLixPeriodeVorig") = DBNull.Value
+                v.Roep("DataAfhandelingKrediet", False)
+                Assert.Equal({2010, 6, 2009, 0}, {CInt(v.Lees("iTordeLixJaar")), CInt(v.Lees("iTordeLixPeriode")), CInt(v.Lees("iTordeLixJaarVorig")), CInt(v.Lees("iTordeLixPeriodeVorig"))})
+            End Using
+        End Sub
+
+        ''' <summary>
+        ''' The other data imported from the client's report settings: a report flag left empty counts as not set, so the next
+        ''' flag that is set chooses the auditor's report instead of the choice of the report shown before.
+        ''' </summary>
+        <Fact>
+        Public Sub OverigeGegevensMetLegeRapportvlag()
+            Using v As New JaarVenster("AnnualReportWindow", 2010)
+                v.Db("CREATE TABLE tblPMReportSpecificaties (RelatieID INT, iTBV INT, SubID INT, txtTitel TEXT, txtTekstvak TEXT)",
+                     "CREATE TABLE tblPMReport (RelatieID INT, OverigBestEenmanVof TEXT, OverigGebeurtNB TEXT)",
+                     "CREATE TABLE tblPMReportOnderdelen (RelatieID INT, chkRappSamVerkl BIT, chkRappAccVerkl BIT, chkRappBeoordVerkl BIT)",
+                     "INSERT INTO tblPMReport VALUES (1, 'Naar de reserves', '')",
+                     "INSERT INTO tblPMReportOnderdelen VALUES (1, NULL, 1, 0)")
+                v.Zet("iActieveRelatieID", 1) : v.Zet("sActieveRechtsvorm", "Eenmanszaak")
+                Dim cmb = v.Lees("cmbAuditorsReportType")
+                For Each soort In {"Samenstelling", "Accountant", "Beoordeling"} : cmb.Items.Add(soort) : Next
+                cmb.SelectedIndex = 2
+                v.Roep("ImportRecordOverigeGegevens")
+                Assert.Equal(1, CInt(cmb.SelectedIndex))
+                Assert.Equal("Naar de reserves", v("txtResultsAppropriationProposal"))
+            End Using
+        End Sub
+
+        ''' <summary>
+        ''' The value checks: a percentage written with a decimal point is read as its decimal value (0.50 passes a maximum of
+        ''' 1), and the eleven-test refuses a signed number of the right length instead of failing on its sign.
+        ''' </summary>
+        <Fact>
+        Public Sub WaardecontrolesMetPuntEnTeken()
+            Using v As New JaarVenster("AnnualReportWindow", 2010)
+                Assert.True(v.Roep("CheckWaardeObvDataType", "0.50", "percentage", False))
+                Assert.False(v.Roep("CheckElfProef", "-12345", 6))
+                Assert.Equal("De ingegeven waarde is geen nummer. Wijzig dit eerst.", v.Lees("sTekstCheckElfProef"))
+            End Using
+        End Sub
     End Class
 
 End Namespace
