@@ -86,6 +86,39 @@ Namespace Krediet.Jaar2010
         End Sub
 
         ''' <summary>
+        ''' The general data imported from the client: a profit-appropriation choice and a report flag left empty read as "after
+        ''' appropriation" and not set, and the fields after them (intermediary, legal form) are still filled.
+        ''' </summary>
+        <Fact>
+        Public Sub AlgemeneGegevensMetLegeKeuzes()
+            Using v As New JaarVenster("AnnualReportWindow", 2010)
+                v.Db("CREATE TABLE tblNAW (RelatieID INT, BedrijfsNaam TEXT, [E-Mail] TEXT, Entiteit INT)",
+                     "CREATE TABLE Klanten (RelatieID INT, [Datum opgericht] TEXT, [Kvk-nummer] TEXT, Verkoopoppervlakte TEXT, AantalVerkooplocaties TEXT, Bankrekeningnummer TEXT, Bedrijfsactiviteit TEXT, Groepsnaam INT, Rechtsvorm INT, SbiCodeID INT, BankID INT, [Client begeleider] INT)",
+                     "CREATE TABLE tblPMReport (RelatieID INT, Samensteller TEXT, DatumRapport TEXT)",
+                     "CREATE TABLE tblGroepen (ID INT, Groepsnaam TEXT)",
+                     "CREATE TABLE tblEntiteiten (ID INT, Entiteit TEXT, Plaats TEXT, TelefoonNummer TEXT, Email TEXT)",
+                     "CREATE TABLE tblPMReportOnderdelen (RelatieID INT, KeuzeWinstverdelingVoor BIT, chkRappSubAVA BIT, txtRappSubDatumVerg TEXT)",
+                     "CREATE TABLE tblRechtsvormen (RechtsvormID INT, Rechtsvorm TEXT)",
+                     "CREATE TABLE tblSbiCodes (ID INT, Code TEXT)",
+                     "CREATE TABLE tblBanken (BankID INT, Bank TEXT)",
+                     "CREATE TABLE tblPersoneelEigen (PersoonID INT, NaamPersoneel TEXT, Voorletters TEXT, Tussenvoegsels TEXT, Achternaam TEXT)",
+                     "CREATE TABLE tblAdressen (ID INT, Straat TEXT, Huisnummer TEXT, Huisnummertoevoeging TEXT, Postcode TEXT, Plaats TEXT, Locatieomschrijving TEXT, Regionaam TEXT, IsPostbus BIT, LandID INT)",
+                     "CREATE TABLE tblRelatieAdressen (RelatieID INT, AdresID INT, Einddatum TEXT, AdresTypeID INT)",
+                     "CREATE TABLE tblIsoLanden (ID INT, Naam TEXT, IsoCode2 TEXT, IsoCode3 TEXT)",
+                     "INSERT INTO tblNAW VALUES (1, 'Bakkerij Jansen', '', 1)",
+                     "INSERT INTO Klanten (RelatieID, Rechtsvorm) VALUES (1, 1)",
+                     "INSERT INTO tblPMReport VALUES (1, 'Pietersen', NULL)",
+                     "INSERT INTO tblEntiteiten VALUES (1, 'Kantoor Utrecht', 'Utrecht', '030-1234567', '')",
+                     "INSERT INTO tblPMReportOnderdelen VALUES (1, NULL, NULL, '')",
+                     "INSERT INTO tblRechtsvormen VALUES (1, 'VOF')")
+                v.Zet("iActieveRelatieID", 1)
+                v.Roep("ImportRecordAlgemeen")
+                Assert.Equal({"Na", "Kantoor Utrecht", "Pietersen", "Vennootschap onder firma"},
+                             {CStr(v.Lees("cmbBalanceSheetBeforeAfterAppropriationResults").Text), v("txtNameIntermediary"), v("txtNameCompiler"), CStr(v.Lees("cmbLegalForm").Text)})
+            End Using
+        End Sub
+
+        ''' <summary>
         ''' The other data imported from the client's report settings: a report flag left empty counts as not set, so the next
         ''' flag that is set chooses the auditor's report instead of the choice of the report shown before.
         ''' </summary>
