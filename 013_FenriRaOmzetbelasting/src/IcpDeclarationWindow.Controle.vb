@@ -353,7 +353,7 @@ Partial Public Class IcpDeclarationWindow
         sTekstCheckElfProef = ""
         ' Non-numeric and wrong-length input fail before any digit is read, so the Substring calls
         ' below always have enough characters.
-        If Not IsNumeric(sWaarde) Then
+        If Not IsNumeric(sWaarde) OrElse Not sWaarde.All(Function(c) c >= "0"c AndAlso c <= "9"c) Then
             sTekstCheckElfProef = "De ingegeven waarde is geen nummer. Wijzig dit eerst."
             bReturn = False
         ElseIf sWaarde.Length <> iMaxLengte Then
