@@ -66,10 +66,14 @@ Partial Public Class VatReturnWindow
             bpSBRManager.WaitForExit()
 
             Dim sInfo As String = ""
-            ' An exception anywhere in this block is swallowed. The cursor reset and any message
-            ' already set in sInfo still follow.
+            ' An exception anywhere in this block skips the remaining steps and is shown to the user
+            ' after the cursor reset.
             Try
-                File.Delete(sVolledigPadExportXML)
+                ' A failure to delete the accept file does not stop the further processing.
+                Try
+                    File.Delete(sVolledigPadExportXML)
+                Catch ex As Exception
+                End Try
                 ' The last three characters of the export path are swapped for the new extension,
                 ' e.g. "C:\Data\aangifte.xml" becomes "C:\Data\aangifte.xbrl" and
                 ' "C:\Data\aangifte.log". This assumes a three-letter extension.
@@ -115,6 +119,9 @@ Partial Public Class VatReturnWindow
                     End Try
                 End If
             Catch ex As Exception
+                sInfo = "Er is een fout opgetreden bij het verwerken van de SBR aanlevering." & Environment.NewLine & Environment.NewLine &
+                        ex.Message & Environment.NewLine & Environment.NewLine &
+                        "Neem eventueel contact op met de afdeling Helpdesk."
             End Try
 
             Mouse.OverrideCursor = Nothing
