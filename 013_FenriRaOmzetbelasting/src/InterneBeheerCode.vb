@@ -193,7 +193,7 @@ Module InterneBeheerCode
 
         Next
 
-        ' Unlike above, a failed write is swallowed.
+        ' As above, a failed write is passed on to the caller.
         Try
             If bICP Then
                 dsElementen.WriteXml("C:\ElementenICP.xml", XmlWriteMode.IgnoreSchema)
@@ -201,7 +201,7 @@ Module InterneBeheerCode
                 dsElementen.WriteXml("C:\ElementenOB.xml", XmlWriteMode.IgnoreSchema)
             End If
         Catch ex As Exception
-
+            Throw
         End Try
 
     End Sub
