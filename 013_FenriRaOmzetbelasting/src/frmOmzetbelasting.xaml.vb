@@ -660,6 +660,8 @@ Partial Public Class VatReturnWindow
         ' The resource name is the root namespace plus the file name; GetManifestResourceStream
         ' returns Nothing for a name that does not match, and ReadXml then fails.
         Dim DTstream As System.IO.Stream = GetType(VatReturnWindow).Assembly.GetManifestResourceStream("FenriRaOmzetbelasting.DataTypen.xml")
+        PMdtDataTypen.TableName = "DataType"
+        dsDataTypen.Tables.Add(PMdtDataTypen)
         dsDataTypen.ReadXml(DTstream)
         ' ReadXml names each table after the repeating element in the XML, so the file must use
         ' DataType elements for this lookup to find the table.
