@@ -18,6 +18,7 @@ Namespace Omzetbelasting
         <InlineData("123456", 6, True)>
         <InlineData("123457", 6, False)>
         <InlineData("12345678", 9, False)>
+        <InlineData("-12345", 6, False)>
         Public Sub ElfproefVanNegenEnZesCijfers(nummer As String, lengte As Integer, goed As Boolean)
             Dim v As New Venster("VatReturnWindow")
             Assert.Equal(goed, v.Roep("CheckElfProef", nummer, lengte))
@@ -46,6 +47,42 @@ Namespace Omzetbelasting
 
             Assert.Equal(fout = "", v.Roep("CheckWaardeObvDataType", waarde, datatype, True))
             Assert.Equal(fout, v.Lees("sTekstOmschrijvingDataTypeFout"))
+        End Sub
+
+        <Fact>
+        Public Sub ElfproefVanDeIcpOpgaafWeigertEenTeken()
+            Dim v As New Venster("IcpDeclarationWindow")
+            Assert.False(v.Roep("CheckElfProef", "-12345", 6))
+            Assert.Equal("De ingegeven waarde is geen nummer. Wijzig dit eerst.", v.Lees("sTekstCheckElfProef"))
+        End Sub
+
+        ''' <summary>A data type with two decimals between 0 and 100, as the taxonomy tables can hold one.</summary>
+        <Theory>
+        <InlineData("VatReturnWindow", "-0,40", False)>
+        <InlineData("IcpDeclarationWindow", "-0,40", False)>
+        <InlineData("IcpDeclarationWindow", "99.50", True)>
+        Public Sub BedragMetDecimalenBinnenMinimumEnMaximum(venster As String, waarde As String, goed As Boolean)
+            Dim v As New Venster(venster)
+            v.Roep(If(venster = "VatReturnWindow", "InitDataTypenEnElementen", "InitLandCodesDataTypenEnElementen"))
+            Dim dt As DataTable = v.Lees("PMdtDataTypen")
+            Dim r As DataRow = dt.NewRow()
+            r("ID") = "bedrag9V2" : r("Type") = "N" : r("Lengte") = "9" : r("Decimalen") = "2" : r("Positief") = True : r("Negatief") = True : r("Min") = "0" : r("Max") = "100"
+            dt.Rows.Add(r)
+
+            Assert.Equal(goed, v.Roep("CheckWaardeObvDataType", waarde, "bedrag9V2", False))
+        End Sub
+
+        <Fact>
+        Public Sub SuppletieVan2024GebruiktHetEntrypointVan2024()
+            Dim v As New Venster("VatReturnWindow")
+            For Each f In v.Soort.GetFields(Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Where(Function(x) x.Name.StartsWith("sEntryPoint") AndAlso x.Name.Contains("_"))
+                v.Zet(f.Name, f.Name)
+            Next
+            v.Zet("iAangifteJaar", 2024)
+
+            v.Roep("BepaalOfWijzigJaar")
+
+            Assert.Equal({"sEntryPointOmzetbelasting_2024", "sEntryPointSuppletie_2024"}, {v.Lees("sEntryPointOmzetbelasting"), v.Lees("sEntryPointSuppletie")})
         End Sub
 
         Private Shared Function Elementen(jaar As Integer, suppletie As Boolean) As String()
