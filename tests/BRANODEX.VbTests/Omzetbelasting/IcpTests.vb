@@ -109,6 +109,23 @@ Namespace Omzetbelasting
         End Sub
 
         <Fact>
+        Public Sub AcceptXmlVan2013NoemtDeContactpersoonEenKeer()
+            Dim v = Opgaaf(2013)
+            v.Zet("IsIcpVoor2014", True) : v.Zet("IsIcpVoor2015", True)
+            v.Vink("chkOpgaafDeclarant", True)
+            v.Roep("InitLandCodesDataTypenEnElementen")
+            v("txtOpgaafOmzetbelastingnummer") = "123456782B01" : v("txtNameContactSupplierDeclarant") = "Jansen"
+            v.Lees("txtOpgaafBegindatum").SelectedDate = #4/1/2013# : v.Lees("txtOpgaafEinddatum").SelectedDate = #6/30/2013#
+            Regel(v, "DE", "123456789", "1000", "")
+
+            Assert.True(v.Roep("MaakAcceptXml"))
+
+            Dim xml As String = File.ReadAllText(CStr(v.Lees("sVolledigPadExportXML")))
+            File.Delete(CStr(v.Lees("sVolledigPadExportXML")))
+            Assert.Equal(1, xml.Split({">Jansen<"}, StringSplitOptions.None).Length - 1)
+        End Sub
+
+        <Fact>
         Public Sub RegelsBlijvenBewaardBijDeOpgaafVanDeDatabase()
             Dim v = Opgaaf(2024)
             Dim db = v.Db("CREATE TABLE tblICP (ID INTEGER PRIMARY KEY, RelatieID INT, Jaar INT, Tijdvak INT, Aangifteperiode INT, Verzonden BIT, Data TEXT, Opmerking TEXT)",
@@ -125,6 +142,36 @@ Namespace Omzetbelasting
             Dim regels As DataTable = terug.Lees("virtualPMdtICPMeervoudig")
             Assert.Equal({"DE 1000 False 30-06-2024", "FR -200 True 31-03-2024"}, regels.Rows.Cast(Of DataRow).Select(Function(r) r("CountryCodeISOEC") & " " & r("SuppliesAmount") & " " & r("IsCorrectie") & " " & CDate(r("Einddatum")).ToString("dd-MM-yyyy")))
             Assert.Equal("Gecontroleerd", db.GetValue("Opmerking", "tblICP", "ID=5"))
+        End Sub
+
+        <Fact>
+        Public Sub OpgaafZonderRegelsHoudtZijnEigenOpmerking()
+            Dim v = Opgaaf(2024)
+            Dim db = v.Db("CREATE TABLE tblICP (ID INTEGER PRIMARY KEY, RelatieID INT, Jaar INT, Tijdvak INT, Aangifteperiode INT, Verzonden BIT, Data TEXT, Opmerking TEXT)",
+                          "INSERT INTO tblICP (ID, RelatieID, Jaar, Tijdvak, Aangifteperiode, Verzonden, Opmerking) VALUES (6, 42, 2024, 3, 1, 0, 'Nog te controleren')")
+            v.Kolommen("tblICP", "ID:int", "Opmerking:varchar", "Data:text")
+            ' The remark of the declaration shown before.
+            v("txtOpmerking") = "Gecontroleerd"
+            Dim dt As New DataTable
+            For Each k In {"ID", "Tijdvak", "Aangifteperiode"} : dt.Columns.Add(k, GetType(Integer)) : Next
+            dt.Columns.Add("Verzonden", GetType(Boolean)) : dt.Columns.Add("TijdvakOmschrijving") : dt.Columns.Add("Begindatum", GetType(Date)) : dt.Columns.Add("Einddatum", GetType(Date))
+            v.Kies("lvwOpgaven", dt.Rows.Add(6, 3, 1, False, "Derde kwartaal", #7/1/2024#, #9/30/2024#))
+
+            v.Roep("ZettenEnInlezenNieuweOpgaaf")
+
+            Assert.Equal({"Nog te controleren", "Nog te controleren"}, {db.GetValue("Opmerking", "tblICP", "ID=6"), v("txtOpmerking")})
+        End Sub
+
+        <Fact>
+        Public Sub OpgaafDieNietIsOpgeslagenWordtNietVerlaten()
+            Dim v = Opgaaf(2024)
+            ' A database without tblICP: saving fails.
+            v.Db()
+            v.Zet("iActieveOpgaaf", 5)
+            Regel(v, "DE", "123456789", "1000", "")
+
+            ' The question whether to save is answered with Yes.
+            Assert.False(v.Roep("CheckOpslaan"))
         End Sub
 
         <Fact>
