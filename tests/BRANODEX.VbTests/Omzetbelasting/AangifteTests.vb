@@ -110,6 +110,23 @@ Namespace Omzetbelasting
             Assert.Equal({0L, 0L}, {v.Roep("AanmakenAangifte", 0, 2, 1, False), v.Roep("AanmakenAangifte", 2, 1, 2, False)})
         End Sub
 
+        <Fact>
+        Public Sub BedragDatGeenGetalIsWordtNietOpgeslagenEnBlijftEenWijziging()
+            Dim v = Aangifte(2024)
+            Dim db = v.Db("CREATE TABLE tblOmzetbelasting (ID INTEGER PRIMARY KEY, LaatsteFactuur INT, Betaald INT, Opmerking TEXT, Subtotaal5c INT, Schuld INT, Betaaldatum DATETIME, InvoerOmzetbelasting BIT, InvoerAlgemeenTariefVrij BIT, InvoerGereduceerdTariefVrij BIT)",
+                          "INSERT INTO tblOmzetbelasting (ID, Betaald) VALUES (7, 100)")
+            v.Kolommen("tblOmzetbelasting", "ID:int", "LaatsteFactuur:int", "Betaald:int", "Opmerking:varchar", "Subtotaal5c:int", "Schuld:int", "Betaaldatum:datetime",
+                       "InvoerOmzetbelasting:bit", "InvoerAlgemeenTariefVrij:bit", "InvoerGereduceerdTariefVrij:bit")
+            ' A sent return saves only the fields after the declared amounts.
+            v.Zet("iActieveAangifte", 7) : v.Zet("bVerzonden", True)
+            v("txtBetaald") = "1OO"
+
+            v.Roep("OpslaanAangifte")
+
+            Assert.Equal(100L, CLng(db.GetValue("Betaald", "tblOmzetbelasting", "ID=7")))
+            Assert.True(CBool(v.Roep("CheckZijnErWijzigingen")))
+        End Sub
+
     End Class
 
 End Namespace
