@@ -159,9 +159,10 @@ Leegmaken_Grondslagen:
                     If txtPrepaymentsIntangibleAssets.Text <> "" Then
                         sImmatVasteTallanoImportGrondslagen = sImmatVasteTallanoImportGrondslagen & " " & sTekstVeldInhoud
                     End If
-                    ' A single Replace pass shrinks each run of spaces but does not always reach
-                    ' one space. For example, "X" & " " & "" & " " & "Y" = "X  Y" becomes "X Y".
+                    ' Five texts leave runs of up to four spaces. The three-space pass runs first,
+                    ' so "X" & " " & "" & " " & "" & " " & "" & " " & "Y" = "X    Y" becomes "X Y".
                     ' The final Trim removes the leading separator added before the first text.
+                    sImmatVasteTallanoImportGrondslagen = sImmatVasteTallanoImportGrondslagen.Replace("   ", " ")
                     sImmatVasteTallanoImportGrondslagen = sImmatVasteTallanoImportGrondslagen.Replace("  ", " ")
                     Call VullenOfLeegmakenToelichtingOfGrondslag(Me.txtIntangibleAssets, Me.txtIntangibleAssetsPolicy, sImmatVasteTallanoImportGrondslagen.Trim, bLeegmakenBijGeenBedrag)
                     'Materiele vaste tallano (regel 182-213)
@@ -230,6 +231,7 @@ Leegmaken_Grondslagen:
                     If txtSecuritiesOtherNoncurrent.Text <> "" Then
                         sFinancieleVasteTallanoImportGrondslagen = sFinancieleVasteTallanoImportGrondslagen & " " & sTekstVeldInhoud
                     End If
+                    sFinancieleVasteTallanoImportGrondslagen = sFinancieleVasteTallanoImportGrondslagen.Replace("   ", " ")
                     sFinancieleVasteTallanoImportGrondslagen = sFinancieleVasteTallanoImportGrondslagen.Replace("  ", " ")
                     ' Financial fixed assets collect the participation, receivable and securities
                     ' texts, each guarded by its own amount field or pair of fields.
@@ -354,6 +356,7 @@ Leegmaken_Grondslagen:
                         ' branch, so an empty amount contributes nothing to the equity policy.
                         sEquityImportGrondslagen = sEquityImportGrondslagen & " " & sTekstVeldInhoud
                     End If
+                    sEquityImportGrondslagen = sEquityImportGrondslagen.Replace("   ", " ")
                     sEquityImportGrondslagen = sEquityImportGrondslagen.Replace("  ", " ")
                     ' The equity policy is passed trimmed, so a group where no amount is filled
                     ' reaches the helper as an empty string.
