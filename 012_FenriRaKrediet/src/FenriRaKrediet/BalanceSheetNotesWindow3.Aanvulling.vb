@@ -95,12 +95,13 @@ Partial Public Class BalanceSheetNotesWindow3
         stb.Text = stb.Text.Trim
         ' A "0,00" default marks an amount column. The entry is normalised to two decimals with a
         ' comma, e.g. "1234.5" becomes "1234,50". If TryParse rejects what IsNumeric accepted, the
-        ' box shows "0,00".
+        ' box keeps the entry as typed.
         If sNieuweDefaultWaarde = "0,00" And IsNumeric(stb.Text) Then
             Dim dBedrag As Double = 0
             Dim MijnCultuur = System.Globalization.CultureInfo.GetCultureInfo("nl-NL")
-            Double.TryParse(Replace(stb.Text, ".", ","), System.Globalization.NumberStyles.Any, MijnCultuur, dBedrag)
-            stb.Text = Replace(Format(dBedrag, "0.00"), ".", ",")
+            If Double.TryParse(If(stb.Text.Contains(","), stb.Text, Replace(stb.Text, ".", ",")), System.Globalization.NumberStyles.Any, MijnCultuur, dBedrag) Then
+                stb.Text = Replace(Format(dBedrag, "0.00"), ".", ",")
+            End If
         End If
 
         Dim sWaarde As String = stb.Text
@@ -193,14 +194,15 @@ Partial Public Class BalanceSheetNotesWindow3
                     If sDefaultValue = "0,00" And IsNumeric(sValue) Then
                         Dim dnewvalue As Double = 0.00
                         Dim cinfo As Globalization.CultureInfo = Globalization.CultureInfo.GetCultureInfo("nl-NL")
-                        ' Dots are turned into commas before parsing with nl-NL, so "12.5" is read
-                        ' as 12,5 and stored as "12,50". If the parse fails, dnewvalue stays 0 and
-                        ' the value becomes "0,00", which equals the default and is skipped below.
-                        Double.TryParse(Replace(sValue, ".", ","), Globalization.NumberStyles.Any, cinfo, dnewvalue)
-                        'deze replace is ingebouwd voor de buitenlandse stelsels
+                        ' Without a comma, dots are turned into commas before parsing with nl-NL, so
+                        ' "12.5" is read as 12,5 and stored as "12,50"; with a comma, dots are
+                        ' thousands separators. If the parse fails, the value is kept.
+                        If Double.TryParse(If(sValue.Contains(","), sValue, Replace(sValue, ".", ",")), Globalization.NumberStyles.Any, cinfo, dnewvalue) Then
+                            'deze replace is ingebouwd voor de buitenlandse stelsels
 
-                        sValue = Replace(Format(dnewvalue, "0.00"), ".", ",") 'zie verwijzing naar postitie 3 in functie "clsTdHlprJaarrek.GetDefaultValue"
-                        dRow(iKolOrd) = sValue ' omdat hier default value met nullen gezet is waar data in ontbreekt
+                            sValue = Replace(Format(dnewvalue, "0.00"), ".", ",") 'zie verwijzing naar postitie 3 in functie "clsTdHlprJaarrek.GetDefaultValue"
+                            dRow(iKolOrd) = sValue ' omdat hier default value met nullen gezet is waar data in ontbreekt
+                        End If
                     End If
 
                     ' A value equal to the column default, such as "0,00", counts as empty and is
@@ -277,11 +279,12 @@ Partial Public Class BalanceSheetNotesWindow3
             If sDefaultValue = "0,00" And IsNumeric(sValue) Then
                 Dim dnewvalue As Double = 0.00
                 Dim cinfo As Globalization.CultureInfo = Globalization.CultureInfo.GetCultureInfo("nl-NL")
-                Double.TryParse(Replace(sValue, ".", ","), Globalization.NumberStyles.Any, cinfo, dnewvalue)
-                'deze replace is ingebouwd voor de buitenlandse stelsels
+                If Double.TryParse(If(sValue.Contains(","), sValue, Replace(sValue, ".", ",")), Globalization.NumberStyles.Any, cinfo, dnewvalue) Then
+                    'deze replace is ingebouwd voor de buitenlandse stelsels
 
-                sValue = Replace(Format(dnewvalue, "0.00"), ".", ",") 'zie verwijzing naar postitie 3 in functie "clsTdHlprJaarrek.GetDefaultValue"
-                dRow(sKolom) = sValue ' omdat hier default value met nullen gezet is waar data in ontbreekt
+                    sValue = Replace(Format(dnewvalue, "0.00"), ".", ",") 'zie verwijzing naar postitie 3 in functie "clsTdHlprJaarrek.GetDefaultValue"
+                    dRow(sKolom) = sValue ' omdat hier default value met nullen gezet is waar data in ontbreekt
+                End If
             End If
 
             If sValue <> sDefaultValue Then
@@ -1250,8 +1253,8 @@ Partial Public Class BalanceSheetNotesWindow3
                             End If
                         End If
                         If sMin <> "" Then
-                            Dim lMin As Long = CType(sMin, Double)
-                            If CLng(CType(sWaarde, Double)) < lMin Then
+                            Dim dMin As Double = CDbl(sMin)
+                            If CDbl(sWaarde) < dMin Then
                                 bWaardeOk = False
                             End If
                         End If
