@@ -635,11 +635,12 @@ Partial Public Class BalanceSheetNotesWindow3
 
             End If
 
-            ' If clearing a flag above throws, the Catch skips this line and the type column keeps
-            ' its old value.
+            ' If clearing a flag above throws, the Catch skips this line, the type column keeps
+            ' its old value and the user is told.
             drCurrent("LoansAdvancesGuaranteesOnBehalfOfDirectorsTypeLoanAdvanceGuarantee") = sLoanType
 
         Catch ex As Exception
+            PMmisc.Information("Het soort lening, voorschot of garantie kon niet worden vastgelegd." & Environment.NewLine & Environment.NewLine & ex.Message, Me)
         End Try
     End Sub
 
