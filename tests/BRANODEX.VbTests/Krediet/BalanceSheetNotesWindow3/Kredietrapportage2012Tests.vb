@@ -125,6 +125,30 @@ Namespace Krediet.Vensters2011en2012
             Assert.Equal(Environment.NewLine & "Balans" & Environment.NewLine & "Goodwill | -5 | nonNegativeMonetaryNoDecimals", v.Lees("sTekstCheckData"))
         End Sub
 
+        ''' <summary>
+        ''' Saving a grid of the previous period while its table is still empty writes to the second row, so the first row stays
+        ''' the current period; adding the result to the equity keeps a filled amount when the result is no number.
+        ''' </summary>
+        <Fact>
+        Public Sub VorigePeriodeEnResultaatVerwerken()
+            Thread.CurrentThread.CurrentCulture = New CultureInfo("nl-NL")
+            Dim v As New Jaarvenster("BalanceSheetNotesWindow3", 2012)
+            v("txtGoodwill") = "90"
+            v.Lees("grdBalans").Children.Add(v.Lees("txtGoodwill"))
+            v.Roep("DataAfhandelingEnkelvoudigeTabBladen", True, v.Lees("virtualPMdtBalans"), v.Lees("grdBalans"), True, False, False)
+            Dim balans = CType(v.Lees("virtualPMdtBalans"), DataTable)
+            Assert.Equal(2, balans.Rows.Count)
+            Assert.Equal("90", balans.Rows(1)("Goodwill"))
+
+            v.Zet("sActieveRechtsvorm", "Besloten vennootschap")
+            v("txtRetainedEarnings") = "1000" : v("txtResultForTheYear") = "250"
+            v.Roep("cmdBalansVerwerkenResultaat_Click", Nothing, Nothing)
+            Assert.Equal("1250", v("txtRetainedEarnings"))
+            v("txtResultForTheYear") = "n.v.t."
+            v.Roep("cmdBalansVerwerkenResultaat_Click", Nothing, Nothing)
+            Assert.Equal("1250", v("txtRetainedEarnings"))
+        End Sub
+
     End Class
 
 End Namespace

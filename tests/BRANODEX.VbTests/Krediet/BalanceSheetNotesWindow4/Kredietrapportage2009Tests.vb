@@ -100,6 +100,22 @@ Namespace Krediet.Jaar2009
             End Using
         End Sub
 
+        ''' <summary>
+        ''' A stored credit row of 2009 whose address flag is empty loads it as a Dutch address and still loads the TordeLix periods.
+        ''' </summary>
+        <Fact>
+        Public Sub KredietrijMetLegeVlaggen()
+            Using v As New JaarVenster("BalanceSheetNotesWindow4", 2009)
+                Dim k = v.Rij("Krediet") : k("AlgemeenKvknummer") = "12345678" : k("AlgemeenBuitenlandsAdres") = DBNull.Value
+                k("TordeLixJaar") = "2009" : k("TordeLixPeriode") = "12" : k("TordeLixJaarVorig") = "2008" : k("TordeLixPeriodeVorig") = "12"
+
+                v.Roep("DataAfhandelingKrediet", False)
+
+                Assert.Equal(New Object() {2009, 12, 2008, 12}, {v.Lees("iTordeLixJaar"), v.Lees("iTordeLixPeriode"), v.Lees("iTordeLixJaarVorig"), v.Lees("iTordeLixPeriodeVorig")})
+                Assert.True(CBool(v.Lees("chkAlgemeenBinnenlandsAdres").IsChecked))
+            End Using
+        End Sub
+
     End Class
 
 End Namespace
