@@ -149,6 +149,19 @@ Namespace Krediet.Vensters2011en2012
             Assert.Equal("1250", v("txtRetainedEarnings"))
         End Sub
 
+        ''' <summary>
+        ''' An amount typed with a thousands separator and a decimal comma is kept, written with two decimals.
+        ''' </summary>
+        <Fact>
+        Public Sub BedragMetDuizendtalscheiding()
+            Thread.CurrentThread.CurrentCulture = New CultureInfo("nl-NL")
+            Dim v As New Jaarvenster("BalanceSheetNotesWindow3", 2012)
+            v("txtAverageNumberEmployeesVorigePeriode") = "1.250,5"
+            v.Zet("currentTextBox", v.Lees("txtAverageNumberEmployeesVorigePeriode"))
+            v.Roep("CheckDataIndividueleTextBox", v.Lees("virtualPMdtKrediet"), Nothing, Nothing, Nothing)
+            Assert.Equal("1250,50", v("txtAverageNumberEmployeesVorigePeriode"))
+        End Sub
+
     End Class
 
 End Namespace
