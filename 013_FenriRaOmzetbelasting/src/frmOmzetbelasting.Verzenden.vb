@@ -132,10 +132,10 @@ Partial Public Class VatReturnWindow
     End Sub
 
     ''' <summary>
-    ''' Wraps the text in double quotes without escaping quotes inside it.
+    ''' Wraps the text in double quotes and escapes any double quote inside it.
     ''' </summary>
     Private Function ZetChr34(ByVal sTekst As String) As String
-        ZetChr34 = """" & sTekst & """"
+        ZetChr34 = """" & System.Text.RegularExpressions.Regex.Replace(System.Text.RegularExpressions.Regex.Replace(If(sTekst, ""), "(\\*)""", "$1$1\"""), "(\\+)$", "$1$1") & """"
     End Function
 
     ''' <summary>
