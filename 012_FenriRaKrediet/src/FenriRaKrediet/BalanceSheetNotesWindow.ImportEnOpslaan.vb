@@ -171,16 +171,17 @@ Partial Public Class BalanceSheetNotesWindow
         Dim sSQL As String = PMfuncties.HaalSqlImportRecordOverigeGegevens(CInt(pub_iRelatieID))
         Dim dr1 As Odbc.OdbcDataReader = PMdb.GetReader(sSQL)
         Try
-            ' With more than one row, the last row with a checked box decides the report type.
+            ' With more than one row, the last row with a checked box decides the report type. An
+            ' empty flag counts as not checked.
             While dr1.Read
                 'rapporttype - maar een mogelijk
-                If dr1("chkRappSamVerkl").ToString Then
+                If dr1("chkRappSamVerkl").ToString <> "" AndAlso CBool(dr1("chkRappSamVerkl").ToString) Then
                     cmbIntermediaryReportType.SelectedIndex = 0
                 Else
-                    If dr1("chkRappAccVerkl").ToString Then
+                    If dr1("chkRappAccVerkl").ToString <> "" AndAlso CBool(dr1("chkRappAccVerkl").ToString) Then
                         cmbIntermediaryReportType.SelectedIndex = 1
                     Else
-                        If dr1("chkRappBeoordVerkl").ToString Then
+                        If dr1("chkRappBeoordVerkl").ToString <> "" AndAlso CBool(dr1("chkRappBeoordVerkl").ToString) Then
                             cmbIntermediaryReportType.SelectedIndex = 2
                         End If
                     End If
@@ -344,6 +345,7 @@ Partial Public Class BalanceSheetNotesWindow
                             End If
                         Catch ex As Accountancy.NoDataException
                         Catch ex As Exception
+                            Return ""
                         End Try
 
                     Case Else
@@ -355,6 +357,7 @@ Partial Public Class BalanceSheetNotesWindow
                             iTelSubCodesMetData += 1
                         Catch ex As Accountancy.NoDataException
                         Catch ex As Exception
+                            Return ""
                         End Try
 
                 End Select

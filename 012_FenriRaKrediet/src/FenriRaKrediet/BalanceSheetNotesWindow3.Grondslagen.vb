@@ -159,9 +159,10 @@ Leegmaken_Grondslagen:
                     If txtPrepaymentsIntangibleAssets.Text <> "" Then
                         sImmatVasteTallanoImportGrondslagen = sImmatVasteTallanoImportGrondslagen & " " & sTekstVeldInhoud
                     End If
-                    ' A single Replace pass shrinks each run of spaces but does not always reach
-                    ' one space. For example, "X" & " " & "" & " " & "Y" = "X  Y" becomes "X Y".
+                    ' Five texts leave runs of up to four spaces. The three-space pass runs first,
+                    ' so "X" & " " & "" & " " & "" & " " & "" & " " & "Y" = "X    Y" becomes "X Y".
                     ' The final Trim removes the leading separator added before the first text.
+                    sImmatVasteTallanoImportGrondslagen = sImmatVasteTallanoImportGrondslagen.Replace("   ", " ")
                     sImmatVasteTallanoImportGrondslagen = sImmatVasteTallanoImportGrondslagen.Replace("  ", " ")
                     Call VullenOfLeegmakenToelichtingOfGrondslag(Me.txtIntangibleAssets, Me.txtIntangibleAssetsPolicy, sImmatVasteTallanoImportGrondslagen.Trim, bLeegmakenBijGeenBedrag)
                     'Materiele vaste tallano (regel 182-213)
@@ -198,7 +199,9 @@ Leegmaken_Grondslagen:
                     If txtAssetsNotUsedInOperations.Text <> "" Then
                         sMaterVasteTallanoImportGrondslagen = sMaterVasteTallanoImportGrondslagen & " " & sTekstVeldInhoud
                     End If
-                    sMaterVasteTallanoImportGrondslagen = sMaterVasteTallanoImportGrondslagen.Replace("  ", " ")
+                    ' Six texts can leave a run of five spaces, which the three- and two-space passes used
+                    ' elsewhere do not bring back to one, so every run is collapsed at once.
+                    sMaterVasteTallanoImportGrondslagen = System.Text.RegularExpressions.Regex.Replace(sMaterVasteTallanoImportGrondslagen, " {2,}", " ")
                     ' Tangible fixed assets collect the texts for land and buildings, investment
                     ' property, machinery, fixtures, transport means and non-operating assets,
                     ' each guarded by its own amount field.
@@ -228,6 +231,7 @@ Leegmaken_Grondslagen:
                     If txtSecuritiesOtherNoncurrent.Text <> "" Then
                         sFinancieleVasteTallanoImportGrondslagen = sFinancieleVasteTallanoImportGrondslagen & " " & sTekstVeldInhoud
                     End If
+                    sFinancieleVasteTallanoImportGrondslagen = sFinancieleVasteTallanoImportGrondslagen.Replace("   ", " ")
                     sFinancieleVasteTallanoImportGrondslagen = sFinancieleVasteTallanoImportGrondslagen.Replace("  ", " ")
                     ' Financial fixed assets collect the participation, receivable and securities
                     ' texts, each guarded by its own amount field or pair of fields.
@@ -267,13 +271,13 @@ Leegmaken_Grondslagen:
                     'Onderhanden projecten (regel 248-265)
                     Dim sOnderhAanneemDeelImportGrondslagen As String = ""
                     ' A missing column leaves the construction-contract text empty, so the
-                    ' assignment below sets an empty text, and reading continues.
+                    ' assignment below is skipped, and reading continues.
                     Try
                         sOnderhAanneemDeelImportGrondslagen = drReaderGrondslagen("Onderhanden projecten_Tekst").ToString().Trim()
                     Catch
                     End Try
                     'Hiermee aanzetten als er gewerkt wordt met aanneem-/onderhoudscontracten.
-                    If txtConstructionContractsAssets.Text <> "" Or txtConstructionContractsLiabilities.Text <> "" And sOnderhAanneemDeelImportGrondslagen <> "" Then
+                    If (txtConstructionContractsAssets.Text <> "" Or txtConstructionContractsLiabilities.Text <> "") And sOnderhAanneemDeelImportGrondslagen <> "" Then
                         txtConstructionContractsPolicy.Text = sOnderhAanneemDeelImportGrondslagen
                     ElseIf txtConstructionContractsAssets.Text = "" And txtConstructionContractsLiabilities.Text = "" Then
                         If bLeegmakenBijGeenBedrag = True Then
@@ -352,6 +356,7 @@ Leegmaken_Grondslagen:
                         ' branch, so an empty amount contributes nothing to the equity policy.
                         sEquityImportGrondslagen = sEquityImportGrondslagen & " " & sTekstVeldInhoud
                     End If
+                    sEquityImportGrondslagen = sEquityImportGrondslagen.Replace("   ", " ")
                     sEquityImportGrondslagen = sEquityImportGrondslagen.Replace("  ", " ")
                     ' The equity policy is passed trimmed, so a group where no amount is filled
                     ' reaches the helper as an empty string.

@@ -180,10 +180,16 @@ Partial Public Class BalanceSheetNotesWindow
         ' volledig XBRL
         pr.StartInfo.Arguments = "-m " & ZetChr34("") & " -t " & ZetChr34(sArgument2_instance) & " -p " & ZetChr34(sArgument1_metadata) & " -x " & ZetChr34(sVolledigPadExportXML) & " -b " & ZetChr34(sBerichtsoortSBRManager)
         Mouse.OverrideCursor = Cursors.Wait
-        pr.Start()
-        ' Blocks the UI thread until the filing tool exits. The wait cursor is set just before and
-        ' cleared after the Try block, even when it throws.
-        pr.WaitForExit() ' Wachten totdat programma is afgesloten
+        Try
+            pr.Start()
+            ' Blocks the UI thread until the filing tool exits. The wait cursor is set just before and
+            ' cleared after the Try block below, even when it throws.
+            pr.WaitForExit() ' Wachten totdat programma is afgesloten
+        Catch Exc As Exception
+            Mouse.OverrideCursor = Nothing
+            PMmisc.Information("Het programma " & sBestandsnaamSBRManager & " kan niet worden gestart." & Environment.NewLine & Environment.NewLine & "Neem eventueel contact op met de afdeling Helpdesk.", Me)
+            Exit Sub
+        End Try
         Dim sFoutmelding As String = ""
         Try
             ' The export XML is deleted after every run, whether sending succeeded or not.
@@ -199,10 +205,11 @@ Partial Public Class BalanceSheetNotesWindow
                 Try
                     pp.Start()
                     sFoutmelding = "Er is een fout opgetreden bij het verzenden van de gegevens. Het bestand met de foutmelding is geopend." & Environment.NewLine & Environment.NewLine & "Neem eventueel contact op met de afdeling Helpdesk."
-                    ' The error message is only set when Notepad starts. If it does not start, no
-                    ' message appears and the report stays unsent.
+                    ' If Notepad does not start, the message names the log file instead. Either way
+                    ' the report stays unsent.
                     Exit Try
                 Catch Exc As Exception
+                    sFoutmelding = "Er is een fout opgetreden bij het verzenden van de gegevens. Het bestand met de foutmelding staat in '" & sVolledigPadExportLOG & "'." & Environment.NewLine & Environment.NewLine & "Neem eventueel contact op met de afdeling Helpdesk."
                     Exit Try
                 End Try
             Else
@@ -221,6 +228,7 @@ Partial Public Class BalanceSheetNotesWindow
                 CheckStatus500()
             End If
         Catch Exc As Exception
+            sFoutmelding = "Er is een fout opgetreden bij het afronden van de verzending: " & Exc.Message & Environment.NewLine & Environment.NewLine & "Neem eventueel contact op met de afdeling Helpdesk."
         End Try
         Mouse.OverrideCursor = Nothing
         If sFoutmelding <> "" Then
@@ -229,7 +237,7 @@ Partial Public Class BalanceSheetNotesWindow
     End Sub
 
     Private Function ZetChr34(sTekst As String) As String
-        Return Chr(34) & sTekst & Chr(34)
+        Return Chr(34) & System.Text.RegularExpressions.Regex.Replace(System.Text.RegularExpressions.Regex.Replace(If(sTekst, ""), "(\\*)""", "$1$1\"""), "(\\+)$", "$1$1") & Chr(34)
     End Function
 
     ''' <summary>
@@ -548,10 +556,11 @@ Grens: PMmisc.DoEvents()
                 ' Even een correctie: xbrl gebruikt [.] als decimaal. Het bestand moet dus ook nog gecontroleerd worden op xml-conformiteit.
                 Dim dOutputNumeric As Double = 0
                 Dim ciNL As CultureInfo = CultureInfo.GetCultureInfo("nl-NL")
-                Double.TryParse(Replace(sValue, ".", ","), NumberStyles.Any, ciNL, dOutputNumeric)
-                ' Output van de conversie moet in NL-taalinstelling staan
-                sValue = Replace(Format(dOutputNumeric, "0.00"), ".", ",")
-                dRow.Item(iKolom) = sValue
+                If Double.TryParse(If(sValue.Contains(","), sValue, Replace(sValue, ".", ",")), NumberStyles.Any, ciNL, dOutputNumeric) Then
+                    ' Output van de conversie moet in NL-taalinstelling staan
+                    sValue = Replace(Format(dOutputNumeric, "0.00"), ".", ",")
+                    dRow.Item(iKolom) = sValue
+                End If
             End If
             ' A value equal to the column default counts as not filled in and is never validated.
             If sValue <> sEmptyValue Then

@@ -388,6 +388,9 @@ Partial Public Class BalanceSheetNotesWindow2
                 CheckStatus500()
 
             Catch ex As Exception
+                ZichtbaarheidAllesVerbergen()
+                bVerzonden = True
+                PMmisc.msgBoxError("De kredietrapportage kon niet worden ingelezen." & System.Environment.NewLine & System.Environment.NewLine & ex.Message, "", Me)
             End Try
 
         Else                                        'Rapportage is nog niet bekend
@@ -569,10 +572,13 @@ Partial Public Class BalanceSheetNotesWindow2
                     bVerzonden = True
                     ZichtbaarheidRapportageVerzenden()
                 Catch ex As Exception
+                    Mouse.OverrideCursor = Nothing
+                    PMmisc.msgBoxError("De rapportage kon niet worden verwijderd." & System.Environment.NewLine & System.Environment.NewLine & ex.Message, "", Me)
+                    Exit Sub
                 End Try
 
-                ' This sits outside the Try, so the wait cursor is cleared even when the delete
-                ' fails.
+                ' This runs after a successful delete. The Catch above clears the wait cursor
+                ' itself before it leaves.
                 Mouse.OverrideCursor = Nothing
 
                 ' pub_iRelatieID was reset to 0, so any relation chosen here counts as new and
@@ -659,9 +665,10 @@ Partial Public Class BalanceSheetNotesWindow2
             If ShowEnHaalWaardeUitRelatiePicker() Then      'Toon de relatie-picker en haal de geselecteerde waardes op naar lokale variabelen
                 WijzigenKlant()
             Else
-                ' The picker gave no new relation, and neither it nor the window has a report.
-                ' Reloading the current client brings the new-report popup back.
-                If pub_iRelatiePickerRapportID = 0 And iActieveRapportage = 0 Then
+                ' The picker gave no new relation. When it chose another report of the client, that
+                ' report is loaded; when neither it nor the window has a report, reloading the
+                ' current client brings the new-report popup back.
+                If pub_iRelatiePickerRapportID <> 0 AndAlso pub_iRelatiePickerRapportID <> iActieveRapportage OrElse pub_iRelatiePickerRapportID = 0 And iActieveRapportage = 0 Then
                     If pub_iRelatieID Then
                         WijzigenKlant()
                     End If
@@ -672,7 +679,7 @@ Partial Public Class BalanceSheetNotesWindow2
             If ShowEnHaalWaardeUitRelatiePicker() Then      'Toon de relatie-picker en haal de geselecteerde waardes op naar lokale variabelen
                 WijzigenKlant()
             Else
-                If pub_iRelatiePickerRapportID = 0 And iActieveRapportage = 0 Then
+                If pub_iRelatiePickerRapportID <> 0 AndAlso pub_iRelatiePickerRapportID <> iActieveRapportage OrElse pub_iRelatiePickerRapportID = 0 And iActieveRapportage = 0 Then
                     If pub_iRelatieID Then
                         WijzigenKlant()
                     End If

@@ -219,8 +219,9 @@ Partial Public Class BalanceSheetNotesWindow2
         If sDefaultValue = "0,00" And IsNumeric(tb.Text) Then
             Dim ditbedrag As Double = 0
             Dim myCultureInfo As Globalization.CultureInfo = Globalization.CultureInfo.GetCultureInfo("nl-NL")
-            Double.TryParse(Replace(tb.Text, ".", ","), Globalization.NumberStyles.Any, myCultureInfo, ditbedrag)
-            tb.Text = Replace(Format(ditbedrag, "0.00"), ".", ",")
+            If Double.TryParse(If(tb.Text.Contains(","), tb.Text, Replace(tb.Text, ".", ",")), Globalization.NumberStyles.Any, myCultureInfo, ditbedrag) Then
+                tb.Text = Replace(Format(ditbedrag, "0.00"), ".", ",")
+            End If
         End If
 
         sNieuweWaarde = tb.Text
@@ -463,10 +464,10 @@ Partial Public Class BalanceSheetNotesWindow2
                                         End If
                                     End If
                                     If sMin <> "" Then
-                                        ' Min is compared after CLng rounds both sides. With Min
-                                        ' 1, the value 0,6 rounds to 1 and passes.
-                                        Dim lMin As Long = CLng(CDbl(sMin))
-                                        If CLng(CDbl(sWaarde)) < lMin Then
+                                        ' Min is compared without rounding. With Min 1, the value
+                                        ' 0,6 is below the minimum and fails.
+                                        Dim dMin As Double = CDbl(sMin)
+                                        If CDbl(sWaarde) < dMin Then
                                             bTypeOK = False
                                         End If
                                     End If

@@ -340,10 +340,10 @@ Partial Public Class CreditReportWindow4
 
                     Dim dtDateAccountValue As Date
 
-                    ' Any value that parses as a date under the current culture is rewritten in
-                    ' sXbrlDatum. This happens whatever the column holds, so text that happens to
-                    ' look like a date is reformatted too.
-                    If Date.TryParse(sElementText, dtDateAccountValue) Then
+                    ' Any non-numeric value that parses as a date under the current culture is
+                    ' rewritten in sXbrlDatum. Numeric columns are left as they are, but other text
+                    ' that happens to look like a date is reformatted too.
+                    If sAantalDecimaal = "" AndAlso Date.TryParse(sElementText, dtDateAccountValue) Then
                         sElementText = Format(dtDateAccountValue, sXbrlDatum)
                     End If
 
@@ -428,7 +428,7 @@ Partial Public Class CreditReportWindow4
 
         Dim dtDateAccountValue As Date
 
-        If Date.TryParse(sWaarde, dtDateAccountValue) Then
+        If sAantalDecimaal = "" AndAlso Date.TryParse(sWaarde, dtDateAccountValue) Then
             sWaarde = Format(dtDateAccountValue, sXbrlDatum)
         End If
 
@@ -733,14 +733,17 @@ Partial Public Class CreditReportWindow4
             Dim dEigenVermogen As Double = CDbl(txtElementOmTeVullen.Text)
             Dim dResultaat As Double = CDbl(sResultaat)
             txtElementOmTeVullen.Text = (dEigenVermogen + dResultaat).ToString()
-            ' The result field is cleared on both paths, so the result cannot be added twice by
-            ' clicking again.
+            ' The result field is cleared once it is posted, so the result cannot be added twice
+            ' by clicking again.
             txtResultForTheYear.Text = ""
 
         Catch ex As Exception
             'waarde bevat euro; uitzondering
-            txtElementOmTeVullen.Text = sResultaat
-            txtResultForTheYear.Text = ""
+            ' Only a balance that is not a number takes the result text; a valid balance is kept.
+            If Not IsNumeric(txtElementOmTeVullen.Text) Then
+                txtElementOmTeVullen.Text = sResultaat
+                txtResultForTheYear.Text = ""
+            End If
         End Try
 
     End Sub
