@@ -117,14 +117,7 @@ Partial Public Class CreditReportWindow
         myMsgBoxForm.Show()
         ' Closes the notice after three seconds without blocking this thread. The wait cursor is
         ' cleared only afterwards.
-        Dim tmrSluiten As New System.Windows.Threading.DispatcherTimer With {.Interval = TimeSpan.FromSeconds(3)}
-        AddHandler tmrSluiten.Tick, Sub(s, ev)
-                                        tmrSluiten.Stop()
-                                        myMsgBoxForm.Close()
-
-                                        Mouse.OverrideCursor = Nothing
-                                    End Sub
-        tmrSluiten.Start()
+        myMsgBoxForm.SluitNa(3)
 
     End Sub
 

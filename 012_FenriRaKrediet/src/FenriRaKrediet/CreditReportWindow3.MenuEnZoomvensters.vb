@@ -81,13 +81,7 @@ Partial Public Class CreditReportWindow3
         progress.txtProcedureInfo.Text = "De applicatie start BRANODEX-TordeLix op zodat u de achterliggende financiële data kunt bewerken/inzien. Een ogenblik geduld s.v.p."
         progress.Show()
         ' Does not wait for the started process. The message is closed after a fixed 3 seconds.
-        Dim sluitTimer As New System.Windows.Threading.DispatcherTimer With {.Interval = TimeSpan.FromSeconds(3)}
-        AddHandler sluitTimer.Tick, Sub(s As Object, a As EventArgs)
-                                        sluitTimer.Stop()
-                                        progress.Close()
-                                        Mouse.OverrideCursor = Nothing
-                                    End Sub
-        sluitTimer.Start()
+        progress.SluitNa(3)
     End Sub
 
     Private Sub mnuSBRManager_Click(sender As Object, e As System.Windows.RoutedEventArgs)

@@ -767,13 +767,7 @@ Partial Public Class CreditReportWindow4
             objMsgBox.Show()
 
             ' The start message is shown for three seconds without blocking the UI thread.
-            Dim tmrSluiten As New System.Windows.Threading.DispatcherTimer With {.Interval = TimeSpan.FromSeconds(3)}
-            AddHandler tmrSluiten.Tick, Sub(s As Object, a As EventArgs)
-                                            tmrSluiten.Stop()
-                                            objMsgBox.Close()
-                                            Mouse.OverrideCursor = Nothing
-                                        End Sub
-            tmrSluiten.Start()
+            objMsgBox.SluitNa(3)
 
         End If
 

@@ -121,13 +121,7 @@ Partial Public Class BalanceSheetNotesWindow2
 
         ' The message box closes after three seconds with the wait cursor set; the cursor is
         ' reset when the message box closes.
-        Dim t As New System.Windows.Threading.DispatcherTimer With {.Interval = TimeSpan.FromSeconds(3)}
-        AddHandler t.Tick, Sub()
-                               t.Stop()
-                               f.Close()
-                               Mouse.OverrideCursor = Nothing
-                           End Sub
-        t.Start()
+        f.SluitNa(3)
 
     End Sub
     Private Sub mnuSBRManager_Click(sender As Object, e As RoutedEventArgs)

@@ -555,13 +555,7 @@ Partial Public Class AnnualReportWindow
             frm.txtMsg.Text = "Opstarten BRANODEX-TordeLix..."
             frm.txtProcedureInfo.Text = "De applicatie start BRANODEX-TordeLix op zodat u de achterliggende financiële data kunt bewerken/inzien. Een ogenblik geduld s.v.p."
             frm.Show()
-            Dim tmr As New System.Windows.Threading.DispatcherTimer With {.Interval = TimeSpan.FromSeconds(3)}
-            AddHandler tmr.Tick, Sub(s As Object, a As EventArgs)
-                                     tmr.Stop()
-                                     frm.Close()
-                                     Input.Mouse.OverrideCursor = Nothing
-                                 End Sub
-            tmr.Start()
+            frm.SluitNa(3)
         End If
     End Sub
 

@@ -68,13 +68,7 @@ Partial Public Class BalanceSheetNotesWindow3
         frmWait.Show()
         ' Fixed three-second pause while the program starts. The process is not waited on, and the
         ' wait cursor is reset only after this pause.
-        Dim tmrWait As New System.Windows.Threading.DispatcherTimer With {.Interval = TimeSpan.FromSeconds(3)}
-        AddHandler tmrWait.Tick, Sub(s As Object, ev As EventArgs)
-                                     tmrWait.Stop()
-                                     frmWait.Close()
-                                     Mouse.OverrideCursor = Nothing
-                                 End Sub
-        tmrWait.Start()
+        frmWait.SluitNa(3)
 
 
     End Sub

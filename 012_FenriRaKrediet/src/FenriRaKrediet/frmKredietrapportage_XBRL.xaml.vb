@@ -152,13 +152,7 @@ Partial Public Class CreditReportWindow2
             .txtProcedureInfo.Text = "De applicatie start BRANODEX-TordeLix op zodat u de achterliggende financiële data kunt bewerken/inzien. Een ogenblik geduld s.v.p."
         End With
         frmMB.Show()
-        Dim tmrSluiten As New System.Windows.Threading.DispatcherTimer With {.Interval = TimeSpan.FromSeconds(3)}
-        AddHandler tmrSluiten.Tick, Sub(s As Object, a As EventArgs)
-                                        tmrSluiten.Stop()
-                                        frmMB.Close()
-                                        Mouse.OverrideCursor = Nothing
-                                    End Sub
-        tmrSluiten.Start()
+        frmMB.SluitNa(3)
 
     End Sub
 

@@ -93,14 +93,7 @@ Partial Public Class BalanceSheetNotesWindow
         frmInfoMsg.txtMsg.Text = "Opstarten BRANODEX-TordeLix..."
         frmInfoMsg.txtProcedureInfo.Text = "De applicatie start BRANODEX-TordeLix op zodat u de achterliggende financiële data kunt bewerken/inzien. Een ogenblik geduld s.v.p."
         frmInfoMsg.Show()
-        Dim timerInfoMsg As New System.Windows.Threading.DispatcherTimer With {.Interval = TimeSpan.FromSeconds(3)}
-        AddHandler timerInfoMsg.Tick, Sub(s, ev)
-                                          timerInfoMsg.Stop()
-                                          frmInfoMsg.Close()
-
-                                          Mouse.OverrideCursor = Nothing
-                                      End Sub
-        timerInfoMsg.Start()
+        frmInfoMsg.SluitNa(3)
 
     End Sub
 
