@@ -408,7 +408,7 @@ Partial Public Class BalanceSheetNotesWindow3
   ''' Wraps the text in double quotes: C:\a b becomes "C:\a b".
   ''' </summary>
   Private Function ZetChr34(ByVal sTekst As String) As String
-    ZetChr34 = Chr(34) & System.Text.RegularExpressions.Regex.Replace(System.Text.RegularExpressions.Regex.Replace(If(sTekst, ""), "(\\*)""", "$1$1\"""), "(\\+)$", "$1$1") & Chr(34)
+    ZetChr34 = clsFuncties.ArgumentMetAanhalingstekens(sTekst)
   End Function
 
   ''' <summary>

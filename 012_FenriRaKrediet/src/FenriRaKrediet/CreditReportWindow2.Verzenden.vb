@@ -2,7 +2,6 @@ Imports BRANODEX.Domain.Kredietverlening.Aangifte.Entities
 Imports BRANODEX.Services
 Imports System.IO
 Imports System.Globalization
-Imports System.Text.RegularExpressions
 Imports System.Windows
 Imports System.Windows.Controls
 Imports System.Windows.Input
@@ -271,7 +270,7 @@ EndSub:
     End Sub
 
     Private Function ZetChr34(ByVal sTekst As String) As String
-        Dim sResultaatTekst As String = """" & Regex.Replace(Regex.Replace(sTekst, "(\\*)""", "$1$1\"""), "(\\+)$", "$1$1") & """"
+        Dim sResultaatTekst As String = clsFuncties.ArgumentMetAanhalingstekens(sTekst)
         Return sResultaatTekst
     End Function
 

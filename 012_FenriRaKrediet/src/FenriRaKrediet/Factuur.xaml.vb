@@ -348,7 +348,7 @@ Partial Public Class AnnualReportWindow
     End Sub
 
     Private Function ZetChr34(ByVal sTekst As String) As String
-        Return """" & System.Text.RegularExpressions.Regex.Replace(System.Text.RegularExpressions.Regex.Replace(If(sTekst, ""), "(\\*)""", "$1$1\"""), "(\\+)$", "$1$1") & """"
+        Return clsFuncties.ArgumentMetAanhalingstekens(sTekst)
     End Function
 
     ''' <summary>

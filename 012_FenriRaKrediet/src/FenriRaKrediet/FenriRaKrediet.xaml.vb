@@ -237,7 +237,7 @@ Partial Public Class BalanceSheetNotesWindow
     End Sub
 
     Private Function ZetChr34(sTekst As String) As String
-        Return Chr(34) & System.Text.RegularExpressions.Regex.Replace(System.Text.RegularExpressions.Regex.Replace(If(sTekst, ""), "(\\*)""", "$1$1\"""), "(\\+)$", "$1$1") & Chr(34)
+        Return clsFuncties.ArgumentMetAanhalingstekens(sTekst)
     End Function
 
     ''' <summary>

@@ -293,7 +293,7 @@ Partial Public Class BalanceSheetNotesWindow2
     ''' double quote inside sTekst is passed on unchanged, so the values must not contain one.
     ''' </summary>
     Private Function ZetChr34(ByVal sTekst As String) As String
-        ZetChr34 = Chr(34) & System.Text.RegularExpressions.Regex.Replace(System.Text.RegularExpressions.Regex.Replace(If(sTekst, ""), "(\\*)""", "$1$1\"""), "(\\+)$", "$1$1") & Chr(34)
+        ZetChr34 = clsFuncties.ArgumentMetAanhalingstekens(sTekst)
 
     End Function
 

@@ -1,3 +1,4 @@
+Imports System.Text.RegularExpressions
 Imports System.Data.Odbc
 Imports System.Windows.Controls
 Imports System.Windows.Input
@@ -867,6 +868,15 @@ Public Class clsFuncties
             Return sBank & "_kred"
         End If
 
+    End Function
+
+    ''' <summary>
+    ''' Wraps one command-line argument in double quotes. A double quote inside it, and the backslashes
+    ''' before such a quote or at the end, are escaped, so the started program reads the text as one
+    ''' argument, e.g. a company name with a quote in the client data.
+    ''' </summary>
+    Public Shared Function ArgumentMetAanhalingstekens(sTekst As String) As String
+        Return """" & Regex.Replace(Regex.Replace(If(sTekst, ""), "(\\*)""", "$1$1\"""), "(\\+)$", "$1$1") & """"
     End Function
 
     Public Shared Function GetDestinationBankItems(iJaar As Integer) As List(Of String)
