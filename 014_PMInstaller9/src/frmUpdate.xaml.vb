@@ -485,11 +485,13 @@ Public Class UpdateManagerWindow
 
         Dim sFile As String = pub_sInstallerFolder & "\" & "PM-Installed.xml"
 
-        If Not File.Exists(sFile) OrElse dsInstalled.Tables.Count = 0 Then
+        If dsInstalled.Tables.Count = 0 Then
             dsInstalled.Tables.Add("PM-Installed")
             dsInstalled.Tables(0).Columns.Add("grdName", System.Type.GetType("System.String"))
             dsInstalled.Tables(0).Columns.Add("Version", System.Type.GetType("System.Int32"))
             dsInstalled.Tables(0).Columns.Add("InstallDate", System.Type.GetType("System.String"))
+        Else
+            dsInstalled.Tables(0).Clear()
         End If
 
         Try
@@ -1029,6 +1031,11 @@ OpTePakken:
                     PMmisc.DoEvents()
 
                     Dim fiSourceFile As New IO.FileInfo(sSourceFile)
+
+                    If Not fiSourceFile.Exists Then
+                        sStatust &= Environment.NewLine & Environment.NewLine & "Het bronbestand " & sSourceFile & " ontbreekt; " & sTargetFile & " is niet bijgewerkt."
+                        Continue For
+                    End If
                     Dim outputFile As FileStream = Nothing
                     Dim inputFile As FileStream = Nothing
 
@@ -1080,6 +1087,7 @@ OpTePakken:
                             inputFile = fiSourceFile.OpenRead
                         Catch ex As Exception
                             sStatust &= Environment.NewLine & Environment.NewLine & ex.Message
+                            outputFile.Close()
                             Continue For
                         End Try
 
@@ -1171,7 +1179,11 @@ Opruimen:
                     sFilesTeVerwijderen = sDir & "\" & drItems("Delete").ToString
 
                     If IsBinnenMap(sDir, sFilesTeVerwijderen) Then
-                        System.IO.File.Delete(sFilesTeVerwijderen)
+                        Try
+                            System.IO.File.Delete(sFilesTeVerwijderen)
+                        Catch ex As Exception
+                            sStatust &= Environment.NewLine & Environment.NewLine & ex.Message
+                        End Try
                     End If
                 End If
             End If
