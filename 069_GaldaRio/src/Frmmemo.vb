@@ -79,6 +79,7 @@ Public Class frmMemo
             End Try
             ' Runs only after a successful update, so the close check and the next save compare
             ' against what is now stored.
+            txtVorige.Text = txtOrigineel.Text
             txtOrigineel.Text = txtOpmerking.Text
         Else
             ' With no stored row and an empty box, nothing is written.
@@ -95,12 +96,17 @@ Public Class frmMemo
                 Try
                     Conn1.Open()
                     cmd.ExecuteNonQuery()
+                    Dim idCmd As New OleDb.OleDbCommand("SELECT @@IDENTITY", Conn1)
+                    pMemoID = CType(idCmd.ExecuteScalar(), Integer)
                 Catch ex As Exception
                     Boodschap.Show(ex.ToString, "Fout bij bewaren", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                     Exit Sub
                 Finally
                     Conn1.Close()
                 End Try
+                pOpm = True
+                txtOrigineel.Text = txtOpmerking.Text
+                txtVorige.Text = txtOpmerking.Text
             End If
         End If
         Boodschap.Show("De Wijzigingen zijn bewaard.", "Bewaren wijzigingen", MessageBoxButtons.OK, MessageBoxIcon.Information)
