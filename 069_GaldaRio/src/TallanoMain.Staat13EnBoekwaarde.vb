@@ -67,13 +67,14 @@ Partial Module TallanoMain
             Dim depr As DateTime
             depr = DateTime.MaxValue
             Dim depTable As afschrijfRegel()
-            ' The cache key holds the TallanoID. A table already cached for this asset is reused as
-            ' is, so the Mutatie flag only shapes the first build of it.
-            If Not DepreciationTables.ContainsKey(sGroepcode) Then
+            ' The cache key holds the TallanoID and the Mutatie flag, so each flag keeps its own
+            ' cached table for this asset.
+            Dim sCacheKey As String = sGroepcode & "|" & Mutatie.ToString
+            If Not DepreciationTables.ContainsKey(sCacheKey) Then
                 depTable = DepreciationTable(drTallano, dtMutatie, True)
-                DepreciationTables.Add(sGroepcode, depTable)
+                DepreciationTables.Add(sCacheKey, depTable)
             End If
-            Dim table As afschrijfRegel() = CType(DepreciationTables(sGroepcode), afschrijfRegel())
+            Dim table As afschrijfRegel() = CType(DepreciationTables(sCacheKey), afschrijfRegel())
             Dim av As afschrijfRegel() = SetView(table, nJaar, 1, pPeriode, Fiscaal, dVal1, dVal2, dVal3, dVal4, dzero,
                 dVal5, dVal6, drTallano.Item("DatumAanschaf"), dVal7, depr)
             Dim t = av
@@ -115,8 +116,8 @@ Partial Module TallanoMain
             Return bw
         End If
 
-        ' This check compares the in-use date with the disposal date and does not look at dBW.
-        If Date.Compare(datum1, datum3) >= 0 And DoMsg Then ' Controle op afgevoerd
+        ' This check compares the requested date dBW with the disposal date.
+        If Date.Compare(dBW, datum3) >= 0 And DoMsg Then ' Controle op afgevoerd
             Boodschap.Show("Geen boekwaarde. actief is afgevoerd.", "Huidige boekwaarde", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             Return bw
         End If
