@@ -74,8 +74,9 @@ Partial Module TallanoMain
             DA1.Fill(DS_Calc, "SubGroep")
 
         Catch ex As Exception
-            ' The error is only reported, and the method goes on with whatever was filled.
+            ' The error is reported, and the method returns the emptied DS_Calc.
             Boodschap.Show(ex.Message, "Fout bij ophalen data")
+            Return DS_Calc
         End Try
 
         'Maak een header
