@@ -125,7 +125,7 @@ Partial Module TallanoMain
             drAct("INVBJ") = nInv
             drAct("AWDES") = nAWD
             drAct("CADES") = nCAO
-            drAct("HERIN") = nFS
+            drAct("HERIN") = nHER
             drAct("AFSBJ") = nAFS
             drAct("CUMAFS") = nCUM
             drAct("HMBJ") = nHOK
@@ -178,11 +178,11 @@ Partial Module TallanoMain
             dZoek.Tables("Periode").Rows.Add(drAct)
         Next
         Try
-            ' If saving fails, the error is shown and the routine still goes on to advance the
-            ' booking period.
+            ' If saving fails, the error is shown and the booking period is not advanced.
             dA.Update(dZoek, "Periode")
         Catch ex As Exception
             Boodschap.Show(ex.ToString)
+            Exit Sub
         End Try
         nPer = nPer + 1   ' verhoog de periode
         ' Past the last period of the year the count wraps to period 1 of the next year: with 12
@@ -201,8 +201,11 @@ Partial Module TallanoMain
         Dim dC As New OleDb.OleDbCommand("UPDATE Algemeen SET BoekPeriode=? WHERE ID=2", Conn1)
         dC.Parameters.AddWithValue("BoekPeriode", pBoekperiode)
         Conn1.Open()
-        dC.ExecuteNonQuery()
-        Conn1.Close()
+        Try
+            dC.ExecuteNonQuery()
+        Finally
+            Conn1.Close()
+        End Try
     End Sub
 
     Private Function CalcAWTBJ(cGroep As String, cSub As String, nJaar As Integer) As Double
@@ -510,7 +513,12 @@ Partial Module TallanoMain
         ' Conn1 must be closed on entry. It stays open for the insert and the reload and is closed
         ' at the end.
         Conn1.Open()
-        dC.ExecuteNonQuery()
+        Try
+            dC.ExecuteNonQuery()
+        Catch
+            Conn1.Close()
+            Throw
+        End Try
         ' Fill adds to the existing table, so it is cleared first. pGroep must already hold a
         ' Selectie table.
         pGroep.Tables("Selectie").Clear()
@@ -554,6 +562,7 @@ Partial Module TallanoMain
         Catch ex As Exception
         End Try
 
+        If RegKey IsNot Nothing Then RegKey.Close()
         RegKey = Microsoft.Win32.Registry.LocalMachine
 
         If String.IsNullOrEmpty(OfficeProg) Then
@@ -663,9 +672,10 @@ Partial Module TallanoMain
 
         End If
 
-        ' The end year is split over the periods up to the end date. When start and end fall in
-        ' the same year, this update runs last and replaces the amount set for the start year.
-        ExecSQL("UPDATE Vervroegd SET PeriodeBedrag = (Bedrag / " & nPeriodeEindFiscaal.ToString & ") WHERE TallanoID = " & TallanoID & " AND Jaar = " & nJaarEindFiscaal.ToString)
+        ' The end year is split over the periods up to the end date, counted from the start period
+        ' when start and end fall in the same year; this update then runs last and replaces the
+        ' amount set for the start year.
+        ExecSQL("UPDATE Vervroegd SET PeriodeBedrag = (Bedrag / " & If(nJaarEindFiscaal = nJaarBegin, nPeriodeEindFiscaal - nPeriodeBegin + 1, nPeriodeEindFiscaal).ToString & ") WHERE TallanoID = " & TallanoID & " AND Jaar = " & nJaarEindFiscaal.ToString)
 
     End Sub
 
