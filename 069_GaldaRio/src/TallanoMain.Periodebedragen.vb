@@ -73,7 +73,7 @@ Partial Module TallanoMain
                 mutJaarFiscWaarde = drMutatie("Bedrag")
                 mutJaarBePeriode = 0
             Else
-                mutJaarBePeriode = Math.Round(Math.Ceiling(CDbl(drMutatie("Bedrag")) / 100 * percentage * 100), 2)
+                mutJaarBePeriode = Math.Round(Math.Ceiling(CDbl(drMutatie("Bedrag")) / 100 * percentage * 100) / 100, 2)
                 mutJaarBePeriode = Math.Round(mutJaarBePeriode * (periodenTallano / periodenDuur / pPeriode), 2)
                 ' Pro rata first period. For example, a standard amount of 100 in a 30-day
                 ' period with 21 days left gives 70.00.
@@ -222,8 +222,14 @@ Partial Module TallanoMain
                 Else
 
                     'definities fiscale berekening
-                    percentage = drTallano("PercentageFiscaal")
-                    periodenTallano = CInt(CDbl(drTallano("PeriodesFiscaal")))
+                    percentage = 0
+                    If Not IsDBNull(drTallano("PercentageFiscaal")) Then
+                        percentage = drTallano("PercentageFiscaal")
+                    End If
+                    periodenTallano = 0
+                    If Not IsDBNull(drTallano("PeriodesFiscaal")) Then
+                        periodenTallano = CInt(CDbl(drTallano("PeriodesFiscaal")))
+                    End If
                     periodenDuur = Math.Floor((eindDatumTallano - mutDatum).Days / 365 * pPeriode)
                     ' Without a fiscal residual value, one extra period is counted, as in the
                     ' business calculation.
@@ -399,7 +405,9 @@ Partial Module TallanoMain
                             ' The book value left after that year is spread evenly over the
                             ' remaining fiscal periods. The fiscal first-period amount becomes
                             ' 0.
-                            bedragFisc = Math.Round(boekwaardeFisc / resterendeAfschrijvingen, 2)
+                            If resterendeAfschrijvingen > 0 Then
+                                bedragFisc = Math.Round(boekwaardeFisc / resterendeAfschrijvingen, 2)
+                            End If
                             jaarBedragFiscaal = 0
                         End If
                     End If
