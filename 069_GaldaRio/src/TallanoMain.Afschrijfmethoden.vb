@@ -33,8 +33,8 @@ Partial Module TallanoMain
         afsch(1) = New afschrijfRegel(1)
         afsch(1).StartDatum = AddPerioden(BoekwaardeDatum, 0)
         afsch(1).EindDatum = StartDatum
-        afsch(1).BedragBE = Math.Round(drTallano("EerstePeriodeBedrag"), 2)
-        afsch(1).BedragFisc = Math.Round(drTallano("EerstePeriodeBedragFiscaal"), 2)
+        afsch(1).BedragBE = If(IsDBNull(drTallano("EerstePeriodeBedrag")), 0D, Math.Round(drTallano("EerstePeriodeBedrag"), 2))
+        afsch(1).BedragFisc = If(IsDBNull(drTallano("EerstePeriodeBedragFiscaal")), 0D, Math.Round(drTallano("EerstePeriodeBedragFiscaal"), 2))
 
         afsch(1).BoekwaardeStartBE = BoekwaardeStartBE
         afsch(1).BoekwaardeStartFisc = BoekwaardeStartFisc
