@@ -482,6 +482,7 @@ Partial Module TallanoMain
                     ' Same rules as the business branch, applied to the fiscal columns and
                     ' RestwaardeFisc.
                     If drMutatie("Fiscaal") = True Then
+                        rule = drMutatie("EersteTallanoPeriode")
                         'aanpassing werkt in de toekomst
                         'herinvestering en investering
 
@@ -680,7 +681,7 @@ Partial Module TallanoMain
                         ' at or below the new floor.
                         If drMutatie("Bedrag") > 0 Then
                             Dim x As Integer = 1
-                            Do While AT(x).BoekwaardeEindFisc > WOZ
+                            Do While x < AT.Length - 1 AndAlso AT(x).BoekwaardeEindFisc > WOZ
                                 x += 1
                             Loop
 
@@ -917,7 +918,7 @@ Partial Module TallanoMain
                                         mutatieBedagFisc2 += standaardBedrag2
                                     End If
 
-                                    If AT(i - 1).BoekwaardeEindFisc - mutatieBedagFisc2 < AT(i).RestwaardeFisc Then
+                                    If AT(i - 1).BoekwaardeEindFisc - AT(i).BedragFisc - mutatieBedagFisc2 < AT(i).RestwaardeFisc Then
                                         'mutatiebedrag kan niet worden afgeschreven
                                         'afschrijven tot restwaarde is bereikt
                                         'dit wordt dan het mutatiebedrag
@@ -1180,7 +1181,7 @@ Partial Module TallanoMain
             ' From period 2 on, a period amount larger than its start value is cut to that start
             ' value, so the period ends at 0. Period 1 is not checked.
             If AT(i).BedragBE > AT(i).BoekwaardeStartBE Then
-                AT(i).CumBedragBE = Math.Round(AT(i).CumBedragBE - AT(i).BedragBE, 2)
+                AT(i).CumBedragBE = Math.Round(AT(i).CumBedragBE - AT(i).BedragBE + AT(i).BoekwaardeStartBE, 2)
                 AT(i).BedragBE = AT(i).BoekwaardeStartBE
                 AT(i).BoekwaardeEindBE = AT(i).BoekwaardeStartBE - AT(i).BedragBE
             End If
