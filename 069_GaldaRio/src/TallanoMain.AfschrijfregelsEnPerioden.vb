@@ -141,8 +141,8 @@ Partial Module TallanoMain
         Tabel(0) = New afschrijfRegel(0)
         For periode As Integer = 1 To periodeEind
             Tabel(periode) = New afschrijfRegel(periode)
-            Tabel(periode).EindDatum = AddPerioden(jaardatum, periode)
-            Tabel(periode).StartDatum = AddPerioden(jaardatum, periode - 1).AddDays(1)
+            Tabel(periode).EindDatum = AddPerioden(jaardatum, periode).AddDays(-1)
+            Tabel(periode).StartDatum = AddPerioden(jaardatum, periode - 1)
             Tabel(periode).BedragAanschafBE = 0
             Tabel(periode).BedragAanschafFisc = 0
             Tabel(periode).BedragBE = 0
@@ -296,8 +296,8 @@ Partial Module TallanoMain
             If previousValidPosition < periodeEind And previousValidPosition > 1 Then
                 'Regels na deze waarde opvullen
                 For periode = previousValidPosition + 1 To periodeEind
-                    Tabel(periode).BedragAanschafBE = Tabel(periode - 1).BedragAanschafBE
-                    Tabel(periode).BedragAanschafFisc = Tabel(periode - 1).BedragAanschafFisc
+                    Tabel(periode).BedragAanschafBE = 0
+                    Tabel(periode).BedragAanschafFisc = 0
                     Tabel(periode).BedragBE = 0
                     Tabel(periode).BedragFisc = 0
                     Tabel(periode).BedragVerkoop = 0
@@ -305,8 +305,8 @@ Partial Module TallanoMain
                     Tabel(periode).BedragWinstFisc = 0
                     Tabel(periode).BoekwaardeEindBE = Tabel(periode - 1).BoekwaardeEindBE
                     Tabel(periode).BoekwaardeEindFisc = Tabel(periode - 1).BoekwaardeEindFisc
-                    Tabel(periode).BoekwaardeStartBE = Tabel(periode - 1).BoekwaardeStartBE
-                    Tabel(periode).BoekwaardeStartFisc = Tabel(periode - 1).BoekwaardeStartFisc
+                    Tabel(periode).BoekwaardeStartBE = Tabel(periode - 1).BoekwaardeEindBE
+                    Tabel(periode).BoekwaardeStartFisc = Tabel(periode - 1).BoekwaardeEindFisc
                     Tabel(periode).CumBedragBE = Tabel(periode - 1).CumBedragBE
                     Tabel(periode).CumBedragFisc = Tabel(periode - 1).CumBedragFisc
                     Tabel(periode).laatstePeriodeBE = Tabel(periode - 1).laatstePeriodeBE
@@ -479,7 +479,7 @@ Partial Module TallanoMain
         If period <= 0 Then period = 1
         ' For period 1 this gives the first day of startDatum's own period. Monthly, 10 March is
         ' day 10, so it goes 9 days back to 1 March. Period 0 or less counts as 1.
-        Return startDatum.AddDays((GetDaysTillDateInPeriod(AddPerioden(startDatum, period - 1)) - 1) * -1)
+        Return AddPerioden(startDatum, period - 1).AddDays((GetDaysTillDateInPeriod(AddPerioden(startDatum, period - 1)) - 1) * -1)
     End Function
 
     Function GetWeekOfYear(ByVal value As Date) As Integer
@@ -592,7 +592,7 @@ Partial Module TallanoMain
                     If iDay < 0 Then iDay = 6
                     iDay = iDay * -1
                 Else
-                    If iDay < 0 Then iDay = 7
+                    If iDay < 0 Then iDay = 6
                     iDay = 7 - iDay
                 End If
 
