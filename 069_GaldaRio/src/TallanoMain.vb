@@ -131,8 +131,8 @@ Partial Module TallanoMain
 			End If
 			' Empty here means neither the configuration nor the registry held a data folder.
 			If dataPad = "" Then
-				If Dir(ConfigService.Current.GetVariable(Of String)(DataPadSetter, "") + "\Init\admin.ini", 0) <> "" Then
-					Dim sr As StreamReader = OpenText(ConfigService.Current.GetVariable(Of String)(DataPadSetter, "") + "\Init\admin.ini")
+				If Dir(Application.StartupPath & "\Init\admin.ini", 0) <> "" Then
+					Dim sr As StreamReader = OpenText(Application.StartupPath & "\Init\admin.ini")
 					pSubDir = sr.ReadLine
 					sr.Close()
 				Else
@@ -164,6 +164,7 @@ Partial Module TallanoMain
 							Exit Sub
 						End If
 					End While
+					System.IO.Directory.CreateDirectory(pSubDir & "\init")
 				End Try
 			End If
 			' Turned into a full path before storing, so the saved setting does not depend on the
