@@ -87,14 +87,14 @@ Public Class frmAfschrijf
         CalcAfschrijving()
         'afronden bedragen
         Dim lFactor As Long = 0
-        ' Case 0 and any value outside 0 to 4 leave lFactor at 0, so no scaling is done. A value
+        ' Case 1 and any value outside 0 to 4 leave lFactor at 0, so no scaling is done. A value
         ' outside 0 to 4 also leaves the label empty.
         Select Case TallanoMain.pAfrond
             Case 0
                 lblAfronding.Text = "Bedragen in hele euro(€)"
+                lFactor = 1
             Case 1
                 lblAfronding.Text = "Geen afronding"
-                lFactor = 1
             Case 2
                 lblAfronding.Text = "Bedragen x 1.000 euro(€)"
                 lFactor = 1000
@@ -106,14 +106,24 @@ Public Class frmAfschrijf
                 lFactor = 1000000
         End Select
 
-        ' Only PerAfs, CumAfs and Boekwaarde are divided; the fiscal, VA and end book value
-        ' columns keep their full amounts. Math.Round rounds halves to even by default, so with
+        ' All amount columns are divided; the VA columns only when they hold a value. Math.Round
+        ' rounds halves to even by default, so with
         ' factor 1000 an amount of 12,500 becomes 12 and 13,500 becomes 14.
         If lFactor > 0 Then
             For Each NewRow In mAfschrijf.Tables("Boekwaarde").Rows
                 NewRow("PerAfs") = Math.Round(NewRow("PerAfs") / lFactor)
                 NewRow("CumAfs") = Math.Round(NewRow("CumAfs") / lFactor)
                 NewRow("Boekwaarde") = Math.Round(NewRow("Boekwaarde") / lFactor)
+                NewRow("BoekwaardeEind") = Math.Round(NewRow("BoekwaardeEind") / lFactor)
+                NewRow("BoekwaardeFiscaal") = Math.Round(NewRow("BoekwaardeFiscaal") / lFactor)
+                NewRow("PeriodeAfschrijvingFiscaal") = Math.Round(NewRow("PeriodeAfschrijvingFiscaal") / lFactor)
+                NewRow("CumulatieveAfschrijvingFiscaal") = Math.Round(NewRow("CumulatieveAfschrijvingFiscaal") / lFactor)
+                NewRow("BoekwaardeEindFiscaal") = Math.Round(NewRow("BoekwaardeEindFiscaal") / lFactor)
+                If Not IsDBNull(NewRow("BoekwaardeVA")) Then
+                    NewRow("BoekwaardeVA") = Math.Round(NewRow("BoekwaardeVA") / lFactor)
+                    NewRow("PeriodeAfschrijvingVA") = Math.Round(NewRow("PeriodeAfschrijvingVA") / lFactor)
+                    NewRow("CumulatieveAfschrijvingVA") = Math.Round(NewRow("CumulatieveAfschrijvingVA") / lFactor)
+                End If
             Next
         End If
         ' Binding happens after scaling so the grid shows the scaled amounts. The table style
@@ -137,7 +147,7 @@ Public Class frmAfschrijf
         Try
             ' Any failure of this query counts the same as zero. No accelerated schedule is then
             ' built and the VA columns stay empty.
-            nVervr = TallanoMain.GetValue("SELECT Count(*) FROM Vervroegd WHERE TallanoID =" & mAfRow("TallanoID").ToString & " ORDER BY MutDat ASC", 0)
+            nVervr = TallanoMain.GetValue("SELECT Count(*) FROM Vervroegd WHERE TallanoID =" & mAfRow("TallanoID").ToString, 0)
         Catch ex As Exception
             'no vervrroegd
         End Try
@@ -435,12 +445,20 @@ Public Class frmAfschrijf
             WorkBook = excel_app.Workbooks.Open(TallanoMain.pSubDir & "\Export\Afschrijfstaat.xlt")
         Catch ex As Exception
             TallanoMain.Boodschap.Show(ex.Message.ToString, "Fout bij starten Excel workbook")
+            excel_app.Quit()
+            If Marshal.IsComObject(excel_app) Then Marshal.ReleaseComObject(excel_app)
+            Cursor.Current = Cursors.Default
             Exit Sub
         End Try
         Try 'openen sheet; 
             WorkSheet = WorkBook.Worksheets(1)
         Catch ex As Exception
             TallanoMain.Boodschap.Show(ex.Message.ToString, "Fout bij starten Excel workbook sheet")
+            WorkBook.Close(False)
+            If Marshal.IsComObject(WorkBook) Then Marshal.ReleaseComObject(WorkBook)
+            excel_app.Quit()
+            If Marshal.IsComObject(excel_app) Then Marshal.ReleaseComObject(excel_app)
+            Cursor.Current = Cursors.Default
             Exit Sub
         End Try
 
@@ -475,31 +493,40 @@ Public Class frmAfschrijf
         Dialog.DefaultExt = ".xls"
         Dialog.FileName = strDefFile
         Dim ext As Integer = TallanoMain.GetOfficeVersion(TallanoMain.OfficeComponents.Excel)
-        ' 56 and 51 are Excel file format codes passed as the second argument of SaveAs. Only
-        ' version 12 gets 56.
-        If ext = 12 Then ' in case office 2007, we have to specify the fileformat itself
+        ' 56 (from version 12 on) and -4143 (older versions) are the Excel file format codes of an
+        ' .xls workbook, passed as the second argument of SaveAs.
+        If ext >= 12 Then ' from office 2007 on, we have to specify the fileformat itself
             ext = 56
         Else
-            ext = 51
+            ext = -4143
         End If
         Dim b As Boolean = False
         If Dialog.ShowDialog = DialogResult.OK Then
+            Dim strBak As String = Nothing
             Try
-                ' The existing file is deleted first so SaveAs never finds a file at the target
-                ' path.
+                ' The existing file is copied aside and then deleted so SaveAs never finds a file
+                ' at the target path; the copy is put back when saving fails.
                 If File.Exists(Dialog.FileName) Then
+                    strBak = Path.GetTempFileName()
+                    File.Copy(Dialog.FileName, strBak, True)
                     File.Delete(Dialog.FileName)
                 End If
                 WorkBook.SaveAs(Dialog.FileName, ext) 'or use .Save
                 b = True
-            Catch ex1 As COMException
+            Catch ex1 As Exception
                 Dim st As String = ex1.Message
+                Try
+                    If strBak IsNot Nothing AndAlso Not File.Exists(Dialog.FileName) Then File.Copy(strBak, Dialog.FileName)
+                Catch ex2 As Exception
+                End Try
+                TallanoMain.Boodschap.Show(st, "Fout bij opslaan afschrijfstaat")
             End Try
+            If strBak IsNot Nothing Then File.Delete(strBak)
         End If
 
         ' The workbook is closed and released before Excel quits. The forced collection then
         ' releases the remaining COM references, such as WorkSheet, so the Excel process can end.
-        WorkBook.Close()
+        WorkBook.Close(False)
         ' The Excel stand-in (no COM here) hands out plain objects, which ReleaseComObject rejects.
         If Marshal.IsComObject(WorkBook) Then Marshal.ReleaseComObject(WorkBook)
 
