@@ -169,7 +169,7 @@ Public Class frmAfvoer
         End If
 
         'Er mogen niet zonder meer actieven worden verkocht of afgevoerd als er in het boekjaar nog mutaties op het actief liggen
-        If CInt(GetValue("SELECT count(*) from Mutatie WHERE TallanoID = " & pActID.ToString & " AND MutDat >= #" & dtpAfvoer.Value.ToShortDateString & "#", 0)) > 0 Then
+        If CInt(GetValue("SELECT count(*) from Mutatie WHERE TallanoID = " & pActID.ToString & " AND MutDat >= #" & dtpAfvoer.Value.ToString("MM/dd/yyyy", CultureInfo.InvariantCulture) & "#", 0)) > 0 Then
             Boodschap.Show("Er zijn nog mutaties op dit actief waarvan de datum na de afvoerdatum ligt. Voer een nieuwe afvoerdatum in of wijzig de mutaties.", "Controle afvoer", MessageBoxButtons.OK, MessageBoxIcon.Information)
             dtpAfvoer.Focus()
             Exit Sub
@@ -264,6 +264,7 @@ Public Class frmAfvoer
             Catch ex As Exception
                 Boodschap.Show("Afvoeren niet gelukt! Reden: " & vbCrLf & ex.ToString, "Fout in bijwerken afschrijfstaat", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 transact.Rollback()
+                Exit Sub
             Finally
                 Conn1.Close()
             End Try
@@ -275,6 +276,7 @@ Public Class frmAfvoer
     End Sub
 
     Private Sub txtVerkoop_Leave(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtVerkoop.Leave
+        If Not IsNumeric(txtVerkoop.Text) Then txtVerkoop.Text = "0"
         Dim verschil As Double = Math.Round(CDbl(txtVerkoop.Text) - CDbl(txtBoekWaarde.Text), 2)
         txtBoekWinst.Text = verschil
         verschil = Math.Round(CDbl(txtVerkoop.Text) - CDbl(txtBoekWaardeFisc.Text), 2)
@@ -313,6 +315,12 @@ Public Class frmAfvoer
                     ' prompt again.
                     haveToSave = False
                     mnuOK_Click(Nothing, Nothing)
+                    If cboReden.SelectedIndex = -1 Then
+                        ' No reason chosen, so nothing was disposed; keep the form open.
+                        aanHetSluiten = False
+                        haveToSave = True
+                        e.Cancel = True
+                    End If
                 Case Windows.Forms.DialogResult.Cancel
                     e.Cancel = True
             End Select
