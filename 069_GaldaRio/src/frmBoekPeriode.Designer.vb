@@ -20,6 +20,7 @@ Partial Class frmBoekPeriode
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
         Me.components = New System.ComponentModel.Container()
+        Me.ReportViewer1 = New Microsoft.Reporting.WinForms.ReportViewer()
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(frmBoekPeriode))
         Me.PeriodeBoekingBindingSource = New System.Windows.Forms.BindingSource(Me.components)
         Me.dsPeriode1 = New GaldaRio.dsPeriode1()
@@ -141,6 +142,7 @@ Partial Class frmBoekPeriode
         '
         'Panel6
         '
+        Me.Panel6.Controls.Add(Me.ReportViewer1)
         Me.Panel6.Controls.Add(Me.Panel10)
         Me.Panel6.Controls.Add(Me.Panel9)
         Me.Panel6.Controls.Add(Me.Panel8)
@@ -151,6 +153,14 @@ Partial Class frmBoekPeriode
         Me.Panel6.Padding = New System.Windows.Forms.Padding(15)
         Me.Panel6.Size = New System.Drawing.Size(661, 366)
         Me.Panel6.TabIndex = 11
+        '
+        'ReportViewer1
+        '
+        Me.ReportViewer1.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.ReportViewer1.Location = New System.Drawing.Point(15, 16)
+        Me.ReportViewer1.Name = "ReportViewer1"
+        Me.ReportViewer1.Size = New System.Drawing.Size(631, 334)
+        Me.ReportViewer1.TabIndex = 14
         '
         'Panel10
         '
