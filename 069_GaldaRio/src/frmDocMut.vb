@@ -255,11 +255,11 @@ Public Class frmDocMut
             ' DocID.
             ExecSQL("DELETE FROM ActDoc WHERE DocID = " + txtDocID.Text)
             ExecSQL("DELETE FROM Document WHERE DocID = " + txtDocID.Text)
-            FillDoc()
             Dim workingDir As String = facturenDir
             If txtSoort.Text = "Polis" Then workingDir = polissenDir
             Dim fi As New FileInfo(workingDir + "\" + txtExistingFile.Text)
             If fi.Exists Then fi.Delete()
+            FillDoc()
         End If
     End Sub
 
@@ -324,7 +324,7 @@ Public Class frmDocMut
                     ' The source is deleted only after the copy has succeeded.
                     If verwijderBronBestand Then fBron.Delete()
                 Else
-                    If cbReplace.Checked Then
+                    If cbReplace.Checked Or Not fDest.Exists Then
                         ' MoveTo fails when the target exists, so the target is deleted first.
                         If fDest.Exists Then fDest.Delete()
                         fBron.MoveTo(fDest.FullName)
@@ -410,7 +410,7 @@ Public Class frmDocMut
             nieuw = True
             target = workingDir & "\"
         End If
-        If origineelOmschrijving <> Me.txtOmschrijving.Text Or txtExistingFile.Text <> target + txtBestand.Text Then
+        If txtExistingFile.Text.Trim.Length > 0 AndAlso (origineelOmschrijving <> Me.txtOmschrijving.Text Or txtExistingFile.Text <> target + txtBestand.Text) Then
             If Boodschap.Show("Wijzigingen opslaan?", "GaldaRio - Beheer documenten", MessageBoxButtons.YesNo, _
                     MessageBoxIcon.Question) = DialogResult.Yes Then
                 BewaarDocument()
