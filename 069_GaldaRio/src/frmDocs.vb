@@ -42,6 +42,7 @@ Public Class frmDocs
     Catch ex As Exception
       TallanoMain.Boodschap.Show(ex.ToString)
     End Try
+    If dsDocs.Tables("Document") Is Nothing Then dsDocs.Tables.Add("Document")
     Return dsDocs
   End Function
   Private Sub mnuQuit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
@@ -65,7 +66,7 @@ Public Class frmDocs
     ' Relies on the list text built in Load, "Soort - Docnaam - Omschrijving"; "Factuur - a.pdf -
     ' jan" becomes "Factuur - a.pdf", then doctype "Factuur" and file "a.pdf" (Mid is 1-based, ix
     ' 0-based, so ix + 3 skips " - ").
-    leftStr = Strings.Left(leftStr, leftStr.LastIndexOf("-") - 1)
+    leftStr = Strings.Left(leftStr, leftStr.IndexOf(" - ", leftStr.IndexOf(" - ") + 3))
     Dim ix As Integer = leftStr.IndexOf("-")
     Dim doctype As String = Strings.Left(leftStr, ix - 1)
 
