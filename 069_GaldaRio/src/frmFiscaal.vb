@@ -54,7 +54,7 @@ Public Class frmFiscaal
 		Dim VerschTot As Double = tmpTot.ToString("c")
 		' Holds the maximum shown in the label; it is reset below and reused for the sum of
 		' entered amounts.
-		Dim VATotaal As Integer = CType((pActRow!Aanschafwaarde - pActRow!InitAfschrijving), Integer)
+		Dim VATotaal As Double = CType((pActRow!Aanschafwaarde - pActRow!InitAfschrijving), Integer)
 
 		' Controls per year: year label, financial, fiscal and difference, plus the editable VA
 		' box when pVA is set.
@@ -173,6 +173,17 @@ Public Class frmFiscaal
     Private Sub mnuSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuSave2.Click, btnSave.Click
 		' Saving replaces all early-depreciation rows of this asset: delete first, then insert
 		' only years whose amount is above zero; an empty box counts as 0.
+		Dim check As Double
+		For Each txt As TextBox In alVA
+			If Not String.IsNullOrWhiteSpace(txt.Text) Then
+				Try
+					check = CDbl(txt.Text)
+				Catch ex As Exception
+					Boodschap.Show("Ongeldig bedrag: " & txt.Text, "Bewaren wijzigingen", MessageBoxButtons.OK, MessageBoxIcon.Warning)
+					Exit Sub
+				End Try
+			End If
+		Next
 		ExecSQL("DELETE FROM Vervroegd WHERE TallanoID = " & pActRow!TallanoID.ToString)
 		For count As Integer = startJaar To eindJaar
 			For Each txt As TextBox In alVA
