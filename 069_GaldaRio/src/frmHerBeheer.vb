@@ -313,6 +313,7 @@ Public Class frmHerBeheer
             daTallano.Fill(dsTallano, "Tallano")
         Catch Exc As Exception
             Boodschap.Show(Exc.Message)
+            Return False
         End Try
 
         ' Returns True only when the combo box has at least one candidate to assign.
@@ -362,7 +363,7 @@ Public Class frmHerBeheer
             Dim cmdInv As New OleDbCommand("UPDATE Tallano SET HerSaldo=? WHERE TallanoID = ?", Conn1)
             ' The reserve saldo drops by the assigned amount. For example, 5000 - 3000 gives
             ' HerSaldo 2000.
-            cmdInv.Parameters.AddWithValue("HerSaldo", CInt(txtSaldo.Text) - CInt(txtBedragNw.Text))
+            cmdInv.Parameters.AddWithValue("HerSaldo", Math.Round(CDbl(txtSaldo.Text) - CDbl(txtBedragNw.Text), 2))
             cmdInv.Parameters.AddWithValue("TallanoID", txtActID.Text)
             Dim trans As OleDbTransaction
             ' The link row, the target's Herinvestering and the reserve's HerSaldo are written in
@@ -372,11 +373,13 @@ Public Class frmHerBeheer
             cmdHer.Transaction = trans
             cmdAct.Transaction = trans
             cmdInv.Transaction = trans
+            Dim bBewaard As Boolean = False
             Try
                 cmdHer.ExecuteNonQuery()
                 cmdAct.ExecuteNonQuery()
                 cmdInv.ExecuteNonQuery()
                 trans.Commit()
+                bBewaard = True
                 ' The period recalculations below run after the commit and with the connection
                 ' closed, outside the transaction.
                 Conn1.Close()
@@ -393,9 +396,14 @@ Public Class frmHerBeheer
                 'Werk vervroegd scenario bij
                 SetPeriodeBedragenVervroegd(ActId)
             Catch ex As Exception
-                Boodschap.Show("Fout bij bewaren! Reden: " & vbCrLf & ex.ToString, "Fout bij afvoeren", _
-                MessageBoxButtons.OK, MessageBoxIcon.Error)
-                trans.Rollback()
+                If bBewaard Then
+                    Boodschap.Show("Toekenning bewaard, maar fout bij bijwerken afschrijvingen! Reden: " & vbCrLf & ex.ToString, "Fout bij bijwerken", _
+                    MessageBoxButtons.OK, MessageBoxIcon.Error)
+                Else
+                    Boodschap.Show("Fout bij bewaren! Reden: " & vbCrLf & ex.ToString, "Fout bij afvoeren", _
+                    MessageBoxButtons.OK, MessageBoxIcon.Error)
+                    trans.Rollback()
+                End If
                 Conn1.Close()
             End Try
             txtSaldo.Text = CInt(txtSaldo.Text) - CInt(txtBedragNw.Text)
@@ -444,8 +452,9 @@ Public Class frmHerBeheer
                     ' Herinvestering is overwritten with this row's Bedrag, not increased by it.
                     cmdUp.Parameters.AddWithValue("Herinvestering", r("Bedrag"))
 
-                    cmdUp2 = New OleDbCommand("UPDATE ActHer SET Bedrag=? WHERE TallanoID=" & r("TallanoID"), Conn1)
+                    cmdUp2 = New OleDbCommand("UPDATE ActHer SET Bedrag=? WHERE ActID = ? AND TallanoID=" & r("TallanoID"), Conn1)
                     cmdUp2.Parameters.AddWithValue("Bedrag", r("Bedrag"))
+                    cmdUp2.Parameters.AddWithValue("ActID", txtActID.Text)
                     deelBedrag = deelBedrag - r("Bedrag")
                 End If
                 cmdUp.Transaction = trans
@@ -504,8 +513,10 @@ Public Class frmHerBeheer
         ' The restored saldo is the current saldo plus the removed amount. For example, 2000 +
         ' 3000 gives 5000, rounded to two decimals before it is stored.
         bedrag = bedrag + r("Bedrag")
+        Dim bBewaard As Boolean = False
         Try
-            Dim cmdUp As OleDb.OleDbCommand = New OleDb.OleDbCommand("UPDATE Tallano SET Herinvestering = 0 WHERE TallanoID=" & r("TallanoID"), Conn1)
+            Dim cmdUp As OleDb.OleDbCommand = New OleDb.OleDbCommand("UPDATE Tallano SET Herinvestering = Herinvestering - ? WHERE TallanoID=" & r("TallanoID"), Conn1)
+            cmdUp.Parameters.AddWithValue("Herinvestering", r("Bedrag"))
             Dim cmdUp2 As OleDb.OleDbCommand = New OleDb.OleDbCommand("DELETE FROM ActHer WHERE ActID = ? AND TallanoID =" & r("TallanoID"), Conn1)
             cmdUp2.Parameters.AddWithValue("ActID", txtActID.Text)
             Dim cmdInv As OleDbCommand = New OleDbCommand("UPDATE Tallano SET HerSaldo=? WHERE TallanoID = ?", Conn1)
@@ -518,6 +529,7 @@ Public Class frmHerBeheer
             cmdUp2.ExecuteNonQuery()
             cmdInv.ExecuteNonQuery()
             trans.Commit()
+            bBewaard = True
             txtSaldo.Text = Math.Round(bedrag, 2)
             Conn1.Close()
             'Werk herinvestering alle afgeschreven bedragen bij voor de actieve maand
@@ -537,8 +549,16 @@ Public Class frmHerBeheer
             ' HasChanges and SaveHer do not process the same removal again.
             dsHer.Tables("ActHer").AcceptChanges()
         Catch Exc As Exception
-            trans.Rollback()
-            dsHer.Tables("ActHer").RejectChanges()
+            If bBewaard Then
+                Boodschap.Show("Toekenning verwijderd, maar fout bij bijwerken afschrijvingen: " & Exc.ToString, "Fout bij bijwerken", MessageBoxButtons.OK, MessageBoxIcon.Warning)
+                ' The removal is committed, so the row leaves the list and cannot be removed twice.
+                If row.Index >= 0 Then grdActHer.Rows.Remove(row)
+                dsHer.Tables("ActHer").AcceptChanges()
+            Else
+                trans.Rollback()
+                dsHer.Tables("ActHer").RejectChanges()
+                Boodschap.Show("Fout bij verwijderen: " & Exc.ToString, "Fout bij verwijderen", MessageBoxButtons.OK, MessageBoxIcon.Warning)
+            End If
             Conn1.Close()
         End Try
     End Sub
