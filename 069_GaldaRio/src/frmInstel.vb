@@ -31,6 +31,11 @@ Public Class frmInstel
     Private Function SaveIt(Optional ByVal checkChanges As Boolean = False) As Integer
         Dim Row As DataRow
         Dim A As OleDbCommandBuilder
+        Dim fout As Boolean = False
+        If Not IsNumeric(txtMaxBedrag.Text) Then
+            TallanoMain.Boodschap.Show("Het maximum bedrag is geen geldig getal.", "Fout opgetreden", MessageBoxButtons.OK, MessageBoxIcon.Warning)
+            Return 1
+        End If
         If Not TallanoMain.pInitI Then
             Row = TallanoMain.pGroep.Tables("Algemeen").NewRow
             Row("ID") = 2
@@ -169,6 +174,29 @@ Public Class frmInstel
             End If
         End If
 
+        If Not TallanoMain.pInitI Then TallanoMain.pGroep.Tables("Algemeen").Rows.Add(Row)
+        Row.EndEdit()
+        TallanoMain.DA1 = New OleDbDataAdapter("Select * from algemeen", TallanoMain.Conn1)
+        A = New OleDbCommandBuilder(TallanoMain.DA1)
+        Try
+            TallanoMain.DA1.Update(TallanoMain.pGroep, "Algemeen")
+            TallanoMain.pGroep.AcceptChanges()
+            TallanoMain.pInitI = True
+        Catch ex As System.Data.DBConcurrencyException
+            TallanoMain.Boodschap.Show("Een ander proces of een andere gebruiker probeert dezelfde gegevens te wijzigen. Probeer het later nog een keer")
+            fout = True
+        Catch ex As System.Exception
+            TallanoMain.Boodschap.Show("Fout opgetreden:" & Environment.NewLine & ex.ToString)
+            fout = True
+        End Try
+        A.Dispose()
+        TallanoMain.DA1.Dispose()
+        If fout Then
+            If Not TallanoMain.pInitI Then TallanoMain.pGroep.Tables("Algemeen").Rows.Remove(Row)
+            Return 1
+        End If
+        ' The settings take effect only once they are stored, so a failed save leaves them as
+        ' they were and closing asks again.
         TallanoMain.pMethode = Row("Methode")
         TallanoMain.pAfwijking = Row("Afwijking")
         TallanoMain.pPeriode = Row("Periode")
@@ -185,22 +213,6 @@ Public Class frmInstel
         TallanoMain.pBoekEind = Row("Boekeind")
         TallanoMain.pVA = Row("VA")
         TallanoMain.pMaxBedrag = Row("MaxBedrag")
-
-        If Not TallanoMain.pInitI Then TallanoMain.pGroep.Tables("Algemeen").Rows.Add(Row)
-        Row.EndEdit()
-        TallanoMain.DA1 = New OleDbDataAdapter("Select * from algemeen", TallanoMain.Conn1)
-        A = New OleDbCommandBuilder(TallanoMain.DA1)
-        Try
-            TallanoMain.DA1.Update(TallanoMain.pGroep, "Algemeen")
-            TallanoMain.pGroep.AcceptChanges()
-            TallanoMain.pInitI = True
-        Catch ex As System.Data.DBConcurrencyException
-            TallanoMain.Boodschap.Show("Een ander proces of een andere gebruiker probeert dezelfde gegevens te wijzigen. Probeer het later nog een keer")
-        Catch ex As System.Exception
-            TallanoMain.Boodschap.Show("Fout opgetreden:" & Environment.NewLine & ex.ToString)
-        End Try
-        A.Dispose()
-        TallanoMain.DA1.Dispose()
         If TallanoMain.pMelding And Not checkChanges Then TallanoMain.Boodschap.Show("De wijzigingen zijn bewaard.", "Bewaren wijzigingen", MessageBoxButtons.OK, MessageBoxIcon.Information)
         Return 0
     End Function
