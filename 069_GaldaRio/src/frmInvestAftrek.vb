@@ -218,7 +218,7 @@ Public Class frmInvestAftrek
             cs8.MappingName = "InvestBedrag"
             cs8.HeaderText = "Bedrag"
             cs8.Width = 80
-            cs5.ReadOnly = True
+            cs8.ReadOnly = True
             cs8.Alignment = HorizontalAlignment.Center
 
             ' Add it to this DataGridTableStyle instance.
@@ -290,7 +290,7 @@ Public Class frmInvestAftrek
     End Sub
     Private Sub mnuOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuOK2.Click, btnTreat.Click
         ' A zero percentage blocks saving.
-        If CDbl(txtPercent.Text) = 0 Then
+        If Not IsNumeric(txtPercent.Text) OrElse CDbl(txtPercent.Text) = 0 Then
             Boodschap.Show("Percentage investerinsgaftrek invullen", "Percentage investeringsaftrek", System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Exclamation)
             txtPercent.Focus()
             Exit Sub
