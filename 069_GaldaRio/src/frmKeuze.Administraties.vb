@@ -50,7 +50,7 @@ Partial Public Class frmKeuze
 
                     ' Mid$ counts from 1 and IndexOf from 0, so the length passed is exactly the
                     ' part before ".mdb": "1234.mdb" gives IndexOf 4 and "1234".
-                    bestand = Mid$(bestand, 1, bestand.IndexOf(".mdb"))
+                    bestand = Mid$(bestand, 1, bestand.IndexOf(".mdb", StringComparison.OrdinalIgnoreCase))
                     drAdm.Item("Bestand") = bestand
                     ' Reads the company name from the file. If the query fails, the exception is
                     ' swallowed and no row is added, so that file is left out of admin.xml.
@@ -226,7 +226,7 @@ Partial Public Class frmKeuze
             Boodschap.Show("Minimaal 1 teken invullen voor nieuwe administratie", "Melding nieuwe administratie", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             txtAdmin.Focus()
             Return False
-        ElseIf txtAdmin.Text.IndexOf("-") > 0 Then
+        ElseIf txtAdmin.Text.IndexOf("-") >= 0 Then
             Boodschap.Show("Een '-' is niet toegestaan in code administratie", "Melding nieuwe administratie", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             txtAdmin.Focus()
             Return False
@@ -272,14 +272,6 @@ Partial Public Class frmKeuze
                     Admin1.ReadXml(pSubDir & "\admin.xml")
                 End If
 
-                ' The admin.xml entry is added here, so the new administration appears without
-                ' rescanning the folder.
-                drAdm = Admin1.Tables(0).NewRow
-                drAdm.Item("Bestand") = pRelatie
-                drAdm.Item("Administratie") = pBedrijf
-                Admin1.Tables(0).Rows.Add(drAdm)
-                Admin1.WriteXml(pSubDir & "\admin.xml")
-
                 Select Case m_Keuze
                     Case 1
                         FileSystem.FileCopy(strDest, strSrce)
@@ -293,7 +285,9 @@ Partial Public Class frmKeuze
                         Conn1.Close()
 
                     Case 3
-                        FileSystem.FileCopy(pSubDir & "\" & m_OBV & ".mdb", strSrce)
+                        Dim sBron As String = pSubDir
+                        If pSelDir <> "" Then sBron = pSelDir
+                        FileSystem.FileCopy(sBron & "\" & m_OBV & ".mdb", strSrce)
                         If Leeg = True Then
                             'tallano tabel leeg maken
                             cmdup = "DELETE * FROM Tallano"
@@ -328,6 +322,13 @@ Partial Public Class frmKeuze
                         Conn1.Close()
 
                 End Select
+                ' The admin.xml entry is added here, so the new administration appears without
+                ' rescanning the folder.
+                drAdm = Admin1.Tables(0).NewRow
+                drAdm.Item("Bestand") = pRelatie
+                drAdm.Item("Administratie") = pBedrijf
+                Admin1.Tables(0).Rows.Add(drAdm)
+                Admin1.WriteXml(pSubDir & "\admin.xml")
                 ' With no WHERE clause, every row of Algemeen gets the new company name. OLE DB
                 ' binds "?" by position, and the parameter name is ignored.
                 cmdup = "UPDATE Algemeen SET Bedrijfsnaam = ?"
@@ -338,7 +339,9 @@ Partial Public Class frmKeuze
                 Conn1.Close()
 
             Catch ex As Exception
+                Conn1.Close()
                 Boodschap.Show("Fout opgetreden: " & ex.ToString)
+                Throw
             End Try
         Else
             'Administratie bestaat al en wordt geopend
@@ -439,6 +442,8 @@ Partial Public Class frmKeuze
                     Directory.CreateDirectory(backupmap)
                 Catch exc As Exception
                     Boodschap.Show("Er is een fout opgetreden bij het aanmaken van een backupmap. Deze map is noodzakelijk. Neem contact op met uw systeembeheerder." & Environment.NewLine & Environment.NewLine & "Mapnaam:" & Environment.NewLine & msstring & Environment.NewLine & backupmap & Environment.NewLine & Environment.NewLine & "Foutmelding:" & Environment.NewLine & msstring & Environment.NewLine & exc.Message, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+                    Cursor.Current = Cursors.Default
+                    Me.ResumeLayout()
                     Exit Sub
                 End Try
             End If
@@ -456,6 +461,8 @@ Partial Public Class frmKeuze
 
                 Catch exc As Exception
                     Boodschap.Show("Er is een fout opgetreden bij het aanmaken van een reservekopie. Deze kopie is noodzakelijk om naar de nieuwe versie over te gaan. Neem contact op met uw systeembeheerder." & Environment.NewLine & Environment.NewLine & "Bronbestand:" & Environment.NewLine & msstring & Environment.NewLine & bestand & Environment.NewLine & Environment.NewLine & "Doelbestand:" & Environment.NewLine & msstring & Environment.NewLine & msbackup & Environment.NewLine & Environment.NewLine & "Foutmelding:" & Environment.NewLine & msstring & Environment.NewLine & exc.Message, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+                    Cursor.Current = Cursors.Default
+                    Me.ResumeLayout()
                     Exit Sub
                 End Try
             End If
@@ -587,11 +594,13 @@ Partial Public Class frmKeuze
                     Exit Sub
                 End Try
                 cboKeuze.Text = ""
-                ' The entry is removed from admin.xml in pSubDir. WriteXml writes only current
+                ' The entry is removed from admin.xml in the active folder. WriteXml writes only current
                 ' rows, so the deleted row disappears from the file.
+                Dim sMap As String = pSubDir
+                If pSelDir <> "" Then sMap = pSelDir
                 Admin1 = New Admin
-                If Dir(pSubDir & "\admin.xml") <> "" Then
-                    Admin1.ReadXml(pSubDir & "\admin.xml")
+                If Dir(sMap & "\admin.xml") <> "" Then
+                    Admin1.ReadXml(sMap & "\admin.xml")
                 End If
                 For Each drAdm In Admin1.Tables(0).Rows
                     If drAdm.Item("Bestand") = sCode Then
@@ -599,7 +608,7 @@ Partial Public Class frmKeuze
                         Exit For
                     End If
                 Next
-                Admin1.WriteXml(pSubDir & "\admin.xml")
+                Admin1.WriteXml(sMap & "\admin.xml")
                 Me.Refresh()
                 Dim SubDir As String = pSubDir
                 If pSelDir <> "" Then SubDir = pSelDir
