@@ -90,12 +90,14 @@ Partial Public Class frmKeuze
         dsPk.Show()
         ' Boekperiode runs on its own thread while this loop keeps the UI thread processing
         ' messages, so the progress form stays responsive.
+        mnuBoekingen.Enabled = False
         Dim oThread As New Threading.Thread(AddressOf Boekperiode)
         oThread.Start()
         While oThread.IsAlive
             Application.DoEvents()
         End While
         dsPk.Close()
+        mnuBoekingen.Enabled = True
         ' Opened only after the booking thread has finished.
         Dim bKprD As New frmBoekPeriode
         With bKprD
