@@ -306,7 +306,7 @@ Partial Public Class frmKeuze
 
                 ' The percentage is written with the invariant culture so that the SQL always gets
                 ' a decimal point.
-                ExecSQL("UPDATE Tallano set PercentageFiscaal = " & percentage.ToString(Globalization.CultureInfo.InvariantCulture) & ", PeriodesFiscaal = " & lPeriodes.ToString & ", EindDatumFiscaal = '" & dEndDate.ToShortDateString & "' WHERE TallanoID = " & CInt(dr("TallanoID")).ToString)
+                ExecSQL("UPDATE Tallano set PercentageFiscaal = " & percentage.ToString(Globalization.CultureInfo.InvariantCulture) & ", PeriodesFiscaal = " & lPeriodes.ToString & ", EindDatumFiscaal = '" & dEndDate.ToString("yyyy-MM-dd", Globalization.CultureInfo.InvariantCulture) & "' WHERE TallanoID = " & CInt(dr("TallanoID")).ToString)
             Next
         End If
         dt.Dispose()
