@@ -173,6 +173,8 @@ Public Class frmMut
             End If
         End If
 
+        chkBE.Enabled = True
+        chkFisc.Enabled = True
         chkBE.Checked = True
         chkFisc.Checked = True
 
@@ -279,7 +281,7 @@ Public Class frmMut
         End Try
 
         Try
-            Me.txtRestwaardeBE.DataBindings.Add("Text", pMut, "MutPercent")
+            Me.txtRestwaardeBE.DataBindings.Add("Text", pMut, "MutPercent", False, DataSourceUpdateMode.Never)
         Catch bindEx As Exception
 
         End Try
@@ -385,7 +387,8 @@ Public Class frmMut
             If MutBC.Position <> Value Then
                 If Value > -1 Then
                     Try
-                        dgvMutaties.Rows(0).Selected = True
+                        MutBC.Position = Value
+                        dgvMutaties.Rows(Value).Selected = True
                     Catch
                     End Try
                 End If
@@ -524,9 +527,11 @@ Public Class frmMut
             Else
                 Me.txtMutID.Text = ""
             End If
-            TallanoMain.Conn1.Close()
         Catch ex As Exception
+            Me.txtMutID.Text = ""
             MsgBox(ex.ToString)
+        Finally
+            TallanoMain.Conn1.Close()
         End Try
 
         Me.grpMutatie.Visible = False
@@ -560,11 +565,11 @@ Public Class frmMut
             SaveNew()
             ' SetPeriodeBedragenMutatie reads txtMutID, which SaveNew has just filled with the new
             ' key. It must run before FillMut, because FillMut resets txtMutID to the first row.
-            TallanoMain.SetPeriodeBedragenMutatie(txtMutID.Text)
+            If txtMutID.Text <> "" Then TallanoMain.SetPeriodeBedragenMutatie(txtMutID.Text)
             Me.FillMut()
         Else
             SaveMut()
-            TallanoMain.SetPeriodeBedragenMutatie(txtMutID.Text)
+            If pMut Is Nothing OrElse pMut.GetChanges() Is Nothing Then TallanoMain.SetPeriodeBedragenMutatie(txtMutID.Text)
         End If
 
         SetBoekwaarden(True)
@@ -585,11 +590,11 @@ Public Class frmMut
                 pMut.AcceptChanges()
                 ClearBind()
                 UpdateBind()
+                TallanoMain.Boodschap.Show("De Wijzigingen zijn bewaard.", "Bewaren wijzigingen", MessageBoxButtons.OK, MessageBoxIcon.Asterisk)
             Catch saveEx As Exception
                 TallanoMain.Boodschap.Show(saveEx.ToString, "Fout bij bewaren")
             End Try
             TallanoMain.Conn1.Close()
-            TallanoMain.Boodschap.Show("De Wijzigingen zijn bewaard.", "Bewaren wijzigingen", MessageBoxButtons.OK, MessageBoxIcon.Asterisk)
 
         End If
 
@@ -611,21 +616,21 @@ Public Class frmMut
             Try
                 Me.DA1.Update(pMut)
                 Me.pMut.AcceptChanges()
+                Me.pMut.Clear()
+                TallanoMain.Boodschap.Show("De mutatie is verwijderd.", "Verwijderen mutatie", MessageBoxButtons.OK, MessageBoxIcon.Asterisk)
             Catch delEx As Exception
                 MsgBox(delEx.ToString)
             End Try
             TallanoMain.Conn1.Close()
 
-            Me.pMut.Clear()
-            TallanoMain.Boodschap.Show("De mutatie is verwijderd.", "Verwijderen mutatie", MessageBoxButtons.OK, MessageBoxIcon.Asterisk)
             SetBoekwaarden(True)
             FillMut()
             deletingRow = False
         End If
 
-        ' M is clamped to the row count of the reloaded table.
-        If M > Me.MutBC.Count Then
-            M = Me.MutBC.Count
+        ' M is clamped to the last row index of the reloaded table.
+        If M > Me.MutBC.Count - 1 Then
+            M = Me.MutBC.Count - 1
         End If
 
         MutIndex = M - 1
@@ -649,7 +654,7 @@ Public Class frmMut
         If txtBedrag.Text.Trim = "" Then
             txtBedrag.Text = "0"
         End If
-        If CDbl(txtBedrag.Text) = 0 Then Exit Sub
+        If Not IsNumeric(txtBedrag.Text) OrElse CDbl(txtBedrag.Text) = 0 Then Exit Sub
         CalcPercent()
     End Sub
 
@@ -708,6 +713,8 @@ Public Class frmMut
 
         ' A date past an end date clears and disables that side, BE or fiscal. WOZ and residual
         ' value adjustments are exempt from this.
+        chkBE.Enabled = True
+        chkFisc.Enabled = True
         If chkWOZ.Checked = False And chkRestwaarde.Checked = False Then
             If dtpMut.Value > pActRow("EindDatum") Then
                 chkBE.Checked = False
@@ -734,6 +741,7 @@ Public Class frmMut
         If txtBedrag.Text.Trim = "" Then
             txtBedrag.Text = "0"
         End If
+        If Not IsNumeric(txtBedrag.Text) Then Exit Sub
 
         ' Validate bedrag mutatie ivm boekwaarde
         If chkBE.Checked Then
