@@ -161,7 +161,7 @@ Public Class frmReport
 
     ''' <summary>
     ''' Runs off the UI thread and returns a Hashtable of TallanoID to afschrijfRegel array through
-    ''' e.Result. If reading Tallano fails, the table is empty and so is the result.
+    ''' e.Result. If reading Tallano fails, the error is passed on through e.Error.
     ''' </summary>
     Public Sub bgwDowork(ByVal sender As System.Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles bgw.DoWork
         Dim DT_Temp As New DataTable
@@ -172,6 +172,7 @@ Public Class frmReport
             Dim da As New OleDbDataAdapter("SELECT * From Tallano", Conn1)
             da.Fill(DT_Temp)
         Catch ex As Exception
+            Throw
         End Try
 
         Dim depTable() As afschrijfRegel
@@ -210,8 +211,12 @@ Public Class frmReport
     ''' hashtable.
     ''' </summary>
     Private Sub bgwCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles bgw.RunWorkerCompleted
-        DepreciationTables.Clear()
-        DepreciationTables = e.Result
+        If e.Error Is Nothing Then
+            DepreciationTables.Clear()
+            DepreciationTables = e.Result
+        Else
+            Boodschap.Show(e.Error.Message)
+        End If
 
         btnShow.Text = "Tonen"
         btnShow2.Text = "Tonen"
