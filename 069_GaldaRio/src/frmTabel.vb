@@ -147,7 +147,7 @@ Public Class frmTabel
             End If
         Next
         ' Flushes the last year's row under the same rule as inside the loop.
-        If Not (tmpRow("Col1") <= 0 And tmpRow("Col2") <= 0 And tmpRow("Col3") <= 0 And tmpRow("Col4") <= 0 And tmpRow("Col5") <= 0 And tmpRow("Col6") <= 0 And tmpRow("Col7") <= 0 And tmpRow("Col8") <= 0 And tmpRow("Col9") <= 0 And tmpRow("Col10") <= 0 And tmpRow("Col11") <= 0 And tmpRow("Col12") <= 0 And tmpRow("Col13") <= 0) Then
+        If tmpRow IsNot Nothing AndAlso Not (tmpRow("Col1") <= 0 And tmpRow("Col2") <= 0 And tmpRow("Col3") <= 0 And tmpRow("Col4") <= 0 And tmpRow("Col5") <= 0 And tmpRow("Col6") <= 0 And tmpRow("Col7") <= 0 And tmpRow("Col8") <= 0 And tmpRow("Col9") <= 0 And tmpRow("Col10") <= 0 And tmpRow("Col11") <= 0 And tmpRow("Col12") <= 0 And tmpRow("Col13") <= 0) Then
             tmpTabel.Tables("staat13").Rows.Add(tmpRow)
         End If
 
