@@ -343,8 +343,8 @@ Partial Public Class frmTallano
     End Sub
 
     ''' <summary>
-    ''' Returns True when nothing changed, or after Yes has saved and cleared IsDirty. Only No
-    ''' returns False. Cancel falls through to True.
+    ''' Returns True when nothing changed, or after Yes has saved and cleared IsDirty. No and
+    ''' Cancel return False.
     ''' </summary>
     Protected Function CheckSave() As Boolean
         If Not IsDirty Then
@@ -354,7 +354,7 @@ Partial Public Class frmTallano
         If result = DialogResult.Yes Then
             SaveChanges(False)
             IsDirty = False
-        ElseIf result = DialogResult.No Then
+        ElseIf result = DialogResult.No OrElse result = DialogResult.Cancel Then
             Return False
         End If
         Return True
@@ -476,7 +476,7 @@ Partial Public Class frmTallano
             End If
             ' Index 4 is the method the message names, depreciation based on interim book value.
             ' It needs a non-zero depreciation amount.
-            If CDbl(txtAfschrijving.Text) = 0 And cboMethode.SelectedIndex = 4 Then
+            If cboMethode.SelectedIndex = 4 AndAlso (txtAfschrijving.Text.Trim.Length = 0 OrElse CDbl(txtAfschrijving.Text) = 0) Then
                 TallanoMain.Boodschap.Show("Afschrijvingen zijn 0, er kan dus niet afgeschreven worden op basis van tussentijdse boekwaarde.", "Waarschuwing berekenen.", MessageBoxButtons.OK, MessageBoxIcon.Warning)
                 txtAfschrijving.Focus()
                 Return False
