@@ -41,6 +41,7 @@ Partial Public Class frmTallano
                 ' 1 = 3, and week 5 gives 2. "/" is floating division here, and Int floors the
                 ' result.
                 Per = Int((Per - 1) / 4) + 1
+                If Per > pPeriode Then Per = pPeriode
             Case 12
                 Per = startDate.Month()
             Case 4
@@ -170,6 +171,7 @@ Partial Public Class frmTallano
             Case 13
                 Per = cal.GetWeekOfYear(startDate, System.Globalization.CalendarWeekRule.FirstFourDayWeek, DayOfWeek.Monday)
                 Per = Int((Per - 1) / 4) + 1
+                If Per > pPeriode Then Per = pPeriode
             Case 12
                 Per = startDate.Month()
             Case 4
@@ -356,7 +358,7 @@ Partial Public Class frmTallano
 
         'change selected row in data grid view...
 
-        For i As Integer = 0 To Me.dgvTallano.Rows.Count()
+        For i As Integer = 0 To Me.dgvTallano.Rows.Count() - 1
             If dgvTallano.Rows.Item(i).Cells("actCode").Value.ToString() = selTallanoCode Then
                 dgvTallano.Rows.Item(i).Selected = True
                 Exit For
@@ -416,7 +418,7 @@ Partial Public Class frmTallano
 
         'change selected row in data grid view...
 
-        For i As Integer = 0 To Me.dgvTallano.Rows.Count()
+        For i As Integer = 0 To Me.dgvTallano.Rows.Count() - 1
             If dgvTallano.Rows.Item(i).Cells("actCode").Value.ToString() = selTallanoCode Then
                 dgvTallano.Rows.Item(i).Selected = True
                 Exit For
@@ -596,7 +598,7 @@ Partial Public Class frmTallano
         End If
 
         ' An empty in-use date takes over the purchase date.
-        If txtIngebruik.Text.Trim().Length = 0 Then
+        If txtIngebruik.Text.Trim().Length = 0 AndAlso IsDate(txtAanschafDat.Text) Then
             txtIngebruik.Text = txtAanschafDat.Text
             dtpInGebruik.Value = Convert.ToDateTime(txtAanschafDat.Text)
         End If
