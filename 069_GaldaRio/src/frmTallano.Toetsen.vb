@@ -612,8 +612,8 @@ Partial Public Class frmTallano
     ''' </summary>
     Private Function InitieelGelijkAanschaf(Aanschaf As String, Initieel As String) As Boolean
         Dim ret As Boolean = False
-        ' Currency signs are stripped so formatted amounts still parse. The remaining text must be
-        ' a number in the current culture.
+        ' Currency signs are stripped so formatted amounts still parse. The remaining Aanschaf text
+        ' must be a number in the current culture; an Initieel that does not parse counts as 0.
         Aanschaf = Replace(Replace(Aanschaf, "€", ""), "$", "")
         Initieel = Replace(Replace(Initieel, "€", ""), "$", "")
         If Aanschaf IsNot Nothing Then
@@ -629,7 +629,9 @@ Partial Public Class frmTallano
 
         If Convert.ToDouble(Aanschaf) > 0 Then
             Dim dblAanschaf As Double = Double.Parse(Aanschaf)
-            If Double.Parse(Initieel) + 1 >= dblAanschaf Then
+            Dim dblInitieel As Double
+            Double.TryParse(Initieel, dblInitieel)
+            If dblInitieel + 1 >= dblAanschaf Then
                 ret = True
             End If
         End If
