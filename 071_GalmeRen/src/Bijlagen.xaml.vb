@@ -42,9 +42,8 @@ Partial Public Class FolderStructureWindow
                 '>>> --------------------------------------
                 HoofdMapnaam = TryCast(hetGekozenNode.Parent, TreeViewItem).Header.ToString.Trim
                 ' Year folders are stored under the single main folder key "Jaar", with the year
-                ' in its own column. The header must have at least four characters, or Substring
-                ' throws.
-                If HoofdMapnaam.Substring(0, 4) = "Jaar" Then
+                ' in its own column. A header shorter than four characters is not a year folder.
+                If HoofdMapnaam.StartsWith("Jaar", System.StringComparison.Ordinal) Then
                     HoofdMapnaam = "Jaar"
                 End If
                 ' The check uses the collapsed key "Jaar" and ignores the Jaar column, so a
@@ -79,7 +78,7 @@ Partial Public Class FolderStructureWindow
                 Dim zNiveau_1_Parent As TreeViewItem = TryCast(hetGekozenNode.Parent, TreeViewItem)
                 Submap1 = zNiveau_1_Parent.Header.ToString.Trim
                 HoofdMapnaam = TryCast(zNiveau_1_Parent.Parent, TreeViewItem).Header.ToString.Trim
-                If HoofdMapnaam.Substring(0, 4) = "Jaar" Then
+                If HoofdMapnaam.StartsWith("Jaar", System.StringComparison.Ordinal) Then
                     HoofdMapnaam = "Jaar"
                 End If
                 sqlString = " Hoofdmap='" & FilterWaarde(HoofdMapnaam) & "' AND Submap1='" & FilterWaarde(Submap1) & "' AND Submap2='" & FilterWaarde(nieuweMapNaam) & "'"
@@ -108,7 +107,7 @@ Partial Public Class FolderStructureWindow
                 Dim zNiveau_1_Parent As TreeViewItem = TryCast(zNiveau_2_Parent.Parent, TreeViewItem)
                 Submap1 = zNiveau_1_Parent.Header.ToString.Trim
                 HoofdMapnaam = TryCast(zNiveau_1_Parent.Parent, TreeViewItem).Header.ToString.Trim
-                If HoofdMapnaam.Substring(0, 4) = "Jaar" Then
+                If HoofdMapnaam.StartsWith("Jaar", System.StringComparison.Ordinal) Then
                     HoofdMapnaam = "Jaar"
                 End If
                 sqlString = " Hoofdmap='" & FilterWaarde(HoofdMapnaam) & "' AND Submap1='" & FilterWaarde(Submap1) & "' AND Submap2='" & FilterWaarde(Submap2) & "' AND Submap3='" & FilterWaarde(nieuweMapNaam) & "'"
@@ -139,7 +138,7 @@ Partial Public Class FolderStructureWindow
                 Dim zNiveau_1_Parent As TreeViewItem = TryCast(zNiveau_2_Parent.Parent, TreeViewItem)
                 Submap1 = zNiveau_1_Parent.Header.ToString.Trim
                 HoofdMapnaam = TryCast(zNiveau_1_Parent.Parent, TreeViewItem).Header.ToString.Trim
-                If HoofdMapnaam.Substring(0, 4) = "Jaar" Then
+                If HoofdMapnaam.StartsWith("Jaar", System.StringComparison.Ordinal) Then
                     HoofdMapnaam = "Jaar"
                 End If
                 sqlString = " Hoofdmap='" & FilterWaarde(HoofdMapnaam) & "' AND Submap1='" & FilterWaarde(Submap1) & "' AND Submap2='" & FilterWaarde(Submap2) & "' AND Submap3='" & FilterWaarde(Submap3) & "' AND Submap4='" & FilterWaarde(nieuweMapNaam) & "'"
@@ -194,7 +193,7 @@ Partial Public Class FolderStructureWindow
                 '>>> dit is een submap van de parent
                 '>>> ------------------------------
                 HoofdMapnaam = nieuweParentMapNaam
-                If nieuweParentMapNaam.Substring(0, 4) = "Jaar" Then
+                If nieuweParentMapNaam.StartsWith("Jaar", System.StringComparison.Ordinal) Then
                     HoofdMapnaam = "Jaar"
                     ' The year is taken from the four characters starting at position 6. For
                     ' example, "Jaar (2024)" gives "2024". The header must be at least ten
@@ -215,6 +214,7 @@ Partial Public Class FolderStructureWindow
                 ' row is filled in, so the bare parent path leaves no separate row behind. Only
                 ' when the parent already has children is a new row added.
                 sqlString = " Hoofdmap='" & FilterWaarde(HoofdMapnaam) & "' AND (Submap1='' OR Submap1 IS NULL)"
+                If jaartal <> "" Then sqlString &= " AND Jaar='" & FilterWaarde(jaartal) & "'"
                 Dim Rijen2() As DataRow = Me.virtualFILEdt.Select(sqlString)
                 If Rijen2.Count <> 0 Then
                     For Each DR As DataRow In Rijen2
@@ -234,7 +234,7 @@ Partial Public Class FolderStructureWindow
                 '>>> ------------------------------
                 Submap1 = nieuweParentMapNaam
                 HoofdMapnaam = TryCast(hetGekozenNode.Parent, TreeViewItem).Header.ToString.Trim
-                If HoofdMapnaam.Substring(0, 4) = "Jaar" Then
+                If HoofdMapnaam.StartsWith("Jaar", System.StringComparison.Ordinal) Then
                     ' Only at this level does a header too short to hold a year fall back to the
                     ' current local year. The other levels let Substring throw.
                     Try
@@ -278,7 +278,7 @@ Partial Public Class FolderStructureWindow
                 Dim zNiveau_1_Parent As TreeViewItem = TryCast(hetGekozenNode.Parent, TreeViewItem)
                 Submap1 = zNiveau_1_Parent.Header.ToString.Trim
                 HoofdMapnaam = TryCast(zNiveau_1_Parent.Parent, TreeViewItem).Header.ToString.Trim
-                If HoofdMapnaam.Substring(0, 4) = "Jaar" Then
+                If HoofdMapnaam.StartsWith("Jaar", System.StringComparison.Ordinal) Then
                     jaartal = HoofdMapnaam.Substring(6, 4)
                     HoofdMapnaam = "Jaar"
                 End If
@@ -317,7 +317,7 @@ Partial Public Class FolderStructureWindow
                 Dim zNiveau_1_Parent As TreeViewItem = TryCast(zNiveau_2_Parent.Parent, TreeViewItem)
                 Submap1 = zNiveau_1_Parent.Header.ToString.Trim
                 HoofdMapnaam = TryCast(zNiveau_1_Parent.Parent, TreeViewItem).Header.ToString.Trim
-                If HoofdMapnaam.Substring(0, 4) = "Jaar" Then
+                If HoofdMapnaam.StartsWith("Jaar", System.StringComparison.Ordinal) Then
                     jaartal = HoofdMapnaam.Substring(6, 4)
                     HoofdMapnaam = "Jaar"
                 End If
