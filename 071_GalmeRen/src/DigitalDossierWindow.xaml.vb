@@ -43,8 +43,8 @@ Partial Public Class DigitalDossierWindow
 
     Public parentFormRelatieDossier As frmRelatieDossier = Nothing
     ''' <summary>
-    ''' Shared progress window. It is shown and hidden, not closed, so several procedures can reuse
-    ''' it.
+    ''' Shared progress window. It is shown and hidden so several procedures can reuse it, and it is
+    ''' closed when this window closes.
     ''' </summary>
     Private frm As New frmMsgBox
 
@@ -734,6 +734,9 @@ Partial Public Class DigitalDossierWindow
                     TryCast(tvi.Parent, System.Windows.Controls.TreeViewItem).Items.Remove(tvi)
                 End If
             Catch ex As Exception
+                Cursor = Cursors.Arrow
+                Mouse.OverrideCursor = Nothing
+                PMmisc.msgBoxError("Fout bij het verwijderen van map! De wijzigingen zijn niet of niet geheel opgeslagen." & Environment.NewLine & Environment.NewLine & ".NET foutmelding: " & ex.Message, ex.Message, Me)
             End Try
             Cursor = Cursors.Arrow
             Mouse.OverrideCursor = Nothing
@@ -1026,6 +1029,9 @@ Partial Public Class DigitalDossierWindow
                 Mouse.OverrideCursor = Nothing
                 PMmisc.msgBoxInfo("Dossierschemakoppeling(en) succesvol aangepast!" & Environment.NewLine & Environment.NewLine & "De betreffende records zijn uit de huidige lijst verdwenen.", MessageBoxButton.OK, Me)
             Catch ex As Exception
+                Cursor = Cursors.Arrow
+                Mouse.OverrideCursor = Nothing
+                PMmisc.msgBoxError("Fout bij het wijzigen van dossierschemakoppeling(en)! De wijzigingen zijn niet of niet geheel opgeslagen." & Environment.NewLine & Environment.NewLine & ".NET foutmelding: " & ex.Message, ex.Message, Me)
             End Try
             frm.Hide()
             PopupWijzigSchema.IsOpen = False
@@ -1692,7 +1698,7 @@ Partial Public Class DigitalDossierWindow
                 For Each datarij As DataRow In datarijen
                     iKlantID = datarij("RelatieID")
                     sZoekCode = datarij("ZoekCode").ToString
-                    If Not datarij("DossierAanwezig").ToString = "Nee" Then
+                    If Not datarij("DossierAanwezig").ToString = "Nee" AndAlso sZoekCode.Trim <> "" Then
                         frm.txtMsg.Text = "Bezig met verwijderen van dossier van " & sZoekCode
                         PMmisc.DoEvents()
                         Try
@@ -2007,6 +2013,7 @@ Partial Public Class DigitalDossierWindow
             End If
         Catch ex As Exception
         End Try
+        frm.Close()
     End Sub
 
 End Class
