@@ -81,7 +81,7 @@ Partial Public Class FolderStructureWindow
         Dim JaarID As Integer = 0
 
         ' A new year is the highest Jaar in tblExplJaren plus one, for example 2024 gives 2025. If
-        ' the lookup throws, JaarID stays 0 and is still passed on.
+        ' the lookup throws, JaarID stays 0 and the year actions stop.
         Try
             If NewYearRadio.IsChecked Then
                 JaarID = CInt(_database.GetMax("Jaar", "tblExplJaren")) + 1
@@ -90,6 +90,13 @@ Partial Public Class FolderStructureWindow
             End If
         Catch Ex As Exception
         End Try
+
+        If JaarID = 0 AndAlso txtPopUpActieType.Text.StartsWith("Jaarmappen") Then
+            Me.Cursor = Cursors.Arrow
+            Mouse.OverrideCursor = Nothing
+            _messageForm.Hide()
+            Exit Sub
+        End If
 
         If txtPopUpActieType.Text = "Jaarmappen aanvullen" OrElse txtPopUpActieType.Text = "Jaarmappen genereren" Then
 
@@ -276,7 +283,7 @@ Partial Public Class FolderStructureWindow
                     itemTTToevoegen.IsEnabled = False
                     itemTTVerwijderen.IsEnabled = False
                     itemTTOpen.IsEnabled = False
-                ElseIf ItemText.Substring(0, 2) = "19" Or ItemText.Substring(0, 2) = "20" Then
+                ElseIf ItemText.StartsWith("19") Or ItemText.StartsWith("20") Then
                     itemTTToevoegen.IsEnabled = True
                     itemTTVerwijderen.IsEnabled = False
                     itemTTOpen.IsEnabled = True
@@ -367,7 +374,7 @@ Partial Public Class FolderStructureWindow
             End If
 
             Dim sOldFullpath As String = tvItem.Tag.ToString
-            Dim sNewFullpath As String = sOldFullpath.Replace("\" & IST, "\" & VNM)
+            Dim sNewFullpath As String = System.IO.Path.GetDirectoryName(sOldFullpath) & "\" & VNM
 
             Try
                 System.IO.Directory.Move(sOldFullpath, sNewFullpath)
@@ -394,7 +401,7 @@ Partial Public Class FolderStructureWindow
                 ' prefix match, so documents in every subfolder of the renamed folder are found
                 ' too.
                 Dim CheckSQL As String = " SELECT * FROM tblDocs WHERE Rel_id=" & RelID _
-                    & " AND Pad Like '" & sOldFullpath.Replace("'", "''") & "%'"
+                    & " AND (Pad = '" & sOldFullpath.Replace("'", "''") & "' OR Pad Like '" & sOldFullpath.Replace("'", "''") & "\%')"
 
                 Dim CheckTable As New DataTable
 
@@ -499,7 +506,7 @@ Partial Public Class FolderStructureWindow
             Dim Rel_id As Integer = PMmisc.GetValueFromSelectedRow(PMmisc.GetSelectedDataRowFromListView(lvwKlanten), ("RelatieID"))
 
             Dim CheckSQL As String = " SELECT * FROM tblDocs WHERE Rel_id=" & Rel_id _
-                    & " AND Pad Like '" & XPath.Replace("'", "''") & "%'"
+                    & " AND (Pad = '" & XPath.Replace("'", "''") & "' OR Pad Like '" & XPath.Replace("'", "''") & "\%')"
 
             Dim CheckTable As New DataTable
 
