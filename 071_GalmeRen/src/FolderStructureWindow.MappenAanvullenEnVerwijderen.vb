@@ -52,11 +52,12 @@ Partial Public Class FolderStructureWindow
         Dim sGekozenSchemaNaam As String = ""
         If optSpecifiekSchemaTab3.IsChecked Then
             Try
-                ' If reading the combo fails, the ID stays 0 and the query is not limited to one
-                ' schema.
+                ' If reading the combo fails, the analysis is not run.
                 iGekozenSchemaID = PMmisc.GetValueFromSelectedRow(PMmisc.GetSelectedDataRowFromCombo(cmbSchemasTab3_2), "DossierSchemaID")
                 sGekozenSchemaNaam = PMmisc.GetValueFromSelectedRow(PMmisc.GetSelectedDataRowFromCombo(cmbSchemasTab3_2), "DossierSchemaNaam").ToString()
             Catch ex As Exception
+                PMmisc.msgBoxInfo("Het gekozen dossierschema kon niet worden gelezen. De analyse wordt niet uitgevoerd!", MessageBoxButton.OK, Me)
+                Exit Sub
             End Try
         End If
         Dim sReportName As String = "Analyse: mappen " & sMappenAanvullenVerwijderen & ""
@@ -255,6 +256,10 @@ Partial Public Class FolderStructureWindow
                 End If
             Next
         Catch ex As Exception
+            Me.Cursor = Cursors.Arrow : Mouse.OverrideCursor = Nothing
+            _messageForm.Hide()
+            PMmisc.msgBoxInfo("De analyse kon niet worden voltooid: " & ex.Message, MessageBoxButton.OK, Me)
+            Exit Sub
         End Try
 
         _resultTable.AcceptChanges()
@@ -328,9 +333,10 @@ Partial Public Class FolderStructureWindow
     End Sub
 
     Private Sub CreeerMappen()
+        Dim sMislukt As String = ""
         Try
             ' CreateDirectory also creates missing intermediate levels. A failure on one folder is
-            ' swallowed, so the other folders are still created. An exception outside the inner
+            ' reported, and the other folders are still created. An exception outside the inner
             ' Try stops the remaining dossiers.
             For Each dr As DataRow In _resultTable.Select("Uitvoeren=True")
                 _messageForm.txtMsg.Text = "Bezig met genereren van mappen in dossier van " & dr("ZoekCode").ToString
@@ -359,6 +365,7 @@ Partial Public Class FolderStructureWindow
                         Try
                             System.IO.Directory.CreateDirectory(sCG)
                         Catch ex As Exception
+                            sMislukt = sMislukt & Environment.NewLine & sCG & ": " & ex.Message
                         End Try
                     End If
 
@@ -366,6 +373,7 @@ Partial Public Class FolderStructureWindow
             Next
         Catch ex As Exception
         End Try
+        If sMislukt <> "" Then PMmisc.msgBoxInfo("De volgende mappen konden niet worden aangemaakt:" & sMislukt, MessageBoxButton.OK, Me)
     End Sub
 
     Private Sub DELETEmappen()
@@ -398,6 +406,7 @@ Partial Public Class FolderStructureWindow
                 End If
             Next
         Catch ex As Exception
+            PMmisc.msgBoxInfo("Het verwijderen van mappen is afgebroken; de overige dossiers zijn niet verwerkt: " & ex.Message, MessageBoxButton.OK, Me)
         End Try
     End Sub
 
