@@ -342,6 +342,9 @@ Partial Public Class FolderStructureWindow
                 selectedNode.IsSelected = True
                 selectedNode.BringIntoView()
             Catch ex As Exception
+                _messageForm.Hide()
+                Mouse.OverrideCursor = Nothing
+                PMmisc.msgBoxError("Fout bij ophalen mappenstructuur van " & sRelatieZoekCode & ": " & ex.Message, "", Me)
             End Try
         End If
 
