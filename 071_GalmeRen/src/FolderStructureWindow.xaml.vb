@@ -364,7 +364,7 @@ Partial Public Class FolderStructureWindow
                 DeelStructuurH = TryCast(tviAangeklikteMap.Parent, TreeViewItem).Header.ToString.Trim
                 ' Hoofdmap is stored as plain "Jaar", but the tree header reads "Jaar (year)", so
                 ' it is cut back to match the rows.
-                If DeelStructuurH.Substring(0, 4) = "Jaar" Then
+                If DeelStructuurH.StartsWith("Jaar", StringComparison.Ordinal) Then
                     DeelStructuurH = "Jaar"
                 End If
                 filterString = " Hoofdmap='" & DeelStructuurH & "' AND Submap1='" & AangeklikteMap & "'"
@@ -387,7 +387,7 @@ Partial Public Class FolderStructureWindow
                 Dim tmpTvI As TreeViewItem = TryCast(tviAangeklikteMap.Parent, TreeViewItem)
                 DeelStructuur1 = tmpTvI.Header.ToString.Trim
                 DeelStructuurH = TryCast(tmpTvI.Parent, TreeViewItem).Header.ToString.Trim
-                If DeelStructuurH.Substring(0, 4) = "Jaar" Then
+                If DeelStructuurH.StartsWith("Jaar", StringComparison.Ordinal) Then
                     DeelStructuurH = "Jaar"
                 End If
                 filterString = " Hoofdmap='" & DeelStructuurH & "' AND Submap1='" & DeelStructuur1 & "' AND Submap2='" & AangeklikteMap & "'"
@@ -409,7 +409,7 @@ Partial Public Class FolderStructureWindow
                 tmpTvI = TryCast(tmpTvI.Parent, TreeViewItem)
                 DeelStructuur1 = tmpTvI.Header.ToString.Trim
                 DeelStructuurH = TryCast(tmpTvI.Parent, TreeViewItem).Header.ToString.Trim
-                If DeelStructuurH.Substring(0, 4) = "Jaar" Then
+                If DeelStructuurH.StartsWith("Jaar", StringComparison.Ordinal) Then
                     DeelStructuurH = "Jaar"
                 End If
                 filterString = " Hoofdmap='" & DeelStructuurH & "' AND Submap1='" & DeelStructuur1 & "' AND Submap2='" & DeelStructuur2 & "' AND Submap3='" & AangeklikteMap & "'"
@@ -431,7 +431,7 @@ Partial Public Class FolderStructureWindow
                 tmpTvI = TryCast(tmpTvI.Parent, TreeViewItem)
                 DeelStructuur1 = tmpTvI.Header.ToString.Trim
                 DeelStructuurH = TryCast(tmpTvI.Parent, TreeViewItem).Header.ToString.Trim
-                If DeelStructuurH.Substring(0, 4) = "Jaar" Then
+                If DeelStructuurH.StartsWith("Jaar", StringComparison.Ordinal) Then
                     DeelStructuurH = "Jaar"
                 End If
                 filterString = " Hoofdmap='" & DeelStructuurH & "' AND Submap1='" & DeelStructuur1 & "' AND Submap2='" & DeelStructuur2 & "' AND Submap3='" & DeelStructuur3 & "' AND Submap4='" & AangeklikteMap & "'"
