@@ -97,6 +97,7 @@ Public Class UnregisteredFilesWindow
     End Sub
     Private Sub CountSelectedRecords()
         If Me.lvwRegistratiesGeen.HasItems Then
+            Me.cmdSelectAll.IsEnabled = True
             Dim lstItemsAantal As Integer = Me.lvwRegistratiesGeen.Items.Count
             Dim aantalAangevinkt As Integer = 0
             Dim drow As DataRow
@@ -328,6 +329,7 @@ Public Class UnregisteredFilesWindow
             virtualPMdt.AcceptChanges()
             ' Makes the closing handler reload the parent dossier.
             Me.pub_bIsErGeregistreerdJN = True
+            CountSelectedRecords()
         End If
     End Sub
     Private Sub frmHelp()
