@@ -310,7 +310,6 @@ Public Class clsTreeviewBuilder
                 ' template must be applied before this runs.
                 Dim border As DependencyObject = VisualTreeHelper.GetChild(tv, 0)
                 If border IsNot Nothing Then
-                    border = TryCast(VisualTreeHelper.GetChild(border, 0), Border)
                     m_scrollViewer = TryCast(VisualTreeHelper.GetChild(border, 0), ScrollViewer)
                 End If
             End If
