@@ -103,7 +103,7 @@ Partial Public Class FolderFilesWindow
 
         'Verberg het Wait-form:
         '**********************
-        frm.Hide()
+        frm.Close()
 
         ' At this point no filter is set, so Rows.Count is the total number of files in the scan.
         If virtualPMdtBestandenInMap.Rows.Count > 0 Then
@@ -132,9 +132,15 @@ Partial Public Class FolderFilesWindow
     Private Sub VulListViewBestandenInMap(ByVal Src As String)
 
         Dim A As String
-        ' The method recurses into every subfolder. An exception from listing a folder is not
-        ' caught here and ends the whole scan.
-        For Each A In Directory.GetFileSystemEntries(Src)
+        ' The method recurses into every subfolder. A folder that cannot be listed is skipped
+        ' and the scan goes on.
+        Dim entries As String()
+        Try
+            entries = Directory.GetFileSystemEntries(Src)
+        Catch ex As Exception When TypeOf ex Is UnauthorizedAccessException OrElse TypeOf ex Is IOException
+            Exit Sub
+        End Try
+        For Each A In entries
 
             If Directory.Exists(A) Then
                 VulListViewBestandenInMap(A)
@@ -330,9 +336,10 @@ Partial Public Class FolderFilesWindow
                     Else
                         ' On .NET Framework, UseShellExecute defaults to True, so the file opens
                         ' in the program registered for its extension.
-                        Dim frmScan As Process = New Process()
-                        frmScan.StartInfo.FileName = bestandspad
-                        frmScan.Start()
+                        Using frmScan As Process = New Process()
+                            frmScan.StartInfo.FileName = bestandspad
+                            frmScan.Start()
+                        End Using
                     End If
 
                 End If
