@@ -127,7 +127,8 @@ Partial Public Class frmRelatieDossier
 
     ''' <summary>
     ''' Builds the window and settles the dossier location before anything is shown. Every failure
-    ''' path calls Close, but Close does not leave New, so the steps after it still run.
+    ''' path calls Close, but Close does not leave New, so the steps after it still run unless New
+    ''' returns right after it.
     ''' </summary>
     Public Sub New()
 
@@ -162,6 +163,7 @@ Partial Public Class frmRelatieDossier
             If bBeheerder Then
                 If PMmisc.msgBoxInfo("De locatie van het digitaal dossier is (nog) niet vastgelegd!" & Environment.NewLine & Environment.NewLine & "Wilt u dit nú doen?", MessageBoxButton.YesNo, Nothing) = System.Windows.Forms.DialogResult.No Then
                     Close()
+                    Return
                 Else
 
                     'Check Admin wachtwoord
@@ -391,7 +393,7 @@ Partial Public Class frmRelatieDossier
                 lblPeriodeInfo.Text = "Het dossier toont bestanden uit alle periodes."
             Case "DezeWeek"
                 ' Goes back to Monday. On a Wednesday DayOfWeek is 3, which gives -2.
-                priv_iAantalDagenTerug = -Date.Now.DayOfWeek + 1 '1jr=365
+                priv_iAantalDagenTerug = -((CInt(Date.Now.DayOfWeek) + 6) Mod 7) '1jr=365
                 optShowDezeWeek.IsChecked = True
                 lblPeriodeInfo.Text = "Het dossier toont bestanden van deze week."
             Case "DezeMaand"
@@ -410,7 +412,7 @@ Partial Public Class frmRelatieDossier
                 optShowAfgelopen90dagen.IsChecked = True
                 lblPeriodeInfo.Text = "Het dossier toont bestanden van de afgelopen 90 dagen."
             Case "DrievijfenzestigDagen"
-                priv_iAantalDagenTerug = -365 '1jr=365 bedacht om bijv. de helft (183) te gebruiken, maar in versnumming te voorkomen 365 gebruikt.
+                priv_iAantalDagenTerug = -364 '1jr=365 bedacht om bijv. de helft (183) te gebruiken, maar in versnumming te voorkomen 365 gebruikt.
                 optShowAfgelopen365dagen.IsChecked = True
                 lblPeriodeInfo.Text = "Het dossier toont bestanden van de afgelopen 365 dagen (1 jr)."
             Case "ZevendertigDagen"
@@ -489,7 +491,7 @@ Partial Public Class frmRelatieDossier
             stringSource = "Onbeperkt"
             lblPeriodeInfo.Text = "Het dossier toont bestanden uit alle periodes."
         ElseIf optShowDezeWeek.IsChecked Then
-            priv_iAantalDagenTerug = -Date.Now.DayOfWeek + 1 '1jr=365
+            priv_iAantalDagenTerug = -((CInt(Date.Now.DayOfWeek) + 6) Mod 7) '1jr=365
             stringSource = "DezeWeek"
             lblPeriodeInfo.Text = "Het dossier toont bestanden van deze week."
         ElseIf optShowDezeMaand.IsChecked Then
