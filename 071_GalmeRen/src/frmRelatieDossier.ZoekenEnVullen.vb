@@ -169,10 +169,10 @@ Partial Public Class frmRelatieDossier
     End Sub
 
     ''' <summary>
-    ''' Doubles single quotes for a RowFilter string literal, e.g. it's becomes it''s.
+    ''' Brackets LIKE wildcards and brackets, and doubles single quotes for a RowFilter string literal, e.g. it's becomes it''s.
     ''' </summary>
     Private Shared Function FilterTekst(sTekst As String) As String
-        Return sTekst.Replace("'", "''")
+        Return Regex.Replace(sTekst, "[\[\]*%]", "[$0]").Replace("'", "''")
     End Function
 
     ''' <summary>
@@ -381,7 +381,7 @@ Partial Public Class frmRelatieDossier
 
                 Dim i As Integer = 0
 
-                ' An exception on one row stops the checks for all rows after it, but
+                ' An exception on one row skips the disk check for that row only, and
                 ' AcceptChanges and the count below still run.
                 Try
 
@@ -406,19 +406,23 @@ Partial Public Class frmRelatieDossier
 
                         ' Only rows without a DigiRecordDocumentID are checked on disk, and the
                         ' other rows keep the values the query returned.
-                        If rij("DigiRecordDocumentID") Is System.DBNull.Value Then
+                        Try
+                            If rij("DigiRecordDocumentID") Is System.DBNull.Value Then
 
-                            Dim sFullFilePath = PMmisc.SCreateFullFilePath(strPadComplete, rij("DocumentNaam").ToString)
+                                Dim sFullFilePath = PMmisc.SCreateFullFilePath(strPadComplete, rij("DocumentNaam").ToString)
 
-                            If IO.Directory.Exists(IO.Path.GetDirectoryName(sFullFilePath).ToLower) = True Then
-                                rij("PadGevondenInDossier") = "Ja"
+                                If IO.Directory.Exists(IO.Path.GetDirectoryName(sFullFilePath).ToLower) = True Then
+                                    rij("PadGevondenInDossier") = "Ja"
+                                End If
+
+                                If IO.File.Exists(sFullFilePath) = True Then
+                                    rij("BestandGevondenInDossier") = "Ja"
+                                End If
+
                             End If
+                        Catch exRij As Exception
 
-                            If IO.File.Exists(sFullFilePath) = True Then
-                                rij("BestandGevondenInDossier") = "Ja"
-                            End If
-
-                        End If
+                        End Try
 
                     Next
                 Catch ex As Exception
@@ -429,13 +433,17 @@ Partial Public Class frmRelatieDossier
                 ' modifications.
                 priv_PMdtCorrecteRegistraties.AcceptChanges()
 
-                ' The count only changes when rows were found, so an empty result keeps the
-                ' previous count.
+                ' The count is set to the rows found, and to zero for an empty result.
                 priv_iAantalGeregistreerdeBestanden = Aantalbestanden
+            Else
+                priv_iAantalGeregistreerdeBestanden = 0
             End If
+            ' GetData reports a failed query only through DbError, with an empty table.
+            If PMdb.DbError() Then Throw New DataException(PMdb.GetErrorText(1))
 
         Catch ex As Exception
-
+            PMmisc.msgBoxError("Fout bij het ophalen van bestandsregistraties." & Environment.NewLine & Environment.NewLine & ".NET foutmelding: " &
+                               ex.Message, ex.Message, Me)
         End Try
 
         ' The progress window is hidden outside the Try, so it closes even when the query fails.
