@@ -210,8 +210,8 @@ Partial Public Class frmRelatieDossier
             ' then COUNTRY. Postcode and country are upper-cased.
             sFactuurgegevens = String.Format("{0}{1}", dr.Field(Of String)("BedrijfsNaam"), Environment.NewLine) & _
             String.Format("{0}{1}", dr.Field(Of String)("varAdres"), Environment.NewLine) & _
-            String.Format("{0}", dr.Field(Of String)("varPostcode").ToUpper) & "  " & String.Format("{0}{1}", dr.Field(Of String)("varPlaats"), Environment.NewLine) & _
-            String.Format("{0}", dr.Field(Of String)("varLand").ToUpper)
+            String.Format("{0}", dr.Field(Of String)("varPostcode")).ToUpper & "  " & String.Format("{0}{1}", dr.Field(Of String)("varPlaats"), Environment.NewLine) & _
+            String.Format("{0}", dr.Field(Of String)("varLand")).ToUpper
         Else
             ' Used when no tblNAW row exists for the relation.
             sFactuurgegevens = "Geen gegevens"
@@ -257,15 +257,17 @@ Partial Public Class frmRelatieDossier
                         Dim sDestFile As String = sRoot & "\" & sFileNaamNieuw & sExtension
 
                         ' A refused rename is logged and the walk continues with the next file.
+                        Dim bHernoemd As Boolean = False
                         Try
                             System.IO.Directory.Move(sSourceFile, sDestFile)
+                            bHernoemd = True
                         Catch ex As Exception
                             priv_sInfoTextRepareerbestandsNamen = priv_sInfoTextRepareerbestandsNamen & Environment.NewLine & "- Naamswijziging geweigerd door Windows: " & sSourceFile
                         End Try
 
-                        ' The success line and counter depend on the destination file existing
-                        ' after the move.
-                        If System.IO.File.Exists(sDestFile) = True Then
+                        ' The success line and counter depend on the move itself having
+                        ' succeeded.
+                        If bHernoemd = True Then
                             priv_iFileCounter += 1
                             priv_sInfoTextRepareerbestandsNamen = priv_sInfoTextRepareerbestandsNamen & Environment.NewLine & "- Naamswijziging doorgevoerd in Windows: '" & sSourceFile & "' naar '" & sFileNaamNieuw & "'"
                         End If
@@ -425,8 +427,11 @@ Partial Public Class frmRelatieDossier
                 ' Detached so selecting the file in the tree does not fire the tree's own
                 ' selection handler back into the list.
                 RemoveHandler tvOpslagLocatie.SelectedItemChanged, AddressOf tvOpslagLocatie_SelectedItemChanged
-                SelecteerBestandInTV(sDocumentPad, sDocumentNaam, True)
-                AddHandler tvOpslagLocatie.SelectedItemChanged, AddressOf tvOpslagLocatie_SelectedItemChanged
+                Try
+                    SelecteerBestandInTV(sDocumentPad, sDocumentNaam, True)
+                Finally
+                    AddHandler tvOpslagLocatie.SelectedItemChanged, AddressOf tvOpslagLocatie_SelectedItemChanged
+                End Try
                 lvwRegistratiesCorrect.Focus()
             End If
 
