@@ -167,7 +167,14 @@ Partial Public Class frmRelatieDossier
 
         ' GetFileSystemEntries returns files and subfolders together, so Directory.Exists is what
         ' tells a folder to descend into from a file to compare.
-        Dim Bestanden() = IO.Directory.GetFileSystemEntries(Src)
+        Dim Bestanden() As String
+        Try
+            Bestanden = IO.Directory.GetFileSystemEntries(Src)
+        Catch ex As UnauthorizedAccessException
+            Return Me.priv_sGevondenPad
+        Catch ex As IOException
+            Return Me.priv_sGevondenPad
+        End Try
         For Each Bestand As String In Bestanden
             If IO.Directory.Exists(Bestand) Then
                 ' Directory
@@ -256,10 +263,9 @@ Partial Public Class frmRelatieDossier
                 Case "mnuAfhandelen"
                     mnuItem.IsEnabled = isLeaf AndAlso If(Me.lvwRegistratiesCorrect.SelectedDataRow()?.ValueOf(Of Integer)("Doc_id", 0), 0) > 0 AndAlso If(Me.lvwRegistratiesCorrect.SelectedDataRow()?.ValueOf(Of String)("Type", CType(Nothing, String)), "-") <> "-" AndAlso If(Me.lvwRegistratiesCorrect.SelectedDataRow()?.ValueOf(Of Boolean)("AfgehandeldJN", False), False) = False
                 Case "mnuBatchbeheer"
-                    ' This relies on priv_RightClickedItem. The right-button handler sets it
-                    ' before the menu opens.
-                    Dim sObjectName As String = Me.priv_RightClickedItem.Header.ToString
-                    Dim sObjectPath As String = IO.Path.GetDirectoryName(Me.priv_RightClickedItem.Tag.ToString)
+                    ' This uses the node the menu is opening on.
+                    Dim sObjectName As String = item.Header.ToString
+                    Dim sObjectPath As String = IO.Path.GetDirectoryName(item.Tag.ToString)
                     If sObjectPath.Contains(Me.priv_sDigDos) Then
                         sObjectPath = PMmisc.SStripFilePath(sObjectPath)
                     End If
@@ -357,6 +363,7 @@ Partial Public Class frmRelatieDossier
                     Me.PMmisc.SelectDataRowInListView(Me.lvwRegistratiesCorrect, "Doc_id", CStr(iDocID))
                     Me.lvwRegistratiesCorrect.ScrollIntoView(Me.lvwRegistratiesCorrect.Items(Me.lvwRegistratiesCorrect.SelectedIndex))
                 Catch ex As Exception
+                    AddHandler Me.lvwRegistratiesCorrect.SelectionChanged, AddressOf lvwRegistratiesCorrect_SelectionChanged
                     Exit Sub
                 End Try
             Else
