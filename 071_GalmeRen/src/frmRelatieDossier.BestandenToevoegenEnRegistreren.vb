@@ -219,8 +219,8 @@ Partial Public Class frmRelatieDossier
 
                 Try
                     Dim sDestFileName As String = IO.Path.Combine(sDoel, sBestandsNaam)
-                    ' Overwrite is enabled, so a file already at the destination name is replaced.
-                    System.IO.File.Copy(sBestand, sDestFileName, True)
+                    ' Overwrite is disabled, so a file already at the destination name is never replaced.
+                    System.IO.File.Copy(sBestand, sDestFileName, False)
                 Catch ex As Exception
                     Me.Cursor = Cursors.Arrow
                     Mouse.OverrideCursor = Nothing
