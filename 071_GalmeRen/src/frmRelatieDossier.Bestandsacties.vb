@@ -171,6 +171,9 @@ Partial Public Class frmRelatieDossier
             ' check if file performed for paste already exists on target location:
 
             Dim srelpathAndFileName As String = Path.Combine(priv_RightClickedItem.Tag.ToString, priv_sPasteFileName)
+            If Not srelpathAndFileName.Contains(priv_sDigDos) Then
+                srelpathAndFileName = PMmisc.SCreateFullFilePath(priv_RightClickedItem.Tag.ToString, priv_sPasteFileName)
+            End If
             ' Checked before the wait cursor is set and before anything on disk changes, so this
             ' early exit has no cursor to restore.
             If IO.File.Exists(srelpathAndFileName) Then
@@ -245,9 +248,9 @@ Partial Public Class frmRelatieDossier
                     ' unchanged.
                     strSQLFROM = priv_strSQLSELECT.Replace("'Nee'", "'Ja'")
                     ' Matches the registrations of this relation whose Pad and Naam equal the
-                    ' pasted file at the target directory. Each matching record becomes a new row
+                    ' copied file at its source directory. Each matching record becomes a new row
                     ' in the list's table.
-                    strSQLWHERE = " WHERE tblDocs.Rel_id=" & pub_iRelatieID & " AND Pad='" & sDir.Replace("'", "''") & "' AND Naam='" & priv_sPasteFileName.Replace("'", "''") & "'"
+                    strSQLWHERE = " WHERE tblDocs.Rel_id=" & pub_iRelatieID & " AND Pad='" & PMmisc.SStripFilePath(priv_sOldPathName).Replace("'", "''") & "' AND Naam='" & priv_sPasteFileName.Replace("'", "''") & "'"
                     strSQL = strSQLFROM & priv_strSQLFROM & strSQLWHERE
 
                     dtr = PMdb.GetReader(strSQL)
@@ -356,7 +359,7 @@ Partial Public Class frmRelatieDossier
         ' name. Leave sets it back to False.
         PopupBestandsNaamWijzigen.StaysOpen = True
 
-        If sNewFileExtension <> sFileExtension Then
+        If Not String.Equals(sNewFileExtension, sFileExtension, StringComparison.OrdinalIgnoreCase) Then
 
             PMmisc.msgBoxError($"Wijzig nooit de extensie van een bestand; dit kan het onherstelbaar beschadigen of het wordt onherkenbaar voor Windows!{Environment.NewLine}{Environment.NewLine}Voer dezelfde extensie-waarde in of laat deze leeg. Probeert u het opnieuw...", "", Me)
             GoTo Leave
@@ -490,6 +493,8 @@ Leave:
             Catch ex As Exception
                 frmInfo.Hide()
                 PMmisc.msgBoxError($"Naamswijziging bestand is geweigerd door Windows! Mogelijk is iemand aan het werk in het betreffende bestand.{Environment.NewLine}{Environment.NewLine}Uw wijziging wordt niet opgeslagen. Probeert u het later evt. opnieuw.{Environment.NewLine}{Environment.NewLine}.NET foutmelding: {ex.Message}", ex.Message, Nothing)
+                frmInfo.Close()
+                Exit Sub
             End Try
 
             Try
