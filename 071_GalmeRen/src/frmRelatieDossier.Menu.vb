@@ -199,6 +199,8 @@ Partial Public Class frmRelatieDossier
                     ' The new relation is written into both fields before the folder check.
                     ' Declining or failing creation resets them to the relation the application
                     ' was opened with (the App values), not to the relation shown just before.
+                    Dim iVorigeRelatieID As Integer = pub_iRelatieID
+                    Dim sVorigeZoekCode As String = priv_sZoekCode
                     pub_iRelatieID = _frmRelatieSelecteren.CurrentRelatie.ID
                     priv_sZoekCode = _frmRelatieSelecteren.CurrentRelatie.Zoekcode
                     Try
@@ -226,6 +228,8 @@ Partial Public Class frmRelatieDossier
                             End If
                         End If
                     Catch ex As Exception
+                        pub_iRelatieID = iVorigeRelatieID
+                        priv_sZoekCode = sVorigeZoekCode
                         Exit Sub
                     End Try
 
@@ -292,6 +296,7 @@ Partial Public Class frmRelatieDossier
             Try
                 ' The database step runs only after the file-system pass returned True.
                 If RepareerBestandsNamenInWindows(priv_sDigDos & "\" & priv_sZoekCode) = False Then
+                    priv_frm.Hide()
                     Exit Sub
                 End If
 
@@ -415,7 +420,7 @@ Partial Public Class frmRelatieDossier
                 If PMdb.GetCount("KvkUittrekselDocID", "Klanten", "KvkUittrekselDocID=" & iDocument) > 0 Then
                     PMmisc.msgBoxInfo("Deze documentregistratie is opgeslagen als KvK-uittreksel van de betreffende klant en kan niet zomaar worden verwijderd!" & _
                                       System.Environment.NewLine & System.Environment.NewLine & _
-                                      "Ga eerst naar de klantenkaart en wijzig aldaar de KvK-uittrekselregistratie. Daarna kunt u alsnog deze registratie verwijderen.", MessageBoxButton.YesNo, Me)
+                                      "Ga eerst naar de klantenkaart en wijzig aldaar de KvK-uittrekselregistratie. Daarna kunt u alsnog deze registratie verwijderen.", MessageBoxButton.OK, Me)
                     Exit Sub
                 End If
                 If PMmisc.msgBoxInfo("Weet u zeker dat u deze bestandsregistratie wilt verwijderen?", MessageBoxButton.YesNo, Me) = Windows.Forms.DialogResult.No Then
@@ -448,10 +453,16 @@ Partial Public Class frmRelatieDossier
 
                     PMmisc.msgBoxInfo("Registratie verwijderd.", MessageBoxButton.OK, Me)
 
+                Else
+                    ' The delete swallows its own errors and reports them as False.
+                    PMmisc.msgBoxError("Fout bij verwijderen van bestandsregistratie; de registratie is niet (geheel) verwijderd.", "", Me)
                 End If
             End If
 
         Catch ex As Exception
+            PMmisc.msgBoxError("Fout bij verwijderen van bestandsregistratie." & _
+                System.Environment.NewLine & _
+                System.Environment.NewLine & ".NET foutmelding: " & ex.Message, ex.Message, Me)
         End Try
 
     End Sub
