@@ -378,15 +378,16 @@ Partial Public Class FolderStructureWindow
     End Sub
 
     ''' <summary>
-    ''' Only rows of _resultTable with Uitvoeren=True are processed. The catch is outside the loop,
-    ''' so an exception in one dossier stops the remaining ones without a message.
+    ''' Only rows of _resultTable with Uitvoeren=True are processed. The catch is per dossier, so an
+    ''' exception in one dossier is reported at the end and the remaining ones are still processed.
     ''' </summary>
     Private Sub CreeerJaarmappen(ByVal iJaar As Integer)
 
         Dim iSchemaNr As Integer = 0
+        Dim sMislukt As String = ""
 
-        Try
-            For Each rowRelatie As DataRow In _resultTable.Select("Uitvoeren=True")
+        For Each rowRelatie As DataRow In _resultTable.Select("Uitvoeren=True")
+            Try
                 _messageForm.txtMsg.Text = "Bezig met controleren van dossier van " + rowRelatie("ZoekCode").ToString
                 PMmisc.DoEvents()
                 ' An existing year folder is skipped. This makes reruns and relations selected in
@@ -396,22 +397,25 @@ Partial Public Class FolderStructureWindow
                 PMmisc.DoEvents()
                 iSchemaNr = CInt(rowRelatie("SchemaNr"))
                 PMdigDos.MaakDossier(_database, priv_sDigDos, rowRelatie("ZoekCode").ToString, iSchemaNr, iJaar, True)
-            Next
-        Catch ex As Exception
-        End Try
+            Catch ex As Exception
+                sMislukt = sMislukt & Environment.NewLine & rowRelatie("ZoekCode").ToString & ": " & ex.Message
+            End Try
+        Next
+        If sMislukt <> "" Then PMmisc.msgBoxInfo("De jaarmap kon niet worden aangemaakt in de volgende dossiers:" & sMislukt, MessageBoxButton.OK, Me)
     End Sub
 
     ''' <summary>
     ''' The year folder is deleted recursively, including any files, and then the tblDocs
-    ''' registrations under that path are removed. The catch is outside the loop: a failed delete
-    ''' stops here, and that dossier's registrations stay.
+    ''' registrations under that path are removed. The catch is per dossier: a failed delete is
+    ''' reported at the end, the other dossiers continue, and that dossier's registrations stay.
     ''' </summary>
     Private Sub DELETEJaarmappen(ByVal iJaar As Integer)
 
         Dim iSchemaNr As Integer = 0
+        Dim sMislukt As String = ""
 
-        Try
-            For Each rowRelatie As DataRow In _resultTable.Select("Uitvoeren=True")
+        For Each rowRelatie As DataRow In _resultTable.Select("Uitvoeren=True")
+            Try
                 _messageForm.txtMsg.Text = "Bezig met analyse van dossier van " + rowRelatie("ZoekCode").ToString
                 PMmisc.DoEvents()
                 Dim sDossierFolder As String = priv_sDigDos + "\" + rowRelatie("ZoekCode").ToString
@@ -441,9 +445,11 @@ Partial Public Class FolderStructureWindow
                     Dim iDocID As Integer = CInt(rowDoc("Doc_id"))
                     ClsDocmanagement.VerwijderEnkelvoudigeRegistratieInDatabase(iDocID, _database)
                 Next
-            Next
-        Catch ex As Exception
-        End Try
+            Catch ex As Exception
+                sMislukt = sMislukt & Environment.NewLine & rowRelatie("ZoekCode").ToString & ": " & ex.Message
+            End Try
+        Next
+        If sMislukt <> "" Then PMmisc.msgBoxInfo("De jaarmap kon niet (volledig) worden verwijderd in de volgende dossiers:" & sMislukt, MessageBoxButton.OK, Me)
 
     End Sub
 
