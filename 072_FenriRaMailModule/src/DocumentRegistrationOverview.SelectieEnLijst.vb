@@ -90,9 +90,9 @@ Partial Public Class DocumentRegistrationOverview
             priv_sSelectie = "Periode: vandaag"
             priv_sPeriode = "Onbeperkt"
         ElseIf Me.optShowDezeWeek.IsChecked = True Then
-            ' DayOfWeek counts Sunday as 0. On a Wednesday (3) this gives -3 + 1 = -2, which goes
-            ' back to Monday.
-            priv_iAantalDagenTerug = (Now.DayOfWeek * -1) + 1
+            ' DayOfWeek counts Sunday as 0, so it is shifted to count from Monday. On a Wednesday (3)
+            ' this gives -2, and on a Sunday -6, which goes back to Monday.
+            priv_iAantalDagenTerug = ((CInt(Now.DayOfWeek) + 6) Mod 7) * -1
             priv_sSelectie = "Periode: deze week"
             priv_sPeriode = "DezeWeek"
         ElseIf Me.optShowDezeMaand.IsChecked = True Then
@@ -332,6 +332,7 @@ Partial Public Class DocumentRegistrationOverview
                                 ' accepted and are retried at the next mouse leave.
                                 If DatabaseHelper.ErrorCount > 0 Then
                                     Dim sErrorText As String = DatabaseHelper.GetErrorText(1)
+                                    PMmisc.msgBoxError("De omschrijving kon niet worden opgeslagen!" & Environment.NewLine & Environment.NewLine & sErrorText, sErrorText, Me)
                                     Exit Try
                                 Else
                                     ' Incoming and outgoing mail keep their own copy of the
@@ -356,6 +357,7 @@ Partial Public Class DocumentRegistrationOverview
                                     End If
                                     If DatabaseHelper.ErrorCount > 0 Then
                                         Dim sErrorText As String = DatabaseHelper.GetErrorText(1)
+                                        PMmisc.msgBoxError("De omschrijving kon niet worden opgeslagen!" & Environment.NewLine & Environment.NewLine & sErrorText, sErrorText, Me)
                                         Exit Try
                                     End If
                                 End If
@@ -368,11 +370,11 @@ Partial Public Class DocumentRegistrationOverview
                 End If
             End If
         Catch ex As Exception
-
+            PMmisc.msgBoxError("De omschrijving kon niet worden opgeslagen!" & Environment.NewLine & Environment.NewLine & ".NET foutmelding: " & ex.Message, ex.Message, Me)
         End Try
 
-        ' The cursor is reset after the Try block, so it is restored even when an exception was
-        ' swallowed.
+        ' The cursor is reset after the Try block, so it is restored even when an exception
+        ' occurred.
         Me.Cursor = System.Windows.Input.Cursors.Arrow
         Mouse.OverrideCursor = Nothing
 
@@ -416,7 +418,11 @@ Partial Public Class DocumentRegistrationOverview
                     ' A file that no longer exists on disk is skipped without an error.
                     If System.IO.File.Exists(sVolledigePad) Then
                         'Let op!!! Hier worden alle bestanden direct verwijderd
-                        System.IO.File.Delete(sVolledigePad)
+                        Try
+                            System.IO.File.Delete(sVolledigePad)
+                        Catch exVerwijderen As Exception
+                            PMmisc.msgBoxError("De registratie is verwijderd, maar het bestand kon niet worden verwijderd!" & Environment.NewLine & Environment.NewLine & ".NET foutmelding: " & exVerwijderen.Message, exVerwijderen.Message, Me)
+                        End Try
                     End If
                 End If
 
