@@ -295,7 +295,7 @@ Partial Public Class DocumentRegistrationOverview
         End If
 
         Me.Cursor = Windows.Input.Cursors.Arrow
-        Mouse.OverrideCursor = Me.Cursor
+        Mouse.OverrideCursor = Nothing
 
     End Sub
 
