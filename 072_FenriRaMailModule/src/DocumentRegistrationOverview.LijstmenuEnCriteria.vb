@@ -69,6 +69,7 @@ Partial Public Class DocumentRegistrationOverview
                 End Try
             End If
         Catch ex As Exception
+            PMmisc.msgBoxError("Het item kon niet als afgehandeld worden gemarkeerd!" & Environment.NewLine & Environment.NewLine & ".NET foutmelding: " & ex.Message, ex.Message, Me)
         End Try
 
     End Sub
@@ -229,9 +230,9 @@ Partial Public Class DocumentRegistrationOverview
                 If optShowSpecDatum.IsChecked = True AndAlso dpDatum.SelectedDate IsNot Nothing Then
                     dtVanDatum = dpDatum.SelectedDate.Value
                 End If
-                ' Both bounds use the same date, so the filter covers one calendar day, from
-                ' midnight up to 23:59:59.000.
-                priv_strWHEREtijdvak = String.Format(" WHERE (DatumImport BETWEEN '{0:yyyy-MM-dd} 00:00:00.000' AND '{1:yyyy-MM-dd} 23:59:59.000')", dtVanDatum, dtVanDatum)
+                ' The filter covers one calendar day, from midnight up to but not including
+                ' midnight of the next day.
+                priv_strWHEREtijdvak = String.Format(" WHERE (DatumImport >= '{0:yyyy-MM-dd} 00:00:00.000' AND DatumImport < '{1:yyyy-MM-dd} 00:00:00.000')", dtVanDatum, dtVanDatum.AddDays(1))
             End If
         End If
 
@@ -328,16 +329,16 @@ Partial Public Class DocumentRegistrationOverview
                     optOnafgehandeldUit.IsEnabled = True
 
                     If optAfgehandeldUit.IsChecked = True Then
-                        strWHERE_Afhandeling = " AND Check<>0"
+                        strWHERE_Afhandeling = " AND [Check]<>0"
                     ElseIf optOnafgehandeldUit.IsChecked = True Then
-                        strWHERE_Afhandeling = " AND Check=0"
+                        strWHERE_Afhandeling = " AND [Check]=0"
                     Else
                         optAlleUit.IsChecked = True
                     End If
                     '================================================
                     'Vul combobox "cmbVerzenderPostUit"
                     strSQL = " SELECT PersoonID, PersoneelsId FROM tblPostUitgaand INNER JOIN tblDocs ON tblDocs.Doc_id = tblPostUitgaand.GekoppeldeDocID INNER JOIN tblPersoneelEigen ON tblPersoneelEigen.PersoonID = tblPostUitgaand.Van" _
-                             & priv_strWHEREtijdvak _
+                             & priv_strWHEREtijdvak & strWHERE_Afhandeling _
                              & " GROUP BY PersoonID, PersoneelsId ORDER BY PersoneelsID"
                     VulComboBox_with_DT(cmbVerzenderPostUit, strSQL, "PersoneelsID", "PersoonID")
                     Try
@@ -353,7 +354,7 @@ Partial Public Class DocumentRegistrationOverview
                     '================================================
                     'Vul combobox "cmbAanPostUit"
                     strSQL = " SELECT RelatieID, Zoekcode, BedrijfsNaam FROM tblPostUitgaand INNER JOIN tblDocs ON tblDocs.Doc_id = tblPostUitgaand.GekoppeldeDocID INNER JOIN tblNAW ON TblNAW.RelatieID = tblPostUitgaand.Aan" _
-                             & priv_strWHEREtijdvak _
+                             & priv_strWHEREtijdvak & strWHERE_Afhandeling _
                              & " GROUP BY RelatieID, Zoekcode, BedrijfsNaam ORDER BY Zoekcode"
                     VulComboBox_with_DT(cmbAanPostUit, strSQL, Nothing, "RelatieID")
                     Try
