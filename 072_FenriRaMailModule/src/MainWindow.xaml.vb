@@ -444,6 +444,14 @@ Partial Public Class DocumentRegistrationOverview
                 End If
 
             Catch ex As Exception
+                If PMmisc.GetOfficeVersion(BRANODEX.Miscelaneous.OfficeComponents.Outlook) >= 11 Then
+                    lvwMails.DataContext = Nothing
+                Else
+                    lvwMails.ItemsSource = Nothing
+                End If
+                lblAantalMails.Text = "-"
+                frm.Hide()
+                PMmisc.msgBoxError("Fout bij het ophalen van e-mails uit de geselecteerde Outlook-folder!" & System.Environment.NewLine & System.Environment.NewLine & ".NET foutmelding: " & ex.Message, ex.Message, Me)
             End Try
         Catch ex As Exception
         End Try
@@ -500,6 +508,7 @@ Partial Public Class DocumentRegistrationOverview
         Me.Cursor = System.Windows.Input.Cursors.Wait
         System.Windows.Input.Mouse.OverrideCursor = Me.Cursor
 
+        Dim digirecordIsEnabled As Boolean = False
         Try
             Dim email As Microsoft.Office.Interop.Outlook.MailItem
             If PMmisc.GetOfficeVersion(BRANODEX.Miscelaneous.OfficeComponents.Outlook) >= 11 Then
@@ -552,7 +561,7 @@ Partial Public Class DocumentRegistrationOverview
             ' name without the extension becomes the subject, so "Offerte.msg" gives "Offerte".
             psFilename = relatiegegevens.SaveMailToTempFile(email)
 
-            Dim digirecordIsEnabled = BRANODEX.File.DigiRecord.DigiRecordAccess.IsRegistrationEnabled()
+            digirecordIsEnabled = BRANODEX.File.DigiRecord.DigiRecordAccess.IsRegistrationEnabled()
 
             ' Disable extension temporarily.
             If (digirecordIsEnabled AndAlso Not BRANODEX.File.DigiRecord.DigiRecordAccess.IsAuthenticated()) Then
@@ -589,18 +598,18 @@ Partial Public Class DocumentRegistrationOverview
             Dim strEmailPersoneelOntvanger As String = ""
 
             ' Only the first recipient is used to find the receiving staff member.
-            If recipientSmtpAddresses(0).ToString <> "" Then
+            If recipientSmtpAddresses.Count > 0 AndAlso recipientSmtpAddresses(0).ToString <> "" Then
                 strEmailPersoneelOntvanger = recipientSmtpAddresses(0).ToString
             End If
 
             ' persoon id die email ontvangen heeft
             Dim lngPersoonIDOntvanger As Integer = 0
             ' Single quotes are doubled so the address stays inside the SQL string literal. The
-            ' LIKE pattern matches the address anywhere in any of the three e-mail columns.
+            ' address must equal one of the three e-mail columns.
             Dim strEmailZoekOntvanger As String = Replace(strEmailPersoneelOntvanger, "'", "''")
 
             Try
-                lngPersoonIDOntvanger = CType(DatabaseHelper.GetValue("PersoonID", "tblPersoneelEigen", "[E-mailadres] LIKE '%" & strEmailZoekOntvanger & "%' OR EmailPrive LIKE '%" & strEmailZoekOntvanger & "%' OR EmailZakelijk LIKE '%" & strEmailZoekOntvanger & "%'"), Integer)
+                If strEmailZoekOntvanger <> "" Then lngPersoonIDOntvanger = CType(DatabaseHelper.GetValue("PersoonID", "tblPersoneelEigen", "[E-mailadres] = '" & strEmailZoekOntvanger & "' OR EmailPrive = '" & strEmailZoekOntvanger & "' OR EmailZakelijk = '" & strEmailZoekOntvanger & "'"), Integer)
             Catch ex As Exception
             End Try
             ' When no staff member matches, or the lookup fails, the current user is recorded as
@@ -620,7 +629,7 @@ Partial Public Class DocumentRegistrationOverview
             Dim lngPersoonID As Integer
             lngPersoonID = 0
             Try
-                lngPersoonID = CType(DatabaseHelper.GetValue("PersoonID", "tblPersoneelEigen", "[E-mailadres] LIKE '%" & strEmailZoekAfzender & "%' OR EmailPrive LIKE '%" & strEmailZoekAfzender & "%' OR EmailZakelijk LIKE '%" & strEmailZoekAfzender & "%'"), Integer)
+                If strEmailZoekAfzender <> "" Then lngPersoonID = CType(DatabaseHelper.GetValue("PersoonID", "tblPersoneelEigen", "[E-mailadres] = '" & strEmailZoekAfzender & "' OR EmailPrive = '" & strEmailZoekAfzender & "' OR EmailZakelijk = '" & strEmailZoekAfzender & "'"), Integer)
             Catch ex As Exception
             End Try
             ' This stays 0 when the sender is not a staff member.
@@ -642,7 +651,7 @@ Partial Public Class DocumentRegistrationOverview
             End If
 
             Me.Cursor = System.Windows.Input.Cursors.Arrow
-            System.Windows.Input.Mouse.OverrideCursor = Me.Cursor
+            System.Windows.Input.Mouse.OverrideCursor = Nothing
 
             Dim intDocid As Integer = 0
             Try
@@ -656,6 +665,9 @@ Partial Public Class DocumentRegistrationOverview
             End If
 
         Catch ex As Exception
+            If (digirecordIsEnabled AndAlso Not BRANODEX.File.DigiRecord.DigiRecordAccess.IsRegistrationEnabled()) Then
+                ConfigService.Current.UserSettings.EnableDigiRecord()
+            End If
             LoggingService.Current.Log(ex)
             BRANODEX.CompositeControls.Show.Dialog.Error("Er is een fout opgetreden bij het aanroepen van de geselecteerde email in Outlook!", ex.ToString, Nothing)
         End Try
