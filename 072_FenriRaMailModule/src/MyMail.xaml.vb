@@ -105,6 +105,7 @@ Partial Public Class DocumentRegistrationOverview
        priv_sBedrijfsNaamOngeregistreerdeBestanden & ": "
 
         Dim bDoorgaan As Boolean = True
+        Dim sZoekRoot As String = priv_sRootFolderOngeregistreerdeBestanden
 
         If optAlleDossiers.IsChecked Then
 
@@ -119,7 +120,7 @@ Partial Public Class DocumentRegistrationOverview
 
             Else
 
-                priv_sRootFolderOngeregistreerdeBestanden = priv_sDigDos
+                sZoekRoot = priv_sDigDos
                 sStatusMelding = "Aantal ongeregistreerde bestanden in alle dossiers: "
 
             End If
@@ -131,7 +132,7 @@ Partial Public Class DocumentRegistrationOverview
             Me.Cursor = Input.Cursors.Wait
             Mouse.OverrideCursor = Me.Cursor
 
-            virtualPMdtOngeregistreerdeBestanden = ClsPMDocMakerFileSearch.Dt_OngeregistreerdeBestanden(priv_sRootFolderOngeregistreerdeBestanden, priv_sZoekcodeOngeregistreerdeBestanden)
+            virtualPMdtOngeregistreerdeBestanden = ClsPMDocMakerFileSearch.Dt_OngeregistreerdeBestanden(sZoekRoot, priv_sZoekcodeOngeregistreerdeBestanden)
             App.bProcedureCancel = False
 
             ' Sorting by DocumentPad is applied to the DefaultView before binding, so the list
@@ -495,10 +496,11 @@ Partial Public Class DocumentRegistrationOverview
             processInfo.CreateNoWindow = False
             processInfo.UseShellExecute = True
 
-            Dim proc As New Process()
-            proc.StartInfo = processInfo
-            proc.EnableRaisingEvents = True
-            proc.Start()
+            Using proc As New Process()
+                proc.StartInfo = processInfo
+                proc.EnableRaisingEvents = True
+                proc.Start()
+            End Using
 
         End If
 
