@@ -327,6 +327,7 @@ Partial Public Class DocumentRegistrationOverview
         Try
             PMdtOverzicht = New DataTable
             DatabaseHelper.GetData(strQuery, PMdtOverzicht)
+            If DatabaseHelper.ErrorCount > 0 Then Throw New Exception(DatabaseHelper.GetErrorText(1))
             ' The view sort sets the display order over whatever priv_strSQLORDERBY returned.
             PMdtOverzicht.DefaultView.Sort = "ID DESC"
             lvwOverzichtBestandsRegistraties.DataContext = PMdtOverzicht.DefaultView
@@ -343,10 +344,12 @@ Partial Public Class DocumentRegistrationOverview
             End If
 
         Catch ex As Exception
+            lblZoekResultaat.Text = "Geen bestandsregistraties gevonden"
+            PMmisc.msgBoxError("Fout bij het ophalen van de bestandsregistraties!" & Environment.NewLine & Environment.NewLine & ".NET foutmelding: " & ex.Message, ex.Message, Me)
         End Try
 
 ' Reached by both the normal path and the length checks; always hides the progress form and
-' restores the cursor. A failed query leaves lblZoekResultaat unchanged.
+' restores the cursor. A failed query clears lblZoekResultaat's count and reports the error.
 ExitSelectCommand:
         frm.Hide()
         Cursor = Cursors.Arrow
@@ -426,7 +429,7 @@ ExitSelectCommand:
         frmDV.pub_sDoorgegevenBestandspad = sBestandspad
         frmDV.Show()
         Cursor = Cursors.Arrow
-        Mouse.OverrideCursor = Cursor
+        Mouse.OverrideCursor = Nothing
     End Sub
 
     Private Sub VulNetwerkTV()
