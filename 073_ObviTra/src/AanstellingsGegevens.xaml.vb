@@ -258,9 +258,14 @@ Partial Public Class PersonnelCardWindow
 
         Catch ex As Exception
 
+            Me.Cursor = System.Windows.Input.Cursors.Arrow
+            System.Windows.Input.Mouse.OverrideCursor = Me.Cursor
+
+            PMmisc.msgBoxError("Fout bij ophalen van verlofaanvraag." & Environment.NewLine & Environment.NewLine & ".NET foutmelding: " & ex.Message, ex.Message, Nothing)
+
         End Try
 
-        ' Reached on success and on a swallowed exception, so the wait cursor is always reset
+        ' Reached on success and after an error, so the wait cursor is always reset
         ' here.
         Me.Cursor = System.Windows.Input.Cursors.Arrow
         System.Windows.Input.Mouse.OverrideCursor = Me.Cursor
@@ -350,6 +355,8 @@ Partial Public Class PersonnelCardWindow
             RightClickedItem = TreeData.RightClickedItem
             RightClickedItem.IsSelected = True
             RightButtonClickedAt = TreeData.RightButtonClickedAt
+        Else
+            RightClickedItem = Nothing
         End If
 
     End Sub
@@ -520,7 +527,7 @@ Partial Public Class PersonnelCardWindow
                             End If
                             ' Om te voorkomen dat iemand een ID-document verwijdert via een rechterklik, verwijderingsoptie disablen
                             Dim oTVI_Parent As TreeViewItem = TryCast((DirectCast(tvPersDossier.SelectedItem, TreeViewItem).Parent), TreeViewItem)
-                            If oTVI_Parent.Header.ToString = "ID-Bescheiden in PDF" Then
+                            If oTVI_Parent IsNot Nothing AndAlso oTVI_Parent.Header.ToString = "ID-Bescheiden in PDF" Then
                                 oMI.IsEnabled = False
                             End If
                             If pub_bBeheerder Then
