@@ -25,6 +25,7 @@ Public Class Afdelingen
         End Get
         Set(ByVal value As String)
             _AfdelingID = value
+            RaiseEvent PropertyChanged(Me, New PropertyChangedEventArgs("sAfdelingID"))
         End Set
     End Property
     Public Property sAfdelingNaam As String
@@ -33,6 +34,7 @@ Public Class Afdelingen
         End Get
         Set(ByVal value As String)
             _AfdelingNaam = value
+            RaiseEvent PropertyChanged(Me, New PropertyChangedEventArgs("sAfdelingNaam"))
         End Set
     End Property
 
