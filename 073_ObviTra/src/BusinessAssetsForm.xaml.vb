@@ -226,7 +226,7 @@ Public Class BusinessAssetsForm
             Dim bTeWijzigenImage As Byte()
             Dim fsToBeModified As FileStream = New FileStream(sGetPhotoPath, FileMode.Open, FileAccess.Read)
             ' De gekozen foto wordt ingelezen
-            ReDim bTeWijzigenImage(fsToBeModified.Length)
+            ReDim bTeWijzigenImage(fsToBeModified.Length - 1)
             fsToBeModified.Read(bTeWijzigenImage, 0, fsToBeModified.Length)
             fsToBeModified.Close()
 
@@ -276,6 +276,7 @@ Public Class BusinessAssetsForm
             AlleRows = PMdtgegevens.Select("ID='" & ID & "'")
 
             For Each r In AlleRows
+                Dim bOngewijzigd As Boolean = (r.RowState = DataRowState.Unchanged)
                 Dim sPDFfile As String = FunctiesLocal.SavePDFfile(PMdb, "PadPDF", "ID", "tblPersoneelEigenBedrijfseigendommen", CInt(ID), 0, "Bedrijfsmiddelenmap")
                 'Is dit niet een lege string? Als dat zo is, is het PDF document opgehaald en opgeslagen in de juiste folder
                 ' Anders wel doorlopen & niet aanpassen. Mocht de gebruiker eerst het PDF document willen vervangen met iets anders. Dan gaat 
@@ -283,17 +284,18 @@ Public Class BusinessAssetsForm
                 If sPDFfile <> "" Then
                     r("PadPDF") = sPDFfile
                     r("PDFJN") = "True"
+                    If bOngewijzigd Then r.AcceptChanges()
                 End If
             Next
 
-            ' The new path is accepted rather than left pending, so OpslaanInDB does not write it.
-            ' The buttons are reset to match.
-            PMdtgegevens.AcceptChanges()
-
-            cmdOpslaan.IsEnabled = False
-            cmdOpslaanEnSluiten.IsEnabled = False
-            cmdHerstellen.IsEnabled = False
-            cmdAnnuleren.IsEnabled = False
+            ' On a row without other pending edits the new path is accepted rather than left
+            ' pending. The buttons are reset only when nothing else is pending.
+            If PMdtgegevens.GetChanges Is Nothing Then
+                cmdOpslaan.IsEnabled = False
+                cmdOpslaanEnSluiten.IsEnabled = False
+                cmdHerstellen.IsEnabled = False
+                cmdAnnuleren.IsEnabled = False
+            End If
 
         Catch ex As Exception
         End Try
@@ -568,11 +570,12 @@ Public Class BusinessAssetsForm
 
         Try
             For Each r As DataRow In PMdtgegevens.GetChanges.Rows
+                If r.RowState = DataRowState.Deleted Then Continue For
                 If r("BedrijfseigendomSoortID") Is System.DBNull.Value Then
                     sError = "- Er is niet overal het 'Soort' bedrijfsmiddel ingevuld. Doet u dit alsnog." & Environment.NewLine & sError
                 End If
 
-                If r("BeginDatum") Is System.DBNull.Value Then
+                If PMdtgegevens.Columns.Contains("BeginDatum") AndAlso r("BeginDatum") Is System.DBNull.Value Then
                     sError = "- Niet alle aanvangdatums zijn ingevuld. Doet u dit alsnog." & Environment.NewLine & sError
                 End If
             Next
