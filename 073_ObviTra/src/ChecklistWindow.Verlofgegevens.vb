@@ -97,6 +97,8 @@ Partial Public Class ChecklistWindow
 
                                     ElseIf row("WerkcodeID").ToString = sZiekteCode Then
                                         sngUrenZV = sngUrenZV + Convert.ToDouble(PMmisc.NullValue(row("Aantal"), 0))
+                                    Else
+                                        sngUrenOV = sngUrenOV + Convert.ToDouble(PMmisc.NullValue(row("Aantal"), 0))
                                     End If
 
                                 Next
@@ -445,8 +447,11 @@ Partial Public Class ChecklistWindow
             End If
 
             ' The join is a LEFT JOIN, so a request without any dates still returns one row
-            ' with an empty DatumVerlof. That row fails this conversion, so every row reaching
-            ' the loop must carry a date.
+            ' with an empty DatumVerlof. That row has no date to convert, so it is skipped here
+            ' and keeps empty Dag and Week values.
+            If IsDBNull(row("DatumVerlof")) Then
+                Continue For
+            End If
             Dim dDatum As Date = CType(row("DatumVerlof"), Date)
 
             ' The week number comes from PMFuncties.GetWeekNumber, which is given the
