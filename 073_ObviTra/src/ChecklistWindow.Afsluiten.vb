@@ -141,6 +141,7 @@ Partial Public Class ChecklistWindow
 
       'Bericht sturen naar Medewerker
       '29-10-2020 Notitie toevoegen
+      Dim NotitieOpgeslagen As Boolean = False
       Try
         ' The note goes from the current user to the employee, marked unread and unhandled. Any
         ' exception here is caught on this level, so the decision and bookings still count as
@@ -179,6 +180,8 @@ Partial Public Class ChecklistWindow
 
         If _dataBase.ErrorCount > 0 Then
           Dim ErrorText_Notitie As String = _dataBase.GetErrorText(1)
+        Else
+          NotitieOpgeslagen = True
         End If
 
       Catch notitieEx As Exception
@@ -193,7 +196,11 @@ Partial Public Class ChecklistWindow
       Cursor = Cursors.Arrow
       Mouse.OverrideCursor = Cursor
 
-      PMmisc.msgBoxInfo("De verlofaanvraag is afgehandeld! De aanvrager krijgt een bericht.", MessageBoxButton.OK, Nothing)
+      If NotitieOpgeslagen Then
+        PMmisc.msgBoxInfo("De verlofaanvraag is afgehandeld! De aanvrager krijgt een bericht.", MessageBoxButton.OK, Nothing)
+      Else
+        PMmisc.msgBoxInfo("De verlofaanvraag is afgehandeld! Het bericht aan de aanvrager kon niet worden opgeslagen.", MessageBoxButton.OK, Nothing)
+      End If
 
       ' When requests remain, the first one is selected so the reviewer can carry on. Otherwise
       ' the menu entry on the personnel card is switched off and this window closes.
@@ -209,6 +216,8 @@ Partial Public Class ChecklistWindow
         Me.Close()
       End If
     Catch ex As Exception
+      Cursor = Cursors.Arrow
+      Mouse.OverrideCursor = Nothing
       PMmisc.msgBoxError("Er is een fout opgetreden bij het wegschrijven van verlofgegevens naar SQL Server!" & Environment.NewLine & Environment.NewLine &
                          " Indien het probleem blijft bestaan gelieve u contact op te nemen met uw systeembeheerder." & Environment.NewLine & Environment.NewLine &
                          ".NET foutmelding: " & ex.Message, ex.Message, Nothing)
