@@ -501,6 +501,7 @@ Partial Public Class CompanyCarWindow
         Else
             'First check if there is not already a new record added but not yet saved...
             For Each dr As DataRow In PMdtPeriodegegevens.Rows
+                If dr.RowState = DataRowState.Deleted Then Continue For
                 If dr("TempID").ToString <> "" AndAlso dr("TempID").ToString <> "-" Then 'Only new records have a value for the TempID field; otherwise it is either empty or a string with value "-".
                     PMmisc.msgBoxInfo("Er is al een nieuwe periode aangelegd, maar nog niet opgeslagen. Doe dit eerst s.v.p.", MessageBoxButton.OK, Me)
                     Exit Sub
