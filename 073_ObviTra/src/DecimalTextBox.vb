@@ -21,7 +21,7 @@ Public Class DecimalTextBox
     ''' <summary>
     ''' The DependencyProperty for the Value property.
     ''' </summary>
-    Public Shared ReadOnly ValueProperty As DependencyProperty = DependencyProperty.Register("Value", GetType(Decimal), GetType(DecimalTextBox), New FrameworkPropertyMetadata(Decimal.MinValue, FrameworkPropertyMetadataOptions.BindsTwoWayByDefault, AddressOf OnValueChanged))
+    Public Shared ReadOnly ValueProperty As DependencyProperty = DependencyProperty.Register("Value", GetType(Decimal), GetType(DecimalTextBox), New FrameworkPropertyMetadata(0D, FrameworkPropertyMetadataOptions.BindsTwoWayByDefault, AddressOf OnValueChanged))
 
     ''' <summary>
     ''' De Dependency property voor de DecimalCount property.
@@ -42,8 +42,8 @@ Public Class DecimalTextBox
         AddHandler LostFocus, AddressOf DecimalTextBox_LostFocus
 
         ' Separators are read once, here. A culture change after construction is not picked up.
-        decimalSeparator = Globalization.CultureInfo.CurrentUICulture.NumberFormat.NumberDecimalSeparator
-        thousandSeparator = Globalization.CultureInfo.CurrentUICulture.NumberFormat.NumberGroupSeparator
+        decimalSeparator = Globalization.CultureInfo.CurrentCulture.NumberFormat.NumberDecimalSeparator
+        thousandSeparator = Globalization.CultureInfo.CurrentCulture.NumberFormat.NumberGroupSeparator
     End Sub
 
     ''' <summary>
@@ -123,9 +123,10 @@ Public Class DecimalTextBox
     ''' Is dit niet het geval, dan negeren we de invoer (markeer Handled als true).
     ''' </summary>
     Protected Overrides Sub OnPreviewTextInput(e As System.Windows.Input.TextCompositionEventArgs)
-        ' Checks only the inserted characters: digits, separators, and "-" only when
-        ' AcceptNegativeValues is True.
-        If Not IsValidInput(e.Text) Then
+        ' Checks the text as it would be after the insertion: digits, separators, and a leading "-"
+        ' only when AcceptNegativeValues is True.
+        Dim newText As String = Me.Text.Remove(Me.SelectionStart, Me.SelectionLength).Insert(Me.SelectionStart, e.Text)
+        If Not IsValidInput(newText) Then
             e.Handled = True
         Else
             MyBase.OnPreviewTextInput(e)
@@ -239,8 +240,8 @@ Public Class DecimalTextBox
         If String.IsNullOrEmpty(sText) Then
             result = True
         Else
-            If AcceptNegativeValues Then
-                sText = sText.Replace("-", "")
+            If AcceptNegativeValues AndAlso sText.StartsWith("-") Then
+                sText = sText.Substring(1)
             End If
             ' Verwijder thousand separator
             sText = sText.Replace(thousandSeparator, "")
