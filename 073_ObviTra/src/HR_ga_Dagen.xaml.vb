@@ -279,7 +279,7 @@ Partial Public Class LeaveBookingWindow
                                             iUrenTVT += Convert.ToDouble(PMmisc.NullValue(row("Aantal"), 0))
                                         ElseIf row("WerkcodeID").ToString.Trim = pub_sWerkcodeSV Then
                                             iUrenSV += Convert.ToDouble(PMmisc.NullValue(row("Aantal"), 0))
-                                        ElseIf row("WerkcodeID").ToString = sZiekteWerkcode Then
+                                        ElseIf row("WerkcodeID").ToString.Trim = sZiekteWerkcode Then
                                             iUrenZV += Convert.ToDouble(PMmisc.NullValue(row("Aantal"), 0))
                                         Else
                                             ' Any code other than the four leave codes and the
