@@ -477,6 +477,7 @@ Partial Public Class LeaveBookingWindow
                 Dim dUrenBoeken As Double = row!UrenBoeken
 
                 dUrenBoeken -= 0.25
+                If dUrenBoeken < 0 Then dUrenBoeken = 0
                 row!UrenBoeken = String.Format("{0:#0.00}", Convert.ToDouble(dUrenBoeken))
 
             Next
@@ -502,6 +503,7 @@ Partial Public Class LeaveBookingWindow
             Next
         Catch exUA As Exception
             cmdBevestigen.IsEnabled = False
+            Exit Sub
         End Try
 
         If dUren = 0 Then
@@ -552,7 +554,7 @@ Partial Public Class LeaveBookingWindow
                     'UrenBoeken
                     dUrenBoeken = CDbl(row.Item("UrenBoeken"))
                 Catch exVarWaarden As Exception
-                    GoTo skipRow
+                    Continue For
                 End Try
 
                 ' Rows with zero hours are not written.
@@ -666,12 +668,12 @@ Partial Public Class LeaveBookingWindow
             Me.Close()
         End If
 
+        PMmisc.msgBoxInfo("Alle door u geselecteerde afboekingen zijn opgeslagen in de database!", MessageBoxButton.OK, Nothing)
+
 skipRow:
 
         Me.Cursor = Cursors.Arrow
         Mouse.OverrideCursor = Nothing
-
-        PMmisc.msgBoxInfo("Alle door u geselecteerde afboekingen zijn opgeslagen in de database!", MessageBoxButton.OK, Nothing)
     End Sub
 
 #End Region
