@@ -86,6 +86,8 @@ Partial Public Class LeaveRequestWindow
                                             dUrenSV += System.Convert.ToDouble(PMmisc.NullValue(drTemp.Item("Aantal"), 0)) ' Eventueel nodig
                                         ElseIf drTemp.Item("WerkcodeID").ToString = sBaseQuery Then
                                             dUrenZV += System.Convert.ToDouble(PMmisc.NullValue(drTemp.Item("Aantal"), 0)) ' Eventueel nodig
+                                        Else
+                                            dUrenANDERS += System.Convert.ToDouble(PMmisc.NullValue(drTemp.Item("Aantal"), 0)) ' Eventueel nodig
                                         End If
                                     Next
 
