@@ -246,7 +246,6 @@ Partial Class SickLeavePlanningWindow
                     tb.FontSize = 12
                     tb.Background = TryCast(bc.ConvertFrom("#FFEFEFEF"), System.Windows.Media.Brush)
                     lblFunctie = tb
-                    Exit For
                 Else
                     tb.FontWeight = FontWeights.Normal
                     tb.FontSize = 11
@@ -324,9 +323,9 @@ Partial Class SickLeavePlanningWindow
                 sPlanDag = "Plan7"
         End Select
 
-        ' A date already present in the year-1 list is not added again. The cursor is reset before
+        ' A date already present in its year's list is not added again. The cursor is reset before
         ' leaving, because the wait cursor is already set.
-        For Each row As DataRow In virtualPMdtJaar1.Rows
+        For Each row As DataRow In If(vjaar = pub_iJaar1, virtualPMdtJaar1, virtualPMdtJaar2).Rows
             If CDate(row("Datum")) = vdate Then
                 Me.Cursor = Cursors.Arrow
                 Mouse.OverrideCursor = Nothing
@@ -647,7 +646,7 @@ Partial Class SickLeavePlanningWindow
         End If
 
         Me.Cursor = Cursors.Arrow
-        Mouse.OverrideCursor = Me.Cursor
+        Mouse.OverrideCursor = Nothing
 
         If Not pub_bIsPlanningVerwijderenJN Then
             PMmisc.msgBoxInfo("Het (verwachte) ziekteverzuim is vastgelegd in de planning.", MessageBoxButton.OK, Me)
@@ -660,7 +659,7 @@ Partial Class SickLeavePlanningWindow
         Me.Close()
 
         Me.Cursor = Cursors.Arrow
-        Mouse.OverrideCursor = Me.Cursor
+        Mouse.OverrideCursor = Nothing
 
     End Sub
 
