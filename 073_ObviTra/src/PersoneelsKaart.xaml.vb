@@ -241,10 +241,9 @@ Partial Public Class PersonnelCardWindow
                                 If sPad_Paspoort.Substring(0, 10) = "\Personeel" Then
                                     sPad_Paspoort = sPad_Paspoort.Substring(10)
                                 End If
-                                sPad_Paspoort = pub_sPersDos & sPad_Paspoort
-                                If File.Exists(path:=sPad_Paspoort) Then
+                                If File.Exists(path:=pub_sPersDos & sPad_Paspoort) Then
                                     sFileName = Path.GetFileName(path:=sPad_Paspoort)
-                                    File.Move(sourceFileName:=sPad_Paspoort, destFileName:=PersDos & "\" & sFileName)
+                                    File.Move(sourceFileName:=pub_sPersDos & sPad_Paspoort, destFileName:=PersDos & "\" & sFileName)
                                     ' The new stored path is relative to pub_sPersDos, has no
                                     ' "\Personeel" prefix and uses the same folder name as
                                     ' PersDos.
@@ -255,10 +254,9 @@ Partial Public Class PersonnelCardWindow
                                 If sPad_Identiteitskaart.Substring(0, 10) = "\Personeel" Then
                                     sPad_Identiteitskaart = sPad_Identiteitskaart.Substring(10)
                                 End If
-                                sPad_Identiteitskaart = pub_sPersDos & sPad_Identiteitskaart
-                                If File.Exists(path:=sPad_Identiteitskaart) Then
+                                If File.Exists(path:=pub_sPersDos & sPad_Identiteitskaart) Then
                                     sFileName = Path.GetFileName(path:=sPad_Identiteitskaart)
-                                    File.Move(sourceFileName:=sPad_Identiteitskaart, destFileName:=PersDos & "\" & sFileName)
+                                    File.Move(sourceFileName:=pub_sPersDos & sPad_Identiteitskaart, destFileName:=PersDos & "\" & sFileName)
                                     sPad_Identiteitskaart = "\" & Me.txtPersoonID.Text & " - " & Me.sPersoneelsID & "\ID-Bescheiden in PDF\" & sFileName
                                 End If
                             End If
@@ -266,18 +264,16 @@ Partial Public Class PersonnelCardWindow
                                 If sPad_Rijbewijs.Substring(0, 10) = "\Personeel" Then
                                     sPad_Rijbewijs = sPad_Rijbewijs.Substring(10)
                                 End If
-                                sPad_Rijbewijs = pub_sPersDos & sPad_Rijbewijs
-                                If File.Exists(path:=sPad_Rijbewijs) Then
+                                If File.Exists(path:=pub_sPersDos & sPad_Rijbewijs) Then
                                     sFileName = Path.GetFileName(path:=sPad_Rijbewijs)
-                                    File.Move(sourceFileName:=sPad_Rijbewijs, destFileName:=PersDos & "\" & sFileName)
+                                    File.Move(sourceFileName:=pub_sPersDos & sPad_Rijbewijs, destFileName:=PersDos & "\" & sFileName)
                                     sPad_Rijbewijs = "\" & Me.txtPersoonID.Text & " - " & Me.sPersoneelsID & "\ID-Bescheiden in PDF\" & sFileName
                                 End If
                             End If
                         Catch ex As Exception
-                            ' The reader is closed on every way out of this method, including
-                            ' this error exit, so it is not left open.
-                            odrReader.Close()
-                            Exit Sub
+                            ' A failed move leaves the loop; the reader is closed below and
+                            ' the paths of files already moved are still stored.
+                            Exit Do
                         End Try
                     Loop
                 Else
