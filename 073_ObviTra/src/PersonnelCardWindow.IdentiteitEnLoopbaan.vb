@@ -50,7 +50,7 @@ Partial Public Class PersonnelCardWindow
 
 	Private Sub cmdZoekPDFpaspoort_Click(sender As Object, e As RoutedEventArgs)
 		FunctiesLocal.SavePDFfile(_database, "PadPDFpaspoort", "PersoonID", "tblPersoneelEigen", CInt(Me.txtPersoonID.Text), CInt(Me.txtPersoonID.Text), sPersoneelsID)
-		ConfigureerPDFbutton("PadPDFpaspoort")
+		ConfigureerPDFbutton()
 		' The dossier tree is refilled only when pub_bBeheerder is set and
 		' pub_bTabDossierEersteKeerGotFocus is False.
 		If pub_bBeheerder Then
@@ -61,7 +61,7 @@ Partial Public Class PersonnelCardWindow
 	End Sub
 	Private Sub cmdZoekPDFid_Click(sender As Object, e As RoutedEventArgs)
 		FunctiesLocal.SavePDFfile(_database, "PadPDFidentiteitsbewijs", "PersoonID", "tblPersoneelEigen", CInt(Me.txtPersoonID.Text), CInt(Me.txtPersoonID.Text), sPersoneelsID)
-		ConfigureerPDFbutton("PadPDFidentiteitsbewijs")
+		ConfigureerPDFbutton()
 		If pub_bBeheerder Then
 			If pub_bTabDossierEersteKeerGotFocus = False Then
 				Me.Vul_tvPersDossier()
@@ -134,8 +134,10 @@ Partial Public Class PersonnelCardWindow
 					' Called once per matching row; an empty result leaves the row unchanged.
 					sPDFFileContract = FunctiesLocal.SavePDFfile(_database, "PadPDF", "ID", "tblPersoneelEigenContracten", CInt(sContractID), CInt(txtPersoonID.Text), sPersoneelsID)
 					If sPDFFileContract <> "" Then
+						Dim bZonderWijziging As Boolean = (oSelectedDataRow.RowState = DataRowState.Unchanged)
 						oSelectedDataRow("PadPDF") = sPDFFileContract
 						oSelectedDataRow("PDFJN") = "True"
+						If bZonderWijziging Then oSelectedDataRow.AcceptChanges()
 					End If
 				Next
 
@@ -145,15 +147,15 @@ Partial Public Class PersonnelCardWindow
 					End If
 				End If
 
-				' AcceptChanges commits every pending change in the table, not only the PDF
-				' columns: deleted rows are dropped and added rows become Unchanged. The save,
-				' restore and cancel buttons are disabled to match.
-				PMdtContractgegevens.AcceptChanges()
-
-				cmdOpslaan.IsEnabled = False
-				cmdOpslaanEnSluiten.IsEnabled = False
-				cmdHerstellen.IsEnabled = False
-				cmdAnnuleren.IsEnabled = False
+				' The PDF columns are committed only on rows that had no other pending change.
+				' The save, restore and cancel buttons are disabled only when no pending change
+				' remains in the table.
+				If PMdtContractgegevens.GetChanges() Is Nothing Then
+					cmdOpslaan.IsEnabled = False
+					cmdOpslaanEnSluiten.IsEnabled = False
+					cmdHerstellen.IsEnabled = False
+					cmdAnnuleren.IsEnabled = False
+				End If
 
 			Catch ex As Exception
 			End Try
@@ -191,6 +193,7 @@ Partial Public Class PersonnelCardWindow
 			' A null BeginDatum makes CDate throw and ends this loop early; the new row is
 			' still added by the next Try.
 			For Each oContractDataRow As DataRow In PMdtContractgegevens.Rows
+				If oContractDataRow.RowState = DataRowState.Deleted Then Continue For
 				'Eerst het vorige contract aanpassen, als dat nodig is.
 				If oContractDataRow("Einddatum") Is DBNull.Value Then
 					' Open contracts that began at least 24 hours ago end yesterday, and time
@@ -289,6 +292,11 @@ Partial Public Class PersonnelCardWindow
 			End While
 
 			Dim sOpleidingsID As String = CType(depObj, DataGridRow).Item("ID").ToString()
+
+			If sOpleidingsID = "0" Then
+				Me.PMmisc.msgBoxInfo("Sla de nieuwe regel eerst op, s.v.p. Daarna kunt u een PDF koppelen.", MessageBoxButton.OK, Me)
+				Exit Sub
+			End If
 
 			Dim aSelectedDataRows() As System.Data.DataRow
 			aSelectedDataRows = PMdtOpleidinggegevens.Select("ID='" & sOpleidingsID & "'")
@@ -412,6 +420,7 @@ Partial Public Class PersonnelCardWindow
 
 			'Lus: vorige functieperiode afsluiten en de uren overnemen, als dat nodig is.
 			For Each oFunctieDataRow As DataRow In PMdtFunctiegegevens.Rows
+				If oFunctieDataRow.RowState = DataRowState.Deleted Then Continue For
 				'Eerst de vorige functie aanpassen, als dat nodig is.
 				If oFunctieDataRow("Einddatum") Is DBNull.Value Then
 					' An open period that began before now ends yesterday and the new one
@@ -530,9 +539,8 @@ Partial Public Class PersonnelCardWindow
 	Private Sub cmdVerwijderenFunctie_Click(sender As Object, e As RoutedEventArgs)
 
 		Try
-			' Rows.Count also counts rows marked Deleted until changes are accepted. After
-			' deleting one of two saved periods, this check still sees 2.
-			If PMdtFunctiegegevens.Rows.Count = 1 Then
+			' Select() returns only current rows, so rows marked Deleted are not counted.
+			If PMdtFunctiegegevens.Select().Length = 1 Then
 				Me.PMmisc.msgBoxInfo("Er dient minimaal 1 functieperiode te blijven bestaan! Pas evt. de gegevens aan.", MessageBoxButton.OK, Me)
 				Exit Sub
 			End If
