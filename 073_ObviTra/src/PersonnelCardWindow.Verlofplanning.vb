@@ -92,7 +92,7 @@ Partial Public Class PersonnelCardWindow
                         If CheckBox.Tag.ToString <> "" Then
                             Dim dDate As Date = CheckBox.Tag
                             If _database.ErrorCount > 0 Then
-                                Resume Next
+                                Continue For
                             End If
                             ' A date can sit in any of the seven day columns, so all seven are
                             ' tested. One row comes back per matching week and Werkcode, so
