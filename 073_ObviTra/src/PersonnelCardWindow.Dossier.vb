@@ -198,13 +198,14 @@ Partial Public Class PersonnelCardWindow
                     rowDoc("BestandsNaam") = sFileName
                     rowDoc("BestandsPad") = sFileNamePath
                     ' An empty or non-numeric person ID throws here and the outer catch drops the
-                    ' new row silently.
+                    ' new row and shows an error.
                     rowDoc("DossierVan") = CInt(txtPersoonID.Text)
                     PMdtDocs.Rows.Add(rowDoc)
                     tvPersDossier_SelectedItemChanged(Nothing, Nothing)
                     txtOnderwerp.Focus()
                 End If
             Catch ex As Exception
+                PMmisc.msgBoxError("Fout bij het aanmaken van de registratie." & Environment.NewLine & Environment.NewLine & ".NET foutmelding: " & ex.Message, ex.Message, Nothing)
             End Try
         End If
     End Sub
@@ -320,7 +321,7 @@ Partial Public Class PersonnelCardWindow
         Catch ex As Exception
             Exit Sub
         End Try
-        If Not pub_sPersDos = "" AndAlso pub_sPersDos = sISNode Then
+        If Not pub_sPersDos = "" AndAlso pub_sPersDos.TrimEnd("\"c) = sISNode.TrimEnd("\"c) Then
             PMmisc.msgBoxInfo("De gekozen locatie is gelijk aan de oude locatie." & Environment.NewLine & Environment.NewLine & "Maak een andere keuze.", MessageBoxButton.OK, Me)
             Exit Sub
         End If
@@ -471,7 +472,7 @@ Partial Public Class PersonnelCardWindow
         ' Upper case so that prefixes such as "be" match the country list.
         sSofiNr = sSofiNr.ToUpper 'alles naar uppercase
         ' Kijken of er een landindicatie aan de EERSTE LETTERS in het nummer staat
-        sLand = sSofiNr.Substring(0, 2)
+        sLand = sSofiNr.PadRight(2).Substring(0, 2)
         ' When the first two characters convert to a number there is no country prefix, so the
         ' default country applies and the number keeps all its digits.
         Try
@@ -529,10 +530,14 @@ Partial Public Class PersonnelCardWindow
                 ' Belgian check: the first nine digits mod 97, subtracted from 97, must equal the
                 ' last two digits. For 123456789, 123456789 mod 97 = 39 and 97 - 39 = 58, so
                 ' 12345678958 passes. A remainder of 0 gives 97 as check value.
-                dEleventest = CDbl(sSofiNr.Substring(0, 9))
-                dEleventest = dEleventest Mod 97
-                dEleventest = 97 - dEleventest
-                If dEleventest <> CInt(sSofiNr.Substring(9, 2)) Then Return False
+                Try
+                    dEleventest = CDbl(sSofiNr.Substring(0, 9))
+                    dEleventest = dEleventest Mod 97
+                    dEleventest = 97 - dEleventest
+                    If dEleventest <> CInt(sSofiNr.Substring(9, 2)) Then Return False
+                Catch ex As Exception
+                    Return False
+                End Try
                 Return True
             Case "NL"
                 If sSofiNr.Length <> 9 Then Return False
