@@ -219,6 +219,7 @@ Partial Public Class PersonnelCardWindow
             ' ends through the empty Catch. An exception in one row also skips the remaining rows
             ' of this table.
             For Each dr As DataRow In Me.PMdtFunctiegegevens.GetChanges.Rows
+                If dr.RowState = DataRowState.Deleted Then Continue For
 
                 If dr("BeginDatum") Is DBNull.Value Then
                     sMessage = "- Niet alle begindatums van functieperiodes zijn ingevuld. Doet u dit alsnog." & System.Environment.NewLine _
@@ -229,7 +230,8 @@ Partial Public Class PersonnelCardWindow
 
                 ' Overlap is only checked for dates that changed. Yes continues with the next
                 ' check; No stops the save at once and shows the job tab.
-                If Not dr("BeginDatum", DataRowVersion.Original).Equals(dr("BeginDatum", DataRowVersion.Current)) Then
+                If Not dr("BeginDatum") Is DBNull.Value AndAlso (dr.RowState = DataRowState.Added OrElse
+                    Not dr("BeginDatum", DataRowVersion.Original).Equals(dr("BeginDatum", DataRowVersion.Current))) Then
 
                     If CheckOverlap_EindDatums(dr("BeginDatum"), PMdtFunctiegegevens) _
                             AndAlso PMmisc.msgBoxInfo("De applicatie heeft overlappende functieperiodes vastgesteld." _
@@ -247,7 +249,8 @@ Partial Public Class PersonnelCardWindow
 
                 End If
 
-                If Not dr("EindDatum", DataRowVersion.Original).Equals(dr("EindDatum", DataRowVersion.Current)) Then
+                If Not dr("EindDatum") Is DBNull.Value AndAlso (dr.RowState = DataRowState.Added OrElse
+                    Not dr("EindDatum", DataRowVersion.Original).Equals(dr("EindDatum", DataRowVersion.Current))) Then
 
                     If CheckOverlap_BeginDatums(dr("EindDatum"), PMdtFunctiegegevens) _
                             AndAlso PMmisc.msgBoxInfo("De applicatie heeft overlappende functieperiodes vastgesteld." _
@@ -294,6 +297,7 @@ Partial Public Class PersonnelCardWindow
         Try
 
             For Each dr As DataRow In Me.PMdtContractgegevens.GetChanges.Rows
+                If dr.RowState = DataRowState.Deleted Then Continue For
                 If dr("ContractSoort").ToString = "" OrElse dr("MedewerkerSoort").ToString = "" OrElse dr("EntiteitID").ToString = "" Then
                     sMessage = "- Niet alle gegevens m.b.t. een arbeidsovereenkomst zijn ingevuld. Doet u dit alsnog." & System.Environment.NewLine _
                                & sMessage
@@ -308,7 +312,8 @@ Partial Public Class PersonnelCardWindow
                     Me.tabContract.Focus()
                 End If
 
-                If Not dr("BeginDatum", DataRowVersion.Original).Equals(dr("BeginDatum", DataRowVersion.Current)) Then
+                If Not dr("BeginDatum") Is DBNull.Value AndAlso (dr.RowState = DataRowState.Added OrElse
+                    Not dr("BeginDatum", DataRowVersion.Original).Equals(dr("BeginDatum", DataRowVersion.Current))) Then
 
                     If CheckOverlap_EindDatums(dr("BeginDatum"), PMdtContractgegevens) _
                             AndAlso PMmisc.msgBoxInfo("De applicatie heeft overlappende contractperiodes vastgesteld." _
@@ -328,7 +333,8 @@ Partial Public Class PersonnelCardWindow
 
                 ' The contract end-date overlap is only checked while no problem has been
                 ' collected yet.
-                If Not dr("EindDatum", DataRowVersion.Original).Equals(dr("EindDatum", DataRowVersion.Current)) _
+                If Not dr("EindDatum") Is DBNull.Value AndAlso (dr.RowState = DataRowState.Added OrElse
+                    Not dr("EindDatum", DataRowVersion.Original).Equals(dr("EindDatum", DataRowVersion.Current))) _
                     AndAlso sMessage = "" Then
 
                     If CheckOverlap_BeginDatums(dr("EindDatum"), PMdtContractgegevens) _
@@ -538,7 +544,7 @@ Partial Public Class PersonnelCardWindow
 
         For Each dr As DataRow In dt.Rows
 
-            If dr.RowState <> DataRowState.Added Then
+            If dr.RowState <> DataRowState.Added AndAlso dr.RowState <> DataRowState.Deleted Then
 
                 If Not dr("EindDatum") Is DBNull.Value Then
 
@@ -567,7 +573,7 @@ Partial Public Class PersonnelCardWindow
 
         For Each dr In dt.Rows
 
-            If dr("EindDatum") Is DBNull.Value Then
+            If dr.RowState <> DataRowState.Deleted AndAlso dr("EindDatum") Is DBNull.Value Then
                 If Not dr("BeginDatum") Is DBNull.Value Then
 
                     If CDate(dr("BeginDatum")) <= dDate Then
@@ -596,10 +602,10 @@ Partial Public Class PersonnelCardWindow
 
         For Each dr In dt.Rows
 
-            If Not dr("EindDatum") Is DBNull.Value Then
+            If dr.RowState <> DataRowState.Deleted AndAlso Not dr("EindDatum") Is DBNull.Value Then
 
                 If CDate(dr("EindDatum")) >= dDate Then
-                    If CDate(dr("BeginDatum")) <> dDate Then
+                    If dr("BeginDatum") Is DBNull.Value OrElse CDate(dr("BeginDatum")) <> dDate Then
                         Return True
                     End If
                 End If
