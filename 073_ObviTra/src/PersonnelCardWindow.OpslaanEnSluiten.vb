@@ -30,7 +30,7 @@ Partial Public Class PersonnelCardWindow
 
                 ' Only Modified and Added rows send anything to the database; rows in any other
                 ' state are passed over.
-                For Each r In PMdtDocs.GetChanges.Rows
+                For Each r In PMdtDocs.Select("", "", DataViewRowState.Added Or DataViewRowState.ModifiedCurrent)
 
                     If r.RowState = DataRowState.Modified Then
                         pk = r.Item("ID")
@@ -70,6 +70,7 @@ Partial Public Class PersonnelCardWindow
                                     Environment.NewLine & "SQL Server foutmelding: " & errortext, "", Me)
                             Exit Sub
                         End If
+                        r.AcceptChanges()
                     End If '/modifed
 
 
@@ -102,13 +103,14 @@ Partial Public Class PersonnelCardWindow
                                     Environment.NewLine & "SQL Server foutmelding: " & errortext, "", Me)
                             Exit Sub
                         End If
+                        r.AcceptChanges()
                     End If '/added
 
                 Next
 
 
-                ' Any write error exits before this point, so the table keeps every pending
-                ' change, including rows that were already written before the failure.
+                ' Any write error exits before this point, so the table keeps the pending
+                ' changes of the rows that were not yet written.
                 PMdtDocs.AcceptChanges()
 
             End If
