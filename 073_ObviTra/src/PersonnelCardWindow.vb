@@ -168,7 +168,7 @@ Partial Public Class PersonnelCardWindow
             cmbPersoneel.SelectedValue = App.PersoneelsID
             If cmbPersoneel.SelectedIndex = 0 Then
                 VulPersoneelsKaart()
-            ElseIf cmbPersoneel.SelectedIndex <> 0 AndAlso cmbPersoneel.SelectedValue IsNot App.PersoneelsID Then
+            ElseIf cmbPersoneel.SelectedIndex <> 0 AndAlso CStr(cmbPersoneel.SelectedValue) <> App.PersoneelsID Then
                 cmbPersoneel.SelectedIndex = 0
                 VulPersoneelsKaart()
             End If
