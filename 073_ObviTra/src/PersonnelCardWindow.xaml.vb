@@ -2,6 +2,7 @@ Imports System.ComponentModel.DataAnnotations
 Imports System.Data.Odbc
 Imports System.Data.SqlClient
 Imports System.Data.SqlTypes
+Imports System.Globalization
 Imports System.Text.RegularExpressions
 Imports System.Windows
 Imports System.Windows.Controls
@@ -142,6 +143,8 @@ Partial Public Class PersonnelCardWindow
 
         'Verlofbulk-importscript uitvoeren dat eventueel dubbele records verwijdert
         'DUBBELE VERLOFDAGEN (m.b.v. totaal van de dubbele records aanpassen en overtollig record verwijderen)
+        Dim readerTmp2 As OdbcDataReader = Nothing
+        Dim readerTmp3 As OdbcDataReader = Nothing
         Try
             ' Throws when no ComboBoxItem is selected in cmbJaren. The outer Catch then swallows
             ' it, and no merge runs.
@@ -166,7 +169,7 @@ Partial Public Class PersonnelCardWindow
                                     & "tblUrenPlanningPerDag.Week"
                 ' The duplicate list is read through SecondDatabase while the per-group sum is
                 ' read through _database.
-                Dim readerTmp2 As OdbcDataReader = SecondDatabase.GetReader(SQLstring)
+                readerTmp2 = SecondDatabase.GetReader(SQLstring)
                 If readerTmp2.HasRows = False Then
                     readerTmp2.Close()
                     Exit Sub
@@ -204,7 +207,7 @@ Partial Public Class PersonnelCardWindow
                     ' The sums must be read before the DELETE below, or the planned hours are
                     ' lost. For example, two rows for the same week with Plan1 4 and 4 become one
                     ' row with Plan1 8.
-                    Dim readerTmp3 As OdbcDataReader = _database.GetReader(SQLstring)
+                    readerTmp3 = _database.GetReader(SQLstring)
                     If readerTmp3.HasRows Then
                         Do While readerTmp3.Read
                             ' Convert.ToSingle throws on DBNull, so a group whose sum is null ends
@@ -236,14 +239,18 @@ Partial Public Class PersonnelCardWindow
                     SQLstring = " INSERT INTO tblUrenPlanningPerDag (PersoonID, Jaar, Week, Werkcode, RelatieID, " _
                         & "Plan1, Plan2, Plan3, Plan4, Plan5, Plan6, Plan7)" _
                         & " SELECT " & recPersID & ", " & recJaar & ", " & recWeek & ", '" & recWerkcode.Replace("'", "''") & "', 0, " _
-                        & GeplandeWaarden1 & ", " & GeplandeWaarden2 & ", " & GeplandeWaarden3 & ", " & GeplandeWaarden4 _
-                        & ", " & GeplandeWaarden5 & ", " & GeplandeWaarden6 & ", " & GeplandeWaarden7 & ""
+                        & GeplandeWaarden1.ToString(CultureInfo.InvariantCulture) & ", " & GeplandeWaarden2.ToString(CultureInfo.InvariantCulture) _
+                        & ", " & GeplandeWaarden3.ToString(CultureInfo.InvariantCulture) & ", " & GeplandeWaarden4.ToString(CultureInfo.InvariantCulture) _
+                        & ", " & GeplandeWaarden5.ToString(CultureInfo.InvariantCulture) & ", " & GeplandeWaarden6.ToString(CultureInfo.InvariantCulture) _
+                        & ", " & GeplandeWaarden7.ToString(CultureInfo.InvariantCulture) & ""
                     _database.ExecSQL(SQLstring)
                     Continue Do
                 End While
                 readerTmp2.Close()
             Loop
         Catch ex As Exception
+            If readerTmp3 IsNot Nothing AndAlso Not readerTmp3.IsClosed Then readerTmp3.Close()
+            If readerTmp2 IsNot Nothing AndAlso Not readerTmp2.IsClosed Then readerTmp2.Close()
 
         End Try
     End Sub
@@ -318,7 +325,7 @@ Partial Public Class PersonnelCardWindow
                     & "' OR WerkcodeID='" & pub_sWerkcodeSV _
                     & "') AND YEAR(tblDagRegistraties.Datum) BETWEEN " & DateTime.Now.Year - 1 _
                     & " AND " & DateTime.Now.Year _
-                    & " GROUP BY tblDagRegistraties.PersoonID, tblDagRegistraties.Datum ORDER BY YEAR(tblDagRegistraties.Datum)"
+                    & " GROUP BY tblDagRegistraties.PersoonID, DATENAME(dw, tblDagRegistraties.Datum), YEAR(tblDagRegistraties.Datum) ORDER BY YEAR(tblDagRegistraties.Datum)"
 
         Dim dtblBoek As New DataTable
         _database.GetData(SQLString, dtblBoek)
