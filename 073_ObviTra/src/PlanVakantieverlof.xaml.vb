@@ -379,14 +379,16 @@ Partial Public Class LeaveRequestWindow
         ' set back below.
         System.Windows.Input.Mouse.OverrideCursor = Me.Cursor
 
-        ' Cleared before reloading so rows from an earlier run are not kept alongside the new
-        ' ones.
-        virtualPMdtJaar1.Rows.Clear()
-        virtualPMdtJaar2.Rows.Clear()
-        VulVerlofSchema()
-
-        Me.Cursor = Input.Cursors.Arrow
-        System.Windows.Input.Mouse.OverrideCursor = Me.Cursor
+        Try
+            ' Cleared before reloading so rows from an earlier run are not kept alongside the new
+            ' ones.
+            virtualPMdtJaar1.Rows.Clear()
+            virtualPMdtJaar2.Rows.Clear()
+            VulVerlofSchema()
+        Finally
+            Me.Cursor = Input.Cursors.Arrow
+            System.Windows.Input.Mouse.OverrideCursor = Nothing
+        End Try
 
     End Sub
 
