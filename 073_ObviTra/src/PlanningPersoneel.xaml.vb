@@ -321,7 +321,7 @@ Partial Public Class SickLeavePlanningWindow
                                             dGeboekteUrenTvT += Convert.ToDouble(PMmisc.NullValue(drLijn("Aantal"), 0))
                                         ElseIf drLijn("WerkcodeID").ToString.Trim = pub_sWerkcodeSV Then
                                             dGeboekteUrenSV += Convert.ToDouble(PMmisc.NullValue(drLijn("Aantal"), 0))
-                                        ElseIf drLijn("WerkcodeID").ToString = pub_sWerkcodeZV Then
+                                        ElseIf drLijn("WerkcodeID").ToString.Trim = pub_sWerkcodeZV Then
                                             dGeboekteUrenZV += Convert.ToDouble(PMmisc.NullValue(drLijn("Aantal"), 0))
                                         Else
                                             dGeboekteUrenANDERE += Convert.ToDouble(PMmisc.NullValue(drLijn("Aantal"), 0))
