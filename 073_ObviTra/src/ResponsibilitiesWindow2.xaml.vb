@@ -635,6 +635,7 @@ Afsluiten:
                 End If
 
                 PMdb.ExecSQL(sSQL)
+                If PMdb.ErrorCount > 0 Then Throw New Exception(PMdb.GetErrorText(1))
 
                 ' The handler ignores its arguments, so it can be called directly to reload the
                 ' list for the current holder.
@@ -644,6 +645,9 @@ Afsluiten:
                 Mouse.OverrideCursor = Nothing
                 PMmisc.msgBoxInfo("Verantwoordelijke is succesvol aangepast!" & Environment.NewLine & Environment.NewLine & "De betreffende records zijn uit de huidige lijst verdwenen.", MessageBoxButton.OK, Me)
             Catch ex As Exception
+                Cursor = Cursors.Arrow
+                Mouse.OverrideCursor = Nothing
+                PMmisc.msgBoxError("Fout bij het wijzigen van de verantwoordelijke!" & Environment.NewLine & Environment.NewLine & ".NET foutmelding: " & ex.Message, ex.Message, Me)
             End Try
         End If
         PopupWijzigVerantwoordelijke.IsOpen = False
