@@ -47,6 +47,7 @@ Partial Public Class SickLeavePlanningWindow
             ' Controleert of er URen gepland waren voor Vakantie
             Dim isVrijeDagBepaald As Boolean = False
             Dim isContracturenDagBereikt As Boolean = False
+            Dim isBerichtGeschreven As Boolean = False
 
             Dim dblUrenVakantieGepland As Double = row("UrenZiekGepland")
 
@@ -169,7 +170,7 @@ Partial Public Class SickLeavePlanningWindow
                           WHERE PersoonID=" & pub_iPersoonID & " AND DatumVerlof='" & _dtTring & "'"
                     Dim dt2 As New DataTable
                     _mainDb.GetData(sQuery, dt2)
-                    If dt2.Rows.Count > 0 Then
+                    If dt2.Rows.Count > 0 AndAlso isBerichtGeschreven = False Then
                         For Each row2 As DataRow In dt2.Rows
                             Dim AanvraagID As Integer = row2("AanvraagID")
                             ' The new message goes in front of the existing description, and the
@@ -186,6 +187,7 @@ Partial Public Class SickLeavePlanningWindow
 
                             Dim iError As Integer = _mainDb.ErrorCount
                         Next row2
+                        isBerichtGeschreven = True
                     End If
 
                 Next rowSQL
