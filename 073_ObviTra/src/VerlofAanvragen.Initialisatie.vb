@@ -150,7 +150,7 @@ Partial Public Class LeaveRequestWindow
         VulContractInfo(Date.Today)
         VulVerlofSchema()
         Cursor = Cursors.Arrow
-        Mouse.OverrideCursor = Cursor
+        Mouse.OverrideCursor = Nothing
     End Sub
 
     ''' <summary>
@@ -311,8 +311,8 @@ Partial Public Class LeaveRequestWindow
             ' of the next year.
             For iMaand = 1 To 12
                 If iMaand = 1 Then
-                    ' The "1-m-yyyy" string is later parsed with the current culture. It reads as
-                    ' the first of the month only where the culture puts the day first.
+                    ' The "1-m-yyyy" string names the first of the month; the date itself is built
+                    ' from pub_iMaand and pub_iJaar, whatever the culture.
                     sDatumString = "1-" & pub_iMaand & "-" & pub_iJaar
                     sMaand = GetMonthName(pub_iMaand)
                     lbl01.Content = sMaand & " " & pub_iJaar.ToString
@@ -443,9 +443,9 @@ Partial Public Class LeaveRequestWindow
                 Dim sDag As String = ""
                 ' The weekday name of the first of the month is passed along, together with the
                 ' month panel key "01" to "12".
-                sDag = Globalization.CultureInfo.CurrentCulture.Calendar.GetDayOfWeek(CDate(sDatumString)).ToString
+                sDag = Globalization.CultureInfo.CurrentCulture.Calendar.GetDayOfWeek(New Date(pub_iJaar, pub_iMaand, 1)).ToString
                 ' pub_iMaand and pub_iJaar hold the month being drawn at this point.
-                InitieerKalenderPerMaand(True, sEventName, sDag, CType(sDatumString, Date), pub_iMaand, pub_iJaar)
+                InitieerKalenderPerMaand(True, sEventName, sDag, New Date(pub_iJaar, pub_iMaand, 1), pub_iMaand, pub_iJaar)
             Next
         Catch ex As Exception
 
