@@ -83,10 +83,10 @@ Partial Public Class LeaveBookingWindow
                                 Dim myBlack As New SolidColorBrush(Colors.Black)
                                 MyCheckBox.Foreground = myBlack
                                 MyCheckBox.Content = p
-                                ' The Tag holds the day as text, and CDate reads it back under the
-                                ' current culture. The holiday pass converts the same text again.
+                                ' The Tag holds the day as text in day-month-year order. The holiday
+                                ' pass parses the same text again in that order.
                                 MyCheckBox.Tag = p & "-" & CStr(iMonth) & "-" & CStr(iYear)
-                                Dim da As Date = CDate(MyCheckBox.Tag)
+                                Dim da As Date = New Date(iYear, iMonth, beldag)
                                 Select Case da.DayOfWeek
                                     ' 6 and 0 are Saturday and Sunday.
                                     Case Is = 6, 0 'DayOfWeek starts by sunday
@@ -135,7 +135,7 @@ Partial Public Class LeaveBookingWindow
                         For Each chk In MyWrap.Children
                             Dim MyCheckBox As CheckBox = chk
                             If Not MyCheckBox.Tag Is Nothing AndAlso MyCheckBox.Tag.ToString <> "" Then
-                                Dim dDate As Date = MyCheckBox.Tag
+                                Dim dDate As Date = DateTime.ParseExact(MyCheckBox.Tag.ToString.Trim, "d-M-yyyy", CultureInfo.InvariantCulture)
                                 If PMdb.ErrorCount <= 0 Then
                                     ' This filter finds rows where any holiday column equals the
                                     ' day. The checks below then add a label for each column that
