@@ -205,10 +205,14 @@ Partial Public Class CompanyCarWindow
             ' The combo handlers are only attached once data exists. They are then run once with
             ' Nothing arguments to fill the fields that depend on them, so they must accept a
             ' missing sender.
+            RemoveHandler cmbLeveranciers.SelectionChanged, AddressOf cmbLeveranciers_SelectionChanged
+            RemoveHandler cmbLeningEigendom.SelectionChanged, AddressOf cmbLeningEigendom_SelectionChanged
+            RemoveHandler cmbVerzekeringEigendom.SelectionChanged, AddressOf cmbVerzekeringEigendom_SelectionChanged
             AddHandler cmbLeveranciers.SelectionChanged, AddressOf cmbLeveranciers_SelectionChanged
             AddHandler cmbLeningEigendom.SelectionChanged, AddressOf cmbLeningEigendom_SelectionChanged
             AddHandler cmbVerzekeringEigendom.SelectionChanged, AddressOf cmbVerzekeringEigendom_SelectionChanged
 
+            RemoveHandler tabCtrl.SelectionChanged, AddressOf tabCtrl_SelectionChanged
             AddHandler tabCtrl.SelectionChanged, AddressOf tabCtrl_SelectionChanged
 
             ' These calls fill the fields that depend on the supplier, loan and insurance choices
@@ -218,6 +222,7 @@ Partial Public Class CompanyCarWindow
             cmbVerzekeringEigendom_SelectionChanged(Nothing, Nothing)
 
         Catch ex As Exception
+            PMmisc.msgBoxInfo(ex.Message, MessageBoxButton.OK, Me)
         End Try
 
     End Sub
@@ -342,6 +347,7 @@ Partial Public Class CompanyCarWindow
             GetDocumentatieLijst()
 
         Catch ex As Exception
+            PMmisc.msgBoxInfo(ex.Message, MessageBoxButton.OK, Me)
         End Try
 
         ' This runs after the Try block, so the wait message also closes when loading fails.
@@ -641,7 +647,7 @@ Partial Public Class CompanyCarWindow
                     ' A missing LeaseJN is treated as a lease for the checkbox.
                     If datarow.Item("LeaseJN") Is DBNull.Value Then chkLease.IsChecked = True
 
-                    If datarow.Item("LeaseJN") IsNot DBNull.Value AndAlso CBool(datarow.Item("LeaseJN")) Then
+                    If datarow.Item("LeaseJN") Is DBNull.Value OrElse CBool(datarow.Item("LeaseJN")) Then
                         '  lease
                         chkLease.IsChecked = True
                         txtLeverancier.Text = "Leasemaatschappij"
@@ -682,12 +688,12 @@ Partial Public Class CompanyCarWindow
 
                     If datarow.Item("EigendomNaLeaseJN") IsNot DBNull.Value AndAlso CBool(datarow.Item("EigendomNaLeaseJN")) Then
                         chkEigendomNaLeaseJN.IsChecked = True
-                        ' This block runs after the lease/ownership block, so it decides the final
-                        ' visibility of the ownership tab and overrides what was set above.
+                        ' This block runs after the lease/ownership block, so for a lease it decides
+                        ' the final visibility of the ownership tab.
                         tabEigendom.Visibility = Windows.Visibility.Visible
                     Else
                         chkEigendomNaLeaseJN.IsChecked = False
-                        tabEigendom.Visibility = Windows.Visibility.Collapsed
+                        If tabLease.Visibility = Windows.Visibility.Visible Then tabEigendom.Visibility = Windows.Visibility.Collapsed
                     End If
 
                 Next
