@@ -303,9 +303,11 @@ Partial Public Class CompanyCarWindow
                 ' Documents linked by VoertuigID are removed before the vehicle row.
                 sSQL = "DELETE FROM tblDocsPersoneel WHERE VoertuigID=" & CInt(_vehicleId) & ""
                 _database.ExecSQL(sSQL)
+                If _database.ErrorCount > 0 Then Throw New Exception(_database.GetErrorText(1))
 
                 sSQL = "DELETE FROM tblPersoneelEigenWagenparkbeheer WHERE ID=" & CInt(_vehicleId) & ""
                 _database.ExecSQL(sSQL)
+                If _database.ErrorCount > 0 Then Throw New Exception(_database.GetErrorText(1))
 
                 GetAutoLijst()
 
@@ -324,6 +326,7 @@ Partial Public Class CompanyCarWindow
                 Row_Changed(Nothing, Nothing)
             End If
         Catch ex As Exception
+            PMmisc.msgBoxInfo("Het voertuig kon niet worden verwijderd." & System.Environment.NewLine & System.Environment.NewLine & ex.Message, MessageBoxButton.OK, Me)
 
         End Try
     End Sub
@@ -343,7 +346,7 @@ Partial Public Class CompanyCarWindow
             Mouse.OverrideCursor = Me.Cursor
 
             Dim fs As New FileStream(sImagePath, FileMode.Open, FileAccess.Read)
-            Dim imageBytes As Byte() = New Byte(fs.Length) {}
+            Dim imageBytes As Byte() = New Byte(fs.Length - 1) {}
             fs.Read(imageBytes, 0, fs.Length)
             fs.Close()
 
