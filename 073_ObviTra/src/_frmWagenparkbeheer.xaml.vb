@@ -16,6 +16,7 @@ Partial Public Class CompanyCarWindow
     Private Sub OpslaanInDB_Voertuigen()
         Try
             Call OpslaanInDB_Periodegegevens()
+            If PMdtPeriodegegevens IsNot Nothing AndAlso PMdtPeriodegegevens.GetChanges IsNot Nothing Then Exit Sub
 
             ' GetChanges returns Nothing when nothing changed. The periods above are written first
             ' and stay written even when CheckValues below stops the vehicle save.
@@ -55,6 +56,8 @@ Partial Public Class CompanyCarWindow
                         _database.UpdateRecords("tblPersoneelEigenWagenparkbeheer", updatePersoneelEigenWagen, selectWhereHRM)
                         If _database.ErrorCount > 0 Then
                             Dim strErrorText As String = _database.GetErrorText(1)
+                            Me.Cursor = Cursors.Arrow
+                            Mouse.OverrideCursor = Nothing
                             PMmisc.msgBoxError(
                                 "Er is een fout opgetreden bij het wegschrijven naar SQL Server!" & System.Environment.NewLine & System.Environment.NewLine &
                                 "De gewijzigde gegevens zijn NIET opgeslagen. Probeert u het nog een keer of neem contact op met de systeembeheerder." & System.Environment.NewLine & System.Environment.NewLine &
@@ -75,7 +78,7 @@ Partial Public Class CompanyCarWindow
                                 Else
                                     mijnUpdateRow("VandaagActiefJN") = "Inactief"
                                 End If
-                            ElseIf mijnUpdateRow("EinddatumEigendom") IsNot DBNull.Value AndAlso CDate(mijnUpdateRow("EinddatumEigendom")) < Date.Now Then
+                            ElseIf mijnUpdateRow("EinddatumEigendom") IsNot DBNull.Value AndAlso CDate(mijnUpdateRow("EinddatumEigendom")) < Date.Today Then
                                 mijnUpdateRow("VandaagActiefJN") = "Inactief"
                             Else
                                 mijnUpdateRow("VandaagActiefJN") = "Actief"
@@ -103,10 +106,9 @@ Partial Public Class CompanyCarWindow
                             End If
                         Next
                         ' The ID returned here becomes _vehicleId only after GetAutoLijst has
-                        ' reloaded the list. pub_sTempID is cleared before the error check, so it
-                        ' is empty even when the insert failed.
+                        ' reloaded the list. pub_sTempID is cleared only after the error check, so it
+                        ' stays set when the insert failed.
                         Dim iNewRecID As Integer = _database.InsertRecord("tblPersoneelEigenWagenparkbeheer", updatePersoneelEigenWagen)
-                        pub_sTempID = ""
                         If _database.ErrorCount > 0 Then
                             Dim strErrorText As String = _database.GetErrorText(1)
                             PMmisc.msgBoxError(
@@ -116,6 +118,7 @@ Partial Public Class CompanyCarWindow
                             Exit Sub
                         End If
 
+                        pub_sTempID = ""
                         'Inlezen ivm reload AutoID
                         Call GetAutoLijst()
                         _vehicleId = iNewRecID.ToString
@@ -150,7 +153,7 @@ Partial Public Class CompanyCarWindow
 
     ''' <summary>
     ''' Any early exit here skips AcceptChanges, so the failed changes stay pending. The caller
-    ''' cannot tell and goes on to save the vehicle rows.
+    ''' sees the pending changes and stops before saving the vehicle rows.
     ''' </summary>
     Private Sub OpslaanInDB_Periodegegevens()
         Try
@@ -223,15 +226,15 @@ Partial Public Class CompanyCarWindow
                     Call GetPeriodeGegevens(False)
 
                 End If
-                ' A Deleted row's values can no longer be read, so the DELETE uses pub_sPeriodeID,
-                ' the period last selected in the list. Every Deleted row in one save therefore
-                ' deletes that same ID.
+                ' A Deleted row's current values can no longer be read, so the DELETE uses the
+                ' ID from the row's original version. Every Deleted row in one save deletes its
+                ' own ID.
                 If mijnRow.RowState = DataRowState.Deleted Then
                     Dim strDelete As String
-                    'In het geval van Deleted is de DataRowView niet meer beschikbaar, gebruik dan de record welke eerder is geselecteerd. 
-                    'De gegevens van de geselecteerde record zullen dan logischerwijze verwijderd (of inactief).  
+                    'In het geval van Deleted is alleen de originele versie van de record beschikbaar, gebruik daarvan het ID. 
+                    'De gegevens van die record worden dan verwijderd.  
                     strDelete = "DELETE FROM tblPersoneelEigenWagenparkbeheerPeriodes " &
-                                "WHERE ID=" & CInt(pub_sPeriodeID) & ""
+                                "WHERE ID=" & CInt(mijnRow("ID", DataRowVersion.Original)) & ""
                     _database.ExecSQL(strDelete)
                 End If
             Next
@@ -372,19 +375,20 @@ Partial Public Class CompanyCarWindow
         Next
         dtResults.AcceptChanges()
 
-        ' Only periods that start or end in iYear are picked. A period that begins before iYear
-        ' and ends after it matches neither column.
-        Dim drFound() As DataRow = dtResults.Select("BeginjaarPeriode='" & iYear & "' OR EindjaarPeriode='" & iYear & "'")
+        ' Periods that overlap iYear are picked, including a period that begins before iYear
+        ' and ends after it.
+        Dim drFound() As DataRow = dtResults.Select("BeginjaarPeriode<=" & iYear & " AND EindjaarPeriode>=" & iYear)
         For Each drResult As DataRow In drFound
             ' Periods inside iYear keep the days and amounts from the query. Only periods crossing
             ' a year boundary are clipped and recomputed.
             If CInt(drResult("BeginjaarPeriode")) <> iYear OrElse CInt(drResult("EindjaarPeriode")) <> iYear Then
                 'Gesplitste periode
 
-                If CInt(drResult("BeginjaarPeriode")) = iYear AndAlso CInt(drResult("EindjaarPeriode")) <> iYear Then
+                If CInt(drResult("EindjaarPeriode")) <> iYear Then
                     'Einddatum naar laatste dag iYear
                     drResult("EinddatumPeriode") = CDate("1-1-" & iYear + 1).AddDays(-1)
-                ElseIf CInt(drResult("BeginjaarPeriode")) <> iYear AndAlso CInt(drResult("EindjaarPeriode")) = iYear Then
+                End If
+                If CInt(drResult("BeginjaarPeriode")) <> iYear Then
                     'Begindatum naar eerste dag iYear
                     drResult("BegindatumPeriode") = CDate("1-1-" & iYear.ToString)
                 End If
