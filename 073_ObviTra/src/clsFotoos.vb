@@ -52,12 +52,13 @@ Public Class clsFotoos
         If strSQL Is Nothing Then strSQL = ""
 
         Dim iaPhoto() As Byte
+        Dim oSQLconn As SqlConnection = Nothing
         'write the photo from the database to the image control
         Try
             ' When the connection string cannot be built, the error has already been shown and the
             ' control keeps its current image.
             If GetSQLconnectionString() = False Then Exit Sub
-            Dim oSQLconn As SqlConnection = New SqlConnection(strSQLConn)
+            oSQLconn = New SqlConnection(strSQLConn)
 
             oSQLconn.Open()
             Dim oSQLcmd As SqlCommand = New SqlCommand(strSQL, oSQLconn)
@@ -94,6 +95,8 @@ Public Class clsFotoos
             ' Every failure clears the image without a message, so a missing row and a database
             ' error look the same.
             img.Source = Nothing
+        Finally
+            If oSQLconn IsNot Nothing Then oSQLconn.Dispose()
         End Try
 
 
@@ -120,8 +123,9 @@ Public Class clsFotoos
             If strSQL Is Nothing Then strSQL = ""
 
             If GetSQLconnectionString() = True Then
+                Dim oSQLconn As SqlConnection = Nothing
                 Try
-                    Dim oSQLconn As SqlConnection = New SqlConnection(strSQLConn)
+                    oSQLconn = New SqlConnection(strSQLConn)
                     oSQLconn.Open()
                     Dim oSQLcmd As SqlCommand = New SqlCommand(strSQL, oSQLconn)
 
@@ -135,6 +139,8 @@ Public Class clsFotoos
                 Catch ex As Exception
                     PMmisc.msgBoxError("Fout bij het maken van de verbinding met de database via de SQL parameter connection!" & System.Environment.NewLine & System.Environment.NewLine & "De procedure is afgebroken." & System.Environment.NewLine & System.Environment.NewLine & _
                                        ".NET foutmelding: " & ex.Message, ex.Message, Nothing)
+                Finally
+                    If oSQLconn IsNot Nothing Then oSQLconn.Dispose()
                 End Try
             End If
         End If
