@@ -188,20 +188,22 @@ Public Class clsFuncties
     Public Sub OpenPDFinExterneViewer(sPath As String)
         If sPath <> "" Then
             ' Collapses doubled separators, which appear when a root ending in "\" is joined with
-            ' a stored path that starts with "\", as SavePDFfile returns.
-            sPath = sPath.Replace("\\", "\")
+            ' a stored path that starts with "\", as SavePDFfile returns. The first character is
+            ' kept as is, so a network path keeps its leading "\\".
+            sPath = sPath.Substring(0, 1) & sPath.Substring(1).Replace("\\", "\")
             Dim fiPDFDocument = New FileInfo(sPath)
             If fiPDFDocument.Exists Then
-                Dim prPDFProcess As New Process()
-                ' Starting the file path itself, rather than a viewer program, lets the associated
-                ' application open the PDF.
-                prPDFProcess.StartInfo.FileName = fiPDFDocument.FullName
-                Try
-                    prPDFProcess.Start()
-                Catch ex As Exception
-                    PMmisc.msgBoxError("Fout bij openen van bestand." & System.Environment.NewLine & System.Environment.NewLine & _
-                                       ".NET foutmelding: " & ex.Message, ex.Message, Nothing)
-                End Try
+                Using prPDFProcess As New Process()
+                    ' Starting the file path itself, rather than a viewer program, lets the associated
+                    ' application open the PDF.
+                    prPDFProcess.StartInfo.FileName = fiPDFDocument.FullName
+                    Try
+                        prPDFProcess.Start()
+                    Catch ex As Exception
+                        PMmisc.msgBoxError("Fout bij openen van bestand." & System.Environment.NewLine & System.Environment.NewLine & _
+                                           ".NET foutmelding: " & ex.Message, ex.Message, Nothing)
+                    End Try
+                End Using
             Else
                 PMmisc.msgBoxError("Er is weliswaar een bestandspad van het document opgeslagen, maar op deze locatie kan geen bestand worden gevonden. Probeer het bestand opnieuw te localiseren s.v.p.", "", Nothing)
             End If
@@ -257,6 +259,7 @@ Public Class clsFuncties
                 If Not System.IO.Directory.Exists(sDOsPath) Then
                     'Map algemene structuur op dossier 
                     MaakDossier(ConfigService.Current.PersoneelsDossier & "\" & iPersoonID.ToString & " - " & sPersoneelsID)
+                    If Not System.IO.Directory.Exists(sDOsPath) Then Return ""
                 End If
 
                 'Versie dossier: Kijken of bestand reeds bestaat -> naam aanpassen
@@ -311,8 +314,8 @@ Public Class clsFuncties
 
     ''' <summary>
     ''' CreateDirectory also creates sRootFolder and any missing parent folders and leaves existing
-    ''' ones alone, so calling this again is harmless. Errors are swallowed, though, so the caller
-    ''' cannot tell whether it failed.
+    ''' ones alone, so calling this again is harmless. Errors are shown to the user but not raised,
+    ''' so the caller has to check the folders itself.
     ''' </summary>
     Public Sub MaakDossier(sRootFolder As String)
 
@@ -332,7 +335,8 @@ Public Class clsFuncties
             Directory.CreateDirectory(sRootFolder & "\Pensioenovereenkomsten")
             Directory.CreateDirectory(sRootFolder & "\Ziektekosten")
         Catch ex As Exception
-
+            PMmisc.msgBoxError("Fout bij het aanmaken van de dossierstructuur." & System.Environment.NewLine & System.Environment.NewLine & _
+                               ".NET foutmelding: " & ex.Message, ex.Message, Nothing)
         End Try
 
 
@@ -410,7 +414,7 @@ Public Class clsFuncties
 
             Dim rds As New ReportDataSource()
             'AANDACHT: naam van rapport->naam van datasource is (volgens VS) case sensitive!!!
-            rpt.Name = sReportDataSourceName
+            rds.Name = sReportDataSourceName
             rds.Value = tblVerlofBindingSource
 
             rpt.LocalReport.DataSources.Add(rds)
