@@ -1650,14 +1650,12 @@ Public Class clsOnderhoud
 
 
                     ' The ID is everything before the last ' -'. Example: folder '12 - oud' gives
-                    ' 12, and with PersoneelsID 'P012' the target name is '12 - P012'. Only the
-                    ' first character is tested for a digit. If the part before the last ' -' is
-                    ' not a whole number, the conversion below throws. Only the outer Try catches
-                    ' that, which ends the pass over the remaining folders.
+                    ' 12, and with PersoneelsID 'P012' the target name is '12 - P012'. If the
+                    ' part before the last ' -' is not a whole number, the folder is skipped.
                     Dim iSpace As Integer = sFileName.LastIndexOf(" -")
 
                     Dim result As Integer
-                    If iSpace <> -1 AndAlso Integer.TryParse(sFileName.Substring(0, 1), result) Then
+                    If iSpace <> -1 AndAlso Integer.TryParse(sFileName.Substring(0, 1), result) AndAlso Integer.TryParse(sFileName.Substring(0, iSpace), result) Then
 
                         iPersoonID = CType(sFileName.Substring(0, iSpace), Integer)
 
@@ -1784,7 +1782,7 @@ Public Class clsOnderhoud
 
                         If sFileRoot <> sFileName Then
                             sDossierPathUpdate = sDossierPath.Replace(sFileRoot, sFileName)
-                            sSQL = "UPDATE tblDocsPersoneel SET BestandsPad='" & sDossierPathUpdate.Replace("'", "''") & "' WHERE BestandsPad='" & sDossierPath.Replace("'", "''") & "'"
+                            sSQL = "UPDATE tblDocsPersoneel SET BestandsPad='" & (row.Item("BestandsPad").ToString.Substring(0, 1) & sDossierPathUpdate).Replace("'", "''") & "' WHERE BestandsPad='" & row.Item("BestandsPad").ToString.Replace("'", "''") & "'"
                             PMdbConnClone1.ExecSQL(sSQL)
                         End If
                     End If
