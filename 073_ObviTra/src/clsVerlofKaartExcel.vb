@@ -313,7 +313,8 @@ Public Class clsVerlofKaartExcel
                 sSQL &= " AND ( tblDagRegistraties.WerkcodeID='" & SqlTekst(pub_VakantieCodeID) & "'" _
                          & " OR tblDagRegistraties.WerkcodeID='" & SqlTekst(pub_ATVCodeID) & "'" _
                          & " OR tblDagRegistraties.WerkcodeID='" & SqlTekst(pub_BijzonderCodeID) & "'" _
-                         & " OR tblDagRegistraties.WerkcodeID='" & SqlTekst(pub_StudieCodeID) & "' )"
+                         & " OR tblDagRegistraties.WerkcodeID='" & SqlTekst(pub_StudieCodeID) & "'" _
+                         & " OR tblDagRegistraties.WerkcodeID='" & SqlTekst(pub_ZiekteCodeID) & "' )"
             ElseIf sOptie = "VV" Then
                 sSQL &= " AND ( tblDagRegistraties.WerkcodeID='" & SqlTekst(pub_VakantieCodeID) & "' )"
             ElseIf sOptie = "ATV" Then
