@@ -79,8 +79,8 @@ Public Class clsWerkcodesWijzigen
         Dim iAantalRecordsMetWerkcode As Integer = 0
         Dim iTotaal As Integer = 0
 
-        ' Any exception ends the scan without a message. Lines and counts found before it stay in
-        ' the result and the total.
+        ' Any exception ends the scan and adds a line about it to the result. Lines and counts
+        ' found before it stay in the result and the total.
         Try
             '..Get all database's user-tables:
             Dim sSQL As String = "SELECT sysobjects.[name], max(sysindexes.[rows]) AS TableRows, CAST( CASE max(sysindexes.[rows]) WHEN 0 THEN -0 ELSE LOG10(max(sysindexes.[rows])) End AS NUMERIC(5,2)) AS L10_TableRows FROM sysindexes INNER JOIN sysobjects ON sysindexes.[id] = sysobjects.[id] WHERE sysobjects.xtype = 'U' " &
@@ -119,6 +119,7 @@ Public Class clsWerkcodesWijzigen
                 End If
             Next
         Catch ex As Exception
+            sResult &= "- de analyse is niet volledig uitgevoerd door een fout: " & ex.Message & Environment.NewLine & Environment.NewLine
         End Try
 
         If iTotaal <> 0 Then
