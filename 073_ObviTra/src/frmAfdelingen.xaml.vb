@@ -101,7 +101,7 @@ Public Class DepartmentsWindow
         Try
 
             ' At least one department must stay in the list.
-            If (PMdtAfdelinggegevens.Rows.Count() = 1) Then
+            If (PMdtAfdelinggegevens.DefaultView.Count() = 1) Then
                 PMmisc.msgBoxInfo("Er dient minimaal 1 afdeling te blijven bestaan! Pas evt. de gegevens aan.", MessageBoxButton.OK, Me)
                 Exit Try
             End If
@@ -206,8 +206,9 @@ Public Class DepartmentsWindow
 
                                     PMmisc.msgBoxError("U kunt geen lege afdelingsnaam opslaan!", "", Me)
                                     ' Exit Try leaves the loop at once. Rows handled earlier in
-                                    ' this loop are already written, and AcceptChanges and the
-                                    ' reload are skipped, so the table keeps its pending changes.
+                                    ' this loop are already written and new ones are marked as
+                                    ' saved, while AcceptChanges and the reload are skipped, so
+                                    ' the table keeps its other pending changes.
                                     Exit Try
 
                                 End If
@@ -256,8 +257,8 @@ Public Class DepartmentsWindow
                             Values.Add(PMcol.ColumnName, row(PMcol.ColumnName & ""))
                         End If
                     Next
-                    ' The returned ID is not put back into the row. The reload after the loop
-                    ' brings in the new IDs.
+                    ' The returned ID is put back into the row of the real table below. The reload
+                    ' after the loop brings in the rest.
                     lAfdelingID = PMdb.InsertRecord("tblAfdelingen", Values)
 
                     ' Check for errors.
@@ -269,6 +270,12 @@ Public Class DepartmentsWindow
                         Exit Try
                     End If
 
+                    ' Mark the inserted row as saved in the real table so it is not inserted again.
+                    For Each drSaved As DataRow In PMdtAfdelinggegevens.Select("TempID='" & row("TempID").ToString & "'")
+                        drSaved("AfdelingID") = lAfdelingID
+                        drSaved.AcceptChanges()
+                    Next
+
                 End If
 
                 If (row.RowState = DataRowState.Deleted) Then
@@ -277,6 +284,15 @@ Public Class DepartmentsWindow
                     Dim filterSQL As String = "DELETE FROM tblAfdelingen WHERE AfdelingID=" & CInt(row("AfdelingID", DataRowVersion.Original)) & ""
 
                     PMdb.ExecSQL(filterSQL)
+
+                    ' Check for errors.
+                    If PMdb.ErrorCount > 0 Then
+                        Dim sSQLError As String = PMdb.GetErrorText(1)
+                        PMmisc.msgBoxError("Er is een fout opgetreden bij het wegschrijven naar SQL Server!" & Environment.NewLine & Environment.NewLine & _
+                                       "De gewijzigde gegevens zijn NIET opgeslagen. Probeert u het nog een keer of neem contact op met de systeembeheerder." & Environment.NewLine & Environment.NewLine & _
+                                       "SQL Server foutmelding: " & sSQLError, sSQLError, Me)
+                        Exit Try
+                    End If
                 End If
 
             Next row
@@ -375,10 +391,12 @@ Public Class DepartmentsWindow
             Dim vbReply = PMmisc.msgBoxInfo("U hebt wijzigingen aangebracht in de huidige afdelingenkaart, maar deze (nog) niet in de database vastgelegd." _
             & Environment.NewLine & Environment.NewLine & _
             "Wilt u deze eerst opslaan, voordat u verder gaat?", MessageBoxButton.YesNoCancel, Me)
-            ' After Yes the method goes on to return True whatever the save did, so the close
-            ' continues.
+            ' After Yes the close continues only when the save left nothing pending.
             If vbReply = Windows.Forms.DialogResult.Yes Then
                 cmdOpslaan_Click(Nothing, Nothing)
+                If PMdtAfdelinggegevens.GetChanges() IsNot Nothing Then
+                    Return False
+                End If
             ElseIf vbReply = Windows.Forms.DialogResult.Cancel Then
                 Return False
             End If
