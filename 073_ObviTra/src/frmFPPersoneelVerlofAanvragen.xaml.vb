@@ -160,7 +160,7 @@ Partial Public Class SickLeavePlanningWindow
         ' The window starts with the AppStarting cursor from the XAML. Both it and the global
         ' override are reset once loading is done.
         Me.Cursor = Cursors.Arrow
-        Mouse.OverrideCursor = Me.Cursor
+        Mouse.OverrideCursor = Nothing
     End Sub
 
     Private Sub chkMaJan1_Click(sender As Object, e As RoutedEventArgs)
