@@ -125,6 +125,7 @@ Partial Public Class UserAccountsWindow
 
         Catch ex As Exception
             PMmisc.msgBoxError("SQL Server retourneert een foutmelding m.b.t. uw persoonsID-nummer!" & Environment.NewLine & Environment.NewLine & " Meldt u opnieuw aan in PM-Record en probeer het nog eens. Indien het probleem blijft bestaan gelieve u contact op te nemen met uw systeembeheerder." & Environment.NewLine & Environment.NewLine & ".NET foutmelding: " & ex.Message, ex.Message, Me)
+            Exit Sub
         End Try
 
         If cursorCoordinatenPopUp.X = 0 AndAlso cursorCoordinatenPopUp.Y = 0 Then
@@ -178,7 +179,14 @@ Partial Public Class UserAccountsWindow
 
         BRANODEX.Services.AuthenticationService.Current.ThrowExceptions = True
 
-        If AuthenticationService.Current.ChangeEmployeePassword(iPersoonID, strNieuwPWDAdmin) = True Then
+        Dim bOpgeslagen As Boolean = False
+        Try
+            bOpgeslagen = AuthenticationService.Current.ChangeEmployeePassword(iPersoonID, strNieuwPWDAdmin)
+        Catch ex As Exception
+            bOpgeslagen = False
+        End Try
+
+        If bOpgeslagen = True Then
             PopupAdmin.StaysOpen = False
             PopupAdmin.IsOpen = False
             PMmisc.msgBoxInfo("Het nieuwe wachtwoord is opgeslagen!", MessageBoxButton.OK, Me)
@@ -272,7 +280,7 @@ Partial Public Class UserAccountsWindow
             iEntiteitIDDefault = PMdb.GetValue("ID", "tblEntiteiten", "chkIsDefault<>0")
         Catch ex As Exception
         End Try
-        cmbEntiteitID.SelectedIndex = iEntiteitIDDefault
+        cmbEntiteitID.SelectedValue = iEntiteitIDDefault
 
         txtEmailZakelijk.Text = ""
         txtPmOnlineUserId.Text = ""
@@ -337,7 +345,7 @@ Partial Public Class UserAccountsWindow
                             rowItem("TotaalEven") = row2("TotaalEven")
                         Next
                     Next
-                    PMdtGebruikers.AcceptChanges()
+                    row.AcceptChanges()
                     ToonWerkUrenJN(True)
                 End If
             Next
@@ -577,7 +585,7 @@ ToonInvoerfouten:
                             PMdb.UpdateRecords("tblPersoneelEigenFuncties", htValues, htKey)
 
                             If PMdb.ErrorCount > 0 Then
-                                PMdb.GetErrorText(1)
+                                Throw New Exception(PMdb.GetErrorText(1).ToString)
                             End If
 
                         End If
@@ -599,6 +607,10 @@ ToonInvoerfouten:
                         htValues.Add("EntiteitID", row("EntiteitID"))
                         htValues.Add("Kinderen", False)
                         row("PersoonID") = PMdb.InsertRecord("tblPersoneelEigen", htValues)
+                        For Each orgRow As DataRow In PMdtGebruikers.Select("PersoneelsID='" & row("PersoneelsID").ToString.Replace("'", "''") & "'", "", DataViewRowState.Added)
+                            orgRow("PersoonID") = row("PersoonID")
+                            orgRow.AcceptChanges()
+                        Next
 
                         htValues = New Hashtable
                         htValues.Add("PersoonID", row("PersoonID"))
@@ -646,14 +658,14 @@ ToonInvoerfouten:
             End If
 
         Catch ex As Exception
-
+            PMmisc.msgBoxError("De gegevens zijn NIET opgeslagen; er is een fout opgetreden!" & Environment.NewLine & Environment.NewLine & ".NET foutmelding: " & ex.Message, ex.Message, Me)
         End Try
 
     End Sub
 
     Private Sub cmdOpslaanEnSluiten_Click(sender As Object, e As RoutedEventArgs)
         cmdOpslaan_Click(Nothing, Nothing)
-        Me.Close()
+        If PMdtGebruikers.GetChanges() Is Nothing Then Me.Close()
 
     End Sub
 
@@ -903,6 +915,7 @@ ToonInvoerfouten:
                             End If
                         Next
                     End If
+                    If dr.RowState = DataRowState.Added Then bWijzigingen = True
                 Next
             End If
 
