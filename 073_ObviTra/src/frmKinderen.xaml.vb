@@ -59,7 +59,7 @@ Partial Public Class ChildCardWindow
         '
         For Each row As DataRow In PMdtKinderen.Rows
             ' Only the placeholder carries TempID "X". Database rows carry "-" and new rows carry
-            ' a timestamp.
+            ' a generated unique key.
             If row.Item("TempID").ToString = "X" Then
                 row.Delete()
                 Exit For
@@ -81,7 +81,7 @@ Partial Public Class ChildCardWindow
             row.Item("ID") = "0"
             ' New rows have no database ID, so the delete path finds them by this text. It must
             ' therefore differ between unsaved rows.
-            row.Item("TempID") = DateTime.Now                       '   tijdelijke key
+            row.Item("TempID") = Guid.NewGuid().ToString()          '   tijdelijke key
             row.Item("GeboortedatumKind") = DateTime.Today.ToShortDateString
             row.Item("RoepnaamKind") = ""
             row.Item("VoorvoegselKindID") = DBNull.Value
@@ -136,6 +136,8 @@ Partial Public Class ChildCardWindow
                 Next
                 ' This saves every other pending edit too, not just the removal.
                 OpslaanInDB_Kinderen()
+                ' A failed save leaves its changes pending; keep them and the buttons as they are.
+                If PMdtKinderen.GetChanges() IsNot Nothing Then Exit Sub
                 '
                 PMdtKinderen.AcceptChanges()
                 cmdOpslaan.IsEnabled = False
@@ -249,7 +251,7 @@ Partial Public Class ChildCardWindow
                 '
                 If PMdtKinderen.GetChanges() Is Nothing Then Exit Sub
                 '
-                For Each row As DataRow In PMdtKinderen.GetChanges().Rows
+                For Each row As DataRow In PMdtKinderen.Select("", "", DataViewRowState.ModifiedCurrent Or DataViewRowState.Added Or DataViewRowState.Deleted)
                     '
                     '   Update bestaande eigenschappen van kind
                     '
@@ -281,8 +283,9 @@ Partial Public Class ChildCardWindow
                             PMmisc.msgBoxError("Er is een fout opgetreden bij het wegschrijven naar SQL Server!" & Environment.NewLine & Environment.NewLine &
                             "De gewijzigde gegevens zijn NIET opgeslagen. Probeert u het nog een keer of neem contact op met de systeembeheerder." & Environment.NewLine & Environment.NewLine &
                             "SQL Server foutmelding: " & MyErrText, "", Me)
-                            ' Leaving here skips AcceptChanges and the count update. Rows written
-                            ' earlier in this loop stay marked as changed.
+                            ' Leaving here skips AcceptChanges and the count update. Rows inserted
+                            ' earlier in this loop are already accepted; other rows written earlier
+                            ' stay marked as changed.
                             Exit Sub
                         End If
                         '
@@ -314,6 +317,7 @@ Partial Public Class ChildCardWindow
                             "SQL Server foutmelding: " & MyErrText, "", Me)
                             Exit Sub
                         End If
+                        row.AcceptChanges()
                     End If
                     '
                     '   Actie 3: verwijder
@@ -324,6 +328,15 @@ Partial Public Class ChildCardWindow
                         ' A Deleted row only exposes its Original values, so the ID is read from
                         ' that version.
                         PMdb.ExecSQL(strQuery)
+                        If (PMdb.ErrorCount > 0) Then
+                            Dim MyErrText As String = PMdb.GetErrorText(1)
+                            Me.Cursor = System.Windows.Input.Cursors.Arrow
+                            Mouse.OverrideCursor = Nothing
+                            PMmisc.msgBoxError("Er is een fout opgetreden bij het wegschrijven naar SQL Server!" & Environment.NewLine & Environment.NewLine &
+                            "De gewijzigde gegevens zijn NIET opgeslagen. Probeert u het nog een keer of neem contact op met de systeembeheerder." & Environment.NewLine & Environment.NewLine &
+                            "SQL Server foutmelding: " & MyErrText, "", Me)
+                            Exit Sub
+                        End If
                         '
                     End If
                     '
@@ -370,7 +383,7 @@ Partial Public Class ChildCardWindow
         '
         If PMdtKinderen.Rows.Count = 1 Then
             For Each row As DataRow In PMdtKinderen.Rows
-                If CInt(row.Item("ID")) = 0 Then
+                If row.RowState <> DataRowState.Deleted AndAlso CInt(row.Item("ID")) = 0 Then
                     PMdtKinderen.Clear()
                     Exit For
                 End If
