@@ -1187,7 +1187,7 @@ Partial Module TallanoMain
             End If
 
             If AT(i).BedragFisc > AT(i).BoekwaardeStartFisc Then
-                AT(i).CumBedragFisc = Math.Round(AT(i).CumBedragFisc - AT(i).BedragFisc, 2)
+                AT(i).CumBedragFisc = Math.Round(AT(i).CumBedragFisc - AT(i).BedragFisc + AT(i).BoekwaardeStartFisc, 2)
                 AT(i).BedragFisc = AT(i).BoekwaardeStartFisc
                 AT(i).BoekwaardeEindFisc = AT(i).BoekwaardeStartFisc - AT(i).BedragFisc
             End If
