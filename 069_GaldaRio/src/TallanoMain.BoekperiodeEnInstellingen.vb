@@ -532,7 +532,12 @@ Partial Module TallanoMain
         Dim dC As New OleDb.OleDbCommand(cSql, Conn1)
         dC.Parameters.AddWithValue("Verzekeraar", cVerzeker)
         Conn1.Open()
-        dC.ExecuteNonQuery()
+        Try
+            dC.ExecuteNonQuery()
+        Catch
+            Conn1.Close()
+            Throw
+        End Try
         ' Cleared before the refill for the same reason. pGroep must already hold a Verzekermij
         ' table.
         pGroep.Tables("Verzekermij").Clear()
