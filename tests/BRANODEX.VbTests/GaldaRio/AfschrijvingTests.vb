@@ -78,6 +78,42 @@ Namespace GaldaRioTests
         End Sub
 
         <Fact>
+        Public Sub EenmaligeRestwaardemutatieGeldtInBeideBoekenInDezelfdePeriode()
+            Dim mut As New DataTable("Mutatie")
+            For Each c In {"Bedrag", "EerstePeriodeBedrag", "StandaardPeriodeBedrag", "EerstePeriodeBedragFiscaal", "StandaardPeriodeBedragFiscaal"}
+                mut.Columns.Add(c, GetType(Double))
+            Next
+            For Each c In {"RestwaardeAanpassing", "WOZAanpassing", "Eenmalig", "BedrijfsEconomisch", "Fiscaal"}
+                mut.Columns.Add(c, GetType(Boolean))
+            Next
+            mut.Columns.Add("EersteTallanoPeriode", GetType(Integer))
+            mut.Columns.Add("MutDat", GetType(Date))
+            mut.Columns.Add("Soort", GetType(String))
+            mut.Rows.Add(-300.0, 0.0, 0.0, 0.0, 0.0, True, False, True, True, True, 13, #1/1/2021#, "Restwaarde")
+            Dim t = TallanoMain.DepreciationTable(NieuwActief(), mut, False)
+            Assert.Equal({800.0, 800.0}, {t(13).BedragBE, t(13).BedragFisc})
+            ' Period 24 is cut to its start value of 200; the cumulative totals still reach 12000.
+            Assert.Equal({200.0, 200.0}, {t(24).BedragBE, t(24).BedragFisc})
+            Assert.Equal({12000.0, 12000.0}, {t(24).CumBedragBE, t(24).CumBedragFisc})
+        End Sub
+
+        <Fact>
+        Public Sub JaaroverzichtPeriodegrenzenEnAanvulling()
+            Dim r = NieuwActief()
+            r("Periodes") = 18 : r("PeriodesFiscaal") = 18 ' the schedule ends in July 2021
+            Dim bs, be, aanschaf, afschr, verkoop, winst, rest As Double, verkocht As Boolean
+            Dim v = TallanoMain.SetView(TallanoMain.DepreciationTable(r, Nothing, False), 2021, 1, 12, False, bs, be, aanschaf, afschr, verkocht, verkoop, winst, r("DatumAanschaf"), rest, Date.MaxValue)
+            Assert.Equal({#1/1/2021#, #1/31/2021#, #12/1/2021#, #12/31/2021#}, {v(1).StartDatum, v(1).EindDatum, v(12).StartDatum, v(12).EindDatum})
+            Assert.Equal({0.0, 0.0}, {v(7).BoekwaardeEindBE, v(8).BoekwaardeStartBE})
+            Try
+                TallanoMain.pPeriode = 13 ' 1 January 2017 is a Sunday in the last week of 2016
+                Assert.Equal(#1/2/2017#, TallanoMain.GetStartDateOfPeriodInYear(2017, 1))
+            Finally
+                TallanoMain.pPeriode = 12
+            End Try
+        End Sub
+
+        <Fact>
         Public Sub JaaroverzichtGeeftBeginEindEnAfschrijving()
             Dim r = NieuwActief()
             Dim t = TallanoMain.DepreciationTable(r, Nothing, False)
