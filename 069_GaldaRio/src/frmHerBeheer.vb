@@ -438,19 +438,19 @@ Public Class frmHerBeheer
         Try
             For Each r In dsHer.Tables("ActHer").Rows
                 If r.RowState = DataRowState.Deleted Then
-                    Dim iHer As Integer = 0
                     ' A deleted row only exposes its Original version; reading its current
-                    ' TallanoID would throw. The target asset's Herinvestering is reset to 0, not
-                    ' reduced by the removed amount.
-                    cmdUp = New OleDbCommand("UPDATE Tallano SET Herinvestering=? WHERE TallanoID=" & r("TallanoID", DataRowVersion.Original), Conn1)
-                    cmdUp.Parameters.AddWithValue("Herinvestering", iHer)
+                    ' TallanoID would throw. The target asset's Herinvestering is reduced by the
+                    ' removed amount, so other reserves' amounts stay.
+                    cmdUp = New OleDbCommand("UPDATE Tallano SET Herinvestering = Herinvestering - ? WHERE TallanoID=" & r("TallanoID", DataRowVersion.Original), Conn1)
+                    cmdUp.Parameters.AddWithValue("Herinvestering", r("Bedrag", DataRowVersion.Original))
 
                     cmdUp2 = New OleDbCommand("DELETE FROM ActHer WHERE ActID = ? AND TallanoID =" & r("TallanoID", DataRowVersion.Original), Conn1)
                     cmdUp2.Parameters.AddWithValue("ActID", txtActID.Text)
                 Else
-                    cmdUp = New OleDbCommand("UPDATE Tallano SET Herinvestering=? WHERE TallanoID=" & r("TallanoID"), Conn1)
-                    ' Herinvestering is overwritten with this row's Bedrag, not increased by it.
-                    cmdUp.Parameters.AddWithValue("Herinvestering", r("Bedrag"))
+                    cmdUp = New OleDbCommand("UPDATE Tallano SET Herinvestering = Herinvestering + ? - ? WHERE TallanoID=" & r("TallanoID"), Conn1)
+                    ' Herinvestering changes by this row's change only, so other reserves' amounts stay.
+                    cmdUp.Parameters.AddWithValue("Bedrag", r("Bedrag"))
+                    cmdUp.Parameters.AddWithValue("Oud", r("Bedrag", DataRowVersion.Original))
 
                     cmdUp2 = New OleDbCommand("UPDATE ActHer SET Bedrag=? WHERE ActID = ? AND TallanoID=" & r("TallanoID"), Conn1)
                     cmdUp2.Parameters.AddWithValue("Bedrag", r("Bedrag"))
