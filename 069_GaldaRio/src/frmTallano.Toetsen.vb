@@ -328,7 +328,7 @@ Partial Public Class frmTallano
                         correctieNodig = True
                     End If
 
-                    If CDbl(txtAfschrijving.Text) = 0 And cboMethode.SelectedIndex = 4 Then
+                    If cboMethode.SelectedIndex = 4 AndAlso (txtAfschrijving.Text.Trim.Length = 0 OrElse CDbl(txtAfschrijving.Text) = 0) Then
                         melding = melding & Environment.NewLine & "- Bij afschrijven op basis van tussentijdse boekwaarde Afschrijvingen invullen."
                         correctieNodig = True
                     End If
