@@ -70,6 +70,18 @@ Namespace GaldaRioTests
             Assert.Equal(0.0, staat.Rows(1)("Boekwaarde"))
             f.Hide()
         End Sub
+
+        <Fact>
+        Public Sub AfschrijfstaatVanActiefAfgevoerdVoorDeEerstePeriodeIsLeeg()
+            Dim r = NieuwActief()
+            r("Afgevoerd") = True
+            r("AfvoerDatum") = #6/30/2019#
+            Dim f As New frmTabel With {.pAf1 = r, .pMutatie = False, .pMethode = "Lineair"}
+            f.Show()
+            Dim staat As DataTable = f.ReportViewer1.LocalReport.DataSources("dsTabel_Staat13").Value
+            Assert.Empty(staat.Rows)
+            f.Hide()
+        End Sub
     End Class
 
 End Namespace
