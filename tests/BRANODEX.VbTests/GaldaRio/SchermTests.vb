@@ -82,6 +82,22 @@ Namespace GaldaRioTests
             Assert.Empty(staat.Rows)
             f.Hide()
         End Sub
+
+        <Fact>
+        Public Sub VolgendeMutatieToontDieMutatieInDeVelden()
+            Dim r = NieuwActief()
+            Dim mut As New DataTable("Mutatie")
+            For Each c In {"MutID:Int32", "Soort:String", "MutDat:DateTime", "Bedrag:Double", "TallanoID:Int32", "MutPercent:Double",
+                           "BedrijfsEconomisch:Boolean", "Fiscaal:Boolean", "WOZAanpassing:Boolean", "Eenmalig:Boolean", "RestwaardeAanpassing:Boolean"}
+                mut.Columns.Add(c.Split(":"c)(0), Type.GetType("System." & c.Split(":"c)(1)))
+            Next
+            mut.Rows.Add(1, "Uitbreiding", #3/1/2020#, 1000.0, 1, 0.0, True, True, False, False, False)
+            mut.Rows.Add(2, "Ombouw", #6/1/2020#, 500.0, 1, 0.0, True, True, False, False, False)
+            Dim f As New frmMut With {.pActRow = r}
+            f.pMut = mut
+            f.MutIndex = 1
+            Assert.Equal({"2", "Ombouw"}, {f.txtMutID.Text, f.txtSoort.Text})
+        End Sub
     End Class
 
 End Namespace
