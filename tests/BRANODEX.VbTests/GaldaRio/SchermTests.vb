@@ -1,4 +1,5 @@
 Imports System.IO
+Imports System.Reflection
 Imports GaldaRio
 Imports Xunit
 
@@ -97,6 +98,16 @@ Namespace GaldaRioTests
             f.pMut = mut
             f.MutIndex = 1
             Assert.Equal({"2", "Ombouw"}, {f.txtMutID.Text, f.txtSoort.Text})
+        End Sub
+
+        <Fact>
+        Public Sub InitieleAfschrijvingZonderGetalTeltAlsNul()
+            ' The rule reads only its arguments; the form is not built, as its sort buttons need the user settings.
+            Dim f As Object = Runtime.Serialization.FormatterServices.GetUninitializedObject(GetType(frmTallano))
+            GC.SuppressFinalize(f)
+            Dim toets = GetType(frmTallano).GetMethod("InitieelGelijkAanschaf", BindingFlags.NonPublic Or BindingFlags.Instance)
+            Assert.False(CBool(toets.Invoke(f, {"1000", "geen"})))
+            Assert.True(CBool(toets.Invoke(f, {"1000", "999"})))
         End Sub
     End Class
 
