@@ -216,6 +216,7 @@ Partial Public Class frmRelatieDossier
             If bBeheerder Then
                 If PMmisc.msgBoxInfo("De opgeslagen locatie van het digitaal dossier bestaat niet!" & Environment.NewLine & Environment.NewLine & "Wilt u de locatie nú opnieuw vastleggen?", MessageBoxButton.YesNo, Nothing) = System.Windows.Forms.DialogResult.No Then
                     Close()
+                    Return
                 Else
 
                     'Check Admin wachtwoord
