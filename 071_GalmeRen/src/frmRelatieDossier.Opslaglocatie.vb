@@ -119,8 +119,11 @@ Partial Public Class frmRelatieDossier
                     ' the tree-to-list sync while the path is being repointed. It is attached
                     ' again right after.
                     RemoveHandler Me.tvOpslagLocatie.SelectedItemChanged, AddressOf tvOpslagLocatie_SelectedItemChanged
-                    SelecteerBestandInTV(sCorrectFilePath, sCorrectFileName, True)
-                    AddHandler Me.tvOpslagLocatie.SelectedItemChanged, AddressOf tvOpslagLocatie_SelectedItemChanged
+                    Try
+                        SelecteerBestandInTV(sCorrectFilePath, sCorrectFileName, True)
+                    Finally
+                        AddHandler Me.tvOpslagLocatie.SelectedItemChanged, AddressOf tvOpslagLocatie_SelectedItemChanged
+                    End Try
                 End If
 
             Else
