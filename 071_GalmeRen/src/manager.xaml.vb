@@ -191,12 +191,14 @@ Partial Public Class FolderStructureWindow
 
         Dim iSchemaNr As Integer = 0
         Dim sSchemaNaam As String = ""
-        ' If the combo read fails, iSchemaNr stays 0 and the filter falls back to all schemas.
+        ' If the combo read fails, the analysis is not run.
         If optSpecifiekSchemaTab1.IsChecked Then
             Try
                 iSchemaNr = CInt(PMmisc.GetValueFromSelectedRow(PMmisc.GetSelectedDataRowFromCombo(cmbSchemasTab1), "DossierSchemaID"))
                 sSchemaNaam = PMmisc.GetValueFromSelectedRow(PMmisc.GetSelectedDataRowFromCombo(cmbSchemasTab1), "DossierSchemaNaam").ToString
             Catch ex As Exception
+                PMmisc.msgBoxInfo("Het gekozen dossierschema kon niet worden gelezen. De analyse wordt niet uitgevoerd!", MessageBoxButton.OK, Me)
+                Exit Sub
             End Try
         End If
 
