@@ -396,7 +396,7 @@ Partial Public Class FolderStructureWindow
                     ' Registrations are only removed after the folder delete succeeded. If Delete
                     ' throws, the outer Catch ends the loop and the remaining dossiers are left
                     ' alone.
-                    Dim sSelectStatement As String = " SELECT * FROM tblDocs WHERE Rel_id=" & iRelID & " AND Pad Like '" & Replace(sVD, "'", "''") & "%'"
+                    Dim sSelectStatement As String = " SELECT * FROM tblDocs WHERE Rel_id=" & iRelID & " AND (Pad = '" & Replace(sVD, "'", "''") & "' OR Pad Like '" & Replace(sVD, "'", "''") & "\%')"
                     Dim VerwijderDT As New DataTable
                     _database.GetData(sSelectStatement, VerwijderDT)
                     For Each row As DataRow In VerwijderDT.Select()

@@ -440,7 +440,7 @@ Partial Public Class FolderStructureWindow
                 ' trailing % makes it a prefix match, so documents in any subfolder of the year
                 ' folder are included.
                 Dim sSQL As String = " SELECT * FROM tblDocs WHERE Rel_id=" & iRelID & _
-                                      " AND Pad Like '" & sDossierFolder.Replace("'", "''") & "%'"
+                                      " AND (Pad = '" & sDossierFolder.Replace("'", "''") & "' OR Pad Like '" & sDossierFolder.Replace("'", "''") & "\%')"
                 Dim dtDocIDs As New DataTable
                 _database.GetData(sSQL, dtDocIDs)
                 For Each rowDoc As DataRow In dtDocIDs.Select
