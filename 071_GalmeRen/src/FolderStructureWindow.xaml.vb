@@ -575,5 +575,6 @@ Partial Public Class FolderStructureWindow
             End If
         Catch ex As Exception
         End Try
+        _messageForm.Close()
     End Sub
 End Class
