@@ -1229,13 +1229,14 @@ Partial Public Class DigitalDossierWindow
         If (Not ti Is Nothing) Then
             Dim fi As FileInfo = New FileInfo(ti.Tag.ToString)
             If (fi.Exists AndAlso PMTVPopUp.isLeaf(ti)) Then ' as a sanity check
-                Dim p As Process = New Process
-                p.StartInfo.FileName = fi.FullName
-                Try
-                    p.Start()
-                Catch exc As Exception
-                    PMmisc.msgBoxError("Fout bij openen van bestand." & Environment.NewLine & Environment.NewLine & ".NET foutmelding: " & exc.Message, exc.Message, Nothing)
-                End Try
+                Using p As Process = New Process
+                    p.StartInfo.FileName = fi.FullName
+                    Try
+                        p.Start()
+                    Catch exc As Exception
+                        PMmisc.msgBoxError("Fout bij openen van bestand." & Environment.NewLine & Environment.NewLine & ".NET foutmelding: " & exc.Message, exc.Message, Nothing)
+                    End Try
+                End Using
             End If
         End If
     End Sub
