@@ -95,7 +95,7 @@ Partial Public Class ChecklistWindow
                                     ElseIf row("WerkcodeID").ToString.Trim = pub_sWerkcodeSV Then
                                         sngUrenSV = sngUrenSV + Convert.ToDouble(PMmisc.NullValue(row("Aantal"), 0))
 
-                                    ElseIf row("WerkcodeID").ToString = sZiekteCode Then
+                                    ElseIf row("WerkcodeID").ToString.Trim = sZiekteCode Then
                                         sngUrenZV = sngUrenZV + Convert.ToDouble(PMmisc.NullValue(row("Aantal"), 0))
                                     Else
                                         sngUrenOV = sngUrenOV + Convert.ToDouble(PMmisc.NullValue(row("Aantal"), 0))

@@ -14,7 +14,7 @@ Partial Public Class LeaveRequestWindow
     Private Sub VulDagWaardenUren()
 
         ' sBaseQuery holds the sickness work code, not a query. Rows matching it are counted as
-        ' ZV. Unlike the other codes, it is compared without Trim.
+        ' ZV.
         Dim sBaseQuery As String = Me._database.GetValue("ZiekteCode", "Systeem", "ID=1").ToString 'Haal de sleutel op van de (hoofd)ziekte code
         Dim sDateFrom As String = Me.PMFuncties.sGetQueryDatumString(pub_dBeginDatum)
         Dim sDateTo As String = Me.PMFuncties.sGetQueryDatumString(Date.Now)
@@ -84,7 +84,7 @@ Partial Public Class LeaveRequestWindow
                                             dUrenATV += System.Convert.ToDouble(PMmisc.NullValue(drTemp.Item("Aantal"), 0)) ' Eventueel nodig
                                         ElseIf drTemp.Item("WerkcodeID").ToString.Trim = pub_sWerkcodeSV Then
                                             dUrenSV += System.Convert.ToDouble(PMmisc.NullValue(drTemp.Item("Aantal"), 0)) ' Eventueel nodig
-                                        ElseIf drTemp.Item("WerkcodeID").ToString = sBaseQuery Then
+                                        ElseIf drTemp.Item("WerkcodeID").ToString.Trim = sBaseQuery Then
                                             dUrenZV += System.Convert.ToDouble(PMmisc.NullValue(drTemp.Item("Aantal"), 0)) ' Eventueel nodig
                                         Else
                                             dUrenANDERS += System.Convert.ToDouble(PMmisc.NullValue(drTemp.Item("Aantal"), 0)) ' Eventueel nodig

@@ -113,7 +113,7 @@ Partial Public Class PersonnelCardWindow
                                     dTvT += Convert.ToDouble(PMmisc.NullValue(row("Aantal"), 0))
                                 ElseIf row("WerkcodeID").ToString.Trim = pub_sWerkcodeSV Then
                                     dSV += Convert.ToDouble(PMmisc.NullValue(row("Aantal"), 0))
-                                ElseIf row("WerkcodeID").ToString = sCodeZiekte Then
+                                ElseIf row("WerkcodeID").ToString.Trim = sCodeZiekte Then
                                     dZV += Convert.ToDouble(PMmisc.NullValue(row("Aantal"), 0))
                                 End If
                             Next
