@@ -6,14 +6,14 @@ namespace BRANODEX.Controls;
 
 /// <summary>
 /// The text rules of DecimalTextBox, kept free of WPF types. The separators are passed in because
-/// the box reads them once, from CurrentUICulture, when it is made.
+/// the box reads them once, from CurrentCulture, when it is made.
 /// </summary>
 public static class DecimalText
 {
     /// <summary>
     /// Checks that the input consists of digits (and at most 1 decimal separator). Null or empty
-    /// input counts as valid, so the user can delete all the text; "-" passes only when negative
-    /// values are accepted.
+    /// input counts as valid, so the user can delete all the text; a leading "-" passes only when
+    /// negative values are accepted.
     /// </summary>
     public static bool IsValidInput(string text, string decimalSeparator, string thousandSeparator, bool acceptNegativeValues)
     {
@@ -22,9 +22,9 @@ public static class DecimalText
             return true;
         }
 
-        if (acceptNegativeValues)
+        if (acceptNegativeValues && text.StartsWith("-"))
         {
-            text = text.Replace("-", "");
+            text = text.Substring(1);
         }
         // Verwijder thousand separator
         text = text.Replace(thousandSeparator, "");

@@ -24,7 +24,7 @@ public class DecimalTextBox : TextBox
     /// <summary>
     /// The DependencyProperty for the Value property.
     /// </summary>
-    public static readonly DependencyProperty ValueProperty = DependencyProperty.Register("Value", typeof(decimal), typeof(DecimalTextBox), new FrameworkPropertyMetadata(decimal.MinValue, FrameworkPropertyMetadataOptions.BindsTwoWayByDefault, OnValueChanged));
+    public static readonly DependencyProperty ValueProperty = DependencyProperty.Register("Value", typeof(decimal), typeof(DecimalTextBox), new FrameworkPropertyMetadata(0m, FrameworkPropertyMetadataOptions.BindsTwoWayByDefault, OnValueChanged));
 
     /// <summary>
     /// De Dependency property voor de DecimalCount property.
@@ -47,8 +47,8 @@ public class DecimalTextBox : TextBox
         LostFocus += DecimalTextBox_LostFocus;
 
         // Separators are read once, here. A culture change after construction is not picked up.
-        decimalSeparator = CultureInfo.CurrentUICulture.NumberFormat.NumberDecimalSeparator;
-        thousandSeparator = CultureInfo.CurrentUICulture.NumberFormat.NumberGroupSeparator;
+        decimalSeparator = CultureInfo.CurrentCulture.NumberFormat.NumberDecimalSeparator;
+        thousandSeparator = CultureInfo.CurrentCulture.NumberFormat.NumberGroupSeparator;
     }
 
     /// <summary>
@@ -123,9 +123,10 @@ public class DecimalTextBox : TextBox
     /// </summary>
     protected override void OnPreviewTextInput(TextCompositionEventArgs e)
     {
-        // Checks only the inserted characters: digits, separators, and "-" only when
-        // AcceptNegativeValues is true.
-        if (!DecimalText.IsValidInput(e.Text, decimalSeparator, thousandSeparator, AcceptNegativeValues))
+        // Checks the text as it would be after the insertion: digits, separators, and a leading "-"
+        // only when AcceptNegativeValues is true.
+        string newText = Text.Remove(SelectionStart, SelectionLength).Insert(SelectionStart, e.Text);
+        if (!DecimalText.IsValidInput(newText, decimalSeparator, thousandSeparator, AcceptNegativeValues))
         {
             e.Handled = true;
         }
