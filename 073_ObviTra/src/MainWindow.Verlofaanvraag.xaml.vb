@@ -40,8 +40,8 @@ Partial Public Class LeaveRequestWindow
 #Region "LVWVERLOFAANVRAAG.slICKED/ITEMCLICK/LOSTFOCUS"
 
     ''' <summary>
-    ''' Adds one request row for the date in chk.Tag, which must hold a Date. A date already in the
-    ''' first-year table ends the method early, with the cursor restored first.
+    ''' Adds one request row for the date in chk.Tag, which must hold a Date. A date already in its
+    ''' year's table ends the method early, with the cursor restored first.
     ''' </summary>
     Private Sub VirtualPMdt_RegelErbij(chk As CheckBox)
 
@@ -111,7 +111,7 @@ Partial Public Class LeaveRequestWindow
         End If
 
         'als er geen verlof is voor die dag (niet in dt)
-        For Each oRow As DataRow In virtualPMdtJaar1.Rows
+        For Each oRow As DataRow In If(iJaar = pub_iJaar1, virtualPMdtJaar1, virtualPMdtJaar2).Rows
             If CDate(oRow("Datum")) = datum Then
                 Me.Cursor = Cursors.Arrow
                 System.Windows.Input.Mouse.OverrideCursor = Nothing
