@@ -56,10 +56,10 @@ Partial Public Class LeaveBookingWindow
                             If Not oBox.Tag Is Nothing Then
 
                                 ' Boxes without a tag, or with an empty tag, are skipped.
-                                ' Every other tag must convert to a Date.
+                                ' Every other tag holds a date in day-month-year order.
                                 If oBox.Tag.ToString <> "" Then
 
-                                    Dim DT As DateTime = CType(oBox.Tag, Date)
+                                    Dim DT As DateTime = Date.ParseExact(oBox.Tag.ToString.Trim, "d-M-yyyy", Globalization.CultureInfo.InvariantCulture)
 
                                     ' While PMdb reports errors, no box is matched or marked,
                                     ' and every box keeps its current look.
@@ -254,7 +254,7 @@ Partial Public Class LeaveBookingWindow
 
                                 If oBox.Tag.ToString <> "" Then
 
-                                    Dim DT As DateTime = CType(oBox.Tag, Date)
+                                    Dim DT As DateTime = Date.ParseExact(oBox.Tag.ToString.Trim, "d-M-yyyy", Globalization.CultureInfo.InvariantCulture)
 
                                     ' Only booking rows whose Datum equals this box's date are
                                     ' used.

@@ -28,8 +28,8 @@ Partial Public Class LeaveBookingWindow
 
     Private Sub chkMa011_Click(sender As Object, e As RoutedEventArgs)
         Dim chk As CheckBox = TryCast(e.OriginalSource, CheckBox)
-        ' Tag must hold a value CDate accepts; the date of the calendar cell is read from it.
-        Dim dDatum As DateTime = CDate(chk.Tag)
+        ' Tag holds the date of the calendar cell as text in day-month-year order.
+        Dim dDatum As DateTime = Date.ParseExact(chk.Tag.ToString.Trim, "d-M-yyyy", Globalization.CultureInfo.InvariantCulture)
         Dim sDatum As String = PMFuncties.sGetQueryDatumString(dDatum)
 
         Dim todayDate As Date
@@ -56,7 +56,7 @@ Partial Public Class LeaveBookingWindow
         'Exception voor niet geldige perioden, er kunnen geen afboekaanvragen zijn voor aankomende periodes
         todayDate = Now
         ' Future dates are reverted the same way; only today and earlier can be booked.
-        If CDate(chk.Tag) > todayDate Then
+        If dDatum > todayDate Then
             If chk.IsChecked = False Then
                 chk.IsChecked = True
                 Exit Sub
@@ -162,7 +162,7 @@ Partial Public Class LeaveBookingWindow
     End Sub
 
     Private Sub VirtualPMdt_RegelErbij(ByVal chk As CheckBox)
-        Dim dDatum As DateTime = CDate(chk.Tag)
+        Dim dDatum As DateTime = Date.ParseExact(chk.Tag.ToString.Trim, "d-M-yyyy", Globalization.CultureInfo.InvariantCulture)
         Dim iJaar As Integer = dDatum.Year
         Dim sDag As String = dDatum.DayOfWeek.ToString()
         Dim sDagKort As String = ""
@@ -385,7 +385,7 @@ Partial Public Class LeaveBookingWindow
     End Sub
 
     Private Sub VirtualPMdt_RegelEraf(ByVal chk As CheckBox)
-        Dim dDatum As DateTime = CDate(chk.Tag)
+        Dim dDatum As DateTime = Date.ParseExact(chk.Tag.ToString.Trim, "d-M-yyyy", Globalization.CultureInfo.InvariantCulture)
         Dim iJaar As Integer = dDatum.Year
 
         ' This removes every row of the date, including one row per werkcode when the day was
