@@ -237,6 +237,20 @@ Namespace ObviTraTests
         End Sub
 
         <Fact>
+        Public Sub IdBewijzenGaanNaarHunMapEnEenOntbrekendBestandHoudtZijnPad()
+            Dim root As String = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), "dossier" & Guid.NewGuid().ToString("N"))).FullName
+            File.WriteAllText(Path.Combine(Directory.CreateDirectory(Path.Combine(root, "12 - P012")).FullName, "pas.pdf"), "")
+            Dim d = Db("CREATE TABLE tblPersoneelEigen (PersoonID INT, PadPDFpaspoort TEXT, PadPDFidentiteitsbewijs TEXT, PadPDFrijbewijs TEXT)",
+                       "INSERT INTO tblPersoneelEigen VALUES (12, '\12 - P012\pas.pdf', '\12 - P012\id.pdf', NULL)")
+            Dim id As Object = Element("PersonnelCardWindow", "_txtPersoonID")
+            id.Text = "12"
+
+            Roep(Venster("PersonnelCardWindow", "pub_sPersDos", root, "_txtPersoonID", id, "sPersoneelsID", "P012", "SecondDatabase", d, "_database", d), "ActualiserenPDF_v804")
+
+            Assert.Equal({"\12 - P012\ID-Bescheiden in PDF\pas.pdf|\12 - P012\id.pdf"}, Waarden(d, "SELECT PadPDFpaspoort || '|' || PadPDFidentiteitsbewijs FROM tblPersoneelEigen"))
+        End Sub
+
+        <Fact>
         Public Sub VerlofaanvraagTeltDeUrenBijDePlanningOfMaaktEenWeekregel()
             Dim d = PlanDb("INSERT INTO tblUrenPlanningPerDag (Jaar, Week, Werkcode, PersoonID, Plan1) VALUES (2024, 24, 'VAK', 5, 4)")
             Dim tekst As Object = Element("LeaveRequestWindow", "_txtOmschrijving")
