@@ -301,6 +301,21 @@ Namespace ObviTraTests
             Assert.False(CBool(knop.IsEnabled))
         End Sub
 
+        <Fact>
+        Public Sub VerlofAfboekenGaatNietOnderNulEnBevestigtNietBijOnleesbareUren()
+            Dim regels As New DataTable
+            regels.Columns.Add("VirtualID") : regels.Columns.Add("UrenBoeken")
+            regels.Rows.Add(1, Format(8, "0.00")) : regels.Rows.Add(2, Format(0, "0.00"))
+            Dim knop As Object = Element("LeaveBookingWindow", "_cmdBevestigen")
+            Dim w As Object = Venster("LeaveBookingWindow", "virtualPMdtJaar", regels, "_cmdBevestigen", knop)
+
+            Roep(w, "TimeDOWN", regels, 2, 2024) : Roep(w, "CountUren")
+            Assert.Equal(Format(0, "0.00"), regels.Rows(1)("UrenBoeken").ToString)
+            Assert.True(CBool(knop.IsEnabled))
+            regels.Rows(1)("UrenBoeken") = "acht" : Roep(w, "CountUren")
+            Assert.False(CBool(knop.IsEnabled))
+        End Sub
+
         <Theory>
         <InlineData("LoanDetailsWindow")>
         <InlineData("VerzekeringDetailsForm")>
