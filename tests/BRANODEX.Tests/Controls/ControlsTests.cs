@@ -59,6 +59,7 @@ namespace BRANODEX.Tests.Controls
         [InlineData("1,2,3", false, false)]
         [InlineData("-5", false, false)]
         [InlineData("-5", true, true)]
+        [InlineData("5-3", true, false)]
         [InlineData("12a", false, false)]
         [InlineData("", false, true)]
         public void DecimalTextBoxLetsInDigitsAndOneDecimalSeparator(string text, bool acceptNegative, bool valid)
