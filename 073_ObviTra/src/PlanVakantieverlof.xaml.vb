@@ -350,12 +350,11 @@ Partial Public Class LeaveRequestWindow
                                 Dim solidColor As SolidColorBrush = New SolidColorBrush(Colors.Black)
                                 oCheckBox.Foreground = solidColor
                                 oCheckBox.Content = sContent
-                                ' Tag holds the date as day-month-year with the padded day. It is
-                                ' parsed back with CDate here and in the holiday pass, so the
-                                ' current culture must read it as day first. Padding cells keep an
-                                ' empty Tag, and the holiday pass uses that to skip them.
+                                ' Tag holds the date as day-month-year with the padded day, and it
+                                ' is parsed back in that order whatever the culture. Padding cells
+                                ' keep an empty Tag, and the holiday pass uses that to skip them.
                                 oCheckBox.Tag = sContent & "-" & iMonth & "-" & iYear
-                                Select Case CDate(oCheckBox.Tag).DayOfWeek
+                                Select Case Date.ParseExact(oCheckBox.Tag.ToString.Trim, "d-M-yyyy", Globalization.CultureInfo.InvariantCulture).DayOfWeek
                                     Case DayOfWeek.Saturday, DayOfWeek.Sunday
                                         oCheckBox.Opacity = 0.5
                                         oCheckBox.ToolTip = "Weekend" + Environment.NewLine + oCheckBox.Tag.ToString
@@ -481,7 +480,7 @@ Partial Public Class LeaveRequestWindow
                             If oCheck.Tag Is Nothing Then
                             ElseIf oCheck.Tag.ToString = "" Then
                             Else
-                                Dim datum As Date = oCheck.Tag
+                                Dim datum As Date = Date.ParseExact(oCheck.Tag.ToString.Trim, "d-M-yyyy", Globalization.CultureInfo.InvariantCulture)
 
                                 If _database.ErrorCount > 0 Then
                                 Else

@@ -46,10 +46,10 @@ Partial Public Class LeaveRequestWindow
                         ' The loop variable is typed, so every child of these WrapPanels must be a
                         ' CheckBox, or the cast fails.
                         For Each oChild In oChildWrappanel.Children
-                            ' Only check boxes with a non-empty Tag stand for a day. That Tag must
-                            ' convert to a date with CDate.
+                            ' Only check boxes with a non-empty Tag stand for a day. That Tag holds
+                            ' the date in day-month-year order.
                             If oChild.Tag IsNot Nothing AndAlso oChild.Tag.ToString <> "" Then
-                                dDatum = CDate(oChild.Tag)
+                                dDatum = Date.ParseExact(oChild.Tag.ToString.Trim, "d-M-yyyy", Globalization.CultureInfo.InvariantCulture)
                                 ' If loading the planning reported errors, no day is marked. The
                                 ' table is then not used at all.
                                 If _database.ErrorCount <= 0 Then
