@@ -210,7 +210,14 @@ Namespace ObviTraTests
             gebruikers.AcceptChanges()
             gebruikers.Rows(0)("Password") = "Geheim!1"
 
-            Roep(Venster("UserAccountsWindow", "PMdb", d, "PMdtGebruikers", gebruikers, "pub_bHRMLicentieAanwezig", True), "cmdOpslaan_Click", Nothing, Nothing)
+            ' The save reports its errors, so it gets the buttons it disables afterwards, and no dossier (no settings).
+            Dim knoppen() As Object = {"_cmdOpslaan", "_cmdOpslaanEnSluiten", "_cmdHerstellen", "_cmdAnnuleren"}.SelectMany(Function(k) {k, Element("UserAccountsWindow", k)}).ToArray()
+            BRANODEX.Configuration.ConfigService.Current.RaiseException = False
+            Try
+                Roep(Venster("UserAccountsWindow", {"PMdb", d, "PMdtGebruikers", gebruikers, "pub_bHRMLicentieAanwezig", True}.Concat(knoppen).ToArray()), "cmdOpslaan_Click", Nothing, Nothing)
+            Finally
+                BRANODEX.Configuration.ConfigService.Current.RaiseException = True
+            End Try
 
             Dim wachtwoorden() As String = Waarden(d, "SELECT Password FROM tblPersoneelEigen ORDER BY PersoonID")
             Assert.NotEqual("Geheim!1", wachtwoorden(0))
