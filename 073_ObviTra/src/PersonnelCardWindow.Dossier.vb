@@ -184,10 +184,10 @@ Partial Public Class PersonnelCardWindow
                     Dim sFileName As String = oNode.Header.ToString
 
                     Dim rowDoc As DataRow = PMdtDocs.NewRow()
-                    ' ID 0 marks a registration that is not yet in tblDocs. The current time in
+                    ' ID 0 marks a registration that is not yet in tblDocs. The unique key in
                     ' TempID is the only key DeleteFile_Click can use to find it again.
                     rowDoc("ID") = "0"
-                    rowDoc("TempID") = DateTime.Now
+                    rowDoc("TempID") = Guid.NewGuid().ToString()
                     rowDoc("DatumRegistratie") = DateTime.Today
                     rowDoc("Registrant") = App.PersoonID
                     rowDoc("RegistrantPersoneelsId") = App.PersoneelsID

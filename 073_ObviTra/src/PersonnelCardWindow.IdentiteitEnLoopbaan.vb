@@ -220,8 +220,8 @@ Partial Public Class PersonnelCardWindow
 			oNewPerDataRow = PMdtContractgegevens.NewRow
 			oNewPerDataRow("ID") = "0"
 			' TempID identifies an unsaved row for deletion, since all such rows have ID "0".
-			' Rows created within the same clock tick share a TempID and are deleted together.
-			oNewPerDataRow("TempID") = Date.Now
+			' A generated unique key keeps two rows added in the same second apart.
+			oNewPerDataRow("TempID") = Guid.NewGuid().ToString()
 			oNewPerDataRow("PersoonID") = Me.txtPersoonID.Text
 			oNewPerDataRow("PDFJN") = "False"
 			oNewPerDataRow("PadPDF") = ""
@@ -351,7 +351,7 @@ Partial Public Class PersonnelCardWindow
 			Dim oNewPerDataRow As DataRow
 			oNewPerDataRow = PMdtOpleidinggegevens.NewRow
 			oNewPerDataRow("ID") = "0"
-			oNewPerDataRow("TempID") = Date.Now
+			oNewPerDataRow("TempID") = Guid.NewGuid().ToString()
 			oNewPerDataRow("PersoonID") = Me.txtPersoonID.Text
 			oNewPerDataRow("PDFJN") = "False"
 			oNewPerDataRow("PadPDF") = ""
@@ -505,7 +505,7 @@ Partial Public Class PersonnelCardWindow
 			Dim oNewPerDataRow As DataRow
 			oNewPerDataRow = PMdtFunctiegegevens.NewRow
 			oNewPerDataRow("ID") = "0"
-			oNewPerDataRow("TempID") = Date.Now
+			oNewPerDataRow("TempID") = Guid.NewGuid().ToString()
 			oNewPerDataRow("PersoonID") = txtPersoonID.Text
 			oNewPerDataRow("MaEven") = decMaEven
 			oNewPerDataRow("DiEven") = decDiEven
