@@ -924,6 +924,7 @@ ToonInvoerfouten:
                 Dim dlgResult As Forms.DialogResult = PMmisc.msgBoxInfo("Er zijn wijzigingen in de getoonde gebruikerslijst aangebracht, maar deze zijn nog niet opgeslagen in de database." & Environment.NewLine & Environment.NewLine & "Wilt u deze eerst opslaan, voordat u verder gaat?", MessageBoxButton.YesNoCancel, Me)
                 If dlgResult = Forms.DialogResult.Yes Then
                     cmdOpslaan_Click(Nothing, Nothing)
+                    If PMdtGebruikers.GetChanges() IsNot Nothing Then Return False
                 ElseIf dlgResult = Forms.DialogResult.No Then
                     PMdtGebruikers.RejectChanges()
 
