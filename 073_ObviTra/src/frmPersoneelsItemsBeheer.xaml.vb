@@ -118,7 +118,7 @@ Public Class ItemsManagementWindow
         Try
 
             ' The list must never become empty; removing the last entry is refused.
-            If PMdtophaalgegevens.Rows.Count = 1 Then
+            If PMdtophaalgegevens.DefaultView.Count = 1 Then
                 PMmisc.msgBoxInfo("Er dient minimaal 1 item te blijven bestaan! Pas evt. de gegevens aan.", MessageBoxButton.OK, Me)
                 Exit Sub
             End If

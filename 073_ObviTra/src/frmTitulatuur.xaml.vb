@@ -122,7 +122,7 @@ Public Class TitulatuurWindow
 
             ' Minimaal heel dient 1 titel te bestaan!
 
-            If PMdtTitulatuurgegevens.Rows.Count = 1 Then
+            If PMdtTitulatuurgegevens.DefaultView.Count = 1 Then
                 PMmisc.msgBoxInfo("Er dient minimaal 1 titel te blijven bestaan! Pas evt. de gegevens aan.", MessageBoxButton.OK, Me)
                 Exit Sub
             End If
