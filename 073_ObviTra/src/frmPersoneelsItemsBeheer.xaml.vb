@@ -197,8 +197,8 @@ Public Class ItemsManagementWindow
                     Dim htValues As New Hashtable
                     htValues.Add(If(pub_sNaamFieldName, ""), row("Omschrijving"))
 
-                    ' The returned ID is not put back in the row; the reload below supplies the
-                    ' real IDs.
+                    ' The returned ID is put back into the row of the real table below. The reload
+                    ' after the loop brings in the rest.
                     iID = PMdb.InsertRecord(If(pub_sTableName, ""), htValues)
 
                     If PMdb.ErrorCount > 0 Then
@@ -206,6 +206,12 @@ Public Class ItemsManagementWindow
                         PMmisc.msgBoxError("Er is een fout opgetreden bij het wegschrijven naar SQL Server!" & Environment.NewLine & Environment.NewLine & "De gewijzigde gegevens zijn NIET opgeslagen. Probeert u het nog een keer of neem contact op met de systeembeheerder." & Environment.NewLine & Environment.NewLine & "SQL Server foutmelding: " & sErrorMessage, "", Me)
                         Exit Sub
                     End If
+
+                    ' Mark the inserted row as saved in the real table so it is not inserted again.
+                    For Each drSaved As DataRow In PMdtophaalgegevens.Select("TempID='" & row("TempID").ToString & "'")
+                        drSaved("ID") = iID
+                        drSaved.AcceptChanges()
+                    Next
 
                 End If
 

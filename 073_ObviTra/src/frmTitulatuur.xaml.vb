@@ -267,6 +267,12 @@ Public Class TitulatuurWindow
                         Exit Sub
                     End If
 
+                    ' Mark the inserted row as saved in the real table so it is not inserted again.
+                    For Each drSaved As DataRow In PMdtTitulatuurgegevens.Select("TempID='" & changeRow("TempID").ToString & "'")
+                        drSaved("ID") = inserTitulatuurID
+                        drSaved.AcceptChanges()
+                    Next
+
                 End If
 
                 ' Wegschrijven verwijderingen van bestaande records
