@@ -220,6 +220,11 @@ Public Class ItemsManagementWindow
                     ' Original version.
                     Dim sSQL = "DELETE FROM " & pub_sTableName & " WHERE " & pub_sIDfieldName & "=" & CInt(row("ID", DataRowVersion.Original)) & ""
                     PMdb.ExecSQL(sSQL)
+                    If PMdb.ErrorCount > 0 Then
+                        Dim sErrorMessage As String = PMdb.GetErrorText(1)
+                        PMmisc.msgBoxError("Er is een fout opgetreden bij het wegschrijven naar SQL Server!" & Environment.NewLine & Environment.NewLine & "De gewijzigde gegevens zijn NIET opgeslagen. Probeert u het nog een keer of neem contact op met de systeembeheerder." & Environment.NewLine & Environment.NewLine & "SQL Server foutmelding: " & sErrorMessage, "", Me)
+                        Exit Sub
+                    End If
 
                 End If
 

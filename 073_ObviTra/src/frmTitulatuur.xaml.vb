@@ -282,6 +282,11 @@ Public Class TitulatuurWindow
                     ' to come from the Original version.
                     PMsql = "DELETE FROM tblTitulatuur WHERE ID=" & CInt(changeRow.Item("ID", DataRowVersion.Original)) & ""
                     PMdb.ExecSQL(PMsql)
+                    If (PMdb.ErrorCount > 0) Then
+                        Dim ErrMsg3 As String = PMdb.GetErrorText(1)
+                        PMmisc.msgBoxError("Er is een fout opgetreden bij het wegschrijven naar SQL Server!" & Environment.NewLine & Environment.NewLine & "De gewijzigde gegevens zijn NIET opgeslagen. Probeert u het nog een keer of neem contact op met de systeembeheerder." & Environment.NewLine & Environment.NewLine & "SQL Server foutmelding: " & ErrMsg3, "", Me)
+                        Exit Sub
+                    End If
 
                 End If
 
