@@ -288,6 +288,7 @@ Public Class ItemsManagementWindow
                 Dim result As System.Windows.Forms.DialogResult = PMmisc.msgBoxInfo("U hebt wijzigingen aangebracht in het huidige venster, maar deze (nog) niet in de database vastgelegd." & Environment.NewLine & Environment.NewLine & "Wilt u deze eerst opslaan, voordat u verder gaat?", MessageBoxButton.YesNoCancel, Me)
                 If result = System.Windows.Forms.DialogResult.Yes Then
                     cmdOpslaan_Click(Nothing, Nothing)   'opslaan wijzigingen
+                    If PMdtophaalgegevens.GetChanges IsNot Nothing Then Return False
                 ElseIf result = System.Windows.Forms.DialogResult.Cancel Then
                     Return False      'terug naar formulier met wijziging(en)
                 End If

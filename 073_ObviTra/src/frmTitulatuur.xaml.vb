@@ -378,6 +378,7 @@ Public Class TitulatuurWindow
                 ' window open.
                 If result = System.Windows.Forms.DialogResult.Yes Then
                     cmdOpslaan_Click(Nothing, Nothing)
+                    If PMdtTitulatuurgegevens.GetChanges() IsNot Nothing Then Return False
                 ElseIf result = System.Windows.Forms.DialogResult.Cancel Then
                     Return False
                 End If
