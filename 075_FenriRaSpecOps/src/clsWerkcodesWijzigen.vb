@@ -139,7 +139,9 @@ Public Class clsWerkcodesWijzigen
                 Next
             Next
         Catch ex As Exception
-            ' do nothing
+            ' A scan that did not finish cannot show the code is unused.
+            If bAlleenKijkenOfWerkcodeGebruiktWordtJN = True Then Return "Wordt gebruikt!"
+            sReturn &= "- de analyse is niet volledig uitgevoerd door een fout: " & ex.Message & Environment.NewLine & Environment.NewLine
         End Try
 
         ' With no references, sReturn stays empty. WerkcodesAnalyseren relies on that empty string
