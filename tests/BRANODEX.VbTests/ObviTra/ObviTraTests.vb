@@ -93,6 +93,21 @@ Namespace ObviTraTests
         End Sub
 
         <Fact>
+        Public Sub PersoneelskaartToetstKorteOfFouteBsnEnSlaatVerwijderdeEnOnvolledigePeriodesOver()
+            Dim w As Object = Venster("PersonnelCardWindow")
+            Assert.False(CBool(Roep(w, "CheckSofinummer", "5", "")))
+            Assert.False(CBool(Roep(w, "CheckSofinummer", "BE1234567A958", "")))
+            Dim contracten As New DataTable
+            contracten.Columns.Add("BeginDatum", GetType(Date)) : contracten.Columns.Add("EindDatum", GetType(Date))
+            contracten.Rows.Add(#1/1/2023#, DBNull.Value)
+            contracten.AcceptChanges()
+            contracten.Rows(0).Delete()
+            contracten.Rows.Add(DBNull.Value, #12/31/2024#)
+            Assert.True(CBool(Roep(w, "CheckOverlap_EindDatums", #6/1/2024#, contracten)))
+            Assert.False(CBool(Roep(w, "CheckOverlap_BeginDatums", #6/1/2024#, contracten)))
+        End Sub
+
+        <Fact>
         Public Sub PersoneelslijstGeeftDeAangevinktenEnHunKinderenAanMailMerge()
             Dim personeel As New DataTable
             For Each k As String In {"PersoonID", "Aangevinkt", "NaamPersoneel", "Aanhef", "PersoneelPostadres", "PersoneelPostadresPostcode", "PersoneelPostadresPlaats"}
@@ -255,6 +270,17 @@ Namespace ObviTraTests
             Roep(Venster("PersonnelCardWindow", "pub_sPersDos", root, "_txtPersoonID", id, "sPersoneelsID", "P012", "SecondDatabase", d, "_database", d), "ActualiserenPDF_v804")
 
             Assert.Equal({"\12 - P012\ID-Bescheiden in PDF\pas.pdf|\12 - P012\id.pdf"}, Waarden(d, "SELECT PadPDFpaspoort || '|' || PadPDFidentiteitsbewijs FROM tblPersoneelEigen"))
+        End Sub
+
+        <Fact>
+        Public Sub OnderhoudHersteltHetPadVanEenDocumentInEenAndersGenoemdeMap()
+            Dim d = Db("CREATE TABLE tblPersoneelEigen (PersoonID INT, PersoneelsID TEXT, PadPDFpaspoort TEXT, PadPDFidentiteitsbewijs TEXT)",
+                       "INSERT INTO tblPersoneelEigen VALUES (12, 'P012', '', '')",
+                       "CREATE TABLE tblDocsPersoneel (DossierVan INT, BestandsPad TEXT, BestandsNaam TEXT)", "INSERT INTO tblDocsPersoneel VALUES (12, '\12 - oud\Contracten', 'a.pdf')")
+
+            CType(FormatterServices.GetUninitializedObject(GetType(clsOnderhoud)), clsOnderhoud).Repareerbestandsregistraties(d, Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), "dossier" & Guid.NewGuid().ToString("N"))).FullName)
+
+            Assert.Equal({"\12 - P012\Contracten"}, Waarden(d, "SELECT BestandsPad FROM tblDocsPersoneel"))
         End Sub
 
         <Fact>
