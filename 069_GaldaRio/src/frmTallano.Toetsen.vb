@@ -513,8 +513,8 @@ Partial Public Class frmTallano
         Command.ExecuteNonQuery()
         Conn1.Close()
 
-        ' The links are read before they are deleted, because each linked asset must have its
-        ' Herinvestering reset first.
+        ' The links are read before they are deleted, because each linked asset's Herinvestering
+        ' must first be reduced by its amount; other reserves' amounts stay.
         Dim activahernieuwd As New DataTable
         Using cmdHer As New OleDbCommand("select * from ActHer where ActID = ?", Conn1)
             cmdHer.Parameters.AddWithValue("ActID", txtTallanoID.Text)
@@ -523,7 +523,15 @@ Partial Public Class frmTallano
             End Using
         End Using
         For Each row As DataRow In activahernieuwd.Rows
-            ExecSQL("UPDATE Tallano SET Herinvestering=0 WHERE TallanoID=" & row("TallanoID"))
+            Using cmdUp As New OleDbCommand("UPDATE Tallano SET Herinvestering = Herinvestering - ? WHERE TallanoID=" & row("TallanoID"), Conn1)
+                cmdUp.Parameters.AddWithValue("Herinvestering", row("Bedrag"))
+                Conn1.Open()
+                Try
+                    cmdUp.ExecuteNonQuery()
+                Finally
+                    Conn1.Close()
+                End Try
+            End Using
         Next
         Using cmdDel As New OleDbCommand("delete from ActHer where ActID = ?", Conn1)
             cmdDel.Parameters.AddWithValue("ActID", txtTallanoID.Text)
