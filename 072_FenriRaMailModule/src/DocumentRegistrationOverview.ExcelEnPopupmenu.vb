@@ -329,12 +329,16 @@ Partial Public Class DocumentRegistrationOverview
             If blnDigiRecord AndAlso Not DigiRecordAccess.IsAuthenticated Then
                 ConfigService.Current.UserSettings.DisableDigiRecord()
             End If
-            Dim ofrmRegEdit As New BRANODEX.File.DocMaker.frmRegistratieControl() With {.pub_iDoorgegevenDocID = lngDocID}
-            ' Modal, so pub_bIsChanged is read only after the user has closed the editor.
-            ofrmRegEdit.ShowDialog()
-            If blnDigiRecord AndAlso Not DigiRecordAccess.IsRegistrationEnabled() Then
-                ConfigService.Current.UserSettings.EnableDigiRecord()
-            End If
+            Dim ofrmRegEdit As BRANODEX.File.DocMaker.frmRegistratieControl
+            Try
+                ofrmRegEdit = New BRANODEX.File.DocMaker.frmRegistratieControl() With {.pub_iDoorgegevenDocID = lngDocID}
+                ' Modal, so pub_bIsChanged is read only after the user has closed the editor.
+                ofrmRegEdit.ShowDialog()
+            Finally
+                If blnDigiRecord AndAlso Not DigiRecordAccess.IsRegistrationEnabled() Then
+                    ConfigService.Current.UserSettings.EnableDigiRecord()
+                End If
+            End Try
 
 
             With ofrmRegEdit
