@@ -511,6 +511,7 @@ System.Environment.NewLine +
                         catch (Exception exc)
                         {
                             errLog = errLog + System.Environment.NewLine + System.Environment.NewLine + exc.Message;
+                            fr.Close();
                             continue;
                         }
 
