@@ -96,6 +96,37 @@ Namespace MailModule
             Directory.Delete(map, True)
         End Sub
 
+        <Fact>
+        Public Sub FiltersVanUitgaandePostVolgenStatusEnDeHeleGekozenDag()
+            For Each sql As String In {"CREATE TABLE tblDocs (Doc_id INT, DatumImport TEXT)", "INSERT INTO tblDocs VALUES (1, '2031-05-06 23:59:59.500'), (2, '2031-05-06 10:00:00.000')",
+                                       "CREATE TABLE tblPostUitgaand (GekoppeldeDocID INT, Van INT, Aan INT, [Check] INT)", "INSERT INTO tblPostUitgaand VALUES (1, 7, 70, 1), (2, 8, 80, 0)",
+                                       "CREATE TABLE tblPersoneelEigen (PersoonID INT, PersoneelsId TEXT)", "INSERT INTO tblPersoneelEigen VALUES (7, 'AB'), (8, 'CD')",
+                                       "CREATE TABLE tblNAW (RelatieID INT, Zoekcode TEXT, BedrijfsNaam TEXT)", "INSERT INTO tblNAW VALUES (70, 'K70', 'Klant 70'), (80, 'K80', 'Klant 80')"}
+                db.ExecSQL(sql)
+            Next
+            ' Elke control van het venster en van zijn voortgangsvenster bestaat, zonder constructor.
+            Dim voortgang As Object = Zet("frm")
+            For Each doel As Object In {w, voortgang}
+                For Each f As FieldInfo In doel.GetType.GetFields(Alles)
+                    If f.FieldType.IsClass AndAlso Not f.FieldType.IsAbstract AndAlso GetType(System.Windows.DependencyObject).IsAssignableFrom(f.FieldType) AndAlso f.GetValue(doel) Is Nothing Then
+                        f.SetValue(doel, FormatterServices.GetUninitializedObject(f.FieldType))
+                    End If
+                Next
+            Next
+            Zet("PMmisc", New BRANODEX.Miscelaneous)
+            Zet("optPostUit").IsChecked = True
+            Zet("optAfgehandeldUit").IsChecked = True
+            Zet("optShowSpecDatum").IsChecked = True
+            Zet("dpDatum").SelectedDate = New Date(2031, 5, 6)
+
+            soort.GetMethod("VulComboBoxenTab1", Alles).Invoke(w, Nothing)
+
+            ' Alleen de afgehandelde post telt, ook die van de laatste seconde van de dag.
+            Dim rijen = Function(naam As String, kolom As String) CType(soort.GetField("_" & naam, Alles).GetValue(w).DataContext, DataTable).Rows.Cast(Of DataRow).Select(Function(r) r(kolom).ToString)
+            Assert.Equal({"AB"}, rijen("cmbVerzenderPostUit", "PersoneelsId"))
+            Assert.Equal({"K70"}, rijen("cmbAanPostUit", "Zoekcode"))
+        End Sub
+
     End Class
 
 End Namespace
