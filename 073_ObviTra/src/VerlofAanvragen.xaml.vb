@@ -150,11 +150,10 @@ Partial Public Class SickLeavePlanningWindow
                                 objCheckbox.Foreground = weekdayColor
                                 objCheckbox.Content = sDag
                                 ' The Tag holds the date as day-month-year text, including the
-                                ' leading space for one-digit days. CDate here and CType in
-                                ' VulDagWaardenFeestdagen read it back using the current
-                                ' culture, so this format and the culture must agree.
+                                ' leading space for one-digit days. VulDagWaardenFeestdagen
+                                ' parses it back in that order, whatever the culture.
                                 objCheckbox.Tag = sDag & "-" & CStr(iMonth) & "-" & CStr(iYear)
-                                Dim datum As Date = CDate(objCheckbox.Tag)
+                                Dim datum As Date = New Date(iYear, iMonth, iDagTeller)
                                 Select Case datum.DayOfWeek
                                     Case DayOfWeek.Saturday, DayOfWeek.Sunday 'weekend
                                         objCheckbox.Opacity = 0.5
@@ -243,7 +242,7 @@ Partial Public Class SickLeavePlanningWindow
                             objCheckbox = CType(objChildCheckBox, CheckBox)
                             If Not objCheckbox.Tag Is Nothing Then
                                 If objCheckbox.Tag.ToString <> "" Then 'controleert of de checkbox een datum bevat op basis van de calender
-                                    datum = CType(objCheckbox.Tag, Date)
+                                    datum = Date.ParseExact(objCheckbox.Tag.ToString.Trim, "d-M-yyyy", Globalization.CultureInfo.InvariantCulture)
                                     'Als er geen fouten zijn uitgevoerd action permormeren
                                     If _mainDb.ErrorCount <= 0 Then
                                         ' A date may match several columns or rows. Each match
