@@ -466,10 +466,10 @@ Partial Public Class SickLeavePlanningWindow
                     End If
                 End If
                 Dim myDag As String = ""
-                dag = System.Globalization.CultureInfo.CurrentCulture.Calendar.GetDayOfWeek(startdatum)
+                dag = System.Globalization.CultureInfo.CurrentCulture.Calendar.GetDayOfWeek(New Date(pub_iJaar, pub_iMaand, 1))
                 myDag = dag.ToString
 
-                InitieerKalenderPerMaand(True, maand, myDag, startdatum, pub_iMaand, pub_iJaar)
+                InitieerKalenderPerMaand(True, maand, myDag, New Date(pub_iJaar, pub_iMaand, 1), pub_iMaand, pub_iJaar)
             Next c
         Catch ex As Exception
         End Try
