@@ -188,7 +188,7 @@ Partial Public Class ChecklistWindow
         chkBox = TryCast(e.OriginalSource, CheckBox)
 
         ' Only enabled day boxes can be clicked, and they always carry a date string in Tag.
-        Dim QueryDatum As Date = CType(chkBox.Tag, Date)
+        Dim QueryDatum As Date = Date.ParseExact(chkBox.Tag.ToString.Trim, "d-M-yyyy", Globalization.CultureInfo.InvariantCulture)
         Dim sQueryDatum As String = PMFuncties.sGetQueryDatumString(QueryDatum)
         Call VulContractInfo(QueryDatum, sQueryDatum)
 
@@ -424,9 +424,9 @@ Partial Public Class ChecklistWindow
                 Dim sDayName As String = ""
                 ' Day names come from the current culture's calendar, and DayOfWeek.ToString
                 ' returns the English name that InitieerKalenderPerMaand expects.
-                sDayName = CultureInfo.CurrentCulture.Calendar.GetDayOfWeek(CDate(sFirstDate)).ToString
+                sDayName = CultureInfo.CurrentCulture.Calendar.GetDayOfWeek(New Date(pub_iJaar, iMonth, 1)).ToString
 
-                Call InitieerKalenderPerMaand(True, sWelke, sDayName, CDate(sFirstDate), iMonth, pub_iJaar)
+                Call InitieerKalenderPerMaand(True, sWelke, sDayName, New Date(pub_iJaar, iMonth, 1), iMonth, pub_iJaar)
             Next
         Catch ex As Exception
 
@@ -548,12 +548,11 @@ Partial Public Class ChecklistWindow
                                 chkControl.Foreground = New SolidColorBrush(Colors.Black)
 
                                 chkControl.Content = sContent
-                                ' The Tag is a day-month-year string. It is read back with CDate
-                                ' here and with CType in chkMa011_Click, and both parse it using
-                                ' the current culture's date order.
+                                ' The Tag is a day-month-year string. chkMa011_Click parses it
+                                ' back in that order, whatever the culture.
                                 chkControl.Tag = sContent & "-" & iMonth & "-" & iYear
 
-                                If CDate(chkControl.Tag).DayOfWeek = DayOfWeek.Saturday Or CDate(chkControl.Tag).DayOfWeek = DayOfWeek.Sunday Then
+                                If New Date(iYear, iMonth, iDagTeller).DayOfWeek = DayOfWeek.Saturday Or New Date(iYear, iMonth, iDagTeller).DayOfWeek = DayOfWeek.Sunday Then
                                     chkControl.Opacity = 0.5
                                     chkControl.ToolTip = "Weekend" & System.Environment.NewLine & chkControl.Tag.ToString
                                 Else
