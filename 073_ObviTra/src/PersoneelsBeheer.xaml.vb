@@ -253,21 +253,21 @@ Partial Public Class PersonnelCardWindow
             Dim myCal As System.Globalization.Calendar = CultureInfo.CurrentCulture.Calendar
 
             If Not link = "" Then
-                ' The link, midd and rech strings are also d-m-yyyy and rely on the same culture
-                ' order when cast. DayOfWeek.ToString gives the English enum name that
+                ' The link, midd and rech strings are also d-m-yyyy and are parsed in that order,
+                ' whatever the culture. DayOfWeek.ToString gives the English enum name that
                 ' InitieerMaandKalender matches on.
-                eersteDag = myCal.GetDayOfWeek(CType(link, DateTime)).ToString
-                InitieerMaandKalender("Links", eersteDag, CType(link, DateTime))
+                eersteDag = myCal.GetDayOfWeek(Date.ParseExact(link, "d-M-yyyy", Globalization.CultureInfo.InvariantCulture)).ToString
+                InitieerMaandKalender("Links", eersteDag, Date.ParseExact(link, "d-M-yyyy", Globalization.CultureInfo.InvariantCulture))
             End If
 
             If Not midd = "" Then
-                eersteDag = myCal.GetDayOfWeek(CType(midd, DateTime)).ToString
-                InitieerMaandKalender("Midden", eersteDag, CType(midd, DateTime))
+                eersteDag = myCal.GetDayOfWeek(Date.ParseExact(midd, "d-M-yyyy", Globalization.CultureInfo.InvariantCulture)).ToString
+                InitieerMaandKalender("Midden", eersteDag, Date.ParseExact(midd, "d-M-yyyy", Globalization.CultureInfo.InvariantCulture))
             End If
 
             If Not rech = "" Then
-                eersteDag = myCal.GetDayOfWeek(CType(rech, DateTime)).ToString
-                InitieerMaandKalender("Rechts", eersteDag, CType(rech, DateTime))
+                eersteDag = myCal.GetDayOfWeek(Date.ParseExact(rech, "d-M-yyyy", Globalization.CultureInfo.InvariantCulture)).ToString
+                InitieerMaandKalender("Rechts", eersteDag, Date.ParseExact(rech, "d-M-yyyy", Globalization.CultureInfo.InvariantCulture))
             End If
         Catch ex As Exception
 
@@ -464,11 +464,10 @@ Partial Public Class PersonnelCardWindow
                                 Dim _brush = New SolidColorBrush(Colors.Black)
                                 c.Foreground = _brush
                                 c.Content = iDag
-                                ' Tag holds the cell's date as d-m-yyyy, and CType reads it back
-                                ' through the current culture, so day-before-month order is
-                                ' assumed. The space added to single digits is part of the string.
+                                ' Tag holds the cell's date as d-m-yyyy. The space added to single
+                                ' digits is part of the string.
                                 c.Tag = iDag & "-" & iMaand & "-" & iJaar
-                                Dim datum = CType(c.Tag, Date)
+                                Dim datum = New Date(iJaar, iMaand, iDagVanDeMaand)
 
                                 Dim weekDay As Integer = datum.DayOfWeek
                                 If weekDay = DayOfWeek.Saturday Or weekDay = DayOfWeek.Sunday Then
