@@ -42,10 +42,10 @@ Partial Public Class LeaveRequestWindow
                             pub_iMaand = 12
                             pub_iJaar -= 1
                         End If
-                        ' Built as day-month-year and read with the current culture, both here and
-                        ' in the CDate calls on this string below.
+                        ' Built as day-month-year; the dates themselves are built from
+                        ' pub_iMaand and pub_iJaar, whatever the culture.
                         sEersteDagString = "1-" & pub_iMaand & "-" & pub_iJaar
-                        pub_dBeginDatum = Convert.ToDateTime(sEersteDagString)
+                        pub_dBeginDatum = New Date(pub_iJaar, pub_iMaand, 1)
 
                         sMndNaam = GetMonthName(pub_iMaand)
                         lbl01.Content = sMndNaam + " " + pub_iJaar.ToString
@@ -186,9 +186,9 @@ Partial Public Class LeaveRequestWindow
                         End If
                 End Select
                 Dim DagVanWeek As String = ""
-                Dim eersteDag As DayOfWeek = CultureInfo.CurrentCulture.Calendar.GetDayOfWeek(CDate(sEersteDagString))
+                Dim eersteDag As DayOfWeek = CultureInfo.CurrentCulture.Calendar.GetDayOfWeek(New Date(pub_iJaar, pub_iMaand, 1))
                 DagVanWeek = eersteDag.ToString
-                InitieerKalenderPerMaand(False, sMaand, DagVanWeek, CDate(sEersteDagString), pub_iMaand, pub_iJaar)
+                InitieerKalenderPerMaand(False, sMaand, DagVanWeek, New Date(pub_iJaar, pub_iMaand, 1), pub_iMaand, pub_iJaar)
             Next iMaandTeller
         Catch ex As Exception
 
