@@ -237,7 +237,7 @@ Public Class BusinessAssetsForm
             Else
                 ' We hebben nog geen ID. Wijzigingen op de nieuwe regel zijn ook
                 ' mogelijk. We werken dan helaas met een tijdelijke ID op basis
-                ' van DateTime.Now
+                ' van een Guid
                 Dim sTempID As String = objDataRowView("TempID").ToString
                 ' TempID is compared as text. Loaded rows all have '0' there, so this only matches
                 ' rows added in this window.
@@ -394,7 +394,7 @@ Public Class BusinessAssetsForm
     End Function
 
     ''' <summary>
-    ''' New rows get ID "0" to mark them as unsaved. TempID gets the current time, so later photo
+    ''' New rows get ID "0" to mark them as unsaved. TempID gets a unique key, so later photo
     ''' changes and deletes can find the row. With no rows, the table is first rebuilt from the
     ''' placeholder record so NewRow has all columns.
     ''' </summary>
@@ -404,7 +404,7 @@ Public Class BusinessAssetsForm
         Try
             Dim p As DataRow = PMdtgegevens.NewRow
             p("ID") = "0"
-            p("TempID") = DateTime.Now
+            p("TempID") = Guid.NewGuid().ToString()
             p("Aanschafdatum") = DateTime.Now
             p("ActiefJN") = 1
             p("PDFJN") = "False"
@@ -447,7 +447,7 @@ Public Class BusinessAssetsForm
             Else
                 ' We hebben nog geen ID. Wijzigingen op de nieuwe regel zijn ook
                 ' mogelijk. We werken dan helaas met een tijdelijke ID op basis
-                ' van DateTime.Now
+                ' van een Guid
                 Dim sTempID As String = objDataRowView("TempID").ToString
                 Dim afilteredRows = PMdtgegevens.Select("TempID='" & sTempID & "'")
 
