@@ -328,7 +328,7 @@ Partial Public Class frmTallano
                         correctieNodig = True
                     End If
 
-                    If CDbl(txtAfschrijving.Text) = 0 And cboMethode.SelectedIndex = 4 Then
+                    If cboMethode.SelectedIndex = 4 AndAlso (txtAfschrijving.Text.Trim.Length = 0 OrElse CDbl(txtAfschrijving.Text) = 0) Then
                         melding = melding & Environment.NewLine & "- Bij afschrijven op basis van tussentijdse boekwaarde Afschrijvingen invullen."
                         correctieNodig = True
                     End If
@@ -513,8 +513,8 @@ Partial Public Class frmTallano
         Command.ExecuteNonQuery()
         Conn1.Close()
 
-        ' The links are read before they are deleted, because each linked asset must have its
-        ' Herinvestering reset first.
+        ' The links are read before they are deleted, because each linked asset's Herinvestering
+        ' must first be reduced by its amount; other reserves' amounts stay.
         Dim activahernieuwd As New DataTable
         Using cmdHer As New OleDbCommand("select * from ActHer where ActID = ?", Conn1)
             cmdHer.Parameters.AddWithValue("ActID", txtTallanoID.Text)
@@ -523,7 +523,15 @@ Partial Public Class frmTallano
             End Using
         End Using
         For Each row As DataRow In activahernieuwd.Rows
-            ExecSQL("UPDATE Tallano SET Herinvestering=0 WHERE TallanoID=" & row("TallanoID"))
+            Using cmdUp As New OleDbCommand("UPDATE Tallano SET Herinvestering = Herinvestering - ? WHERE TallanoID=" & row("TallanoID"), Conn1)
+                cmdUp.Parameters.AddWithValue("Herinvestering", row("Bedrag"))
+                Conn1.Open()
+                Try
+                    cmdUp.ExecuteNonQuery()
+                Finally
+                    Conn1.Close()
+                End Try
+            End Using
         Next
         Using cmdDel As New OleDbCommand("delete from ActHer where ActID = ?", Conn1)
             cmdDel.Parameters.AddWithValue("ActID", txtTallanoID.Text)
@@ -612,8 +620,8 @@ Partial Public Class frmTallano
     ''' </summary>
     Private Function InitieelGelijkAanschaf(Aanschaf As String, Initieel As String) As Boolean
         Dim ret As Boolean = False
-        ' Currency signs are stripped so formatted amounts still parse. The remaining text must be
-        ' a number in the current culture.
+        ' Currency signs are stripped so formatted amounts still parse. The remaining Aanschaf text
+        ' must be a number in the current culture; an Initieel that does not parse counts as 0.
         Aanschaf = Replace(Replace(Aanschaf, "€", ""), "$", "")
         Initieel = Replace(Replace(Initieel, "€", ""), "$", "")
         If Aanschaf IsNot Nothing Then
@@ -629,7 +637,9 @@ Partial Public Class frmTallano
 
         If Convert.ToDouble(Aanschaf) > 0 Then
             Dim dblAanschaf As Double = Double.Parse(Aanschaf)
-            If Double.Parse(Initieel) + 1 >= dblAanschaf Then
+            Dim dblInitieel As Double
+            Double.TryParse(Initieel, dblInitieel)
+            If dblInitieel + 1 >= dblAanschaf Then
                 ret = True
             End If
         End If

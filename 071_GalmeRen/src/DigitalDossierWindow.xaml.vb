@@ -43,8 +43,8 @@ Partial Public Class DigitalDossierWindow
 
     Public parentFormRelatieDossier As frmRelatieDossier = Nothing
     ''' <summary>
-    ''' Shared progress window. It is shown and hidden, not closed, so several procedures can reuse
-    ''' it.
+    ''' Shared progress window. It is shown and hidden so several procedures can reuse it, and it is
+    ''' closed when this window closes.
     ''' </summary>
     Private frm As New frmMsgBox
 
@@ -734,6 +734,9 @@ Partial Public Class DigitalDossierWindow
                     TryCast(tvi.Parent, System.Windows.Controls.TreeViewItem).Items.Remove(tvi)
                 End If
             Catch ex As Exception
+                Cursor = Cursors.Arrow
+                Mouse.OverrideCursor = Nothing
+                PMmisc.msgBoxError("Fout bij het verwijderen van map! De wijzigingen zijn niet of niet geheel opgeslagen." & Environment.NewLine & Environment.NewLine & ".NET foutmelding: " & ex.Message, ex.Message, Me)
             End Try
             Cursor = Cursors.Arrow
             Mouse.OverrideCursor = Nothing
@@ -1026,6 +1029,9 @@ Partial Public Class DigitalDossierWindow
                 Mouse.OverrideCursor = Nothing
                 PMmisc.msgBoxInfo("Dossierschemakoppeling(en) succesvol aangepast!" & Environment.NewLine & Environment.NewLine & "De betreffende records zijn uit de huidige lijst verdwenen.", MessageBoxButton.OK, Me)
             Catch ex As Exception
+                Cursor = Cursors.Arrow
+                Mouse.OverrideCursor = Nothing
+                PMmisc.msgBoxError("Fout bij het wijzigen van dossierschemakoppeling(en)! De wijzigingen zijn niet of niet geheel opgeslagen." & Environment.NewLine & Environment.NewLine & ".NET foutmelding: " & ex.Message, ex.Message, Me)
             End Try
             frm.Hide()
             PopupWijzigSchema.IsOpen = False
@@ -1223,13 +1229,14 @@ Partial Public Class DigitalDossierWindow
         If (Not ti Is Nothing) Then
             Dim fi As FileInfo = New FileInfo(ti.Tag.ToString)
             If (fi.Exists AndAlso PMTVPopUp.isLeaf(ti)) Then ' as a sanity check
-                Dim p As Process = New Process
-                p.StartInfo.FileName = fi.FullName
-                Try
-                    p.Start()
-                Catch exc As Exception
-                    PMmisc.msgBoxError("Fout bij openen van bestand." & Environment.NewLine & Environment.NewLine & ".NET foutmelding: " & exc.Message, exc.Message, Nothing)
-                End Try
+                Using p As Process = New Process
+                    p.StartInfo.FileName = fi.FullName
+                    Try
+                        p.Start()
+                    Catch exc As Exception
+                        PMmisc.msgBoxError("Fout bij openen van bestand." & Environment.NewLine & Environment.NewLine & ".NET foutmelding: " & exc.Message, exc.Message, Nothing)
+                    End Try
+                End Using
             End If
         End If
     End Sub
@@ -1692,7 +1699,7 @@ Partial Public Class DigitalDossierWindow
                 For Each datarij As DataRow In datarijen
                     iKlantID = datarij("RelatieID")
                     sZoekCode = datarij("ZoekCode").ToString
-                    If Not datarij("DossierAanwezig").ToString = "Nee" Then
+                    If Not datarij("DossierAanwezig").ToString = "Nee" AndAlso sZoekCode.Trim <> "" Then
                         frm.txtMsg.Text = "Bezig met verwijderen van dossier van " & sZoekCode
                         PMmisc.DoEvents()
                         Try
@@ -2007,6 +2014,7 @@ Partial Public Class DigitalDossierWindow
             End If
         Catch ex As Exception
         End Try
+        frm.Close()
     End Sub
 
 End Class

@@ -191,12 +191,14 @@ Partial Public Class FolderStructureWindow
 
         Dim iSchemaNr As Integer = 0
         Dim sSchemaNaam As String = ""
-        ' If the combo read fails, iSchemaNr stays 0 and the filter falls back to all schemas.
+        ' If the combo read fails, the analysis is not run.
         If optSpecifiekSchemaTab1.IsChecked Then
             Try
                 iSchemaNr = CInt(PMmisc.GetValueFromSelectedRow(PMmisc.GetSelectedDataRowFromCombo(cmbSchemasTab1), "DossierSchemaID"))
                 sSchemaNaam = PMmisc.GetValueFromSelectedRow(PMmisc.GetSelectedDataRowFromCombo(cmbSchemasTab1), "DossierSchemaNaam").ToString
             Catch ex As Exception
+                PMmisc.msgBoxInfo("Het gekozen dossierschema kon niet worden gelezen. De analyse wordt niet uitgevoerd!", MessageBoxButton.OK, Me)
+                Exit Sub
             End Try
         End If
 
@@ -378,15 +380,16 @@ Partial Public Class FolderStructureWindow
     End Sub
 
     ''' <summary>
-    ''' Only rows of _resultTable with Uitvoeren=True are processed. The catch is outside the loop,
-    ''' so an exception in one dossier stops the remaining ones without a message.
+    ''' Only rows of _resultTable with Uitvoeren=True are processed. The catch is per dossier, so an
+    ''' exception in one dossier is reported at the end and the remaining ones are still processed.
     ''' </summary>
     Private Sub CreeerJaarmappen(ByVal iJaar As Integer)
 
         Dim iSchemaNr As Integer = 0
+        Dim sMislukt As String = ""
 
-        Try
-            For Each rowRelatie As DataRow In _resultTable.Select("Uitvoeren=True")
+        For Each rowRelatie As DataRow In _resultTable.Select("Uitvoeren=True")
+            Try
                 _messageForm.txtMsg.Text = "Bezig met controleren van dossier van " + rowRelatie("ZoekCode").ToString
                 PMmisc.DoEvents()
                 ' An existing year folder is skipped. This makes reruns and relations selected in
@@ -396,22 +399,25 @@ Partial Public Class FolderStructureWindow
                 PMmisc.DoEvents()
                 iSchemaNr = CInt(rowRelatie("SchemaNr"))
                 PMdigDos.MaakDossier(_database, priv_sDigDos, rowRelatie("ZoekCode").ToString, iSchemaNr, iJaar, True)
-            Next
-        Catch ex As Exception
-        End Try
+            Catch ex As Exception
+                sMislukt = sMislukt & Environment.NewLine & rowRelatie("ZoekCode").ToString & ": " & ex.Message
+            End Try
+        Next
+        If sMislukt <> "" Then PMmisc.msgBoxInfo("De jaarmap kon niet worden aangemaakt in de volgende dossiers:" & sMislukt, MessageBoxButton.OK, Me)
     End Sub
 
     ''' <summary>
     ''' The year folder is deleted recursively, including any files, and then the tblDocs
-    ''' registrations under that path are removed. The catch is outside the loop: a failed delete
-    ''' stops here, and that dossier's registrations stay.
+    ''' registrations under that path are removed. The catch is per dossier: a failed delete is
+    ''' reported at the end, the other dossiers continue, and that dossier's registrations stay.
     ''' </summary>
     Private Sub DELETEJaarmappen(ByVal iJaar As Integer)
 
         Dim iSchemaNr As Integer = 0
+        Dim sMislukt As String = ""
 
-        Try
-            For Each rowRelatie As DataRow In _resultTable.Select("Uitvoeren=True")
+        For Each rowRelatie As DataRow In _resultTable.Select("Uitvoeren=True")
+            Try
                 _messageForm.txtMsg.Text = "Bezig met analyse van dossier van " + rowRelatie("ZoekCode").ToString
                 PMmisc.DoEvents()
                 Dim sDossierFolder As String = priv_sDigDos + "\" + rowRelatie("ZoekCode").ToString
@@ -434,16 +440,18 @@ Partial Public Class FolderStructureWindow
                 ' trailing % makes it a prefix match, so documents in any subfolder of the year
                 ' folder are included.
                 Dim sSQL As String = " SELECT * FROM tblDocs WHERE Rel_id=" & iRelID & _
-                                      " AND Pad Like '" & sDossierFolder.Replace("'", "''") & "%'"
+                                      " AND (Pad = '" & sDossierFolder.Replace("'", "''") & "' OR Pad Like '" & sDossierFolder.Replace("'", "''") & "\%')"
                 Dim dtDocIDs As New DataTable
                 _database.GetData(sSQL, dtDocIDs)
                 For Each rowDoc As DataRow In dtDocIDs.Select
                     Dim iDocID As Integer = CInt(rowDoc("Doc_id"))
                     ClsDocmanagement.VerwijderEnkelvoudigeRegistratieInDatabase(iDocID, _database)
                 Next
-            Next
-        Catch ex As Exception
-        End Try
+            Catch ex As Exception
+                sMislukt = sMislukt & Environment.NewLine & rowRelatie("ZoekCode").ToString & ": " & ex.Message
+            End Try
+        Next
+        If sMislukt <> "" Then PMmisc.msgBoxInfo("De jaarmap kon niet (volledig) worden verwijderd in de volgende dossiers:" & sMislukt, MessageBoxButton.OK, Me)
 
     End Sub
 

@@ -226,7 +226,7 @@ Public Class BusinessAssetsForm
             Dim bTeWijzigenImage As Byte()
             Dim fsToBeModified As FileStream = New FileStream(sGetPhotoPath, FileMode.Open, FileAccess.Read)
             ' De gekozen foto wordt ingelezen
-            ReDim bTeWijzigenImage(fsToBeModified.Length)
+            ReDim bTeWijzigenImage(fsToBeModified.Length - 1)
             fsToBeModified.Read(bTeWijzigenImage, 0, fsToBeModified.Length)
             fsToBeModified.Close()
 
@@ -237,7 +237,7 @@ Public Class BusinessAssetsForm
             Else
                 ' We hebben nog geen ID. Wijzigingen op de nieuwe regel zijn ook
                 ' mogelijk. We werken dan helaas met een tijdelijke ID op basis
-                ' van DateTime.Now
+                ' van een Guid
                 Dim sTempID As String = objDataRowView("TempID").ToString
                 ' TempID is compared as text. Loaded rows all have '0' there, so this only matches
                 ' rows added in this window.
@@ -276,6 +276,7 @@ Public Class BusinessAssetsForm
             AlleRows = PMdtgegevens.Select("ID='" & ID & "'")
 
             For Each r In AlleRows
+                Dim bOngewijzigd As Boolean = (r.RowState = DataRowState.Unchanged)
                 Dim sPDFfile As String = FunctiesLocal.SavePDFfile(PMdb, "PadPDF", "ID", "tblPersoneelEigenBedrijfseigendommen", CInt(ID), 0, "Bedrijfsmiddelenmap")
                 'Is dit niet een lege string? Als dat zo is, is het PDF document opgehaald en opgeslagen in de juiste folder
                 ' Anders wel doorlopen & niet aanpassen. Mocht de gebruiker eerst het PDF document willen vervangen met iets anders. Dan gaat 
@@ -283,17 +284,18 @@ Public Class BusinessAssetsForm
                 If sPDFfile <> "" Then
                     r("PadPDF") = sPDFfile
                     r("PDFJN") = "True"
+                    If bOngewijzigd Then r.AcceptChanges()
                 End If
             Next
 
-            ' The new path is accepted rather than left pending, so OpslaanInDB does not write it.
-            ' The buttons are reset to match.
-            PMdtgegevens.AcceptChanges()
-
-            cmdOpslaan.IsEnabled = False
-            cmdOpslaanEnSluiten.IsEnabled = False
-            cmdHerstellen.IsEnabled = False
-            cmdAnnuleren.IsEnabled = False
+            ' On a row without other pending edits the new path is accepted rather than left
+            ' pending. The buttons are reset only when nothing else is pending.
+            If PMdtgegevens.GetChanges Is Nothing Then
+                cmdOpslaan.IsEnabled = False
+                cmdOpslaanEnSluiten.IsEnabled = False
+                cmdHerstellen.IsEnabled = False
+                cmdAnnuleren.IsEnabled = False
+            End If
 
         Catch ex As Exception
         End Try
@@ -392,7 +394,7 @@ Public Class BusinessAssetsForm
     End Function
 
     ''' <summary>
-    ''' New rows get ID "0" to mark them as unsaved. TempID gets the current time, so later photo
+    ''' New rows get ID "0" to mark them as unsaved. TempID gets a unique key, so later photo
     ''' changes and deletes can find the row. With no rows, the table is first rebuilt from the
     ''' placeholder record so NewRow has all columns.
     ''' </summary>
@@ -402,7 +404,7 @@ Public Class BusinessAssetsForm
         Try
             Dim p As DataRow = PMdtgegevens.NewRow
             p("ID") = "0"
-            p("TempID") = DateTime.Now
+            p("TempID") = Guid.NewGuid().ToString()
             p("Aanschafdatum") = DateTime.Now
             p("ActiefJN") = 1
             p("PDFJN") = "False"
@@ -445,7 +447,7 @@ Public Class BusinessAssetsForm
             Else
                 ' We hebben nog geen ID. Wijzigingen op de nieuwe regel zijn ook
                 ' mogelijk. We werken dan helaas met een tijdelijke ID op basis
-                ' van DateTime.Now
+                ' van een Guid
                 Dim sTempID As String = objDataRowView("TempID").ToString
                 Dim afilteredRows = PMdtgegevens.Select("TempID='" & sTempID & "'")
 
@@ -568,11 +570,12 @@ Public Class BusinessAssetsForm
 
         Try
             For Each r As DataRow In PMdtgegevens.GetChanges.Rows
+                If r.RowState = DataRowState.Deleted Then Continue For
                 If r("BedrijfseigendomSoortID") Is System.DBNull.Value Then
                     sError = "- Er is niet overal het 'Soort' bedrijfsmiddel ingevuld. Doet u dit alsnog." & Environment.NewLine & sError
                 End If
 
-                If r("BeginDatum") Is System.DBNull.Value Then
+                If PMdtgegevens.Columns.Contains("BeginDatum") AndAlso r("BeginDatum") Is System.DBNull.Value Then
                     sError = "- Niet alle aanvangdatums zijn ingevuld. Doet u dit alsnog." & Environment.NewLine & sError
                 End If
             Next

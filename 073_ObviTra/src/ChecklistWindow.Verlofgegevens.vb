@@ -58,7 +58,7 @@ Partial Public Class ChecklistWindow
                         ' with an empty Tag, and they are skipped.
                         For Each ChildCheckbox As CheckBox In SelectedWrapPanel.Children
                             If ChildCheckbox.Tag IsNot Nothing AndAlso ChildCheckbox.Tag.ToString <> "" Then
-                                Dim dt As Date = CType(ChildCheckbox.Tag, Date)
+                                Dim dt As Date = Date.ParseExact(ChildCheckbox.Tag.ToString.Trim, "d-M-yyyy", Globalization.CultureInfo.InvariantCulture)
 
                                 ' Once the database has recorded an error, every remaining day
                                 ' is skipped rather than marked from a possibly incomplete
@@ -95,8 +95,10 @@ Partial Public Class ChecklistWindow
                                     ElseIf row("WerkcodeID").ToString.Trim = pub_sWerkcodeSV Then
                                         sngUrenSV = sngUrenSV + Convert.ToDouble(PMmisc.NullValue(row("Aantal"), 0))
 
-                                    ElseIf row("WerkcodeID").ToString = sZiekteCode Then
+                                    ElseIf row("WerkcodeID").ToString.Trim = sZiekteCode Then
                                         sngUrenZV = sngUrenZV + Convert.ToDouble(PMmisc.NullValue(row("Aantal"), 0))
+                                    Else
+                                        sngUrenOV = sngUrenOV + Convert.ToDouble(PMmisc.NullValue(row("Aantal"), 0))
                                     End If
 
                                 Next
@@ -188,7 +190,7 @@ Partial Public Class ChecklistWindow
                         Dim SelectedWrapPanel As WrapPanel = CType(grandChild, WrapPanel)
                         For Each ChildCheckbox As CheckBox In SelectedWrapPanel.Children
                             If ChildCheckbox.Tag IsNot Nothing AndAlso ChildCheckbox.Tag.ToString <> "" Then
-                                Dim dt As Date = CType(ChildCheckbox.Tag, Date)
+                                Dim dt As Date = Date.ParseExact(ChildCheckbox.Tag.ToString.Trim, "d-M-yyyy", Globalization.CultureInfo.InvariantCulture)
 
                                 If _dataBase.ErrorCount > 0 Then
                                     Continue For
@@ -445,8 +447,11 @@ Partial Public Class ChecklistWindow
             End If
 
             ' The join is a LEFT JOIN, so a request without any dates still returns one row
-            ' with an empty DatumVerlof. That row fails this conversion, so every row reaching
-            ' the loop must carry a date.
+            ' with an empty DatumVerlof. That row has no date to convert, so it is skipped here
+            ' and keeps empty Dag and Week values.
+            If IsDBNull(row("DatumVerlof")) Then
+                Continue For
+            End If
             Dim dDatum As Date = CType(row("DatumVerlof"), Date)
 
             ' The week number comes from PMFuncties.GetWeekNumber, which is given the

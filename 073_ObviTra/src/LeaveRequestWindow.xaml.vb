@@ -14,7 +14,7 @@ Partial Public Class LeaveRequestWindow
     Private Sub VulDagWaardenUren()
 
         ' sBaseQuery holds the sickness work code, not a query. Rows matching it are counted as
-        ' ZV. Unlike the other codes, it is compared without Trim.
+        ' ZV.
         Dim sBaseQuery As String = Me._database.GetValue("ZiekteCode", "Systeem", "ID=1").ToString 'Haal de sleutel op van de (hoofd)ziekte code
         Dim sDateFrom As String = Me.PMFuncties.sGetQueryDatumString(pub_dBeginDatum)
         Dim sDateTo As String = Me.PMFuncties.sGetQueryDatumString(Date.Now)
@@ -61,7 +61,7 @@ Partial Public Class LeaveRequestWindow
                             ' skipped.
                             If chkTemp.Tag IsNot Nothing AndAlso chkTemp.Tag.ToString <> "" Then
                                 ' Dagsoorten vullen...
-                                Dim dTempDag As Date = CDate(chkTemp.Tag)
+                                Dim dTempDag As Date = Date.ParseExact(chkTemp.Tag.ToString.Trim, "d-M-yyyy", Globalization.CultureInfo.InvariantCulture)
 
                                 ' If the database has reported an error, the days are left
                                 ' unchanged.
@@ -84,8 +84,10 @@ Partial Public Class LeaveRequestWindow
                                             dUrenATV += System.Convert.ToDouble(PMmisc.NullValue(drTemp.Item("Aantal"), 0)) ' Eventueel nodig
                                         ElseIf drTemp.Item("WerkcodeID").ToString.Trim = pub_sWerkcodeSV Then
                                             dUrenSV += System.Convert.ToDouble(PMmisc.NullValue(drTemp.Item("Aantal"), 0)) ' Eventueel nodig
-                                        ElseIf drTemp.Item("WerkcodeID").ToString = sBaseQuery Then
+                                        ElseIf drTemp.Item("WerkcodeID").ToString.Trim = sBaseQuery Then
                                             dUrenZV += System.Convert.ToDouble(PMmisc.NullValue(drTemp.Item("Aantal"), 0)) ' Eventueel nodig
+                                        Else
+                                            dUrenANDERS += System.Convert.ToDouble(PMmisc.NullValue(drTemp.Item("Aantal"), 0)) ' Eventueel nodig
                                         End If
                                     Next
 
@@ -180,7 +182,7 @@ Partial Public Class LeaveRequestWindow
                             ' Only boxes whose Tag holds a date are day cells.
                             If chkTemp.Tag IsNot Nothing AndAlso chkTemp.Tag.ToString <> "" Then
                                 ' Dagsoorten vullen...
-                                Dim dTempDag As Date = CDate(chkTemp.Tag)
+                                Dim dTempDag As Date = Date.ParseExact(chkTemp.Tag.ToString.Trim, "d-M-yyyy", Globalization.CultureInfo.InvariantCulture)
 
                                 If Me._database.ErrorCount <= 0 Then
                                     ' Dan de databewerkingen

@@ -42,10 +42,10 @@ Partial Public Class LeaveRequestWindow
                             pub_iMaand = 12
                             pub_iJaar -= 1
                         End If
-                        ' Built as day-month-year and read with the current culture, both here and
-                        ' in the CDate calls on this string below.
+                        ' Built as day-month-year; the dates themselves are built from
+                        ' pub_iMaand and pub_iJaar, whatever the culture.
                         sEersteDagString = "1-" & pub_iMaand & "-" & pub_iJaar
-                        pub_dBeginDatum = Convert.ToDateTime(sEersteDagString)
+                        pub_dBeginDatum = New Date(pub_iJaar, pub_iMaand, 1)
 
                         sMndNaam = GetMonthName(pub_iMaand)
                         lbl01.Content = sMndNaam + " " + pub_iJaar.ToString
@@ -186,9 +186,9 @@ Partial Public Class LeaveRequestWindow
                         End If
                 End Select
                 Dim DagVanWeek As String = ""
-                Dim eersteDag As DayOfWeek = CultureInfo.CurrentCulture.Calendar.GetDayOfWeek(CDate(sEersteDagString))
+                Dim eersteDag As DayOfWeek = CultureInfo.CurrentCulture.Calendar.GetDayOfWeek(New Date(pub_iJaar, pub_iMaand, 1))
                 DagVanWeek = eersteDag.ToString
-                InitieerKalenderPerMaand(False, sMaand, DagVanWeek, CDate(sEersteDagString), pub_iMaand, pub_iJaar)
+                InitieerKalenderPerMaand(False, sMaand, DagVanWeek, New Date(pub_iJaar, pub_iMaand, 1), pub_iMaand, pub_iJaar)
             Next iMaandTeller
         Catch ex As Exception
 
@@ -350,12 +350,11 @@ Partial Public Class LeaveRequestWindow
                                 Dim solidColor As SolidColorBrush = New SolidColorBrush(Colors.Black)
                                 oCheckBox.Foreground = solidColor
                                 oCheckBox.Content = sContent
-                                ' Tag holds the date as day-month-year with the padded day. It is
-                                ' parsed back with CDate here and in the holiday pass, so the
-                                ' current culture must read it as day first. Padding cells keep an
-                                ' empty Tag, and the holiday pass uses that to skip them.
+                                ' Tag holds the date as day-month-year with the padded day, and it
+                                ' is parsed back in that order whatever the culture. Padding cells
+                                ' keep an empty Tag, and the holiday pass uses that to skip them.
                                 oCheckBox.Tag = sContent & "-" & iMonth & "-" & iYear
-                                Select Case CDate(oCheckBox.Tag).DayOfWeek
+                                Select Case Date.ParseExact(oCheckBox.Tag.ToString.Trim, "d-M-yyyy", Globalization.CultureInfo.InvariantCulture).DayOfWeek
                                     Case DayOfWeek.Saturday, DayOfWeek.Sunday
                                         oCheckBox.Opacity = 0.5
                                         oCheckBox.ToolTip = "Weekend" + Environment.NewLine + oCheckBox.Tag.ToString
@@ -379,14 +378,16 @@ Partial Public Class LeaveRequestWindow
         ' set back below.
         System.Windows.Input.Mouse.OverrideCursor = Me.Cursor
 
-        ' Cleared before reloading so rows from an earlier run are not kept alongside the new
-        ' ones.
-        virtualPMdtJaar1.Rows.Clear()
-        virtualPMdtJaar2.Rows.Clear()
-        VulVerlofSchema()
-
-        Me.Cursor = Input.Cursors.Arrow
-        System.Windows.Input.Mouse.OverrideCursor = Me.Cursor
+        Try
+            ' Cleared before reloading so rows from an earlier run are not kept alongside the new
+            ' ones.
+            virtualPMdtJaar1.Rows.Clear()
+            virtualPMdtJaar2.Rows.Clear()
+            VulVerlofSchema()
+        Finally
+            Me.Cursor = Input.Cursors.Arrow
+            System.Windows.Input.Mouse.OverrideCursor = Nothing
+        End Try
 
     End Sub
 
@@ -479,7 +480,7 @@ Partial Public Class LeaveRequestWindow
                             If oCheck.Tag Is Nothing Then
                             ElseIf oCheck.Tag.ToString = "" Then
                             Else
-                                Dim datum As Date = oCheck.Tag
+                                Dim datum As Date = Date.ParseExact(oCheck.Tag.ToString.Trim, "d-M-yyyy", Globalization.CultureInfo.InvariantCulture)
 
                                 If _database.ErrorCount > 0 Then
                                 Else

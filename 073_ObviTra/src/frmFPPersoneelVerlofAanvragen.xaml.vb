@@ -160,7 +160,7 @@ Partial Public Class SickLeavePlanningWindow
         ' The window starts with the AppStarting cursor from the XAML. Both it and the global
         ' override are reset once loading is done.
         Me.Cursor = Cursors.Arrow
-        Mouse.OverrideCursor = Me.Cursor
+        Mouse.OverrideCursor = Nothing
     End Sub
 
     Private Sub chkMaJan1_Click(sender As Object, e As RoutedEventArgs)
@@ -466,10 +466,10 @@ Partial Public Class SickLeavePlanningWindow
                     End If
                 End If
                 Dim myDag As String = ""
-                dag = System.Globalization.CultureInfo.CurrentCulture.Calendar.GetDayOfWeek(startdatum)
+                dag = System.Globalization.CultureInfo.CurrentCulture.Calendar.GetDayOfWeek(New Date(pub_iJaar, pub_iMaand, 1))
                 myDag = dag.ToString
 
-                InitieerKalenderPerMaand(True, maand, myDag, startdatum, pub_iMaand, pub_iJaar)
+                InitieerKalenderPerMaand(True, maand, myDag, New Date(pub_iJaar, pub_iMaand, 1), pub_iMaand, pub_iJaar)
             Next c
         Catch ex As Exception
         End Try

@@ -118,7 +118,7 @@ Public Class ItemsManagementWindow
         Try
 
             ' The list must never become empty; removing the last entry is refused.
-            If PMdtophaalgegevens.Rows.Count = 1 Then
+            If PMdtophaalgegevens.DefaultView.Count = 1 Then
                 PMmisc.msgBoxInfo("Er dient minimaal 1 item te blijven bestaan! Pas evt. de gegevens aan.", MessageBoxButton.OK, Me)
                 Exit Sub
             End If
@@ -197,8 +197,8 @@ Public Class ItemsManagementWindow
                     Dim htValues As New Hashtable
                     htValues.Add(If(pub_sNaamFieldName, ""), row("Omschrijving"))
 
-                    ' The returned ID is not put back in the row; the reload below supplies the
-                    ' real IDs.
+                    ' The returned ID is put back into the row of the real table below. The reload
+                    ' after the loop brings in the rest.
                     iID = PMdb.InsertRecord(If(pub_sTableName, ""), htValues)
 
                     If PMdb.ErrorCount > 0 Then
@@ -207,6 +207,12 @@ Public Class ItemsManagementWindow
                         Exit Sub
                     End If
 
+                    ' Mark the inserted row as saved in the real table so it is not inserted again.
+                    For Each drSaved As DataRow In PMdtophaalgegevens.Select("TempID='" & row("TempID").ToString & "'")
+                        drSaved("ID") = iID
+                        drSaved.AcceptChanges()
+                    Next
+
                 End If
 
                 If row.RowState = DataRowState.Deleted Then
@@ -214,6 +220,11 @@ Public Class ItemsManagementWindow
                     ' Original version.
                     Dim sSQL = "DELETE FROM " & pub_sTableName & " WHERE " & pub_sIDfieldName & "=" & CInt(row("ID", DataRowVersion.Original)) & ""
                     PMdb.ExecSQL(sSQL)
+                    If PMdb.ErrorCount > 0 Then
+                        Dim sErrorMessage As String = PMdb.GetErrorText(1)
+                        PMmisc.msgBoxError("Er is een fout opgetreden bij het wegschrijven naar SQL Server!" & Environment.NewLine & Environment.NewLine & "De gewijzigde gegevens zijn NIET opgeslagen. Probeert u het nog een keer of neem contact op met de systeembeheerder." & Environment.NewLine & Environment.NewLine & "SQL Server foutmelding: " & sErrorMessage, "", Me)
+                        Exit Sub
+                    End If
 
                 End If
 
@@ -277,6 +288,7 @@ Public Class ItemsManagementWindow
                 Dim result As System.Windows.Forms.DialogResult = PMmisc.msgBoxInfo("U hebt wijzigingen aangebracht in het huidige venster, maar deze (nog) niet in de database vastgelegd." & Environment.NewLine & Environment.NewLine & "Wilt u deze eerst opslaan, voordat u verder gaat?", MessageBoxButton.YesNoCancel, Me)
                 If result = System.Windows.Forms.DialogResult.Yes Then
                     cmdOpslaan_Click(Nothing, Nothing)   'opslaan wijzigingen
+                    If PMdtophaalgegevens.GetChanges IsNot Nothing Then Return False
                 ElseIf result = System.Windows.Forms.DialogResult.Cancel Then
                     Return False      'terug naar formulier met wijziging(en)
                 End If

@@ -122,7 +122,7 @@ Public Class TitulatuurWindow
 
             ' Minimaal heel dient 1 titel te bestaan!
 
-            If PMdtTitulatuurgegevens.Rows.Count = 1 Then
+            If PMdtTitulatuurgegevens.DefaultView.Count = 1 Then
                 PMmisc.msgBoxInfo("Er dient minimaal 1 titel te blijven bestaan! Pas evt. de gegevens aan.", MessageBoxButton.OK, Me)
                 Exit Sub
             End If
@@ -267,6 +267,12 @@ Public Class TitulatuurWindow
                         Exit Sub
                     End If
 
+                    ' Mark the inserted row as saved in the real table so it is not inserted again.
+                    For Each drSaved As DataRow In PMdtTitulatuurgegevens.Select("TempID='" & changeRow("TempID").ToString & "'")
+                        drSaved("ID") = inserTitulatuurID
+                        drSaved.AcceptChanges()
+                    Next
+
                 End If
 
                 ' Wegschrijven verwijderingen van bestaande records
@@ -276,6 +282,11 @@ Public Class TitulatuurWindow
                     ' to come from the Original version.
                     PMsql = "DELETE FROM tblTitulatuur WHERE ID=" & CInt(changeRow.Item("ID", DataRowVersion.Original)) & ""
                     PMdb.ExecSQL(PMsql)
+                    If (PMdb.ErrorCount > 0) Then
+                        Dim ErrMsg3 As String = PMdb.GetErrorText(1)
+                        PMmisc.msgBoxError("Er is een fout opgetreden bij het wegschrijven naar SQL Server!" & Environment.NewLine & Environment.NewLine & "De gewijzigde gegevens zijn NIET opgeslagen. Probeert u het nog een keer of neem contact op met de systeembeheerder." & Environment.NewLine & Environment.NewLine & "SQL Server foutmelding: " & ErrMsg3, "", Me)
+                        Exit Sub
+                    End If
 
                 End If
 
@@ -367,6 +378,7 @@ Public Class TitulatuurWindow
                 ' window open.
                 If result = System.Windows.Forms.DialogResult.Yes Then
                     cmdOpslaan_Click(Nothing, Nothing)
+                    If PMdtTitulatuurgegevens.GetChanges() IsNot Nothing Then Return False
                 ElseIf result = System.Windows.Forms.DialogResult.Cancel Then
                     Return False
                 End If

@@ -1,4 +1,5 @@
 Imports System.IO
+Imports System.Reflection
 Imports GaldaRio
 Imports Xunit
 
@@ -69,6 +70,44 @@ Namespace GaldaRioTests
             Assert.Equal({6000.0, 6000.0}, {staat.Rows(0)("Totaal"), staat.Rows(0)("Boekwaarde")})
             Assert.Equal(0.0, staat.Rows(1)("Boekwaarde"))
             f.Hide()
+        End Sub
+
+        <Fact>
+        Public Sub AfschrijfstaatVanActiefAfgevoerdVoorDeEerstePeriodeIsLeeg()
+            Dim r = NieuwActief()
+            r("Afgevoerd") = True
+            r("AfvoerDatum") = #6/30/2019#
+            Dim f As New frmTabel With {.pAf1 = r, .pMutatie = False, .pMethode = "Lineair"}
+            f.Show()
+            Dim staat As DataTable = f.ReportViewer1.LocalReport.DataSources("dsTabel_Staat13").Value
+            Assert.Empty(staat.Rows)
+            f.Hide()
+        End Sub
+
+        <Fact>
+        Public Sub VolgendeMutatieToontDieMutatieInDeVelden()
+            Dim r = NieuwActief()
+            Dim mut As New DataTable("Mutatie")
+            For Each c In {"MutID:Int32", "Soort:String", "MutDat:DateTime", "Bedrag:Double", "TallanoID:Int32", "MutPercent:Double",
+                           "BedrijfsEconomisch:Boolean", "Fiscaal:Boolean", "WOZAanpassing:Boolean", "Eenmalig:Boolean", "RestwaardeAanpassing:Boolean"}
+                mut.Columns.Add(c.Split(":"c)(0), Type.GetType("System." & c.Split(":"c)(1)))
+            Next
+            mut.Rows.Add(1, "Uitbreiding", #3/1/2020#, 1000.0, 1, 0.0, True, True, False, False, False)
+            mut.Rows.Add(2, "Ombouw", #6/1/2020#, 500.0, 1, 0.0, True, True, False, False, False)
+            Dim f As New frmMut With {.pActRow = r}
+            f.pMut = mut
+            f.MutIndex = 1
+            Assert.Equal({"2", "Ombouw"}, {f.txtMutID.Text, f.txtSoort.Text})
+        End Sub
+
+        <Fact>
+        Public Sub InitieleAfschrijvingZonderGetalTeltAlsNul()
+            ' The rule reads only its arguments; the form is not built, as its sort buttons need the user settings.
+            Dim f As Object = Runtime.Serialization.FormatterServices.GetUninitializedObject(GetType(frmTallano))
+            GC.SuppressFinalize(f)
+            Dim toets = GetType(frmTallano).GetMethod("InitieelGelijkAanschaf", BindingFlags.NonPublic Or BindingFlags.Instance)
+            Assert.False(CBool(toets.Invoke(f, {"1000", "geen"})))
+            Assert.True(CBool(toets.Invoke(f, {"1000", "999"})))
         End Sub
     End Class
 

@@ -93,6 +93,21 @@ Namespace ObviTraTests
         End Sub
 
         <Fact>
+        Public Sub PersoneelskaartToetstKorteOfFouteBsnEnSlaatVerwijderdeEnOnvolledigePeriodesOver()
+            Dim w As Object = Venster("PersonnelCardWindow")
+            Assert.False(CBool(Roep(w, "CheckSofinummer", "5", "")))
+            Assert.False(CBool(Roep(w, "CheckSofinummer", "BE1234567A958", "")))
+            Dim contracten As New DataTable
+            contracten.Columns.Add("BeginDatum", GetType(Date)) : contracten.Columns.Add("EindDatum", GetType(Date))
+            contracten.Rows.Add(#1/1/2023#, DBNull.Value)
+            contracten.AcceptChanges()
+            contracten.Rows(0).Delete()
+            contracten.Rows.Add(DBNull.Value, #12/31/2024#)
+            Assert.True(CBool(Roep(w, "CheckOverlap_EindDatums", #6/1/2024#, contracten)))
+            Assert.False(CBool(Roep(w, "CheckOverlap_BeginDatums", #6/1/2024#, contracten)))
+        End Sub
+
+        <Fact>
         Public Sub PersoneelslijstGeeftDeAangevinktenEnHunKinderenAanMailMerge()
             Dim personeel As New DataTable
             For Each k As String In {"PersoonID", "Aangevinkt", "NaamPersoneel", "Aanhef", "PersoneelPostadres", "PersoneelPostadresPostcode", "PersoneelPostadresPlaats"}
@@ -210,7 +225,14 @@ Namespace ObviTraTests
             gebruikers.AcceptChanges()
             gebruikers.Rows(0)("Password") = "Geheim!1"
 
-            Roep(Venster("UserAccountsWindow", "PMdb", d, "PMdtGebruikers", gebruikers, "pub_bHRMLicentieAanwezig", True), "cmdOpslaan_Click", Nothing, Nothing)
+            ' The save reports its errors, so it gets the buttons it disables afterwards, and no dossier (no settings).
+            Dim knoppen() As Object = {"_cmdOpslaan", "_cmdOpslaanEnSluiten", "_cmdHerstellen", "_cmdAnnuleren"}.SelectMany(Function(k) {k, Element("UserAccountsWindow", k)}).ToArray()
+            BRANODEX.Configuration.ConfigService.Current.RaiseException = False
+            Try
+                Roep(Venster("UserAccountsWindow", {"PMdb", d, "PMdtGebruikers", gebruikers, "pub_bHRMLicentieAanwezig", True}.Concat(knoppen).ToArray()), "cmdOpslaan_Click", Nothing, Nothing)
+            Finally
+                BRANODEX.Configuration.ConfigService.Current.RaiseException = True
+            End Try
 
             Dim wachtwoorden() As String = Waarden(d, "SELECT Password FROM tblPersoneelEigen ORDER BY PersoonID")
             Assert.NotEqual("Geheim!1", wachtwoorden(0))
@@ -234,6 +256,31 @@ Namespace ObviTraTests
             Assert.Equal({"12 - P012", "Overig"}, Directory.GetDirectories(root).Select(Function(p) Path.GetFileName(p)).OrderBy(Function(n) n).ToArray())
             Assert.Equal({"\12 - P012\Contracten"}, Waarden(d, "SELECT BestandsPad FROM tblDocsPersoneel"))
             Assert.Equal({"\12 - P012\pas.pdf"}, Waarden(d, "SELECT PadPDFpaspoort FROM tblPersoneelEigen"))
+        End Sub
+
+        <Fact>
+        Public Sub IdBewijzenGaanNaarHunMapEnEenOntbrekendBestandHoudtZijnPad()
+            Dim root As String = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), "dossier" & Guid.NewGuid().ToString("N"))).FullName
+            File.WriteAllText(Path.Combine(Directory.CreateDirectory(Path.Combine(root, "12 - P012")).FullName, "pas.pdf"), "")
+            Dim d = Db("CREATE TABLE tblPersoneelEigen (PersoonID INT, PadPDFpaspoort TEXT, PadPDFidentiteitsbewijs TEXT, PadPDFrijbewijs TEXT)",
+                       "INSERT INTO tblPersoneelEigen VALUES (12, '\12 - P012\pas.pdf', '\12 - P012\id.pdf', NULL)")
+            Dim id As Object = Element("PersonnelCardWindow", "_txtPersoonID")
+            id.Text = "12"
+
+            Roep(Venster("PersonnelCardWindow", "pub_sPersDos", root, "_txtPersoonID", id, "sPersoneelsID", "P012", "SecondDatabase", d, "_database", d), "ActualiserenPDF_v804")
+
+            Assert.Equal({"\12 - P012\ID-Bescheiden in PDF\pas.pdf|\12 - P012\id.pdf"}, Waarden(d, "SELECT PadPDFpaspoort || '|' || PadPDFidentiteitsbewijs FROM tblPersoneelEigen"))
+        End Sub
+
+        <Fact>
+        Public Sub OnderhoudHersteltHetPadVanEenDocumentInEenAndersGenoemdeMap()
+            Dim d = Db("CREATE TABLE tblPersoneelEigen (PersoonID INT, PersoneelsID TEXT, PadPDFpaspoort TEXT, PadPDFidentiteitsbewijs TEXT)",
+                       "INSERT INTO tblPersoneelEigen VALUES (12, 'P012', '', '')",
+                       "CREATE TABLE tblDocsPersoneel (DossierVan INT, BestandsPad TEXT, BestandsNaam TEXT)", "INSERT INTO tblDocsPersoneel VALUES (12, '\12 - oud\Contracten', 'a.pdf')")
+
+            CType(FormatterServices.GetUninitializedObject(GetType(clsOnderhoud)), clsOnderhoud).Repareerbestandsregistraties(d, Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), "dossier" & Guid.NewGuid().ToString("N"))).FullName)
+
+            Assert.Equal({"\12 - P012\Contracten"}, Waarden(d, "SELECT BestandsPad FROM tblDocsPersoneel"))
         End Sub
 
         <Fact>
@@ -284,6 +331,21 @@ Namespace ObviTraTests
             Assert.Equal({Format(7.75, "0.00"), Format(0.0, "0.00")}, regels.Rows.Cast(Of DataRow).Select(Function(r) r("UrenBoeken").ToString).ToArray())
             Assert.True(CBool(knop.IsEnabled))
             regels.Rows(0)("UrenBoeken") = "0" : Roep(w, "CountUren")
+            Assert.False(CBool(knop.IsEnabled))
+        End Sub
+
+        <Fact>
+        Public Sub VerlofAfboekenGaatNietOnderNulEnBevestigtNietBijOnleesbareUren()
+            Dim regels As New DataTable
+            regels.Columns.Add("VirtualID") : regels.Columns.Add("UrenBoeken")
+            regels.Rows.Add(1, Format(8, "0.00")) : regels.Rows.Add(2, Format(0, "0.00"))
+            Dim knop As Object = Element("LeaveBookingWindow", "_cmdBevestigen")
+            Dim w As Object = Venster("LeaveBookingWindow", "virtualPMdtJaar", regels, "_cmdBevestigen", knop)
+
+            Roep(w, "TimeDOWN", regels, 2, 2024) : Roep(w, "CountUren")
+            Assert.Equal(Format(0, "0.00"), regels.Rows(1)("UrenBoeken").ToString)
+            Assert.True(CBool(knop.IsEnabled))
+            regels.Rows(1)("UrenBoeken") = "acht" : Roep(w, "CountUren")
             Assert.False(CBool(knop.IsEnabled))
         End Sub
 
