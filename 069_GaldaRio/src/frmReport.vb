@@ -214,14 +214,15 @@ Public Class frmReport
         If e.Error Is Nothing Then
             DepreciationTables.Clear()
             DepreciationTables = e.Result
+            ' Without the tables a report can't be shown, so the buttons stay disabled after an error.
+            btnShow.Enabled = True
+            btnShow2.Enabled = True
         Else
             Boodschap.Show(e.Error.Message)
         End If
 
         btnShow.Text = "Tonen"
         btnShow2.Text = "Tonen"
-        btnShow.Enabled = True
-        btnShow2.Enabled = True
         btnShow.ForeColor = kleur
         btnShow2.ForeColor = kleur
 
