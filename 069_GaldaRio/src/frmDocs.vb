@@ -62,15 +62,11 @@ Public Class frmDocs
 
   Private Sub lstDocs_Doubleclick(ByVal sender As Object, ByVal e As System.EventArgs) Handles lstDocs.DoubleClick
     If lstDocs.SelectedItem Is Nothing Then Exit Sub
-    Dim leftStr As String = lstDocs.SelectedItem
-    ' Relies on the list text built in Load, "Soort - Docnaam - Omschrijving"; "Factuur - a.pdf -
-    ' jan" becomes "Factuur - a.pdf", then doctype "Factuur" and file "a.pdf" (Mid is 1-based, ix
-    ' 0-based, so ix + 3 skips " - ").
-    leftStr = Strings.Left(leftStr, leftStr.IndexOf(" - ", leftStr.IndexOf(" - ") + 3))
-    Dim ix As Integer = leftStr.IndexOf("-")
-    Dim doctype As String = Strings.Left(leftStr, ix - 1)
-
-    leftStr = Mid(leftStr, ix + 3)
+    ' The list holds one line per row of Document, in the same order, so the doctype and the file
+    ' name come from that row and a hyphen in the description or the name doesn't matter.
+    Dim drDoc As DataRow = dsDocs.Tables("Document").Rows(lstDocs.SelectedIndex)
+    Dim doctype As String = drDoc("Soort").ToString
+    Dim leftStr As String = drDoc("Docnaam").ToString
 
     Dim sLocation As String
     ' Only "Factuur" maps to the invoice folder; every other Soort opens from the policy folder.
