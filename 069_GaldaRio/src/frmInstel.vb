@@ -33,6 +33,11 @@ Public Class frmInstel
         Dim A As OleDbCommandBuilder
         Dim fout As Boolean = False
         If Not IsNumeric(txtMaxBedrag.Text) Then
+            ' On closing the user may still stop without saving.
+            If checkChanges Then
+                If TallanoMain.Boodschap.Show("Het maximum bedrag is geen geldig getal, dus de wijzigingen kunnen niet worden bewaard." & Environment.NewLine & Environment.NewLine & "Wilt u stoppen zonder te bewaren?", "Bevestigen stoppen", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = DialogResult.Yes Then Return 2
+                Return 1
+            End If
             TallanoMain.Boodschap.Show("Het maximum bedrag is geen geldig getal.", "Fout opgetreden", MessageBoxButtons.OK, MessageBoxIcon.Warning)
             Return 1
         End If
