@@ -331,7 +331,7 @@ Public Class frmHerBeheer
         'Haal activaid op
         ActId = cboTallano.SelectedValue
         'Controleer of het opgegeven herinvesteringsbedrag niet hoger is dan het nog toe te kennen saldo
-        If CInt(txtBedragNw.Text) > CInt(txtSaldo.Text) Then
+        If CDbl(txtBedragNw.Text) > CDbl(txtSaldo.Text) Then
             Boodschap.Show("Maximaal bedrag is " & Format(CInt(txtSaldo.Text), "c"), "Maximum beschikbaar bedrag", _
             MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             txtBedragNw.Text = txtSaldo.Text
@@ -341,7 +341,7 @@ Public Class frmHerBeheer
         'Controleer of het opgegeven herinvesteringsbedrag niet hoger is dan het oorspronkelijke investeringsbedrag
         Dim bedrag As Double
         bedrag = GetValue("Select (Aanschafwaarde - InitAfschrijving - RestwaardeFiscaal - HerInvestering) From Tallano where TallanoID = " & ActId, "0")
-        If CInt(txtBedragNw.Text) > CInt(bedrag) Then
+        If CDbl(txtBedragNw.Text) > bedrag Then
             Boodschap.Show("Het opgegeven bedrag is hoger dan de investering " & Format(CInt(bedrag), "c"), "Investeerde bedrag", _
             MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             txtBedragNw.Text = CInt(bedrag)
