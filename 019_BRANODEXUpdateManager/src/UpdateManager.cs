@@ -462,6 +462,11 @@ System.Environment.NewLine +
 
                         // load files
                         FileInfo fi = new FileInfo(dlUrl);
+                        if (!fi.Exists)
+                        {
+                            errLog = errLog + System.Environment.NewLine + System.Environment.NewLine + "Het bronbestand " + dlUrl + " ontbreekt; " + target + " is niet bijgewerkt.";
+                            continue;
+                        }
                         if (File.Exists(target))
                         {
                             FileInfo t = new FileInfo(target);
