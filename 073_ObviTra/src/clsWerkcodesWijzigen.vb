@@ -88,6 +88,8 @@ Public Class clsWerkcodesWijzigen
 
             Dim dt As New System.Data.DataTable()
             PMdbConnClone1.GetData(sSQL, dt)
+            ' GetData keeps a failed query in ErrorCount; throw it, so the Catch below reports it.
+            If PMdbConnClone1.ErrorCount > 0 Then Throw New Exception(PMdbConnClone1.GetErrorText(1))
 
             For Each objRow As System.Data.DataRow In dt.Rows
                 Dim sTabelNaam As String = objRow("name").ToString
@@ -101,6 +103,7 @@ Public Class clsWerkcodesWijzigen
                     Dim dtColumns As New System.Data.DataTable()
 
                     PMdbConnClone1.GetData(sSQLcolumns, dtColumns)
+                    If PMdbConnClone1.ErrorCount > 0 Then Throw New Exception(PMdbConnClone1.GetErrorText(1))
 
                     For Each objRowColumns As System.Data.DataRow In dtColumns.Rows
                         Dim sVeldnaam As String = objRowColumns("column_name").ToString
@@ -138,6 +141,7 @@ Public Class clsWerkcodesWijzigen
         Dim dt As New System.Data.DataTable()
 
         database.GetData(String.Format(" SELECT {0} FROM {1} WHERE {2} = '{3}'", sVeldnaam, sTabelNaam, sVeldnaam, SqlTekst(sWerkcode)), dt)
+        If database.ErrorCount > 0 Then Throw New Exception(database.GetErrorText(1))
 
         '-- Test of deze WerkcodeID voorkomt:
         If dt.Rows.Count <> 0 Then

@@ -87,6 +87,8 @@ Public Class clsWerkcodesWijzigen
 
             Dim dtSQLtabellen As New DataTable
             PMdbConnClone1.GetData(sSqlStrTabellen, dtSQLtabellen)
+            ' GetData keeps a failed query in ErrorCount; throw it, so the Catch below reports it.
+            If PMdbConnClone1.ErrorCount > 0 Then Throw New Exception(PMdbConnClone1.GetErrorText(1))
             For Each drSqlTabel As DataRow In dtSQLtabellen.Rows
                 Dim sTabelNaam As String = drSqlTabel("table_name").ToString
 
@@ -100,6 +102,7 @@ Public Class clsWerkcodesWijzigen
                                   " WHERE table_name='" & Replace(sTabelNaam, "'", "''") & "'"
                 Dim dtSqlVelden As New DataTable
                 PMdbConnClone1.GetData(sSqlStrTabellen, dtSqlVelden)
+                If PMdbConnClone1.ErrorCount > 0 Then Throw New Exception(PMdbConnClone1.GetErrorText(1))
                 For Each drSqlVeld As DataRow In dtSqlVelden.Rows
                     Dim sVeldNaam As String = drSqlVeld("column_name").ToString
                     ' Only these four exact column names are processed. Other columns matching
@@ -166,6 +169,7 @@ Public Class clsWerkcodesWijzigen
     Public Function CheckWerkcodeInTabellen(database As BRANODEX.DataBase, ByVal sTabelNaam As String, ByVal sVeldnaam As String, ByVal sWerkcode As String, ByRef iAantal As Integer) As Boolean
         Dim dt As New DataTable
         database.GetData(String.Format("SELECT {0} FROM {1} WHERE {2} = '{3}'", sVeldnaam, sTabelNaam, sVeldnaam, Replace(sWerkcode, "'", "''")), dt)
+        If database.ErrorCount > 0 Then Throw New Exception(database.GetErrorText(1))
 
         ' iAantal is only set when rows are found.
         If dt.Rows.Count <> 0 Then
