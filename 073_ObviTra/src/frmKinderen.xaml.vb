@@ -171,7 +171,7 @@ Partial Public Class ChildCardWindow
         End Try
         '
     End Sub
-    Private Sub CheckWijzigingenJN()
+    Private Function CheckWijzigingenJN() As Boolean
         '
         '   Controleer op wijzigingen. Zo ja, vraag of er moet worden opgeslagen
         '
@@ -213,9 +213,10 @@ Partial Public Class ChildCardWindow
                 If PMmisc.msgBoxInfo("U hebt wijzigingen aangebracht in de huidige kinderkaart, maar deze (nog) niet in de database vastgelegd." &
                 Environment.NewLine & Environment.NewLine & "Wilt u deze eerst opslaan, voordat u verder gaat?",
                 MessageBoxButton.YesNo, Me) = Forms.DialogResult.Yes Then
-                    ' Answering No, or a failed save, still lets the window close, because Closing
-                    ' is never cancelled.
+                    ' Answering No lets the window close; a failed save leaves its changes
+                    ' pending and keeps the window open.
                     OpslaanInDB_Kinderen()
+                    If PMdtKinderen.GetChanges() IsNot Nothing Then Return False
                 End If
             End If
             '
@@ -225,7 +226,8 @@ Partial Public Class ChildCardWindow
             Mouse.OverrideCursor = Nothing
             '
         End Try
-    End Sub
+        Return True
+    End Function
     Private Sub cmdOpslaanEnSluiten_Click(sender As Object, e As RoutedEventArgs)
         '
         OpslaanInDB_Kinderen()
@@ -420,6 +422,6 @@ Partial Public Class ChildCardWindow
     End Sub
     Private Sub frmKinderen_Closing(sender As Object, e As CancelEventArgs)
         '   Controleer wijzigingen
-        CheckWijzigingenJN()
+        If Not CheckWijzigingenJN() Then e.Cancel = True
     End Sub
 End Class
