@@ -257,6 +257,8 @@ Partial Public Class CompanyCarWindow
             End If
 
             If bNieuwPad = True Then
+                ' A dossier folder that MaakDossier could not make has already been reported.
+                If IO.Directory.Exists(sDossierPersoneel) = False Then Exit Sub
                 ' On a name clash, the time of the copy is added before the extension, with ":"
                 ' removed and "/" and "\" turned into "-" so the name stays valid. For example,
                 ' "offerte.pdf" at 14:07 becomes "offerte_<short date>_1407.pdf". The date format
