@@ -170,8 +170,8 @@ Public Class ItemsManagementWindow
             If PMdtophaalgegevens.GetChanges Is Nothing Then Exit Sub
 
             Dim iID As Integer = 0
-            ' An error on a row stops the loop and skips AcceptChanges, so the table's changes
-            ' stay pending.
+            ' An error on a row stops the loop and skips AcceptChanges, so the changes not yet
+            ' written stay pending; inserted rows are already marked saved.
             For Each row As DataRow In PMdtophaalgegevens.GetChanges.Rows
 
                 If row.RowState = DataRowState.Modified Then
@@ -277,7 +277,8 @@ Public Class ItemsManagementWindow
     End Sub
 
     ''' <summary>
-    ''' Returns False only on Cancel. Yes saves first; No closes and discards the changes.
+    ''' Returns False on Cancel, and after Yes when the save left changes pending. No closes and
+    ''' discards the changes.
     ''' </summary>
     Private Function CheckWijzigingenJN() As Boolean
         Try

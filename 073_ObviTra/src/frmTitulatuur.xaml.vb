@@ -223,8 +223,9 @@ Public Class TitulatuurWindow
                     For Each column As DataColumn In PMdtTitulatuurgegevens.Columns
                         If column.ColumnName <> "ID" AndAlso column.ColumnName <> "TempID" Then
                             ' An empty abbreviation stops the save at this row. Rows already
-                            ' written stay written, AcceptChanges is not reached, and the table
-                            ' keeps its pending changes.
+                            ' written stay written and inserted ones are marked saved;
+                            ' AcceptChanges is not reached, so the table keeps its other pending
+                            ' changes.
                             If (changeRow.Item("Afkorting").ToString() = "") Then
                                 PMmisc.msgBoxError("U kunt geen lege afkorting opslaan!", "", Me)
                                 Exit Sub
@@ -235,8 +236,8 @@ Public Class TitulatuurWindow
                     Next
 
                     PMdb.UpdateRecords("tblTitulatuur", updateParams, queryParams)
-                    ' After a database error the loop stops and the changes stay pending, so the
-                    ' user can try again.
+                    ' After a database error the loop stops and the changes not yet written stay
+                    ' pending, so the user can try again.
                     If (PMdb.ErrorCount > 0) Then
                         Dim ErrMsg1 As String = PMdb.GetErrorText(1)
                         PMmisc.msgBoxError("Er is een fout opgetreden bij het wegschrijven naar SQL Server!" & Environment.NewLine & Environment.NewLine & "De gewijzigde gegevens zijn NIET opgeslagen. Probeert u het nog een keer of neem contact op met de systeembeheerder." & Environment.NewLine & Environment.NewLine & "SQL Server foutmelding: " & ErrMsg1, "", Me)
@@ -374,8 +375,8 @@ Public Class TitulatuurWindow
                                                                "Wilt u deze eerst opslaan, voordat u verder gaat?",
                                                                 MessageBoxButton.YesNoCancel, Me)
 
-                ' Yes saves and then allows closing. No closes and discards. Cancel keeps the
-                ' window open.
+                ' Yes saves and allows closing only when the save left nothing pending. No closes
+                ' and discards. Cancel keeps the window open.
                 If result = System.Windows.Forms.DialogResult.Yes Then
                     cmdOpslaan_Click(Nothing, Nothing)
                     If PMdtTitulatuurgegevens.GetChanges() IsNot Nothing Then Return False
