@@ -67,6 +67,8 @@ Namespace SpecOpsTests
             Assert.Contains("werkcode bijzondere uren", w.WerkcodesAnalyseren(db, "ZK", False))
             Assert.DoesNotContain("werkcode bijzondere uren", w.WerkcodesAnalyseren(db, "JR", False))
             Assert.Contains("voortgangscontrole", w.WerkcodesAnalyseren(db, "JR", True))
+            ' The table list can't be read here (no sys.tables), so the scan is unfinished and the code counts as in use.
+            Assert.Equal("Wordt gebruikt!", w.WerkcodeTabelLoop(db, "JR", True, False, ""))
             Assert.True(w.CheckWerkcodeGeleideUren(db, "SAL"))
             Assert.False(w.CheckWerkcodeGeleideUren(db, "Salaris2"))
 
