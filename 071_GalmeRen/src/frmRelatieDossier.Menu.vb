@@ -428,7 +428,7 @@ Partial Public Class frmRelatieDossier
                 End If
 
                 'Doe de verwijdering
-                If ClsDocmanagement.VerwijderEnkelvoudigeRegistratieInDatabase(iDocument, PMdb) = True Then
+                If ClsDocmanagement.VerwijderEnkelvoudigeRegistratieInDatabase(iDocument, PMdb) = True AndAlso Not PMdb.DbError() Then
 
                     Me.txtZoekTekst.Text = ""
 
@@ -454,7 +454,8 @@ Partial Public Class frmRelatieDossier
                     PMmisc.msgBoxInfo("Registratie verwijderd.", MessageBoxButton.OK, Me)
 
                 Else
-                    ' The delete swallows its own errors and reports them as False.
+                    ' The delete reports a refusal as False, and a failed delete of the tblDocs row
+                    ' only through DbError.
                     PMmisc.msgBoxError("Fout bij verwijderen van bestandsregistratie; de registratie is niet (geheel) verwijderd.", "", Me)
                 End If
             End If
