@@ -409,7 +409,7 @@ Partial Public Class DocumentRegistrationOverview
 
             ' The registration is removed from the database first. The file itself is removed only
             ' when that succeeded and the user chose to delete it completely.
-            If ClsPMDocMakerGeneral.VerwijderEnkelvoudigeRegistratieInDatabase(iDocid, DatabaseHelper) Then
+            If ClsPMDocMakerGeneral.VerwijderEnkelvoudigeRegistratieInDatabase(iDocid, DatabaseHelper) AndAlso Not DatabaseHelper.DbError() Then
 
                 If Me.optBestandGeheelVerwijderen.IsChecked = True Then
                     Dim sPad As String = PMmisc.GetValueFromSelectedRow(PMmisc.GetSelectedDataRowFromListView(Me.lvwOverzichtBestandsRegistraties), "DocumentPad").ToString
@@ -428,6 +428,8 @@ Partial Public Class DocumentRegistrationOverview
 
                 ' Only the deleted row is removed from the list, so the list is not reloaded.
                 DeleteRecordFromListView(iDocid)
+            Else
+                PMmisc.msgBoxError("De registratie kon niet (geheel) worden verwijderd!", "", Me)
             End If
 
         Catch ex As Exception
