@@ -636,7 +636,7 @@ Partial Public Class DigitalDossierWindow
                     End If
                     PMdb.ExecSQL(sSq)
                     If PMdb.ErrorCount > 0 Then
-                        PMdb.GetErrorText(1)
+                        Throw New Exception(PMdb.GetErrorText(1))
                     End If
                     ' Blanking can leave several rows with the same parent path and an empty
                     ' column, including a leaf row the parent already had. All rows but the first
@@ -653,6 +653,7 @@ Partial Public Class DigitalDossierWindow
                                 Dim iDupDirID As Integer = rij("DirID")
                                 sSq = " DELETE FROM tblExplFoldersDossierSchemas WHERE DirID='" & iDupDirID.ToString & "'"
                                 PMdb.ExecSQL(sSq)
+                                If PMdb.ErrorCount > 0 Then Throw New Exception(PMdb.GetErrorText(1))
                             End If
                         Next
                     End If
@@ -667,7 +668,7 @@ Partial Public Class DigitalDossierWindow
                     sSq = " UPDATE tblExplFoldersDossierSchemas SET Submap3 ='', Submap4='' WHERE DossierSchemaID=" & iDossierSchemaID & " AND Dossier_id='" & sHoofdMap & "' AND Submap1='" & sSubmap1 & "' AND Submap2='" & sSubmap2 & "' AND Submap3='" & SqlTekst(sHuidigeMapNaam) & "'"
                     PMdb.ExecSQL(sSq)
                     If PMdb.ErrorCount > 0 Then
-                        PMdb.GetErrorText(1)
+                        Throw New Exception(PMdb.GetErrorText(1))
                     End If
                     sSq = " SELECT * FROM tblExplFoldersDossierSchemas WHERE DossierSchemaID=" & iDossierSchemaID & " AND Dossier_id='" & sHoofdMap & "' AND Submap1='" & sSubmap1 & "' AND Submap2='" & sSubmap2 & "' AND (Submap3='' OR Submap3 Is Null)"
                     Dim dtDuplicaten As New DataTable
@@ -679,6 +680,7 @@ Partial Public Class DigitalDossierWindow
                                 Dim iDupDirID As Integer = rij("DirID")
                                 sSq = " DELETE FROM tblExplFoldersDossierSchemas WHERE DirID='" & iDupDirID.ToString & "'"
                                 PMdb.ExecSQL(sSq)
+                                If PMdb.ErrorCount > 0 Then Throw New Exception(PMdb.GetErrorText(1))
                             End If
                         Next
                     End If
@@ -691,7 +693,7 @@ Partial Public Class DigitalDossierWindow
                     sSq = " UPDATE tblExplFoldersDossierSchemas SET Submap2='', Submap3 ='', Submap4='' WHERE DossierSchemaID=" & iDossierSchemaID & " AND Dossier_id='" & sHoofdMap & "' AND Submap1='" & sSubmap1 & "' AND Submap2='" & SqlTekst(sHuidigeMapNaam) & "'"
                     PMdb.ExecSQL(sSq)
                     If PMdb.ErrorCount > 0 Then
-                        PMdb.GetErrorText(1)
+                        Throw New Exception(PMdb.GetErrorText(1))
                     End If
                     sSq = " SELECT * FROM tblExplFoldersDossierSchemas WHERE DossierSchemaID=" & iDossierSchemaID & " AND Dossier_id='" & sHoofdMap & "' AND Submap1='" & sSubmap1 & "' AND (Submap2='' OR Submap2 Is Null)"
                     Dim dtDuplicaten As New DataTable
@@ -703,6 +705,7 @@ Partial Public Class DigitalDossierWindow
                                 Dim iDupDirID As Integer = rij("DirID")
                                 sSq = " DELETE FROM tblExplFoldersDossierSchemas WHERE DirID='" & iDupDirID.ToString & "'"
                                 PMdb.ExecSQL(sSq)
+                                If PMdb.ErrorCount > 0 Then Throw New Exception(PMdb.GetErrorText(1))
                             End If
                         Next
                     End If
@@ -713,7 +716,7 @@ Partial Public Class DigitalDossierWindow
                     sSq = " UPDATE tblExplFoldersDossierSchemas SET Submap1='', Submap2='', Submap3 ='', Submap4='' WHERE DossierSchemaID=" & iDossierSchemaID & " AND Dossier_id='" & sHoofdMap & "' AND Submap1='" & SqlTekst(sHuidigeMapNaam) & "'"
                     PMdb.ExecSQL(sSq)
                     If PMdb.ErrorCount > 0 Then
-                        PMdb.GetErrorText(1)
+                        Throw New Exception(PMdb.GetErrorText(1))
                     End If
                     ' Example: rows Jaar > Fiscaal > A and Jaar > Fiscaal > B. Deleting "Fiscaal"
                     ' (level 2, Submap1) leaves two rows "Jaar" with an empty Submap1, and the
@@ -728,6 +731,7 @@ Partial Public Class DigitalDossierWindow
                                 Dim iDupDirID As Integer = rij("DirID")
                                 sSq = " DELETE FROM tblExplFoldersDossierSchemas WHERE DirID='" & iDupDirID.ToString & "'"
                                 PMdb.ExecSQL(sSq)
+                                If PMdb.ErrorCount > 0 Then Throw New Exception(PMdb.GetErrorText(1))
                             End If
                         Next
                     End If
@@ -1001,6 +1005,7 @@ Partial Public Class DigitalDossierWindow
                     ' The schema number is written before any folder work for that relation.
                     sSq = " UPDATE tblNAW Set DossierSchemaNr=" & iNieuweID & " WHERE RelatieID=" & iKlantID & ""
                     PMdb.ExecSQL(sSq)
+                    If PMdb.ErrorCount > 0 Then Throw New Exception(PMdb.GetErrorText(1))
                     frm.txtMsg.Text = "Bezig met controleren en/of actualiseren van dossier van " & sZoekCode
                     PMmisc.DoEvents()
                     ' Rows with DossierAanwezig "Nee" only get the new schema number. Their
