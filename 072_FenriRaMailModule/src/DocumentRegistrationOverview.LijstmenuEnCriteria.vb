@@ -28,6 +28,7 @@ Partial Public Class DocumentRegistrationOverview
                 strSQL = " UPDATE tblPostUitgaand SET [Check]=1 WHERE PostNummer=" & iPostNummer
             End If
             DatabaseHelper.ExecSQL(strSQL)
+            If DatabaseHelper.ErrorCount > 0 Then Throw New Exception(DatabaseHelper.GetErrorText(1))
 
             ' The row is refreshed only when DatabaseHelper.ErrorCount is zero after the update. Otherwise the
             ' list keeps showing the old status.
