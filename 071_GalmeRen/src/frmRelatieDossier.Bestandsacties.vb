@@ -248,9 +248,9 @@ Partial Public Class frmRelatieDossier
                     ' unchanged.
                     strSQLFROM = priv_strSQLSELECT.Replace("'Nee'", "'Ja'")
                     ' Matches the registrations of this relation whose Pad and Naam equal the
-                    ' copied file at its source directory. Each matching record becomes a new row
+                    ' pasted file at the target directory. Each matching record becomes a new row
                     ' in the list's table.
-                    strSQLWHERE = " WHERE tblDocs.Rel_id=" & pub_iRelatieID & " AND Pad='" & PMmisc.SStripFilePath(priv_sOldPathName).Replace("'", "''") & "' AND Naam='" & priv_sPasteFileName.Replace("'", "''") & "'"
+                    strSQLWHERE = " WHERE tblDocs.Rel_id=" & pub_iRelatieID & " AND Pad='" & sDir.Replace("'", "''") & "' AND Naam='" & priv_sPasteFileName.Replace("'", "''") & "'"
                     strSQL = strSQLFROM & priv_strSQLFROM & strSQLWHERE
 
                     dtr = PMdb.GetReader(strSQL)
