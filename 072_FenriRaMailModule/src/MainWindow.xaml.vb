@@ -124,9 +124,10 @@ Partial Public Class DocumentRegistrationOverview
             clickedItem = CType(FileSystemTreeView.SelectedItem, TreeViewItem)
             strFullPath = clickedItem.Tag.ToString
             If File.Exists(strFullPath) Then
-                Dim p As New Process()
-                p.StartInfo.FileName = strFullPath
-                p.Start()
+                Using p As New Process()
+                    p.StartInfo.FileName = strFullPath
+                    p.Start()
+                End Using
             End If
         Catch ex As Exception
         End Try
