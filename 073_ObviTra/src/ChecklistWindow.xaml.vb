@@ -33,10 +33,10 @@ Partial Public Class ChecklistWindow
                         ' Every child of a day WrapPanel must be a CheckBox; any other element
                         ' type makes this loop throw an InvalidCastException.
                         For Each checkboxObj As CheckBox In panelDay.Children
-                            ' Checkboxes with an empty Tag are skipped; any other Tag must convert
-                            ' with CDate.
+                            ' Checkboxes with an empty Tag are skipped; any other Tag holds the date
+                            ' in day-month-year order.
                             If checkboxObj.Tag IsNot Nothing AndAlso checkboxObj.Tag.ToString <> "" Then
-                                Dim datumWaarde As Date = CDate(checkboxObj.Tag)
+                                Dim datumWaarde As Date = Date.ParseExact(checkboxObj.Tag.ToString.Trim, "d-M-yyyy", Globalization.CultureInfo.InvariantCulture)
 
                                 ' If the database object has recorded an error, no day is marked,
                                 ' even though the table was filled.
@@ -121,7 +121,7 @@ Partial Public Class ChecklistWindow
 
                         For Each checkboxObj As CheckBox In panelDay.Children
                             If checkboxObj.Tag IsNot Nothing AndAlso checkboxObj.Tag.ToString <> "" Then
-                                Dim datumWaarde As Date = CDate(checkboxObj.Tag)
+                                Dim datumWaarde As Date = Date.ParseExact(checkboxObj.Tag.ToString.Trim, "d-M-yyyy", Globalization.CultureInfo.InvariantCulture)
 
                                 If _dataBase.ErrorCount <= 0 Then
                                     ' Each row holds one week for one work code. Ma to Zo hold

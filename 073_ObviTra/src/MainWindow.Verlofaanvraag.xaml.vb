@@ -40,7 +40,7 @@ Partial Public Class LeaveRequestWindow
 #Region "LVWVERLOFAANVRAAG.slICKED/ITEMCLICK/LOSTFOCUS"
 
     ''' <summary>
-    ''' Adds one request row for the date in chk.Tag, which must hold a Date. A date already in its
+    ''' Adds one request row for the date in chk.Tag, which holds it as day-month-year text. A date already in its
     ''' year's table ends the method early, with the cursor restored first.
     ''' </summary>
     Private Sub VirtualPMdt_RegelErbij(chk As CheckBox)

@@ -37,8 +37,8 @@ Partial Public Class SickLeavePlanningWindow
                             ' CheckBoxes without a date tag are left untouched.
                             If Not objChkKnop.Tag Is Nothing AndAlso objChkKnop.Tag.ToString <> "" Then
 
-                                ' The Tag must convert to a date with CDate, or this throws.
-                                Dim dStartDatum As Date = CDate(objChkKnop.Tag)
+                                ' The Tag holds the date in day-month-year order.
+                                Dim dStartDatum As Date = Date.ParseExact(objChkKnop.Tag.ToString.Trim, "d-M-yyyy", Globalization.CultureInfo.InvariantCulture)
 
                                 ' Als er geen DB-errors optreden
                                 If _mainDb.ErrorCount <= 0 Then
@@ -286,8 +286,8 @@ Partial Public Class SickLeavePlanningWindow
                         For Each objChkKnop As CheckBox In wpMaand.Children
                             If Not objChkKnop.Tag Is Nothing AndAlso objChkKnop.Tag.ToString <> "" Then
 
-                                ' The Tag must convert to a date with CDate, or this throws.
-                                Dim dStartDatum As Date = CDate(objChkKnop.Tag)
+                                ' The Tag holds the date in day-month-year order.
+                                Dim dStartDatum As Date = Date.ParseExact(objChkKnop.Tag.ToString.Trim, "d-M-yyyy", Globalization.CultureInfo.InvariantCulture)
 
                                 ' Als er geen DB-errors optreden
                                 If _mainDb.ErrorCount <= 0 Then
