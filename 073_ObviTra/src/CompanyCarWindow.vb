@@ -509,9 +509,9 @@ Partial Public Class CompanyCarWindow
             Next
         End If
 
-        ' The number is the row count plus one, so three periods give period 4. The check above
+        ' The number is the count of rows not deleted plus one, so three periods give period 4. The check above
         ' allows only one unsaved new period at a time.
-        iPeriode = PMdtPeriodegegevens.Rows.Count + 1
+        iPeriode = PMdtPeriodegegevens.Select().Length + 1
 
         'BEGIN: General dates...
         eersteDatumInPeriode = GetBeginDatumPeriode(iPeriode)
