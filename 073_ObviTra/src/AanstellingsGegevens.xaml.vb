@@ -223,6 +223,7 @@ Partial Public Class PersonnelCardWindow
             PersonnelTable = New DataTable
 
             _database.GetData(sSQL, PersonnelTable)
+            If _database.ErrorCount > 0 Then Throw New Exception(_database.GetErrorText(1))
 
             For Each oRow As DataRow In PersonnelTable.Rows
                 Dim dVerlofDatum As Date = oRow.Item("DatumVerlof")

@@ -198,6 +198,7 @@ Partial Public Class CompanyCarWindow
 
             PMdtgegevens = New DataTable
             _database.GetData(strQuery, PMdtgegevens)
+            If _database.ErrorCount > 0 Then Throw New Exception(_database.GetErrorText(1))
 
             ' filter op actief of inactief
             FilterLijst()
@@ -343,8 +344,10 @@ Partial Public Class CompanyCarWindow
             cmbVerzekeringEigendom_SelectionChanged(Nothing, Nothing)
 
             GetPeriodeGegevens(False)
+            If _database.ErrorCount > 0 Then Throw New Exception(_database.GetErrorText(1))
 
             GetDocumentatieLijst()
+            If _database.ErrorCount > 0 Then Throw New Exception(_database.GetErrorText(1))
 
         Catch ex As Exception
             PMmisc.msgBoxInfo(ex.Message, MessageBoxButton.OK, Me)
