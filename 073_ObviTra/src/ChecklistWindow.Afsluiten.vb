@@ -64,6 +64,7 @@ Partial Public Class ChecklistWindow
       If Goedkeuren Then
         'Inplannen in tblUrenPlanningPerDag
         For Each r As DataRow In PMdtAanvraagDatums.Rows
+          If IsDBNull(r("DatumVerlof")) Then Continue For
           Dim DatumVerlof As Date = CDate(r("DatumVerlof"))
           Dim dag As String = ""
           Dim tijdDag As String = r("Dag").ToString
