@@ -236,6 +236,16 @@ Partial Public Class CompanyCarWindow
                     strDelete = "DELETE FROM tblPersoneelEigenWagenparkbeheerPeriodes " &
                                 "WHERE ID=" & CInt(mijnRow("ID", DataRowVersion.Original)) & ""
                     _database.ExecSQL(strDelete)
+                    If _database.ErrorCount > 0 Then
+                        Dim strErrorText As String = _database.GetErrorText(1)
+                        Me.Cursor = Cursors.Arrow
+                        Mouse.OverrideCursor = Nothing
+                        PMmisc.msgBoxError(
+                            "Er is een fout opgetreden bij het wegschrijven naar SQL Server!" & System.Environment.NewLine & System.Environment.NewLine &
+                            "De gewijzigde gegevens zijn NIET opgeslagen. Probeert u het nog een keer of neem contact op met de systeembeheerder." & System.Environment.NewLine & System.Environment.NewLine &
+                            "SQL Server foutmelding: " & strErrorText, "", Me)
+                        Exit Sub
+                    End If
                 End If
             Next
 
