@@ -183,6 +183,27 @@ Namespace ObviTraTests
         End Sub
 
         <Fact>
+        Public Sub NieuwePeriodeNaHetVerwijderenVanEenOpgeslagenPeriodeKrijgtHetVolgendeNummer()
+            Dim voertuigen As New DataTable
+            voertuigen.Columns.Add("ID", GetType(Integer)) : voertuigen.Columns.Add("LeaseJN", GetType(Boolean)) : voertuigen.Columns.Add("EinddatumEigendom", GetType(Date))
+            voertuigen.Rows.Add(7, False)
+            Dim periodes As New DataTable
+            For Each k In ("ID TempID VoertuigID Periode BeginDatum EindDatum AantalDagenPeriode AantalMaandenPeriode LeasePeriodeJN BijtellingJN KilometerregistratieJN Onderhoudskosten " &
+                           "Brandstofkosten PersoonID Bijtellingspercentage BTWPercentageOverPrivegebruik BedragHouderschapsbelasting EigenBijdrageBerijder").Split(" "c)
+                periodes.Columns.Add(k)
+            Next
+            periodes.Rows.Add(1, "-", 7, 1, #1/1/2023#, #12/31/2023#)
+            periodes.Rows.Add(2, "-", 7, 2, #1/1/2024#, #12/31/2024#)
+            periodes.AcceptChanges()
+            periodes.Rows(1).Delete()
+            Dim w As Object = Venster("CompanyCarWindow", "PMdtgegevens", voertuigen, "PMdtPeriodegegevens", periodes, "_vehicleId", "7", "PMmisc", New BRANODEX.Miscelaneous())
+
+            Roep(w, "grdNieuwePeriode_MouseLeftButtonUp", Nothing, Nothing)
+
+            Assert.Equal({"2"}, periodes.Select("ID = '0'").Select(Function(r) r("Periode").ToString()).ToArray())
+        End Sub
+
+        <Fact>
         Public Sub ToewijzingVanBedrijfsmiddelWordtGecontroleerdEnGefilterd()
             Dim d = Db("CREATE TABLE tblPersoneelEigenBedrijfseigendommenToewijzingen (ID INTEGER PRIMARY KEY AUTOINCREMENT, PersoonID INT, EigendomID INT, EigenBijdragePeriode TEXT, EigenBijdrageBedrag NUMERIC, Uitleendatum DATETIME, GeplandeInleverdatum DATETIME, WerkelijkeInleverdatum DATETIME, Omschrijving TEXT)",
                        "INSERT INTO tblPersoneelEigenBedrijfseigendommenToewijzingen (PersoonID, EigendomID, Uitleendatum, WerkelijkeInleverdatum) VALUES (7, 3, '2024-01-01 00:00:00', '2024-02-01 00:00:00')")
