@@ -58,7 +58,7 @@ Partial Public Class ChecklistWindow
                         ' with an empty Tag, and they are skipped.
                         For Each ChildCheckbox As CheckBox In SelectedWrapPanel.Children
                             If ChildCheckbox.Tag IsNot Nothing AndAlso ChildCheckbox.Tag.ToString <> "" Then
-                                Dim dt As Date = Date.ParseExact(ChildCheckbox.Tag.ToString.Trim, "d-M-yyyy", Globalization.CultureInfo.InvariantCulture)
+                                Dim dt As Date = clsFuncties.DatumUitDagTag(ChildCheckbox.Tag)
 
                                 ' Once the database has recorded an error, every remaining day
                                 ' is skipped rather than marked from a possibly incomplete
@@ -190,7 +190,7 @@ Partial Public Class ChecklistWindow
                         Dim SelectedWrapPanel As WrapPanel = CType(grandChild, WrapPanel)
                         For Each ChildCheckbox As CheckBox In SelectedWrapPanel.Children
                             If ChildCheckbox.Tag IsNot Nothing AndAlso ChildCheckbox.Tag.ToString <> "" Then
-                                Dim dt As Date = Date.ParseExact(ChildCheckbox.Tag.ToString.Trim, "d-M-yyyy", Globalization.CultureInfo.InvariantCulture)
+                                Dim dt As Date = clsFuncties.DatumUitDagTag(ChildCheckbox.Tag)
 
                                 If _dataBase.ErrorCount > 0 Then
                                     Continue For

@@ -36,7 +36,7 @@ Partial Public Class ChecklistWindow
                             ' Checkboxes with an empty Tag are skipped; any other Tag holds the date
                             ' in day-month-year order.
                             If checkboxObj.Tag IsNot Nothing AndAlso checkboxObj.Tag.ToString <> "" Then
-                                Dim datumWaarde As Date = Date.ParseExact(checkboxObj.Tag.ToString.Trim, "d-M-yyyy", Globalization.CultureInfo.InvariantCulture)
+                                Dim datumWaarde As Date = clsFuncties.DatumUitDagTag(checkboxObj.Tag)
 
                                 ' If the database object has recorded an error, no day is marked,
                                 ' even though the table was filled.
@@ -121,7 +121,7 @@ Partial Public Class ChecklistWindow
 
                         For Each checkboxObj As CheckBox In panelDay.Children
                             If checkboxObj.Tag IsNot Nothing AndAlso checkboxObj.Tag.ToString <> "" Then
-                                Dim datumWaarde As Date = Date.ParseExact(checkboxObj.Tag.ToString.Trim, "d-M-yyyy", Globalization.CultureInfo.InvariantCulture)
+                                Dim datumWaarde As Date = clsFuncties.DatumUitDagTag(checkboxObj.Tag)
 
                                 If _dataBase.ErrorCount <= 0 Then
                                     ' Each row holds one week for one work code. Ma to Zo hold

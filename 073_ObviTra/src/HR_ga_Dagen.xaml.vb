@@ -59,7 +59,7 @@ Partial Public Class LeaveBookingWindow
                                 ' Every other tag holds a date in day-month-year order.
                                 If oBox.Tag.ToString <> "" Then
 
-                                    Dim DT As DateTime = Date.ParseExact(oBox.Tag.ToString.Trim, "d-M-yyyy", Globalization.CultureInfo.InvariantCulture)
+                                    Dim DT As DateTime = clsFuncties.DatumUitDagTag(oBox.Tag)
 
                                     ' While PMdb reports errors, no box is matched or marked,
                                     ' and every box keeps its current look.
@@ -254,7 +254,7 @@ Partial Public Class LeaveBookingWindow
 
                                 If oBox.Tag.ToString <> "" Then
 
-                                    Dim DT As DateTime = Date.ParseExact(oBox.Tag.ToString.Trim, "d-M-yyyy", Globalization.CultureInfo.InvariantCulture)
+                                    Dim DT As DateTime = clsFuncties.DatumUitDagTag(oBox.Tag)
 
                                     ' Only booking rows whose Datum equals this box's date are
                                     ' used.

@@ -29,7 +29,7 @@ Partial Public Class LeaveBookingWindow
     Private Sub chkMa011_Click(sender As Object, e As RoutedEventArgs)
         Dim chk As CheckBox = TryCast(e.OriginalSource, CheckBox)
         ' Tag holds the date of the calendar cell as text in day-month-year order.
-        Dim dDatum As DateTime = Date.ParseExact(chk.Tag.ToString.Trim, "d-M-yyyy", Globalization.CultureInfo.InvariantCulture)
+        Dim dDatum As DateTime = clsFuncties.DatumUitDagTag(chk.Tag)
         Dim sDatum As String = PMFuncties.sGetQueryDatumString(dDatum)
 
         Dim todayDate As Date
@@ -162,7 +162,7 @@ Partial Public Class LeaveBookingWindow
     End Sub
 
     Private Sub VirtualPMdt_RegelErbij(ByVal chk As CheckBox)
-        Dim dDatum As DateTime = Date.ParseExact(chk.Tag.ToString.Trim, "d-M-yyyy", Globalization.CultureInfo.InvariantCulture)
+        Dim dDatum As DateTime = clsFuncties.DatumUitDagTag(chk.Tag)
         Dim iJaar As Integer = dDatum.Year
         Dim sDag As String = dDatum.DayOfWeek.ToString()
         Dim sDagKort As String = ""
@@ -385,7 +385,7 @@ Partial Public Class LeaveBookingWindow
     End Sub
 
     Private Sub VirtualPMdt_RegelEraf(ByVal chk As CheckBox)
-        Dim dDatum As DateTime = Date.ParseExact(chk.Tag.ToString.Trim, "d-M-yyyy", Globalization.CultureInfo.InvariantCulture)
+        Dim dDatum As DateTime = clsFuncties.DatumUitDagTag(chk.Tag)
         Dim iJaar As Integer = dDatum.Year
 
         ' This removes every row of the date, including one row per werkcode when the day was

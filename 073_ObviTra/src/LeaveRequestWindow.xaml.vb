@@ -61,7 +61,7 @@ Partial Public Class LeaveRequestWindow
                             ' skipped.
                             If chkTemp.Tag IsNot Nothing AndAlso chkTemp.Tag.ToString <> "" Then
                                 ' Dagsoorten vullen...
-                                Dim dTempDag As Date = Date.ParseExact(chkTemp.Tag.ToString.Trim, "d-M-yyyy", Globalization.CultureInfo.InvariantCulture)
+                                Dim dTempDag As Date = clsFuncties.DatumUitDagTag(chkTemp.Tag)
 
                                 ' If the database has reported an error, the days are left
                                 ' unchanged.
@@ -182,7 +182,7 @@ Partial Public Class LeaveRequestWindow
                             ' Only boxes whose Tag holds a date are day cells.
                             If chkTemp.Tag IsNot Nothing AndAlso chkTemp.Tag.ToString <> "" Then
                                 ' Dagsoorten vullen...
-                                Dim dTempDag As Date = Date.ParseExact(chkTemp.Tag.ToString.Trim, "d-M-yyyy", Globalization.CultureInfo.InvariantCulture)
+                                Dim dTempDag As Date = clsFuncties.DatumUitDagTag(chkTemp.Tag)
 
                                 If Me._database.ErrorCount <= 0 Then
                                     ' Dan de databewerkingen

@@ -46,7 +46,7 @@ Partial Public Class LeaveRequestWindow
     Private Sub VirtualPMdt_RegelErbij(chk As CheckBox)
 
         'chk.Tag bevat de datum van chk
-        Dim datum As Date = Date.ParseExact(chk.Tag.ToString.Trim, "d-M-yyyy", Globalization.CultureInfo.InvariantCulture)
+        Dim datum As Date = clsFuncties.DatumUitDagTag(chk.Tag)
         Dim iJaar = datum.Year
         Dim sDag As String = datum.DayOfWeek.ToString
         Dim sKortingDag As String = ""
@@ -238,7 +238,7 @@ Partial Public Class LeaveRequestWindow
     ''' </summary>
     Private Sub VirtualPMdt_RegelEraf(chk As CheckBox)
 
-        Dim datum As Date = Date.ParseExact(chk.Tag.ToString.Trim, "d-M-yyyy", Globalization.CultureInfo.InvariantCulture)
+        Dim datum As Date = clsFuncties.DatumUitDagTag(chk.Tag)
         Dim iJaar = datum.Year
 
         VulContractInfo(datum, "")

@@ -89,7 +89,7 @@ Partial Class SickLeavePlanningWindow
                             ' requests.
                             If Not chkBox.Tag Is Nothing Then
                                 If Not chkBox.Tag.ToString = "" Then
-                                    Dim itemDate As Date = Date.ParseExact(chkBox.Tag.ToString.Trim, "d-M-yyyy", Globalization.CultureInfo.InvariantCulture)
+                                    Dim itemDate As Date = clsFuncties.DatumUitDagTag(chkBox.Tag)
 
                                     ' When the query failed, no day is marked.
                                     If _mainDb.ErrorCount <= 0 Then
@@ -267,7 +267,7 @@ Partial Class SickLeavePlanningWindow
     ''' <remarks></remarks>
     Private Sub VirtualPMdt_ZV_RegelErbij(ByVal chkBox As CheckBox)
 
-        Dim vdate As Date = Date.ParseExact(chkBox.Tag.ToString.Trim, "d-M-yyyy", Globalization.CultureInfo.InvariantCulture)
+        Dim vdate As Date = clsFuncties.DatumUitDagTag(chkBox.Tag)
         Dim vjaar As Integer = vdate.Year
 
         Dim sDagNaam As String = vdate.DayOfWeek.ToString
@@ -462,7 +462,7 @@ Partial Class SickLeavePlanningWindow
     ''' <remarks></remarks>
     Private Sub VirtualPMdt_RegelEraf(ByVal chk As CheckBox)
 
-        Dim vdate As Date = Date.ParseExact(chk.Tag.ToString.Trim, "d-M-yyyy", Globalization.CultureInfo.InvariantCulture)
+        Dim vdate As Date = clsFuncties.DatumUitDagTag(chk.Tag)
         Dim vjaar As Integer = vdate.Year
 
         ' Called only to refresh the contract panel highlight for this date; the returned textbox

@@ -34,7 +34,7 @@ Partial Public Class PersonnelCardWindow
 
                             ' Boxes with an empty Tag carry no date and are skipped.
                             If chk.Tag.ToString <> "" Then
-                                Dim dDatumClick As Date = Date.ParseExact(chk.Tag.ToString.Trim, "d-M-yyyy", Globalization.CultureInfo.InvariantCulture)
+                                Dim dDatumClick As Date = clsFuncties.DatumUitDagTag(chk.Tag)
 
                                 For Each row As DataRow In PersonnelTable.Select("Nieuwjaarsdag='" & dDatumClick & "' OR [1ePaasdag]='" & dDatumClick & "' OR [2ePaasdag]='" & dDatumClick & "' OR Koninginnedag='" & dDatumClick & "' OR Bevrijdingsdag='" & dDatumClick & "' OR Hemelvaartsdag='" & dDatumClick & "' OR [1ePinksterdag]='" & dDatumClick & "' OR [2ePinksterdag]='" & dDatumClick & "' OR [1eKerstdag]='" & dDatumClick & "' OR [2eKerstdag]='" & dDatumClick & "'")
 

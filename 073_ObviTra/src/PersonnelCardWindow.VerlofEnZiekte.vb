@@ -86,7 +86,7 @@ Partial Public Class PersonnelCardWindow
                         ' Every child of the panel must be a CheckBox. Only those with a non-empty
                         ' Tag, which must convert to DateTime, are marked.
                         If chk.Tag.ToString <> "" Then
-                            Dim DatVal As DateTime = Date.ParseExact(chk.Tag.ToString.Trim, "d-M-yyyy", Globalization.CultureInfo.InvariantCulture)
+                            Dim DatVal As DateTime = clsFuncties.DatumUitDagTag(chk.Tag)
 
                             ' GetData ran once before the loop, so an error there skips every day
                             ' in the panel and leaves all of them unmarked.
@@ -211,7 +211,7 @@ Partial Public Class PersonnelCardWindow
                     Dim chk As CheckBox
                     For Each chk In MonthWrapPanel.Children
                         If chk.Tag.ToString <> "" Then
-                            Dim DatVal As DateTime = Date.ParseExact(chk.Tag.ToString.Trim, "d-M-yyyy", Globalization.CultureInfo.InvariantCulture)
+                            Dim DatVal As DateTime = clsFuncties.DatumUitDagTag(chk.Tag)
 
                             If _database.ErrorCount > 0 Then Continue For ' No record present (doesn't have to exist) 
 

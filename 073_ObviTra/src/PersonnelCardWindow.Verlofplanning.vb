@@ -90,7 +90,7 @@ Partial Public Class PersonnelCardWindow
                         Dim CheckBox As CheckBox = CType(obj2, CheckBox)
                         ' A checkbox with an empty Tag carries no date and is left as it is.
                         If CheckBox.Tag.ToString <> "" Then
-                            Dim dDate As Date = Date.ParseExact(CheckBox.Tag.ToString.Trim, "d-M-yyyy", Globalization.CultureInfo.InvariantCulture)
+                            Dim dDate As Date = clsFuncties.DatumUitDagTag(CheckBox.Tag)
                             If _database.ErrorCount > 0 Then
                                 Continue For
                             End If

@@ -354,7 +354,7 @@ Partial Public Class LeaveRequestWindow
                                 ' is parsed back in that order whatever the culture. Padding cells
                                 ' keep an empty Tag, and the holiday pass uses that to skip them.
                                 oCheckBox.Tag = sContent & "-" & iMonth & "-" & iYear
-                                Select Case Date.ParseExact(oCheckBox.Tag.ToString.Trim, "d-M-yyyy", Globalization.CultureInfo.InvariantCulture).DayOfWeek
+                                Select Case clsFuncties.DatumUitDagTag(oCheckBox.Tag).DayOfWeek
                                     Case DayOfWeek.Saturday, DayOfWeek.Sunday
                                         oCheckBox.Opacity = 0.5
                                         oCheckBox.ToolTip = "Weekend" + Environment.NewLine + oCheckBox.Tag.ToString
@@ -480,7 +480,7 @@ Partial Public Class LeaveRequestWindow
                             If oCheck.Tag Is Nothing Then
                             ElseIf oCheck.Tag.ToString = "" Then
                             Else
-                                Dim datum As Date = Date.ParseExact(oCheck.Tag.ToString.Trim, "d-M-yyyy", Globalization.CultureInfo.InvariantCulture)
+                                Dim datum As Date = clsFuncties.DatumUitDagTag(oCheck.Tag)
 
                                 If _database.ErrorCount > 0 Then
                                 Else

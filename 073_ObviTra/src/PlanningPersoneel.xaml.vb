@@ -38,7 +38,7 @@ Partial Public Class SickLeavePlanningWindow
                             If Not objChkKnop.Tag Is Nothing AndAlso objChkKnop.Tag.ToString <> "" Then
 
                                 ' The Tag holds the date in day-month-year order.
-                                Dim dStartDatum As Date = Date.ParseExact(objChkKnop.Tag.ToString.Trim, "d-M-yyyy", Globalization.CultureInfo.InvariantCulture)
+                                Dim dStartDatum As Date = clsFuncties.DatumUitDagTag(objChkKnop.Tag)
 
                                 ' Als er geen DB-errors optreden
                                 If _mainDb.ErrorCount <= 0 Then
@@ -287,7 +287,7 @@ Partial Public Class SickLeavePlanningWindow
                             If Not objChkKnop.Tag Is Nothing AndAlso objChkKnop.Tag.ToString <> "" Then
 
                                 ' The Tag holds the date in day-month-year order.
-                                Dim dStartDatum As Date = Date.ParseExact(objChkKnop.Tag.ToString.Trim, "d-M-yyyy", Globalization.CultureInfo.InvariantCulture)
+                                Dim dStartDatum As Date = clsFuncties.DatumUitDagTag(objChkKnop.Tag)
 
                                 ' Als er geen DB-errors optreden
                                 If _mainDb.ErrorCount <= 0 Then

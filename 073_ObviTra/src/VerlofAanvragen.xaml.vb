@@ -242,7 +242,7 @@ Partial Public Class SickLeavePlanningWindow
                             objCheckbox = CType(objChildCheckBox, CheckBox)
                             If Not objCheckbox.Tag Is Nothing Then
                                 If objCheckbox.Tag.ToString <> "" Then 'controleert of de checkbox een datum bevat op basis van de calender
-                                    datum = Date.ParseExact(objCheckbox.Tag.ToString.Trim, "d-M-yyyy", Globalization.CultureInfo.InvariantCulture)
+                                    datum = clsFuncties.DatumUitDagTag(objCheckbox.Tag)
                                     'Als er geen fouten zijn uitgevoerd action permormeren
                                     If _mainDb.ErrorCount <= 0 Then
                                         ' A date may match several columns or rows. Each match

@@ -188,7 +188,7 @@ Partial Public Class ChecklistWindow
         chkBox = TryCast(e.OriginalSource, CheckBox)
 
         ' Only enabled day boxes can be clicked, and they always carry a date string in Tag.
-        Dim QueryDatum As Date = Date.ParseExact(chkBox.Tag.ToString.Trim, "d-M-yyyy", Globalization.CultureInfo.InvariantCulture)
+        Dim QueryDatum As Date = clsFuncties.DatumUitDagTag(chkBox.Tag)
         Dim sQueryDatum As String = PMFuncties.sGetQueryDatumString(QueryDatum)
         Call VulContractInfo(QueryDatum, sQueryDatum)
 

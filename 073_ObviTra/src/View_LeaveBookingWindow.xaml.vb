@@ -135,7 +135,7 @@ Partial Public Class LeaveBookingWindow
                         For Each chk In MyWrap.Children
                             Dim MyCheckBox As CheckBox = chk
                             If Not MyCheckBox.Tag Is Nothing AndAlso MyCheckBox.Tag.ToString <> "" Then
-                                Dim dDate As Date = DateTime.ParseExact(MyCheckBox.Tag.ToString.Trim, "d-M-yyyy", CultureInfo.InvariantCulture)
+                                Dim dDate As Date = clsFuncties.DatumUitDagTag(MyCheckBox.Tag)
                                 If PMdb.ErrorCount <= 0 Then
                                     ' This filter finds rows where any holiday column equals the
                                     ' day. The checks below then add a label for each column that

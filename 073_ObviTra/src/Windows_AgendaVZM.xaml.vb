@@ -49,7 +49,7 @@ Partial Public Class LeaveRequestWindow
                             ' Only check boxes with a non-empty Tag stand for a day. That Tag holds
                             ' the date in day-month-year order.
                             If oChild.Tag IsNot Nothing AndAlso oChild.Tag.ToString <> "" Then
-                                dDatum = Date.ParseExact(oChild.Tag.ToString.Trim, "d-M-yyyy", Globalization.CultureInfo.InvariantCulture)
+                                dDatum = clsFuncties.DatumUitDagTag(oChild.Tag)
                                 ' If loading the planning reported errors, no day is marked. The
                                 ' table is then not used at all.
                                 If _database.ErrorCount <= 0 Then

@@ -134,6 +134,14 @@ Public Class clsFuncties
     End Sub
 #End Region
 
+    ''' <summary>
+    ''' De kalenders zetten de datum van een dag in zijn Tag als tekst dag-maand-jaar, soms met een spatie ervoor;
+    ''' die wordt in die volgorde gelezen, wat de landinstelling ook is.
+    ''' </summary>
+    Public Shared Function DatumUitDagTag(oTag As Object) As Date
+        Return Date.ParseExact(oTag.ToString.Trim, "d-M-yyyy", Globalization.CultureInfo.InvariantCulture)
+    End Function
+
 #Region "MailMerge"
     ''' <summary>
     ''' De aangevinkte regels van de personeelslijst, zonder de kolom Aangevinkt.
