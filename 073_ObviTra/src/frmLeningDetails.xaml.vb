@@ -280,7 +280,7 @@ Partial Public Class LoanDetailsWindow
 
     Private Sub VulRelatieCombo()
         ' Detached so that rebinding the list does not write a lender ID into the loan row;
-        ' GetLeningGegevens attaches it again.
+        ' GetLeningGegevens and OpslaanNieuweRelatie attach it again.
         RemoveHandler Me.cmbRelaties.SelectionChanged, AddressOf cmbRelaties_SelectionChanged
 
         Dim strSQL As String = ""
@@ -574,10 +574,14 @@ Partial Public Class LoanDetailsWindow
 
             Dim objResult As System.Windows.Forms.DialogResult = PMmisc.msgBoxInfo("U hebt wijzigingen aangebracht in deze lening, maar (nog) niet in de database vastgelegd." & Environment.NewLine & Environment.NewLine & "Wilt u deze eerst opslaan, voordat u verder gaat?", MessageBoxButton.YesNoCancel, Me)
 
-            ' Yes saves and lets the window close, and No closes without saving. Only Cancel keeps
-            ' the window open.
+            ' Yes saves and lets the window close once the save succeeds, and No closes without
+            ' saving. Cancel or a failed save keeps the window open.
             If objResult = Forms.DialogResult.Yes Then
                 cmdOpslaan_Click(Nothing, Nothing)
+
+                If Me.PMdtLeninggegevens?.GetChanges IsNot Nothing Then
+                    Return False
+                End If
             ElseIf objResult = Forms.DialogResult.Cancel Then
 
                 Return False
@@ -650,6 +654,8 @@ Partial Public Class LoanDetailsWindow
                         iRowIndex = iIndex
                     End If
                 Next
+
+                AddHandler Me.cmbRelaties.SelectionChanged, AddressOf cmbRelaties_SelectionChanged
 
                 Me.cmbRelaties.SelectedIndex = iRowIndex
 
