@@ -68,12 +68,19 @@ Partial Public Class LoansWindow
             ' A new table replaces the old one on each load, so filtering always works on the
             ' latest rows.
             PMdb.GetData(sSQL, PMdtgegevens)
+            ' GetData does not throw; a failed query leaves the table empty and its error in
+            ' ErrorCount.
+            If PMdb.ErrorCount > 0 Then
+                PMmisc.msgBoxInfo("Het ophalen van de leningen is mislukt." & Environment.NewLine & Environment.NewLine _
+                             & PMdb.GetErrorText(1), MessageBoxButton.OK, Me)
+            End If
 
             ' Publish the grid
             FilterGegevens()
 
         Catch ex As Exception
-
+            PMmisc.msgBoxInfo("Het ophalen van de leningen is mislukt." & Environment.NewLine & Environment.NewLine _
+                         & ex.Message, MessageBoxButton.OK, Me)
         End Try
 
     End Sub
@@ -142,6 +149,13 @@ Partial Public Class LoansWindow
         Try
             ' Eerst checken of het betreffende ID reeds is opgenomen in wagenparkbeheer. Indien wel dan stoppen en melden!
             Dim iAantalInWagenparkbeheer As Integer = PMdb.GetCount("ID", "tblPersoneelEigenWagenparkbeheer", "LeningID=" & iLeningID & "")
+            ' GetCount and ExecSQL do not throw: a failed check counts 0, so its error stops the
+            ' delete here, and a failed DELETE is reported below.
+            If PMdb.ErrorCount > 0 Then
+                PMmisc.msgBoxInfo("Het verwijderen van de lening is mislukt." & Environment.NewLine & Environment.NewLine _
+                             & PMdb.GetErrorText(1), MessageBoxButton.OK, Me)
+                Exit Sub
+            End If
             ' Any count above zero blocks the delete.
             If iAantalInWagenparkbeheer > 0 Then
                 PMmisc.msgBoxInfo("U probeert een lening te verwijderen die reeds is opgenomen in wagenparkbeheer!" & Environment.NewLine & Environment.NewLine _
@@ -152,11 +166,17 @@ Partial Public Class LoansWindow
             ' Verwijder nu het betreffende ID
             Dim SQLcmd As String = " DELETE FROM tblPersoneelEigenLeningen WHERE ID=" & iLeningID & ""
             PMdb.ExecSQL(SQLcmd)
+            If PMdb.ErrorCount > 0 Then
+                PMmisc.msgBoxInfo("Het verwijderen van de lening is mislukt." & Environment.NewLine & Environment.NewLine _
+                             & PMdb.GetErrorText(1), MessageBoxButton.OK, Me)
+                Exit Sub
+            End If
 
             ' Ververs de lijst
             GetLeningLijst()
         Catch ex As Exception
-
+            PMmisc.msgBoxInfo("Het verwijderen van de lening is mislukt." & Environment.NewLine & Environment.NewLine _
+                         & ex.Message, MessageBoxButton.OK, Me)
         End Try
     End Sub
 
