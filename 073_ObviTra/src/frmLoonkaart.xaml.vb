@@ -116,6 +116,15 @@ Partial Public Class PersonnelCardWindow
         'Bewaren
         Opslaan()
 
+        If PMdtMedewerkerRecord?.GetChanges() IsNot Nothing OrElse
+           PMdtContractgegevens?.GetChanges() IsNot Nothing OrElse
+           PMdtOpleidinggegevens?.GetChanges() IsNot Nothing OrElse
+           PMdtFunctiegegevens?.GetChanges() IsNot Nothing Then
+            cmdOpslaan.IsEnabled = True
+            cmdOpslaanEnSluiten.IsEnabled = True
+            Exit Sub
+        End If
+
         Me.Close()
 
     End Sub
@@ -320,13 +329,23 @@ Partial Public Class PersonnelCardWindow
                 End If
 
                 ' The fields of a deleted row cannot be read without DataRowVersion.Original, so
-                ' the ID comes from pub_sContractID. Every deleted row in the batch runs this same
-                ' statement with that one ID.
+                ' the ID is read from that version of each deleted row.
                 If RowChanged.RowState = DataRowState.Deleted Then
-                    ' CInt throws on an empty or non-numeric pub_sContractID. The Catch below then
+                    ' CInt throws on an empty ID. The Catch below then
                     ' reports it and no changes are accepted.
-                    Dim s As String = "DELETE FROM tblPersoneelEigenContracten WHERE ID=" & CInt(pub_sContractID) & ""
+                    Dim s As String = "DELETE FROM tblPersoneelEigenContracten WHERE ID=" & CInt(RowChanged.Item("ID", DataRowVersion.Original)) & ""
                     _database.ExecSQL(s)      'Vernietigen van het actuele record van tblPersoneelEigenContracten in de DB
+                    If _database.ErrorCount > 0 Then
+                        Dim msg As String = _database.GetErrorText(1)
+                        '3. afhandelen opslaan + sql fouten
+                        Cursor = Cursors.Arrow
+                        Mouse.OverrideCursor = Nothing
+                        PMmisc.msgBoxError("Er is een fout opgetreden bij het wegschrijven naar SQL Server!" & Environment.NewLine & Environment.NewLine &
+                                           "De gewijzigde gegevens zijn NIET opgeslagen. " &
+                                           "Probeert u het nog een keer of neem contact op met de systeembeheerder." & Environment.NewLine & Environment.NewLine &
+                                           "SQL Server foutmelding: " & msg, "", Me)
+                        Exit Sub
+                    End If
                 End If
 
             Next
@@ -419,9 +438,9 @@ Partial Public Class PersonnelCardWindow
                 End If
 
                 If RowChanged.RowState = DataRowState.Deleted Then
-                    ' Same rule as for contracts: the ID comes from pub_sOpleidingsID, not from
+                    ' Same rule as for contracts: the ID comes from the original version of
                     ' the deleted row, and CInt fails on an empty value.
-                    Dim s As String = "DELETE FROM tblPersoneelEigenOpleidingen WHERE ID=" & CInt(pub_sOpleidingsID) & ""
+                    Dim s As String = "DELETE FROM tblPersoneelEigenOpleidingen WHERE ID=" & CInt(RowChanged.Item("ID", DataRowVersion.Original)) & ""
                     _database.ExecSQL(s)
                 End If
             Next
@@ -519,9 +538,9 @@ Partial Public Class PersonnelCardWindow
                 End If
 
                 If RowChanged.RowState = DataRowState.Deleted Then
-                    ' Same rule as for contracts: the ID comes from pub_sFunctieID, not from the
+                    ' Same rule as for contracts: the ID comes from the original version of the
                     ' deleted row, and CInt fails on an empty value.
-                    Dim s As String = "DELETE FROM tblPersoneelEigenFuncties WHERE ID=" & CInt(pub_sFunctieID) & ""
+                    Dim s As String = "DELETE FROM tblPersoneelEigenFuncties WHERE ID=" & CInt(RowChanged.Item("ID", DataRowVersion.Original)) & ""
                     _database.ExecSQL(s)
                 End If
             Next
