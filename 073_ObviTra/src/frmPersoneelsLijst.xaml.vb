@@ -45,6 +45,11 @@ Partial Public Class PersoneelsLijst
             ' staff table bound to lvwPersoneel.
             Dim PMdt As New DataTable
             PMdb.GetData(sQuery, PMdt)
+            ' GetData does not throw; its error is in ErrorCount.
+            If PMdb.ErrorCount > 0 Then
+                PMmisc.msgBoxError("Er is een fout opgetreden bij het ophalen van de entiteiten!" & Environment.NewLine & Environment.NewLine & "SQL Server foutmelding: " & PMdb.GetErrorText(1), "", Me)
+                Exit Sub
+            End If
 
             cmbEntiteit.DataContext = PMdt
             cmbEntiteit.DisplayMemberPath = PMdt.Columns("Entiteit").ToString
@@ -52,6 +57,7 @@ Partial Public Class PersoneelsLijst
 
         Catch ex As Exception
             ' Fout
+            PMmisc.msgBoxError("Er is een fout opgetreden bij het ophalen van de entiteiten!" & Environment.NewLine & Environment.NewLine & ".NET foutmelding: " & ex.Message, ex.Message, Me)
         End Try
     End Sub
 
