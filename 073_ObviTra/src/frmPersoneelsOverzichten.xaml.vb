@@ -63,7 +63,7 @@ Partial Public Class PersoneelsOverzichtenWindow
             Dim sSQL As String = " SELECT * FROM INFORMATION_SCHEMA.ROUTINES WHERE ROUTINE_TYPE = 'FUNCTION' AND SPECIFIC_NAME='fn_CalculateAge'"
             Dim dtSQL As New DataTable
             PMdb.GetData(sSQL, dtSQL)
-            If dtSQL.Rows.Count = 0 Then
+            If PMdb.ErrorCount = 0 AndAlso dtSQL.Rows.Count = 0 Then
                 ' Age in whole years is the DATEDIFF year difference, minus 1 while this year's
                 ' birthday (month*100 + day) is still ahead. Example: birth date 15 August and
                 ' current date 1 March, 34 calendar years apart: DATEDIFF gives 34, and 815 > 301,
@@ -85,13 +85,22 @@ Partial Public Class PersoneelsOverzichtenWindow
                      & "End"
                 ' The saved column order of lvwPersoneel is removed only in the run that creates
                 ' the function; InitialiseerListViewColumnOrder below runs in both cases. A
-                ' failure in the check, the creation or the removal is swallowed, and the
+                ' failure in the check, the creation or the removal is reported, and the
                 ' constructor carries on.
                 PMdb.ExecSQL(sSQL)
                 '
                 PMlvwCustomizeColumns.VerwijderenListViewColumnOrder(My.Application.Info.AssemblyName, Me.Name, lvwPersoneel, "ID")
             End If
+            ' GetData and ExecSQL do not throw; a failed check or creation is in ErrorCount.
+            If PMdb.ErrorCount > 0 Then
+                PMmisc.msgBoxError("Er is een fout opgetreden bij het controleren of aanmaken van functie fn_CalculateAge in de database!" & Environment.NewLine & Environment.NewLine & "SQL Server foutmelding: " & PMdb.GetErrorText(1), "", Me)
+            End If
         Catch ex As System.Exception
+
+            PMmisc.msgBoxError("Er is een fout opgetreden bij het controleren of aanmaken van functie fn_CalculateAge in de database!" _
+                             & Environment.NewLine _
+                             & Environment.NewLine _
+                             & ".NET foutmelding: " & ex.Message, ex.Message, Me)
 
         End Try
         'Toevoegen handler voor mogelijkheid ListView kolommen te verslepen
@@ -124,6 +133,10 @@ Partial Public Class PersoneelsOverzichtenWindow
             '
             Dim dtCombo As New DataTable
             PMdb.GetData(sSQL, dtCombo)
+            If PMdb.ErrorCount > 0 Then
+                PMmisc.msgBoxError("Er is een fout opgetreden bij het ophalen van de entiteiten!" & Environment.NewLine & Environment.NewLine & "SQL Server foutmelding: " & PMdb.GetErrorText(1), "", Me)
+                Exit Sub
+            End If
             '
             cmbEntiteit.DataContext = dtCombo
             ' DataColumn.ToString returns the column name, so these set the paths to "Entiteit"
@@ -132,6 +145,11 @@ Partial Public Class PersoneelsOverzichtenWindow
             cmbEntiteit.SelectedValuePath = dtCombo.Columns("ID").ToString
 
         Catch ex As System.Exception
+
+            PMmisc.msgBoxError("Er is een fout opgetreden bij het ophalen van de entiteiten!" _
+                             & Environment.NewLine _
+                             & Environment.NewLine _
+                             & ".NET foutmelding: " & ex.Message, ex.Message, Me)
 
         End Try
 
@@ -155,7 +173,7 @@ Partial Public Class PersoneelsOverzichtenWindow
         Dim sSQL As String = " SELECT tblPersoneelEigen.PersoonID, 'True' AS Aangevinkt, PersoneelsID, NaamPersoneel, Titel1.Afkorting AS Voorvoegsels, Voorletters, Voornamen, Roepnaam," _
                            & " Tussenvoegsels, Achternaam, " _
                            & " Titel3.Afkorting AS Achtervoegsels, TussenvoegselsGeboortenaam, GeboorteNaam, Aanhef, dbo.fn_CalculateAge(tblPersoneelEigen.Geboortedatum, GETDATE()) AS Leeftijd," _
-                           & " '-' AS Afdeling, '-' AS Functie, 0 AS ContractUren, CONVERT(NUMERIC(10,2), (PlanMa + PlanDi + PlanWoe + PlanDo + PlanVrij + PlanZa + PlanZo)) AS PlanUren," _
+                           & " '-' AS Afdeling, '-' AS Functie, CONVERT(NUMERIC(10,2), 0) AS ContractUren, CONVERT(NUMERIC(10,2), (PlanMa + PlanDi + PlanWoe + PlanDo + PlanVrij + PlanZa + PlanZo)) AS PlanUren," _
                            & " '-' AS ContractSoort, '-' AS SoortPersoneel, Sofinummer, SofinummerPartner, Inlognaam, (CASE WHEN tblPersoneelEigen.[Man/vrouw]=1 THEN 'Man' ELSE 'Vrouw' END) AS MV," _
                            & " (CASE WHEN NaamPartner Is Null OR NaamPartner='' THEN ''" _
                            & " ELSE (CASE WHEN tblPersoneelEigen.GeslachtPartner=0 THEN 'Man' ELSE 'Vrouw' END) END) AS MVPartner," _
@@ -436,14 +454,16 @@ Partial Public Class PersoneelsOverzichtenWindow
         frmMsg.Show()
         PMmisc.DoEvents()
 
+        Dim MyWord As Word.Application = Nothing
+
         Try
 
             Dim sMessage As String = ""
 
             ' MS Word document wordt gevuld met lijst van personeelsadressen
             '
-            Dim MyWord As New Word.Application
-            Dim MyDoc As New Word.Document
+            MyWord = New Word.Application
+            Dim MyDoc As Word.Document = Nothing
             '
             ' 1) Ga naar de eerste punt in het document, zet er een header in
             ' 2) maak de header
@@ -590,6 +610,13 @@ Partial Public Class PersoneelsOverzichtenWindow
                              & ".NET foutmelding: " & ex.Message _
                                , ex.Message, Me)
 
+            If MyWord IsNot Nothing Then
+                Try
+                    MyWord.Quit(WdSaveOptions.wdDoNotSaveChanges)
+                Catch
+                End Try
+            End If
+
         End Try
 
         frmMsg.Close()
@@ -613,14 +640,16 @@ Partial Public Class PersoneelsOverzichtenWindow
         frmMsg.Show()
         PMmisc.DoEvents()
 
+        Dim MyWord As Word.Application = Nothing
+
         Try
 
             Dim sMessage As String = ""
 
             ' MS Word document wordt gevuld met lijst van personeelstelefoons
             '
-            Dim MyWord As New Word.Application
-            Dim MyDoc As New Word.Document
+            MyWord = New Word.Application
+            Dim MyDoc As Word.Document = Nothing
             '
             ' 1) Ga naar de eerste punt in het document, zet er een header in
             ' 2) maak de header
@@ -814,6 +843,13 @@ Partial Public Class PersoneelsOverzichtenWindow
                              & ".NET foutmelding: " & ex.Message _
                                , ex.Message, Me)
 
+            If MyWord IsNot Nothing Then
+                Try
+                    MyWord.Quit(WdSaveOptions.wdDoNotSaveChanges)
+                Catch
+                End Try
+            End If
+
         End Try
 
         frmMsg.Close()
@@ -838,14 +874,16 @@ Partial Public Class PersoneelsOverzichtenWindow
         frmMsg.Show()
         PMmisc.DoEvents()
 
+        Dim MyWord As Word.Application = Nothing
+
         Try
 
             Dim sMessage As String = ""
 
             ' MS Word document wordt gevuld met lijst van verjaardagen
             '
-            Dim MyWord As New Word.Application
-            Dim MyDoc As New Word.Document
+            MyWord = New Word.Application
+            Dim MyDoc As Word.Document = Nothing
             '
             ' 1) Ga naar de eerste punt in het document, zet er een header in
             ' 2) maak de header
@@ -932,6 +970,7 @@ Partial Public Class PersoneelsOverzichtenWindow
 
                 'Sorteren en filteren van gegevens
                 Dim dtRowsVerjaardagen() As DataRow = PMdtPersoneelTab1.Select("Aangevinkt=True", "GebDatum")
+                Array.Sort(dtRowsVerjaardagen, Function(a As DataRow, b As DataRow) If(a("GebDatum") Is DBNull.Value, 0, CDate(a("GebDatum")).Day).CompareTo(If(b("GebDatum") Is DBNull.Value, 0, CDate(b("GebDatum")).Day)))
                 Dim iTeller As Integer = 0
 
                 'Schrijven verjaardagen
@@ -1019,6 +1058,13 @@ Partial Public Class PersoneelsOverzichtenWindow
                              & ".NET foutmelding: " & ex.Message _
                                , ex.Message, Me)
 
+            If MyWord IsNot Nothing Then
+                Try
+                    MyWord.Quit(WdSaveOptions.wdDoNotSaveChanges)
+                Catch
+                End Try
+            End If
+
         End Try
 
         frmMsg.Close()
@@ -1043,14 +1089,16 @@ Partial Public Class PersoneelsOverzichtenWindow
         frmMsg.Show()
         PMmisc.DoEvents()
 
+        Dim MyWord As Word.Application = Nothing
+
         Try
 
             Dim sMessage As String = ""
 
             ' MS Word document wordt gevuld met lijst van verjaardagen van kinderen
             '
-            Dim MyWord As New Word.Application
-            Dim MyDoc As New Word.Document
+            MyWord = New Word.Application
+            Dim MyDoc As Word.Document = Nothing
             '
             ' 1) Ga naar de eerste punt in het document, zet er een header in
             ' 2) maak de header
@@ -1227,6 +1275,13 @@ Partial Public Class PersoneelsOverzichtenWindow
                              & ".NET foutmelding: " & ex.Message _
                                , ex.Message, Me)
 
+            If MyWord IsNot Nothing Then
+                Try
+                    MyWord.Quit(WdSaveOptions.wdDoNotSaveChanges)
+                Catch
+                End Try
+            End If
+
         End Try
 
         frmMsg.Close()
@@ -1251,14 +1306,16 @@ Partial Public Class PersoneelsOverzichtenWindow
         frmMsg.Show()
         PMmisc.DoEvents()
 
+        Dim MyWord As Word.Application = Nothing
+
         Try
 
             Dim sMessage As String = ""
 
             ' MS Word document wordt gevuld met een rapport per personeelslid
             '
-            Dim MyWord As New Word.Application
-            Dim MyDoc As New Word.Document
+            MyWord = New Word.Application
+            Dim MyDoc As Word.Document = Nothing
             '
             ' 1) Ga naar de eerste punt in het document, zet er een header in
             ' 2) maak de header
@@ -1811,6 +1868,13 @@ Partial Public Class PersoneelsOverzichtenWindow
                              & Environment.NewLine _
                              & ".NET foutmelding: " & ex.Message _
                                , ex.Message, Me)
+
+            If MyWord IsNot Nothing Then
+                Try
+                    MyWord.Quit(WdSaveOptions.wdDoNotSaveChanges)
+                Catch
+                End Try
+            End If
 
         End Try
 
