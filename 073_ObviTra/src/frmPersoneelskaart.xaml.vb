@@ -138,10 +138,10 @@ Opnieuw:
             'Personeelslijst
             Dim PMdtPersoneelsLijst As New DataTable
             _database.GetData(sSQL, PMdtPersoneelsLijst)
-            If PMdtPersoneelsLijst.Rows.Count = 0 Then
+            If PMdtPersoneelsLijst.Rows.Count = 0 AndAlso Not chkActief.IsChecked.GetValueOrDefault() Then
                 PMmisc.msgBoxInfo("Geen inactieve personeelsleden aangetroffen.", Windows.MessageBoxButton.OK, Me)
                 chkActief.IsChecked = True
-                ' An empty result switches to the active selection and builds the query again from
+                ' An empty inactive result switches to the active selection and builds the query again from
                 ' the top.
                 GoTo Opnieuw
             End If
@@ -292,8 +292,10 @@ Opnieuw:
 
             ' Manager status is read again from App on every load, not only at start-up.
             pub_bBeheerder = App.IsBeheerder
-            If Me.cmdOpslaan.IsEnabled AndAlso Not (pub_bBeheerder And sPersoneelsID <> "Admin") Then
+            If Not (pub_bBeheerder And sPersoneelsID <> "Admin") Then
                 txtPersoneelsId.IsHitTestVisible = False
+            Else
+                txtPersoneelsId.IsHitTestVisible = True
             End If
             If Not pub_bBeheerder Then
                 If Not App.PersoneelsID = sPersoneelsID Then
@@ -413,10 +415,11 @@ Opnieuw:
             txtDatumOverlijdenPartner_MouseLeave(Nothing, Nothing)
             dpDatumScheiden_MouseLeave(Nothing, Nothing)
         Catch ex As Exception
+            PMmisc.msgBoxInfo(ex.Message, Windows.MessageBoxButton.OK, Me)
         End Try
 
         ' This is placed after the Try, so the cursor is reset even when loading fails and the
-        ' error is swallowed.
+        ' error is reported.
         Me.Cursor = Cursors.Arrow
         Mouse.OverrideCursor = Nothing
     End Sub
