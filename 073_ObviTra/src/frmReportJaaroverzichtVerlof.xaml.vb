@@ -195,7 +195,7 @@ Public Class VacationYearReportWindow
         PMsql = " SELECT tblDagRegistraties.PersoonID, WerkcodeID AS Wcode, " &
                     "SUM(tblDagRegistraties.[Aantal]) AS GeboekteUren, YEAR(tblDagRegistraties.Datum) AS Jaar " &
                 "FROM tblDagRegistraties LEFT JOIN tblPersoneelEigen ON (tblPersoneelEigen.PersoonID = tblDagRegistraties.PersoonID) " &
-                "WHERE (WerkcodeID='" & pub_sWerkcodeVV & "' OR WerkcodeID='" & pub_sWerkcodeTvT & "' OR WerkcodeID='" & pub_sWerkcodeBV & "' OR WerkcodeID='" & pub_sWerkcodeSV & "') " &
+                "WHERE (WerkcodeID='" & pub_sWerkcodeVV & "' OR WerkcodeID='" & pub_sWerkcodeTvT & "' OR WerkcodeID='" & pub_sWerkcodeBV & "' OR WerkcodeID='" & pub_sWerkcodeSV & "' OR WerkcodeID='" & pub_sWerkcodeZV & "') " &
                     "AND YEAR(tblDagRegistraties.Datum) BETWEEN " & CInt(sGeselJaar) - 1 & " AND " & CInt(sGeselJaar) + 1 &
                  " GROUP BY tblDagRegistraties.PersoonID, WerkcodeID, YEAR(tblDagRegistraties.Datum) " &
                  "ORDER BY YEAR(tblDagRegistraties.Datum)"
