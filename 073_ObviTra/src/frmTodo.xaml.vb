@@ -176,13 +176,11 @@ Partial Public Class ImportantDatesWindow
                                      " 'Verjaardag medew.' AS Type," &
                                      " LEFT(CONVERT(varchar,Geboortedatum,105), 5) AS Datum," &
                                      " RIGHT(CONVERT(varchar,Geboortedatum,102),5) AS SortDatum," &
-                                     " CASE WHEN (CAST(CONVERT(Varchar(2), DATEPART(" & sDateFormat0 & ", Geboortedatum)) + '/' +" &
-                                     " Convert(Varchar(2), DATEPART(" & sDateFormat1 & ", Geboortedatum)) + '/' + Convert(Varchar(4), Year(GETDATE())) AS DATE)) < " &
-                                     " CAST(GETDATE() AS DATE) THEN Year(GETDATE()) +1" &
+                                     " CASE WHEN (MONTH(Geboortedatum)*100 + DAY(Geboortedatum)) <" &
+                                     " (MONTH(GETDATE())*100 + DAY(GETDATE())) THEN Year(GETDATE()) +1" &
                                      " ELSE Year(GETDATE()) END AS WekkerJaar," &
-                                     " 'Wordt ' + Convert(Varchar, CASE WHEN (CAST(CONVERT(Varchar(2), DATEPART(" & sDateFormat0 & ", Geboortedatum)) + '/' +" &
-                                     " Convert(Varchar(2), DATEPART(" & sDateFormat1 & ", Geboortedatum)) + '/' + Convert(Varchar(4), Year(GETDATE())) AS DATE)) < " &
-                                     " CAST(GETDATE() AS DATE) THEN (year(getdate())+1) - Year(Geboortedatum)" &
+                                     " 'Wordt ' + Convert(Varchar, CASE WHEN (MONTH(Geboortedatum)*100 + DAY(Geboortedatum)) <" &
+                                     " (MONTH(GETDATE())*100 + DAY(GETDATE())) THEN (year(getdate())+1) - Year(Geboortedatum)" &
                                      " ELSE (year(getdate())) - Year(Geboortedatum) END) + ' (geb. ' + Convert(Varchar(4), Year(GeboorteDatum)) + ')' AS ExtraOmschrijving," &
                                      " DatumInDienst," &
                                      " CAST(DateDiff(mm, DatumInDienst, getDate())/12.0 as DECIMAL(10,1)) as DienstJaren," &
@@ -452,13 +450,13 @@ Partial Public Class ImportantDatesWindow
 
         Dim RecLeeftijd As Double = 0, RecDienstAantalJaren As Double = 0
         Try
-            ' Leeftijd and DienstJaren are summed for the averages. CInt rounds each DienstJaren
-            ' value to a whole number first: 2.5 becomes 2 and 3.5 becomes 4. An exception stops
+            ' Leeftijd and DienstJaren are summed for the averages. DienstJaren keeps its one
+            ' decimal: 2.5 stays 2.5. An exception stops
             ' the loop, and the count keeps the rows reached so far.
             For Each row In PMdt.Select
                 iRecordCount += 1
                 If row.Item("Leeftijd").ToString <> "" Then RecLeeftijd += CInt(row.Item("Leeftijd"))
-                If row.Item("DienstJaren").ToString <> "" Then RecDienstAantalJaren += CInt(row.Item("DienstJaren"))
+                If row.Item("DienstJaren").ToString <> "" Then RecDienstAantalJaren += CDbl(row.Item("DienstJaren"))
             Next
         Catch ex As Exception
 
