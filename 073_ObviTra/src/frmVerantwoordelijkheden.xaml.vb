@@ -148,6 +148,7 @@ Public Class ResponsibilitiesWindow
     ' Only the listed codes are reset, and a value is assigned only when it differs. Rows that
     ' already match therefore do not become Modified.
     For Each drTemp As DataRow In PMdtVerantwoordelijkheden.Rows
+      If drTemp.RowState = DataRowState.Deleted Then Continue For
       If drTemp("code") IsNot DBNull.Value Then
         If drTemp("code").ToString = "ACC" AndAlso drTemp("omschrijving").ToString <> "Accountant" Then drTemp("omschrijving") = "Accountant"
         If drTemp("code").ToString = "ACN" AndAlso drTemp("omschrijving").ToString <> "Accountant werkprogramma" Then drTemp("omschrijving") = "Accountant werkprogramma"
@@ -192,8 +193,8 @@ Public Class ResponsibilitiesWindow
             ' written.
             If dcTemp.ColumnName <> "ID" AndAlso dcTemp.ColumnName <> "TempID" AndAlso dcTemp.ColumnName <> "Module" AndAlso dcTemp.ColumnName <> "IsEditable" Then
 
-              ' An empty description stops the whole save. Rows handled earlier in this loop are
-              ' already written but remain marked as changed.
+              ' An empty description stops the whole save. Updated rows handled earlier in this loop
+              ' are already written but remain marked as changed.
               If drTemp(dcTemp.ColumnName & "").ToString = "" AndAlso dcTemp.ColumnName = "omschrijving" Then
                 PMmisc.msgBoxError("U kunt geen lege verantwoordelijkheidsomschrijving opslaan!", "", Me)
                 Exit Sub
@@ -249,6 +250,10 @@ Public Class ResponsibilitiesWindow
                                "SQL Server foutmelding: " & sError, "", Me)
             Exit Sub
           End If
+          For Each drOrig As DataRow In PMdtVerantwoordelijkheden.Select("TempID='" & drTemp("TempID").ToString & "'")
+            drOrig("ID") = iID
+            drOrig.AcceptChanges()
+          Next
         End If
 
         '--- Record verwijderen
@@ -316,10 +321,11 @@ Public Class ResponsibilitiesWindow
       If PMdtVerantwoordelijkheden?.GetChanges IsNot Nothing Then
         Dim dlgResult As System.Windows.Forms.DialogResult = PMmisc.msgBoxInfo("U hebt wijzigingen aangebracht in de huidige kaart met verantwoordelijkheden, maar deze (nog) niet in de database vastgelegd." & Environment.NewLine & Environment.NewLine &
                                      "Wilt u deze eerst opslaan, voordat u verder gaat?", MessageBoxButton.YesNoCancel, Me)
-        ' After Yes the window closes even if the save stopped on an error or an empty
+        ' After Yes the window stays open if the save stopped on an error or an empty
         ' description.
         If dlgResult = System.Windows.Forms.DialogResult.Yes Then
           cmdOpslaan_Click(Nothing, Nothing)
+          If PMdtVerantwoordelijkheden.GetChanges IsNot Nothing Then Return False
         ElseIf dlgResult = System.Windows.Forms.DialogResult.Cancel Then
           Return False
         End If
