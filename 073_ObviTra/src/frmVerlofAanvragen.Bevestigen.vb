@@ -9,6 +9,8 @@ Imports BRANODEX.Services
 Partial Public Class LeaveRequestWindow
     Inherits Window
 
+    Private _bPlanningFout As Boolean = False
+
     ''' <summary>
     ''' Fills the taken, formal-balance, planned and virtual-balance labels for each displayed year,
     ''' for the leave type that is selected.
@@ -306,9 +308,10 @@ Partial Public Class LeaveRequestWindow
             End If
         Next
 
-        ' A failing notification is caught and ignored, so the request stays submitted even if the
+        ' A failing notification does not undo the request, so the request stays submitted even if the
         ' leave manager gets no note.
         If Not pub_bIsPlanning Then
+            Dim bBerichtOpgeslagen As Boolean = False
             Try
                 Dim htData As New Hashtable
                 htData.Add("Datum", DateTime.Now)
@@ -330,6 +333,9 @@ Partial Public Class LeaveRequestWindow
                 _database.InsertRecord("tblNotities", htData)
                 If _database.ErrorCount > 0 Then
                     Dim sLastSQLServerError As String = _database.GetErrorText(1)
+                    PMmisc.msgBoxError("Het bericht aan de verlofverantwoordelijke kon niet worden opgeslagen." + Environment.NewLine + Environment.NewLine + "SQL Server foutmelding: " + sLastSQLServerError, "", Me)
+                Else
+                    bBerichtOpgeslagen = True
                 End If
             Catch ex As Exception
 
@@ -338,7 +344,11 @@ Partial Public Class LeaveRequestWindow
 
             Me.Cursor = Cursors.Arrow
             Mouse.OverrideCursor = Me.Cursor
-            PMmisc.msgBoxInfo("Uw verlofaanvraag is ingediend! De verlofverantwoordelijke krijgt een bericht.", MessageBoxButton.OK, Me)
+            If bBerichtOpgeslagen Then
+                PMmisc.msgBoxInfo("Uw verlofaanvraag is ingediend! De verlofverantwoordelijke krijgt een bericht.", MessageBoxButton.OK, Me)
+            Else
+                PMmisc.msgBoxInfo("Uw verlofaanvraag is ingediend! De verlofverantwoordelijke heeft geen bericht ontvangen.", MessageBoxButton.OK, Me)
+            End If
         Else
             ' Request records are already written at this point; PlanningBevestigen adds the hours
             ' to the staff planning on top of them.
@@ -372,6 +382,7 @@ Partial Public Class LeaveRequestWindow
         Dim sMelding As String = "Op " + DateTime.Now.ToShortDateString + " heb ik " + lblVerlofType.Text.ToLower + " voor je ingepland." + Environment.NewLine + Environment.NewLine _
             + "Het betreft de volgende datum(s):" + Environment.NewLine + Environment.NewLine
 
+        _bPlanningFout = False
         For iJaar = 1 To 2
             Dim dAanvraagUren As Double = 0
             If iJaar = 1 Then
@@ -389,6 +400,9 @@ Partial Public Class LeaveRequestWindow
                 End If
 
                 PlanningWegschrijven(sWerkcode, dt)
+                If _bPlanningFout Then
+                    Exit Sub
+                End If
 
                 ' Unlike the request, this list includes every row of the table, also days with
                 ' zero hours.
@@ -480,6 +494,7 @@ Partial Public Class LeaveRequestWindow
                     PMmisc.msgBoxError("Er is een fout opgetreden bij het wegschrijven van de plangegevens naar SQL Server!" + Environment.NewLine + Environment.NewLine + "De gewijzigde gegevens zijn NIET opgeslagen. Probeert u het nog een keer of neem contact op met de systeembeheerder." + Environment.NewLine + Environment.NewLine + "SQL Server foutmelding: " + sLastSQLServerError, "", Me)
                     ' Stops at the first failed row; rows already written in this call stay
                     ' written.
+                    _bPlanningFout = True
                     Exit Sub
                 End If
             Else
@@ -498,6 +513,7 @@ Partial Public Class LeaveRequestWindow
                     Mouse.OverrideCursor = Me.Cursor
                     Dim sLastSQLServerError As String = _database.GetErrorText(1)
                     PMmisc.msgBoxError("Er is een fout opgetreden bij het wegschrijven van de plangegevens naar SQL Server!" + Environment.NewLine + Environment.NewLine + "De gewijzigde gegevens zijn NIET opgeslagen. Probeert u het nog een keer of neem contact op met de systeembeheerder." + Environment.NewLine + Environment.NewLine + "SQL Server foutmelding: " + sLastSQLServerError, "", Me)
+                    _bPlanningFout = True
                     Exit Sub
                 End If
             End If
