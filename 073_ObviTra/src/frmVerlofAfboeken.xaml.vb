@@ -230,6 +230,7 @@ Partial Public Class LeaveBookingWindow
         End If
 
         Dim UseBrushConverter As New System.Windows.Media.BrushConverter()
+        Dim txtGevonden As TextBox = Nothing
         For Each obj In grdContractUren.Children
             If TypeOf obj Is TextBox Then
                 Dim txt As TextBox = DirectCast(obj, TextBox)
@@ -238,7 +239,7 @@ Partial Public Class LeaveBookingWindow
                     txt.FontWeight = FontWeights.UltraBold
                     txt.FontSize = 12
                     txt.Background = TryCast(UseBrushConverter.ConvertFrom("#FFEFEFEF"), Brush)
-                    Return txt
+                    txtGevonden = txt
                 Else
                     txt.FontWeight = FontWeights.Normal
                     txt.FontSize = 11
@@ -246,7 +247,7 @@ Partial Public Class LeaveBookingWindow
                 End If
             End If
         Next
-        Return Nothing
+        Return txtGevonden
     End Function 'VulContractInfo
 
 
@@ -319,19 +320,19 @@ Partial Public Class LeaveBookingWindow
                 ' DATENAME returns day names in the SQL Server session language, so these English
                 ' names match only when that language is English.
                 If drD("Dag").ToString() = "Monday" Then
-                    drR("GeboekteUrenMa") = drD("GeboekteUren")
+                    drR("GeboekteUrenMa") = CDec(drR("GeboekteUrenMa")) + CDec(drD("GeboekteUren"))
                 ElseIf drD("Dag").ToString() = "Tuesday" Then
-                    drR("GeboekteUrenDi") = drD("GeboekteUren")
+                    drR("GeboekteUrenDi") = CDec(drR("GeboekteUrenDi")) + CDec(drD("GeboekteUren"))
                 ElseIf drD("Dag").ToString() = "Wednesday" Then
-                    drR("GeboekteUrenWo") = drD("GeboekteUren")
+                    drR("GeboekteUrenWo") = CDec(drR("GeboekteUrenWo")) + CDec(drD("GeboekteUren"))
                 ElseIf drD("Dag").ToString() = "Thursday" Then
-                    drR("GeboekteUrenDo") = drD("GeboekteUren")
+                    drR("GeboekteUrenDo") = CDec(drR("GeboekteUrenDo")) + CDec(drD("GeboekteUren"))
                 ElseIf drD("Dag").ToString() = "Friday" Then
-                    drR("GeboekteUrenVr") = drD("GeboekteUren")
+                    drR("GeboekteUrenVr") = CDec(drR("GeboekteUrenVr")) + CDec(drD("GeboekteUren"))
                 ElseIf drD("Dag").ToString() = "Saturday" Then
-                    drR("GeboekteUrenZa") = drD("GeboekteUren")
+                    drR("GeboekteUrenZa") = CDec(drR("GeboekteUrenZa")) + CDec(drD("GeboekteUren"))
                 ElseIf drD("Dag").ToString() = "Sunday" Then
-                    drR("GeboekteUrenZo") = drD("GeboekteUren")
+                    drR("GeboekteUrenZo") = CDec(drR("GeboekteUrenZo")) + CDec(drD("GeboekteUren"))
                 End If
             End If
         Next
