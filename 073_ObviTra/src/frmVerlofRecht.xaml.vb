@@ -104,6 +104,11 @@ Public Class VerlofRechtWindow
             sSQL &= " ORDER BY PersoneelsID"
             PMdtPersoneel = New DataTable
             PMdb.GetData(sSQL, PMdtPersoneel)
+            ' GetData does not throw: a failed query leaves the table empty, so the list and the
+            ' selected employee are cleared below, and its error is in ErrorCount.
+            If PMdb.ErrorCount > 0 Then
+                PMmisc.msgBoxError("Er is een fout opgetreden bij het ophalen van de medewerkers!" & Environment.NewLine & Environment.NewLine & "SQL Server foutmelding: " & PMdb.GetErrorText(1), "", Me)
+            End If
 
             ' The handler is detached while rebinding so the new data source does not fire a
             ' refresh for a stale selection; setting SelectedIndex afterwards triggers exactly one
@@ -130,7 +135,7 @@ Public Class VerlofRechtWindow
     ''' Repeats until the table holds either more than one distinct year or exactly one that equals
     ''' the current calendar year. An empty table gets a zero-hour row for PersoonID 1 in the
     ''' current year, and a single stale year is moved to the current year for PersoonID 1 before
-    ''' the query runs again.
+    ''' the query runs again; without a row for PersoonID 1 nothing moves and the stale year stays.
     ''' </summary>
     Private Sub VulJaarLijst()
         Dim sSQL As String
@@ -151,7 +156,7 @@ Public Class VerlofRechtWindow
                 Dim iJaartal As Integer = PMdb.GetMax("Jaar", "tblPersoneelEigenVerlofRegelingen")
                 If iJaartal <> Date.Now.Year Then
                     sSQL = "UPDATE tblPersoneelEigenVerlofRegelingen SET Jaar=" & Date.Now.Year & " WHERE PersoonID=1"
-                    PMdb.ExecSQL(sSQL)
+                    If PMdb.ExecSQL(sSQL) = 0 Then Exit Do
                 Else
                     Exit Do
                 End If
@@ -702,7 +707,7 @@ Public Class VerlofRechtWindow
         Dim iJaar As Integer = CInt(lblJaarHuidig.Text)
         SchrijfVerlofRecht(iJaar, CDbl(txtRVVhuidig.Text), CDbl(txtRATVhuidig.Text), CDbl(txtRSVhuidig.Text), txtOpmerkingenHuidig.Text)
         GetVerlofGegevens(False, True)
-        GetSaldo(True, False)
+        GetSaldo(False, True)
     End Sub
     ''' <summary>
     ''' Updates the employee's row for iJaar when one exists (VerlofID not 0) and inserts a new one
@@ -729,6 +734,7 @@ Public Class VerlofRechtWindow
             If PMdb.ErrorCount > 0 Then
                 Dim ErrorMessage As String
                 ErrorMessage = PMdb.GetErrorText(1)
+                PMmisc.msgBoxInfo(ErrorMessage, MessageBoxButton.OK, Me)
             End If
         Else
             ' insert record
@@ -812,9 +818,9 @@ Public Class VerlofRechtWindow
         Dim oRec As OdbcDataReader = PMdb2.GetReader(sSQL)
         If oRec.HasRows Then
             Do While oRec.Read
-                dAantalUrenVakV = oRec.Item("AantalUrenVakV")
-                dAantalUrenADV = oRec.Item("AantalUrenADV")
-                dAantalUrenStudieV = oRec.Item("AantalUrenStudieV")
+                dAantalUrenVakV = If(IsDBNull(oRec.Item("AantalUrenVakV")), 0, CDbl(oRec.Item("AantalUrenVakV")))
+                dAantalUrenADV = If(IsDBNull(oRec.Item("AantalUrenADV")), 0, CDbl(oRec.Item("AantalUrenADV")))
+                dAantalUrenStudieV = If(IsDBNull(oRec.Item("AantalUrenStudieV")), 0, CDbl(oRec.Item("AantalUrenStudieV")))
 
             Loop
         End If
