@@ -396,6 +396,10 @@ Class VerzekeringDetailsForm
         Dim sSql As String = "" : Dim row As DataRow
         Dim iSelRelID As Integer = 0
 
+        RemoveHandler cmbRelaties.SelectionChanged, AddressOf cmbRelaties_SelectionChanged
+        RemoveHandler dpIngangsdatum.SelectedDateChanged, AddressOf dpIngangsdatum_SelectedDateChanged
+        RemoveHandler dpEinddatum.SelectedDateChanged, AddressOf dpEinddatum_SelectedDateChanged
+
         PMdtVerzekeringgegevens = New DataTable
 
         If pub_iVerzekeringID = 0 Then
@@ -605,6 +609,7 @@ Class VerzekeringDetailsForm
                 ' Yes saves and then lets the caller go on. No goes on without saving.
                 If answer = System.Windows.Forms.DialogResult.Yes Then
                     cmdOpslaan_Click(Nothing, Nothing)
+                    If PMdtVerzekeringgegevens.GetChanges IsNot Nothing Then Return False
 
                 ElseIf answer = System.Windows.Forms.DialogResult.Cancel Then
                     ' Cancel keeps the window open.
@@ -662,6 +667,7 @@ Class VerzekeringDetailsForm
             ' Reloads the list so the new relation appears. Having no other roles, it passes the
             ' filter.
             VulRelatieCombo()
+            AddHandler cmbRelaties.SelectionChanged, AddressOf cmbRelaties_SelectionChanged
             ' bepaal selected item
             Dim iIndex As Integer = -1
             Dim iNewIndex As Integer = 0
