@@ -60,11 +60,14 @@ Public Class InsuranceWindow
             ' A fresh table on every reload, so deleted rows do not stay in the list.
             PMdtgegevens = New DataTable
             PMdb.GetData(sSQL, PMdtgegevens)
+            ' GetData does not throw; a failed query leaves the table empty and its error in
+            ' ErrorCount.
+            If PMdb.ErrorCount > 0 Then PMmisc.msgBoxInfo(PMdb.GetErrorText(1), MessageBoxButton.OK, Me)
 
             Call FilterGegevens()
 
         Catch ex As Exception
-
+            PMmisc.msgBoxInfo(ex.Message, MessageBoxButton.OK, Me)
         End Try
     End Sub
 
@@ -133,7 +136,14 @@ Public Class InsuranceWindow
             Try
 
                 'Integriteitscheck
-                If PMdb.GetCount("ID", "tblPersoneelEigenWagenparkbeheer", "VerzekeringID=" & iVerzekeringID & "") > 0 Then
+                Dim iAantalInWagenparkbeheer As Integer = PMdb.GetCount("ID", "tblPersoneelEigenWagenparkbeheer", "VerzekeringID=" & iVerzekeringID & "")
+                ' GetCount and ExecSQL do not throw: a failed check counts 0, so its error stops the
+                ' delete here, and a failed DELETE is reported below.
+                If PMdb.ErrorCount > 0 Then
+                    PMmisc.msgBoxInfo(PMdb.GetErrorText(1), MessageBoxButton.OK, Me)
+                    Exit Sub
+                End If
+                If iAantalInWagenparkbeheer > 0 Then
                     PMmisc.msgBoxInfo("U probeert een lening te verwijderen die reeds is opgenomen in wagenparkbeheer!" & Environment.NewLine & Environment.NewLine &
                              "Verwijdering is niet toegestaan.", MessageBoxButton.OK, Me)
                     Exit Sub
@@ -143,10 +153,14 @@ Public Class InsuranceWindow
                 ' reloaded afterwards.
                 Dim sSQLDelete As String = " DELETE FROM tblPersoneelEigenVerzekeringen WHERE ID=" & iVerzekeringID & ""
                 PMdb.ExecSQL(sSQLDelete)
+                If PMdb.ErrorCount > 0 Then
+                    PMmisc.msgBoxInfo(PMdb.GetErrorText(1), MessageBoxButton.OK, Me)
+                    Exit Sub
+                End If
 
                 Call GetVerzekeringenLijst()
             Catch ex As Exception
-
+                PMmisc.msgBoxInfo(ex.Message, MessageBoxButton.OK, Me)
             End Try
         End If
     End Sub
@@ -164,7 +178,7 @@ Public Class InsuranceWindow
 
             FunctiesLocal.OpenPDFinExterneViewer(sPath & "\" & sFilename)
         Catch ex As Exception
-
+            PMmisc.msgBoxInfo(ex.Message, MessageBoxButton.OK, Me)
         End Try
     End Sub
 
