@@ -32,10 +32,9 @@ Partial Public Class CompanyCarWindow
                 If iAantalDagen > 365 Then iAantalDagen = 365
                 ' Nu aantal dagen kent kan het bedrag berekend worden.
                 Dim dBedragWearVan As Decimal = GetPeriodebedragBTWgebruik(CDec(.Item("BTWPercentageOverPrivegebruik")), CDec(txtConsumentenprijs.Text), iAantalDagen)
-                ' This compares with the amount kept from the previous calculation, not with this
-                ' row's own column. When they match, the row is not written and no change is
-                ' recorded.
-                If dBedragWearVan = pub_iBijtellingsbedragBerijder Then Exit Sub
+                ' This compares with this row's own column. When they match, the row is not
+                ' written and no change is recorded.
+                If .Item("BTWBijtellingsBedragOverPrivegebruik") IsNot DBNull.Value AndAlso dBedragWearVan = CDec(.Item("BTWBijtellingsBedragOverPrivegebruik")) Then Exit Sub
                 .Item("BTWBijtellingsBedragOverPrivegebruik") = dBedragWearVan
                 pub_iBijtellingsbedragBerijder = dBedragWearVan
             End With
@@ -135,7 +134,7 @@ Partial Public Class CompanyCarWindow
 
         If chkLease.IsChecked = True Then
             ' Bepaal de inhoud van het veld al dan niet Days-InUse:
-            dBeginDate = dpIngangsdatumLease.SelectedDate
+            dBeginDate = dpIngangsdatumLease.SelectedDate.GetValueOrDefault(DateTime.Now)
             If dpEinddatumLease.SelectedDate.HasValue Then
                 If dpEinddatumLease.SelectedDate < Date.Now Then
                     ' With ownership after the lease, only a past ownership end closes the period;
@@ -365,10 +364,10 @@ Partial Public Class CompanyCarWindow
             sPad = _database.GetValue("Pad", "tblDocs", "Doc_id = " & iDocID & "").ToString
             sNaam = _database.GetValue("Naam", "tblDocs", "Doc_id = " & iDocID & "").ToString
             ' Path and name are joined with a backslash. Any failure, including a missing
-            ' document, is silently ignored.
+            ' document, is shown to the user.
             FunctiesLocal.OpenPDFinExterneViewer(sPad & "\" & sNaam)
         Catch ex As Exception
-
+            PMmisc.msgBoxError("Fout bij openen van document." & Environment.NewLine & Environment.NewLine & ".NET foutmelding: " & ex.Message, ex.Message, Nothing)
         End Try
 
         Me.Cursor = Cursors.Arrow
@@ -544,6 +543,7 @@ ExitFunction:
         Try
             ' Checkt op wijzigingen/toevoegingen m.b.t. voertuiggegevens.
             For Each dr As DataRow In PMdtgegevens.GetChanges.Rows
+                If dr.RowState = DataRowState.Deleted Then Continue For
                 If dr.Item("Voertuigtype") Is DBNull.Value Then
                     sTemp = "- Er is niet overal een voertuigtype ingevuld. Doet u dit alsnog." & Environment.NewLine & sTemp
                 End If
