@@ -114,7 +114,7 @@ Partial Public Class RelatieReportWindow
                                                         LEFT JOIN tblBranches ON Klanten.Branche = tblBranches.BranchID) 
                                                         LEFT JOIN tblPersoneelEigen AS tblPersoneelEigen_4 ON Klanten.KwaliteitsBeoordelaarIntern = tblPersoneelEigen_4.PersoonID) 
                                                         LEFT JOIN tblPersonen ON Klanten.KwaliteitsBeoordelaarExtern = tblPersonen.ID) 
-                                                        LEFT JOIN tblRelatieContactpersonen ON tblNAW.RelatieID = tblRelatieContactpersonen.RelatieID) 
+                                                        LEFT JOIN tblRelatieContactpersonen ON tblNAW.RelatieID = tblRelatieContactpersonen.RelatieID AND NOT EXISTS (SELECT * FROM tblPersonen AS tblPersonenOverleden WHERE tblPersonenOverleden.ID = tblRelatieContactpersonen.PersoonID AND tblPersonenOverleden.Overlijdensdatum Is Not Null)) 
                                                         LEFT JOIN tblPersonen AS tblPersonen_1 ON tblRelatieContactpersonen.PersoonID = tblPersonen_1.ID"
 
         'BRON: frmParameters.vb  ->  sub GeefAdresgegevens()
@@ -125,8 +125,8 @@ Partial Public Class RelatieReportWindow
         'WHERE
         If chkActief.IsChecked = True Then
             ' tblPersonen_1 is left-joined, so a customer without any contact person passes the
-            ' Overlijdensdatum test through the null. A customer whose only contact persons have a
-            ' death date disappears from the list entirely.
+            ' Overlijdensdatum test through the null. Contact persons with a death date are left out
+            ' in the join, so a customer with only such contacts keeps one row without contact person.
             pub_strSQLwhereRelatietype = " WHERE (Klanten.Vervallen=0) AND (tblPersonen_1.Overlijdensdatum Is Null)"
         ElseIf chkInactief.IsChecked = True Then
             pub_strSQLwhereRelatietype = " WHERE (Klanten.Vervallen<>0) AND (tblPersonen_1.Overlijdensdatum Is Null)"
