@@ -104,7 +104,7 @@ Partial Public Class RelatieReportWindow
                 f.Show()
                 PMmisc.DoEvents()
                 Dim appWord As New Microsoft.Office.Interop.Word.Application
-                Dim DocumentWord As New Microsoft.Office.Interop.Word.Document
+                Dim DocumentWord As Microsoft.Office.Interop.Word.Document
                 DocumentWord = appWord.Documents.Add()
 
                 With appWord
@@ -247,7 +247,7 @@ Opruimen:
         Try
             rpt.Reset()
             Dim reportDataSource As New ReportDataSource
-            rpt.Name = sReportDataSourceName
+            reportDataSource.Name = sReportDataSourceName
             reportDataSource.Value = tblRelatiesBindingSource
             rpt.LocalReport.DataSources.Add(reportDataSource)
             rpt.LocalReport.ReportEmbeddedResource = ""
