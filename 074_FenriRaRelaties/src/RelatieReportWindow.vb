@@ -93,6 +93,7 @@ Partial Public Class RelatieReportWindow
                 cmbKlantTot.SelectedValuePath = dtTemp2.Columns("ZoekWaarde").ToString
                 cmbKlantTot.SelectedIndex = -1
             Catch ex As Exception
+                PMmisc.msgBoxError("Er is een fout opgetreden bij het vullen van de relatielijstjes!" & Environment.NewLine & Environment.NewLine & ".NET foutmelding: " & ex.Message & Environment.NewLine & PMdb.GetErrorMessages(), ex.Message, Nothing)
             End Try
         End If
     End Sub
@@ -171,7 +172,7 @@ Partial Public Class RelatieReportWindow
             If chkInclKlantNr.IsChecked Then
                 ' With this option the customer number is shown after the company name in the
                 ' Bedrijfsnaam column.
-                sKlantNr = "tblNAW.BedrijfsNaam + ' - ' + Klanten.KlantNr AS Bedrijfsnaam"
+                sKlantNr = "tblNAW.BedrijfsNaam + ISNULL(' - ' + Klanten.KlantNr, '') AS Bedrijfsnaam"
             Else
                 sKlantNr = "tblNAW.BedrijfsNaam AS Bedrijfsnaam"
             End If
