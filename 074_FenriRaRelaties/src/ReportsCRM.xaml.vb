@@ -19,9 +19,8 @@ Partial Public Class RelatieReportWindow
 
         If chkKlanten.IsChecked AndAlso chkInclKlantNr.IsChecked Then
             ' Klanten is not joined in this method, so it has to come from pub_strSQLFROMrelatie.
-            ' Under SQL Server's default null concatenation, a NULL KlantNr makes the whole name
-            ' NULL.
-            sBedrijfNaam = "tblNAW.BedrijfsNaam + ' - ' + Klanten.KlantNr AS Bedrijfsnaam"
+            ' A NULL KlantNr leaves only the company name.
+            sBedrijfNaam = "tblNAW.BedrijfsNaam + ISNULL(' - ' + Klanten.KlantNr, '') AS Bedrijfsnaam"
         Else
             sBedrijfNaam = "tblNAW.BedrijfsNaam AS Bedrijfsnaam"
         End If
