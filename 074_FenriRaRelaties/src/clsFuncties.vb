@@ -150,7 +150,7 @@ Public Class clsFuncties
             rpt.Reset()
 
             Dim wReportDataSource As New Microsoft.Reporting.WinForms.ReportDataSource()
-            rpt.Name = sReportDataSourceName
+            wReportDataSource.Name = sReportDataSourceName
             wReportDataSource.Value = tblRelatiesBindingSource
 
             rpt.LocalReport.DataSources.Add(wReportDataSource)
