@@ -68,9 +68,9 @@ Public Class clsOnderhoud
             ' NULL foreign keys are not checked, so WITH CHECK passes on the new empty column.
             strScript = " ALTER TABLE [dbo].[tblPersoneelEigen]  WITH CHECK ADD  CONSTRAINT [FK_tblPersoneelEigen_tblBanken] FOREIGN KEY([BankID]) REFERENCES [dbo].[tblBanken]([BankID])"
             PMdbConnClone1.ExecSQL(strScript)
-            ' No matching bank yields NULL, and a bank name that occurs more than once makes SQL
-            ' Server reject the subquery.
-            strScript = "UPDATE tblPersoneelEigen SET BankID=(SELECT BankID FROM tblBanken WHERE Bank=tblPersoneelEigen.Banknaam)"
+            ' No matching bank yields NULL, and a bank name that occurs more than once takes the
+            ' lowest BankID.
+            strScript = "UPDATE tblPersoneelEigen SET BankID=(SELECT MIN(BankID) FROM tblBanken WHERE Bank=tblPersoneelEigen.Banknaam)"
             PMdbConnClone1.ExecSQL(strScript)
         End If
     End Sub
