@@ -128,10 +128,14 @@ Partial Public Class RelatieReportWindow
                 Me.Cursor = Cursors.Wait
                 Mouse.OverrideCursor = Me.Cursor
 
-                MaakRapport()
-
-                Me.Cursor = Cursors.Arrow
-                Mouse.OverrideCursor = Nothing
+                Try
+                    MaakRapport()
+                Catch rapportEx As Exception
+                    PMmisc.msgBoxError("Er is een fout opgetreden bij het genereren van het rapport!" & Environment.NewLine & Environment.NewLine & ".NET foutmelding: " & rapportEx.Message, rapportEx.Message, Nothing)
+                Finally
+                    Me.Cursor = Cursors.Arrow
+                    Mouse.OverrideCursor = Nothing
+                End Try
             End If
         Catch ex As Exception
 
