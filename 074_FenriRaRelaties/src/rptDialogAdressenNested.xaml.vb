@@ -187,10 +187,11 @@ Partial Public Class RelatieReportWindow
                 PMfuncties.GenereerLocaalRapport(PMdb, "tblRelaties", "dsRelaties_tblRelaties", "rptAdressenOverzichtKlantenO3", "Uitgebreide klantenlijst m.v.v. verantwoordelijken", pub_sSelectieInfo, wfReportViewer, _relationsTable, "", False)
             End If
         Catch ex As Exception
+            PMmisc.msgBoxError("Het rapport kon niet worden weergegeven!" & Environment.NewLine & Environment.NewLine & ".NET foutmelding: " & ex.Message, ex.Message, Nothing)
         End Try
 
         ' With zero rows the buttons stay disabled from Vul_SQL_WHERE_RelatieReeks_Statement, and
-        ' txtAantal keeps its previous text.
+        ' txtAantal shows zero.
         If _relationsTable.Rows.Count > 0 Then
             ' R2 is not offered in a separate window, and cmdRapportNaarWindow_Click has no R2
             ' branch either. Its data can still go to Excel or mail merge.
@@ -203,6 +204,8 @@ Partial Public Class RelatieReportWindow
             cmdRapportNaarMailMerge.IsEnabled = True
             cmdRapportNaarMailMerge.ToolTip = "Stuur de onderliggende gegevens van bovenstaand rapport naar een csv-bronbestand t.b.v. MS Word MailMerge..." + Environment.NewLine + "Huidige selectie:" + Environment.NewLine + pub_sSelectieInfo
             txtAantal.Text = "Aantal records in selectie: " & _relationsTable.Rows.Count.ToString
+        Else
+            txtAantal.Text = "Aantal records in selectie: 0"
         End If
 
     End Sub
@@ -245,6 +248,7 @@ Partial Public Class RelatieReportWindow
                     PMfuncties.GenereerRapportInFrmReport(PMdb, "tblRelaties", "dsRelaties_tblRelaties", "rptAdressenOverzichtKlantenO3", "Uitgebreide klantenlijst m.v.v. verantwoordelijken", pub_sSelectieInfo, "", _relationsTable)
                 End If
             Catch ex As Exception
+                PMmisc.msgBoxError("Het rapport kon niet in een separaat venster worden geopend!" & Environment.NewLine & Environment.NewLine & ".NET foutmelding: " & ex.Message, ex.Message, Nothing)
             End Try
 
         End If
