@@ -1522,7 +1522,7 @@ Public Class SpecOpsWindow
         If folderDialog.ShowDialog = System.Windows.Forms.DialogResult.OK Then
             sSelectedPath = folderDialog.SelectedPath
             Dim sDBnaam As String = BRANODEX.Configuration.ConfigService.Current.DatabaseNaam
-            Dim sDateValue As String = Date.Today.ToShortDateString.ToString
+            Dim sDateValue As String = Date.Today.ToShortDateString.ToString.Replace("/", "-").Replace("\", "-")
             Dim sTimeValue As String = Date.Now.ToShortTimeString.Replace(":", "_")
             Dim sCode As String = "BACKUP DATABASE [" & Replace(sDBnaam, "]", "]]") & "] TO DISK = '" & Replace(sSelectedPath & "\BackUp_" & sDBnaam & "_" & sDateValue & "_" & sTimeValue & ".bak", "'", "''") & "'"
 
@@ -1601,10 +1601,12 @@ Public Class SpecOpsWindow
                     End If
 
                     Try
-                        Dim sqlConnectie As New SqlConnection(sConnectionString2)
-                        sqlConnectie.Open()
-                        Dim sqlCommando As New SqlCommand(sSQLRestore, sqlConnectie)
-                        sqlCommando.ExecuteNonQuery()
+                        Using sqlConnectie As New SqlConnection(sConnectionString2)
+                            sqlConnectie.Open()
+                            Using sqlCommando As New SqlCommand(sSQLRestore, sqlConnectie)
+                                sqlCommando.ExecuteNonQuery()
+                            End Using
+                        End Using
                     Catch ex As Exception
                         Me.Cursor = Cursors.Arrow
                         Mouse.OverrideCursor = Nothing
@@ -1620,7 +1622,9 @@ Public Class SpecOpsWindow
                     PMmisc.msgBoxInfo("Herstelprocedure is gelukt! De database is restored.", MessageBoxButton.OK, Me)
 
                 Catch ex As Exception
-
+                    Me.Cursor = Cursors.Arrow
+                    Mouse.OverrideCursor = Nothing
+                    PMmisc.msgBoxInfo("Er is een fout opgetreden bij de herstelprocedure! Melding: " & ex.Message, MessageBoxButton.OK, Me)
                 End Try
 
             End If
@@ -2084,7 +2088,7 @@ Public Class SpecOpsWindow
             Dim sFeedback As String = ""
             Try
                 'Haal Statement op.
-                sQuery = sStatments.Substring(iBegin + 2, iEind - iBegin - 3).Trim
+                sQuery = sStatments.Substring(iBegin + sBegin.Length, iEind - iBegin - sBegin.Length).Trim
 
                 'Voer Statement uit en onthoud aantal wijzigingen.
                 Dim iReturnValue As Integer = PMdb.ExecSQL(sQuery)
@@ -2667,6 +2671,7 @@ Einde:
             Try
                 Dim rowsImport() As DataRow = dtExcelKlantFactuurgegevens.Select("Aangevinkt=True")
                 Dim iBijgewerkt As Integer = 0
+                Dim sFouten As String = ""
                 For Each row As DataRow In rowsImport
                     Dim htWhere As New Hashtable
                     htWhere.Add("RelatieID", CInt(row("RelatieID")))
@@ -2715,7 +2720,7 @@ Einde:
 
                     PMdb.UpdateRecords("Klanten", htVelden, htWhere)
                     If PMdb.ErrorCount > 0 Then
-                        PMdb.GetErrorText(1)
+                        sFouten = sFouten & Environment.NewLine & "Niet bijgewerkt: klantnummer " & row("KlantNr").ToString & " - " & PMdb.GetErrorText(1)
                     Else
                         iBijgewerkt = iBijgewerkt + 1
                         frmInfo.txtMsg.Text = "De applicatie importeert regel " & iBijgewerkt.ToString
@@ -2728,7 +2733,7 @@ Einde:
                 WriteSpecOpsHistory(ClsStatisticsFunctions.SpecOpsActions.ImportToAcountCard, "Aantal klantenregels bijgewerkt: " & iBijgewerkt.ToString & ", klantnummers: " & sKlantnummers & ".")
 
                 frmInfo.Close()
-                PMmisc.msgBoxInfo("Procedure afgerond." & Environment.NewLine & Environment.NewLine & "Aantal klantenregels bijgewerkt: " & iBijgewerkt.ToString & ".", MessageBoxButton.OK, Me)
+                PMmisc.msgBoxInfo("Procedure afgerond." & Environment.NewLine & Environment.NewLine & "Aantal klantenregels bijgewerkt: " & iBijgewerkt.ToString & "." & sFouten, MessageBoxButton.OK, Me)
 
             Catch ex As Exception
                 frmInfo.Close()
@@ -2745,9 +2750,9 @@ Einde:
     ''' <returns></returns>
     ''' <remarks></remarks>
     Private Function CheckEmailAdres(ByVal sAdres As String) As Boolean
-        Dim sPatroon As String = "\w+([-+.']\w+)*@\w+([-.]\w+)*\.\w+([-.]\w+)*"
+        Dim sPatroon As String = "^\w+([-+.']\w+)*@\w+([-.]\w+)*\.\w+([-.]\w+)*\z"
         Dim oRegex As New Regex(sPatroon)
-        If Not oRegex.Match(sAdres).Success Then
+        If Not oRegex.Match(sAdres.Trim).Success Then
             Return False
         Else
             Return True
