@@ -96,6 +96,7 @@ Public Class clsReparatiecodes
 
         Dim LRegs5 As New DataTable
         Dim sRes As String = ""
+        Dim bFout As Boolean = False
 
         ' This runs the whole query up front, so rows changed by the loop below are not read again
         ' during this run.
@@ -155,6 +156,8 @@ Public Class clsReparatiecodes
                             PMdbCloneConn1.ExecSQL(sSQL)
                             If PMdbCloneConn1.ErrorCount > 0 Then
                                 Dim ErrNr = PMdbCloneConn1.GetErrorText(1)
+                                sRes = sRes & "       Fout bij verwijderen: " & ErrNr.ToString & Environment.NewLine
+                                bFout = True
                             Else
                                 sRes = sRes & "       ' --- Verdwaalde' registratie verwijderd." & Environment.NewLine
                             End If
@@ -188,6 +191,8 @@ Public Class clsReparatiecodes
                         PMdbCloneConn1.ExecSQL(sSQL)
                         If PMdbCloneConn1.ErrorCount > 0 Then
                             Dim ErrNr = PMdbCloneConn1.GetErrorText(1)
+                            sRes = sRes & "       Fout bij verwijderen: " & ErrNr.ToString & Environment.NewLine
+                            bFout = True
                         Else
                             sRes = sRes & "       ' --- Verdwaalde' registratie verwijderd." & Environment.NewLine
                         End If
@@ -207,6 +212,8 @@ Public Class clsReparatiecodes
                         PMdbCloneConn1.ExecSQL(sSQL)
                         If PMdbCloneConn1.ErrorCount > 0 Then
                             Dim ErrNr = PMdbCloneConn1.GetErrorText(1)
+                            sRes = sRes & "       Fout bij aanpassen: " & ErrNr.ToString & Environment.NewLine
+                            bFout = True
                         Else
                             sRes = sRes & "       ' --- Verdwaalde' registratie aangepast; overgezet naar de relatie uit het vastgelegde dossierpad." & Environment.NewLine
                         End If
@@ -226,7 +233,7 @@ Public Class clsReparatiecodes
             WriteToNotepad(sRes)
         End If
 
-        Return True
+        Return Not bFout
     End Function
 
     ''' <summary>
