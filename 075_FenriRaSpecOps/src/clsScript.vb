@@ -18,9 +18,9 @@ Public Class clsScript
         i2 = 0
         Dim sDate As String = ""
 
-        ' "PM Script#" must occur at or after index 11. Otherwise the length passed to Substring
-        ' is negative and it throws outside the Try.
+        ' "PM Script#" must occur at or after index 11. Otherwise the script is rejected.
         i2 = sTxt.IndexOf("PM Script#")
+        If i2 < i1 Then Return False
         sDate = sTxt.Substring(11, i2 - i1).TrimEnd
 
         '[Script formaat dd-MM-yyyy#PM Script#]
