@@ -278,6 +278,8 @@ Partial Public Class ClsDatatables
         Catch ex As Exception
             ' Any failure while building the pivot returns Nothing, not a partial table.
             Return Nothing
+        Finally
+            oFRM.Close()
         End Try
         Return dt
     End Function
