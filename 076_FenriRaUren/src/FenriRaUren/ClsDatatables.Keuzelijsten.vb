@@ -340,7 +340,7 @@ Partial Public Class ClsDatatables
         ' Werkcode and Artikelcode are both filled from code_Func so that this table has the same
         ' columns as the hours table. Aantal must be a non-null Decimal.
         Dim queryFunc As Object = From row In dt
-                    Where row("code_Func") IsNot Nothing AndAlso row("code_Func") <> ""
+                    Where Not row.IsNull("code_Func") AndAlso row("code_Func") <> ""
                     Group By Groepeerveld = row.Field(Of String)(sGroupBy),
                              Werkcode = row.Field(Of String)("code_Func"),
                              Artikelcode = row.Field(Of String)("code_Func"),
@@ -352,7 +352,7 @@ Partial Public Class ClsDatatables
         ' Aantal and Bedrag must be non-null Decimals, because Field(Of Decimal) throws on a null
         ' value.
         Dim queryUren As Object = From row In dt
-                    Where row("code_Uren") IsNot Nothing AndAlso row("code_Uren") <> ""
+                    Where Not row.IsNull("code_Uren") AndAlso row("code_Uren") <> ""
                     Group By PeriodeSort = row.Field(Of String)("PeriodeSort"),
                              Groepeerveld = row.Field(Of String)(sGroupBy),
                              Werkcode = row.Field(Of String)("code_Uren"),
