@@ -31,7 +31,7 @@ Partial Public Class ClsDatatables
 
             Dim dtFillGroupBy As New DataTable
             ' Only GroupSort is kept from this query, giving one row per distinct grouping value.
-            dtFillGroupBy = Me.LINQToDataTable(From row In dt Group row By GroupSort = row.Field(Of String)(sGroupBy) Into Average(row.Field(Of Decimal?)(sColumnGroupBy)) Select New With {GroupSort})
+            dtFillGroupBy = Me.LINQToDataTable(From row In dt Group row By GroupSort = row.Field(Of String)(sGroupBy) Into Count() Select New With {GroupSort})
 
             'Add GroupBys to totaltable
             Dim dictionary As New System.Collections.Hashtable
