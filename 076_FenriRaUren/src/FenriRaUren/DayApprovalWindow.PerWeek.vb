@@ -120,6 +120,7 @@ Partial Public Class DayApprovalWindow
 
     Private Sub chkAccorderingPersoonJN_Click(sender As Object, e As RoutedEventArgs)
         'werk de database bij
+        Dim bOpgeslagen As Boolean = False
         Try
             Dim chk As CheckBox = TryCast(e.OriginalSource, CheckBox)
             ' Characters 3 and 4 of the checkbox name must be the day abbreviation. For example, a
@@ -143,6 +144,8 @@ Partial Public Class DayApprovalWindow
             Else
                 SchrijfNaarDB(1, iPersoonID, True, False, d, Date.MinValue)
             End If
+            If _database.ErrorCount > 0 Then Throw New Exception(_database.GetErrorText(1))
+            bOpgeslagen = True
 
             ' The day detail list is reloaded only when the day selected in lvwDagen is the day
             ' just changed.
@@ -151,12 +154,17 @@ Partial Public Class DayApprovalWindow
                 VulStatussenDagLijst()
             End If
         Catch ex As Exception
-
+            If Not bOpgeslagen Then
+                Dim chkFout As CheckBox = TryCast(e.OriginalSource, CheckBox)
+                If chkFout IsNot Nothing Then chkFout.IsChecked = Not (chkFout.IsChecked = True)
+                PMmisc.msgBoxError("De accordering kon niet worden vastgelegd!" & System.Environment.NewLine & System.Environment.NewLine & ex.Message, ex.Message, Me)
+            End If
         End Try
     End Sub
 
     Private Sub chkAccorderingManagerJN_Click(sender As Object, e As RoutedEventArgs)
         'werk de database bij
+        Dim bOpgeslagen As Boolean = False
         Try
             Dim chk As CheckBox = TryCast(e.OriginalSource, CheckBox)
             ' This uses the same name scheme as the handler above, for example "chkWo..." gives
@@ -176,6 +184,8 @@ Partial Public Class DayApprovalWindow
             Else
                 SchrijfNaarDB(1, iPersoonID, False, False, d, Date.MinValue)
             End If
+            If _database.ErrorCount > 0 Then Throw New Exception(_database.GetErrorText(1))
+            bOpgeslagen = True
 
             If CDate(PMmisc.GetValueFromSelectedRow(PMmisc.GetSelectedDataRowFromListView(lvwDagen), "Datum")) = d Then
                 'kolominhoud verversen
@@ -183,7 +193,11 @@ Partial Public Class DayApprovalWindow
             End If
 
         Catch ex As Exception
-
+            If Not bOpgeslagen Then
+                Dim chkFout As CheckBox = TryCast(e.OriginalSource, CheckBox)
+                If chkFout IsNot Nothing Then chkFout.IsChecked = Not (chkFout.IsChecked = True)
+                PMmisc.msgBoxError("De accordering kon niet worden vastgelegd!" & System.Environment.NewLine & System.Environment.NewLine & ex.Message, ex.Message, Me)
+            End If
         End Try
     End Sub
 
@@ -439,10 +453,10 @@ Partial Public Class DayApprovalWindow
                 If CInt(drupdate.Item("AccorderingenJN")) > 0 Then
                     drupdate("AccorderingenJN") = 1
                 End If
-                If CInt(drupdate.Item("UrenAantal")) > 0 Then
+                If CDec(drupdate.Item("UrenAantal")) > 0 Then
                     drupdate("UrenAantal") = 1
                 End If
-                If CInt(drupdate.Item("StuksAantal")) > 0 Then
+                If CDec(drupdate.Item("StuksAantal")) > 0 Then
                     drupdate("StuksAantal") = 1
                 End If
                 sDate = drupdate.Item("Dag").ToString
@@ -474,6 +488,8 @@ Partial Public Class DayApprovalWindow
             lvwDagen.SelectedIndex = -1
 
         Catch ex As Exception
+            PMmisc.msgBoxError("Fout bij het vullen van de dagenlijst." & System.Environment.NewLine & System.Environment.NewLine & _
+                               ".NET foutmelding: " & ex.Message, ex.Message, Me)
         End Try
 
         'cursors normaal
