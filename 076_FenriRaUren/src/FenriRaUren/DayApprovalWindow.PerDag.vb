@@ -26,7 +26,9 @@ Partial Public Class DayApprovalWindow
     ''' selected row of lvwDagStatus.
     ''' </summary>
     Private Sub chkAccorderingManagerJNTab2_Click(sender As Object, e As RoutedEventArgs)
-        ' Any failure, such as a missing selection, is ignored without a message.
+        ' A failure before the approval is stored, such as a missing selection or a failed write,
+        ' undoes the click and shows a message.
+        Dim bOpgeslagen As Boolean = False
         Try
             Dim theCheckBox As CheckBox
             theCheckBox = TryCast(e.OriginalSource, CheckBox)
@@ -62,6 +64,8 @@ Partial Public Class DayApprovalWindow
             Else
                 SchrijfNaarDB(2, iPersoonID, False, False, dDate)
             End If
+            If _database.ErrorCount > 0 Then Throw New Exception(_database.GetErrorText(1))
+            bOpgeslagen = True
 
             ' The week table only holds the loaded week, so only dates inside it are mirrored
             ' there.
@@ -81,7 +85,12 @@ Partial Public Class DayApprovalWindow
             End If
 
         Catch ex As Exception
-
+            If Not bOpgeslagen Then
+                Dim chkBron As CheckBox = TryCast(e.OriginalSource, CheckBox)
+                If chkBron IsNot Nothing Then chkBron.IsChecked = Not (chkBron.IsChecked = True)
+                PMmisc.msgBoxError("Fout bij het opslaan van de accordering." & System.Environment.NewLine & System.Environment.NewLine & _
+                                   ".NET foutmelding: " & ex.Message, ex.Message, Me)
+            End If
         End Try
 
     End Sub
@@ -268,6 +277,7 @@ Partial Public Class DayApprovalWindow
 
             End Try
         Else
+            Try
             Dim dDate As Date = PMmisc.GetValueFromSelectedRow(PMmisc.GetSelectedDataRowFromListView(lvwDagen), "Datum")
             Dim sDay As String
             sDay = dDate.DayOfWeek.ToString
@@ -301,6 +311,12 @@ Partial Public Class DayApprovalWindow
                 Next row
                 PMdtDagStatussenTab1.AcceptChanges()
             End If
+            Catch ex As Exception
+                Cursor = Cursors.Arrow
+                Mouse.OverrideCursor = Cursor
+                PMmisc.msgBoxError("Fout bij het accorderen van de dag." & System.Environment.NewLine & System.Environment.NewLine & _
+                                   ".NET foutmelding: " & ex.Message, ex.Message, Me)
+            End Try
         End If
 
         PMmisc.DoEvents()
@@ -339,6 +355,7 @@ Partial Public Class DayApprovalWindow
 
             End Try
         Else
+            Try
             Dim dDate As Date = PMmisc.GetValueFromSelectedRow(PMmisc.GetSelectedDataRowFromListView(lvwDagen), "Datum")
             Dim sDay As String
             sDay = dDate.DayOfWeek.ToString
@@ -373,6 +390,12 @@ Partial Public Class DayApprovalWindow
                 Next row
                 PMdtDagStatussenTab1.AcceptChanges()
             End If
+            Catch ex As Exception
+                Cursor = Cursors.Arrow
+                Mouse.OverrideCursor = Cursor
+                PMmisc.msgBoxError("Fout bij het intrekken van de accordering." & System.Environment.NewLine & System.Environment.NewLine & _
+                                   ".NET foutmelding: " & ex.Message, ex.Message, Me)
+            End Try
         End If
 
         PMmisc.DoEvents()
