@@ -397,14 +397,21 @@ Partial Public Class DayApprovalWindow
                 End If
 
                 ' The list is sorted on PersoneelsID and is bound through the DefaultView.
-                Me.PMdtDagStatussenTab2.DefaultView.Sort = "PersoneelsID"
-                Me.lvwDagStatus.DataContext = Me.PMdtDagStatussenTab2.DefaultView
+                If Me.PMdtDagStatussenTab2 IsNot Nothing Then
+                    Me.PMdtDagStatussenTab2.DefaultView.Sort = "PersoneelsID"
+                    Me.lvwDagStatus.DataContext = Me.PMdtDagStatussenTab2.DefaultView
+                End If
 
 
         Catch ex As Exception
+            ' Without a selected day (the day list is reloaded or cleared) there is nothing to show.
+            If lvwDagen.SelectedItem IsNot Nothing Then
+                PMmisc.msgBoxError("Fout bij het vullen van de accorderingen van de dag." & System.Environment.NewLine & System.Environment.NewLine & _
+                                   ".NET foutmelding: " & ex.Message, ex.Message, Me)
+            End If
         End Try
 
-        ' This comes after the Try, so the cursor is reset even when the Catch swallowed an error.
+        ' This comes after the Try, so the cursor is reset even when the Catch handled an error.
         Me.Cursor = System.Windows.Input.Cursors.Arrow
         System.Windows.Input.Mouse.OverrideCursor = Me.Cursor
 
@@ -417,7 +424,7 @@ Partial Public Class DayApprovalWindow
     ''' </summary>
     Private Sub chkAccorderingPersoonJNTab2_Click(sender As Object, e As RoutedEventArgs)
         'aanpassen acc-statussen
-
+        Dim bOpgeslagen As Boolean = False
         Try
             Dim chkacc As Controls.CheckBox = TryCast(e.OriginalSource, System.Windows.Controls.CheckBox)
 
@@ -454,6 +461,8 @@ Partial Public Class DayApprovalWindow
             Else
                 SchrijfNaarDB(2, iPersonID, True, False, dDatum, Nothing)
             End If
+            If _database.ErrorCount > 0 Then Throw New Exception(_database.GetErrorText(1))
+            bOpgeslagen = True
 
             'ook de weekstatus-datatable aanpassen
             If dDatum >= Me.priv_dBeginDatumWeek AndAlso dDatum <= Me.priv_dEindDatumWeek Then
@@ -475,6 +484,10 @@ Partial Public Class DayApprovalWindow
             End If
 
         Catch ex As Exception
+            If Not bOpgeslagen Then
+                PMmisc.msgBoxError("De accordering kon niet worden vastgelegd!" & System.Environment.NewLine & System.Environment.NewLine & ex.Message, ex.Message, Me)
+                VulStatussenDagLijst()
+            End If
         End Try
 
     End Sub
