@@ -440,7 +440,11 @@ Partial Public Class TimeRegistrationWindow
                     Catch ex As Exception
                     End Try
 
-                    BerekenBedrag(CDec(txtUren.Text), decTempTariefcode, False)
+                    Try
+                        BerekenBedrag(CDec(txtUren.Text), decTempTariefcode, False)
+                    Catch ex As Exception
+                        lblBedrag.Text = ""
+                    End Try
                 End If
             End If
         End If
