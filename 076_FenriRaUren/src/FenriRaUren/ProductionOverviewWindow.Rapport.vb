@@ -346,6 +346,7 @@ Partial Public Class ProductionOverviewWindow
             End If
 
         Catch ex As Exception
+            PMmisc.msgBoxInfo(ex.Message, MessageBoxButton.OK, Me)
             Exit Try
         End Try
     End Sub
