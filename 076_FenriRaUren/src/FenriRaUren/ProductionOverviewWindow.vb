@@ -300,6 +300,7 @@ Partial Public Class ProductionOverviewWindow
             ' Tag "0" opens the popup without loading an image. Otherwise the image is the
             ' embedded resource Images/<tag>.png. If loading throws, the popup is closed.
             Dim sRapportcode As String = myTVThing.Tag.ToString
+            imgPhotoLarge.Source = Nothing
             If sRapportcode = "0" Then Exit Sub
             imgPhotoLarge.Source = New BitmapImage(New Uri("pack://application:,,,/Images/" & sRapportcode & ".png"))
 
@@ -338,6 +339,7 @@ Partial Public Class ProductionOverviewWindow
 
 
                 Catch ex As Exception
+                    PMmisc.msgBoxInfo(ex.Message, MessageBoxButton.OK, Me)
                 End Try
                 ' Stops at the first TreeViewItem, so parent items of a nested node do not start a
                 ' report too.
@@ -394,6 +396,7 @@ Partial Public Class ProductionOverviewWindow
 
             ' The base query is rebuilt only while the flag is set. After an empty result the flag
             ' is set again, so the next attempt rebuilds it with the current dates.
+            Try
             If priv_bFillBasisQueryJN = True Then MaakBasisQuery(dVan, dTot)
             VulFiltercriteria()
 
@@ -414,6 +417,12 @@ Partial Public Class ProductionOverviewWindow
                 PMmisc.msgBoxInfo("Er zijn geen resultaten op basis van uw selectiecriteria.", MessageBoxButton.OK, Me)
                 priv_bFillBasisQueryJN = True
             End If
+            Catch
+                Me.Cursor = Cursors.Arrow
+                Mouse.OverrideCursor = Nothing
+                dlgMsgNieuwAanmaak.Close()
+                Throw
+            End Try
             Me.Cursor = Cursors.Arrow
             Mouse.OverrideCursor = Nothing
             dlgMsgNieuwAanmaak.Close()
