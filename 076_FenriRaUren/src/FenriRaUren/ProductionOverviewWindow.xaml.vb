@@ -123,7 +123,7 @@ Partial Public Class ProductionOverviewWindow
 
         Dim iVanJaar As Integer = 0
         For Each rij As DataRow In PMdtJaren.Rows
-            iVanJaar = rij!Jaar
+            If Not IsDBNull(rij!Jaar) Then iVanJaar = rij!Jaar
         Next
 
         ' When no row comes back, the list holds only the current year.
@@ -334,7 +334,7 @@ Partial Public Class ProductionOverviewWindow
 
         ' At the last week of the year, the next step is week 1 of the following year, but never
         ' beyond the current year.
-        If iCurrentText <> CType(priv_sLaatsteWeek, Integer) Then
+        If iCurrentText <> cmbWeekVan.Items.Count Then
             iCurrentText += 1
             cmbWeekVan.Text = iCurrentText
         Else
