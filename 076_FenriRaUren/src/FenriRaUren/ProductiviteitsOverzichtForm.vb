@@ -298,7 +298,7 @@ Class ProductiviteitsOverzichtForm : Inherits System.Windows.Window
                 Dim iSelectieJaar As Integer = priv_dBeginDatum.Year
                 ' An invariant culture and an exact format keep the parse independent of the
                 ' user's date order.
-                Dim dt As Date = Date.ParseExact("01-" + iSelectieMaand.ToString + "-" + iSelectieJaar.ToString, "dd-MM-yyyy", CultureInfo.InvariantCulture, DateTimeStyles.None)
+                Dim dt As Date = Date.ParseExact("01-" + iSelectieMaand.ToString("00") + "-" + iSelectieJaar.ToString, "dd-MM-yyyy", CultureInfo.InvariantCulture, DateTimeStyles.None)
 
                 dpDatumVan.SelectedDate = dt 'maak maanlijning
                 priv_dBeginDatum = dpDatumVan.SelectedDate.Value
@@ -666,7 +666,7 @@ Class ProductiviteitsOverzichtForm : Inherits System.Windows.Window
         ' query below can write its result back per person.
         Dim htWerkdagenPerMedewerker As New Hashtable
 
-        PMdtProductiviteitsOverzichtTab1 = New DataTable
+        PMdtProductiviteitsOverzichtTab1 = Nothing
 
         priv_sSelectieInfoTab1 = "Periode: van " + priv_dBeginDatum.ToShortDateString + " tot en met " + priv_dEindDatum.ToShortDateString + ""
 
@@ -1058,6 +1058,8 @@ Class ProductiviteitsOverzichtForm : Inherits System.Windows.Window
             If Not PMdtProductiviteitsOverzichtTab1 Is Nothing Then
                 tabGrafieken.IsEnabled = True
             End If
+        Else
+            tabGrafieken.IsEnabled = PMdtProductiviteitsOverzichtTab2.Rows.Count > 0
         End If
 
         dBijziteVenster.Close()
@@ -1153,6 +1155,12 @@ Class ProductiviteitsOverzichtForm : Inherits System.Windows.Window
 
             Dim drSelecteerbaar() As DataRow
             drSelecteerbaar = PMdtPersoneel.Select("Aangevinkt='True'")
+
+            If drSelecteerbaar.Length = 0 Then
+                tabGrafieken.IsEnabled = Not PMdtProductiviteitsOverzichtTab1 Is Nothing
+                dBijzondereVenster.Close()
+                Exit Sub
+            End If
 
             For rind As Integer = 0 To drSelecteerbaar.Length - 1
                 Dim row As DataRow = drSelecteerbaar(rind)
@@ -1600,11 +1608,13 @@ Class ProductiviteitsOverzichtForm : Inherits System.Windows.Window
         Try
             ' Keeps only the " Totalen:" row. Delete on an Unchanged row only marks it, so the For
             ' Each can go on. AcceptChanges below removes the marked rows.
-            For Each row As DataRow In PMdtTotalen.Rows
-                If Not row.Item(strIndependentValue).ToString = " Totalen:" Then
-                    row.Delete()
-                End If
-            Next
+            If PMdtTotalen.Select(strIndependentValue + " = ' Totalen:'").Length > 0 Then
+                For Each row As DataRow In PMdtTotalen.Rows
+                    If Not row.Item(strIndependentValue).ToString = " Totalen:" Then
+                        row.Delete()
+                    End If
+                Next
+            End If
         Catch ex As Exception
 
         End Try
