@@ -302,6 +302,7 @@ Partial Class TimeRegistrationWindow
         ' The wait cursor is set on the window and application-wide; both are reset at the end.
         Cursor = Cursors.Wait
         Mouse.OverrideCursor = Cursor
+        Try
 
         Dim iRecordId As Long = CLng(PMmisc.GetValueFromSelectedRow(PMmisc.GetSelectedDataRowFromListView(lvwUren), "ID"))
         ' Also deletes every registration whose BasisregistratieID points at this one, so lines
@@ -325,8 +326,10 @@ Partial Class TimeRegistrationWindow
             parentFormUrenReg.VulWeekGegevens()
         End If
 
+        Finally
         Cursor = Cursors.Arrow
         Mouse.OverrideCursor = Nothing
+        End Try
     End Sub
 
     Private Sub chkDirecteUren_Click(sender As Object, e As RoutedEventArgs)
@@ -390,7 +393,7 @@ Partial Class TimeRegistrationWindow
                 End If
                 PMmisc.msgBoxInfo("De door u gekozen datum is " & sBerichtAlGeaccordeerd & "." & Environment.NewLine & Environment.NewLine &
                     "Aan een geaccordeerde dag mogen geen registraties worden toegevoegd. Kies daarom een andere datum of laat de oorspronkelijke registratiedatum ongewijzigd.",
-                    MessageBoxButton.YesNo, Me)
+                    MessageBoxButton.OK, Me)
                 ' Restores the previous date instead of accepting an approved day; the check above
                 ' ignores the event this raises.
                 dpDatum.SelectedDate = priv_dGekozenDatum
