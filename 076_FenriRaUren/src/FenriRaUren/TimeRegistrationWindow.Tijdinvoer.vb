@@ -351,6 +351,7 @@ Partial Public Class TimeRegistrationWindow
                 Dim dEenheidsprijs As Decimal = CType(Me.PMmisc.GetValueFromSelectedRow(Me.PMmisc.GetSelectedDataRowFromCombo(Me.cmbArtikelPrijs), "Eenheidsprijs"), Decimal)
                 Call BerekenBedrag(dUren, dEenheidsprijs, True)
             Catch ex As Exception
+                PMmisc.msgBoxInfo("Het bedrag kon niet worden herberekend: " & ex.Message, System.Windows.MessageBoxButton.OK, Me)
 
             End Try
 
@@ -412,6 +413,7 @@ Partial Public Class TimeRegistrationWindow
                 Dim dEenheidsprijs As Decimal = CType(Me.PMmisc.GetValueFromSelectedRow(Me.PMmisc.GetSelectedDataRowFromCombo(Me.cmbArtikelPrijs), "EenheidsprijsDecimaal"), Decimal)
                 Call BerekenBedrag(dUren, dEenheidsprijs, True)
             Catch ex As Exception
+                PMmisc.msgBoxInfo("Het bedrag kon niet worden herberekend: " & ex.Message, System.Windows.MessageBoxButton.OK, Me)
 
             End Try
         End If
@@ -579,7 +581,7 @@ Partial Public Class TimeRegistrationWindow
             Me.txtVan.Text = VanTijdStringHour & ":" & "00"
 
             VanTijd = Convert.ToDateTime(Me.txtVan.Text)
-            Dim dtTot As DateTime = Convert.ToDateTime(Me.txtVan.Text)
+            Dim dtTot As DateTime = Convert.ToDateTime(Me.txtTot.Text)
             If VanTijd > dtTot Then Me.txtTot.Text = Me.txtVan.Text
 
             Call TussenTijdBerekenen()
