@@ -109,6 +109,11 @@ Partial Public Class TimeRegistrationWindow
 
 
       Catch ex As Exception
+         PMmisc.msgBoxError("Er is een fout opgetreden bij het vullen van de werkcodes (Sub GetWerkcodesOfArtikelen)!" & Environment.NewLine & Environment.NewLine _
+                                      & ".NET foutmelding: " & ex.Message, ex.Message, Me)
+      Finally
+         RemoveHandler cmbWerkcode.SelectionChanged, AddressOf cmbWerkcode_SelectionChanged
+         AddHandler cmbWerkcode.SelectionChanged, AddressOf cmbWerkcode_SelectionChanged
       End Try
    End Sub
 #End Region
