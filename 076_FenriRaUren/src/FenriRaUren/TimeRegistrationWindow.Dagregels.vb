@@ -127,9 +127,10 @@ Partial Public Class TimeRegistrationWindow
                     ' while it closes.
                     Me.Visibility = Visibility.Hidden
                     PMmisc.msgBoxInfo("De geselecteerde dag is geaccordeerd. U mag geen urenregistraties meer invoeren.", MessageBoxButton.OK, Me)
-                    ' Execution continues after Close, so the day is still selected and the
-                    ' planning row is still prefilled below.
+                    ' The sub ends after Close, so no day is selected and no planning row is
+                    ' prefilled below.
                     Me.Close()
+                    Exit Sub
                 End If
             ElseIf App.RegistratieID <> 0 Then
                 dDagDatum = _database.GetValue("Datum", "tblDagregistraties", "ID=" & App.RegistratieID & "")
