@@ -294,7 +294,7 @@ Partial Public Class TimeRegistrationWindow
 
             dResults = PMdtAfspraken.Select(sAfspraakWhere & "", "AfspraakID ASC")
 
-            If dResults.Length <> 0 Then
+            If dResults IsNot Nothing Then
                 For Each afspraakrow As DataRow In dResults
                     Try
                         ' The agreement fields are read by column position. A change in the column
