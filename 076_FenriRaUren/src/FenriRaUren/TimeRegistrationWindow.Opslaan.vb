@@ -71,7 +71,7 @@ Partial Public Class TimeRegistrationWindow
 
 
                 ' This gives the times the ticked day's date. In edit mode the date picker value
-                ' is only kept for days that are not ticked.
+                ' is kept.
                 If iDagnr = 1 AndAlso MondayCheck.IsChecked Then
                     dGekozenDatum = priv_dDagDatumMa
                 ElseIf iDagnr = 2 AndAlso TuesdayCheck.IsChecked Then
@@ -87,6 +87,7 @@ Partial Public Class TimeRegistrationWindow
                 ElseIf iDagnr = 7 AndAlso SundayCheck.IsChecked Then
                     dGekozenDatum = priv_dDagDatumZo
                 End If
+                If Not priv_bNieuweRegel Then dGekozenDatum = dpDatum.SelectedDate.Value
 
 
                 Dim sGekozenDatum As String = PMfuncties.sGetQueryDatumString(dGekozenDatum)
