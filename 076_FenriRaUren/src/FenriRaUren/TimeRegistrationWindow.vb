@@ -462,6 +462,10 @@ Partial Public Class TimeRegistrationWindow
             End If
 
         Catch ex As Exception
+            CleanWindow()
+            ' A filter change that empties the selection lands here too; only a selected line is reported.
+            If lvwUren.SelectedItem IsNot Nothing Then PMmisc.msgBoxError("De regel kon niet worden geladen!" & Environment.NewLine & Environment.NewLine _
+                                      & ".NET foutmelding: " & ex.Message, ex.Message, Me)
         End Try
 
         Wachtscherm.Close()
