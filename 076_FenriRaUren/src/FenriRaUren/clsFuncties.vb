@@ -86,7 +86,7 @@ Public Class clsFuncties
 
             rpt.Reset()
             Dim rdsData As ReportDataSource = New ReportDataSource
-            rpt.Name = sReportDataSourceName
+            rdsData.Name = sReportDataSourceName
             rdsData.Value = tblPlanningBindingSource
             rpt.LocalReport.DataSources.Add(rdsData)
             rpt.LocalReport.ReportEmbeddedResource = ""
