@@ -144,15 +144,17 @@ Public Class clsFotoos
         ' Toont de foto in het meegegeven Image object
         '
         Dim sqlQuery As String = "SELECT " & sPhotoFldName & " FROM " & sTableName & " WHERE " & IDfldName & "=" & iID
+        Dim sqlConnect As System.Data.SqlClient.SqlConnection = Nothing
+        Dim reader As System.Data.SqlClient.SqlDataReader = Nothing
         Try
             ' If the connection string cannot be built, the image is left unchanged. The error
             ' message is shown inside GetSQLconnectionString.
             If Not GetSQLconnectionString() Then Return
-            Dim sqlConnect As New System.Data.SqlClient.SqlConnection(strSQLConn)
+            sqlConnect = New System.Data.SqlClient.SqlConnection(strSQLConn)
             sqlConnect.Open()
             ' Controleer eerste of er wel een bitmap aanwezig is. Zoniet, verlaat de procedure
             Dim sqlcmd As New System.Data.SqlClient.SqlCommand(sqlQuery, sqlConnect)
-            Dim reader As System.Data.SqlClient.SqlDataReader = sqlcmd.ExecuteReader
+            reader = sqlcmd.ExecuteReader
             Dim bArray() As Byte = Nothing
             ' If several rows match, the last non-null photo wins. A DBNull in any row clears the
             ' image and stops at once.
@@ -184,6 +186,9 @@ Public Class clsFotoos
         Catch ex As Exception
             img.Source = Nothing
             Return
+        Finally
+            If reader IsNot Nothing Then reader.Close()
+            If sqlConnect IsNot Nothing Then sqlConnect.Dispose()
         End Try
     End Sub
 
@@ -204,8 +209,9 @@ Public Class clsFotoos
             ' The file has already been read at this point. A failed connection string only shows
             ' its own message and returns.
             If Not GetSQLconnectionString() Then Return
+            Dim sqlConnect As System.Data.SqlClient.SqlConnection = Nothing
             Try
-                Dim sqlConnect As New System.Data.SqlClient.SqlConnection(strSQLConn)
+                sqlConnect = New System.Data.SqlClient.SqlConnection(strSQLConn)
                 sqlConnect.Open()
                 Dim sqlcmd As New System.Data.SqlClient.SqlCommand(sqlQuery, sqlConnect)
                 ' The photo bytes are sent as an Image parameter sized to the file length.
@@ -219,6 +225,8 @@ Public Class clsFotoos
                                     "De procedure is afgebroken." & _
                                     Environment.NewLine & Environment.NewLine & _
                                     ".NET foutmelding: " & ex.Message, ex.Message, Nothing)
+            Finally
+                If sqlConnect IsNot Nothing Then sqlConnect.Dispose()
             End Try
         End If
     End Sub
