@@ -21,7 +21,7 @@ Public Class clsOnderhoud
     ''' </summary>
     Public Sub SetDateFieldOnZeroHour(ByVal PMdbConnClone1 As BRANODEX.DataBase, ByVal sTable As String, ByVal sField As String)
 
-        Dim sQuery As String = " UPDATE " & sTable & " SET " & sField & "=CONVERT(DATE, [" & sField & "]) WHERE Datum <> CONVERT(DATE, [Datum])"
+        Dim sQuery As String = " UPDATE " & sTable & " SET " & sField & "=CONVERT(DATE, [" & sField & "]) WHERE [" & sField & "] <> CONVERT(DATE, [" & sField & "])"
         PMdbConnClone1.ExecSQL(sQuery)
 
         If PMdbConnClone1.ErrorCount > 0 Then PMdbConnClone1.GetErrorText(1)
