@@ -242,6 +242,8 @@ Partial Public Class AppointmentControlWindow
             Catch ex As Exception
             End Try
 
+            intJaarcodeInReg = If(IsDBNull(drCurrentRow("JaarcodeInReg")), 0, CInt(drCurrentRow("JaarcodeInReg")))
+            intPersoonID = CInt(drCurrentRow("PersoonID"))
             ' A zero year code or employee on the agreement line works as a wildcard. The
             ' registration value is zeroed so the equality test below passes.
             If intJaarcodeInAfspraak = 0 Then intJaarcodeInReg = 0
@@ -375,6 +377,7 @@ Partial Public Class AppointmentControlWindow
 
         ' Aangevinkt comes from SQL as text, so the filter compares with 'True'. Values set to
         ' False are stored as text too.
+        Dim strFouten As String = ""
         For Each row As DataRow In PMdtRegistraties.Select("Aangevinkt ='True'")
             Dim intID As Integer = CInt(row("ID"))
             Dim intFactuurAfspraakID As Integer = CInt(row("FactuurAfspraakID"))
@@ -388,6 +391,7 @@ Partial Public Class AppointmentControlWindow
             PMdb.UpdateRecords("tblDagregistraties", htNewValues, criteria)
             If PMdb.ErrorCount > 0 Then
                 Dim toon As String = PMdb.GetErrorText(1)
+                strFouten &= toon & Environment.NewLine
             End If
 
         Next
@@ -401,7 +405,11 @@ Partial Public Class AppointmentControlWindow
         Me.Cursor = Cursors.Arrow
         Mouse.OverrideCursor = Cursor
 
-        PMmisc.msgBoxInfo("Procedure voltooid.", MessageBoxButton.OK, Me)
+        If strFouten <> "" Then
+            PMmisc.msgBoxError("Niet alle geselecteerde dagregistraties konden worden gekoppeld!" & Environment.NewLine & Environment.NewLine & strFouten, strFouten, Me)
+        Else
+            PMmisc.msgBoxInfo("Procedure voltooid.", MessageBoxButton.OK, Me)
+        End If
     End Sub
 
     Private Sub CountGeselecteerdeRegels()
