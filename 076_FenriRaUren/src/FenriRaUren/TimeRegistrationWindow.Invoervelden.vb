@@ -717,7 +717,7 @@ Partial Public Class TimeRegistrationWindow
                    "FROM tblEntiteiten " & _
                    "ORDER BY Entiteit"
 
-            ' If the query fails, the error is swallowed and the entity combo stays empty.
+            ' If the query fails, the error is shown and the entity combo stays empty.
             _database.GetData(sSQL, dt)
 
             cmbEntiteit.DataContext = dt
@@ -728,6 +728,9 @@ Partial Public Class TimeRegistrationWindow
             cmbEntiteit.SelectedIndex = -1
 
         Catch ex As Exception
+            PMmisc.msgBoxError("Er is een fout opgetreden bij het vullen van de entiteiten (Sub VulEntiteitenLijst)!" _
+                                & System.Environment.NewLine & System.Environment.NewLine _
+                                & ".NET foutmelding: " & ex.Message, ex.Message, Me)
         End Try
     End Sub
 
@@ -850,7 +853,9 @@ Partial Public Class TimeRegistrationWindow
                 _database.UpdateRecords("tblDagaccorderingen", htColVal2, htUpdWhere2)
 
                 If _database.ErrorCount > 0 Then
-                    _database.GetErrorText(1)
+                    Dim sFout As String = _database.GetErrorText(1)
+                    PMmisc.msgBoxError("De accordering kon niet worden vastgelegd!" _
+                                & System.Environment.NewLine & System.Environment.NewLine & sFout, sFout, Me)
                     'Fout bij het updaten!
                 End If
 
@@ -861,7 +866,9 @@ Partial Public Class TimeRegistrationWindow
                 _database.InsertRecord("tblDagaccorderingen", htColVal2)
 
                 If _database.ErrorCount > 0 Then
-                    _database.GetErrorText(1)
+                    Dim sFout As String = _database.GetErrorText(1)
+                    PMmisc.msgBoxError("De accordering kon niet worden vastgelegd!" _
+                                & System.Environment.NewLine & System.Environment.NewLine & sFout, sFout, Me)
                     'Fout bij het invoegen!
                 End If
             End If
@@ -1010,7 +1017,7 @@ Partial Public Class TimeRegistrationWindow
         ' Rows whose WerkcodeID is '-' are left out of the search.
         For Each drr As DataRow In PMdturen.Select("WerkcodeID<>'-'")
             Try
-                If Not dDEindtijd.ToShortTimeString < Convert.ToDateTime(drr("Eindtijd")).ToShortTimeString Then
+                If Not dDEindtijd.TimeOfDay < Convert.ToDateTime(drr("Eindtijd")).TimeOfDay Then
                     'Niets doen, er is reeds een latere eindtijd
                 Else
                     'DEindtijd = laatste eindtijd tot nu toe
