@@ -215,8 +215,13 @@ Partial Public Class TimeRegistrationWindow
             End If
 
         ElseIf parentFormDagPlanning IsNot Nothing Then         'Vanuit dagplanning
-            pub_iPersoonId = parentFormDagPlanning.pub_iSelectedPersoonID
-            priv_sGeselecteerdPersoneelsID = _database.GetValue("PersoneelsId", "tblPersoneelEigen", "PersoonID=" & pub_iPersoonId & "").ToString
+            priv_sGeselecteerdPersoneelsID = _database.GetValue("PersoneelsId", "tblPersoneelEigen", "PersoonID=" & parentFormDagPlanning.pub_iSelectedPersoonID & "").ToString
+            If App.IsInvoerDerdenAllowed AndAlso priv_sGeselecteerdPersoneelsID <> priv_sPersoneelsID Then   'Let op instellingen uitvoerrechten!
+                priv_sPersoneelsID = priv_sGeselecteerdPersoneelsID
+                pub_iPersoonId = parentFormDagPlanning.pub_iSelectedPersoonID
+                Me.ToolTip = "Pas op: u gaat uren registreren voor een ander dan uzelf!"
+                LayoutRoot.Background = TryCast(bc.ConvertFrom("#FFF9F1DC"), System.Windows.Media.Brush)
+            End If
         ElseIf App.RegistratieID <> 0 Then                      'Via contextmenu; klik op Edit in tabblad 3 (dagregistraties)
             Dim iPersoonId As Integer = CInt(_database.GetValue("PersoonID", "tblDagregistraties", "ID=" & App.RegistratieID & ""))
             priv_sGeselecteerdPersoneelsID = _database.GetValue("PersoneelsId", "tblPersoneelEigen", "PersoonID=" & iPersoonId & "").ToString
