@@ -250,6 +250,7 @@ Partial Public Class TariffRecalcWindow
         ' This lets the progress dialog paint before the query blocks the UI thread.
         PMmisc.DoEvents()
 
+        Try
         ' TariefNieuw 0.0 and JuisteTariefcodeID '' only create the columns the loop fills. The
         ' BedragNieuw computed here from the chosen combo rate is overwritten for every row.
         Dim sSQL = Me.priv_sSQLRegelSelectBasis +
@@ -318,6 +319,9 @@ Partial Public Class TariffRecalcWindow
 
         lvwDagregels.DataContext = Me.priv_PMdtGegevens.DefaultView
         Me.CountSelectedRegels()
+        Catch ex As Exception
+            PMmisc.msgBoxInfo("Fout bij het ophalen van de urenregels: " + ex.Message, MessageBoxButton.OK, Me)
+        End Try
         frmMSG.Close()
         Me.Cursor = Cursors.Arrow
         Mouse.OverrideCursor = Nothing
