@@ -219,7 +219,9 @@ Public Class MijnPlanningWindow
             ' week overview is reloaded explicitly for the new person.
             GetWeekGegevens()
         Catch ex As Exception
-
+            PMmisc.msgBoxError("Fout bij het ophalen van de planning van de geselecteerde persoon." & Environment.NewLine &
+                               Environment.NewLine &
+                               ".NET foutmelding: " & ex.Message, ex.Message, Me)
         End Try
     End Sub
 
@@ -416,8 +418,9 @@ Volgende:
         End If
 
         ' The DayOfWeek value numbers Monday 1 through Saturday 6, matching the Plan1 to Plan6
-        ' columns used by the query.
+        ' columns used by the query. Sunday is 0 and is mapped to Plan7.
         Dim iDagNr As Integer = pub_dSelectedDate.DayOfWeek
+        If iDagNr = 0 Then iDagNr = 7
         Dim sDatum As String = pub_dSelectedDate.ToString("dd-MM-yyyy")
 
         Call DateService.GetWeekNumber(pub_dSelectedDate, pub_iWeek, pub_iJaar)
@@ -540,9 +543,11 @@ Volgende:
             ' produce identical text, which is why "-" jaarcodes and the " Indirecte uren"
             ' zoekcode are mapped the same way on both sides.
             Dim sKey4DHTsearch As String = sJaar & "_" & sWeek & "_" & sJaarcode & "_" & sZoekcode & "_" & sPersoneelsID & "_" & sWerkcode
-            ' Hashtable.Add throws if two planning rows produce the same key. The stored values
+            ' When two planning rows produce the same key, only the first is kept. The stored values
             ' are references to rows of PMdt, so writing through the table updates PMdt itself.
-            htTable.Add(CType(sKey4DHTsearch, Object), CType(dtr, Object))
+            If Not htTable.ContainsKey(sKey4DHTsearch) Then
+                htTable.Add(CType(sKey4DHTsearch, Object), CType(dtr, Object))
+            End If
         Next
 
         '#####################################################################
@@ -968,7 +973,7 @@ Vullen:
                         If chk.Tag.ToString <> "" Then
                             Dim dCheckDate As Date = chk.Tag
                             If PMdb.ErrorCount > 0 Then
-                                Resume Next
+                                Continue For
                             End If
                             ' A row matches when any of its seven weekday dates equals the cell
                             ' date. The loop below then adds only the Plan value of the matching
