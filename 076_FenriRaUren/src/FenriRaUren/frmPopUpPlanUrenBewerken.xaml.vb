@@ -422,7 +422,7 @@ Verder:
 
             Dim strQuery As String = " SELECT tblUrenPlanningPerDag.IDUrenPerDag, tblUrenPlanningPerDag.PersoonID, tblUrenPlanningPerDag.Jaar, tblUrenPlanningPerDag.Week, tblUrenPlanningPerDag.RelatieID, tblNAW.ZoekCode, tblUrenPlanningPerDag.Jaarcode, tblUrenPlanningPerDag.Werkcode, tblUrenPlanningPerDag.[Plan1], tblUrenPlanningPerDag.[Plan2], tblUrenPlanningPerDag.[Plan3], tblUrenPlanningPerDag.[Plan4], tblUrenPlanningPerDag.[Plan5], tblUrenPlanningPerDag.[Plan6], tblUrenPlanningPerDag.[Plan7], tblUrenPlanningPerDag.[Omschrijving] FROM tblUrenPlanningPerDag LEFT JOIN tblNAW ON tblUrenPlanningPerDag.RelatieID = tblNAW.RelatieID WHERE (IDUrenPerDag=" & iIDUrenPerDag & ")"
 
-            Dim readerPlanningsRegels As OdbcDataReader = PMdb.GetReader(strQuery)
+            Using readerPlanningsRegels As OdbcDataReader = PMdb.GetReader(strQuery)
             While readerPlanningsRegels.Read()
                 If bDirect = True Then
                     cmbKlant.SelectedValue = CLng(readerPlanningsRegels("RelatieID"))
@@ -441,7 +441,7 @@ Verder:
                 txtZo.Text = String.Format("{0:#0.00}", (Convert.ToDouble(readerPlanningsRegels("Plan7"))))
                 txtExtraOmschr.Text = readerPlanningsRegels("Omschrijving").ToString
             End While
-            readerPlanningsRegels.Close()
+            End Using
             cmbKlant.Focus()
 
             Dim iHuidigeWeek As Integer = 0
@@ -971,7 +971,7 @@ Verder:
             End If
             strSqlquery = strSqlquery & " GROUP BY tblUrenPlanningPerDag.Jaar, tblUrenPlanningPerDag.Week"
 
-            Dim readerEigenUren As OdbcDataReader = PMdb.GetReader(strSqlquery)
+            Using readerEigenUren As OdbcDataReader = PMdb.GetReader(strSqlquery)
             While readerEigenUren.Read()
                 iAllesReedsGeplandMa = readerEigenUren("Ma")
                 iAllesReedsGeplandDi = readerEigenUren("Di")
@@ -982,7 +982,7 @@ Verder:
                 iAllesReedsGeplandZo = readerEigenUren("Zo")
                 iAllesReedsGeplandTotaal = readerEigenUren("Totaal")
             End While
-            readerEigenUren.Close()
+            End Using
         Catch ex As Exception
             'Geen planuren = prima
         End Try
@@ -1418,7 +1418,7 @@ Verder:
                         strSqlquery = " SELECT Sum(tblUrenPlanningPerDag.[Plan1]) AS Ma, Sum(tblUrenPlanningPerDag.[Plan2]) AS Di, Sum(tblUrenPlanningPerDag.[Plan3]) AS Wo, Sum(tblUrenPlanningPerDag.[Plan4]) AS Do, Sum(tblUrenPlanningPerDag.[Plan5]) AS Vr, Sum(tblUrenPlanningPerDag.[Plan6]) AS Za, Sum(tblUrenPlanningPerDag.[Plan7]) AS Zo FROM tblUrenPlanningPerDag LEFT JOIN tblPersoneelEigen ON tblUrenPlanningPerDag.PersoonID = tblPersoneelEigen.PersoonID WHERE (Jaar=" & iGeselecteerdJaar & ") AND (Week =" & iTeller & ") AND (tblPersoneelEigen.PersoneelsID='" & Replace(sPersoonID, "'", "''") & "')"
                         strSqlquery &= " GROUP BY tblUrenPlanningPerDag.Jaar, tblUrenPlanningPerDag.Week"
 
-                        Dim readerEigenUren As OdbcDataReader = PMdb.GetReader(strSqlquery)
+                        Using readerEigenUren As OdbcDataReader = PMdb.GetReader(strSqlquery)
                         If readerEigenUren.HasRows Then
                             While readerEigenUren.Read()
 
@@ -1509,7 +1509,7 @@ Verder:
                                 End If
                             Next
                         End If
-                        readerEigenUren.Close()
+                        End Using
                     Catch ex As Exception
                         'Geen planuren = prima
                     End Try
