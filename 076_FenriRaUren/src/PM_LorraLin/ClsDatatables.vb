@@ -90,10 +90,10 @@ Partial Public Class ClsDatatables
         Else
             dt.DefaultView.RowFilter = "(Type<>'Artikel' OR MainOrSubOrRegular=" & MainOrSubOrRegular & ") AND MainOrSubOrRegular<>" & NOT_MainOrSubOrRegular
         End If
-        ' Field(Of Integer)("ID") throws if ID is null. Tarief is summed here: two grouped rows
-        ' priced 10 and 12 give 22.
+        ' Field(Of Integer)("ID") throws if ID is null. Tarief is a grouping key, so differing
+        ' prices stay separate rows.
         Dim result = From c In dt.DefaultView.ToTable
-                     Group c By ID = c.Field(Of Integer)("ID").ToString, BasisregistratieID = c.Field(Of Integer?)("BasisregistratieID"), Datum = c.Field(Of Date)("Datum"), Jaar = c.Field(Of Integer)("Jaar"), Week = c.Field(Of Integer)("Week"), WeekSort = c.Field(Of String)("WeekSort"), Jaarcode = c.Field(Of Integer?)("Jaarcode"), Van = c.Field(Of Date)("Van"), TM = c.Field(Of Date)("TM"), ArtikelCode = c.Field(Of String)("ArtikelCode"), WerkcodeID = c.Field(Of String)("WerkcodeID"), Toelichting = c.Field(Of String)("Toelichting"), Omschrijving = c.Field(Of String)("Omschrijving"), Zoekcode = c.Field(Of String)("Zoekcode"), KlantNr = c.Field(Of String)("KlantNr"), BedrijfsNaam = c.Field(Of String)("BedrijfsNaam"), NaamPersoneel = c.Field(Of String)("MedewerkerNaam"), PersoneelsID = c.Field(Of String)("PersoneelsID") Into Aantal = Sum(c.Field(Of Decimal)("Aantal")), Tarief = Sum(c.Field(Of Decimal)("Eenheidsprijs"))
+                     Group c By ID = c.Field(Of Integer)("ID").ToString, BasisregistratieID = c.Field(Of Integer?)("BasisregistratieID"), Datum = c.Field(Of Date)("Datum"), Jaar = c.Field(Of Integer)("Jaar"), Week = c.Field(Of Integer)("Week"), WeekSort = c.Field(Of String)("WeekSort"), Jaarcode = c.Field(Of Integer?)("Jaarcode"), Van = c.Field(Of Date)("Van"), TM = c.Field(Of Date)("TM"), ArtikelCode = c.Field(Of String)("ArtikelCode"), WerkcodeID = c.Field(Of String)("WerkcodeID"), Toelichting = c.Field(Of String)("Toelichting"), Omschrijving = c.Field(Of String)("Omschrijving"), Zoekcode = c.Field(Of String)("Zoekcode"), KlantNr = c.Field(Of String)("KlantNr"), BedrijfsNaam = c.Field(Of String)("BedrijfsNaam"), NaamPersoneel = c.Field(Of String)("MedewerkerNaam"), PersoneelsID = c.Field(Of String)("PersoneelsID"), Tarief = c.Field(Of Decimal)("Eenheidsprijs") Into Aantal = Sum(c.Field(Of Decimal)("Aantal"))
                      Order By Datum Descending, Jaar Descending, Week Descending
                      Select ID, BasisregistratieID, Datum, Jaar, Week, WeekSort, Jaarcode, Van, TM, ArtikelCode, WerkcodeID, Omschrijving, Toelichting, KlantNr, Zoekcode, BedrijfsNaam, NaamPersoneel, PersoneelsID, Aantal, Tarief
 
