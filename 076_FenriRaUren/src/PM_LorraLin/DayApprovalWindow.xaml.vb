@@ -492,12 +492,15 @@ Partial Public Class DayApprovalWindow
                 txtAccorderingWeekInfo.Text = "Geen registraties of accorderingen in week " & priv_iHuidigeWeek & " van " & priv_iJaar
             End If
 
-            PMdtDagStatussenTab1.DefaultView.Sort = "PersoneelsID"
+            If PMdtDagStatussenTab1 IsNot Nothing Then
+                PMdtDagStatussenTab1.DefaultView.Sort = "PersoneelsID"
 
-            lvwDagStatussen.DataContext = PMdtDagStatussenTab1.DefaultView
+                lvwDagStatussen.DataContext = PMdtDagStatussenTab1.DefaultView
+            End If
 
         Catch ex As Exception
-
+            PMmisc.msgBoxError("Het weekoverzicht kon niet worden gemaakt." & System.Environment.NewLine & System.Environment.NewLine & _
+                               ".NET foutmelding: " & ex.Message, ex.Message, Me)
         End Try
 
         ' This runs after any exception too, because the Catch above swallows it. The message box
