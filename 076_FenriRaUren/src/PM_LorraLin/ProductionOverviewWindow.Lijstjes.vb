@@ -136,7 +136,7 @@ Partial Public Class ProductionOverviewWindow
 
             Dim qArtikelcodes As Object = From v In _productionData
                         Where v.Field(Of String)("Artikelcode") IsNot Nothing
-                        Group v By Code = v.Field(Of String)("Artikelcode"), Omschrijving = v.Field(Of String)("ArtikelOmschrijving") Into AvgWhatever = Average(v.Field(Of Integer)("MedewerkerID"))
+                        Group v By Code = v.Field(Of String)("Artikelcode"), Omschrijving = v.Field(Of String)("ArtikelOmschrijving") Into AvgWhatever = Average(If(v.Field(Of Integer?)("MedewerkerID"), 0))
                         Order By Code
                         Select New With {Key Code, Key Omschrijving, Key AvgWhatever}
 
