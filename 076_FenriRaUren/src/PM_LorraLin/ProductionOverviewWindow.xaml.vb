@@ -64,6 +64,8 @@ Partial Public Class ProductionOverviewWindow
       datVan = CDate(txtDatumVan.Text)
       datTot = CDate(txtDatumTot.Text)
     Catch ex As Exception
+      Me.Cursor = System.Windows.Input.Cursors.Arrow
+      System.Windows.Input.Mouse.OverrideCursor = Nothing
       Exit Sub ' datVan en datTot zijn leeg; mag niet.
     End Try
     Dim strDatumVan As String = Me.PMFuncties.sGetQueryDatumString(datVan)
@@ -123,7 +125,7 @@ Partial Public Class ProductionOverviewWindow
       ' Rows without a RelatieID are dropped, and grouping leaves one entry per customer, sorted
       ' on Zoekwaarde. AvgWhatever is the average RelatieID within a group, and RelatieID is part
       ' of the key, so it equals that id. For example, three rows for customer 42 give 42.
-      result = _productionData.AsEnumerable().Where(Function(v) v.Field(Of Integer?)("RelatieID").HasValue).GroupBy(Function(v) New With {Key .IsParticulier = v.Field(Of Boolean)("IsParticulier"), Key .RelatieID = v.Field(Of Integer?)("RelatieID"), Key .Zoekwaarde = v.Field(Of String)(NameColumn), Key .Reservewaarde = v.Field(Of String)(AltNameColumn), Key .Zoekcode = v.Field(Of String)("Zoekcode"), Key .KlantNr = v.Field(Of String)("KlantNr"), Key .BedrijfsNaam = v.Field(Of String)("BedrijfsNaam")}, Function(v) v, Function(klant, rowz) _
+      result = _productionData.AsEnumerable().Where(Function(v) v.Field(Of Integer?)("RelatieID").HasValue).GroupBy(Function(v) New With {Key .IsParticulier = v.Field(Of Boolean?)("IsParticulier"), Key .RelatieID = v.Field(Of Integer?)("RelatieID"), Key .Zoekwaarde = v.Field(Of String)(NameColumn), Key .Reservewaarde = v.Field(Of String)(AltNameColumn), Key .Zoekcode = v.Field(Of String)("Zoekcode"), Key .KlantNr = v.Field(Of String)("KlantNr"), Key .BedrijfsNaam = v.Field(Of String)("BedrijfsNaam")}, Function(v) v, Function(klant, rowz) _
                                       New With {.IsParticulier = klant.IsParticulier, .RelatieID = klant.RelatieID, .Zoekwaarde = klant.Zoekwaarde, .Reservewaarde = klant.Reservewaarde, .Zoekcode = klant.Zoekcode, .KlantNr = klant.KlantNr, .BedrijfsNaam = klant.BedrijfsNaam, .AvgWhatever = rowz.Average(Function(row) row.Field(Of Integer)("RelatieID"))}).OrderBy(Function(g) g.Zoekwaarde).[Select](Function(grp) New With {Key .IsParticulier = grp.IsParticulier, Key .RelatieID = grp.RelatieID, Key .Zoekwaarde = grp.Zoekwaarde, Key .Reservewaarde = grp.Reservewaarde, Key .Zoekcode = grp.Zoekcode, Key .KlantNr = grp.KlantNr, Key .BedrijfsNaam = grp.BedrijfsNaam, Key .AvgWhatever = grp.AvgWhatever})
       PMdtVan = Me.LINQToDataTable(result)
       PMdtTot = Me.LINQToDataTable(result)
