@@ -79,7 +79,8 @@ Partial Public Class TimeRegistrationWindow
                 _database.InsertRecord("tblDagregistraties", htblParameters)
 
                 If _database.ErrorCount > 0 Then
-                    _database.GetErrorText(1)
+                    Dim sFout As String = _database.GetErrorText(1)
+                    PMmisc.msgBoxError("De subregistratie kon niet worden vastgelegd!" & Environment.NewLine & Environment.NewLine & sFout, sFout, Me)
                 End If
 
             ElseIf CInt(drSub("DagregistratieID")) <> 0 AndAlso CDec(drSub("Aantal")) <> 0 Then
@@ -178,8 +179,8 @@ Partial Public Class TimeRegistrationWindow
 
             dNieuweTijd = dCurrentTijd.AddMinutes(CDbl(iUpDown)) 'dus +/- 1, 6 of 15
 
-            Dim sNieuweTijd As String = dNieuweTijd.ToShortTimeString   '"16:30"
-            Dim sOudeTijd As String = dCurrentTijd.ToShortTimeString.Substring(0, 2)
+            Dim sNieuweTijd As String = dNieuweTijd.ToString("HH:mm", System.Globalization.CultureInfo.InvariantCulture)   '"16:30"
+            Dim sOudeTijd As String = dCurrentTijd.ToString("HH:mm", System.Globalization.CultureInfo.InvariantCulture).Substring(0, 2)
 
             'opschonen van invoer
             Dim sUren As String = ""
@@ -644,7 +645,8 @@ Verdergaan:
                         (_database, "tblDagRegistraties", "dsUren_tblDagRegistraties", "rptDagstaatMedewerker", _
                         "Dagregistraties medewerker", sFilterInfo, "", _
                         PMdturen.DefaultView.ToTable())
-            Catch
+            Catch ex As Exception
+                PMmisc.msgBoxError("Er is een fout opgetreden bij het genereren van het rapport!" & Environment.NewLine & Environment.NewLine & ".NET foutmelding: " & ex.Message, ex.Message, Me)
             End Try
             Cursor = Cursors.Arrow
             Mouse.OverrideCursor = Nothing
