@@ -169,15 +169,15 @@ Public Class clsMaakDagRapportTijdlijnen
                     Else
                         iStartUurFraktie = 6
                     End If
-                    If iEindMinuut < 10 Then
+                    If iEindMinuut <= 10 Then
                         iEindUurFraktie = 1
-                    ElseIf iEindMinuut >= 10 AndAlso iEindMinuut < 20 Then
+                    ElseIf iEindMinuut > 10 AndAlso iEindMinuut <= 20 Then
                         iEindUurFraktie = 2
-                    ElseIf iEindMinuut >= 20 AndAlso iEindMinuut < 30 Then
+                    ElseIf iEindMinuut > 20 AndAlso iEindMinuut <= 30 Then
                         iEindUurFraktie = 3
-                    ElseIf iEindMinuut >= 30 AndAlso iEindMinuut < 40 Then
+                    ElseIf iEindMinuut > 30 AndAlso iEindMinuut <= 40 Then
                         iEindUurFraktie = 4
-                    ElseIf iEindMinuut >= 40 AndAlso iEindMinuut < 50 Then
+                    ElseIf iEindMinuut > 40 AndAlso iEindMinuut <= 50 Then
                         iEindUurFraktie = 5
                     Else
                         iEindUurFraktie = 6
