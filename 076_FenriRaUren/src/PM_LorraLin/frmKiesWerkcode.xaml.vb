@@ -136,7 +136,7 @@ Partial Public Class WerkcodeSelectionWindow
                 ' The capturing group makes Split keep the matched parts in the array. Example:
                 ' "Montage" with search "ta" gives "Mon", "ta", "ge", and only "ta" is coloured.
                 ' Escape makes the search text match literally.
-                zoekRegex = New Regex("(" + Regex.Escape(txtZoekTekst.Text) + ")", RegexOptions.IgnoreCase)
+                zoekRegex = New Regex("(" + Regex.Escape(txtZoekTekst.Text.Trim) + ")", RegexOptions.IgnoreCase)
 
                 Dim txtBlock As TextBlock = TryCast(itx, TextBlock)
 
