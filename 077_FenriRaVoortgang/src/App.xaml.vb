@@ -156,7 +156,7 @@ Public Class clsBrushConverters
         End If
         Dim sValue As String = value.ToString()
         If sValue = "-" Then
-            Return 0
+            Return Brushes.Black
         End If
         If sValue.Contains("+") Then
             sValue = sValue.Replace(" ", "")
