@@ -35,6 +35,8 @@ Public Class ClsFotoos
             While SDR.Read
                 If SDR(sPhotoFldName & "") Is DBNull.Value Then
                     img.Source = Nothing
+                    SDR.Close()
+                    SQLcn.Close()
                     Return
                 End If
                 barrImg = SDR(sPhotoFldName & "")
@@ -79,8 +81,9 @@ Public Class ClsFotoos
 
             If Not GetSQLconnectionString() Then Exit Sub
 
+            Dim SQLcn As SqlClient.SqlConnection = Nothing
             Try
-                Dim SQLcn As New SqlClient.SqlConnection(strSQLConn)
+                SQLcn = New SqlClient.SqlConnection(strSQLConn)
                 SQLcn.Open()
                 Dim sqlcmd As New SqlClient.SqlCommand(strSQL, SQLcn)
                 ' The bytes are sent as a parameter rather than as text in the statement. The size
@@ -89,6 +92,7 @@ Public Class ClsFotoos
                 sqlcmd.ExecuteNonQuery()
                 SQLcn.Close()
             Catch ex As Exception
+                If SQLcn IsNot Nothing Then SQLcn.Close()
                 PMmisc.msgBoxError("Fout bij het maken van de verbinding met de database via de SQL parameter connection!" & Environment.NewLine & Environment.NewLine & _
                                      "De procedure is afgebroken." & Environment.NewLine & Environment.NewLine & _
                                      ".NET foutmelding: " & ex.Message, ex.Message)
