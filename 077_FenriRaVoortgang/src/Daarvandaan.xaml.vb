@@ -94,6 +94,7 @@ Partial Public Class ProgressWindow2
         frmStatus.txtMsg.Text = "Bezig met initialisatie van rapport..."
         frmStatus.txtProcedureInfo.Text = "De applicatie genereert het gevraagde overzicht"
         frmStatus.Show()
+        Try
 
         ' Lets the status window paint before report generation blocks the UI thread.
         PMmisc.DoEvents()
@@ -101,7 +102,7 @@ Partial Public Class ProgressWindow2
         sMessage = "Voortgangsrapportage"
 
         ' The year combo must have a selection whose content is a whole number. This line sits
-        ' outside the Try, so a bad value stops the report.
+        ' outside the inner Try, so a bad value stops the report.
         sMessage += " " & CInt(CType(cmbJarenWerkzaamheden.SelectedItem, ComboBoxItem).Content.ToString).ToString
 
         ' If reading the selected filter row fails, the report still runs, with a title that has
@@ -123,10 +124,12 @@ Partial Public Class ProgressWindow2
         FunctiesLocal.GenereerRapportInFrmReport(PMdb, "tblVoortgangPerKlant", "dsVoortgang_tblVoortgangPerKlant", "rptVoortgangOverzichtVisueel",
             sMessage, "", "", dt)
 
-        frmStatus.Close()
+        Finally
+            frmStatus.Close()
 
-        Me.Cursor = Cursors.Arrow
-        Mouse.OverrideCursor = Nothing
+            Me.Cursor = Cursors.Arrow
+            Mouse.OverrideCursor = Nothing
+        End Try
     End Sub
 #End Region
 
