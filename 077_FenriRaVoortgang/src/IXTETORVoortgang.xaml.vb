@@ -298,6 +298,7 @@ Partial Public Class ProgressWindow2
                     ' 1. The deadline then counts backwards by the limit. Example: plan date 15-3,
                     ' Jaar 2023, limit 10 gives 15-3-2024 and a deadline of 5-3-2024.
                     sNieuwJaar = (iJaar + 1).ToString
+                    If sMaand = "2" AndAlso sDag = "29" AndAlso Not Date.IsLeapYear(iJaar + 1) Then sDag = "28"
                     ' The text is built as day-month-year and parsed by CDate with the current
                     ' culture, so that culture must read dates in this order.
                     dEindeJaarDeadline = CDate(sDag & "-" & sMaand & "-" & sNieuwJaar)
@@ -306,7 +307,7 @@ Partial Public Class ProgressWindow2
             End If
             ' When the button still shows no date ("" or "..."), the hint adds how to enter one.
             ' Otherwise only the deadline date is shown.
-            If btn.Content Is "" Or btn.Content Is "..." Then
+            If Object.Equals(btn.Content, "") Or Object.Equals(btn.Content, "...") Then
                 sDeadlineCompleet = "Datum deadline: " _
                     & dDeadLine.ToLongDateString _
                     & Environment.NewLine & "(dubbelklik om de datum van vandaag in te voeren," _
