@@ -463,8 +463,9 @@ Partial Public Class ProgressReportWindow
             sWerkcode = PMmisc.GetValueFromSelectedRow(PMmisc.GetSelectedDataRowFromCombo(cmbWerkcodesTab2), "Werkzaamheid").ToString()
 
             ' IsPlandatum from the selected work code row decides whether the Plandatum column
-            ' is shown.
-            bFiguresPresent = CBool(PMmisc.GetValueFromSelectedRow(PMmisc.GetSelectedDataRowFromCombo(cmbWerkcodesTab2), "IsPlandatum"))
+            ' is shown. A work code without a group has no flag, and so no plan date.
+            Dim oIsPlandatum As Object = PMmisc.GetValueFromSelectedRow(PMmisc.GetSelectedDataRowFromCombo(cmbWerkcodesTab2), "IsPlandatum")
+            bFiguresPresent = oIsPlandatum IsNot DBNull.Value AndAlso CBool(oIsPlandatum)
 
             'obv de werkcode weten we het aantal mogelijke perioden.
             Dim iAantalPeriodes As Integer = PMdb.GetValue("Periodes", "tblVoortgangsControle", "Werkcode='" & Replace(sWerkcode, "'", "''") & "'")
@@ -506,6 +507,7 @@ Partial Public Class ProgressReportWindow
             ' method.
             PMdtLijstTab2 = New DataTable
             PMdb.GetData(sql, PMdtLijstTab2)
+            If PMdb.ErrorCount > 0 Then Throw New Exception(PMdb.GetErrorText(1))
 
             Me.lvwKlantenPerPeriodeTab2.DataContext = PMdtLijstTab2
 
@@ -525,7 +527,8 @@ Partial Public Class ProgressReportWindow
             PMmisc.DoEvents()
 
         Catch ex As Exception
-
+            Me.lvwKlantenPerPeriodeTab2.DataContext = Nothing
+            PMmisc.msgBoxError("Het zoeken is mislukt." & Environment.NewLine & Environment.NewLine & ".NET foutmelding: " & ex.Message, ex.Message, Me)
         End Try
 
         ' Runs outside the Try, so it is reached even when the query or binding throws.
