@@ -192,9 +192,11 @@ Partial Public Class ProgressWindow
                         ' statement.
                         sSql = " INSERT INTO tblProgress (RelatieID, Jaar, Werkzaamheid) VALUES (" & RelID & ", " & SelYear & ", '" & Replace(Werkcode, "'", "''") & "')"
                         _mainDatabase.ExecSQL(sSql)
+                        If _mainDatabase.ErrorCount > 0 Then Throw New Exception(_mainDatabase.GetErrorText(1))
                     End If
                 Catch ex As Exception
-                    'Don't do anything
+                    ' A failure after a code was chosen is passed on to the outer handler.
+                    If Werkcode <> "" Then Throw
                 End Try
             End If
             'Sjabloon toevoegen
@@ -207,6 +209,7 @@ Partial Public Class ProgressWindow
                         sSql = " SELECT * FROM tblVoortgangsControleSjablonenWerkcodes WHERE GekoppeldeSjabloonID=" & SjabloonID & ""
                         Dim dtblSjabloon As New DataTable
                         _mainDatabase.GetData(sSql, dtblSjabloon)
+                        If _mainDatabase.ErrorCount > 0 Then Throw New Exception(_mainDatabase.GetErrorText(1))
                         ' A template without linked codes is reset to Nothing, so the "nothing
                         ' chosen" message below still appears.
                         If dtblSjabloon.Rows.Count = 0 Then SjabloonID = Nothing
@@ -214,14 +217,16 @@ Partial Public Class ProgressWindow
                             Werkcode = dRow.Item("Werkcode").ToString
                             ' Codes already on this client and year are skipped, so applying a
                             ' template twice or overlapping a single code adds no duplicate rows.
-                            If _mainDatabase.GetValue("Werkcode", "tblProgress", "RelatieID=" & RelID & " AND Jaar=" & SelYear & " AND Werkcode='" & Replace(Werkcode, "'", "''") & "'", "").ToString = "" Then
+                            If _mainDatabase.GetValue("Werkzaamheid", "tblProgress", "RelatieID=" & RelID & " AND Jaar=" & SelYear & " AND Werkzaamheid='" & Replace(Werkcode, "'", "''") & "'", "").ToString = "" Then
                                 sSql = " INSERT INTO tblProgress (RelatieID, Jaar, Werkzaamheid) VALUES (" & RelID & ", " & SelYear & ", '" & Replace(Werkcode, "'", "''") & "')"
                                 _mainDatabase.ExecSQL(sSql)
+                                If _mainDatabase.ErrorCount > 0 Then Throw New Exception(_mainDatabase.GetErrorText(1))
                             End If
                         Next dRow
                     End If
                 Catch ex As Exception
-                    'Don't do anything
+                    ' A failure after a template was chosen is passed on to the outer handler.
+                    If SjabloonID <> Nothing Then Throw
                 End Try
 
             End If
@@ -266,11 +271,16 @@ Partial Public Class ProgressWindow
             ' Removes the item for this work code, year and client only.
             Dim sSql As String = "" & " Delete FROM tblProgress WHERE Werkzaamheid='" & Replace(Werkcode, "'", "''") & "' AND Jaar=" & Jaar & " AND RelatieID=" & RelID & ""
             _mainDatabase.ExecSQL(sSql)
+            If _mainDatabase.ErrorCount > 0 Then Throw New Exception(_mainDatabase.GetErrorText(1))
 
             VulGeselecteerdeWerkcodes()
             VulJaarWerkzaamhedenPerKlant()
             If lvwJaarWerkzaamheden.Items.Count > 0 Then lvwJaarWerkzaamheden.SelectedIndex = 0
         Catch ex As Exception
+            PMmisc.msgBoxError("Fout bij het verwijderen van werkzaamheid." & Environment.NewLine & Environment.NewLine _
+                    & " Indien het probleem blijft bestaan gelieve u contact op te nemen met uw systeembeheerder." _
+                    & Environment.NewLine & Environment.NewLine & ".NET foutmelding: " & ex.Message,
+                    ex.Message, Me)
         End Try
 
         Me.Cursor = Cursors.Arrow
