@@ -59,10 +59,11 @@ Partial Public Class ProgressReportWindow
             Dim sWerkcodeFromDBA As String = ""
             Dim dtWerkzaamheden As New DataTable
             PMdb.GetData(sSQL, dtWerkzaamheden)
+            If PMdb.ErrorCount > 0 Then Throw New Exception(PMdb.GetErrorText(1))
             For Each dr As DataRow In dtWerkzaamheden.Rows
                 sWerkcodeFromDBA = dr.Item("Werkcode").ToString
                 ' A Werkcode repeated in the query result makes Columns.Add throw, which ends the
-                ' export at the outer Catch without a message.
+                ' export at the outer Catch with an error message.
                 dt.Columns.Add(sWerkcodeFromDBA, Type.GetType("System.String"))
             Next
             dt.AcceptChanges()
@@ -100,6 +101,7 @@ Partial Public Class ProgressReportWindow
 
             Dim dtWerkzaamhedenPerKlant As New DataTable
             PMdb.GetData(sSQL, dtWerkzaamhedenPerKlant)
+            If PMdb.ErrorCount > 0 Then Throw New Exception(PMdb.GetErrorText(1))
 
             For Each dr As DataRow In dtWerkzaamhedenPerKlant.Rows
                 Dim sKey As String = dr.Item("RelatieID").ToString
@@ -125,6 +127,8 @@ Partial Public Class ProgressReportWindow
             frmMsgBox.Close()
             Create__Excel_Stream(dt)
         Catch ex As Exception
+            frmMsgBox.Close()
+            PMmisc.msgBoxError("Fout bij samenstellen van het overzicht." & Environment.NewLine & Environment.NewLine & ".NET foutmelding: " & ex.Message, ex.Message, Nothing)
         End Try
         frmMsgBox.Close()
         Me.Cursor = Cursors.Arrow
