@@ -161,7 +161,7 @@ Partial Public Class ProgressWindow
         Dim diff = pub_StartpointdraggedItemTab2 - mousePos
 
         ' The system drag distances separate a click from a drag.
-        If e.LeftButton = MouseButtonState.Pressed AndAlso Math.Abs(diff.X) > SystemParameters.MinimumHorizontalDragDistance OrElse Math.Abs(diff.Y) > SystemParameters.MinimumVerticalDragDistance Then
+        If e.LeftButton = MouseButtonState.Pressed AndAlso (Math.Abs(diff.X) > SystemParameters.MinimumHorizontalDragDistance OrElse Math.Abs(diff.Y) > SystemParameters.MinimumVerticalDragDistance) Then
             ' Get the dragged ListViewItem
             pub_draggedItemTab2 = FindAncestor(Of ListViewItem)(CType(e.OriginalSource, DependencyObject))
         End If
@@ -211,6 +211,7 @@ Partial Public Class ProgressWindow
             ' the template ID is an Integer and is concatenated as is.
             sSQL = " INSERT INTO tblVoortgangsControleSjablonenWerkcodes (GekoppeldeSjabloonID, Werkcode) VALUES (" & iSjabloonID & ", '" & Replace(sWerkcode, "'", "''") & "')"
             _mainDatabase.ExecSQL(sSQL)
+            If _mainDatabase.ErrorCount > 0 Then Throw New Exception(_mainDatabase.GetErrorText(1))
 
             ' Both lists are reloaded so the added code moves from the available list to the
             ' chosen list.
@@ -223,7 +224,9 @@ Partial Public Class ProgressWindow
                 lvwWerkcodesSjabloon.ScrollIntoView(lvwWerkcodesSjabloon.Items.Item(lvwWerkcodesSjabloon.SelectedIndex))
             End If
 
-        Catch
+        Catch ex As ArgumentOutOfRangeException
+        Catch ex As Exception
+            PMmisc.msgBoxError("Fout bij het toevoegen van de werkcode aan het sjabloon." & Environment.NewLine & Environment.NewLine & ".NET foutmelding: " & ex.Message, ex.Message, Me)
         End Try
         ' Restored after the Try, so the cursor is reset even when the insert or reload fails.
         Me.Cursor = Cursors.Arrow : Mouse.OverrideCursor = Nothing
@@ -260,9 +263,11 @@ Partial Public Class ProgressWindow
             Dim iSjabloonID As Integer = PMmisc.GetValueFromSelectedRow(PMmisc.GetSelectedDataRowFromCombo(cmbSjablonen), "SjabloonID")
             Dim sSQL As String = " Delete FROM tblVoortgangsControleSjablonen WHERE SjabloonID=" & iSjabloonID & ""
             _mainDatabase.ExecSQL(sSQL)
+            If _mainDatabase.ErrorCount > 0 Then Throw New Exception(_mainDatabase.GetErrorText(1))
             ' Reloads the templates, so the combo falls back to the first remaining one.
             VulSjablonen()
         Catch ex As Exception
+            PMmisc.msgBoxError("Fout bij het verwijderen van het sjabloon." & Environment.NewLine & Environment.NewLine & ".NET foutmelding: " & ex.Message, ex.Message, Me)
         End Try
         Me.Cursor = Cursors.Arrow : Mouse.OverrideCursor = Nothing
     End Sub
@@ -275,6 +280,7 @@ Partial Public Class ProgressWindow
             Dim sSQL As String = " Delete FROM tblVoortgangsControleSjablonenWerkcodes " &
                                  "WHERE Werkcode='" & Replace(sWerkcode, "'", "''") & "' AND GekoppeldeSjabloonID=" & iSjabloonID & ""
             _mainDatabase.ExecSQL(sSQL)
+            If _mainDatabase.ErrorCount > 0 Then Throw New Exception(_mainDatabase.GetErrorText(1))
             ' Reload so the removed code returns to the available list, where it is then
             ' selected and scrolled into view.
             VulGekozenWerkcodesSjablonen(iSjabloonID)
@@ -283,7 +289,9 @@ Partial Public Class ProgressWindow
                 PMmisc.SelectDataRowInListView(lvwBeschikbareWerkcodes, "Werkcode", sWerkcode)
                 lvwBeschikbareWerkcodes.ScrollIntoView(lvwBeschikbareWerkcodes.Items.Item(lvwBeschikbareWerkcodes.SelectedIndex))
             End If
-        Catch
+        Catch ex As ArgumentOutOfRangeException
+        Catch ex As Exception
+            PMmisc.msgBoxError("Fout bij het verwijderen van de werkcode uit het sjabloon." & Environment.NewLine & Environment.NewLine & ".NET foutmelding: " & ex.Message, ex.Message, Me)
         End Try
         Me.Cursor = Cursors.Arrow : Mouse.OverrideCursor = Nothing
     End Sub
@@ -313,7 +321,7 @@ Partial Public Class ProgressWindow
             _mainDatabase.ExecSQL(sSQL1)
             VulSjablonen()
             ' Selects the new template by its name after the combo has been reloaded.
-            cmbSjablonen.Text = txtNieuwVoortgangsSjabloon.Text
+            cmbSjablonen.Text = txtNieuwVoortgangsSjabloon.Text.Trim
             cmbSjablonen.Focus() : txtNieuwVoortgangsSjabloon.Text = ""
         End If
         PopupSjabloonToevoegen.IsOpen = False
@@ -404,6 +412,7 @@ Partial Public Class ProgressWindow
 
         ' The table is new, so every client starts unchecked and the count text is reset.
         CountSelectedKlanten()
+        Me.Cursor = Cursors.Arrow : Mouse.OverrideCursor = Nothing
     End Sub
 
 
@@ -468,7 +477,7 @@ Partial Public Class ProgressWindow
             End If
         Catch
         End Try
-        Me.Cursor = Cursors.Arrow : Mouse.OverrideCursor = Me.Cursor
+        Me.Cursor = Cursors.Arrow : Mouse.OverrideCursor = Nothing
     End Sub
 
 
