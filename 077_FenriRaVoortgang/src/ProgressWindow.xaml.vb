@@ -349,6 +349,7 @@ Partial Public Class ProgressWindow
             ' value inside the SQL literal.
             sSQL = " INSERT INTO tblVoortgangscontrole ( WerkCode ) SELECT tblWerkcodes.Werkcode FROM tblWerkcodes WHERE tblWerkcodes.Werkcode='" & Replace(sWerkcode, "'", "''") & "'"
             _mainDatabase.ExecSQL(sSQL)
+            If _mainDatabase.ErrorCount > 0 Then Throw New Exception(_mainDatabase.GetErrorText(1))
 
             ' Falls back to 12 periods when the system setting cannot be read.
             Dim iStandaardPeriodes As Integer = 12
@@ -361,6 +362,7 @@ Partial Public Class ProgressWindow
                 & "SET Periodes =" & iStandaardPeriodes _
                 & " WHERE Werkcode='" & Replace(sWerkcode, "'", "''") & "'"
             _mainDatabase.ExecSQL(sSQL)
+            If _mainDatabase.ErrorCount > 0 Then Throw New Exception(_mainDatabase.GetErrorText(1))
 
             ' Both lists are rebuilt so the added code moves from the left list to the right one,
             ' and the template view is refreshed with them.
@@ -381,6 +383,7 @@ Partial Public Class ProgressWindow
             End If
 
         Catch ex As Exception
+            PMmisc.msgBoxError("Fout bij het toevoegen van de werkcode." & Environment.NewLine & Environment.NewLine & ".NET foutmelding: " & ex.Message, ex.Message, Me)
 
         End Try
         Me.Cursor = Cursors.Arrow
@@ -489,7 +492,6 @@ Partial Public Class ProgressWindow
     End Sub
 
     Private Sub txtDagenNaOntvangen_LostKeyboardFocus(ByVal sender As Object, ByVal e As System.Windows.Input.KeyboardFocusChangedEventArgs)
-        txtTekstVerzenden.Focus()
     End Sub
 
     Private Sub txtTekstBespreken_GotFocus(ByVal sender As Object, ByVal e As System.Windows.RoutedEventArgs)
