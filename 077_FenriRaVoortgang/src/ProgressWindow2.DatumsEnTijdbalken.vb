@@ -21,7 +21,7 @@ Partial Public Class ProgressWindow2
         Dim sFieldName As String = ""
         Dim iID As Integer = 0
         Dim dDate As Date = New DateTime()
-        Dim sDate As String = ""
+        Dim sDate As String = "01-01-1900"
 
         Me.Cursor = Cursors.Wait
         ' Mouse.OverrideCursor applies to the whole application, so the wait cursor shows
@@ -45,7 +45,12 @@ Partial Public Class ProgressWindow2
 
         PMdb.UpdateRecords("tblProgress", htblFields, htblWhere)
         If PMdb.ErrorCount > 0 Then
-            PMdb.GetErrorText(1)
+            pub_SelectedDeadlineButton.Content = sContent
+            Me.Cursor = Cursors.Arrow
+            Mouse.OverrideCursor = Nothing
+            PMmisc.msgBoxError("Er is een fout opgetreden bij het verwijderen van de afhandeldatum!" & Environment.NewLine & Environment.NewLine & _
+                               "SQL Server foutmelding: " & PMdb.GetErrorText(1), PMdb.GetErrorText(1), Me)
+            Return
         End If
         '*******************************************************************************
         Me.PopupDatePicker.IsOpen = False
@@ -63,12 +68,12 @@ Partial Public Class ProgressWindow2
         ' The local Foreground overrides any Foreground setter in the style just applied.
         pub_SelectedDeadlineButton.Foreground = New SolidColorBrush(Colors.White)
 
-        ' dDate is left at its default and sDate is empty, so VerversVenster treats this as a
-        ' cleared deadline in the list tables.
+        ' dDate is left at its default and sDate is "01-01-1900", so VerversVenster treats this
+        ' as a cleared deadline in the list tables.
         VerversVenster(sContent, dDate, sDate, iID, sFieldName)
 
         Me.Cursor = Cursors.Arrow
-        Mouse.OverrideCursor = Me.Cursor
+        Mouse.OverrideCursor = Nothing
 
     End Sub
     ''' <summary>
@@ -190,7 +195,7 @@ Partial Public Class ProgressWindow2
                     Dim colVoortGang As CollectionViewSource = CType(Me.Resources(sColVoortgang & ""), CollectionViewSource)
                     If colVoortGang.Source Is Nothing Then Continue For
 
-                    dtTmp = CType(colVoortGang.Source, DataView).ToTable
+                    dtTmp = CType(colVoortGang.Source, DataView).Table
                 Else
                     dtTmp = priv_PMdtLijstKlanten_Tab3
                 End If
@@ -244,7 +249,7 @@ Partial Public Class ProgressWindow2
                 If Me.tbCtrl.SelectedIndex = 5 Then
                     If Me.lvwAantekeningenZoeken.Items.Count > 0 Then
                         Me.lvwAantekeningenZoeken.SelectedIndex = iSelectedIndex
-                        Me.lvwAantekeningenZoeken.ScrollIntoView(Me.lvwAantekeningenZoeken.Items(Me.lvwAantekeningenZoeken.SelectedIndex))
+                        If Me.lvwAantekeningenZoeken.SelectedIndex >= 0 Then Me.lvwAantekeningenZoeken.ScrollIntoView(Me.lvwAantekeningenZoeken.SelectedItem)
                     End If
                 End If
             End If
@@ -308,7 +313,7 @@ Partial Public Class ProgressWindow2
                     If Me.tbCtrl.SelectedIndex = 7 Then
                         If Me.lvwAchterstallig.Items.Count > 0 Then
                             Me.lvwAchterstallig.SelectedIndex = iSelectedIndex
-                            Me.lvwAchterstallig.ScrollIntoView(Me.lvwAchterstallig.Items(Me.lvwAchterstallig.SelectedIndex))
+                            If Me.lvwAchterstallig.SelectedIndex >= 0 Then Me.lvwAchterstallig.ScrollIntoView(Me.lvwAchterstallig.SelectedItem)
                         End If
                     End If
 
