@@ -354,7 +354,8 @@ Partial Public Class ProgressWindow2
                 WerkzaamhedenSelectieNaarRapport(wrkDataTable, strGroupSourceResourceKey)
 
             Catch ex As Exception
-
+                PMmisc.msgBoxError("Er is een fout opgetreden bij het genereren van het rapport!" & System.Environment.NewLine &
+                                System.Environment.NewLine & ".NET foutmelding: " & ex.Message, ex.Message, Me)
             End Try
         ElseIf tbCtrl.SelectedIndex = 5 Then
             AantekeningenNaarRapport()
@@ -393,9 +394,9 @@ Partial Public Class ProgressWindow2
         ' Excel starts and blocks the thread.
         PMmisc.DoEvents()
 
+        Dim xlsApp As Microsoft.Office.Interop.Excel.Application = Nothing
         Try
 
-            Dim xlsApp As Microsoft.Office.Interop.Excel.Application
             Dim xlsSheet As Microsoft.Office.Interop.Excel.Worksheet
 
             xlsApp = New Microsoft.Office.Interop.Excel.Application
@@ -555,6 +556,15 @@ Partial Public Class ProgressWindow2
             xlsApp = Nothing
 
         Catch ex As Exception
+
+            If xlsApp IsNot Nothing Then
+                Try
+                    xlsApp.Visible = True
+                Catch
+                End Try
+                Runtime.InteropServices.Marshal.ReleaseComObject(xlsApp)
+                xlsApp = Nothing
+            End If
 
             ' The cursor is reset before the error box appears so the wait cursor does not stay
             ' over the dialog. GoTo then skips the refresh below but still closes the progress
