@@ -218,7 +218,6 @@ Partial Public Class ProgressWindow2
             cmbJarenUitvoerders.IsEnabled = False
             cmbUitvoerders.IsEnabled = False
             cmbWerkzaamhedenUitvoerders.IsEnabled = False
-            cmbKlantenfilterTab3.IsEnabled = False
             _brush = New SolidColorBrush(System.Windows.Media.Colors.LightGray)
             Dim groupSource As System.Windows.Data.CollectionViewSource = CType(Resources("GroupSourceUitvoerders"), System.Windows.Data.CollectionViewSource)  'System.Windows.Data.CollectionViewSource
             If groupSource.Source IsNot Nothing Then groupSource.Source = Nothing
