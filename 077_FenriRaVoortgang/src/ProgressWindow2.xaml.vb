@@ -348,6 +348,7 @@ Partial Public Class ProgressWindow2
          ' from a previous client or year out of the new result.
          priv_PMdtLijstWerkzaamheden = New DataTable
          PMdb.GetData(SSQL, priv_PMdtLijstWerkzaamheden)
+         If PMdb.ErrorCount > 0 Then Throw New Exception(PMdb.GetErrorText(1))
 
          ' Assigning Source rebinds the CollectionViewSource to the new table. If the
          ' "GroupSource" resource is missing or of another type, this line throws and the Catch
@@ -359,7 +360,8 @@ Partial Public Class ProgressWindow2
          lvwKlantenVoortgang.SelectedIndex = -1
 
       Catch ex As Exception
-
+         PMmisc.msgBoxError("Er is een fout opgetreden bij het laden van de werkzaamheden!" & Environment.NewLine & Environment.NewLine & _
+                            ".NET foutmelding: " & ex.Message, ex.Message, Me)
       End Try
 
       ' Runs after the Try, so it also runs when loading failed.
