@@ -95,7 +95,10 @@ Partial Public Class ProgressWindow2
             hshUpdate.Add("Commentaar", Me.txtCommentaar.Text.Trim())
             PMdb.UpdateRecords("tblProgress", hshUpdate, hshFields)
 
-            If PMdb.ErrorCount > 0 Then PMdb.GetErrorText(1)
+            If PMdb.ErrorCount > 0 Then
+                PMmisc.msgBoxError("Fout bij het opslaan van de aantekening." & Environment.NewLine & Environment.NewLine & PMdb.GetErrorText(1), PMdb.GetErrorText(1), Me)
+                Exit Sub
+            End If
 
             If Me.txtCommentaar.Text.Trim() <> "" Then
                 Me.txtAantekening.IsHitTestVisible = True
@@ -422,9 +425,9 @@ Partial Public Class ProgressWindow2
 
             If sSelectedValue <> "" Then
                 ctrl.SelectedValue = sSelectedValue
-                If ctrl.SelectedIndex = -1 Then ctrl.SelectedIndex = 1
+                If ctrl.SelectedIndex = -1 Then ctrl.SelectedIndex = 0
             Else
-                ctrl.SelectedIndex = 1
+                ctrl.SelectedIndex = 0
             End If
 
         Catch ex As Exception
