@@ -52,6 +52,7 @@ Partial Public Class ProgressWindow2
                     priv_PMdtLijstKlanten = priv_PMdtLijstKlanten_Tab3
                 End If
             Else
+                priv_PMdtLijstKlanten_Tab3.DefaultView.RowFilter = ""
                 priv_PMdtLijstKlanten = priv_PMdtLijstKlanten_Tab3
             End If
         Else
@@ -124,12 +125,13 @@ Partial Public Class ProgressWindow2
         cmbKlantenfilterTab3.IsEnabled = False
         chkTab3FilterOpKlant.IsChecked = False
         chkTab3FilterOpKlant.IsEnabled = False
+        priv_dtGroupByKlantenlijst = Nothing
         If dt.Rows.Count <> 0 Then
             priv_dtGroupByKlantenlijst = New DataTable
             ' The source list holds one row per work code, so a client with three work codes
             ' appears three times. Grouping on every column collapses them to one row per client.
             ' The VB Group By syntax requires the Aantal aggregate, but it is never selected.
-            Dim qryGroupBy As Object = From rw In dt
+            Dim qryGroupBy = From rw In dt
                       Order By rw.Field(Of String)("colFirst")
                       Group By RelatieID = rw.Field(Of Integer)("RelatieID"),
                           colFirst = rw.Field(Of String)("colFirst"),
@@ -234,9 +236,9 @@ Partial Public Class ProgressWindow2
                             " LEFT JOIN Klanten ON tblProgress.RelatieID=Klanten.RelatieID)" &
                             " LEFT JOIN tblGroepen ON Klanten.Groepsnaam=tblGroepen.ID"
                 sWhere = " WHERE tblWerkcodegroepen.ID = 1 AND PlanDatumJaarrekening Is Not Null"
-                ' Jaar and Vervallen are grouped only so the HAVING clause below can filter on
-                ' them.
-                sGroupBy = " Group BY MONTH(PlanDatumJaarrekening), CONVERT(char(5), PlanDatumJaarrekening, 105), tblProgress.Jaar, Klanten.Vervallen"
+                ' Jaar is grouped only so the HAVING clause below can filter on
+                ' it.
+                sGroupBy = " Group BY MONTH(PlanDatumJaarrekening), CONVERT(char(5), PlanDatumJaarrekening, 105), tblProgress.Jaar"
                 ' Sorting by MONTH first keeps the latest month on top. Within one month the
                 ' "dd-mm" texts share their last three characters, so the text sort orders by day.
                 sOrderBy = " ORDER BY MONTH(PlanDatumJaarrekening) DESC, CONVERT(char(5), PlanDatumJaarrekening, 105) DESC"
@@ -251,14 +253,14 @@ Partial Public Class ProgressWindow2
                             " LEFT JOIN Klanten ON tblProgress.RelatieID=Klanten.RelatieID)" &
                             " LEFT JOIN tblGroepen ON Klanten.Groepsnaam=tblGroepen.ID"
                 sWhere = " WHERE tblWerkcodegroepen.Naam = 'Inkomstenbelasting PD' AND PlanDatumIBAangifte Is Not Null"
-                sGroupBy = " Group BY MONTH(PlanDatumIBAangifte), CONVERT(char(5), PlanDatumIBAangifte, 105), tblProgress.Jaar, Klanten.Vervallen"
+                sGroupBy = " Group BY MONTH(PlanDatumIBAangifte), CONVERT(char(5), PlanDatumIBAangifte, 105), tblProgress.Jaar"
                 sOrderBy = " ORDER BY MONTH(PlanDatumIBAangifte) DESC, CONVERT(char(5), PlanDatumIBAangifte, 105) DESC"
             End If
 
             ' iJaar is an Integer, so only digits are spliced into the SQL text.
             sHaving = " HAVING (tblProgress.Jaar=" & iJaar & ")"
 
-            If Not pub_bToonInactieveKlanten Then sHaving &= " AND (Klanten.Vervallen=0)"
+            If Not pub_bToonInactieveKlanten Then sWhere &= " AND (Klanten.Vervallen=0)"
 
             qry = sSelect & sFrom & sWhere & sGroupBy & sHaving & sOrderBy
 
@@ -273,7 +275,9 @@ Partial Public Class ProgressWindow2
             cmbPlandatums.SelectedIndex = 0
 
         Catch ex As Exception
-
+            PMmisc.msgBoxError("Er is een fout opgetreden bij het ophalen van de plandatums!" &
+                               Environment.NewLine & Environment.NewLine &
+                               ".NET foutmelding: " & ex.Message, ex.Message, Me)
         End Try
 
     End Sub
@@ -350,7 +354,10 @@ Partial Public Class ProgressWindow2
                 Dim htUpdate As New Hashtable
                 htUpdate.Add(If(sVeldNaam, ""), dtAfvinkdatum)
                 PMdb.UpdateRecords("tblProgress", htUpdate, htWhereArguments)
-                If PMdb.ErrorCount > 0 Then PMdb.GetErrorText(1)
+                If PMdb.ErrorCount > 0 Then
+                    btn.Content = sContent
+                    Throw New Exception(PMdb.GetErrorText(1))
+                End If
 
                 btn.Style = CType(FindResource("PMPeriodeButtonDone"), Style)
                 btn.Foreground = New SolidColorBrush(Colors.White)
@@ -405,6 +412,7 @@ Partial Public Class ProgressWindow2
 
         Cursor = Cursors.Wait
         Mouse.OverrideCursor = Cursor
+        Try
         ' Deze datakeuze was Nothing zetten. Als alternatief is deze gewijzigd in 1-1-1900, de laagst mogelijke waarde.
         If Date.Compare(dtAfvinkdatum, New Date(1900, 1, 1)) <> 0 Then
             sDeadlineAfvinkdatum = dtAfvinkdatum.ToString("dd-MM-yyyy")
@@ -437,6 +445,11 @@ Partial Public Class ProgressWindow2
             ' Choosing the 1900 date clears the deadline. The button is emptied, Nothing is
             ' written and the undone style returns.
             pub_SelectedDeadlineButton.Content = ""
+            iID = CType(pub_SelectedDeadlineButton.Tag, Integer)
+            sVeldnaam = pub_SelectedDeadlineButton.Name
+            ' VerversVenster takes an empty date with the text "01-01-1900" as a cleared deadline.
+            dtAfvinkdatum = Nothing
+            sDeadlineAfvinkdatum = "01-01-1900"
             Dim htWhereArguments As New Hashtable
             htWhereArguments.Add("ID", iID)
             Dim htUpdate As New Hashtable
@@ -448,8 +461,10 @@ Partial Public Class ProgressWindow2
             pub_SelectedDeadlineButton.Foreground = New SolidColorBrush(Colors.White)
         End If
         VerversVenster(sContent, dtAfvinkdatum, sDeadlineAfvinkdatum, iID, sVeldnaam)
+        Finally
         Cursor = Cursors.Arrow
-        Mouse.OverrideCursor = Cursor
+        Mouse.OverrideCursor = Nothing
+        End Try
     End Sub
 
 #End Region
