@@ -56,10 +56,11 @@ Partial Public Class ProgressReportWindow
 
             Dim myProgpath As String = ConfigService.Current.ProgPath
             Dim afgebroken As Boolean = False
+            Dim cultuurGewisseld As Boolean = False
 
             ' Workbooks.Add is retried in a loop. Two listed COM error codes abort the export
             ' after informing the user. Any other COMException switches the thread culture to
-            ' en-US and tries again.
+            ' en-US and tries once more.
             While True
                 If Thread.CurrentThread.CurrentCulture.ToString = "nl-NL" Then
                 End If
@@ -84,6 +85,10 @@ Partial Public Class ProgressReportWindow
                         afgebroken = True
                         Exit While
                     Else
+                        If cultuurGewisseld Then
+                            Throw
+                        End If
+                        cultuurGewisseld = True
                         Thread.CurrentThread.CurrentCulture = New CultureInfo("en-US")
 
                     End If
@@ -427,11 +432,14 @@ Microsoft.Office.Interop.Excel.XlLineStyle.xlContinuous
             Thread.CurrentThread.CurrentCulture = myCultureInfo
 
         Catch ex As Exception
+            LoggingService.Current.Log(ex)
+            Dialog.Error("Er is een technische fout opgetreden.", ex.ToString, Nothing)
         End Try
 
 
-        ' Runs on every path, including aborts and swallowed errors, so the progress box is closed
-        ' and the normal cursor restored.
+        ' Runs on every path, including aborts and reported errors, so the progress box is closed,
+        ' the original culture and the normal cursor restored.
+        Thread.CurrentThread.CurrentCulture = myCultureInfo
         nwMsg.Close()
         Me.Cursor = Cursors.Arrow
         Mouse.OverrideCursor = Nothing
