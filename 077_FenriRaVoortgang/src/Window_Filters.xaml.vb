@@ -28,7 +28,7 @@ Partial Public Class ProgressReportWindow
 
       ' DisplayText has the form "code - description (group name)". The bare code and description
       ' are returned as well for the value path and lookups.
-      strSQLselect = " SELECT tblProgress.Werkzaamheid + ' - ' + tblWerkcodes.Omschrijving  + ' (' + tblWerkcodegroepen.Naam + ')' AS DisplayText, tblProgress.Werkzaamheid, tblWerkcodes.Omschrijving"
+      strSQLselect = " SELECT tblProgress.Werkzaamheid + ' - ' + tblWerkcodes.Omschrijving  + CASE WHEN tblWerkcodegroepen.Naam Is Null THEN '' ELSE ' (' + tblWerkcodegroepen.Naam + ')' END AS DisplayText, tblProgress.Werkzaamheid, tblWerkcodes.Omschrijving"
 
       strSQLform = " FROM (((tblProgress LEFT JOIN tblNAW ON tblProgress.RelatieID = tblNAW.RelatieID) INNER JOIN tblWerkcodes ON tblProgress.Werkzaamheid = tblWerkcodes.Werkcode) LEFT JOIN tblWerkcodegroepen ON tblWerkcodegroepen.ID = tblWerkcodes.WerkcodegroepID)"
 
