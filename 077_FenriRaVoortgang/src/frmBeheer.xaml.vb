@@ -147,9 +147,12 @@ Partial Public Class ProgressReportWindow
 
             ' -> regel als geselecteerd markeren / vinkje dat niet via mouseclick is toegevoegd
             Dim dp As DependencyObject = CType(sender, DependencyObject)
-            ' Unticking returns here, so neither the year rule nor the count is run for that
+            ' Unticking refreshes the count and returns here, so the year rule is not run for that
             ' click.
-            If Not CType(dp, CheckBox).IsChecked Then Return
+            If Not CType(dp, CheckBox).IsChecked Then
+                CountSelectedRegels()
+                Return
+            End If
             Do While (dp IsNot Nothing AndAlso Not TypeOf dp Is ListViewItem)
                 dp = VisualTreeHelper.GetParent(dp)
             Loop
@@ -533,8 +536,8 @@ Partial Public Class ProgressReportWindow
         Mouse.OverrideCursor = Me.Cursor
 
         ' alleen als in de geselecteerde periode een jaarrekening ligt
-        Dim iJaar As Integer = CInt(DirectCast(cmbJaarTab3.SelectedItem, System.Windows.Controls.ComboBoxItem).Content.ToString)
         Try
+            Dim iJaar As Integer = CInt(DirectCast(cmbJaarTab3.SelectedItem, System.Windows.Controls.ComboBoxItem).Content.ToString)
 
             ' sVeld is pasted into the SQL as a column name, so only PlanDatumJaarrekening or
             ' PlanDatumIBAangifte may be passed. Date parts print as the day plus the month name,
@@ -605,7 +608,8 @@ Partial Public Class ProgressReportWindow
             End If
 
         Catch ex As Exception
-
+            BRANODEX.Services.LoggingService.Current.Log(ex)
+            BRANODEX.CompositeControls.Show.Dialog.Error("Er is een technische fout opgetreden.", ex.ToString, Nothing)
         End Try
 
         Me.Cursor = System.Windows.Input.Cursors.Arrow
