@@ -456,14 +456,10 @@ Public Class RelationSelectionWindow
                         iWerkprogrammaID = Nothing
                     End If
                     For Each dataRowWerkcodes As DataRow In dtWerkprogramma.Rows
-                        ' Counted before the existence check, so the total in the final message
-                        ' includes work codes that were skipped because they already existed or
-                        ' whose insert failed.
-                        iTotalWerkzaamheden = iTotalWerkzaamheden + 1
                         sWerkcode = dataRowWerkcodes("Werkcode").ToString
 
                         'Controle
-                        If PMdb.GetValue("Werkcode", "tblProgress", "RelatieID=" & iRelatieID & " AND Jaar=" & iJaarKopie & " AND Werkcode='" & sWerkcode.Replace("'", "''") & "'", "").ToString = "" Then
+                        If PMdb.GetValue("Werkzaamheid", "tblProgress", "RelatieID=" & iRelatieID & " AND Jaar=" & iJaarKopie & " AND Werkzaamheid='" & sWerkcode.Replace("'", "''") & "'", "").ToString = "" Then
 
                             'Plaatsen van werkzaamheid
                             sSQL = " INSERT INTO tblProgress (RelatieID, Jaar, Werkzaamheid) VALUES (" & iRelatieID & ", " & iJaarKopie & ", '" & sWerkcode.Replace("'", "''") & "')"
@@ -472,6 +468,8 @@ Public Class RelationSelectionWindow
                             If PMdb.ErrorCount > 0 Then
                                 msgOpmerkingen = msgOpmerkingen & Environment.NewLine & Environment.NewLine & " - Geen voortgangswerkzaamheden aangemaakt tbv relatie " & dataRow("BedrijfsNaam").ToString & ": " & PMdb.GetErrorText(1)
                             Else
+                                ' Counted only after a successful insert.
+                                iTotalWerkzaamheden = iTotalWerkzaamheden + 1
                                 ' Each responsible is set in its own Try, so a failure here leaves
                                 ' the inserted row and the other update in place.
                                 Try
@@ -496,7 +494,7 @@ Public Class RelationSelectionWindow
             Next
 
         Catch ex As Exception
-
+            msgOpmerkingen = msgOpmerkingen & Environment.NewLine & Environment.NewLine & " - Het aanmaken van voortgangswerkzaamheden is afgebroken: " & ex.Message
         End Try
 
         msgBoxInfo.Close()
