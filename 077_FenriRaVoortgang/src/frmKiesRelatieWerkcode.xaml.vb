@@ -433,7 +433,7 @@ Partial Public Class KiesRelatieWerkcodeWindow
                 strZoekcode = row("Zoekcode").ToString
                 ' A client that already returns a value for this code and year is skipped. It is
                 ' not counted in intProcessed, and its responsibles are left as they are.
-                If PMdb.GetValue("Werkcode", "tblProgress", "RelatieID=" & intRlId & " AND Jaar=" & intYear & " AND Werkcode='" & strWerkcodeSql & "'", "").ToString = "" Then
+                If PMdb.GetValue("Werkzaamheid", "tblProgress", "RelatieID=" & intRlId & " AND Jaar=" & intYear & " AND Werkzaamheid='" & strWerkcodeSql & "'", "").ToString = "" Then
 
                     msgBusy.txtMsg.Text = "Bezig met toevoegen van de werkcode aan de voortgangscontrole van " & strZoekcode & "..."
                     PMmisc.DoEvents()
