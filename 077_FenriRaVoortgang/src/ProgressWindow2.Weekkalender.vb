@@ -139,8 +139,7 @@ Partial Public Class ProgressWindow2
         Try
             Dim oItem As ClsDummyObjectListView
             oItem = lvw.SelectedItem
-            ' Any failure while opening the client window is caught here and ends the sub without
-            ' a message.
+            ' Any failure while opening the client window is caught here and shown in a message.
             If oItem Is Nothing Then Exit Sub
             Dim sTmp As String
             sTmp = oItem.sZoekcode.ToString
@@ -149,7 +148,8 @@ Partial Public Class ProgressWindow2
             win2.pub_sZoekcode = sTmp
             win2.ShowDialog()
         Catch ex As Exception
-
+            PMmisc.msgBoxError("Er is een fout opgetreden bij het openen van de klantinformatie!" & Environment.NewLine & Environment.NewLine & _
+                            ".NET foutmelding: " & ex.Message, ex.Message, Me)
         End Try
     End Sub
 
@@ -443,8 +443,8 @@ Partial Public Class ProgressWindow2
                         sJaar = (iVoortgangsJaar + 1).ToString
                         ' Keeps the day and month of the plan date but moves it to the year after
                         ' the progress year. Day 31 and month 5 with Jaar N become "31-5-(N+1)".
-                        ' CDate reads this string using the current culture.
-                        dVoortgangsDatum = CDate(sDag & "-" & sMaand & "-" & sJaar)
+                        ' A 29 February becomes 28 February when the target year is not a leap year.
+                        dVoortgangsDatum = dVoortgangsDatum.Date.AddYears(CInt(sJaar) - dVoortgangsDatum.Year)
 
                         If iOntvangst <> 0 Then
                             Dim dDatumOntvangst As Date
