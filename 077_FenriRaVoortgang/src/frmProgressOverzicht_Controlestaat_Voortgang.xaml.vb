@@ -233,6 +233,7 @@ Partial Public Class ProgressReportWindow
             Dim dtProgress As New DataTable
             PMdb.GetData(strVoortgangsControle, _
                                 dtProgress)
+            If PMdb.ErrorCount > 0 Then Throw New Exception(PMdb.GetErrorText(1))
             Me.lvwKlantenTijdBalk.DataContext = dtProgress
             ' Starts the new timeline with no row selected.
             Me.lvwKlantenTijdBalk.SelectedIndex = -1
@@ -250,7 +251,9 @@ Partial Public Class ProgressReportWindow
                 Me.PopUpTijdBalkKlant.IsOpen = True
             End If
         Catch ex As Exception
-
+            If Not Me.lvwKlantenPerPeriodeTab2.SelectedIndex = -1 Then
+                PMmisc.msgBoxError("Fout bij het ophalen van de tijdbalk:" & System.Environment.NewLine & ex.Message, ex.Message, Me)
+            End If
         End Try
 
         ' Runs on every path, including after an exception in the Try, so the cursor is back to
