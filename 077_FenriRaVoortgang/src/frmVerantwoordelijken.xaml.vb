@@ -403,7 +403,7 @@ Partial Public Class ResponsibilityWindow
             Dim iID As Integer = 0
             Dim sqlstring As String = ""
             ' Only ticked rows are changed. The selected row plays no part.
-            For Each drw As DataRow In PMdtToegewezenUItvoerders.[Select]("Aangevinkt=True")
+            For Each drw As DataRow In PMdtToegewezenUItvoerders.[Select]("Aangevinkt=True AND ID IS NOT NULL")
                 iID = drw("ID")
                 ' For unassigned lines, slot 1 is always overwritten and slot 2 is left as it is.
                 If iOrigineleUitvoerder = 0 Then
