@@ -15,7 +15,11 @@ Partial Public Class ProgressReportWindow
 
         ' Drops the trailing comma, so checked IDs 12 and 40 give " And Klanten.RelatieID In
         ' (12,40)".
-        SSQLTemp = SSQLTemp.Substring(0, SSQLTemp.Length - 1)
+        If SSQLTemp.EndsWith(",") Then
+            SSQLTemp = SSQLTemp.Substring(0, SSQLTemp.Length - 1)
+        Else
+            SSQLTemp &= "NULL"
+        End If
         SSQLTemp &= ")"
         Return SSQLTemp
 
@@ -93,11 +97,14 @@ Partial Public Class ProgressReportWindow
             ' Er is dan geen deadline geselecteerd.
         End Try
 
-        PMfuncties.GenereerRapportInFrmReport(PMdb, "tblVoortgangPerKlant", "dsVoortgang_tblVoortgangPerKlant", "rptVoortgangOverzichtVisueel", sRapportTitel, sRapportVestigingstext, "", PMdtLijstWerkzaamheden)
-        ' The message window and wait cursor stay until report generation returns.
-        f.Close()
-        Me.Cursor = System.Windows.Input.Cursors.Arrow
-        System.Windows.Input.Mouse.OverrideCursor = Nothing
+        Try
+            PMfuncties.GenereerRapportInFrmReport(PMdb, "tblVoortgangPerKlant", "dsVoortgang_tblVoortgangPerKlant", "rptVoortgangOverzichtVisueel", sRapportTitel, sRapportVestigingstext, "", PMdtLijstWerkzaamheden)
+        Finally
+            ' The message window and wait cursor stay until report generation returns.
+            f.Close()
+            Me.Cursor = System.Windows.Input.Cursors.Arrow
+            System.Windows.Input.Mouse.OverrideCursor = Nothing
+        End Try
 
     End Sub
 
