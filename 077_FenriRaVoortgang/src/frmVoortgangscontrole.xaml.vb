@@ -299,7 +299,7 @@ Partial Public Class ProgressWindow
                     Dim dtVoortgangsSjabloonWerkzaamheden As New DataTable
                     _mainDatabase.GetData(sSql, dtVoortgangsSjabloonWerkzaamheden)
 
-                    If dtVoortgangsSjabloonWerkzaamheden Is Nothing Then
+                    If dtVoortgangsSjabloonWerkzaamheden Is Nothing OrElse dtVoortgangsSjabloonWerkzaamheden.Rows.Count = 0 Then
                         lngSjabloonID = 0
                     End If
 
