@@ -42,8 +42,9 @@ Partial Public Class ProgressWindow2
         ' slow Excel calls block it.
         PMmisc.DoEvents()
 
+        Dim xlApp As Excel.Application = Nothing
         Try
-            Dim xlApp = New Excel.Application
+            xlApp = New Excel.Application
             Dim xlWb = xlApp.Workbooks.Add(Type.Missing)
             Dim xlWbSheet As Excel.Worksheet = xlWb.Sheets(1)
             Dim strTotale As String
@@ -283,7 +284,7 @@ Partial Public Class ProgressWindow2
             j = 10
             For Each dr In drSel
                 j += 1
-                frmMsg.txtMsg.Text = "Bezig met schrijven van urenregel " + (j - 9).ToString() + " naar sheet..."
+                frmMsg.txtMsg.Text = "Bezig met schrijven van urenregel " + (j - 10).ToString() + " naar sheet..."
                 PMmisc.DoEvents()
 
                 xlWbSheet.Cells(j + 1, 2) = dr.Item("Werkcode").ToString
@@ -299,7 +300,7 @@ Partial Public Class ProgressWindow2
                 xlWbSheet.Cells(j + 1, 5).NumberFormat = "dd-mm-yyyy;@"
                 xlWbSheet.Cells(j + 1, 5).Font.Size = 8
                 xlWbSheet.Cells(j + 1, 6) = dr.Item("Totaal").ToString
-                xlWbSheet.Cells(j + 1, 6).NumberFormat = "0,00"
+                xlWbSheet.Cells(j + 1, 6).NumberFormat = "0.00"
                 xlWbSheet.Cells(j + 1, 6).Font.Size = 8
                 xlWbSheet.Cells(j + 1, 7) = dr.Item("Toelichting").ToString
                 xlWbSheet.Cells(j + 1, 7).Font.Size = 8
@@ -315,6 +316,15 @@ Partial Public Class ProgressWindow2
 
 
         Catch ex As Exception
+            If xlApp IsNot Nothing Then
+                Try
+                    xlApp.DisplayAlerts = False
+                    xlApp.Quit()
+                Catch
+                End Try
+                System.Runtime.InteropServices.Marshal.ReleaseComObject(xlApp)
+                xlApp = Nothing
+            End If
             PMmisc.msgBoxError("Er is een fout opgetreden bij het exporteren van gegevens naar MS Excel!" + Environment.NewLine + Environment.NewLine + ".NET foutmelding: " + ex.Message, ex.Message, Me)
         End Try
 
