@@ -69,7 +69,7 @@ Partial Public Class AuditPlanWindow
                         If pub_iAantekeningsID <> 0 Then
                             tbCtrl.SelectedIndex = 1
                             Call PMmisc.SelectDataRowInListView(lvwAantekeningen, "ID", pub_iAantekeningsID.ToString)
-                            lvwAantekeningen.ScrollIntoView(lvwAantekeningen.Items(lvwAantekeningen.SelectedIndex))
+                            If lvwAantekeningen.SelectedIndex >= 0 Then lvwAantekeningen.ScrollIntoView(lvwAantekeningen.Items(lvwAantekeningen.SelectedIndex))
                             ' Reset so the jump happens once and not on every later selection.
                             pub_iAantekeningsID = Nothing
                         Else
@@ -349,7 +349,7 @@ Partial Public Class AuditPlanWindow
 
             End Select
         Catch ex As Exception
-
+            PMmisc.msgBoxError("Fout bij het afronden van werkprogramma-instructie(s)." & Environment.NewLine & Environment.NewLine & ".NET foutmelding: " & ex.Message, ex.Message, CType(Me, Window))
         End Try
         ' This runs after the Catch as well, so the progress window is always closed.
         msg.Close()
