@@ -118,10 +118,10 @@ Partial Public Class AuditPlanWindow
             Catch ex As Exception
             End Try
         Next
-        ' Requires at least one row in virtualPMdt: on an empty table the list stays "" and
-        ' Substring(2) throws. Substring(2) drops the leading ", " the loop puts before each ID,
+        ' On an empty table the list stays "" and becomes NULL, so the query returns no rows.
+        ' Substring(2) drops the leading ", " the loop puts before each ID,
         ' so ", 5, 7" becomes "5, 7".
-        sIDrubrLijst = sIDrubrLijst.Substring(2)
+        sIDrubrLijst = If(sIDrubrLijst = "", "NULL", sIDrubrLijst.Substring(2))
 
         ' The three LEFT JOINs keep sections that have no executor, reviewer or settler. CONVERT
         ' style 105 formats dates as dd-mm-yyyy, and an empty date becomes '' rather than NULL.
