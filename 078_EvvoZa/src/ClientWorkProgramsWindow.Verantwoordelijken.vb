@@ -287,7 +287,7 @@ Afronden:
     End Sub
     ''' <summary>
     ''' A new responsible is stored for the selected instruction, and that instruction's child node
-    ''' in the tree is rebuilt. Any failure after the wait cursor is set is swallowed by the outer
+    ''' in the tree is rebuilt. Any failure after the wait cursor is set is reported by the outer
     ''' Catch, and the cursor is reset at the end.
     ''' </summary>
     Private Sub cmbNieuweInstructieVerantwoordelijke_SelectionChanged(sender As Object, e As SelectionChangedEventArgs)
@@ -339,6 +339,7 @@ Afronden:
                     End If
                 End If
             End If
+            If _database.DbError() Then Throw New Exception(_database.GetErrorText(1))
 
             ' Ophalen waarden wanneer een verantwoordelijke wordt toegevoegd
 
@@ -403,7 +404,11 @@ Afronden:
 
 
         Catch ex As Exception
-
+            Me.Cursor = Cursors.Arrow
+            Mouse.OverrideCursor = Nothing
+            PMmisc.msgBoxError(
+                "Fout bij het toevoegen van een instructieverantwoordelijke." & Environment.NewLine & Environment.NewLine &
+                ".NET foutmelding: " & ex.Message, ex.Message, Me)
         End Try
 
         Me.Cursor = Cursors.Arrow
