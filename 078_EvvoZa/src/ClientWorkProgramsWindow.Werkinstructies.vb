@@ -136,10 +136,11 @@ Partial Public Class ClientWorkProgramsWindow
             End If
 
         Catch rse As Exception
-
+            System.Windows.Input.Mouse.OverrideCursor = Nothing
+            Call PMmisc.msgBoxError("Het verwijderen van de verantwoordelijkheid is niet (volledig) gelukt:" & Environment.NewLine & Environment.NewLine & rse.Message, "", Me)
         End Try
 
-        ' This is reached after success and after any swallowed exception, so the wait cursor set
+        ' This is reached after success and after any caught exception, so the wait cursor set
         ' above is cleared on those paths too.
         Me.Cursor = Cursors.Arrow
         System.Windows.Input.Mouse.OverrideCursor = Nothing
@@ -360,6 +361,7 @@ Partial Public Class ClientWorkProgramsWindow
                             "' WHERE IDRubr=" & tviInstructieRubriekIDRubr & ""
 
                 _database.ExecSQL(sqlStringToExecute)
+                If _database.DbError() Then Throw New Exception(_database.GetErrorText(1))
 
                 Dim RelatieIDsInstructieIntern As Integer = 0
 
@@ -381,10 +383,18 @@ Partial Public Class ClientWorkProgramsWindow
                 End If
 
             Catch rse As Exception
-
+                SelectedTviInstructie.Header = tviInstructieHeader
+                Dim tviDetailHerstel As TreeViewItem = PMtvRubrieken.FindTreeViewItem(tvWerkinstructiesKlant, "4 - " & tviInstructieRubriekIDRubr.ToString & "-2", True)
+                If tviDetailHerstel IsNot Nothing Then
+                    tviDetailHerstel.Header = InstructieOmschrijvingAanduiding
+                    tviDetailHerstel.ToolTip = PMfuncties.SplitToolTip(InstructieOmschrijvingAanduiding)
+                End If
+                System.Windows.Input.Mouse.OverrideCursor = Nothing
+                Call PMmisc.msgBoxError("Uw wijziging(en) zijn niet opgeslagen:" & Environment.NewLine & Environment.NewLine & rse.Message, "", Me)
+                Throw
             End Try
 
-            ' The popup is closed only when validation passed.
+            ' The popup is closed only when validation and the save passed.
             PopupInstructieWijzigen.IsOpen = False
         Catch rse As Exception
 
@@ -441,9 +451,11 @@ Partial Public Class ClientWorkProgramsWindow
                     ' responsibilities by InstructieID alone, without WPID.
                     Dim sqlString1 As String = " DELETE FROM tblGeleideAccContrRubrieken WHERE IDRubr=" & tviInstructieRubriekIDRubr & ""
                     _database.ExecSQL(sqlString1)
+                    If _database.DbError() Then Throw New Exception(_database.GetErrorText(1))
 
                     sqlString1 = " DELETE FROM tblGeleideAccControleVerantwoordelijken WHERE InstructieID=" & tviInstructieRubriekIDRubr & ""
                     _database.ExecSQL(sqlString1)
+                    If _database.DbError() Then Throw New Exception(_database.GetErrorText(1))
 
 
                 ElseIf tviInstructieOrSubInstructieSoort = "3" Then
@@ -525,6 +537,7 @@ Partial Public Class ClientWorkProgramsWindow
                         " AND InstructieID=" & IDRubr & ""
 
                         _database.ExecSQL(sqlStringToExecute)
+                        If _database.DbError() Then Throw New Exception(_database.GetErrorText(1))
 
                     Next
 
@@ -537,6 +550,7 @@ Partial Public Class ClientWorkProgramsWindow
                         " AND ID=" & WPID & ""
 
                     _database.ExecSQL(sqlStringToExecute)
+                    If _database.DbError() Then Throw New Exception(_database.GetErrorText(1))
 
                 ElseIf tviInstructieOrSubInstructieSoort = "2" Then
 
@@ -581,6 +595,7 @@ Partial Public Class ClientWorkProgramsWindow
                         " AND InstructieID=" & IDRubr & ""
 
                         _database.ExecSQL(sqlStringToExecute)
+                        If _database.DbError() Then Throw New Exception(_database.GetErrorText(1))
 
                     Next
 
@@ -591,6 +606,7 @@ Partial Public Class ClientWorkProgramsWindow
                         " AND ID=" & WPID & ""
 
                     _database.ExecSQL(sqlStringToExecute)
+                    If _database.DbError() Then Throw New Exception(_database.GetErrorText(1))
 
                 ElseIf tviInstructieOrSubInstructieSoort = "1" Then
 
@@ -617,6 +633,7 @@ Partial Public Class ClientWorkProgramsWindow
                         " AND InstructieID=" & IDRubr & ""
 
                         _database.ExecSQL(sqlStringToExecute)
+                        If _database.DbError() Then Throw New Exception(_database.GetErrorText(1))
 
                     Next
 
@@ -625,6 +642,7 @@ Partial Public Class ClientWorkProgramsWindow
                         " AND ID=" & WPID & ""
 
                     _database.ExecSQL(sqlStringToExecute)
+                    If _database.DbError() Then Throw New Exception(_database.GetErrorText(1))
 
                 End If
 
@@ -637,7 +655,15 @@ Partial Public Class ClientWorkProgramsWindow
                 End If
 
             Catch rse As Exception
-
+                System.Windows.Input.Mouse.OverrideCursor = Nothing
+                Call PMmisc.msgBoxError("Het verwijderen is niet (volledig) gelukt:" & Environment.NewLine & Environment.NewLine & rse.Message, "", Me)
+                Try
+                    Call Vul_tvWerkinstructiesKlant()
+                Catch ex As Exception
+                End Try
+                If RelatieIDsInstructieVerwijderen = parentFormAuditPlanRelatieIDOpenstaandWP Then
+                    Me.parentFormAuditPlanRelatieIDOpenstaandWP_bGewijzigd = True
+                End If
             End Try
 
             Me.Cursor = Cursors.Arrow
