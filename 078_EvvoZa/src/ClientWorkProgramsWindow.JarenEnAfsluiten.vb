@@ -52,7 +52,7 @@ Partial Public Class ClientWorkProgramsWindow
 
                 Dim jaar As Integer = GetJongsteJaarUitKlantenView(klantID)
                 If jaar = 0 Then
-                    Exit Try
+                    Continue For
                 End If
 
                 Dim WPID As Integer = 0
@@ -167,6 +167,8 @@ Partial Public Class ClientWorkProgramsWindow
                                 _database.ExecSQL(strStmt)
                                 If _database.ErrorCount > 0 Then
                                     Dim strError As String = _database.GetErrorText(1)
+                                    PMmisc.msgBoxInfo(strError, MessageBoxButton.OK, Me)
+                                    Continue While
                                 End If
 
                                 'hier moet nu ook de nieuwe RubriekID (voor ID=ID) uitgehaald worden
@@ -220,7 +222,7 @@ Partial Public Class ClientWorkProgramsWindow
                 Me.lvwWPklanten.ScrollIntoView(Me.lvwWPklanten.Items(Me.lvwWPklanten.SelectedIndex))
             End If
         Catch ex As Exception
-
+            PMmisc.msgBoxInfo(ex.Message, MessageBoxButton.OK, Me)
         End Try
 
         ' The dialog and cursor are restored after the Try, whether the run succeeded or not.
@@ -276,8 +278,10 @@ Partial Public Class ClientWorkProgramsWindow
                         ' itself is deleted, because the ID is read from that row.
                         Dim strStmt As String = " DELETE FROM tblGeleideAccControleVerantwoordelijken WHERE WPID=" & iID & ""
                         _database.ExecSQL(strStmt)
+                        If _database.DbError() Then Throw New Exception(_database.GetErrorText(1))
                         strStmt = " Delete FROM tblGeleideAccControle WHERE RelatieID=" & RelatieID & " AND Jaar=" & Jaar & ""
                         _database.ExecSQL(strStmt)
+                        If _database.DbError() Then Throw New Exception(_database.GetErrorText(1))
                     End If
                 Next
 
@@ -298,7 +302,7 @@ Partial Public Class ClientWorkProgramsWindow
                 End If
 
             Catch ex As Exception
-
+                PMmisc.msgBoxInfo(ex.Message, MessageBoxButton.OK, Me)
             End Try
 
             dlgInfo.Close()
