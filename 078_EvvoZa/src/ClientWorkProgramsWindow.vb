@@ -98,6 +98,7 @@ Partial Public Class ClientWorkProgramsWindow
                             ' The count is raised before the insert, so a failing insert still
                             ' counts; the outer Catch then ends the loop.
                             UitvoerenQueryVerantwoordelijkeToevoegen(iWPID, iVerantwoordelijkeID, sVerantwoordelijkeType)
+                            If _database.DbError() Then Throw New Exception(_database.GetErrorText(1))
 
                             'Zet indicator wijziging op boolean variabelen
                             'voor koppelen met formulier voor een bepaalde medewerker met openstaande WP's van juiste jaar
@@ -114,7 +115,7 @@ Partial Public Class ClientWorkProgramsWindow
             If lvwWPklanten.Items.Count > 0 Then
                 'Selectie van de juiste record terugzetten
                 PMmisc.SelectDataRowInListView(lvwWPklanten, "RelatieID", iRelatieID.ToString)
-                lvwWPklanten.ScrollIntoView(lvwWPklanten.Items(lvwWPklanten.SelectedIndex))
+                If lvwWPklanten.SelectedIndex <> -1 Then lvwWPklanten.ScrollIntoView(lvwWPklanten.Items(lvwWPklanten.SelectedIndex))
                 If lvwWPklanten.SelectedIndex = -1 Then
                     lvwWPklanten.SelectedIndex = 0
                     lvwWPklanten.ScrollIntoView(lvwWPklanten.Items(lvwWPklanten.SelectedIndex))
@@ -127,6 +128,9 @@ Partial Public Class ClientWorkProgramsWindow
             ' UI thread is blocked for that time.
             System.Threading.Thread.Sleep(2000)
         Catch eX As Exception
+            Me.Cursor = System.Windows.Input.Cursors.Arrow
+            Mouse.OverrideCursor = Nothing
+            PMmisc.msgBoxError("Fout bij het toevoegen van verantwoordelijken." & System.Environment.NewLine & System.Environment.NewLine & ".NET foutmelding: " & eX.Message, eX.Message, Me)
         End Try
 
         frmStatusInfo.Close()
@@ -199,13 +203,14 @@ Partial Public Class ClientWorkProgramsWindow
                         End If
 
                         'Controleren op verantwoordelijke
-                        If _database.GetCount("PersoonID", "tblGeleideAccControleVerantwoordelijken", "WPID=" & iWPID & " AND PersoonID=" & iVerantwoordelijkeID & " AND Type='" & sVerantwoordelijkeType & "'") <> 0 Then
+                        If _database.GetCount("PersoonID", "tblGeleideAccControleVerantwoordelijken", "WPID=" & iWPID & " AND InstructieID=0 AND PersoonID=" & iVerantwoordelijkeID & " AND Type='" & sVerantwoordelijkeType & "'") <> 0 Then
                             frmStatusInfo.txtMsg.Text = "Verwijderen verantwoordelijke uit werkprogramma van " & dtRow("BedrijfsNaam").ToString & "..."
                             PMmisc.DoEvents()
                             iGekozenAantal += 1
                             ' The count is raised before the delete, so a failing delete still
                             ' counts; the outer Catch then ends the loop.
                             UitvoerenQueryVerantwoordelijkeVerwijderen(iWPID, iVerantwoordelijkeID, sVerantwoordelijkeType)
+                            If _database.DbError() Then Throw New Exception(_database.GetErrorText(1))
 
                             'Zet indicator wijziging op boolean variabelen
                             'voor koppelen met formulier voor een bepaalde medewerker met openstaande WP's van juiste jaar
@@ -221,7 +226,7 @@ Partial Public Class ClientWorkProgramsWindow
             If lvwWPklanten.Items.Count > 0 Then
                 'Selectie van de juiste record terugzetten
                 PMmisc.SelectDataRowInListView(lvwWPklanten, "RelatieID", iRelatieID.ToString)
-                lvwWPklanten.ScrollIntoView(lvwWPklanten.Items(lvwWPklanten.SelectedIndex))
+                If lvwWPklanten.SelectedIndex <> -1 Then lvwWPklanten.ScrollIntoView(lvwWPklanten.Items(lvwWPklanten.SelectedIndex))
                 If lvwWPklanten.SelectedIndex = -1 Then
                     lvwWPklanten.SelectedIndex = 0
                     lvwWPklanten.ScrollIntoView(lvwWPklanten.Items(lvwWPklanten.SelectedIndex))
@@ -234,6 +239,9 @@ Partial Public Class ClientWorkProgramsWindow
             PMmisc.DoEvents()
             System.Threading.Thread.Sleep(2000)
         Catch eX As Exception
+            Me.Cursor = System.Windows.Input.Cursors.Arrow
+            Mouse.OverrideCursor = Nothing
+            PMmisc.msgBoxError("Fout bij het verwijderen van verantwoordelijken." & System.Environment.NewLine & System.Environment.NewLine & ".NET foutmelding: " & eX.Message, eX.Message, Me)
         End Try
 
         frmStatusInfo.Close()
