@@ -243,6 +243,8 @@ Partial Public Class ClientWorkProgramsWindow
       _database.ExecSQL(strSQL)
       If _database.ErrorCount > 0 Then
         Dim sErrorText As String = _database.GetErrorText(1)
+        PMmisc.msgBoxError("Fout bij het toevoegen van de klant." & Environment.NewLine & Environment.NewLine & sErrorText, sErrorText, Me)
+        GoTo EndOfThisProcedure
       End If
 
       ' Only when both client and year are zero is the user told nothing was saved. The jump still
