@@ -315,6 +315,9 @@ Public Class ClsDatatables
         Next
         dtInstrW.AcceptChanges()
 
+        ' Programme-level responsibles of every programme, for the fallback below.
+        dtPersl = New DataTable
+        Call PMdbCloneConn.GetData("SELECT WPID, PersoneelsId, tblGeleideAccControleVerantwoordelijken.Type FROM tblGeleideAccControleVerantwoordelijken LEFT JOIN tblPersoneelEigen ON tblPersoneelEigen.PersoonID = tblGeleideAccControleVerantwoordelijken.PersoonID WHERE InstructieID=0", dtPersl)
         '--werkprogramma's
         For i = 1 To 3
             sSQLQuery = "SELECT tblGeleideAccControle.ID AS GroupItem, tblGeleideAccControle.ID AS WPJRID,
@@ -367,10 +370,10 @@ Public Class ClsDatatables
                     persl = persl & drP("Type").ToString & ": " & drP("PersoneelsId").ToString & Environment.NewLine
                 Next
 
-                ' With no one assigned to the instruction, falls back to the rows in dtPersl that
-                ' have the same role.
+                ' With no one assigned to the instruction, falls back to the rows in dtPersl of this
+                ' instruction's own programme that have the same role.
                 If persl = "" Then
-                    For Each drP2 As DataRow In dtPersl.Rows
+                    For Each drP2 As DataRow In dtPersl.Select("WPID=" & CInt(Drow("WPJRID")))
                         If i = 1 AndAlso drP2("Type").ToString = "Uitvoerder" Then
                             persl = persl & drP2("Type").ToString & ": " & drP2("PersoneelsId").ToString & Environment.NewLine
                         ElseIf i = 2 AndAlso drP2("Type").ToString = "Controleur" Then
