@@ -20,7 +20,7 @@ Public Class ClsFotoos
         Dim strSelect As String = "SELECT " & sPhotoFldName & " FROM " & sTableName & " WHERE " & IDfldName & "=" & iID & ""
         Try
             If GetSQLconnectionString() = False Then Exit Sub
-            Dim sqlConn As New SqlConnection(strSQLConn)
+            Using sqlConn As New SqlConnection(strSQLConn)
             sqlConn.Open()
             Dim objCmd As SqlCommand = New SqlCommand(strSelect, sqlConn)
             Dim objDataReader As SqlDataReader = objCmd.ExecuteReader()
@@ -46,6 +46,7 @@ Public Class ClsFotoos
             Bitmap.StreamSource = Stream
             Bitmap.EndInit()
             img.Source = Bitmap
+            End Using
         Catch ex As Exception
             img.Source = Nothing
         End Try
@@ -69,13 +70,14 @@ Public Class ClsFotoos
             Dim strUpdate As String = "UPDATE " & sTableName & " SET " & sPhotoFldName & " =@Photo WHERE " & IDfldName & "=" & iID & ""
             If GetSQLconnectionString() = False Then Exit Sub
             Try
-                Dim sqlConn As New SqlConnection(strSQLConn)
+                Using sqlConn As New SqlConnection(strSQLConn)
                 sqlConn.Open()
                 Dim sqlCmd As SqlCommand = New SqlCommand(strUpdate, sqlConn)
                 ' The parameter size is set to the exact byte count of the file.
                 sqlCmd.Parameters.Add("@Photo", SqlDbType.Image, Photo.Length()).Value = Photo
                 sqlCmd.ExecuteNonQuery()
                 sqlConn.Close()
+                End Using
             Catch Sqlex As Exception
                 PMmisc.msgBoxError("Fout bij het maken van de verbinding met de database via de SQL parameter connection!" & Environment.NewLine & Environment.NewLine & "De procedure is afgebroken." & Environment.NewLine & Environment.NewLine & ".NET foutmelding: " & Sqlex.Message, Sqlex.Message, Nothing)
             End Try
