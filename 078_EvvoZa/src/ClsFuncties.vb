@@ -100,7 +100,7 @@ Public Class ClsFuncties
 
         sOrigineleWaarde = sOrigineleWaarde.Replace("emporteerd", "eïmporteerd")
         sOrigineleWaarde = sOrigineleWaarde.Replace("eimporteerd", "eïmporteerd")
-        sOrigineleWaarde = sOrigineleWaarde.Replace("exporteerd", "eëxporteerd")
+        sOrigineleWaarde = sOrigineleWaarde.Replace("gexporteerd", "geëxporteerd")
         sOrigineleWaarde = sOrigineleWaarde.Replace("eexporteerd", "eëxporteerd")
 
         sOrigineleWaarde = sOrigineleWaarde.Replace("gerfd", "geërfd")
