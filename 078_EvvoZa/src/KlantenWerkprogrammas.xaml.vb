@@ -147,7 +147,7 @@ Partial Public Class ClientWorkProgramsWindow
         CountSelectedRecords()
 
         Me.Cursor = Cursors.Arrow
-        Mouse.OverrideCursor = Me.Cursor
+        Mouse.OverrideCursor = Nothing
     End Sub
 
     Private Sub chkBBfilter_Click(sender As Object, e As RoutedEventArgs)
