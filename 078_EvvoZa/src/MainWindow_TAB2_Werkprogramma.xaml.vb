@@ -127,14 +127,19 @@ Partial Public Class RubriekenBeheerWindow
             Dim strWerkprogramma As String = PMmisc.GetValueFromSelectedRow(PMmisc.GetSelectedDataRowFromCombo(cmbWerkprogramma), "Code").ToString
             Dim strSQL As String = " DELETE FROM tblWerkprogramma WHERE Code='" & strWerkprogramma.ToString.Replace("'", "''") & "'"
             PMdb.ExecSQL(strSQL)
+            If PMdb.DbError() Then Throw New Exception(PMdb.GetErrorText(1))
             strSQL = " DELETE FROM tblWerkprogrammaCodes WHERE Code='" & strWerkprogramma.ToString.Replace("'", "''") & "'"
             PMdb.ExecSQL(strSQL)
+            If PMdb.DbError() Then Throw New Exception(PMdb.GetErrorText(1))
             VulComboWerkProgrammaas()
             If cmbWerkprogramma.Items.Count = 0 Then
                 cmdVerwijderenWerkprogramma.IsEnabled = False
                 cmdWerkprogrammaOmschrijving.IsEnabled = False
             End If
         Catch ex As Exception
+            Me.Cursor = Cursors.Arrow
+            Mouse.OverrideCursor = Nothing
+            PMmisc.msgBoxError("Fout bij het verwijderen van het werkprogrammasjabloon." & Environment.NewLine & Environment.NewLine & ".NET foutmelding: " & ex.Message, ex.Message, Me)
         End Try
 
         Me.Cursor = Cursors.Arrow
@@ -172,6 +177,7 @@ Partial Public Class RubriekenBeheerWindow
                 txtPreview.ToolTip = "Preview"
                 Me.Cursor = Cursors.Arrow
                 Mouse.OverrideCursor = Nothing
+                PMmisc.msgBoxError("Fout bij het lezen van het door u geselecteerde Excel-bestand." & Environment.NewLine & Environment.NewLine & ".NET foutmelding: " & ex.Message, ex.Message, Me)
                 Exit Sub
             End Try
 
