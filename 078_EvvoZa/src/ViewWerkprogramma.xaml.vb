@@ -110,7 +110,7 @@ Partial Public Class AuditPlanWindow
 
             Dim xGeslecteerdeRegel As TreeViewItem = DirectCast(tvWerkinstructiesKlant.SelectedItem, TreeViewItem)
             ' The ID is everything after the first four characters of the Tag. A shorter Tag or a
-            ' non-numeric rest throws, and the empty Catch below then drops the click without a
+            ' non-numeric rest throws, and the Catch below then undoes the click and shows a
             ' message.
             Dim iID As Long = CLng((xGeslecteerdeRegel.Tag.ToString.Substring(4)))
 
@@ -119,7 +119,10 @@ Partial Public Class AuditPlanWindow
             OpslaanAfronding(1, iID, "UitvoerAfgerond", bValue, "UitgevoerdDoor", "UitgevoerdOp", "Uitgevoerd", txtUitvoeringDoor, txtUitvoeringsDatum, Date.Today, chkUitvoeringAfgerond, xGeslecteerdeRegel)
 
         Catch ex As Exception
-
+            chkUitvoeringAfgerond.IsChecked = Not bValue
+            PMmisc.msgBoxError("Fout bij wegschrijven van afronding!" & Environment.NewLine & Environment.NewLine & _
+                                "Uw wijziging(en) worden niet opgeslagen. Probeert u het opnieuw." & Environment.NewLine & Environment.NewLine & _
+                                ".NET foutmelding: " & ex.Message, ex.Message, Me)
         End Try
 
     End Sub
@@ -294,7 +297,10 @@ Partial Public Class AuditPlanWindow
                 OpslaanAfronding(1, iID, sFieldAfgerondJN, bValue, sFieldAfgerondDoor, sFieldAfgerondOp, sFieldDataTableInstructies, txtFieldAfgerondDoor, txtFieldDatumDoor, dKeuze, priv_chkGeslecteerdeAfrondingCheckBox, xGeslecteerdeRegel)
 
             Catch ex As Exception
-
+                priv_chkGeslecteerdeAfrondingCheckBox.IsChecked = False
+                PMmisc.msgBoxError("Fout bij wegschrijven van afronding!" & Environment.NewLine & Environment.NewLine & _
+                                    "Uw wijziging(en) worden niet opgeslagen. Probeert u het opnieuw." & Environment.NewLine & Environment.NewLine & _
+                                    ".NET foutmelding: " & ex.Message, ex.Message, Me)
             End Try
         End If
 
@@ -311,13 +317,15 @@ Partial Public Class AuditPlanWindow
         Me.Cursor = Cursors.Wait
         Mouse.OverrideCursor = Me.Cursor
 
+        Dim dr As OdbcDataReader = Nothing
+
         Try
 
             'Eerst even bekijken of er al een waarde gevuld is bij bijvoorbeeld 'uitvoering', de waarde vervangen is niet de bedoeling
             Dim sSQL As String = " SELECT tblGeleideAccContrRubrieken.IDRubr, tblGeleideAccContrRubrieken.UitvoerAfgerond, tblGeleideAccContrRubrieken.ControleAfgerond, tblGeleideAccContrRubrieken.Afgerond FROM tblGeleideAccControle INNER JOIN tblGeleideAccContrRubrieken ON tblGeleideAccControle.ID = tblGeleideAccContrRubrieken.ID WHERE IDRubr=" & iID & ""
             ' iID is a Long, so only digits reach the SQL text. With no matching row all three
             ' flags stay False. With several rows the last one wins.
-            Dim dr As OdbcDataReader = _database.GetReader(sSQL)
+            dr = _database.GetReader(sSQL)
 
             Dim bUitgevoerd As Boolean
             Dim bGecontroleerd As Boolean
@@ -385,7 +393,8 @@ Partial Public Class AuditPlanWindow
             _database.UpdateRecords("tblGeleideAccContrRubrieken", htCriteria, htUpdate)
 
             If _database.ErrorCount > 0 Then
-                _database.GetErrorText(1)
+                chk.IsChecked = Not bValue
+                Throw New Exception(CStr(_database.GetErrorText(1)))
             End If
 
             'Gooi de wijziging ook door in de treeView... alleen nodig/mogelijk als geselecteerde regel het onderwerp zelf is
@@ -474,6 +483,7 @@ Partial Public Class AuditPlanWindow
             End If
 
         Catch ex As Exception
+            If dr IsNot Nothing AndAlso Not dr.IsClosed Then dr.Close()
             ' The cursor is restored before the message box so the box does not show a wait
             ' cursor.
             Me.Cursor = Cursors.Arrow
@@ -551,6 +561,8 @@ Partial Public Class AuditPlanWindow
     ''' </summary>
     Public Sub VulAantekeningenLijst(iID As Long)
 
+        Dim dr2 As OdbcDataReader = Nothing
+
         Try
 
             ' Voltooid comes back as 'x' or '-'. The inner join leaves out notes whose instruction
@@ -573,7 +585,7 @@ Partial Public Class AuditPlanWindow
 
                     ' This branch reads through PMdb2, one query per instruction. The
                     ' single-instruction branch uses _database.
-                    Dim dr2 As OdbcDataReader = PMdb2.GetReader(sSQL & sWhereClause)
+                    dr2 = PMdb2.GetReader(sSQL & sWhereClause)
 
                     If dr2.HasRows Then
                         While dr2.Read
@@ -640,6 +652,8 @@ Partial Public Class AuditPlanWindow
             End If
 
         Catch ex As Exception
+
+            If dr2 IsNot Nothing AndAlso Not dr2.IsClosed Then dr2.Close()
 
             PMmisc.msgBoxError("Fout bij ophalen van aantekeningenlijst." & Environment.NewLine & Environment.NewLine & _
                                 ".NET foutmelding: " & ex.Message, ex.Message, Me)
