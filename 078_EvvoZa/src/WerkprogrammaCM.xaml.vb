@@ -162,7 +162,7 @@ Partial Public Class AuditPlanWindow
                         If mycol.ColumnName = "Gepland" AndAlso dr("Gepland") IsNot DBNull.Value AndAlso CheckDeadlineOverall(CDate(dr("Gepland"))) = False Then
                             Me.cmdBevestigWPDeadline.IsEnabled = False
                             Me.cmdOverallDeadlineReset.IsEnabled = True
-                            Exit For
+                            Exit Sub
                         Else
                             Me.cmdBevestigWPDeadline.IsEnabled = True
                             Me.cmdOverallDeadlineReset.IsEnabled = True
