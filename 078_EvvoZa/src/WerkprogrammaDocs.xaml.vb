@@ -71,10 +71,10 @@ Partial Public Class AuditPlanWindow
         tvDocs.Items.Clear()
         If chkLocatieDoc.IsChecked Then
             chkLocatieDocTotaal.IsChecked = False
-        End If
-        ' The tree is refilled with "Jaar" only after CheckDossier succeeds.
-        If CheckDossier() Then
-            Vul_tvDocs("Jaar")
+            ' The tree is refilled with "Jaar" only after CheckDossier succeeds.
+            If CheckDossier() Then
+                Vul_tvDocs("Jaar")
+            End If
         End If
 
     End Sub
@@ -543,11 +543,6 @@ Partial Public Class AuditPlanWindow
 
                 Dim iDocID As Integer = 0
 
-                If Not IO.File.Exists(sFullBestandspadwithfile) Then
-                    PMmisc.msgBoxInfo("Bestand is niet gevonden; mogelijk heeft iemand anders het verwijderd of verplaatst.", MessageBoxButton.OK, Me)
-                    Exit Sub
-                End If
-
                 Dim sSQL As String
                 Dim rec As OdbcDataReader
 
@@ -560,6 +555,11 @@ Partial Public Class AuditPlanWindow
                     End While
                 End If
                 rec.Close()
+
+                If iDocID = 0 AndAlso Not IO.File.Exists(sFullBestandspadwithfile) Then
+                    PMmisc.msgBoxInfo("Bestand is niet gevonden; mogelijk heeft iemand anders het verwijderd of verplaatst.", MessageBoxButton.OK, Me)
+                    Exit Sub
+                End If
 
                 ' Files without a tblDocs row are not opened.
                 If iDocID <> 0 Then
@@ -578,6 +578,10 @@ Partial Public Class AuditPlanWindow
                     If iDocID <> 0 AndAlso DigiRecordId.HasValue Then
                         ClsDocmanagement.OpenDigiRecordFile(DigiRecordId)
                     Else
+                        If Not IO.File.Exists(sFullBestandspadwithfile) Then
+                            PMmisc.msgBoxInfo("Bestand is niet gevonden; mogelijk heeft iemand anders het verwijderd of verplaatst.", MessageBoxButton.OK, Me)
+                            Exit Sub
+                        End If
 
                         ClsDocmanagement.OpenBestand(sFullBestandspadwithfile)
 
