@@ -400,12 +400,36 @@ Partial Public Class AuditPlanWindow
                     sqlWhereValues.Add(sIDfield & "", CInt(.Item(sIDfield & "")))
 
                     _database.UpdateRecords(sTableName, sqlValuesToUpdate, sqlWhereValues)
+                    If _database.ErrorCount = 0 Then AccepteerVeld(dr, sFieldName & "")
                     cmd.IsEnabled = False
                     cmd2.IsEnabled = False
                 End If
             End With
         End If
     End Sub
+
+	Private Sub AccepteerVeld(dr As DataRow, sFieldName As String)
+		' Makes the saved value of this column the new Original; pending edits in other columns stay pending.
+		RemoveHandler dpWPDeadlineUitgevoerd.SelectedDateChanged, AddressOf dpWPDeadlineUitgevoerd_SelectedDateChanged
+		RemoveHandler dpWPDeadlineGecontroleerd.SelectedDateChanged, AddressOf dpWPDeadlineGecontroleerd_SelectedDateChanged
+		RemoveHandler dpWPDeadlineAfgewikkeld.SelectedDateChanged, AddressOf dpWPDeadlineAfgewikkeld_SelectedDateChanged
+		Dim lstKolommen As New List(Of DataColumn)
+		Dim lstWaarden As New List(Of Object)
+		For Each col As DataColumn In dr.Table.Columns
+			If col.ColumnName <> sFieldName AndAlso Not dr(col, DataRowVersion.Original).Equals(dr(col)) Then
+				lstKolommen.Add(col)
+				lstWaarden.Add(dr(col))
+				dr(col) = dr(col, DataRowVersion.Original)
+			End If
+		Next
+		dr.AcceptChanges()
+		For i As Integer = 0 To lstKolommen.Count - 1
+			dr(lstKolommen(i)) = lstWaarden(i)
+		Next
+		AddHandler dpWPDeadlineUitgevoerd.SelectedDateChanged, AddressOf dpWPDeadlineUitgevoerd_SelectedDateChanged
+		AddHandler dpWPDeadlineGecontroleerd.SelectedDateChanged, AddressOf dpWPDeadlineGecontroleerd_SelectedDateChanged
+		AddHandler dpWPDeadlineAfgewikkeld.SelectedDateChanged, AddressOf dpWPDeadlineAfgewikkeld_SelectedDateChanged
+	End Sub
 
 	Private Sub CheckAvailabilityCheckBoxes()
 		' A step's done box is locked once the next step is also done: execution cannot be
