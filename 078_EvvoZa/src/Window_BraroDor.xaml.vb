@@ -578,9 +578,8 @@ Partial Public Class AuditPlanWindow
                         Dim lID As Long = CLng(row.Item("ID"))
                         Dim sOpmerkingen As String = row.Item("Opmerkingen").ToString()
 
-                        ' The first modified row with an empty or "[NULL]" remark ends the loop,
-                        ' so modified rows after it are not written in this pass.
-                        If sOpmerkingen = "[NULL]" Or sOpmerkingen = "" Then Exit For
+                        ' An empty or "[NULL]" remark is written as an empty remark.
+                        If sOpmerkingen = "[NULL]" Then sOpmerkingen = ""
 
                         'Voer wijzigingen door.
                         Dim ColumnArgumentsID As New Hashtable
@@ -597,7 +596,12 @@ Partial Public Class AuditPlanWindow
 
                         'Controleer op fout.
                         If _database.ErrorCount > 0 Then
-                            _database.GetErrorText(1)
+                            Dim sErrMsg As String = _database.GetErrorText(1)
+                            Cursor = Cursors.Arrow
+                            Mouse.OverrideCursor = Nothing
+                            PMmisc.msgBoxError("Er is een fout opgetreden bij het wegschrijven naar SQL Server!" & NewLine & NewLine &
+                                              "De gewijzigde gegevens zijn NIET opgeslagen. Probeert u het nog een keer of neem contact op met de systeembeheerder." & NewLine & NewLine &
+                                              "SQL Server foutmelding: " & sErrMsg, "", Me)
                             Exit Sub
                         End If
                     End If
