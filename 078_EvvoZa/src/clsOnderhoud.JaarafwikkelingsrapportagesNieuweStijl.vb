@@ -268,6 +268,7 @@ Partial Public Class clsOnderhoud
 
             If PMdbConnClone1.ErrorCount > 0 Then
                 RapportageString = RapportageString & PMdbConnClone1.GetErrorText(1)
+                PMmisc.msgBoxError("Fout bij het aanmaken van tblGeleideJRData." & Environment.NewLine & Environment.NewLine & RapportageString, RapportageString, Nothing)
             End If
 
             ' Each data row belongs to one tblGeleideJR row, and tblGeleideJR.ID must be a primary
