@@ -368,6 +368,13 @@ Partial Public Class LoanDetailsWindow
         Dim strSQL As String = ""
         Dim iRelatieID As Integer = 0
 
+        ' A reload after a save or Herstellen finds the handlers still attached; without them the
+        ' rebinding below does not write into the fresh row, and the AddHandlers at the end do not
+        ' attach them twice.
+        RemoveHandler Me.cmbRelaties.SelectionChanged, AddressOf cmbRelaties_SelectionChanged
+        RemoveHandler dpIngangsdatum.SelectedDateChanged, AddressOf dpIngangsdatum_SelectedDateChanged
+        RemoveHandler dpEinddatum.SelectedDateChanged, AddressOf dpEinddatum_SelectedDateChanged
+
         Me.PMdtLeninggegevens = New DataTable
 
         If Me.pub_iLeningID = 0 Then
