@@ -442,6 +442,17 @@ Partial Public Class PersonnelCardWindow
                     ' the deleted row, and CInt fails on an empty value.
                     Dim s As String = "DELETE FROM tblPersoneelEigenOpleidingen WHERE ID=" & CInt(RowChanged.Item("ID", DataRowVersion.Original)) & ""
                     _database.ExecSQL(s)
+                    If _database.ErrorCount > 0 Then
+                        Dim msg As String = _database.GetErrorText(1)
+                        '3. afhandelen opslaan + sql fouten
+                        Cursor = Cursors.Arrow
+                        Mouse.OverrideCursor = Nothing
+                        PMmisc.msgBoxError("Er is een fout opgetreden bij het wegschrijven naar SQL Server!" & Environment.NewLine & Environment.NewLine &
+                                           "De gewijzigde gegevens zijn NIET opgeslagen. " &
+                                           "Probeert u het nog een keer of neem contact op met de systeembeheerder." & Environment.NewLine & Environment.NewLine &
+                                           "SQL Server foutmelding: " & msg, "", Me)
+                        Exit Sub
+                    End If
                 End If
             Next
 
@@ -542,6 +553,17 @@ Partial Public Class PersonnelCardWindow
                     ' deleted row, and CInt fails on an empty value.
                     Dim s As String = "DELETE FROM tblPersoneelEigenFuncties WHERE ID=" & CInt(RowChanged.Item("ID", DataRowVersion.Original)) & ""
                     _database.ExecSQL(s)
+                    If _database.ErrorCount > 0 Then
+                        Dim msg As String = _database.GetErrorText(1)
+                        '3. afhandelen opslaan + sql fouten
+                        Cursor = Cursors.Arrow
+                        Mouse.OverrideCursor = Nothing
+                        PMmisc.msgBoxError("Er is een fout opgetreden bij het wegschrijven naar SQL Server!" & Environment.NewLine & Environment.NewLine &
+                                           "De gewijzigde gegevens zijn NIET opgeslagen. " &
+                                           "Probeert u het nog een keer of neem contact op met de systeembeheerder." & Environment.NewLine & Environment.NewLine &
+                                           "SQL Server foutmelding: " & msg, "", Me)
+                        Exit Sub
+                    End If
                 End If
             Next
 
