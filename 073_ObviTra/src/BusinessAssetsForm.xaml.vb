@@ -651,6 +651,11 @@ Public Class BusinessAssetsForm
                     ' that.
                     Dim sSQL As String = "DELETE FROM tblPersoneelEigenBedrijfseigendommen WHERE ID=" & CInt(r("ID", DataRowVersion.Original)) & ""
                     PMdb.ExecSQL(sSQL)
+                    If PMdb.ErrorCount > 0 Then
+                        Dim strError = PMdb.GetErrorText(1)
+                        PMmisc.msgBoxError("Er is een fout opgetreden bij het wegschrijven naar SQL Server!" & Environment.NewLine & Environment.NewLine & "De gewijzigde gegevens zijn NIET opgeslagen. Probeert u het nog een keer of neem contact op met de systeembeheerder." & Environment.NewLine & Environment.NewLine & "SQL Server foutmelding: " & strError, "", Me)
+                        Exit Sub
+                    End If
                 End If
             Next
             PMdtgegevens.AcceptChanges()

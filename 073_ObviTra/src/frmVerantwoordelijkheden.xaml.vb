@@ -261,6 +261,13 @@ Public Class ResponsibilitiesWindow
           ' Values of a deleted row can only be read through the Original version.
           Dim sSQLDEL As String = "DELETE FROM Verantwoordelijkheden WHERE ID=" & CInt(drTemp("ID", DataRowVersion.Original)) & ""
           PMdb.ExecSQL(sSQLDEL)
+          If PMdb.ErrorCount > 0 Then
+            sError = PMdb.GetErrorText(1)
+            PMmisc.msgBoxError("Er is een fout opgetreden bij het wegschrijven naar SQL Server!" & Environment.NewLine & Environment.NewLine &
+                               "De gewijzigde gegevens zijn NIET opgeslagen. Probeert u het nog een keer of neem contact op met de systeembeheerder." & Environment.NewLine & Environment.NewLine &
+                               "SQL Server foutmelding: " & sError, "", Me)
+            Exit Sub
+          End If
         End If
 
       Next
