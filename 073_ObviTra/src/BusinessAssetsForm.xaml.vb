@@ -644,6 +644,11 @@ Public Class BusinessAssetsForm
                         PMmisc.msgBoxError("Er is een fout opgetreden bij het wegschrijven naar SQL Server!" & Environment.NewLine & Environment.NewLine & "De gewijzigde gegevens zijn NIET opgeslagen. Probeert u het nog een keer of neem contact op met de systeembeheerder." & Environment.NewLine & Environment.NewLine & "SQL Server foutmelding: " & strError, "", Me)
                         Exit Sub
                     End If
+                    ' Mark the inserted row as saved in the real table so it is not inserted again.
+                    For Each drSaved As DataRow In PMdtgegevens.Select("TempID='" & r("TempID").ToString & "'")
+                        drSaved("ID") = iID
+                        drSaved.AcceptChanges()
+                    Next
                 End If
 
                 If r.RowState = DataRowState.Deleted Then
