@@ -314,7 +314,7 @@ Partial Public Class PersonnelCardWindow
                         End If
                     Next
 
-                    _database.InsertRecord("tblPersoneelEigenContracten", HashTableValues)
+                    Dim iNieuwID As Integer = _database.InsertRecord("tblPersoneelEigenContracten", HashTableValues)
                     If _database.ErrorCount > 0 Then
                         Dim msg As String = _database.GetErrorText(1)
                         '3. afhandelen opslaan + sql fouten
@@ -326,6 +326,11 @@ Partial Public Class PersonnelCardWindow
                                            "SQL Server foutmelding: " & msg, "", Me)
                         Exit Sub
                     End If
+                    ' Mark the inserted row as saved in the real table so it is not inserted again.
+                    For Each drSaved As DataRow In PMdtContractgegevens.Select("TempID='" & RowChanged.Item("TempID").ToString & "'")
+                        drSaved("ID") = iNieuwID
+                        drSaved.AcceptChanges()
+                    Next
                 End If
 
                 ' The fields of a deleted row cannot be read without DataRowVersion.Original, so
@@ -423,7 +428,7 @@ Partial Public Class PersonnelCardWindow
                         End If
                     Next
 
-                    _database.InsertRecord("tblPersoneelEigenOpleidingen", HashTableValues)
+                    Dim iNieuwID As Integer = _database.InsertRecord("tblPersoneelEigenOpleidingen", HashTableValues)
                     If _database.ErrorCount > 0 Then
                         Dim msg As String = _database.GetErrorText(1)
                         '3. afhandelen opslaan + sql fouten
@@ -435,6 +440,11 @@ Partial Public Class PersonnelCardWindow
                                            "SQL Server foutmelding: " & msg, "", Me)
                         Exit Sub
                     End If
+                    ' Mark the inserted row as saved in the real table so it is not inserted again.
+                    For Each drSaved As DataRow In PMdtOpleidinggegevens.Select("TempID='" & RowChanged.Item("TempID").ToString & "'")
+                        drSaved("ID") = iNieuwID
+                        drSaved.AcceptChanges()
+                    Next
                 End If
 
                 If RowChanged.RowState = DataRowState.Deleted Then
@@ -534,7 +544,7 @@ Partial Public Class PersonnelCardWindow
                         End If
                     Next
 
-                    _database.InsertRecord("tblPersoneelEigenFuncties", HashTableValues)
+                    Dim iNieuwID As Integer = _database.InsertRecord("tblPersoneelEigenFuncties", HashTableValues)
                     If _database.ErrorCount > 0 Then
                         Dim msg As String = _database.GetErrorText(1)
                         '3. afhandelen opslaan + sql fouten
@@ -546,6 +556,11 @@ Partial Public Class PersonnelCardWindow
                                            "SQL Server foutmelding: " & msg, "", Me)
                         Exit Sub
                     End If
+                    ' Mark the inserted row as saved in the real table so it is not inserted again.
+                    For Each drSaved As DataRow In PMdtFunctiegegevens.Select("TempID='" & RowChanged.Item("TempID").ToString & "'")
+                        drSaved("ID") = iNieuwID
+                        drSaved.AcceptChanges()
+                    Next
                 End If
 
                 If RowChanged.RowState = DataRowState.Deleted Then
