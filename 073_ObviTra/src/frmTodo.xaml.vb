@@ -34,7 +34,7 @@ Partial Public Class ImportantDatesWindow
             Dim PMdt As New DataTable
             PMdb.GetData(sSQL, PMdt)
 
-            If PMdt.Rows.Count = 0 Then
+            If PMdb.ErrorCount = 0 AndAlso PMdt.Rows.Count = 0 Then
                 ' Age in whole years on @CurrentDate. Example: born 15-08-1980, current date
                 ' 10-03-2024: DATEDIFF gives 44, and 815 > 310, so the result is 43. A birth date
                 ' after @CurrentDate returns 0.
@@ -55,6 +55,10 @@ Partial Public Class ImportantDatesWindow
                        " RETURN @Age" &
                        " End"
                 PMdb.ExecSQL(sSQL)
+            End If
+            ' GetData and ExecSQL do not throw; a failed check or creation is in ErrorCount.
+            If PMdb.ErrorCount > 0 Then
+                PMmisc.msgBoxError("Er is een fout opgetreden bij het controleren of aanmaken van functie fn_CalculateAge in de database!" & Environment.NewLine & Environment.NewLine & "SQL Server foutmelding: " & PMdb.GetErrorText(1), "", Me)
             End If
         Catch ex As Exception
 
