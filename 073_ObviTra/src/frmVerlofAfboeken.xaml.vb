@@ -253,14 +253,14 @@ Partial Public Class LeaveBookingWindow
 
     Private Sub VulLijstOpenstaandeVerlofPlanDagen()
         ' Produces one row per employee per year, for last year and this year, so an employee can
-        ' appear twice. The SUM(0) columns only create the booked-hour columns at zero, to be
-        ' filled from the second query.
+        ' appear twice. The SUM(0.0) columns only create the booked-hour columns at zero, as
+        ' decimals, so the fractional hours added from the second query are not rounded.
         Dim sSql As String = " SELECT vwPlanningPerDagDatum.PersoonID, tblPersoneelEigen.PersoneelsId, " & _
                              "Jaar, SUM(Plan1) AS GeplandeUrenMa, SUM(Plan2) AS GeplandeUrenDi, SUM(Plan3) AS" & _
                              " GeplandeUrenWo, SUM(Plan4) AS GeplandeUrenDo, SUM(Plan5) AS GeplandeUrenVr" & _
-                             ", SUM(Plan6) AS GeplandeUrenZa, SUM(Plan7) AS GeplandeUrenZo, SUM(0) AS " & _
-                             "GeboekteUrenMa, SUM(0) AS GeboekteUrenDi, SUM(0) AS GeboekteUrenWo, SUM(0) " & _
-                             "AS GeboekteUrenDo, SUM(0) AS GeboekteUrenVr, SUM(0) AS GeboekteUrenZa, SUM(0" & _
+                             ", SUM(Plan6) AS GeplandeUrenZa, SUM(Plan7) AS GeplandeUrenZo, SUM(0.0) AS " & _
+                             "GeboekteUrenMa, SUM(0.0) AS GeboekteUrenDi, SUM(0.0) AS GeboekteUrenWo, SUM(0.0) " & _
+                             "AS GeboekteUrenDo, SUM(0.0) AS GeboekteUrenVr, SUM(0.0) AS GeboekteUrenZa, SUM(0.0" & _
                              ") AS GeboekteUrenZo FROM vwPlanningPerDagDatum LEFT JOIN tblPersoneelEigen " & _
                              "ON (tblPersoneelEigen.PersoonID = vwPlanningPerDagDatum.PersoonID) WHERE " & _
                              "VerlofVerantw=" & pub_iVerlofVerantwoordelijke & " AND (Werkcode='" & _
