@@ -132,36 +132,23 @@ Partial Public Class ImportantDatesWindow
         Dim sVerjaardagKinderenSyntax As String = ""
         Dim sOrderSyntax As String = ""
         Dim sSelectedSyntax As String = ""
-        Dim sDateFormat0 As String = ""
-        Dim sDateFormat1 As String = ""
 
-        ' Re-read on every fill. The order decides how sStartSyntax is written and which DATEPART
-        ' units build the date strings cast in SQL.
+        ' Re-read on every fill. The order decides how sStartSyntax is written.
         sDatumSyntax = PMFuncties.SGetDatumSyntax(PMdb)
         Try
             If sDatumSyntax = "MM-DD-YYYY" Then
                 ' No zero padding. Example: 7 March 2024 becomes "3-7-2024" here and "7-3-2024" in
                 ' the other branch.
                 sStartSyntax = dtStartSyntax.Month.ToString & "-" & dtStartSyntax.Day.ToString & "-" & dtStartSyntax.Year.ToString
-                ' DATEPART units for the first and second part of the 'x/y/yyyy' strings below.
-                ' Month first must match a server that reads MM-DD-YYYY, otherwise day first.
-                sDateFormat0 = "m"
-                sDateFormat1 = "d"
             Else
                 sStartSyntax = dtStartSyntax.Day.ToString & "-" & dtStartSyntax.Month.ToString & "-" & dtStartSyntax.Year.ToString
-                sDateFormat0 = "d"
-                sDateFormat1 = "m"
             End If
         Catch ex As Exception
             Try
                 sStartSyntax = dtStartSyntax.Day.ToString & "-" & dtStartSyntax.Month.ToString & "-" & dtStartSyntax.Year.ToString
-                sDateFormat0 = "d"
-                sDateFormat1 = "m"
             Catch ex2 As Exception
                 Try
                     sStartSyntax = dtStartSyntax.Month.ToString & "-" & dtStartSyntax.Day.ToString & "-" & dtStartSyntax.Year.ToString
-                    sDateFormat0 = "m"
-                    sDateFormat1 = "d"
                 Catch ex3 As Exception
 
                 End Try
@@ -202,13 +189,11 @@ Partial Public Class ImportantDatesWindow
                                    " 'Verjaardag partner/echtg.' AS Type," &
                                    " LEFT(CONVERT(varchar,GeboortedatumPartner,105), 5) AS Datum," &
                                    " RIGHT(CONVERT(varchar,GeboortedatumPartner,102),5) AS SortDatum," &
-                                   " CASE WHEN (CAST(CONVERT(Varchar(2), DATEPART(" & sDateFormat0 & ", GeboortedatumPartner)) + '/' +" &
-                                   " Convert(Varchar(2), DATEPART(" & sDateFormat1 & ", GeboortedatumPartner)) + '/' + Convert(Varchar(4), Year(GETDATE())) AS DATE)) < " &
-                                   " CAST(GETDATE() AS DATE) THEN Year(GETDATE()) +1" &
+                                   " CASE WHEN (MONTH(GeboortedatumPartner)*100 + DAY(GeboortedatumPartner)) <" &
+                                   " (MONTH(GETDATE())*100 + DAY(GETDATE())) THEN Year(GETDATE()) +1" &
                                    " ELSE Year(GETDATE()) END AS WekkerJaar," &
-                                   " 'Partner wordt ' + Convert(Varchar, CASE WHEN (CAST(CONVERT(Varchar(2), DATEPART(" & sDateFormat0 & ", GeboortedatumPartner)) + '/' +" &
-                                   " Convert(Varchar(2), DATEPART(" & sDateFormat1 & ", GeboortedatumPartner)) + '/' + Convert(Varchar(4), Year(GETDATE())) AS DATE)) < " &
-                                   " CAST(GETDATE() AS DATE) THEN (year(getdate())+1) - Year(GeboortedatumPartner)" &
+                                   " 'Partner wordt ' + Convert(Varchar, CASE WHEN (MONTH(GeboortedatumPartner)*100 + DAY(GeboortedatumPartner)) <" &
+                                   " (MONTH(GETDATE())*100 + DAY(GETDATE())) THEN (year(getdate())+1) - Year(GeboortedatumPartner)" &
                                    " ELSE (year(getdate())) - Year(GeboortedatumPartner) END) + ' (geb. ' + Convert(Varchar(4), Year(GeboorteDatumPartner)) + ')' AS ExtraOmschrijving," &
                                    " DatumInDienst," &
                                    " CAST(DateDiff(mm, DatumInDienst, getDate())/12.0 as DECIMAL(10,1)) as DienstJaren," &
@@ -226,13 +211,11 @@ Partial Public Class ImportantDatesWindow
                           " 'Trouwdag' AS Type," &
                           " LEFT(CONVERT(varchar,Trouwdatum,105), 5) AS Datum," &
                           " RIGHT(CONVERT(varchar,Trouwdatum,102),5) AS SortDatum," &
-                          " CASE WHEN (CAST(CONVERT(Varchar(2), DATEPART(" & sDateFormat0 & ", Trouwdatum)) + '/' +" &
-                          " Convert(Varchar(2), DATEPART(" & sDateFormat1 & ", Trouwdatum)) + '/' + Convert(Varchar(4), Year(GETDATE())) AS DATE)) < " &
-                          " CAST(GETDATE() AS DATE) THEN Year(GETDATE()) +1" &
+                          " CASE WHEN (MONTH(Trouwdatum)*100 + DAY(Trouwdatum)) <" &
+                          " (MONTH(GETDATE())*100 + DAY(GETDATE())) THEN Year(GETDATE()) +1" &
                           " ELSE Year(GETDATE()) END AS WekkerJaar," &
-                          " Convert(Varchar, CASE WHEN (CAST(CONVERT(Varchar(2), DATEPART(" & sDateFormat0 & ", Trouwdatum)) + '/' +" &
-                          " Convert(Varchar(2), DATEPART(" & sDateFormat1 & ", Trouwdatum)) + '/' + Convert(Varchar(4), Year(GETDATE())) AS DATE)) < " &
-                          " CAST(GETDATE() AS DATE) THEN (year(getdate())+1) - Year(Trouwdatum)" &
+                          " Convert(Varchar, CASE WHEN (MONTH(Trouwdatum)*100 + DAY(Trouwdatum)) <" &
+                          " (MONTH(GETDATE())*100 + DAY(GETDATE())) THEN (year(getdate())+1) - Year(Trouwdatum)" &
                           " ELSE (year(getdate())) - Year(Trouwdatum) END) + '-jarig jubileum (geh. ' + Convert(Varchar(4), Year(TrouwDatum)) + ')' AS ExtraOmschrijving," &
                           " DatumInDienst," &
                           " CAST(DateDiff(mm, DatumInDienst, getDate())/12.0 as DECIMAL(10,1)) as DienstJaren," &
@@ -336,13 +319,11 @@ Partial Public Class ImportantDatesWindow
                                     " CASE WHEN tblKinderen.RoepnaamKind Is Not Null THEN tblKinderen.RoepnaamKind ELSE '?' END AS Type," &
                                     " LEFT(CONVERT(varchar,tblKinderen.GeboorteDatumKind,105), 5) AS Datum," &
                                     " RIGHT(CONVERT(varchar,tblKinderen.GeboorteDatumKind,102),5) AS SortDatum," &
-                                    " CASE WHEN (CAST(CONVERT(Varchar(2), DATEPART(" & sDateFormat0 & ", tblKinderen.GeboorteDatumKind)) + '/' +" &
-                                    " Convert(Varchar(2), DATEPART(" & sDateFormat1 & ", tblKinderen.GeboorteDatumKind)) + '/' + Convert(Varchar(4), Year(GETDATE())) AS DATE)) < " &
-                                    " CAST(GETDATE() AS DATE) THEN Year(GETDATE()) +1" &
+                                    " CASE WHEN (MONTH(tblKinderen.GeboorteDatumKind)*100 + DAY(tblKinderen.GeboorteDatumKind)) <" &
+                                    " (MONTH(GETDATE())*100 + DAY(GETDATE())) THEN Year(GETDATE()) +1" &
                                     " ELSE Year(GETDATE()) END AS WekkerJaar," &
-                                    " 'Kind wordt ' + Convert(Varchar, CASE WHEN (CAST(CONVERT(Varchar(2), DATEPART(" & sDateFormat0 & ", tblKinderen.GeboortedatumKind)) + '/' +" &
-                                    " Convert(Varchar(2), DATEPART(" & sDateFormat1 & ", tblKinderen.GeboortedatumKind)) + '/' + Convert(Varchar(4), Year(GETDATE())) AS DATE)) < " &
-                                    " CAST(GETDATE() AS DATE) THEN (year(getdate())+1) - Year(tblKinderen.GeboortedatumKind)" &
+                                    " 'Kind wordt ' + Convert(Varchar, CASE WHEN (MONTH(tblKinderen.GeboortedatumKind)*100 + DAY(tblKinderen.GeboortedatumKind)) <" &
+                                    " (MONTH(GETDATE())*100 + DAY(GETDATE())) THEN (year(getdate())+1) - Year(tblKinderen.GeboortedatumKind)" &
                                     " ELSE (year(getdate())) - Year(tblKinderen.GeboortedatumKind) END) + ' (geb. ' + Convert(Varchar(4), Year(tblKinderen.GeboorteDatumKind)) + ')' AS ExtraOmschrijving," &
                                     " DatumInDienst," &
                                     " CAST(DateDiff(mm, DatumInDienst, getDate())/12.0 as DECIMAL(10,1)) as DienstJaren," &
