@@ -153,7 +153,7 @@ Partial Public Class CompanyCarWindow
                 End If
             End If
         Else
-            dBeginDate = dpBegindatumEigendom.SelectedDate
+            dBeginDate = dpBegindatumEigendom.SelectedDate.GetValueOrDefault(DateTime.Now)
             If dpEinddatumEigendom.SelectedDate.HasValue Then
                 If dpEinddatumEigendom.SelectedDate < Date.Now Then
                     pub_dEindDate = dpEinddatumEigendom.SelectedDate
