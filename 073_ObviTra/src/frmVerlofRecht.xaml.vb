@@ -755,6 +755,7 @@ Public Class VerlofRechtWindow
             If PMdb.ErrorCount > 0 Then
                 Dim ErrorMessage As String
                 ErrorMessage = PMdb.GetErrorText(1)
+                PMmisc.msgBoxInfo(ErrorMessage, MessageBoxButton.OK, Me)
             End If
         End If
     End Sub
