@@ -68,6 +68,11 @@ Public Class VerlofRechtWindow
             Dim dtEntiteiten As New DataTable
 
             PMdb.GetData(sSQL, dtEntiteiten)
+            ' GetData does not throw; its error is in ErrorCount.
+            If PMdb.ErrorCount > 0 Then
+                PMmisc.msgBoxError("Er is een fout opgetreden bij het ophalen van de entiteiten!" & Environment.NewLine & Environment.NewLine & "SQL Server foutmelding: " & PMdb.GetErrorText(1), "", Me)
+                Exit Sub
+            End If
             cmbEntiteit.DataContext = dtEntiteiten
             cmbEntiteit.DisplayMemberPath = dtEntiteiten.Columns("Entiteit").ToString
             cmbEntiteit.SelectedValuePath = dtEntiteiten.Columns("ID").ToString
