@@ -533,8 +533,8 @@ Public Class BusinessAssetsForm
     End Sub
 
     ''' <summary>
-    ''' Returns False only on Cancel, which keeps the caller where it was. Yes saves first, and No
-    ''' goes on without saving.
+    ''' Returns False on Cancel, and after Yes when the save left changes pending, which keeps the
+    ''' caller where it was. No goes on without saving.
     ''' </summary>
     Private Function CheckWijzigingenJN() As Boolean
         Try
@@ -547,6 +547,7 @@ Public Class BusinessAssetsForm
                 Select Case PMmisc.msgBoxInfo("U hebt wijzigingen aangebracht, maar deze (nog) niet in de database vastgelegd." & Environment.NewLine & Environment.NewLine & "Wilt u deze eerst opslaan, voordat u verder gaat?", MessageBoxButton.YesNoCancel, Me)
                     Case System.Windows.Forms.DialogResult.Yes
                         cmdOpslaan_Click(Nothing, Nothing)
+                        If PMdtgegevens.GetChanges IsNot Nothing Then Return False
                     Case System.Windows.Forms.DialogResult.Cancel
                         ' Terug gaan naar het formulier zelf
                         Return False

@@ -474,8 +474,8 @@ Partial Public Class CompanyCarWindow
     End Sub
 
     ''' <summary>
-    ''' Only the vehicle table is checked here. Returns False only when the user picks Cancel. Yes
-    ''' saves first and No skips saving, and both return True.
+    ''' Only the vehicle table is checked here. Returns False when the user picks Cancel, or picks
+    ''' Yes and the save leaves changes pending. No skips saving and returns True.
     ''' </summary>
     Private Function CheckWijzigingenJN() As Boolean
         ' Deze functie kijkt na of er wijzigingen zijn aangebracht in het grid...
@@ -515,10 +515,10 @@ ExitFunction:
             If bTemp Then
                 Dim enmMsgBoxresult As System.Windows.Forms.DialogResult
                 enmMsgBoxresult = PMmisc.msgBoxInfo("U hebt wijzigingen aangebracht, maar deze (nog) niet in de database vastgelegd." & Environment.NewLine & Environment.NewLine & "Wilt u deze eerst opslaan, voordat u verder gaat?", MessageBoxButton.YesNoCancel, Me)
-                ' The outcome of the save is not checked; True is returned after it.
                 If enmMsgBoxresult = System.Windows.Forms.DialogResult.Yes Then
                     ' Gegevens opslaan.
                     cmdOpslaan_Click(Nothing, Nothing)
+                    If PMdtgegevens.GetChanges IsNot Nothing Then Return False
                 ElseIf enmMsgBoxresult = System.Windows.Forms.DialogResult.Cancel Then
                     Return False
                 End If
