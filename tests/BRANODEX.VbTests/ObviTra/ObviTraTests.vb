@@ -472,6 +472,30 @@ Namespace ObviTraTests
             End Try
         End Sub
 
+        ''' <summary>Contracts, trainings and functions deleted one after another before a single save are all removed.</summary>
+        <Fact>
+        Public Sub PersoneelskaartVerwijdertElkeVerwijderdeRegelBijHetOpslaan()
+            Dim tabellen() As String = {"tblPersoneelEigenContracten", "tblPersoneelEigenOpleidingen", "tblPersoneelEigenFuncties"}
+            Dim d = Db(tabellen.SelectMany(Function(t) {"CREATE TABLE " & t & " (ID INT)", "INSERT INTO " & t & " VALUES (1), (2), (3)"}).ToArray())
+            ' The delete buttons keep the ID of the row they removed last.
+            Dim velden As New List(Of Object) From {"_database", d, "PMmisc", New BRANODEX.Miscelaneous, "pub_sContractID", "2", "pub_sOpleidingsID", "2", "pub_sFunctieID", "2"}
+            For Each veld As String In {"PMdtContractgegevens", "PMdtOpleidinggegevens", "PMdtFunctiegegevens"}
+                Dim dt As New DataTable
+                dt.Columns.Add("ID", GetType(Integer)) : dt.Columns.Add("TempID")
+                dt.Rows.Add(1, "-") : dt.Rows.Add(2, "-") : dt.Rows.Add(3, "-")
+                dt.AcceptChanges()
+                dt.Rows(0).Delete() : dt.Rows(1).Delete()
+                velden.AddRange({veld, dt})
+            Next
+            Dim w As Object = Venster("PersonnelCardWindow", velden.ToArray())
+
+            For Each methode As String In {"OpslaanInDB_ContractGegevens", "OpslaanInDB_Opleidinggegevens", "OpslaanInDB_Functiegegevens"}
+                Roep(w, methode)
+            Next
+
+            Assert.Equal({"3", "3", "3"}, tabellen.SelectMany(Function(t) Waarden(d, "SELECT ID FROM " & t)).ToArray())
+        End Sub
+
     End Class
 
 End Namespace
