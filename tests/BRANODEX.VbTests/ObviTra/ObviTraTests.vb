@@ -496,6 +496,24 @@ Namespace ObviTraTests
             Assert.Equal({"3", "3", "3"}, tabellen.SelectMany(Function(t) Waarden(d, "SELECT ID FROM " & t)).ToArray())
         End Sub
 
+        ''' <summary>A new contract that the database refuses stops the save; saved again once it is right, the contract
+        ''' written before it is not written a second time.</summary>
+        <Fact>
+        Public Sub PersoneelskaartSchrijftEenNieuwContractNaEenMislukteOpslagNietNogmaals()
+            Dim d = Db("CREATE TABLE tblPersoneelEigenContracten (ID INTEGER PRIMARY KEY AUTOINCREMENT, PersoonID INT, Opmerkingen TEXT NOT NULL)")
+            Dossier.DossierVenster.KenTabel(d, "tblPersoneelEigenContracten", "ID:int", "PersoonID:int", "Opmerkingen:varchar")
+            Dim contracten As New DataTable
+            contracten.Columns.Add("ID", GetType(Integer)) : contracten.Columns.Add("TempID") : contracten.Columns.Add("PersoonID", GetType(Integer)) : contracten.Columns.Add("Opmerkingen")
+            contracten.Rows.Add(0, "a", 5, "vast") : contracten.Rows.Add(0, "b", 5, DBNull.Value)
+            Dim w As Object = Venster("PersonnelCardWindow", "_database", d, "PMmisc", New BRANODEX.Miscelaneous, "PMdtContractgegevens", contracten)
+
+            Roep(w, "OpslaanInDB_ContractGegevens")
+            contracten.Select("TempID='b'")(0)("Opmerkingen") = "tijdelijk"
+            Roep(w, "OpslaanInDB_ContractGegevens")
+
+            Assert.Equal({"tijdelijk", "vast"}, Waarden(d, "SELECT Opmerkingen FROM tblPersoneelEigenContracten ORDER BY Opmerkingen"))
+        End Sub
+
     End Class
 
 End Namespace
