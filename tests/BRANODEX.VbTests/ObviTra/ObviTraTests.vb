@@ -514,6 +514,24 @@ Namespace ObviTraTests
             Assert.Equal({"tijdelijk", "vast"}, Waarden(d, "SELECT Opmerkingen FROM tblPersoneelEigenContracten ORDER BY Opmerkingen"))
         End Sub
 
+        ''' <summary>A single stale leave year without a row of person 1, and an empty list of active staff, are read once:
+        ''' neither window goes round for ever while it opens.</summary>
+        <Fact>
+        Public Sub VerlofjarenEnActievePersoneelslijstLopenNietEindeloosRond()
+            Dim d = Db("CREATE TABLE tblPersoneelEigenVerlofRegelingen (VerlofID INTEGER PRIMARY KEY AUTOINCREMENT, PersoonID INT, Jaar INT)",
+                       "INSERT INTO tblPersoneelEigenVerlofRegelingen (PersoonID, Jaar) VALUES (4, 2020)",
+                       "CREATE TABLE tblPersoneelEigen (PersoonID INT, PersoneelsId TEXT, NaamPersoneel TEXT, Inlognaam TEXT, DatumUitDienst TEXT, DatumOverlijden TEXT)")
+            Dim actief As Object = Element("PersonnelCardWindow", "_chkActief")
+            actief.IsChecked = True
+            Dim verlofrecht As Object = Venster("VerlofRechtWindow", "PMdb", d, "PMmisc", New BRANODEX.Miscelaneous, "_cmbJaar", Element("VerlofRechtWindow", "_cmbJaar"))
+            Dim kaart As Object = Venster("PersonnelCardWindow", "_database", d, "PMmisc", New BRANODEX.Miscelaneous, "pub_bBeheerder", True, "pub_sToday", "2024-06-01",
+                                          "_chkActief", actief, "_cmbPersoneel", Element("PersonnelCardWindow", "_cmbPersoneel"))
+
+            Assert.True(System.Threading.Tasks.Task.Run(Sub() Roep(verlofrecht, "VulJaarLijst")).Wait(TimeSpan.FromSeconds(30)))
+            Assert.True(System.Threading.Tasks.Task.Run(Sub() Roep(kaart, "VulPersoneelLijst")).Wait(TimeSpan.FromSeconds(30)))
+            Assert.Equal({"2020"}, Waarden(d, "SELECT Jaar FROM tblPersoneelEigenVerlofRegelingen"))
+        End Sub
+
     End Class
 
 End Namespace
