@@ -532,6 +532,24 @@ Namespace ObviTraTests
             Assert.Equal({"2020"}, Waarden(d, "SELECT Jaar FROM tblPersoneelEigenVerlofRegelingen"))
         End Sub
 
+        ''' <summary>Closing with unsaved edits and answering Yes (the stand-in's answer): when the save refuses them (no lender,
+        ''' no insurer, an empty description) the window stays open.</summary>
+        <Theory>
+        <InlineData("LoanDetailsWindow", "PMdtLeninggegevens", "KredietverstrekkerID")>
+        <InlineData("VerzekeringDetailsForm", "PMdtVerzekeringgegevens", "VerzekeraarID")>
+        <InlineData("ResponsibilitiesWindow", "PMdtVerantwoordelijkheden", "code")>
+        Public Sub NaJaBijHetSluitenBlijftHetVensterOpenAlsHetOpslaanMislukt(naam As String, veld As String, kolom As String)
+            Dim dt As New DataTable
+            dt.Columns.Add("ID", GetType(Integer)) : dt.Columns.Add(kolom) : dt.Columns.Add("omschrijving")
+            dt.Rows.Add(1, DBNull.Value, "Lening")
+            dt.AcceptChanges()
+            dt.Rows(0)("omschrijving") = ""
+            Dim w As Object = Venster(naam, veld, dt, "PMmisc", New BRANODEX.Miscelaneous)
+
+            Assert.False(CBool(Roep(w, "CheckWijzigingenJN")))
+            Assert.NotNull(dt.GetChanges())
+        End Sub
+
     End Class
 
 End Namespace
