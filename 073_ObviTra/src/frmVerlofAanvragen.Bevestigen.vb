@@ -415,6 +415,7 @@ Partial Public Class LeaveRequestWindow
             End If
         Next
 
+        Dim bBerichtOpgeslagen As Boolean = False
         Try
             Dim hPlanningBericht As New Hashtable From {
                                                         {"Datum", DateTime.Now},
@@ -433,6 +434,9 @@ Partial Public Class LeaveRequestWindow
             _database.InsertRecord("tblNotities", hPlanningBericht)
             If _database.ErrorCount > 0 Then
                 Dim sLastSQLServerError As String = _database.GetErrorText(1)
+                PMmisc.msgBoxError("Het bericht aan de medewerker kon niet worden opgeslagen." + Environment.NewLine + Environment.NewLine + "SQL Server foutmelding: " + sLastSQLServerError, "", Me)
+            Else
+                bBerichtOpgeslagen = True
             End If
         Catch ex As Exception
 
@@ -440,7 +444,11 @@ Partial Public Class LeaveRequestWindow
 
         Me.Cursor = Cursors.Arrow
         Mouse.OverrideCursor = Me.Cursor
-        PMmisc.msgBoxInfo("Uw verlofplanning is vastgelegd! De betrokken medewerker krijgt een bericht.", MessageBoxButton.OK, Me)
+        If bBerichtOpgeslagen Then
+            PMmisc.msgBoxInfo("Uw verlofplanning is vastgelegd! De betrokken medewerker krijgt een bericht.", MessageBoxButton.OK, Me)
+        Else
+            PMmisc.msgBoxInfo("Uw verlofplanning is vastgelegd! De betrokken medewerker heeft geen bericht ontvangen.", MessageBoxButton.OK, Me)
+        End If
     End Sub
     ''' <summary>
     ''' Adds each row's hours to the matching day column of the week planning row. It inserts a
