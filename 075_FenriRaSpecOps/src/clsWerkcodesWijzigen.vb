@@ -81,7 +81,7 @@ Public Class clsWerkcodesWijzigen
         Dim iTotaalAantalReturn As Integer = 0
 
         Try
-            Dim sSqlStrTabellen As String = " SELECT t.name AS table_name, SCHEMA_NAME(schema_id) AS schema_name, c.name AS column_name " & _
+            Dim sSqlStrTabellen As String = " SELECT DISTINCT t.name AS table_name, SCHEMA_NAME(schema_id) AS schema_name " & _
                                             "FROM sys.tables AS t INNER JOIN sys.columns c ON t.OBJECT_ID = c.OBJECT_ID WHERE c.name = 'Werkcode' OR c.name = 'WerkcodeID' OR c.name LIKE 'Werkzaamheid%' " & _
                                             "ORDER BY schema_name, table_name"
 
