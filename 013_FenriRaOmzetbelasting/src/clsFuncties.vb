@@ -164,7 +164,7 @@ Public Class clsFuncties
             End If
             rpt.Reset()
             Dim rds = New ReportDataSource
-            rpt.Name = sReportDataSourceName
+            rds.Name = sReportDataSourceName
             rds.Value = Me.tblPlanningBindingSource
             rpt.LocalReport.DataSources.Add(rds)
             rpt.LocalReport.ReportEmbeddedResource = ""

@@ -566,7 +566,7 @@ Public Class ReportAuditPlanWindow
             End If
             rpt.Reset()
             dataSource = New ReportDataSource
-            rpt.Name = sReportDataSourceName
+            dataSource.Name = sReportDataSourceName
             Dim bsMijnBindingSource As System.Windows.Forms.BindingSource = tblRubriekenBindingSource
             dataSource.Value = bsMijnBindingSource
             rpt.LocalReport.DataSources.Add(dataSource)
