@@ -486,10 +486,9 @@ Public Class clsOnderhoud
             PMdbConnClone1.ExecSQL(sSQL)
             sSQL = " ALTER TABLE [dbo].[tblPersoneelEigen]  WITH CHECK ADD  CONSTRAINT [FK_tblPersoneelEigen_tblBanken] FOREIGN KEY([BankID]) REFERENCES [dbo].[tblBanken]([BankID])"
             PMdbConnClone1.ExecSQL(sSQL)
-            ' Matches on the bank name text. No match leaves BankID NULL. Two tblBanken rows with
-            ' the same Bank make the subquery return more than one value, and SQL Server rejects
-            ' the UPDATE.
-            sSQL = "UPDATE tblPersoneelEigen SET BankID=(SELECT BankID FROM tblBanken WHERE Bank=tblPersoneelEigen.Banknaam)"
+            ' Matches on the bank name text. No match leaves BankID NULL. A bank name that occurs
+            ' more than once takes the lowest BankID.
+            sSQL = "UPDATE tblPersoneelEigen SET BankID=(SELECT MIN(BankID) FROM tblBanken WHERE Bank=tblPersoneelEigen.Banknaam)"
             PMdbConnClone1.ExecSQL(sSQL)
         End If
 
