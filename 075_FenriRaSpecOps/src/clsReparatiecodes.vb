@@ -245,6 +245,7 @@ Public Class clsReparatiecodes
 
         Dim sSQL As String
         Dim bDoel As Boolean = False
+        Dim bFout As Boolean = False
 
         ' The office is chosen by a substring match, unlike the exact match used in the repair
         ' routine above.
@@ -376,13 +377,14 @@ Public Class clsReparatiecodes
                         "WHERE " &
                             "ID=" & iID & ""
                     PMdbCloneConn1.ExecSQL(sSQL)
+                    If PMdbCloneConn1.ErrorCount > 0 Then bFout = True
 
                 Next
             End If
 
-            ' Errors are checked only once, after all updates. A failing update does not stop the
-            ' remaining ones.
-            If PMdbCloneConn1.ErrorCount > 0 Then
+            ' A failing update does not stop the remaining ones, but makes the result False, as
+            ' does a failed query when no update ran.
+            If bFout OrElse PMdbCloneConn1.ErrorCount > 0 Then
                 Dim ErrNr = PMdbCloneConn1.GetErrorText(1)
                 Return False
             Else
