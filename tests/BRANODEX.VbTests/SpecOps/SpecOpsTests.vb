@@ -51,6 +51,11 @@ Namespace SpecOpsTests
         End Sub
 
         <Fact>
+        Public Sub ScriptZonderEindVanDeKopWordtAfgewezen()
+            Assert.False(New clsScript().VerifyScript("#PM Script 01-02-2024" & vbCrLf & "#PWDhandtekeningPWD#" & vbCrLf & "#1" & vbCrLf & "UPDATE tblNAW SET Zoekcode='X'" & vbCrLf & "1#", "handtekening"))
+        End Sub
+
+        <Fact>
         Public Sub WerkcodeWordtGeanalyseerdGewijzigdEnVerwijderd()
             Dim db = Database("CREATE TABLE Systeem (VakantieCode TEXT, ATVCode TEXT, FeestCode TEXT, ZiekteCode TEXT, BijzonderCode TEXT, StudieCode TEXT)",
                               "INSERT INTO Systeem VALUES ('VAK', 'ATV', 'FST', 'ZK', 'BIJ', 'STU')",
