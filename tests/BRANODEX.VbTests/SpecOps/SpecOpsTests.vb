@@ -56,6 +56,28 @@ Namespace SpecOpsTests
         End Sub
 
         <Fact>
+        Public Sub HetTiendeStatementVanEenScriptWordtUitgevoerdZoalsHetErStaat()
+            Dim db = Database("CREATE TABLE tblNAW (RelatieID INTEGER, Zoekcode TEXT)", "INSERT INTO tblNAW VALUES (1, 'A')")
+            Dim script As String = ""
+            For i As Integer = 1 To 10
+                script &= "#" & i & vbCrLf & "UPDATE tblNAW SET Zoekcode='S" & i & "'" & vbCrLf & i & "#" & vbCrLf
+            Next
+            Dim vlaggen = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
+            Dim venster As Object = FormatterServices.GetUninitializedObject(GetType(SpecOpsWindow))
+            For Each naam As String In {"_txtScript", "_cmdWWtabScriptUitvoeren", "_lvwGeschiedenis"}
+                Dim veld = GetType(SpecOpsWindow).GetField(naam, vlaggen)
+                veld.SetValue(venster, Activator.CreateInstance(veld.FieldType))
+            Next
+            GetType(SpecOpsWindow).GetField("_txtScript", vlaggen).GetValue(venster).Text = script
+            GetType(SpecOpsWindow).GetField("PMdb", vlaggen).SetValue(venster, db)
+            GetType(SpecOpsWindow).GetField("PMmisc", vlaggen).SetValue(venster, New BRANODEX.Miscelaneous)
+
+            GetType(SpecOpsWindow).GetMethod("cmdWWtabScriptUitvoeren_Click", vlaggen).Invoke(venster, {Nothing, Nothing})
+
+            Assert.Equal({"S10"}, Waarden(db, "SELECT Zoekcode FROM tblNAW"))
+        End Sub
+
+        <Fact>
         Public Sub WerkcodeWordtGeanalyseerdGewijzigdEnVerwijderd()
             Dim db = Database("CREATE TABLE Systeem (VakantieCode TEXT, ATVCode TEXT, FeestCode TEXT, ZiekteCode TEXT, BijzonderCode TEXT, StudieCode TEXT)",
                               "INSERT INTO Systeem VALUES ('VAK', 'ATV', 'FST', 'ZK', 'BIJ', 'STU')",
