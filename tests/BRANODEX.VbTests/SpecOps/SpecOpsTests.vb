@@ -78,6 +78,16 @@ Namespace SpecOpsTests
         End Sub
 
         <Fact>
+        Public Sub EmailadresMetAndereTekstEromheenWordtAfgewezen()
+            Dim venster As Object = FormatterServices.GetUninitializedObject(GetType(SpecOpsWindow))
+            Dim controle = GetType(SpecOpsWindow).GetMethod("CheckEmailAdres", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+
+            Assert.True(CBool(controle.Invoke(venster, {" info@jansen.nl "})))
+            Assert.False(CBool(controle.Invoke(venster, {"info@jansen.nl; piet@jansen.nl"})))
+            Assert.False(CBool(controle.Invoke(venster, {"Jan Jansen <jan@jansen.nl>"})))
+        End Sub
+
+        <Fact>
         Public Sub WerkcodeWordtGeanalyseerdGewijzigdEnVerwijderd()
             Dim db = Database("CREATE TABLE Systeem (VakantieCode TEXT, ATVCode TEXT, FeestCode TEXT, ZiekteCode TEXT, BijzonderCode TEXT, StudieCode TEXT)",
                               "INSERT INTO Systeem VALUES ('VAK', 'ATV', 'FST', 'ZK', 'BIJ', 'STU')",
