@@ -96,7 +96,8 @@ Partial Public Class TimeRegistrationWindow
                 _database.UpdateRecords("tblDagregistraties", htblParameters, htWHEREfilters)
 
                 If _database.ErrorCount > 0 Then
-                    _database.GetErrorText(1)
+                    Dim sFout As String = _database.GetErrorText(1)
+                    PMmisc.msgBoxError("De subregistratie kon niet worden vastgelegd!" & Environment.NewLine & Environment.NewLine & sFout, sFout, Me)
                 End If
 
             ElseIf CInt(drSub("DagregistratieID")) <> 0 AndAlso CDec(drSub("Aantal")) = 0 Then
