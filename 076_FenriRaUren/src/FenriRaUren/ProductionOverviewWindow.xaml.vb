@@ -376,7 +376,7 @@ Partial Public Class ProductionOverviewWindow
         Dim iCurrentJaarText As Integer = priv_iJaar
         Dim iCurrentText As Integer = CType(cmbWeekTot.Text, Integer)
 
-        If iCurrentText <> CType(priv_sLaatsteWeek, Integer) Then
+        If iCurrentText <> cmbWeekTot.Items.Count Then
             iCurrentText += 1
             cmbWeekTot.Text = iCurrentText
         Else
