@@ -30,7 +30,7 @@ Partial Public Class ProductionOverviewWindow
             Dim qryWerkcodes As Object = From v In _productionData Where v.Field(Of String)("Werkcode") IsNot Nothing
                                          Group By Code = v.Field(Of String)("Werkcode"),
                                                   Omschrijving = v.Field(Of String)("WerkcodeOmschrijving"),
-                                                  Categorie = v.Field(Of String)("Categorie") Into AvgWhatever = Average(v.Field(Of Int32)("MedewerkerID"))
+                                                  Categorie = v.Field(Of String)("Categorie") Into AvgWhatever = Average(If(v.Field(Of Int32?)("MedewerkerID"), 0))
                                          Order By Code
                                          Select Code, Omschrijving, Categorie, AvgWhatever
             ' The query is deferred and runs again for each call, so each combo gets its own table
@@ -65,7 +65,7 @@ Partial Public Class ProductionOverviewWindow
             Dim dtWerkcodegroepLijstje As New DataTable
 
             Dim qryCategorieen As Object = From v In _productionData Where v.Field(Of String)("Categorie") IsNot Nothing
-                                           Group By Categorie = v.Field(Of String)("Categorie") Into AvgWhatever = Average(v.Field(Of Int32)("MedewerkerID"))
+                                           Group By Categorie = v.Field(Of String)("Categorie") Into AvgWhatever = Average(If(v.Field(Of Int32?)("MedewerkerID"), 0))
                                            Order By Categorie
                                            Select Categorie, AvgWhatever
             ' Same rules as the werkcode lists: an empty result has no "Categorie" column, hence
