@@ -934,7 +934,7 @@ Verslag:
                 ' The capture group makes Split keep the matched parts. Searching "an" in "Jansen"
                 ' gives "J", "an", "sen", and only "an" is coloured. Escape makes characters such
                 ' as "." or "(" match literally, and the match ignores case.
-                zoekRegex = New Regex("(" & Regex.Escape(txtZoekTekst.Text) & ")", RegexOptions.IgnoreCase)
+                zoekRegex = New Regex("(" & Regex.Escape(txtZoekTekst.Text.Trim) & ")", RegexOptions.IgnoreCase)
                 Dim tb As TextBlock = TryCast(itx, TextBlock)
                 If (txtZoekTekst.Text.Length = 0) Then
                     Dim s As String = tb.Text

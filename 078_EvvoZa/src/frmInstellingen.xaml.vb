@@ -542,7 +542,7 @@ ExitSub:
 	Private Sub HighlightText(ByVal itx As Object)
 		If Not itx Is Nothing Then
 			If TypeOf (itx) Is TextBlock Then
-				regex = New System.Text.RegularExpressions.Regex("(" & System.Text.RegularExpressions.Regex.Escape(txtZoekTekst.Text) & ")", System.Text.RegularExpressions.RegexOptions.IgnoreCase)
+				regex = New System.Text.RegularExpressions.Regex("(" & System.Text.RegularExpressions.Regex.Escape(txtZoekTekst.Text.Trim) & ")", System.Text.RegularExpressions.RegexOptions.IgnoreCase)
 				Dim tx As TextBlock = TryCast(itx, TextBlock)
 				Dim txtOrg As String
 				If txtZoekTekst.Text.Length = 0 Then

@@ -378,13 +378,13 @@ Public Class KiesRelatieWindow
                 ' Regex.Escape makes characters such as . or ( match literally, and the capture
                 ' group makes Split keep the matches. Example: "Bakkerij Bak" with search "bak"
                 ' splits into "", "Bak", "kerij ", "Bak", "", and both "Bak" parts turn dark red.
-                zoekRegex = New Regex("(" & Regex.Escape(txtZoekTekst.Text) & ")", RegexOptions.IgnoreCase)
+                zoekRegex = New Regex("(" & Regex.Escape(txtZoekTekst.Text.Trim) & ")", RegexOptions.IgnoreCase)
 
                 Dim tbTekst As TextBlock = TryCast(itx, TextBlock)
 
                 ' With no search text the inlines are rebuilt as plain text, which removes any
                 ' earlier highlighting.
-                If txtZoekTekst.Text.Length = 0 Then
+                If txtZoekTekst.Text.Trim.Length = 0 Then
                     Dim sTekst As String = tbTekst.Text
                     tbTekst.Inlines.Clear()
                     tbTekst.Inlines.Add(sTekst)

@@ -364,7 +364,7 @@ Public Class RelationPicker
             If TypeOf itx Is TextBlock Then
 
                 ' Pattern setzen
-                zoekRegex = New System.Text.RegularExpressions.Regex("(" & Regex.Escape(txtZoekTekst.Text) & ")", RegexOptions.IgnoreCase)
+                zoekRegex = New System.Text.RegularExpressions.Regex("(" & Regex.Escape(txtZoekTekst.Text.Trim) & ")", RegexOptions.IgnoreCase)
                 Dim t = TryCast(itx, TextBlock)
 
                 ' leegmaken indien geen zoekstring
