@@ -203,6 +203,7 @@ Partial Public Class DayApprovalWindow
 
     Private Sub cmdSelectAllDezeMedewerker_Click(sender As Object, e As RoutedEventArgs)
         'serieactie: alle producties van deze medewerker accorderen
+        If PMmisc.GetSelectedDataRowFromListView(lvwDagStatussen) Is Nothing Then Exit Sub
         Me.Cursor = Cursors.Wait
         Mouse.OverrideCursor = Me.Cursor
         Dim iPersoonID As Integer = PMmisc.GetValueFromSelectedRow(PMmisc.GetSelectedDataRowFromListView(lvwDagStatussen), "PersoonID")
@@ -239,6 +240,7 @@ Partial Public Class DayApprovalWindow
 
     Private Sub cmdDeSelectAllDezeMedewerker_Click(sender As Object, e As RoutedEventArgs)
         'serieactie: alle accorderingen van deze medewerker intrekken
+        If PMmisc.GetSelectedDataRowFromListView(lvwDagStatussen) Is Nothing Then Exit Sub
         Me.Cursor = Cursors.Wait
         Mouse.OverrideCursor = Me.Cursor
         Dim iPersoonID As Integer = PMmisc.GetValueFromSelectedRow(PMmisc.GetSelectedDataRowFromListView(lvwDagStatussen), "PersoonID")
