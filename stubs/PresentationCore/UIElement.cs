@@ -63,6 +63,11 @@ namespace System.Windows
         /// <summary>Nothing is drawn, so no mouse reaches an element: handlers are only kept.</summary>
         public event Input.MouseButtonEventHandler MouseLeftButtonDown;
 
+        /// <summary>Nothing is drawn, so nothing is drawn again (the chart toolkit asks when its series change).</summary>
+        public void InvalidateVisual()
+        {
+        }
+
         /// <summary>Nothing is drawn: an element that paints itself (the chart toolkit's) is never asked to.</summary>
         protected virtual void OnRender(Media.DrawingContext drawingContext)
         {

@@ -180,6 +180,11 @@ namespace System.Windows.Data
     /// <summary>A binding by path, as a grid-view column keeps it.</summary>
     public class Binding : BindingBase
     {
+        public Binding() { }
+
+        /// <summary>A binding by path, as 076's charts give their series.</summary>
+        public Binding(string path) { Path = new PropertyPath(path); }
+
         public PropertyPath Path { get; set; }
     }
 }

@@ -331,6 +331,24 @@ Namespace Uren
             Assert.Equal(2, v.Db.GetCount("tblAfdelingen"))
         End Sub
 
+        <Fact>
+        Public Sub GrafiekVanEenOverzichtVanEenMaandToontDieMaandAlsTotaal()
+            ' One month has no totals row: the month (added, not accepted) is the total of the pie and bar charts.
+            Dim v As New Venster("FenriRaUren.ProductiviteitsOverzichtForm")
+            v.Zet("PMdtProductiviteitsOverzichtTab2", Venster.Tabel("Maand:s JaarMaand:s ContractUrenAantal:m DirecteUrenAantal:m DirecteUrenBedragGrafiek:m IndirecteUrenAantal:m OverUrenAantal:m VerantwoordUrenAantal:m VerantwoordUrenPerc:m VerschilUrenAantal:m",
+                {"maart '24", "202403", 160D, 100D, 10D, 20D, 0D, 120D, 75D, -40D}))
+            v.Zet("optTab1") : v.Zet("optTab2").IsChecked = True
+            For Each veld As String In {"ChartColumnSeries1", "ChartColumnSeries2", "ChartColumnSeries3", "ChartBarSeries1", "ChartBarSeries3", "ChartBarSeries4", "ChartBarSeries5", "txtSelectieInfoTab3", "ellipseBackgroundContractUren"}
+                v.Zet(veld)
+            Next
+            Dim taart As Object = v.Zet("ChartPieSeries1")
+            Venster.ZetApp("IsTarievenZichtbaarAllowed", True)
+
+            v.Roep("VulGrafiekTab3")
+
+            Assert.Equal({"120", "-40"}, CType(taart.ItemsSource, DataView).Cast(Of DataRowView).Select(Function(r) CStr(r("Aantal"))))
+        End Sub
+
     End Class
 
 End Namespace
