@@ -349,6 +349,28 @@ Namespace Uren
             Assert.Equal({"120", "-40"}, CType(taart.ItemsSource, DataView).Cast(Of DataRowView).Select(Function(r) CStr(r("Aantal"))))
         End Sub
 
+        <Fact>
+        Public Sub ProductieoverzichtVultDeKeuzelijstenOokMetRegelsZonderMedewerkerOfKlantsoort()
+            ' MedewerkerID and IsParticulier come from LEFT JOINs, so a registration can leave them null.
+            Dim v As New Venster("FenriRaUren.ProductionOverviewWindow")
+            Dim data As DataTable = Venster.Tabel("RelatieID:i Zoekcode:s KlantNr:s BedrijfsNaam:s MedewerkerID:i Artikelcode:s ArtikelOmschrijving:s Werkcode:s WerkcodeOmschrijving:s Categorie:s",
+                {5, "JANSEN", "100", "Jansen BV", DBNull.Value, "KM", "Kilometers", DBNull.Value, DBNull.Value, DBNull.Value},
+                {5, "JANSEN", "100", "Jansen BV", DBNull.Value, DBNull.Value, DBNull.Value, "ADM", "Administratie", "Intern"})
+            data.Columns.Add("IsParticulier", GetType(Boolean))
+            v.Zet("_productionData", data)
+            v.Zet("chkKlantNr")
+            Dim lijst = Function(naam As String) v.Zet(naam, FormatterServices.GetUninitializedObject(Type.GetType("BRANODEX.Controls.FilteredComboBox, BRANODEX.Controls")))
+            Dim klanten As Object = lijst("cmbKlantVan"), artikelen As Object = lijst("cmbArtikelcodeVan"), werkcodes As Object = lijst("cmbWerkcodeVan")
+            lijst("cmbKlantTot") : lijst("cmbArtikelcodeTot") : lijst("cmbWerkcodeTot")
+
+            For Each stap As String In {"VulKlantenLijstjes", "VulArtikelcodeLijstjes", "VulWerkcodeLijstjes"}
+                v.Roep(stap)
+            Next
+
+            Dim eerste = Function(combo As Object, kolom As String) If(combo.DataContext Is Nothing, "-", CStr(CType(combo.DataContext, DataTable).Rows(0)(kolom)))
+            Assert.Equal({"5", "KM", "ADM"}, {eerste(klanten, "RelatieID"), eerste(artikelen, "Code"), eerste(werkcodes, "Code")})
+        End Sub
+
     End Class
 
 End Namespace
