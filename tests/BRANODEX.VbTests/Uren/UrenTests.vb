@@ -371,6 +371,18 @@ Namespace Uren
             Assert.Equal({"5", "KM", "ADM"}, {eerste(klanten, "RelatieID"), eerste(artikelen, "Code"), eerste(werkcodes, "Code")})
         End Sub
 
+        <Fact>
+        Public Sub DagoverzichtToontPerRegelDeEenheidsprijs()
+            ' Two lines of one registration with the same article at different unit prices.
+            Dim regels As DataTable = Venster.Tabel("ID:i BasisregistratieID:i ArtikelID:i Datum:d Jaar:i Week:i WeekSort:s Jaarcode:i Van:d TM:d ArtikelCode:s WerkcodeID:s Toelichting:s Omschrijving:s Zoekcode:s KlantNr:s BedrijfsNaam:s MedewerkerNaam:s PersoneelsID:s Type:s MainOrSubOrRegular:i Aantal:m Eenheidsprijs:m",
+                {11, 10, 3, New Date(2024, 3, 4), 2024, 10, "202410", 2023, New Date(2024, 3, 4), New Date(2024, 3, 10), "KM", DBNull.Value, DBNull.Value, "Km", "JANSEN", "100", "Jansen BV", "Jan", "JDV", "Artikel", 2, 2D, 10D},
+                {12, 10, 3, New Date(2024, 3, 4), 2024, 10, "202410", 2023, New Date(2024, 3, 4), New Date(2024, 3, 10), "KM", DBNull.Value, DBNull.Value, "Km", "JANSEN", "100", "Jansen BV", "Jan", "JDV", "Artikel", 2, 3D, 12D})
+
+            Dim dag As DataTable = f.dtLINQGetDagoverzicht_Uren_Artikelen_Subwerkcodes_subArtikelen(regels, 2, 0)
+
+            Assert.Equal({"2 10", "3 12"}, dag.Rows.Cast(Of DataRow).Select(Function(r) r("Aantal").ToString & " " & r("Tarief").ToString).OrderBy(Function(t) t))
+        End Sub
+
     End Class
 
 End Namespace
