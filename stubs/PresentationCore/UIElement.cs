@@ -39,6 +39,8 @@ namespace System.Windows
 
     public class RoutedEventArgs : EventArgs
     {
+        /// <summary>The element the event came from: nothing raises events here, so the caller names it.</summary>
+        public object OriginalSource { get; set; }
     }
 
     /// <summary>The elements keep their dependency properties in WindowsBase's store (Mono has WindowsBase); the

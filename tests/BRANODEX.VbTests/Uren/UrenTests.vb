@@ -383,6 +383,28 @@ Namespace Uren
             Assert.Equal({"2 10", "3 12"}, dag.Rows.Cast(Of DataRow).Select(Function(r) r("Aantal").ToString & " " & r("Tarief").ToString).OrderBy(Function(t) t))
         End Sub
 
+        <Fact>
+        Public Sub AccorderingDieNietIsOpgeslagenZetHetVinkjeTerug()
+            ' The approval table is missing, so the write fails; DataBase keeps the error in ErrorCount and throws nothing.
+            Dim v As New Venster("FenriRaUren.DayApprovalWindow")
+            v.AlsInstelling()
+            v.KenKolommen("tblDagaccorderingen", "Datum:datetime", "PersoonID:int", "DatumPersoon:datetime")
+            v.Zet("_database", v.Db) : v.Zet("PMFuncties", New BRANODEX.Functies) : v.Zet("PMmisc", New BRANODEX.Miscelaneous)
+            v.Zet("priv_dBeginDatumWeek", New Date(2024, 3, 4))
+            Dim personen As Object = v.Zet("lvwDagStatussen")
+            personen.Items.Add(Venster.Tabel("PersoonID:i", {7}).DefaultView(0))
+            personen.SelectedIndex = 0
+            Dim vinkje As Object = Control("CheckBox")
+            vinkje.Name = "chkMaAccorderingPersoonJN"
+            vinkje.IsChecked = True
+            Dim klik As Object = Activator.CreateInstance(Type.GetType("System.Windows.RoutedEventArgs, PresentationCore"))
+            klik.OriginalSource = vinkje
+
+            v.Roep("chkAccorderingPersoonJN_Click", vinkje, klik)
+
+            Assert.False(vinkje.IsChecked)
+        End Sub
+
     End Class
 
 End Namespace
