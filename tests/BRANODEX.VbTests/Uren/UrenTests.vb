@@ -405,6 +405,34 @@ Namespace Uren
             Assert.False(vinkje.IsChecked)
         End Sub
 
+        <Fact>
+        Public Sub ProductiviteitPerMaandZetDeBegindatumOpDeEersteVanDeMaand()
+            ' On the per-month tab a begin date in March moves to 1 March (a one-digit month).
+            Dim v As New Venster("FenriRaUren.ProductiviteitsOverzichtForm")
+            v.AlsInstelling()
+            v.Zet("PMdb", v.Db) : v.Zet("PMmisc", New BRANODEX.Miscelaneous) : v.Zet("PMFuncties", New BRANODEX.Functies)
+            Dim nieuw = Function(veld As String, soort As String) v.Zet(veld, FormatterServices.GetUninitializedObject(Type.GetType(soort)))
+            Dim van As Object = nieuw("dpDatumVan", "BRANODEX.DatePicker, BRANODEX")
+            van.SelectedDate = New Date(2024, 3, 15)
+            nieuw("dpDatumTot", "BRANODEX.DatePicker, BRANODEX").SelectedDate = New Date(2024, 3, 31)
+            nieuw("cmbAfdeling", "BRANODEX.Controls.FilteredComboBox, BRANODEX.Controls")
+            nieuw("dgProductiviteitPerMaand", "BRANODEX.Controls.DataGrid, BRANODEX.Controls")
+            Dim tabs As Object = v.Zet("tabCtrl")
+            tabs.Items.Add("per medewerker") : tabs.Items.Add("per maand")
+            tabs.SelectedIndex = 1
+            Dim entiteit As Object = v.Zet("cmbEntiteit")
+            entiteit.Items.Add(Venster.Tabel("ID:i", {0}).DefaultView(0))
+            entiteit.SelectedIndex = 0
+            For Each veld As String In {"cmbJaar", "lvwPersoneel", "txtSelectieInfoTab2", "cmdSelectAll", "cmdDeSelectAll"}
+                v.Zet(veld)
+            Next
+            v.Zet("PMdtAfdelingenProductiviteitsoverzichten", Venster.Tabel("AfdelingID:i"))
+
+            v.Roep("VulPersoneelLijst")
+
+            Assert.Equal(New Date(2024, 3, 1), van.SelectedDate)
+        End Sub
+
     End Class
 
 End Namespace
