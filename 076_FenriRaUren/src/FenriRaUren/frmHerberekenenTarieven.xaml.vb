@@ -542,6 +542,7 @@ Partial Public Class TariffRecalcWindow
                              ORDER BY tblDagregistraties.Datum DESC"
 
         Dim dt As New DataTable
+        Try
         PMdb.GetData(sSQL, dt)
 
         Dim iCount = dt.Rows.Count
@@ -585,6 +586,10 @@ Partial Public Class TariffRecalcWindow
         Next
 
         dt.AcceptChanges()
+        Catch ex As Exception
+            PMmisc.msgBoxInfo("Fout bij het ophalen van de artikelregels: " + ex.Message, MessageBoxButton.OK, Me)
+            dt = New DataTable
+        End Try
         frmMSG.Close()
         Me.Cursor = Cursors.Arrow
         Mouse.OverrideCursor = Nothing
