@@ -433,6 +433,27 @@ Namespace Uren
             Assert.Equal(New Date(2024, 3, 1), van.SelectedDate)
         End Sub
 
+        ''' <summary>An agreement line without an employee (any employee) ahead of a line naming the employee: the second line is
+        ''' compared with the registration's own employee, not with the zero the first line left.</summary>
+        <Fact>
+        Public Sub AfspraakcontroleVergelijktElkeAfspraakregelMetDeRegistratieZelf()
+            Dim v As New Venster("FenriRaUren.AppointmentControlWindow",
+                                 "CREATE TABLE tblFactuurafspraken (ID INT, Naam TEXT, IsArtikel INT, RelatieID INT, Jaarcode INT, Startdatum TEXT, Einddatum TEXT, EntiteitID INT)",
+                                 "CREATE TABLE tblFactuurafspraakregels (AfspraakID INT, PersoneelslidID INT, ArtikelID INT, WerkcodeID TEXT)",
+                                 "CREATE TABLE tblPersoneelEigen (PersoonID INT, PersoneelsId TEXT)", "CREATE TABLE tblArtikelen (ID INT, Code TEXT)", "CREATE TABLE tblEntiteiten (ID INT, Entiteit TEXT)",
+                                 "INSERT INTO tblFactuurafspraken VALUES (9, 'Jaarwerk', 0, 5, 2023, '1-1-2024', NULL, 1)",
+                                 "INSERT INTO tblFactuurafspraakregels VALUES (9, NULL, 0, 'ADM'), (9, 7, 0, 'ADM')", "INSERT INTO tblPersoneelEigen VALUES (7, 'JDV')")
+            v.AlsInstelling()
+            v.Zet("PMdb", v.Db)
+            v.Zet("PMFuncties", New BRANODEX.Functies)
+            v.Zet("PMDTfiller", f)
+            Dim rijen As DataTable = Venster.Tabel("RelatieID:i FactuurAfspraakID:i PersoonID:i JaarcodeInReg:i WerkcodeInReg:s ArtikelID:i Datum:d MedewInAfspraak:s JaarcodeInAfspraak:s WerkcodeInAfspraak:s ArtikelcodeInAfspraak:s AantalMatches:i",
+                {5, 9, 7, 2023, "ADM", DBNull.Value, New Date(2024, 3, 4), "", "", "", "", 0})
+
+            Dim passend As DataRow = v.Roep("drUpdateRow", rijen.Rows(0))
+            Assert.Equal({"JDV", "5"}, {passend("MedewInAfspraak"), passend("AantalMatches").ToString})
+        End Sub
+
     End Class
 
 End Namespace
