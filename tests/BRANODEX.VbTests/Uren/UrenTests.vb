@@ -454,6 +454,20 @@ Namespace Uren
             Assert.Equal({"JDV", "5"}, {passend("MedewInAfspraak"), passend("AantalMatches").ToString})
         End Sub
 
+        ''' <summary>A week sum that comes back empty (NULL) stops the count; the reader is closed all the same, so the
+        ''' window's next query on the same connection still runs.</summary>
+        <Fact>
+        Public Sub PlanurenTellingGeeftDeVerbindingVrijBijEenLegeDagsom()
+            Dim v As New Venster("FenriRaUren.PlanHoursEditWindow",
+                                 "CREATE TABLE tblUrenPlanningPerDag (IDUrenPerDag INTEGER PRIMARY KEY, PersoonID INT, Jaar INT, Week INT, Plan1 REAL, Plan2 REAL, Plan3 REAL, Plan4 REAL, Plan5 REAL, Plan6 REAL, Plan7 REAL)",
+                                 "CREATE TABLE tblPersoneelEigen (PersoonID INT, PersoneelsID TEXT)", "INSERT INTO tblPersoneelEigen VALUES (7, 'JDV')",
+                                 "INSERT INTO tblUrenPlanningPerDag (PersoonID, Jaar, Week, Plan2) VALUES (7, 2024, 10, 4)")
+            v.Zet("PMdb", v.Db) : v.Zet("iGeselecteerdJaar", 2024) : v.Zet("iGeselecteerdeWeek", 10) : v.Zet("sPersoonID", "JDV") : v.Zet("blNweWeekregel", True)
+
+            v.Roep("CountAllesReedsGeplandDezeWeek")
+            Assert.Equal(1, v.Db.GetCount("tblUrenPlanningPerDag"))
+        End Sub
+
     End Class
 
 End Namespace
