@@ -70,6 +70,9 @@ namespace System.Windows
         {
         }
 
+        /// <summary>Nothing gets focus either: the handlers that the windows attach and detach are only kept.</summary>
+        public event Input.KeyboardFocusChangedEventHandler LostKeyboardFocus;
+
         /// <summary>Nothing is drawn: an element that paints itself (the chart toolkit's) is never asked to.</summary>
         protected virtual void OnRender(Media.DrawingContext drawingContext)
         {
@@ -100,6 +103,8 @@ namespace System.Windows.Input
     }
 
     public delegate void KeyEventHandler(object sender, KeyEventArgs e);
+
+    public delegate void KeyboardFocusChangedEventHandler(object sender, KeyboardFocusChangedEventArgs e);
 
     public class MouseButtonEventArgs : MouseEventArgs
     {
