@@ -51,6 +51,10 @@ Partial Public Class ProgressWindow2
         ' Removal stores an empty string and keeps the progress record itself.
         hshUpdate.Add("Commentaar", "")
         PMdb.UpdateRecords("tblProgress", hshUpdate, hshFields)
+        If PMdb.ErrorCount > 0 Then
+            PMmisc.msgBoxError("Fout bij het verwijderen van de aantekening." & Environment.NewLine & Environment.NewLine & PMdb.GetErrorText(1), PMdb.GetErrorText(1), Me)
+            Exit Sub
+        End If
 
         Me.txtAantekening.Text = ""
         Me.txtAantekening.IsHitTestVisible = False
