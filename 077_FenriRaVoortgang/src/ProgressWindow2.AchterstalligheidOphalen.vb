@@ -190,12 +190,13 @@ Partial Public Class ProgressWindow2
                     If Not sTemp = "" Then
                         ' Only day and month of the plan date are kept, and the year becomes the
                         ' progress year plus one. A plan date of 15-5 for year 2023 gives
-                        ' 15-5-2024. The string is parsed with the current culture, and 29-2 in a
-                        ' non-leap year throws.
+                        ' 15-5-2024. The string is parsed with the current culture, and 29-2 becomes
+                        ' 28-2 in a non-leap year.
                         dPeriode = CDate(sTemp)
                         Dim sDag As String = dPeriode.Day.ToString
                         Dim sMaand As String = dPeriode.Month.ToString
                         Dim sJaar As String = (iJaar + 1).ToString
+                        If sMaand = "2" AndAlso sDag = "29" AndAlso Not Date.IsLeapYear(iJaar + 1) Then sDag = "28"
                         dPeriode = CDate(sDag & "-" & sMaand & "-" & sJaar)
 
                         If Not iOntv = 0 Then
