@@ -383,7 +383,7 @@ Partial Public Class ProgressWindow
             mnuOpschonenWPs.IsEnabled = False
         End If
         Me.Cursor = Cursors.Arrow
-        Mouse.OverrideCursor = Me.Cursor
+        Mouse.OverrideCursor = Nothing
         PMmisc.msgBoxInfo("Voortgangsjaar " & year & " is verwijderd!", MessageBoxButton.OK, Me)
     End Sub
 
