@@ -218,9 +218,8 @@ Partial Public Class ProgressWindow
     Private Sub lvwSelecteerbareWerkcodes_PreviewMouseMove(ByVal sender As Object, ByVal e As System.Windows.Input.MouseEventArgs)
         Dim pubMousePosition As Windows.Point = e.GetPosition(Nothing)
         Dim diff = pub_StartpointdraggedItemTab1 - pubMousePosition
-        ' AndAlso binds tighter than OrElse, so this reads as (pressed AndAlso X beyond threshold)
-        ' OrElse (Y beyond threshold).
-        If e.LeftButton = MouseButtonState.Pressed AndAlso Math.Abs(diff.X) > SystemParameters.MinimumHorizontalDragDistance OrElse Math.Abs(diff.Y) > SystemParameters.MinimumVerticalDragDistance Then
+        ' The system drag distances separate a click from a drag.
+        If e.LeftButton = MouseButtonState.Pressed AndAlso (Math.Abs(diff.X) > SystemParameters.MinimumHorizontalDragDistance OrElse Math.Abs(diff.Y) > SystemParameters.MinimumVerticalDragDistance) Then
             ' Nothing when the pointer is not over a row, which leaves no drag candidate.
             pub_draggedItemTab1 = FindAncestor(Of ListViewItem)(CType(e.OriginalSource, DependencyObject))
         End If
