@@ -51,6 +51,15 @@ Namespace Voortgang
             End Try
         End Function
 
+        ''' <summary>Mono's ODBC has no schema metadata: the columns that UpdateRecords checks are put in DataBase's cache.</summary>
+        Friend Sub KenTabel(tabel As String, ParamArray kolommen As String())
+            For Each k As String In kolommen
+                CType(GetType(DataBase).GetField("htColumnTypes", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(Db), Hashtable)(tabel & "." & k.Split(":"c)(0)) = k.Split(":"c)(1)
+                CType(GetType(DataBase).GetField("htColumnSizes", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(Db), Hashtable)(tabel & "." & k.Split(":"c)(0)) = 0
+            Next
+            GetType(DataBase).GetField("strCurrentTable", BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(Db, tabel.ToLower)
+        End Sub
+
     End Class
 
 End Namespace

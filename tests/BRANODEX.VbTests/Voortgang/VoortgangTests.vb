@@ -148,6 +148,91 @@ Namespace Voortgang
             Assert.Equal({"A", "Z", "AA", "ZZ", "AAA"}, {0, 25, 26, 701, 702}.Select(Function(i) CStr(v.Roep("ExcelColumnIndexToName", i))))
         End Sub
 
+        <Fact>
+        Public Sub SjabloonVoegtAlleenDeOntbrekendeWerkcodesToe()
+            Dim v As New Venster("ProgressWindow", "CREATE TABLE tblProgress (RelatieID INT, Jaar INT, Werkzaamheid TEXT)",
+                                 "INSERT INTO tblProgress VALUES (1, 2024, 'BTW')",
+                                 "CREATE TABLE tblVoortgangsControleSjablonenWerkcodes (GekoppeldeSjabloonID INT, Werkcode TEXT)",
+                                 "INSERT INTO tblVoortgangsControleSjablonenWerkcodes VALUES (5, 'BTW'), (5, 'IB')")
+            v.Zet("_mainDatabase", v.Db)
+            v.Zet("PMmisc", New BRANODEX.Miscelaneous)
+            Dim klanten As New DataTable
+            klanten.Columns.Add("RelatieID") : klanten.Rows.Add(1)
+            Dim klant As Object = v.Nieuw("lvwVoortgangsKlanten")
+            klant.Items.Add(klanten.DefaultView(0)) : klant.SelectedIndex = 0
+            Dim jaar As Object = v.Nieuw("cmbJaren")
+            Dim item As Object = Activator.CreateInstance(Type.GetType("System.Windows.Controls.ComboBoxItem, PresentationFramework"))
+            item.Content = "2024"
+            jaar.Items.Add(item) : jaar.SelectedIndex = 0
+            v.Nieuw("cmbNieuweWerkcode1")
+            Dim sjablonen As New DataTable
+            sjablonen.Columns.Add("SjabloonID", GetType(Integer)) : sjablonen.Rows.Add(5)
+            Dim sjabloon As Object = v.Nieuw("cmbNieuwSjabloon1")
+            sjabloon.IsEnabled = True
+            sjabloon.Items.Add(sjablonen.DefaultView(0)) : sjabloon.SelectedIndex = 0
+            v.Nieuw("PopupJaarWerkcodesToevoegen")
+
+            ' Template 5 holds BTW, which the client already has for 2024, and IB.
+            v.Roep("cmdBevestigenNieuweJaarWerkzaamheid_Click", Nothing, Nothing)
+
+            Dim dt As New DataTable
+            v.Db.GetData("SELECT Werkzaamheid FROM tblProgress WHERE RelatieID=1 AND Jaar=2024 ORDER BY Werkzaamheid", dt)
+            Assert.Equal({"BTW", "IB"}, dt.Rows.Cast(Of DataRow).Select(Function(r) CStr(r(0))))
+        End Sub
+
+        <Fact>
+        Public Sub DeadlineVanPlandatum29FebruariKomtMetUitlegInDeTooltip()
+            Dim oud As CultureInfo = Thread.CurrentThread.CurrentCulture
+            Thread.CurrentThread.CurrentCulture = New CultureInfo("nl-NL")
+            Try
+                Dim v As New Venster("ProgressWindow2",
+                                     "CREATE TABLE tblVoortgangsControle (Werkcode TEXT, Periodes INT, LimietDatumOntvangen INT, IsPlanDatum INT)",
+                                     "INSERT INTO tblVoortgangsControle VALUES ('JR', 1, 30, 1)",
+                                     "CREATE TABLE tblProgress (ID INT, RelatieID INT, Jaar INT, Werkzaamheid TEXT)", "INSERT INTO tblProgress VALUES (9, 1, 2024, 'JR')",
+                                     "CREATE TABLE tblNAW (RelatieID INT, Zoekcode TEXT)", "INSERT INTO tblNAW VALUES (1, 'JANSEN')",
+                                     "CREATE TABLE tblWerkcodes (Werkcode TEXT, WerkcodegroepID INT)", "INSERT INTO tblWerkcodes VALUES ('JR', 3)",
+                                     "CREATE TABLE tblWerkcodegroepen (ID INT, Naam TEXT)", "INSERT INTO tblWerkcodegroepen VALUES (3, 'Jaarrekening PD')",
+                                     "CREATE TABLE Klanten (RelatieID INT, PlanDatumJaarrekening TEXT)", "INSERT INTO Klanten VALUES (1, '2024-02-29')")
+                v.Zet("PMdb", v.Db)
+                v.Nieuw("PopupDatePicker")
+                Dim knop As Object = v.Nieuw("Per1Ontv")
+                ' A button not yet checked off shows "...", here as its own string as the view gives it.
+                knop.Tag = 9 : knop.Content = New String("."c, 3)
+
+                v.Roep("BerekenDeadLine", knop, 1, "LimietDatumOntvangen")
+
+                ' The plan date moves to 28 February of the next year, 30 days before it is 29 January.
+                Assert.Equal("Datum deadline: " & New Date(2025, 1, 29).ToLongDateString & Environment.NewLine &
+                             "(dubbelklik om de datum van vandaag in te voeren," & Environment.NewLine &
+                             "óf rechtsklik om de kalender te openen en een andere datum in te voeren)", knop.ToolTip)
+            Finally
+                Thread.CurrentThread.CurrentCulture = oud
+            End Try
+        End Sub
+
+        <Fact>
+        Public Sub AantekeningDieNietIsOpgeslagenWordtNietAlsOpgeslagenGetoond()
+            Dim v As New Venster("ProgressWindow2", "CREATE TABLE tblProgress (ID INT, Commentaar TEXT)", "INSERT INTO tblProgress VALUES (4, '')",
+                                 "CREATE TRIGGER vergrendeld BEFORE UPDATE ON tblProgress BEGIN SELECT RAISE(ABORT, 'Record is vergrendeld'); END")
+            ' The trigger refuses the update, as a locked record does.
+            v.KenTabel("tblProgress", "ID:int", "Commentaar:nvarchar")
+            v.Zet("PMdb", v.Db)
+            v.Zet("PMmisc", New BRANODEX.Miscelaneous)
+            v.Zet("PMfuncties", New BRANODEX.Functies)
+            v.Nieuw("txtCommentaar").Text = "Stukken nagevraagd"
+            v.Nieuw("txtID").Text = "4"
+            Dim aantekening As Object = v.Nieuw("txtAantekening")
+            aantekening.Text = ""
+            v.Nieuw("imgAantekening")
+            Dim popup As Object = v.Nieuw("PopupCommentaar")
+            popup.IsOpen = True
+
+            v.Roep("cmdOpslaanCommentaar_Click", Nothing, Nothing)
+
+            Assert.Equal("", aantekening.Text)
+            Assert.True(popup.IsOpen)
+        End Sub
+
         <Theory>
         <InlineData("rptVoortgangOverzichtVisueel", "dsVoortgang_tblVoortgangPerKlant", "ZoekCode|Werkcode|Fase|Uitvoerder1|Per13")>
         <InlineData("rptPlanDataJaarrekeningen", "dsVoortgang_tblPlanDataJaarrekeningen", "Zoekcode|BedrijfsNaam|PlanDatum|Ontvangen|VerzendenGereed")>
