@@ -541,7 +541,7 @@ Partial Public Class InvoiceExportWindow
       Mouse.OverrideCursor = Me.Cursor
       PMfuncties.GenereerUrenRapportInFrmReport(PMdb, "tblOverzichtFactuurbedragen", "dsFacturen_tblOverzichtFactuurbedragen", "rptOverzichtFactuurBedragen", "Overzicht factuurbedragen per klant", sRapportSelectieInfo, strSQLrapport, Nothing)
       Me.Cursor = Cursors.Arrow
-      Mouse.OverrideCursor = Me.Cursor
+      Mouse.OverrideCursor = Nothing
     End If
 
   End Sub

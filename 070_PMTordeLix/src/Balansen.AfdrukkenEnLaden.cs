@@ -666,8 +666,8 @@ END");
             if (globalRelatieID > 0)
                 ZoekRelatie(globalRelatieID);
 
-            // Arrow is set as the cursor override when startup ends.
-            System.Windows.Input.Mouse.OverrideCursor = Cursors.Arrow;
+            // The cursor override is cleared when startup ends.
+            System.Windows.Input.Mouse.OverrideCursor = null;
 
         }
         #endregion

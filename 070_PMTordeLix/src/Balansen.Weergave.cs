@@ -268,7 +268,7 @@ namespace PM_TordeLix
 			VM.ShowDialog();
 			dtLSheet.Dispose();
 			this.Opacity = 1;
-			Mouse.OverrideCursor = Cursors.Arrow;
+			Mouse.OverrideCursor = null;
 		}
 
 		private void cmdPrintLeadsheet_CanExecute(object sender, CanExecuteRoutedEventArgs e)

@@ -46,14 +46,14 @@ Partial Public Class PersonnelCardWindow
             VulVerlofSchema()
 
             Me.Cursor = System.Windows.Input.Cursors.Arrow
-            System.Windows.Input.Mouse.OverrideCursor = Me.Cursor
+            System.Windows.Input.Mouse.OverrideCursor = Nothing
 
             PMmisc.msgBoxInfo("Uw verlofaanvraag is ingetrokken!", MessageBoxButton.OK, Me)
 
         Catch ex As Exception
 
             Me.Cursor = System.Windows.Input.Cursors.Arrow
-            System.Windows.Input.Mouse.OverrideCursor = Me.Cursor
+            System.Windows.Input.Mouse.OverrideCursor = Nothing
 
             PMmisc.msgBoxError("Fout bij verwijderen van verlofaanvraag." & Environment.NewLine & Environment.NewLine & ".NET foutmelding: " & ex.Message, ex.Message, Nothing)
         End Try
@@ -149,7 +149,7 @@ Partial Public Class PersonnelCardWindow
                     If _database.ErrorCount > 0 Then
 
                         Me.Cursor = System.Windows.Input.Cursors.Arrow
-                        System.Windows.Input.Mouse.OverrideCursor = Me.Cursor
+                        System.Windows.Input.Mouse.OverrideCursor = Nothing
 
                         Dim sDbError As String = _database.GetErrorText(1)
                         PMmisc.msgBoxError("Er is een fout opgetreden bij het wegschrijven van de plangegevens naar SQL Server!" & Environment.NewLine & Environment.NewLine &
@@ -186,14 +186,14 @@ Partial Public Class PersonnelCardWindow
             VulVerlofSchema()
 
             Me.Cursor = System.Windows.Input.Cursors.Arrow
-            System.Windows.Input.Mouse.OverrideCursor = Me.Cursor
+            System.Windows.Input.Mouse.OverrideCursor = Nothing
 
             PMmisc.msgBoxInfo("Uw verlofaanvraag, alsmede de geplande uren, zijn verwijderd!", MessageBoxButton.OK, Me)
 
         Catch ex As Exception
 
             Me.Cursor = System.Windows.Input.Cursors.Arrow
-            System.Windows.Input.Mouse.OverrideCursor = Me.Cursor
+            System.Windows.Input.Mouse.OverrideCursor = Nothing
 
             PMmisc.msgBoxError("Fout bij verwijderen van planuren en verlofaanvraag." & Environment.NewLine & Environment.NewLine & ".NET foutmelding: " & ex.Message, ex.Message, Nothing)
 
@@ -253,14 +253,14 @@ Partial Public Class PersonnelCardWindow
             Next
 
             Me.Cursor = System.Windows.Input.Cursors.Arrow
-            System.Windows.Input.Mouse.OverrideCursor = Me.Cursor
+            System.Windows.Input.Mouse.OverrideCursor = Nothing
 
             PMmisc.msgBoxInfo(sMessage, MessageBoxButton.OK, Me)
 
         Catch ex As Exception
 
             Me.Cursor = System.Windows.Input.Cursors.Arrow
-            System.Windows.Input.Mouse.OverrideCursor = Me.Cursor
+            System.Windows.Input.Mouse.OverrideCursor = Nothing
 
             PMmisc.msgBoxError("Fout bij ophalen van verlofaanvraag." & Environment.NewLine & Environment.NewLine & ".NET foutmelding: " & ex.Message, ex.Message, Nothing)
 
@@ -269,7 +269,7 @@ Partial Public Class PersonnelCardWindow
         ' Reached on success and after an error, so the wait cursor is always reset
         ' here.
         Me.Cursor = System.Windows.Input.Cursors.Arrow
-        System.Windows.Input.Mouse.OverrideCursor = Me.Cursor
+        System.Windows.Input.Mouse.OverrideCursor = Nothing
 
     End Sub
 #End Region

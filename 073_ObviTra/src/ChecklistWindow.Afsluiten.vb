@@ -53,7 +53,7 @@ Partial Public Class ChecklistWindow
       ' shows no note.
       If _dataBase.ErrorCount > 0 Then
         Cursor = Cursors.Arrow
-        Mouse.OverrideCursor = Cursor
+        Mouse.OverrideCursor = Nothing
         ErrorText = _dataBase.GetErrorText(1)
         PMmisc.msgBoxError("Er is een fout opgetreden bij het wegschrijven van de verlofgegevens naar SQL Server!" & Environment.NewLine & Environment.NewLine &
                     "De gewijzigde gegevens zijn NIET opgeslagen. Probeert u het nog een keer of neem contact op met de systeembeheerder." & Environment.NewLine & Environment.NewLine &
@@ -108,7 +108,7 @@ Partial Public Class ChecklistWindow
             ' before this one stay saved.
             If _dataBase.ErrorCount > 0 Then
               Cursor = Cursors.Arrow
-              Mouse.OverrideCursor = Cursor
+              Mouse.OverrideCursor = Nothing
               Dim ErrorText2 As String = _dataBase.GetErrorText(1)
               PMmisc.msgBoxError("Er is een fout opgetreden bij het wegschrijven van de verlofgegevens naar SQL Server!" & Environment.NewLine & Environment.NewLine &
                           "De gewijzigde gegevens zijn NIET opgeslagen. Probeert u het nog een keer of neem contact op met de systeembeheerder." & Environment.NewLine & Environment.NewLine &
@@ -129,7 +129,7 @@ Partial Public Class ChecklistWindow
             _dataBase.InsertRecord("tblUrenPlanningPerDag", selectionCriteriaTblUrenPlanningPerDag)
             If _dataBase.ErrorCount > 0 Then
               Cursor = Cursors.Arrow
-              Mouse.OverrideCursor = Cursor
+              Mouse.OverrideCursor = Nothing
               Dim ErrorText2 As String = _dataBase.GetErrorText(1)
               PMmisc.msgBoxError("Er is een fout opgetreden bij het wegschrijven van de verlofgegevens naar SQL Server!" & Environment.NewLine & Environment.NewLine &
                           "De gewijzigde gegevens zijn NIET opgeslagen. Probeert u het nog een keer of neem contact op met de systeembeheerder." & Environment.NewLine & Environment.NewLine &
@@ -195,7 +195,7 @@ Partial Public Class ChecklistWindow
       AddHandler lvwVerlofAanvragen.SelectionChanged, AddressOf lvwVerlofAanvragen_SelectionChanged
 
       Cursor = Cursors.Arrow
-      Mouse.OverrideCursor = Cursor
+      Mouse.OverrideCursor = Nothing
 
       If NotitieOpgeslagen Then
         PMmisc.msgBoxInfo("De verlofaanvraag is afgehandeld! De aanvrager krijgt een bericht.", MessageBoxButton.OK, Nothing)

@@ -226,7 +226,7 @@ Partial Public Class ChecklistWindow
         ' cursor set elsewhere would stay behind.
         If _dataTable.Rows.Count = 0 Then
             Me.Cursor = Cursors.Arrow
-            Mouse.OverrideCursor = Me.Cursor
+            Mouse.OverrideCursor = Nothing
             Close()
         End If
         lvwVerlofAanvragen.DataContext = _dataTable
@@ -287,7 +287,7 @@ Partial Public Class ChecklistWindow
         Call VulListViewAanvraagDatums()
 
         Me.Cursor = Cursors.Arrow
-        Mouse.OverrideCursor = Me.Cursor
+        Mouse.OverrideCursor = Nothing
     End Sub
 
     Private Sub CleanVerlofSchema()

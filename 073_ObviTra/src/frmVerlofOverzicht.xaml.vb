@@ -268,7 +268,7 @@ Partial Public Class LeaveOverviewWindow
         PMdtPersoneel.DefaultView.Sort = "PersoneelsID"
         lvwPersoneel.DataContext = PMdtPersoneel
         Me.Cursor = Cursors.Arrow
-        Mouse.OverrideCursor = Me.Cursor
+        Mouse.OverrideCursor = Nothing
     End Sub
 
     Private Sub chkAangevinkt_Click(sender As Object, e As RoutedEventArgs)
@@ -663,7 +663,7 @@ Partial Public Class LeaveOverviewWindow
         ' The flag is reset so the next run does not start out cancelled.
         App.bProcedureCancel = False
         Me.Cursor = Cursors.Arrow
-        Mouse.OverrideCursor = Me.Cursor
+        Mouse.OverrideCursor = Nothing
         oFrmMsgBox.cmdAnnuleren.Visibility = Visibility.Hidden
         oFrmMsgBox.Close()
     End Sub

@@ -203,7 +203,7 @@ REGISTRATIONSCREEN:
                         End If
 
                         Me.Cursor = Cursors.Arrow
-                        Mouse.OverrideCursor = Me.Cursor
+                        Mouse.OverrideCursor = Nothing
                         PMmisc.msgBoxInfo("Bestand toegevoegd aan werkprogramma.", MessageBoxButton.OK, Nothing)
                     End If
                 End If

@@ -154,8 +154,7 @@ Partial Public Class RubriekenBeheerWindow
         End Try
 
         Me.Cursor = Cursors.Arrow
-        ' The override is set to Arrow here rather than cleared as in the constructor.
-        Mouse.OverrideCursor = Me.Cursor
+        Mouse.OverrideCursor = Nothing
         frmMsg.Close()
 
     End Sub

@@ -138,7 +138,7 @@ Partial Public Class SelectiesWindow
 
             ' cursor op pijl
             Me.Cursor = Cursors.Arrow
-            Mouse.OverrideCursor = Me.Cursor
+            Mouse.OverrideCursor = Nothing
 
             frmWacht.Close()
 

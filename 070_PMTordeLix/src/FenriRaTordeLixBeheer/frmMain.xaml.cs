@@ -359,7 +359,7 @@ namespace FenriRaTordeLixBeheer
             this.tabProgress.ToolTip = this.PMFuncties.SplitToolTip(htTeksten[sProgInfoText].ToString());
             this.tabDeblock.ToolTip = this.PMFuncties.SplitToolTip(htTeksten[sBlokInfoText].ToString());
 
-            System.Windows.Input.Mouse.OverrideCursor = System.Windows.Input.Cursors.Arrow;
+            System.Windows.Input.Mouse.OverrideCursor = null;
         }
         #endregion
         #region TabControl Changes

@@ -442,10 +442,10 @@ Einde:
         '------------------------------------------------
         If sCheckmsgBox <> "" Then
             CheckValues = False
-            ' The override cursor is set to Arrow so the message box is not shown under a wait
-            ' cursor. It stays overridden after the box closes.
+            ' The override cursor is cleared so the message box is not shown under a wait
+            ' cursor.
             Cursor = Input.Cursors.Arrow
-            Input.Mouse.OverrideCursor = Cursor
+            Input.Mouse.OverrideCursor = Nothing
             PMmisc.msgBoxInfo(sCheckmsgBox & Environment.NewLine & Environment.NewLine & "Uw huidige invoer kan niet worden opgeslagen.", MessageBoxButton.OK, Me)
             CheckValues = False
             Exit Function
