@@ -275,7 +275,7 @@ Partial Public Class ProgressWindow2
                 If Me.tbCtrl.SelectedIndex = 6 Then
                     If Me.lvwWerkzaamhedenAfgevinkt.Items.Count > 0 Then
                         Me.lvwWerkzaamhedenAfgevinkt.SelectedIndex = iSelectedIndex
-                        Me.lvwWerkzaamhedenAfgevinkt.ScrollIntoView(Me.lvwWerkzaamhedenAfgevinkt.Items(Me.lvwWerkzaamhedenAfgevinkt.SelectedIndex))
+                        If Me.lvwWerkzaamhedenAfgevinkt.SelectedIndex >= 0 Then Me.lvwWerkzaamhedenAfgevinkt.ScrollIntoView(Me.lvwWerkzaamhedenAfgevinkt.SelectedItem)
                     End If
                 End If
             End If
