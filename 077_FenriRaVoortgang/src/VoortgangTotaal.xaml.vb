@@ -434,7 +434,14 @@ Partial Public Class ProgressWindow2
             Dim htUpdate As New Hashtable
             htUpdate.Add(If(sVeldnaam, ""), dtAfvinkdatum)
             PMdb.UpdateRecords("tblProgress", htUpdate, htWhereArguments)
-            If PMdb.ErrorCount > 0 Then PMdb.GetErrorText(1)
+            If PMdb.ErrorCount > 0 Then
+                pub_SelectedDeadlineButton.Content = sContent
+                Cursor = Cursors.Arrow
+                Mouse.OverrideCursor = Nothing
+                PMmisc.msgBoxError("Er is een fout opgetreden bij het wegschrijven van de afhandeldatum!" & Environment.NewLine & Environment.NewLine &
+                                   "SQL Server foutmelding: " & PMdb.GetErrorText(1), PMdb.GetErrorText(1), Me)
+                Exit Sub
+            End If
             ' VulMainDataTable runs after the write only when the week list checkbox is ticked.
             If chkActiveerDeactiveerWeeklijst.IsChecked Then VulMainDataTable()
             Dim style As Style = CType(FindResource("PMPeriodeButtonDone"), Style)
@@ -455,7 +462,13 @@ Partial Public Class ProgressWindow2
             Dim htUpdate As New Hashtable
             htUpdate.Add(If(sVeldnaam, ""), Nothing)
             PMdb.UpdateRecords("tblProgress", htUpdate, htWhereArguments)
-            If PMdb.ErrorCount > 0 Then PMdb.GetErrorText(1)
+            If PMdb.ErrorCount > 0 Then
+                Cursor = Cursors.Arrow
+                Mouse.OverrideCursor = Nothing
+                PMmisc.msgBoxError("Er is een fout opgetreden bij het wegschrijven van de afhandeldatum!" & Environment.NewLine & Environment.NewLine &
+                                   "SQL Server foutmelding: " & PMdb.GetErrorText(1), PMdb.GetErrorText(1), Me)
+                Exit Sub
+            End If
             If chkActiveerDeactiveerWeeklijst.IsChecked Then VulMainDataTable()
             pub_SelectedDeadlineButton.Style = CType(FindResource("PMPeriodeButton"), Style)
             pub_SelectedDeadlineButton.Foreground = New SolidColorBrush(Colors.White)
