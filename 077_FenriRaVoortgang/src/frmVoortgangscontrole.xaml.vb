@@ -311,7 +311,7 @@ Partial Public Class ProgressWindow
 
                         ' The insert is skipped when GetValue finds an existing value for this
                         ' client, year and code. The empty default marks "not found".
-                        If _mainDatabase.GetValue("Werkcode", "tblProgress", "RelatieID=" & lngKlant & " AND Jaar=" & lngJaar & " AND Werkcode='" & sWerkcode.Replace("'", "''") & "'", "").ToString = "" Then
+                        If _mainDatabase.GetValue("Werkzaamheid", "tblProgress", "RelatieID=" & lngKlant & " AND Jaar=" & lngJaar & " AND Werkzaamheid='" & sWerkcode.Replace("'", "''") & "'", "").ToString = "" Then
 
                             sSql = " INSERT INTO tblProgress (RelatieID, Jaar, Werkzaamheid)" &
                                     " VALUES (" & lngKlant & ", " & lngJaar & ", '" & sWerkcode.Replace("'", "''") & "')"
