@@ -55,6 +55,39 @@ Namespace Voortgang
         End Sub
 
         <Fact>
+        Public Sub NieuweKlantKrijgtElkeWerkcodeVanSjabloonEnKeuzeEenKeer()
+            Dim v As New Venster("ProgressWindow", "CREATE TABLE tblProgress (ID INTEGER PRIMARY KEY, RelatieID INT, Jaar INT, Werkzaamheid TEXT, Verantw1 INT, Verantw2 INT)",
+                                 "CREATE TABLE tblVoortgangsControleSjablonenWerkcodes (GekoppeldeSjabloonID INT, Werkcode TEXT)",
+                                 "INSERT INTO tblVoortgangsControleSjablonenWerkcodes VALUES (3, 'BTW'), (3, 'IB'), (4, 'SAL')")
+            v.Zet("_mainDatabase", v.Db)
+            v.Zet("PMmisc", New BRANODEX.Miscelaneous)
+            Dim kies = Sub(combo As String, kolom As String, waarde As Object)
+                           Dim dt As New DataTable
+                           dt.Columns.Add(kolom, waarde.GetType())
+                           dt.Rows.Add(waarde)
+                           Dim c As Object = v.Nieuw(combo)
+                           c.Items.Add(dt.DefaultView(0))
+                           c.SelectedIndex = 0
+                       End Sub
+            ' Client 7 in 2025: work code BTW picked on its own and template 3 (BTW and IB) as well.
+            kies("cmbNieuweKlant", "RelatieID", 7)
+            kies("cmbNieuweWerkcode", "Werkcode", "BTW")
+            kies("cmbNieuwSjabloon", "SjabloonID", 3)
+            Dim jaar As Object = v.Nieuw("NewYearComboBox")
+            Dim item As Object = Activator.CreateInstance(Type.GetType("System.Windows.Controls.ComboBoxItem, PresentationFramework"))
+            item.Content = "2025"
+            jaar.Items.Add(item)
+            jaar.SelectedIndex = 0
+            v.Nieuw("PopupKlanten")
+
+            v.Roep("cmdBevestigenNieuweKlant_Click", Nothing, Nothing)
+
+            Dim dt2 As New DataTable
+            v.Db.GetData("SELECT RelatieID, Jaar, Werkzaamheid FROM tblProgress ORDER BY Werkzaamheid", dt2)
+            Assert.Equal({"7|2025|BTW", "7|2025|IB"}, dt2.Rows.Cast(Of DataRow).Select(Function(r) String.Join("|", r.ItemArray)))
+        End Sub
+
+        <Fact>
         Public Sub PeriodenEindigenOpHunDatumEnKnoppenOpHunVak()
             Dim oud As CultureInfo = Thread.CurrentThread.CurrentCulture
             ' The program builds its period dates as day-month-year text, read in the Dutch culture it runs in.
