@@ -88,6 +88,36 @@ Namespace Voortgang
         End Sub
 
         <Fact>
+        Public Sub NieuweUitvoerderKomtOpElkeAangevinkteRegelOokNaEenWerkcodeZonderRegels()
+            Dim v As New Venster("ResponsibilityWindow", "CREATE TABLE tblProgress (ID INTEGER PRIMARY KEY, RelatieID INT, Jaar INT, Werkzaamheid TEXT, Verantw1 INT, Verantw2 INT)",
+                                 "INSERT INTO tblProgress VALUES (1, 7, 2025, 'BTW', NULL, NULL), (2, 8, 2025, 'BTW', NULL, NULL)")
+            v.Zet("PMdb", v.Db)
+            v.Zet("PMmisc", New BRANODEX.Miscelaneous)
+            Dim kies = Sub(combo As String, persoon As Integer)
+                           Dim dt As New DataTable
+                           dt.Columns.Add("PersoonID", GetType(Integer))
+                           dt.Rows.Add(persoon)
+                           Dim c As Object = v.Nieuw(combo)
+                           c.Items.Add(dt.DefaultView(0))
+                           c.SelectedIndex = 0
+                       End Sub
+            ' The list of lines without an executor; work code IB has no progress line yet, so its ID is empty.
+            kies("cmbUitvoerders", 0)
+            kies("cmbWijzigUitvoerders", 5)
+            v.Nieuw("PopupWijzigUitvoerder")
+            Dim regels As New DataTable
+            regels.Columns.Add("Aangevinkt") : regels.Columns.Add("ID", GetType(Integer)) : regels.Columns.Add("Werkcode")
+            regels.Rows.Add("True", 1, "BTW") : regels.Rows.Add("True", DBNull.Value, "IB") : regels.Rows.Add("True", 2, "BTW")
+            v.Zet("PMdtToegewezenUItvoerders", regels)
+
+            v.Roep("cmdBevestigenUitvoerderWijzigen_Click", Nothing, Nothing)
+
+            Dim dt2 As New DataTable
+            v.Db.GetData("SELECT ID, Verantw1 FROM tblProgress ORDER BY ID", dt2)
+            Assert.Equal({"1|5", "2|5"}, dt2.Rows.Cast(Of DataRow).Select(Function(r) String.Join("|", r.ItemArray)))
+        End Sub
+
+        <Fact>
         Public Sub PeriodenEindigenOpHunDatumEnKnoppenOpHunVak()
             Dim oud As CultureInfo = Thread.CurrentThread.CurrentCulture
             ' The program builds its period dates as day-month-year text, read in the Dutch culture it runs in.
