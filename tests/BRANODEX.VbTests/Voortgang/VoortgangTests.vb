@@ -296,6 +296,17 @@ Namespace Voortgang
             Assert.True(popup.IsOpen)
         End Sub
 
+        <Fact>
+        Public Sub ZonderAangevinkteKlantIsDeKlantenclausuleGeldigeSql()
+            Dim v As New Venster("ProgressReportWindow")
+            Dim klanten As New DataTable
+            klanten.Columns.Add("RelatieID") : klanten.Columns.Add("Aangevinkt")
+            klanten.Rows.Add(1, "False") : klanten.Rows.Add(2, "False")
+            v.Zet("PMdtVoortgangsKlantenTab3", klanten)
+
+            Assert.Equal(" And Klanten.RelatieID In (NULL)", v.Roep("SGetAangevinktClausule"))
+        End Sub
+
         <Theory>
         <InlineData("rptVoortgangOverzichtVisueel", "dsVoortgang_tblVoortgangPerKlant", "ZoekCode|Werkcode|Fase|Uitvoerder1|Per13")>
         <InlineData("rptPlanDataJaarrekeningen", "dsVoortgang_tblPlanDataJaarrekeningen", "Zoekcode|BedrijfsNaam|PlanDatum|Ontvangen|VerzendenGereed")>
