@@ -143,7 +143,10 @@ Partial Public Class AuditPlanWindow
             OpslaanAfronding(1, iID, "ControleAfgerond", bValue, "GecontroleerdDoor", "GecontroleerdOp", "Gecontroleerd", txtControleDoor, txtControleDatum, Date.Today, chkControleAfgerond, xGeselecteerdeRegel)
 
         Catch ex As Exception
-
+            chkControleAfgerond.IsChecked = Not bValue
+            PMmisc.msgBoxError("Fout bij wegschrijven van afronding!" & Environment.NewLine & Environment.NewLine & _
+                                "Uw wijziging(en) worden niet opgeslagen. Probeert u het opnieuw." & Environment.NewLine & Environment.NewLine & _
+                                ".NET foutmelding: " & ex.Message, ex.Message, Me)
         End Try
 
 
@@ -164,7 +167,10 @@ Partial Public Class AuditPlanWindow
             OpslaanAfronding(1, iID, "Afgerond", bValue, "AfgewikkeldDoor", "AfgewikkeldOp", "Afgewikkeld", txtAfwikkelingDoor, txtAfwikkelingsDatum, Date.Today, chkAfwikkelingAfgerond, xGeselecteerdeRegel)
 
         Catch ex As Exception
-
+            chkAfwikkelingAfgerond.IsChecked = Not bValue
+            PMmisc.msgBoxError("Fout bij wegschrijven van afronding!" & Environment.NewLine & Environment.NewLine & _
+                                "Uw wijziging(en) worden niet opgeslagen. Probeert u het opnieuw." & Environment.NewLine & Environment.NewLine & _
+                                ".NET foutmelding: " & ex.Message, ex.Message, Me)
         End Try
 
     End Sub
