@@ -91,7 +91,7 @@ Partial Public Class ClientWorkProgramsWindow
                         End If
 
                         'Controleren op verantwoordelijke
-                        If _database.GetCount("PersoonID", "tblGeleideAccControleVerantwoordelijken", "WPID=" & iWPID & " AND PersoonID=" & iVerantwoordelijkeID & " AND Type='" & sVerantwoordelijkeType & "'") = 0 Then
+                        If _database.GetCount("PersoonID", "tblGeleideAccControleVerantwoordelijken", "WPID=" & iWPID & " AND InstructieID=0 AND PersoonID=" & iVerantwoordelijkeID & " AND Type='" & sVerantwoordelijkeType & "'") = 0 Then
                             frmStatusInfo.txtMsg.Text = "Toevoegen verantwoordelijke aan werkprogramma van " & dtRow("BedrijfsNaam").ToString & "..."
                             PMmisc.DoEvents()
                             iGekozenAantal += 1
