@@ -514,7 +514,7 @@ Partial Public Class AuditPlanWindow
                               "Metagegevens kunnen niet worden getoond.", MessageBoxButton.OK, Nothing)
         End If
         Me.Cursor = Input.Cursors.Arrow
-        Mouse.OverrideCursor = Me.Cursor
+        Mouse.OverrideCursor = Nothing
 
     End Sub
 
