@@ -32,7 +32,7 @@ Namespace EvvoZaTests
                     veld.SetValue(W, If(veld.Name.EndsWith("2"), New DataBase(bestand), Db))
                 ElseIf t Is GetType(Miscelaneous) OrElse t Is GetType(DataTable) OrElse t Is GetType(Global.EvvoZa.ClsFuncties) Then
                     veld.SetValue(W, Activator.CreateInstance(t))
-                ElseIf {"System.Windows.Controls", "BRANODEX.Controls", "SortableWPFGridView"}.Contains(t.Namespace) Then
+                ElseIf {"System.Windows.Controls", "BRANODEX.Controls", "SortableWPFGridView"}.Contains(t.Namespace) OrElse t Is GetType(Global.BRANODEX.DatePicker) Then
                     veld.SetValue(W, FormatterServices.GetUninitializedObject(t))
                 End If
             Next
