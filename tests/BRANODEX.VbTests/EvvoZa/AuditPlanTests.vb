@@ -121,6 +121,13 @@ Namespace EvvoZaTests
         End Sub
 
         <Fact>
+        Public Sub GeexporteerdWordtHersteldNietVerminkt()
+            Dim f As New Global.EvvoZa.ClsFuncties
+            Assert.Equal({"Gegevens geëxporteerd", "Gegevens geëxporteerd", "Gegevens geëxporteerd"},
+                         {"Gegevens gexporteerd", "Gegevens geexporteerd", "Gegevens geëxporteerd"}.Select(Function(t) f.AP_ASCIIconversie(t)).ToArray())
+        End Sub
+
+        <Fact>
         Public Sub AfwikkellijstAantalEnHeropenen()
             Dim v As New Venster("AnnualSettlementFormsControl")
             Assert.Equal({3, 0, 0}, {v.Roep("WijzigAantal", "+", 2), v.Roep("WijzigAantal", "-", 1), v.Roep("WijzigAantal", "-", 0)}.Cast(Of Integer).ToArray())
