@@ -128,6 +128,23 @@ Namespace EvvoZaTests
         End Sub
 
         <Fact>
+        Public Sub OpgeslagenWekkerdatumBlijftBijHerstellen()
+            Dim v As New Venster("AuditPlanWindow", "CREATE TABLE tblGeleideAccContrRubrieken (IDRubr INT, UitgevoerdDeadline TEXT, GecontroleerdDeadline TEXT)", "INSERT INTO tblGeleideAccContrRubrieken VALUES (9,'2024-05-01','2024-05-02')")
+            v.KenTabel("tblGeleideAccContrRubrieken", "UitgevoerdDeadline:datetime", "GecontroleerdDeadline:datetime", "IDRubr:int")
+            Dim knoppen = {v("_cmdBevestigDeadlineUitgevoerd"), v("_cmdResetDeadlineUitgevoerd"), v("_cmdBevestigDeadlineGecontroleerd"), v("_cmdResetDeadlineGecontroleerd")}
+            Dim dt As New DataTable
+            dt.Columns.Add("IDRubr", GetType(Integer)) : dt.Columns.Add("UitgevoerdDeadline", GetType(Date)) : dt.Columns.Add("GecontroleerdDeadline", GetType(Date))
+            dt.Rows.Add(9, #5/1/2024#, #5/2/2024#) : dt.AcceptChanges()
+            dt.Rows(0)("UitgevoerdDeadline") = #6/1/2024#
+            dt.Rows(0)("GecontroleerdDeadline") = #6/2/2024#
+            v.Roep("OpslaanDeadlines", dt, "tblGeleideAccContrRubrieken", "IDRubr", "UitgevoerdDeadline", knoppen(0), knoppen(1))
+            ' Herstellen geeft de opgeslagen datum terug; de niet opgeslagen wijziging van de controle blijft herstelbaar.
+            v.Roep("ResetDeadlines", dt, "UitgevoerdDeadline", knoppen(0), knoppen(1))
+            v.Roep("ResetDeadlines", dt, "GecontroleerdDeadline", knoppen(2), knoppen(3))
+            Assert.Equal({#6/1/2024#, #5/2/2024#}, {CDate(dt.Rows(0)("UitgevoerdDeadline")), CDate(dt.Rows(0)("GecontroleerdDeadline"))})
+        End Sub
+
+        <Fact>
         Public Sub AfwikkellijstAantalEnHeropenen()
             Dim v As New Venster("AnnualSettlementFormsControl")
             Assert.Equal({3, 0, 0}, {v.Roep("WijzigAantal", "+", 2), v.Roep("WijzigAantal", "-", 1), v.Roep("WijzigAantal", "-", 0)}.Cast(Of Integer).ToArray())
