@@ -145,6 +145,21 @@ Namespace EvvoZaTests
         End Sub
 
         <Fact>
+        Public Sub MislukteAfrondingToontGeenUitvoerder()
+            Dim v As New Venster("AuditPlanWindow", "CREATE TABLE tblGeleideAccControle (ID INT)", "INSERT INTO tblGeleideAccControle VALUES (40)",
+                "CREATE TABLE tblGeleideAccContrRubrieken (ID INT, IDRubr INT, UitvoerAfgerond INT, ControleAfgerond INT, Afgerond INT, UitgevoerdDoor INT, UitgevoerdOp TEXT)",
+                "INSERT INTO tblGeleideAccContrRubrieken VALUES (40,9,0,0,0,NULL,NULL)",
+                "CREATE TRIGGER vergrendeld BEFORE UPDATE ON tblGeleideAccContrRubrieken BEGIN SELECT RAISE(ABORT, 'instructie is vergrendeld'); END")
+            v.KenTabel("tblGeleideAccContrRubrieken", "UitvoerAfgerond:bit", "UitgevoerdDoor:int", "UitgevoerdOp:datetime", "IDRubr:int")
+            Dim chk = v("_chkUitvoeringAfgerond")
+            chk.IsChecked = True ' zoals na de klik van de gebruiker
+            v.Roep("OpslaanAfronding", 1, 9L, "UitvoerAfgerond", True, "UitgevoerdDoor", "UitgevoerdOp", "Uitgevoerd", v("_txtUitvoeringDoor"), v("_txtUitvoeringsDatum"), #6/1/2024#, chk, Activator.CreateInstance(Type.GetType("System.Windows.Controls.TreeViewItem, PresentationFramework")))
+            Assert.Equal({"9|0|"}, v.Waarden("SELECT IDRubr, UitvoerAfgerond, UitgevoerdDoor FROM tblGeleideAccContrRubrieken"))
+            Assert.False(chk.IsChecked)
+            Assert.True(String.IsNullOrEmpty(v("_txtUitvoeringDoor").Text) And String.IsNullOrEmpty(v("_txtUitvoeringsDatum").Text))
+        End Sub
+
+        <Fact>
         Public Sub AfwikkellijstAantalEnHeropenen()
             Dim v As New Venster("AnnualSettlementFormsControl")
             Assert.Equal({3, 0, 0}, {v.Roep("WijzigAantal", "+", 2), v.Roep("WijzigAantal", "-", 1), v.Roep("WijzigAantal", "-", 0)}.Cast(Of Integer).ToArray())
