@@ -160,6 +160,20 @@ Namespace EvvoZaTests
         End Sub
 
         <Fact>
+        Public Sub GewijzigdeDocumentopmerkingenWordenAllemaalOpgeslagen()
+            Dim v As New Venster("AuditPlanWindow", "CREATE TABLE tblDocs (Doc_id INT, Opm TEXT)", "INSERT INTO tblDocs VALUES (5,'oud'),(6,'oud'),(7,'oud')")
+            v.KenTabel("tblDocs", "Opm:nvarchar", "Doc_id:int")
+            v("PMFuncties") = New Global.BRANODEX.Functies
+            Dim dt As New DataTable
+            dt.Columns.Add("ID", GetType(Long)) : dt.Columns.Add("Opmerkingen")
+            dt.Rows.Add(5, "oud") : dt.Rows.Add(6, "oud") : dt.Rows.Add(7, "oud") : dt.AcceptChanges()
+            dt.Rows(0)("Opmerkingen") = "" : dt.Rows(1)("Opmerkingen") = "nieuw"
+            v("priv_PMdtDocumenten") = dt
+            v.Roep("lvwDocumentatie_MouseLeave", Nothing, Nothing)
+            Assert.Equal({"5|", "6|nieuw", "7|oud"}, v.Waarden("SELECT Doc_id, Opm FROM tblDocs ORDER BY Doc_id"))
+        End Sub
+
+        <Fact>
         Public Sub AfwikkellijstAantalEnHeropenen()
             Dim v As New Venster("AnnualSettlementFormsControl")
             Assert.Equal({3, 0, 0}, {v.Roep("WijzigAantal", "+", 2), v.Roep("WijzigAantal", "-", 1), v.Roep("WijzigAantal", "-", 0)}.Cast(Of Integer).ToArray())
