@@ -174,6 +174,31 @@ Namespace EvvoZaTests
         End Sub
 
         <Fact>
+        Public Sub KopierenGaatDoorNaKlantZonderJaar()
+            Dim v As New Venster("ClientWorkProgramsWindow",
+                "CREATE TABLE tblGeleideAccControle (ID INTEGER PRIMARY KEY, RelatieID INT, Jaar INT)", "INSERT INTO tblGeleideAccControle VALUES (40,2,2024)",
+                "CREATE TABLE Klanten (RelatieID INT, Vervallen INT)", "INSERT INTO Klanten VALUES (1,0),(2,0)",
+                "CREATE TABLE tblGeleideAccContrRubrieken (IDRubr INTEGER PRIMARY KEY, ID INT, RubriekID INT, Instructie TEXT, HoofdRubriekId TEXT, SubRubriekId TEXT, SubSubRubriekId TEXT, HoofdRubriekOmschrijving TEXT, SubRubriekOmschrijving TEXT, SubSubRubriekOmschrijving TEXT, RubriekSjabloon TEXT)",
+                "INSERT INTO tblGeleideAccContrRubrieken VALUES (9,40,1,'Kas tellen','R1','L1','I1','Rubriek','Lead','Kas','S')",
+                "CREATE TABLE tblGeleideAccControleVerantwoordelijken (WPID INT, InstructieID INT DEFAULT 0, PersoonID INT, Type TEXT)")
+            v("_secondaryDatabase") = New DataBase(v.Db.ToString())
+            v("_PopupKopierenAlleKlantenWPs") = Activator.CreateInstance(Type.GetType("System.Windows.Controls.Primitives.Popup, PresentationFramework"))
+            Dim klanten As New DataTable
+            For Each kolom As String In {"RelatieID", "BedrijfsNaam", "JaarPlus1", "JaarNu", "JaarMin1", "JaarMin2", "JaarMin3"}
+                klanten.Columns.Add(kolom)
+            Next
+            klanten.Columns.Add("Aangevinkt", GetType(Boolean))
+            klanten.Rows.Add(1, "Zonder jaar", "", "", "", "", "", True) : klanten.Rows.Add(2, "Met jaar", "", "2024", "", "", "", True)
+            v("PMdtMain") = klanten
+            Dim naarJaar = Activator.CreateInstance(Type.GetType("System.Windows.Controls.ComboBoxItem, PresentationFramework"))
+            naarJaar.Content = "2025"
+            v("_cmbKopieerAlleJarenNaar").Items.Add(naarJaar) : v("_cmbKopieerAlleJarenNaar").SelectedIndex = 0
+            v.Roep("cmdBevestigenAlleJarenKopieren_Click", Nothing, Nothing)
+            Assert.Equal({"2|2024", "2|2025"}, v.Waarden("SELECT RelatieID, Jaar FROM tblGeleideAccControle ORDER BY Jaar"))
+            Assert.Equal({"Kas tellen|I1", "Kas tellen|I1"}, v.Waarden("SELECT Instructie, SubSubRubriekId FROM tblGeleideAccContrRubrieken"))
+        End Sub
+
+        <Fact>
         Public Sub AfwikkellijstAantalEnHeropenen()
             Dim v As New Venster("AnnualSettlementFormsControl")
             Assert.Equal({3, 0, 0}, {v.Roep("WijzigAantal", "+", 2), v.Roep("WijzigAantal", "-", 1), v.Roep("WijzigAantal", "-", 0)}.Cast(Of Integer).ToArray())
