@@ -199,6 +199,28 @@ Namespace EvvoZaTests
         End Sub
 
         <Fact>
+        Public Sub VerantwoordelijkeVanEenInstructieWordtOokProgrammaverantwoordelijke()
+            Dim v As New Venster("ClientWorkProgramsWindow",
+                "CREATE TABLE tblGeleideAccControle (ID INT, Jaar INT, RelatieID INT)", "INSERT INTO tblGeleideAccControle VALUES (10,2024,7)",
+                "CREATE TABLE tblGeleideAccControleVerantwoordelijken (WPID INT, PersoonID INT, Type TEXT, InstructieID INT DEFAULT 0)",
+                "INSERT INTO tblGeleideAccControleVerantwoordelijken VALUES (10,3,'Uitvoerder',7)")
+            v("_PopupWPVerantwoordelijkenToevoegen") = Activator.CreateInstance(Type.GetType("System.Windows.Controls.Primitives.Popup, PresentationFramework"))
+            Dim klanten As New DataTable
+            klanten.Columns.Add("Aangevinkt", GetType(Boolean)) : klanten.Columns.Add("RelatieID") : klanten.Columns.Add("BedrijfsNaam")
+            klanten.Rows.Add(True, 7, "Klant")
+            v("PMdtMain") = klanten
+            For Each keuze As String In {"_cmbJarenWPVerantwoordelijkenVerwijderen|Jaar|2024", "_cmbNieuweWPVerantwoordelijkenToevoegen|PersoonID|3"}
+                Dim deel() As String = keuze.Split("|"c)
+                Dim dt As New DataTable
+                dt.Columns.Add(deel(1)) : dt.Rows.Add(deel(2))
+                v(deel(0)).Items.Add(dt.DefaultView(0)) : v(deel(0)).SelectedIndex = 0
+            Next
+            v("_optUitvoerders").IsChecked = True
+            v.Roep("VerantwoordelijkeAanMultipleKlantenToevoegen")
+            Assert.Equal({"10|3|Uitvoerder|0", "10|3|Uitvoerder|7"}, v.Waarden("SELECT * FROM tblGeleideAccControleVerantwoordelijken ORDER BY InstructieID"))
+        End Sub
+
+        <Fact>
         Public Sub AfwikkellijstAantalEnHeropenen()
             Dim v As New Venster("AnnualSettlementFormsControl")
             Assert.Equal({3, 0, 0}, {v.Roep("WijzigAantal", "+", 2), v.Roep("WijzigAantal", "-", 1), v.Roep("WijzigAantal", "-", 0)}.Cast(Of Integer).ToArray())
