@@ -25,11 +25,11 @@ Public Class ClsFotoos
         Try
             If Not GetSQLconnectionString() Then Exit Sub
 
-            Dim SQLcn As New SqlClient.SqlConnection(strSQLConn)
+            Dim barrImg() As Byte = Nothing
+            Using SQLcn As New SqlClient.SqlConnection(strSQLConn)
             SQLcn.Open()
             Dim sqlcmd As New SqlClient.SqlCommand(strSQL, SQLcn)
             Dim SDR As SqlClient.SqlDataReader = sqlcmd.ExecuteReader
-            Dim barrImg() As Byte = Nothing
             ' The first NULL ends the method at once. With no row, barrImg stays Nothing and
             ' barrImg.Length throws, which the Catch turns into an empty image.
             While SDR.Read
@@ -43,6 +43,7 @@ Public Class ClsFotoos
             End While
             SDR.Close()
             SQLcn.Close()
+            End Using
 
             Dim bmpImg As New BitmapImage
             Dim ms As New MemoryStream()
