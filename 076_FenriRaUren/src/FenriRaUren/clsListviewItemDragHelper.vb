@@ -283,7 +283,7 @@ Public Class clsBrushConverters
         End If
 
         Dim myValue As String = value.ToString
-        If myValue = "-" Then Return 0 ' Convert back wegvangen!
+        If myValue = "-" Then Return System.Windows.Media.Brushes.Black
         Dim myDouble As Double
 
         ' Spaces are stripped only when a sign is present, so "- 5" and "+ 5" can be parsed.
