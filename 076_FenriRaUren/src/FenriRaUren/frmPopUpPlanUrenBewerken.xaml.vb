@@ -1243,6 +1243,7 @@ Verder:
                 ' A new line is stored once per week, from the selected week up to and including
                 ' the series end week, all in the selected year and with the same hours in every
                 ' week. Example: start week 10 and end week 13 give four records.
+                Dim sFouten As String = ""
                 For iTeller = iGeselecteerdeWeek To txtPlanReeksWeken.Text
                     Dim htUpdatePlanUren As New Hashtable
                     htUpdatePlanUren.Add("RelatieID", lngRelatieID)
@@ -1268,8 +1269,9 @@ Verder:
                         PMdb.InsertRecord("tblUrenPlanningPerDag", htUpdatePlanUren)
                     End If
                     ' Insert errors don't stop the series; the remaining weeks are still inserted.
-                    If PMdb.ErrorCount > 0 Then PMdb.GetErrorText(1)
+                    If PMdb.ErrorCount > 0 Then sFouten &= PMdb.GetErrorText(1) & vbNewLine
                 Next
+                If sFouten <> "" Then PMmisc.msgBoxError("De planuren konden niet worden vastgelegd!" & vbNewLine & vbNewLine & sFouten, sFouten, Me)
             Else
                 ' An edit changes customer, year code, work code, hours and description of this
                 ' record only; person, year and week stay as they are.
@@ -1288,7 +1290,7 @@ Verder:
                 htUpdateField.Add("Plan7", Convert.ToDouble(txtZo.Text))
                 htUpdateField.Add("Omschrijving", txtExtraOmschr.Text)
                 PMdb.UpdateRecords("tblUrenPlanningPerDag", htUpdateField, htWhereConditions)
-                If PMdb.ErrorCount > 0 Then PMdb.GetErrorText(1)
+                If PMdb.ErrorCount > 0 Then PMmisc.msgBoxError("De planuren konden niet worden vastgelegd!" & vbNewLine & vbNewLine & PMdb.GetErrorText(1), PMdb.GetErrorText(1), Me)
 
 
             End If
