@@ -263,7 +263,7 @@ Partial Public Class ProgressReportWindow
             'Geen toevoegen aan werkprogramm (de werkcodes);
             'Werkcodes met planafspraken/plandatums.
 
-            sqlFields = " SELECT tblProgress.Werkzaamheid + ' - ' + tblWerkcodes.Omschrijving  + ' (' + tblWerkcodegroepen.Naam + ')' AS DisplayText, tblProgress.Werkzaamheid, tblWerkcodes.Omschrijving, IsPlandatum"
+            sqlFields = " SELECT tblProgress.Werkzaamheid + ' - ' + tblWerkcodes.Omschrijving  + CASE WHEN tblWerkcodegroepen.Naam Is Null THEN '' ELSE ' (' + tblWerkcodegroepen.Naam + ')' END AS DisplayText, tblProgress.Werkzaamheid, tblWerkcodes.Omschrijving, IsPlandatum"
 
             ' The INNER JOIN leaves out progress rows whose work code is missing from
             ' tblWerkcodes.

@@ -394,7 +394,7 @@ Partial Public Class ProgressWindow2
             Dim strHaving As String = ""
             Dim strOrderBy As String = ""
 
-            strSELECT = " SELECT tblProgress.Werkzaamheid + ' - ' + tblWerkcodes.Omschrijving  + ' (' + tblWerkcodegroepen.Naam + ')' AS DisplayText, tblProgress.Werkzaamheid, tblWerkcodes.Omschrijving"
+            strSELECT = " SELECT tblProgress.Werkzaamheid + ' - ' + tblWerkcodes.Omschrijving  + CASE WHEN tblWerkcodegroepen.Naam Is Null THEN '' ELSE ' (' + tblWerkcodegroepen.Naam + ')' END AS DisplayText, tblProgress.Werkzaamheid, tblWerkcodes.Omschrijving"
             ' A performer ID replaces the deadline condition rather than adding to it. With ID 0,
             ' only work codes that have at least one nonzero deadline are listed.
             If iUitvoerderID <> 0 Then
