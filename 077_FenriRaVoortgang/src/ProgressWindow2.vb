@@ -496,11 +496,11 @@ Partial Public Class ProgressWindow2
             If TypeOf itx Is TextBlock Then
                 ' The search text is escaped, so characters like . or * are matched literally.
                 ' IgnoreCase lets the highlight match regardless of letter case.
-                regex = New Text.RegularExpressions.Regex("(" + Text.RegularExpressions.Regex.Escape(txtZoekTekst.Text) + ")", Text.RegularExpressions.RegexOptions.IgnoreCase)
+                regex = New Text.RegularExpressions.Regex("(" + Text.RegularExpressions.Regex.Escape(txtZoekTekst.Text.Trim) + ")", Text.RegularExpressions.RegexOptions.IgnoreCase)
                 Dim _txb As TextBlock = TryCast(itx, TextBlock)
                 ' Empty search text resets the TextBlock to its plain text, removing highlights
                 ' from an earlier search.
-                If txtZoekTekst.Text.Length = 0 Then
+                If txtZoekTekst.Text.Trim.Length = 0 Then
                     Dim haystack As String = _txb.Text
                     _txb.Inlines.Clear()
                     _txb.Inlines.Add(haystack)

@@ -294,12 +294,12 @@ Public Class RelationSelectionWindow
                 ' Escape makes the search text literal, and the capture group makes Split keep
                 ' each match as its own piece. Searching "ab" in "Abcab" gives "", "Ab", "c",
                 ' "ab", "", and "Ab" and "ab" are coloured.
-                regex = New Text.RegularExpressions.Regex("(" & Text.RegularExpressions.Regex.Escape(txtZoekTekst.Text) & ")", Text.RegularExpressions.RegexOptions.IgnoreCase)
+                regex = New Text.RegularExpressions.Regex("(" & Text.RegularExpressions.Regex.Escape(txtZoekTekst.Text.Trim) & ")", Text.RegularExpressions.RegexOptions.IgnoreCase)
                 Dim tb As TextBlock = TryCast(itx, TextBlock)
 
                 ' An empty search rewrites the text as a single plain run, so highlights left from
                 ' an earlier search disappear.
-                If txtZoekTekst.Text.Length = 0 Then
+                If txtZoekTekst.Text.Trim.Length = 0 Then
                     Dim s As String = tb.Text
                     tb.Inlines.Clear()
                     tb.Inlines.Add(s)

@@ -275,12 +275,12 @@ Partial Public Class KiesRelatieWerkcodeWindow
                 ' The capturing group makes Split keep the matches. Searching ab in Abcab gives
                 ' "", "Ab", "c", "ab", "", and the parts that match are coloured dark red.
                 ' Regex.Escape stops regex symbols in the typed text from acting as operators.
-                highlightRegex = New Regex("(" + Regex.Escape(txtZoekTekst.Text) + ")", RegexOptions.IgnoreCase)
+                highlightRegex = New Regex("(" + Regex.Escape(txtZoekTekst.Text.Trim) + ")", RegexOptions.IgnoreCase)
                 Dim g_tbx As TextBlock = TryCast(itx, TextBlock)
 
                 ' With an empty search, each TextBlock is reset to plain text so that earlier red
                 ' runs disappear.
-                If txtZoekTekst.Text.Length = 0 Then
+                If txtZoekTekst.Text.Trim.Length = 0 Then
                     Dim output As String = g_tbx.Text
                     g_tbx.Inlines.Clear()
                     g_tbx.Inlines.Add(output)
