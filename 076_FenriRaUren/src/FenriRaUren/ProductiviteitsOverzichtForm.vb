@@ -241,6 +241,10 @@ Class ProductiviteitsOverzichtForm : Inherits System.Windows.Window
         Try
             Dim dtEntiteiten As New DataTable
             PMdb.GetData(sOpdrachtEntiteiten, dtEntiteiten)
+            If PMdb.ErrorCount > 0 Then
+                PMmisc.msgBoxError("Er is een fout opgetreden bij het ophalen van de entiteiten!" & Environment.NewLine & Environment.NewLine & "SQL Server foutmelding: " & PMdb.GetErrorText(1), "", Me)
+                Exit Sub
+            End If
 
             RemoveHandler cmbEntiteit.SelectionChanged, AddressOf cmbEntiteit_SelectionChanged
 
@@ -249,6 +253,7 @@ Class ProductiviteitsOverzichtForm : Inherits System.Windows.Window
             cmbEntiteit.SelectedValuePath = dtEntiteiten.Columns("ID").ToString
 
         Catch ex As Exception
+            PMmisc.msgBoxError("Er is een fout opgetreden bij het ophalen van de entiteiten!" & Environment.NewLine & Environment.NewLine & ".NET foutmelding: " & ex.Message, ex.Message, Me)
         End Try
 
     End Sub
