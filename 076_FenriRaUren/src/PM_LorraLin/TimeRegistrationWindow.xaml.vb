@@ -11,6 +11,7 @@ Partial Public Class TimeRegistrationWindow
                                   ByVal iParentRelatieID As Integer, ByVal iParentPersoonID As Integer, _
                                   ByVal iParentEntiteitID As Integer)
 
+        Dim sFouten As String = ""
         For Each drSub As DataRow In PMdtSubs.Rows
             Dim htblParameters As New Hashtable
 
@@ -78,10 +79,7 @@ Partial Public Class TimeRegistrationWindow
                 'HIER DE HASHTABLE TOEVOEGEN AAN DE RECORD-INSERT METHODE IN DE CLASS cDatabaseConnection.vb
                 _database.InsertRecord("tblDagregistraties", htblParameters)
 
-                If _database.ErrorCount > 0 Then
-                    Dim sFout As String = _database.GetErrorText(1)
-                    PMmisc.msgBoxError("De subregistratie kon niet worden vastgelegd!" & Environment.NewLine & Environment.NewLine & sFout, sFout, Me)
-                End If
+                If _database.ErrorCount > 0 Then sFouten &= _database.GetErrorText(1) & Environment.NewLine
 
             ElseIf CInt(drSub("DagregistratieID")) <> 0 AndAlso CDec(drSub("Aantal")) <> 0 Then
                 'update dagregistraties
@@ -95,10 +93,7 @@ Partial Public Class TimeRegistrationWindow
 
                 _database.UpdateRecords("tblDagregistraties", htblParameters, htWHEREfilters)
 
-                If _database.ErrorCount > 0 Then
-                    Dim sFout As String = _database.GetErrorText(1)
-                    PMmisc.msgBoxError("De subregistratie kon niet worden vastgelegd!" & Environment.NewLine & Environment.NewLine & sFout, sFout, Me)
-                End If
+                If _database.ErrorCount > 0 Then sFouten &= _database.GetErrorText(1) & Environment.NewLine
 
             ElseIf CInt(drSub("DagregistratieID")) <> 0 AndAlso CDec(drSub("Aantal")) = 0 Then
                 'delete dagregistraties
@@ -109,6 +104,8 @@ Partial Public Class TimeRegistrationWindow
             End If
 
         Next 'end for each
+
+        If sFouten <> "" Then PMmisc.msgBoxError("De subregistratie kon niet worden vastgelegd!" & Environment.NewLine & Environment.NewLine & sFouten, sFouten, Me)
 
     End Sub
 
