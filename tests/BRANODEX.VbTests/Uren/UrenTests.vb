@@ -472,22 +472,27 @@ Namespace Uren
         ''' the day (10:00, not 9:30), and the whole-hour button moves an end time before the rounded begin time up to it.</summary>
         <Fact>
         Public Sub TijdknoppenVergelijkenTijdenAlsTijd()
+            Dim vorige As CultureInfo = Thread.CurrentThread.CurrentCulture
             Dim cultuur As New CultureInfo("nl-NL")
             cultuur.DateTimeFormat.ShortTimePattern = "H:mm"
             Thread.CurrentThread.CurrentCulture = cultuur
-            Dim v As New Venster("FenriRaUren.TimeRegistrationWindow")
-            Dim van As Object = v.Zet("txtVan"), tot As Object = v.Zet("txtTot")
-            v.Zet("txtUren") : v.Zet("txtUrenAnaloog")
-            v.Zet("PMdturen", Venster.Tabel("WerkcodeID:s Eindtijd:d", {"ADM", New Date(2024, 3, 4, 9, 30, 0)}, {"OVERLEG", New Date(2024, 3, 4, 10, 0, 0)}))
-            v.Zet("priv_dGekozenDatum", New Date(2024, 3, 4))
-            tot.Text = "8:00"
+            Try
+                Dim v As New Venster("FenriRaUren.TimeRegistrationWindow")
+                Dim van As Object = v.Zet("txtVan"), tot As Object = v.Zet("txtTot")
+                v.Zet("txtUren") : v.Zet("txtUrenAnaloog")
+                v.Zet("PMdturen", Venster.Tabel("WerkcodeID:s Eindtijd:d", {"ADM", New Date(2024, 3, 4, 9, 30, 0)}, {"OVERLEG", New Date(2024, 3, 4, 10, 0, 0)}))
+                v.Zet("priv_dGekozenDatum", New Date(2024, 3, 4))
+                tot.Text = "8:00"
 
-            v.Roep("GetLaatsteEindtijd")
-            Assert.Equal("10:00", van.Text)
+                v.Roep("GetLaatsteEindtijd")
+                Assert.Equal("10:00", van.Text)
 
-            van.Text = "10:30" : tot.Text = "9:00"
-            v.Roep("cmdHeleUur_Click", Nothing, Nothing)
-            Assert.Equal({"10:00", "10:00"}, {van.Text, tot.Text})
+                van.Text = "10:30" : tot.Text = "9:00"
+                v.Roep("cmdHeleUur_Click", Nothing, Nothing)
+                Assert.Equal({"10:00", "10:00"}, {van.Text, tot.Text})
+            Finally
+                Thread.CurrentThread.CurrentCulture = vorige
+            End Try
         End Sub
 
     End Class
