@@ -399,7 +399,7 @@ Partial Public Class AuditPlanWindow
             _database.UpdateRecords("tblGeleideAccContrRubrieken", htCriteria, htUpdate)
 
             If _database.ErrorCount > 0 Then
-                chk.IsChecked = Not bValue
+                If xGeslecteerdeRegel = 1 Then chk.IsChecked = Not bValue
                 Throw New Exception(CStr(_database.GetErrorText(1)))
             End If
 
@@ -494,6 +494,8 @@ Partial Public Class AuditPlanWindow
             ' cursor.
             Me.Cursor = Cursors.Arrow
             Mouse.OverrideCursor = Nothing
+            ' A branch run (xGeslecteerdeRegel above 1) stops at the first failure and reports it once.
+            If xGeslecteerdeRegel <> 1 Then Throw
 
             PMmisc.msgBoxError("Fout bij wegschrijven van afronding!" & Environment.NewLine & Environment.NewLine & _
                                 "Uw wijziging(en) worden niet opgeslagen. Probeert u het opnieuw." & Environment.NewLine & Environment.NewLine & _
