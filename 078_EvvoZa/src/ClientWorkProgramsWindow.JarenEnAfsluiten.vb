@@ -35,6 +35,7 @@ Partial Public Class ClientWorkProgramsWindow
             Dim selRows = PMdtMain.Select("Aangevinkt=True")
 
             Dim klantID As Integer = 0
+            Dim sFouten As String = ""
 
             For Each row As DataRow In selRows
                 ' Cancelling is checked once per client, so a client already being copied is
@@ -167,7 +168,7 @@ Partial Public Class ClientWorkProgramsWindow
                                 _database.ExecSQL(strStmt)
                                 If _database.ErrorCount > 0 Then
                                     Dim strError As String = _database.GetErrorText(1)
-                                    PMmisc.msgBoxInfo(strError, MessageBoxButton.OK, Me)
+                                    sFouten &= KlantNaam & ": " & strError & Environment.NewLine
                                     Continue While
                                 End If
 
@@ -210,6 +211,7 @@ Partial Public Class ClientWorkProgramsWindow
             Next
             ' The cancel flag is reset so the next run does not stop at its first client.
             App.bProcedureCancel = False
+            If sFouten <> "" Then PMmisc.msgBoxInfo(sFouten, MessageBoxButton.OK, Me)
 
             VulWPKlantenLijst()
             CountSelectedRecords()
