@@ -201,7 +201,7 @@ namespace BRANODEX.File.DocMaker
                         if (PMmisc.SStripFilePath(sPath.ToString()).Length > 255)
                         {
                             Cursor = Cursors.Arrow;
-                            Mouse.OverrideCursor = Cursor;
+                            Mouse.OverrideCursor = null;
                             if (PMmisc.msgBoxInfo("Bestand gevonden waarvan pad + bestandsnaam te veel tekens bevatten: " + Environment.NewLine + Environment.NewLine +
                                     sPath.ToString() + Environment.NewLine + Environment.NewLine + "Dit bestand wordt NIET meegenomen in de procedure en kan NIET worden geregistreerd. " +
                                     "U wordt geadviseerd paden en bestandsnamen aan te passen." + Environment.NewLine + Environment.NewLine + "Wilt u doorgaan met zoeken naar ongeregistreerde bestanden?",

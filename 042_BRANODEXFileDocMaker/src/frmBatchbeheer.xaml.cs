@@ -821,14 +821,14 @@ namespace BRANODEX.File.DocMaker
                 if (string.IsNullOrEmpty(sNieuweLocatie))
                 {
                     this.Cursor = Cursors.Arrow;
-                    Mouse.OverrideCursor = this.Cursor;
+                    Mouse.OverrideCursor = null;
                     return;
                 }
 
                 if (sHuidigeLocatie.ToLower() == sNieuweLocatie.ToLower())
                 {
                     this.Cursor = Cursors.Arrow;
-                    Mouse.OverrideCursor = this.Cursor;
+                    Mouse.OverrideCursor = null;
                     return;
                 }
 
@@ -848,7 +848,7 @@ namespace BRANODEX.File.DocMaker
                     if (blVerplaatsis == false)
                     {
                         this.Cursor = Cursors.Arrow;
-                        Mouse.OverrideCursor = this.Cursor;
+                        Mouse.OverrideCursor = null;
                         return;
                     }
 
@@ -870,7 +870,7 @@ namespace BRANODEX.File.DocMaker
                             // tblDocMakerBatchDocs stay in agreement.
                             this.VerplaatsDocument(sNieuweLocatie + "\\" + drw.Row["Bestandsnaam"], sHuidigeLocatie + "\\" + drw.Row["Bestandsnaam"]);
                             this.Cursor = Cursors.Arrow;
-                            Mouse.OverrideCursor = this.Cursor;
+                            Mouse.OverrideCursor = null;
                             this.PMmisc.msgBoxError("De verplaatsing kon niet in de database worden opgeslagen. Uw wijziging is niet doorgevoerd." + Environment.NewLine + Environment.NewLine + "Melding van SQL Server: " + this.PMdb.GetErrorText(1), "", this);
                         }
                         else
@@ -879,7 +879,7 @@ namespace BRANODEX.File.DocMaker
                             this.PMdtSelectedBatch.AcceptChanges();
 
                             this.Cursor = Cursors.Arrow;
-                            Mouse.OverrideCursor = this.Cursor;
+                            Mouse.OverrideCursor = null;
                             this.PMmisc.msgBoxInfo("Locatie is gewijzigd!", MessageBoxButton.OK, this);
                         }
                     }
@@ -887,7 +887,7 @@ namespace BRANODEX.File.DocMaker
             }
 
             this.Cursor = Cursors.Arrow;
-            Mouse.OverrideCursor = this.Cursor;
+            Mouse.OverrideCursor = null;
         }
 
         /// <summary>
@@ -1191,7 +1191,7 @@ namespace BRANODEX.File.DocMaker
                 this.VulDataGrid();
 
                 this.Cursor = Cursors.Arrow;
-                Mouse.OverrideCursor = this.Cursor;
+                Mouse.OverrideCursor = null;
             }
         }
 

@@ -108,7 +108,7 @@ namespace BRANODEX.File.DocMaker
             // Resets a global override cursor so the cancel button does not show a busy cursor
             // left by the running search.
             Cursor = Cursors.Arrow;
-            Mouse.OverrideCursor = Cursor;
+            Mouse.OverrideCursor = null;
         }
         #endregion
     }

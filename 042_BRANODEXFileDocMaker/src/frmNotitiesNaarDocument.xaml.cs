@@ -99,7 +99,7 @@ namespace BRANODEX.File.DocMaker
                 // The cursor is reset before the error box so the user is not left with a wait
                 // cursor while the message is shown.
                 this.Cursor = Cursors.Arrow;
-                Mouse.OverrideCursor = this.Cursor;
+                Mouse.OverrideCursor = null;
 
                 PMmisc.msgBoxError("De module kan niet worden geopend." + Environment.NewLine + Environment.NewLine + "Er is een fout opgetreden bij het laden van het formulier!", null);
                 this.Close();
@@ -108,7 +108,7 @@ namespace BRANODEX.File.DocMaker
             // Runs on both branches, including after Close, so the global override cursor is
             // always released.
             this.Cursor = Cursors.Arrow;
-            Mouse.OverrideCursor = this.Cursor;
+            Mouse.OverrideCursor = null;
         }
 
         /// <summary>

@@ -404,7 +404,7 @@ namespace BRANODEX.File.DocMaker
             winInfoBox.Close();
 
             this.Cursor = Cursors.Arrow;
-            Mouse.OverrideCursor = this.Cursor;
+            Mouse.OverrideCursor = null;
         }
 
         private void chkReserveerPostnummer_Click(object sender, RoutedEventArgs e)
@@ -564,7 +564,7 @@ namespace BRANODEX.File.DocMaker
                 // The cursor is reset before the message box so the error is not shown under a
                 // wait cursor.
                 this.Cursor = Cursors.Arrow;
-                Mouse.OverrideCursor = this.Cursor;
+                Mouse.OverrideCursor = null;
                 PMmisc.msgBoxError("Fout bij genereren van document." +
                             System.Environment.NewLine + System.Environment.NewLine +
                             ".NET foutmelding: " + ex.Message + System.Environment.NewLine + System.Environment.NewLine +
@@ -573,7 +573,7 @@ namespace BRANODEX.File.DocMaker
             }
 
             this.Cursor = Cursors.Arrow;
-            Mouse.OverrideCursor = this.Cursor;
+            Mouse.OverrideCursor = null;
         }
 
         private void btnNietRegistreren_Click(object sender, RoutedEventArgs e)
@@ -608,7 +608,7 @@ namespace BRANODEX.File.DocMaker
             if (!Directory.Exists(strSjabloonLocatie))
             {
                 this.Cursor = Cursors.Arrow;
-                Mouse.OverrideCursor = this.Cursor;
+                Mouse.OverrideCursor = null;
                 PMmisc.msgBoxInfo("De geregistreerde sjablonenlocatie '" + strSjabloonLocatie + "' werd niet gevonden! Kies zelf een alternatief pad.");
                 return;
             }
@@ -640,7 +640,7 @@ namespace BRANODEX.File.DocMaker
             }
 
             this.Cursor = Cursors.Arrow;
-            Mouse.OverrideCursor = this.Cursor;
+            Mouse.OverrideCursor = null;
         }
 
         private void DeselectAllOtherRows()

@@ -290,7 +290,7 @@ Partial Public Class LeaveRequestWindow
 
                     PMmisc.msgBoxError("Er is een fout opgetreden bij het wegschrijven van de verlofaanvraag!" + Environment.NewLine + Environment.NewLine + "Neem contact op met de systeembeheerder." + Environment.NewLine + Environment.NewLine + "SQL Server foutmelding: " + sLastSQLServerError, "", Me)
                     Me.Cursor = Cursors.Arrow
-                    Mouse.OverrideCursor = Me.Cursor
+                    Mouse.OverrideCursor = Nothing
                     Close()
                     Return
                 End If
@@ -343,7 +343,7 @@ Partial Public Class LeaveRequestWindow
 
 
             Me.Cursor = Cursors.Arrow
-            Mouse.OverrideCursor = Me.Cursor
+            Mouse.OverrideCursor = Nothing
             If bBerichtOpgeslagen Then
                 PMmisc.msgBoxInfo("Uw verlofaanvraag is ingediend! De verlofverantwoordelijke krijgt een bericht.", MessageBoxButton.OK, Me)
             Else
@@ -355,7 +355,7 @@ Partial Public Class LeaveRequestWindow
             PlanningBevestigen()
         End If
         Me.Cursor = Cursors.Arrow
-        Mouse.OverrideCursor = Me.Cursor
+        Mouse.OverrideCursor = Nothing
 
         Close()
 
@@ -443,7 +443,7 @@ Partial Public Class LeaveRequestWindow
         End Try
 
         Me.Cursor = Cursors.Arrow
-        Mouse.OverrideCursor = Me.Cursor
+        Mouse.OverrideCursor = Nothing
         If bBerichtOpgeslagen Then
             PMmisc.msgBoxInfo("Uw verlofplanning is vastgelegd! De betrokken medewerker krijgt een bericht.", MessageBoxButton.OK, Me)
         Else
@@ -497,7 +497,7 @@ Partial Public Class LeaveRequestWindow
                 _database.UpdateRecords("tblUrenPlanningPerDag", htPlanningPerDagSet, htPlanningPerDagWhere)
                 If _database.ErrorCount > 0 Then
                     Me.Cursor = Cursors.Arrow
-                    Mouse.OverrideCursor = Me.Cursor
+                    Mouse.OverrideCursor = Nothing
                     Dim sLastSQLServerError As String = _database.GetErrorText(1)
                     PMmisc.msgBoxError("Er is een fout opgetreden bij het wegschrijven van de plangegevens naar SQL Server!" + Environment.NewLine + Environment.NewLine + "De gewijzigde gegevens zijn NIET opgeslagen. Probeert u het nog een keer of neem contact op met de systeembeheerder." + Environment.NewLine + Environment.NewLine + "SQL Server foutmelding: " + sLastSQLServerError, "", Me)
                     ' Stops at the first failed row; rows already written in this call stay
@@ -518,7 +518,7 @@ Partial Public Class LeaveRequestWindow
                 _database.InsertRecord("tblUrenPlanningPerDag", htPlanningPerDag)
                 If _database.ErrorCount > 0 Then
                     Me.Cursor = Cursors.Arrow
-                    Mouse.OverrideCursor = Me.Cursor
+                    Mouse.OverrideCursor = Nothing
                     Dim sLastSQLServerError As String = _database.GetErrorText(1)
                     PMmisc.msgBoxError("Er is een fout opgetreden bij het wegschrijven van de plangegevens naar SQL Server!" + Environment.NewLine + Environment.NewLine + "De gewijzigde gegevens zijn NIET opgeslagen. Probeert u het nog een keer of neem contact op met de systeembeheerder." + Environment.NewLine + Environment.NewLine + "SQL Server foutmelding: " + sLastSQLServerError, "", Me)
                     _bPlanningFout = True

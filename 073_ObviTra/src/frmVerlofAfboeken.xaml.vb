@@ -378,7 +378,7 @@ Partial Public Class LeaveBookingWindow
         VulDagWaardenPlanning(lngPersoonID)
         VulDagWaardenUren(lngPersoonID)
         Me.Cursor = Cursors.Arrow
-        Mouse.OverrideCursor = Me.Cursor
+        Mouse.OverrideCursor = Nothing
     End Sub 'lvwMedewerkersMetGeplandVerlof_SelectionChanged
 
 

@@ -476,7 +476,7 @@ Public Class VerlofRechtWindow
 
 
         Me.Cursor = Cursors.Arrow
-        Mouse.OverrideCursor = Me.Cursor
+        Mouse.OverrideCursor = Nothing
     End Sub
     ''' <summary>
     ''' Balance is entitlement minus taken hours; planned hours play no part. For example 40,00

@@ -81,7 +81,7 @@ Partial Public Class RelatieReportWindow
                     GC.WaitForPendingFinalizers()
                 Catch ex As Exception
                     Cursor = Cursors.Arrow
-                    Mouse.OverrideCursor = Cursor
+                    Mouse.OverrideCursor = Nothing
                     PMmisc.msgBoxError("Er is een fout opgetreden bij het initialiseren van het csv-bronbestand!" & Environment.NewLine & Environment.NewLine & ".NET foutmelding: " & ex.Message, ex.Message, Nothing)
                     ' A write failure skips the success message and the Word step, and goes
                     ' straight to the shared cleanup.
@@ -90,7 +90,7 @@ Partial Public Class RelatieReportWindow
 
                 f.Close()
                 Cursor = Cursors.Arrow
-                Mouse.OverrideCursor = Cursor
+                Mouse.OverrideCursor = Nothing
                 Dim icGenereerDoc As Forms.DialogResult
                 icGenereerDoc = PMmisc.msgBoxInfo("Uw csv-bronbestand is aangemaakt cq. aangepast aan de huidige gegevensselectie. Het bestand bevindt zich op de locatie:" & Environment.NewLine & Environment.NewLine & "'" & excelbestand & "'." & Environment.NewLine & Environment.NewLine & "Indien u over een eerder in MS Word aangemaakt MailMerge-document beschikt - dat al volgens uw eigen specificaties is opgemaakt (bv. voor het genereren van etiketten) - kunt u dit nu zelf openen (u wordt dan gevraagd of u het bronbestand wilt herkoppelen)." & Environment.NewLine & Environment.NewLine & "De applicatie kan echter ook een geheel nieuw MailMerge-document in Word voor u genereren (lees wel eerst de handleiding als u niet weet wat u daarna moet doen!)." & Environment.NewLine & Environment.NewLine & "Wilt u dat de applicatie een nieuw MailMerge-document voor u aanmaakt?", MessageBoxButton.YesNo, Me)
 
@@ -136,7 +136,7 @@ Opruimen:
             GC.Collect()
             GC.WaitForPendingFinalizers()
             Cursor = Cursors.Arrow
-            Mouse.OverrideCursor = Cursor
+            Mouse.OverrideCursor = Nothing
         End If
     End Sub
 
@@ -236,7 +236,7 @@ Opruimen:
                 PMmisc.msgBoxError("Fout bij genereren van Excelbestand." & Environment.NewLine & Environment.NewLine & ".NET foutmelding: " & ex.Message, ex.Message, Nothing)
             End Try
             Cursor = Cursors.Arrow
-            Mouse.OverrideCursor = Cursor
+            Mouse.OverrideCursor = Nothing
         End If
     End Sub
 

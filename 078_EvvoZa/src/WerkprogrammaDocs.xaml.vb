@@ -372,9 +372,9 @@ Partial Public Class AuditPlanWindow
                         PMmisc.SelectDataRowInListView(lvwDocumentatie, "ID", iDocID.ToString)
                         lvwDocumentatie.ScrollIntoView(lvwDocumentatie.Items(lvwDocumentatie.SelectedIndex))
                     End If
-                    ' The arrow cursor is forced while the message box is shown.
+                    ' The wait cursor is cleared before the message box is shown.
                     Me.Cursor = Input.Cursors.Arrow
-                    Mouse.OverrideCursor = Me.Cursor
+                    Mouse.OverrideCursor = Nothing
                     PMmisc.msgBoxInfo("Bestand toegevoegd aan werkprogramma.", MessageBoxButton.OK, Nothing)
                 End If
 
@@ -509,7 +509,7 @@ Partial Public Class AuditPlanWindow
             End If
         Else
             Me.Cursor = Input.Cursors.Arrow
-            Mouse.OverrideCursor = Me.Cursor
+            Mouse.OverrideCursor = Nothing
             PMmisc.msgBoxInfo("Dit bestand is niet geregistreerd." & Environment.NewLine & Environment.NewLine & _
                               "Metagegevens kunnen niet worden getoond.", MessageBoxButton.OK, Nothing)
         End If

@@ -223,12 +223,12 @@ Partial Public Class DayApprovalWindow
                 PMmisc.msgBoxInfo("Procedure voltooid." & System.Environment.NewLine & System.Environment.NewLine & "Aantal accorderingsregels aangemaakt: " & iAantal.ToString, MessageBoxButton.OK, Me)
             End If
             Cursor = Cursors.Arrow
-            Mouse.OverrideCursor = Cursor
+            Mouse.OverrideCursor = Nothing
 
         Catch ex As Exception
             frmCircularProgress.Close()
             Cursor = Cursors.Arrow
-            Mouse.OverrideCursor = Cursor
+            Mouse.OverrideCursor = Nothing
             PMmisc.msgBoxError("Fout bij het accorderen van de periode." & System.Environment.NewLine & System.Environment.NewLine & _
                                ".NET foutmelding: " & ex.Message, ex.Message, Me)
         End Try
@@ -313,7 +313,7 @@ Partial Public Class DayApprovalWindow
             End If
             Catch ex As Exception
                 Cursor = Cursors.Arrow
-                Mouse.OverrideCursor = Cursor
+                Mouse.OverrideCursor = Nothing
                 PMmisc.msgBoxError("Fout bij het accorderen van de dag." & System.Environment.NewLine & System.Environment.NewLine & _
                                    ".NET foutmelding: " & ex.Message, ex.Message, Me)
             End Try
@@ -321,7 +321,7 @@ Partial Public Class DayApprovalWindow
 
         PMmisc.DoEvents()
         Cursor = Cursors.Arrow
-        Mouse.OverrideCursor = Cursor
+        Mouse.OverrideCursor = Nothing
     End Sub
 
     ''' <summary>
@@ -392,7 +392,7 @@ Partial Public Class DayApprovalWindow
             End If
             Catch ex As Exception
                 Cursor = Cursors.Arrow
-                Mouse.OverrideCursor = Cursor
+                Mouse.OverrideCursor = Nothing
                 PMmisc.msgBoxError("Fout bij het intrekken van de accordering." & System.Environment.NewLine & System.Environment.NewLine & _
                                    ".NET foutmelding: " & ex.Message, ex.Message, Me)
             End Try
@@ -400,7 +400,7 @@ Partial Public Class DayApprovalWindow
 
         PMmisc.DoEvents()
         Cursor = Cursors.Arrow
-        Mouse.OverrideCursor = Cursor
+        Mouse.OverrideCursor = Nothing
     End Sub
 
 #End Region

@@ -235,7 +235,7 @@ Partial Public Class DayApprovalWindow
         'screen refresh en cursors normaal
         PMmisc.DoEvents()
         Me.Cursor = Cursors.Arrow
-        Mouse.OverrideCursor = Me.Cursor
+        Mouse.OverrideCursor = Nothing
     End Sub
 
     Private Sub cmdDeSelectAllDezeMedewerker_Click(sender As Object, e As RoutedEventArgs)
@@ -267,7 +267,7 @@ Partial Public Class DayApprovalWindow
         'screen refresh en cursors normaal
         PMmisc.DoEvents()
         Me.Cursor = Cursors.Arrow
-        Mouse.OverrideCursor = Me.Cursor
+        Mouse.OverrideCursor = Nothing
     End Sub
 
     Private Sub lvwDagStatussen_ContextMenuOpening(sender As Object, e As ContextMenuEventArgs)

@@ -413,7 +413,7 @@ Partial Public Class DayApprovalWindow
 
         ' This comes after the Try, so the cursor is reset even when the Catch handled an error.
         Me.Cursor = System.Windows.Input.Cursors.Arrow
-        System.Windows.Input.Mouse.OverrideCursor = Me.Cursor
+        System.Windows.Input.Mouse.OverrideCursor = Nothing
 
     End Sub
 

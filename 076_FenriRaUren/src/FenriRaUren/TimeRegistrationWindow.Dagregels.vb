@@ -122,7 +122,7 @@ Partial Public Class TimeRegistrationWindow
                 Dim foundrow As DataRow = _database.GetRecord(sQry)
                 If foundrow IsNot Nothing Then
                     Me.Cursor = Cursors.Arrow
-                    System.Windows.Input.Mouse.OverrideCursor = Me.Cursor
+                    System.Windows.Input.Mouse.OverrideCursor = Nothing
                     ' The window is hidden before the message so the form is not visible behind it
                     ' while it closes.
                     Me.Visibility = Visibility.Hidden

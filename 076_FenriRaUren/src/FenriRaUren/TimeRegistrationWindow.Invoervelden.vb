@@ -912,7 +912,7 @@ Partial Public Class TimeRegistrationWindow
 
         'Corrigeer de interface
         Me.Cursor = Cursors.Arrow
-        Mouse.OverrideCursor = Me.Cursor
+        Mouse.OverrideCursor = Nothing
 
     End Sub
 

@@ -194,7 +194,7 @@ Partial Public Class AppointmentControlWindow
 
         CountGeselecteerdeRegels()
         Me.Cursor = Cursors.Arrow
-        Mouse.OverrideCursor = Cursor
+        Mouse.OverrideCursor = Nothing
 
     End Sub
 
@@ -403,7 +403,7 @@ Partial Public Class AppointmentControlWindow
         ZoekMatches()
 
         Me.Cursor = Cursors.Arrow
-        Mouse.OverrideCursor = Cursor
+        Mouse.OverrideCursor = Nothing
 
         If strFouten <> "" Then
             PMmisc.msgBoxError("Niet alle geselecteerde dagregistraties konden worden gekoppeld!" & Environment.NewLine & Environment.NewLine & strFouten, strFouten, Me)

@@ -270,7 +270,7 @@ Public Class MijnPlanningWindow
         Next
 Gevonden:
         Me.Cursor = Input.Cursors.Arrow
-        Mouse.OverrideCursor = Me.Cursor
+        Mouse.OverrideCursor = Nothing
     End Sub
 
     Private Sub chkMaLin1_Click(sender As Object, e As System.Windows.RoutedEventArgs)

@@ -507,7 +507,7 @@ Partial Public Class DayApprovalWindow
         ' always closes and the cursor is always restored.
         frMsgBox.Close()
         Cursor = Cursors.Arrow
-        Mouse.OverrideCursor = Cursor
+        Mouse.OverrideCursor = Nothing
 
     End Sub
 
