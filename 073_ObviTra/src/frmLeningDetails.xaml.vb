@@ -719,7 +719,9 @@ Partial Public Class LoanDetailsWindow
                             Me.PMdb.UpdateRecords("tblPersoneelEigenLeningen", hshDetails, hshKeys)
                         Else
                             ' Nieuwe lening toevoegen
-                            Me.pub_iLeningID = Me.PMdb.InsertRecord("tblPersoneelEigenLeningen", hshDetails)
+                            Dim iNieuwID As Integer = Me.PMdb.InsertRecord("tblPersoneelEigenLeningen", hshDetails)
+                            ' A failed insert gives no ID, so the next save inserts again.
+                            If Me.PMdb.ErrorCount = 0 Then Me.pub_iLeningID = iNieuwID
                         End If
 
                         If Me.PMdb.ErrorCount > 0 Then

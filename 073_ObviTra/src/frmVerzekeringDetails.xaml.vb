@@ -730,7 +730,9 @@ Class VerzekeringDetailsForm
                         Else
 
                             'opslaan nieuwe record
-                            pub_iVerzekeringID = PMdb.InsertRecord("tblPersoneelEigenVerzekeringen", htUpdRecord)
+                            Dim iNieuwID As Integer = PMdb.InsertRecord("tblPersoneelEigenVerzekeringen", htUpdRecord)
+                            ' A failed insert gives no ID, so the next save inserts again.
+                            If PMdb.ErrorCount = 0 Then pub_iVerzekeringID = iNieuwID
 
                         End If
 
