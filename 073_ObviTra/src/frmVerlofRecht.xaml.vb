@@ -156,7 +156,7 @@ Public Class VerlofRechtWindow
             If dtJaar.Rows.Count = 0 Then
                 sSQL = "INSERT tblPersoneelEigenVerlofRegelingen(PersoonID, Jaar, AantalDagenVakV, AantalUrenVakV, AantalDagenADV, AantalUrenADV, AantalDagenStudieV, AantalUrenStudieV) " &
             "Values (1, " & Date.Now.Year & ", 0, 0, 0, 0, 0, 0)"
-                PMdb.ExecSQL(sSQL)
+                If PMdb.ExecSQL(sSQL) = 0 Then Exit Do
             ElseIf dtJaar.Rows.Count = 1 Then
                 Dim iJaartal As Integer = PMdb.GetMax("Jaar", "tblPersoneelEigenVerlofRegelingen")
                 If iJaartal <> Date.Now.Year Then
