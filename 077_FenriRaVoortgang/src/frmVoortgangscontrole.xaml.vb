@@ -274,7 +274,7 @@ Partial Public Class ProgressWindow
 
             Dim sSql As String = ""
 
-            ' Errors here are swallowed so the template step below still runs.
+            ' An error before a code is chosen is swallowed so the template step below still runs.
             Try
                 sWerkcode = PMmisc.GetValueFromSelectedRow(PMmisc.GetSelectedDataRowFromCombo(cmbNieuweWerkcode), "Werkcode").ToString
                 If sWerkcode <> "" Then
@@ -284,9 +284,12 @@ Partial Public Class ProgressWindow
                             " VALUES (" & lngKlant & ", " & lngJaar & ", '" & sWerkcode.Replace("'", "''") & "')"
 
                     _mainDatabase.ExecSQL(sSql)
+                    If _mainDatabase.ErrorCount > 0 Then Throw New Exception(_mainDatabase.GetErrorText(1))
 
                 End If
             Catch ex As Exception
+                ' A failure after a code was chosen is passed on to the outer handler.
+                If sWerkcode <> "" Then Throw
             End Try
 
 
@@ -298,6 +301,7 @@ Partial Public Class ProgressWindow
 
                     Dim dtVoortgangsSjabloonWerkzaamheden As New DataTable
                     _mainDatabase.GetData(sSql, dtVoortgangsSjabloonWerkzaamheden)
+                    If _mainDatabase.ErrorCount > 0 Then Throw New Exception(_mainDatabase.GetErrorText(1))
 
                     If dtVoortgangsSjabloonWerkzaamheden Is Nothing OrElse dtVoortgangsSjabloonWerkzaamheden.Rows.Count = 0 Then
                         lngSjabloonID = 0
@@ -317,6 +321,7 @@ Partial Public Class ProgressWindow
                                     " VALUES (" & lngKlant & ", " & lngJaar & ", '" & sWerkcode.Replace("'", "''") & "')"
 
                             _mainDatabase.ExecSQL(sSql)
+                            If _mainDatabase.ErrorCount > 0 Then Throw New Exception(_mainDatabase.GetErrorText(1))
 
                         End If
 
@@ -324,6 +329,8 @@ Partial Public Class ProgressWindow
 
                 End If
             Catch ex As Exception
+                ' A failure after a template was chosen is passed on to the outer handler.
+                If lngSjabloonID <> 0 Then Throw
             End Try
 
 
@@ -351,7 +358,10 @@ Partial Public Class ProgressWindow
             End If
 
         Catch ex As Exception
-
+            PMmisc.msgBoxError("Fout bij het opslaan van de klant." & Environment.NewLine & Environment.NewLine _
+                    & " Indien het probleem blijft bestaan gelieve u contact op te nemen met uw systeembeheerder." _
+                    & Environment.NewLine & Environment.NewLine & ".NET foutmelding: " & ex.Message,
+                    ex.Message, Me)
         End Try
 
         ' These lines sit outside the Try, so they run whether the insert succeeded or not.
