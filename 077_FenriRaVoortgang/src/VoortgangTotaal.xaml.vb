@@ -451,6 +451,7 @@ Partial Public Class ProgressWindow2
         Else
             ' Choosing the 1900 date clears the deadline. The button is emptied, Nothing is
             ' written and the undone style returns.
+            Dim oVorigeInhoud As Object = pub_SelectedDeadlineButton.Content
             pub_SelectedDeadlineButton.Content = ""
             iID = CType(pub_SelectedDeadlineButton.Tag, Integer)
             sVeldnaam = pub_SelectedDeadlineButton.Name
@@ -463,6 +464,7 @@ Partial Public Class ProgressWindow2
             htUpdate.Add(If(sVeldnaam, ""), Nothing)
             PMdb.UpdateRecords("tblProgress", htUpdate, htWhereArguments)
             If PMdb.ErrorCount > 0 Then
+                pub_SelectedDeadlineButton.Content = oVorigeInhoud
                 Cursor = Cursors.Arrow
                 Mouse.OverrideCursor = Nothing
                 PMmisc.msgBoxError("Er is een fout opgetreden bij het wegschrijven van de afhandeldatum!" & Environment.NewLine & Environment.NewLine &
