@@ -40,8 +40,9 @@ Partial Class ProgressWindow2
         ' DoEvents lets the message box paint before the long Excel work blocks the thread.
         PMmisc.DoEvents()
 
+        Dim xlBook As Microsoft.Office.Interop.Excel.Application = Nothing
         Try
-            Dim xlBook As New Microsoft.Office.Interop.Excel.Application
+            xlBook = New Microsoft.Office.Interop.Excel.Application
             Dim sh1 As Microsoft.Office.Interop.Excel.Worksheet = xlBook.Workbooks.Add.Sheets(1)
 
             Dim msg As String = "Voortgangsrapportage afgehandelde deadlines door: " & App.PersoneelsID & ""
@@ -186,6 +187,16 @@ Partial Class ProgressWindow2
         Catch ex As Exception
             PMmisc.msgBoxError("Er is een fout opgetreden bij het exporteren van gegevens naar MS Excel!" & Environment.NewLine & Environment.NewLine &
                                ".NET foutmelding: " & ex.Message, ex.Message, Me)
+            ' A hidden Excel that the export leaves behind is closed.
+            If xlBook IsNot Nothing Then
+                Try
+                    xlBook.DisplayAlerts = False
+                    xlBook.Quit()
+                Catch
+                End Try
+                System.Runtime.InteropServices.Marshal.ReleaseComObject(xlBook)
+                xlBook = Nothing
+            End If
         End Try
 
         ' This sits after the Try because the Catch handles every exception, so the box is closed
@@ -283,8 +294,9 @@ Partial Class ProgressWindow2
         frmMsgBox.Show()
         PMmisc.DoEvents()
 
+        Dim xlBook As Microsoft.Office.Interop.Excel.Application = Nothing
         Try
-            Dim xlBook As New Microsoft.Office.Interop.Excel.Application
+            xlBook = New Microsoft.Office.Interop.Excel.Application
             Dim sh1 As Microsoft.Office.Interop.Excel.Worksheet = xlBook.Workbooks.Add.Sheets(1)
 
             sh1.Cells(1, 1) = "Achterstallige deadlines van " & App.PersoneelsID & " (" & txtInfoAchterstallig.Text & ")"
@@ -314,6 +326,16 @@ Partial Class ProgressWindow2
         Catch ex As Exception
             PMmisc.msgBoxError("Er is een fout opgetreden bij het exporteren van gegevens naar MS Excel!" & Environment.NewLine & Environment.NewLine &
                                ".NET foutmelding: " & ex.Message, ex.Message, Me)
+            ' A hidden Excel that the export leaves behind is closed.
+            If xlBook IsNot Nothing Then
+                Try
+                    xlBook.DisplayAlerts = False
+                    xlBook.Quit()
+                Catch
+                End Try
+                System.Runtime.InteropServices.Marshal.ReleaseComObject(xlBook)
+                xlBook = Nothing
+            End If
         End Try
 
         frmMsgBox.Close()

@@ -435,6 +435,16 @@ Microsoft.Office.Interop.Excel.XlLineStyle.xlContinuous
             LoggingService.Current.Log(ex)
             Dialog.Error("Er is een technische fout opgetreden.", ex.ToString, Nothing)
         End Try
+        ' A hidden Excel that the export leaves behind is closed.
+        If oExcel IsNot Nothing Then
+            Try
+                oExcel.DisplayAlerts = False
+                oExcel.Quit()
+            Catch
+            End Try
+            System.Runtime.InteropServices.Marshal.ReleaseComObject(oExcel)
+            oExcel = Nothing
+        End If
 
 
         ' Runs on every path, including aborts and reported errors, so the progress box is closed,
