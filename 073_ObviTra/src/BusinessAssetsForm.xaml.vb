@@ -533,8 +533,8 @@ Public Class BusinessAssetsForm
     End Sub
 
     ''' <summary>
-    ''' Returns False only on Cancel, which keeps the caller where it was. Yes saves first, and No
-    ''' goes on without saving.
+    ''' Returns False on Cancel, and after Yes when the save left changes pending, which keeps the
+    ''' caller where it was. No goes on without saving.
     ''' </summary>
     Private Function CheckWijzigingenJN() As Boolean
         Try
@@ -547,6 +547,7 @@ Public Class BusinessAssetsForm
                 Select Case PMmisc.msgBoxInfo("U hebt wijzigingen aangebracht, maar deze (nog) niet in de database vastgelegd." & Environment.NewLine & Environment.NewLine & "Wilt u deze eerst opslaan, voordat u verder gaat?", MessageBoxButton.YesNoCancel, Me)
                     Case System.Windows.Forms.DialogResult.Yes
                         cmdOpslaan_Click(Nothing, Nothing)
+                        If PMdtgegevens.GetChanges IsNot Nothing Then Return False
                     Case System.Windows.Forms.DialogResult.Cancel
                         ' Terug gaan naar het formulier zelf
                         Return False
@@ -644,6 +645,11 @@ Public Class BusinessAssetsForm
                         PMmisc.msgBoxError("Er is een fout opgetreden bij het wegschrijven naar SQL Server!" & Environment.NewLine & Environment.NewLine & "De gewijzigde gegevens zijn NIET opgeslagen. Probeert u het nog een keer of neem contact op met de systeembeheerder." & Environment.NewLine & Environment.NewLine & "SQL Server foutmelding: " & strError, "", Me)
                         Exit Sub
                     End If
+                    ' Mark the inserted row as saved in the real table so it is not inserted again.
+                    For Each drSaved As DataRow In PMdtgegevens.Select("TempID='" & r("TempID").ToString & "'")
+                        drSaved("ID") = iID
+                        drSaved.AcceptChanges()
+                    Next
                 End If
 
                 If r.RowState = DataRowState.Deleted Then
@@ -651,6 +657,11 @@ Public Class BusinessAssetsForm
                     ' that.
                     Dim sSQL As String = "DELETE FROM tblPersoneelEigenBedrijfseigendommen WHERE ID=" & CInt(r("ID", DataRowVersion.Original)) & ""
                     PMdb.ExecSQL(sSQL)
+                    If PMdb.ErrorCount > 0 Then
+                        Dim strError = PMdb.GetErrorText(1)
+                        PMmisc.msgBoxError("Er is een fout opgetreden bij het wegschrijven naar SQL Server!" & Environment.NewLine & Environment.NewLine & "De gewijzigde gegevens zijn NIET opgeslagen. Probeert u het nog een keer of neem contact op met de systeembeheerder." & Environment.NewLine & Environment.NewLine & "SQL Server foutmelding: " & strError, "", Me)
+                        Exit Sub
+                    End If
                 End If
             Next
             PMdtgegevens.AcceptChanges()

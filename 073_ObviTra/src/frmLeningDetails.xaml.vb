@@ -280,7 +280,7 @@ Partial Public Class LoanDetailsWindow
 
     Private Sub VulRelatieCombo()
         ' Detached so that rebinding the list does not write a lender ID into the loan row;
-        ' GetLeningGegevens attaches it again.
+        ' GetLeningGegevens and OpslaanNieuweRelatie attach it again.
         RemoveHandler Me.cmbRelaties.SelectionChanged, AddressOf cmbRelaties_SelectionChanged
 
         Dim strSQL As String = ""
@@ -367,6 +367,13 @@ Partial Public Class LoanDetailsWindow
     Private Sub GetLeningGegevens()
         Dim strSQL As String = ""
         Dim iRelatieID As Integer = 0
+
+        ' A reload after a save or Herstellen finds the handlers still attached; without them the
+        ' rebinding below does not write into the fresh row, and the AddHandlers at the end do not
+        ' attach them twice.
+        RemoveHandler Me.cmbRelaties.SelectionChanged, AddressOf cmbRelaties_SelectionChanged
+        RemoveHandler dpIngangsdatum.SelectedDateChanged, AddressOf dpIngangsdatum_SelectedDateChanged
+        RemoveHandler dpEinddatum.SelectedDateChanged, AddressOf dpEinddatum_SelectedDateChanged
 
         Me.PMdtLeninggegevens = New DataTable
 
@@ -574,10 +581,14 @@ Partial Public Class LoanDetailsWindow
 
             Dim objResult As System.Windows.Forms.DialogResult = PMmisc.msgBoxInfo("U hebt wijzigingen aangebracht in deze lening, maar (nog) niet in de database vastgelegd." & Environment.NewLine & Environment.NewLine & "Wilt u deze eerst opslaan, voordat u verder gaat?", MessageBoxButton.YesNoCancel, Me)
 
-            ' Yes saves and lets the window close, and No closes without saving. Only Cancel keeps
-            ' the window open.
+            ' Yes saves and lets the window close once the save succeeds, and No closes without
+            ' saving. Cancel or a failed save keeps the window open.
             If objResult = Forms.DialogResult.Yes Then
                 cmdOpslaan_Click(Nothing, Nothing)
+
+                If Me.PMdtLeninggegevens?.GetChanges IsNot Nothing Then
+                    Return False
+                End If
             ElseIf objResult = Forms.DialogResult.Cancel Then
 
                 Return False
@@ -651,6 +662,8 @@ Partial Public Class LoanDetailsWindow
                     End If
                 Next
 
+                AddHandler Me.cmbRelaties.SelectionChanged, AddressOf cmbRelaties_SelectionChanged
+
                 Me.cmbRelaties.SelectedIndex = iRowIndex
 
                 Me.PopupNieuweRelatie.IsOpen = False
@@ -706,7 +719,9 @@ Partial Public Class LoanDetailsWindow
                             Me.PMdb.UpdateRecords("tblPersoneelEigenLeningen", hshDetails, hshKeys)
                         Else
                             ' Nieuwe lening toevoegen
-                            Me.pub_iLeningID = Me.PMdb.InsertRecord("tblPersoneelEigenLeningen", hshDetails)
+                            Dim iNieuwID As Integer = Me.PMdb.InsertRecord("tblPersoneelEigenLeningen", hshDetails)
+                            ' A failed insert gives no ID, so the next save inserts again.
+                            If Me.PMdb.ErrorCount = 0 Then Me.pub_iLeningID = iNieuwID
                         End If
 
                         If Me.PMdb.ErrorCount > 0 Then

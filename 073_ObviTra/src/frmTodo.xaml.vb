@@ -34,7 +34,7 @@ Partial Public Class ImportantDatesWindow
             Dim PMdt As New DataTable
             PMdb.GetData(sSQL, PMdt)
 
-            If PMdt.Rows.Count = 0 Then
+            If PMdb.ErrorCount = 0 AndAlso PMdt.Rows.Count = 0 Then
                 ' Age in whole years on @CurrentDate. Example: born 15-08-1980, current date
                 ' 10-03-2024: DATEDIFF gives 44, and 815 > 310, so the result is 43. A birth date
                 ' after @CurrentDate returns 0.
@@ -55,6 +55,10 @@ Partial Public Class ImportantDatesWindow
                        " RETURN @Age" &
                        " End"
                 PMdb.ExecSQL(sSQL)
+            End If
+            ' GetData and ExecSQL do not throw; a failed check or creation is in ErrorCount.
+            If PMdb.ErrorCount > 0 Then
+                PMmisc.msgBoxError("Er is een fout opgetreden bij het controleren of aanmaken van functie fn_CalculateAge in de database!" & Environment.NewLine & Environment.NewLine & "SQL Server foutmelding: " & PMdb.GetErrorText(1), "", Me)
             End If
         Catch ex As Exception
 
@@ -128,36 +132,23 @@ Partial Public Class ImportantDatesWindow
         Dim sVerjaardagKinderenSyntax As String = ""
         Dim sOrderSyntax As String = ""
         Dim sSelectedSyntax As String = ""
-        Dim sDateFormat0 As String = ""
-        Dim sDateFormat1 As String = ""
 
-        ' Re-read on every fill. The order decides how sStartSyntax is written and which DATEPART
-        ' units build the date strings cast in SQL.
+        ' Re-read on every fill. The order decides how sStartSyntax is written.
         sDatumSyntax = PMFuncties.SGetDatumSyntax(PMdb)
         Try
             If sDatumSyntax = "MM-DD-YYYY" Then
                 ' No zero padding. Example: 7 March 2024 becomes "3-7-2024" here and "7-3-2024" in
                 ' the other branch.
                 sStartSyntax = dtStartSyntax.Month.ToString & "-" & dtStartSyntax.Day.ToString & "-" & dtStartSyntax.Year.ToString
-                ' DATEPART units for the first and second part of the 'x/y/yyyy' strings below.
-                ' Month first must match a server that reads MM-DD-YYYY, otherwise day first.
-                sDateFormat0 = "m"
-                sDateFormat1 = "d"
             Else
                 sStartSyntax = dtStartSyntax.Day.ToString & "-" & dtStartSyntax.Month.ToString & "-" & dtStartSyntax.Year.ToString
-                sDateFormat0 = "d"
-                sDateFormat1 = "m"
             End If
         Catch ex As Exception
             Try
                 sStartSyntax = dtStartSyntax.Day.ToString & "-" & dtStartSyntax.Month.ToString & "-" & dtStartSyntax.Year.ToString
-                sDateFormat0 = "d"
-                sDateFormat1 = "m"
             Catch ex2 As Exception
                 Try
                     sStartSyntax = dtStartSyntax.Month.ToString & "-" & dtStartSyntax.Day.ToString & "-" & dtStartSyntax.Year.ToString
-                    sDateFormat0 = "m"
-                    sDateFormat1 = "d"
                 Catch ex3 As Exception
 
                 End Try
@@ -176,13 +167,11 @@ Partial Public Class ImportantDatesWindow
                                      " 'Verjaardag medew.' AS Type," &
                                      " LEFT(CONVERT(varchar,Geboortedatum,105), 5) AS Datum," &
                                      " RIGHT(CONVERT(varchar,Geboortedatum,102),5) AS SortDatum," &
-                                     " CASE WHEN (CAST(CONVERT(Varchar(2), DATEPART(" & sDateFormat0 & ", Geboortedatum)) + '/' +" &
-                                     " Convert(Varchar(2), DATEPART(" & sDateFormat1 & ", Geboortedatum)) + '/' + Convert(Varchar(4), Year(GETDATE())) AS DATE)) < " &
-                                     " CAST(GETDATE() AS DATE) THEN Year(GETDATE()) +1" &
+                                     " CASE WHEN (MONTH(Geboortedatum)*100 + DAY(Geboortedatum)) <" &
+                                     " (MONTH(GETDATE())*100 + DAY(GETDATE())) THEN Year(GETDATE()) +1" &
                                      " ELSE Year(GETDATE()) END AS WekkerJaar," &
-                                     " 'Wordt ' + Convert(Varchar, CASE WHEN (CAST(CONVERT(Varchar(2), DATEPART(" & sDateFormat0 & ", Geboortedatum)) + '/' +" &
-                                     " Convert(Varchar(2), DATEPART(" & sDateFormat1 & ", Geboortedatum)) + '/' + Convert(Varchar(4), Year(GETDATE())) AS DATE)) < " &
-                                     " CAST(GETDATE() AS DATE) THEN (year(getdate())+1) - Year(Geboortedatum)" &
+                                     " 'Wordt ' + Convert(Varchar, CASE WHEN (MONTH(Geboortedatum)*100 + DAY(Geboortedatum)) <" &
+                                     " (MONTH(GETDATE())*100 + DAY(GETDATE())) THEN (year(getdate())+1) - Year(Geboortedatum)" &
                                      " ELSE (year(getdate())) - Year(Geboortedatum) END) + ' (geb. ' + Convert(Varchar(4), Year(GeboorteDatum)) + ')' AS ExtraOmschrijving," &
                                      " DatumInDienst," &
                                      " CAST(DateDiff(mm, DatumInDienst, getDate())/12.0 as DECIMAL(10,1)) as DienstJaren," &
@@ -200,13 +189,11 @@ Partial Public Class ImportantDatesWindow
                                    " 'Verjaardag partner/echtg.' AS Type," &
                                    " LEFT(CONVERT(varchar,GeboortedatumPartner,105), 5) AS Datum," &
                                    " RIGHT(CONVERT(varchar,GeboortedatumPartner,102),5) AS SortDatum," &
-                                   " CASE WHEN (CAST(CONVERT(Varchar(2), DATEPART(" & sDateFormat0 & ", GeboortedatumPartner)) + '/' +" &
-                                   " Convert(Varchar(2), DATEPART(" & sDateFormat1 & ", GeboortedatumPartner)) + '/' + Convert(Varchar(4), Year(GETDATE())) AS DATE)) < " &
-                                   " CAST(GETDATE() AS DATE) THEN Year(GETDATE()) +1" &
+                                   " CASE WHEN (MONTH(GeboortedatumPartner)*100 + DAY(GeboortedatumPartner)) <" &
+                                   " (MONTH(GETDATE())*100 + DAY(GETDATE())) THEN Year(GETDATE()) +1" &
                                    " ELSE Year(GETDATE()) END AS WekkerJaar," &
-                                   " 'Partner wordt ' + Convert(Varchar, CASE WHEN (CAST(CONVERT(Varchar(2), DATEPART(" & sDateFormat0 & ", GeboortedatumPartner)) + '/' +" &
-                                   " Convert(Varchar(2), DATEPART(" & sDateFormat1 & ", GeboortedatumPartner)) + '/' + Convert(Varchar(4), Year(GETDATE())) AS DATE)) < " &
-                                   " CAST(GETDATE() AS DATE) THEN (year(getdate())+1) - Year(GeboortedatumPartner)" &
+                                   " 'Partner wordt ' + Convert(Varchar, CASE WHEN (MONTH(GeboortedatumPartner)*100 + DAY(GeboortedatumPartner)) <" &
+                                   " (MONTH(GETDATE())*100 + DAY(GETDATE())) THEN (year(getdate())+1) - Year(GeboortedatumPartner)" &
                                    " ELSE (year(getdate())) - Year(GeboortedatumPartner) END) + ' (geb. ' + Convert(Varchar(4), Year(GeboorteDatumPartner)) + ')' AS ExtraOmschrijving," &
                                    " DatumInDienst," &
                                    " CAST(DateDiff(mm, DatumInDienst, getDate())/12.0 as DECIMAL(10,1)) as DienstJaren," &
@@ -224,13 +211,11 @@ Partial Public Class ImportantDatesWindow
                           " 'Trouwdag' AS Type," &
                           " LEFT(CONVERT(varchar,Trouwdatum,105), 5) AS Datum," &
                           " RIGHT(CONVERT(varchar,Trouwdatum,102),5) AS SortDatum," &
-                          " CASE WHEN (CAST(CONVERT(Varchar(2), DATEPART(" & sDateFormat0 & ", Trouwdatum)) + '/' +" &
-                          " Convert(Varchar(2), DATEPART(" & sDateFormat1 & ", Trouwdatum)) + '/' + Convert(Varchar(4), Year(GETDATE())) AS DATE)) < " &
-                          " CAST(GETDATE() AS DATE) THEN Year(GETDATE()) +1" &
+                          " CASE WHEN (MONTH(Trouwdatum)*100 + DAY(Trouwdatum)) <" &
+                          " (MONTH(GETDATE())*100 + DAY(GETDATE())) THEN Year(GETDATE()) +1" &
                           " ELSE Year(GETDATE()) END AS WekkerJaar," &
-                          " Convert(Varchar, CASE WHEN (CAST(CONVERT(Varchar(2), DATEPART(" & sDateFormat0 & ", Trouwdatum)) + '/' +" &
-                          " Convert(Varchar(2), DATEPART(" & sDateFormat1 & ", Trouwdatum)) + '/' + Convert(Varchar(4), Year(GETDATE())) AS DATE)) < " &
-                          " CAST(GETDATE() AS DATE) THEN (year(getdate())+1) - Year(Trouwdatum)" &
+                          " Convert(Varchar, CASE WHEN (MONTH(Trouwdatum)*100 + DAY(Trouwdatum)) <" &
+                          " (MONTH(GETDATE())*100 + DAY(GETDATE())) THEN (year(getdate())+1) - Year(Trouwdatum)" &
                           " ELSE (year(getdate())) - Year(Trouwdatum) END) + '-jarig jubileum (geh. ' + Convert(Varchar(4), Year(TrouwDatum)) + ')' AS ExtraOmschrijving," &
                           " DatumInDienst," &
                           " CAST(DateDiff(mm, DatumInDienst, getDate())/12.0 as DECIMAL(10,1)) as DienstJaren," &
@@ -334,13 +319,11 @@ Partial Public Class ImportantDatesWindow
                                     " CASE WHEN tblKinderen.RoepnaamKind Is Not Null THEN tblKinderen.RoepnaamKind ELSE '?' END AS Type," &
                                     " LEFT(CONVERT(varchar,tblKinderen.GeboorteDatumKind,105), 5) AS Datum," &
                                     " RIGHT(CONVERT(varchar,tblKinderen.GeboorteDatumKind,102),5) AS SortDatum," &
-                                    " CASE WHEN (CAST(CONVERT(Varchar(2), DATEPART(" & sDateFormat0 & ", tblKinderen.GeboorteDatumKind)) + '/' +" &
-                                    " Convert(Varchar(2), DATEPART(" & sDateFormat1 & ", tblKinderen.GeboorteDatumKind)) + '/' + Convert(Varchar(4), Year(GETDATE())) AS DATE)) < " &
-                                    " CAST(GETDATE() AS DATE) THEN Year(GETDATE()) +1" &
+                                    " CASE WHEN (MONTH(tblKinderen.GeboorteDatumKind)*100 + DAY(tblKinderen.GeboorteDatumKind)) <" &
+                                    " (MONTH(GETDATE())*100 + DAY(GETDATE())) THEN Year(GETDATE()) +1" &
                                     " ELSE Year(GETDATE()) END AS WekkerJaar," &
-                                    " 'Kind wordt ' + Convert(Varchar, CASE WHEN (CAST(CONVERT(Varchar(2), DATEPART(" & sDateFormat0 & ", tblKinderen.GeboortedatumKind)) + '/' +" &
-                                    " Convert(Varchar(2), DATEPART(" & sDateFormat1 & ", tblKinderen.GeboortedatumKind)) + '/' + Convert(Varchar(4), Year(GETDATE())) AS DATE)) < " &
-                                    " CAST(GETDATE() AS DATE) THEN (year(getdate())+1) - Year(tblKinderen.GeboortedatumKind)" &
+                                    " 'Kind wordt ' + Convert(Varchar, CASE WHEN (MONTH(tblKinderen.GeboortedatumKind)*100 + DAY(tblKinderen.GeboortedatumKind)) <" &
+                                    " (MONTH(GETDATE())*100 + DAY(GETDATE())) THEN (year(getdate())+1) - Year(tblKinderen.GeboortedatumKind)" &
                                     " ELSE (year(getdate())) - Year(tblKinderen.GeboortedatumKind) END) + ' (geb. ' + Convert(Varchar(4), Year(tblKinderen.GeboorteDatumKind)) + ')' AS ExtraOmschrijving," &
                                     " DatumInDienst," &
                                     " CAST(DateDiff(mm, DatumInDienst, getDate())/12.0 as DECIMAL(10,1)) as DienstJaren," &
@@ -452,13 +435,13 @@ Partial Public Class ImportantDatesWindow
 
         Dim RecLeeftijd As Double = 0, RecDienstAantalJaren As Double = 0
         Try
-            ' Leeftijd and DienstJaren are summed for the averages. CInt rounds each DienstJaren
-            ' value to a whole number first: 2.5 becomes 2 and 3.5 becomes 4. An exception stops
+            ' Leeftijd and DienstJaren are summed for the averages. DienstJaren keeps its one
+            ' decimal: 2.5 stays 2.5. An exception stops
             ' the loop, and the count keeps the rows reached so far.
             For Each row In PMdt.Select
                 iRecordCount += 1
                 If row.Item("Leeftijd").ToString <> "" Then RecLeeftijd += CInt(row.Item("Leeftijd"))
-                If row.Item("DienstJaren").ToString <> "" Then RecDienstAantalJaren += CInt(row.Item("DienstJaren"))
+                If row.Item("DienstJaren").ToString <> "" Then RecDienstAantalJaren += CDbl(row.Item("DienstJaren"))
             Next
         Catch ex As Exception
 

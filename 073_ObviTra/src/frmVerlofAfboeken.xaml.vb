@@ -230,6 +230,7 @@ Partial Public Class LeaveBookingWindow
         End If
 
         Dim UseBrushConverter As New System.Windows.Media.BrushConverter()
+        Dim txtGevonden As TextBox = Nothing
         For Each obj In grdContractUren.Children
             If TypeOf obj Is TextBox Then
                 Dim txt As TextBox = DirectCast(obj, TextBox)
@@ -238,7 +239,7 @@ Partial Public Class LeaveBookingWindow
                     txt.FontWeight = FontWeights.UltraBold
                     txt.FontSize = 12
                     txt.Background = TryCast(UseBrushConverter.ConvertFrom("#FFEFEFEF"), Brush)
-                    Return txt
+                    txtGevonden = txt
                 Else
                     txt.FontWeight = FontWeights.Normal
                     txt.FontSize = 11
@@ -246,20 +247,20 @@ Partial Public Class LeaveBookingWindow
                 End If
             End If
         Next
-        Return Nothing
+        Return txtGevonden
     End Function 'VulContractInfo
 
 
     Private Sub VulLijstOpenstaandeVerlofPlanDagen()
         ' Produces one row per employee per year, for last year and this year, so an employee can
-        ' appear twice. The SUM(0) columns only create the booked-hour columns at zero, to be
-        ' filled from the second query.
+        ' appear twice. The SUM(0.0) columns only create the booked-hour columns at zero, as
+        ' decimals, so the fractional hours added from the second query are not rounded.
         Dim sSql As String = " SELECT vwPlanningPerDagDatum.PersoonID, tblPersoneelEigen.PersoneelsId, " & _
                              "Jaar, SUM(Plan1) AS GeplandeUrenMa, SUM(Plan2) AS GeplandeUrenDi, SUM(Plan3) AS" & _
                              " GeplandeUrenWo, SUM(Plan4) AS GeplandeUrenDo, SUM(Plan5) AS GeplandeUrenVr" & _
-                             ", SUM(Plan6) AS GeplandeUrenZa, SUM(Plan7) AS GeplandeUrenZo, SUM(0) AS " & _
-                             "GeboekteUrenMa, SUM(0) AS GeboekteUrenDi, SUM(0) AS GeboekteUrenWo, SUM(0) " & _
-                             "AS GeboekteUrenDo, SUM(0) AS GeboekteUrenVr, SUM(0) AS GeboekteUrenZa, SUM(0" & _
+                             ", SUM(Plan6) AS GeplandeUrenZa, SUM(Plan7) AS GeplandeUrenZo, SUM(0.0) AS " & _
+                             "GeboekteUrenMa, SUM(0.0) AS GeboekteUrenDi, SUM(0.0) AS GeboekteUrenWo, SUM(0.0) " & _
+                             "AS GeboekteUrenDo, SUM(0.0) AS GeboekteUrenVr, SUM(0.0) AS GeboekteUrenZa, SUM(0.0" & _
                              ") AS GeboekteUrenZo FROM vwPlanningPerDagDatum LEFT JOIN tblPersoneelEigen " & _
                              "ON (tblPersoneelEigen.PersoonID = vwPlanningPerDagDatum.PersoonID) WHERE " & _
                              "VerlofVerantw=" & pub_iVerlofVerantwoordelijke & " AND (Werkcode='" & _
@@ -319,19 +320,19 @@ Partial Public Class LeaveBookingWindow
                 ' DATENAME returns day names in the SQL Server session language, so these English
                 ' names match only when that language is English.
                 If drD("Dag").ToString() = "Monday" Then
-                    drR("GeboekteUrenMa") = drD("GeboekteUren")
+                    drR("GeboekteUrenMa") = CDec(drR("GeboekteUrenMa")) + CDec(drD("GeboekteUren"))
                 ElseIf drD("Dag").ToString() = "Tuesday" Then
-                    drR("GeboekteUrenDi") = drD("GeboekteUren")
+                    drR("GeboekteUrenDi") = CDec(drR("GeboekteUrenDi")) + CDec(drD("GeboekteUren"))
                 ElseIf drD("Dag").ToString() = "Wednesday" Then
-                    drR("GeboekteUrenWo") = drD("GeboekteUren")
+                    drR("GeboekteUrenWo") = CDec(drR("GeboekteUrenWo")) + CDec(drD("GeboekteUren"))
                 ElseIf drD("Dag").ToString() = "Thursday" Then
-                    drR("GeboekteUrenDo") = drD("GeboekteUren")
+                    drR("GeboekteUrenDo") = CDec(drR("GeboekteUrenDo")) + CDec(drD("GeboekteUren"))
                 ElseIf drD("Dag").ToString() = "Friday" Then
-                    drR("GeboekteUrenVr") = drD("GeboekteUren")
+                    drR("GeboekteUrenVr") = CDec(drR("GeboekteUrenVr")) + CDec(drD("GeboekteUren"))
                 ElseIf drD("Dag").ToString() = "Saturday" Then
-                    drR("GeboekteUrenZa") = drD("GeboekteUren")
+                    drR("GeboekteUrenZa") = CDec(drR("GeboekteUrenZa")) + CDec(drD("GeboekteUren"))
                 ElseIf drD("Dag").ToString() = "Sunday" Then
-                    drR("GeboekteUrenZo") = drD("GeboekteUren")
+                    drR("GeboekteUrenZo") = CDec(drR("GeboekteUrenZo")) + CDec(drD("GeboekteUren"))
                 End If
             End If
         Next
@@ -377,7 +378,7 @@ Partial Public Class LeaveBookingWindow
         VulDagWaardenPlanning(lngPersoonID)
         VulDagWaardenUren(lngPersoonID)
         Me.Cursor = Cursors.Arrow
-        Mouse.OverrideCursor = Me.Cursor
+        Mouse.OverrideCursor = Nothing
     End Sub 'lvwMedewerkersMetGeplandVerlof_SelectionChanged
 
 

@@ -32,10 +32,9 @@ Partial Public Class CompanyCarWindow
                 If iAantalDagen > 365 Then iAantalDagen = 365
                 ' Nu aantal dagen kent kan het bedrag berekend worden.
                 Dim dBedragWearVan As Decimal = GetPeriodebedragBTWgebruik(CDec(.Item("BTWPercentageOverPrivegebruik")), CDec(txtConsumentenprijs.Text), iAantalDagen)
-                ' This compares with the amount kept from the previous calculation, not with this
-                ' row's own column. When they match, the row is not written and no change is
-                ' recorded.
-                If dBedragWearVan = pub_iBijtellingsbedragBerijder Then Exit Sub
+                ' This compares with this row's own column. When they match, the row is not
+                ' written and no change is recorded.
+                If .Item("BTWBijtellingsBedragOverPrivegebruik") IsNot DBNull.Value AndAlso dBedragWearVan = CDec(.Item("BTWBijtellingsBedragOverPrivegebruik")) Then Exit Sub
                 .Item("BTWBijtellingsBedragOverPrivegebruik") = dBedragWearVan
                 pub_iBijtellingsbedragBerijder = dBedragWearVan
             End With
@@ -135,7 +134,7 @@ Partial Public Class CompanyCarWindow
 
         If chkLease.IsChecked = True Then
             ' Bepaal de inhoud van het veld al dan niet Days-InUse:
-            dBeginDate = dpIngangsdatumLease.SelectedDate
+            dBeginDate = dpIngangsdatumLease.SelectedDate.GetValueOrDefault(DateTime.Now)
             If dpEinddatumLease.SelectedDate.HasValue Then
                 If dpEinddatumLease.SelectedDate < Date.Now Then
                     ' With ownership after the lease, only a past ownership end closes the period;
@@ -154,7 +153,7 @@ Partial Public Class CompanyCarWindow
                 End If
             End If
         Else
-            dBeginDate = dpBegindatumEigendom.SelectedDate
+            dBeginDate = dpBegindatumEigendom.SelectedDate.GetValueOrDefault(DateTime.Now)
             If dpEinddatumEigendom.SelectedDate.HasValue Then
                 If dpEinddatumEigendom.SelectedDate < Date.Now Then
                     pub_dEindDate = dpEinddatumEigendom.SelectedDate
@@ -365,10 +364,10 @@ Partial Public Class CompanyCarWindow
             sPad = _database.GetValue("Pad", "tblDocs", "Doc_id = " & iDocID & "").ToString
             sNaam = _database.GetValue("Naam", "tblDocs", "Doc_id = " & iDocID & "").ToString
             ' Path and name are joined with a backslash. Any failure, including a missing
-            ' document, is silently ignored.
+            ' document, is shown to the user.
             FunctiesLocal.OpenPDFinExterneViewer(sPad & "\" & sNaam)
         Catch ex As Exception
-
+            PMmisc.msgBoxError("Fout bij openen van document." & Environment.NewLine & Environment.NewLine & ".NET foutmelding: " & ex.Message, ex.Message, Nothing)
         End Try
 
         Me.Cursor = Cursors.Arrow
@@ -475,8 +474,8 @@ Partial Public Class CompanyCarWindow
     End Sub
 
     ''' <summary>
-    ''' Only the vehicle table is checked here. Returns False only when the user picks Cancel. Yes
-    ''' saves first and No skips saving, and both return True.
+    ''' Only the vehicle table is checked here. Returns False when the user picks Cancel, or picks
+    ''' Yes and the save leaves changes pending. No skips saving and returns True.
     ''' </summary>
     Private Function CheckWijzigingenJN() As Boolean
         ' Deze functie kijkt na of er wijzigingen zijn aangebracht in het grid...
@@ -516,10 +515,10 @@ ExitFunction:
             If bTemp Then
                 Dim enmMsgBoxresult As System.Windows.Forms.DialogResult
                 enmMsgBoxresult = PMmisc.msgBoxInfo("U hebt wijzigingen aangebracht, maar deze (nog) niet in de database vastgelegd." & Environment.NewLine & Environment.NewLine & "Wilt u deze eerst opslaan, voordat u verder gaat?", MessageBoxButton.YesNoCancel, Me)
-                ' The outcome of the save is not checked; True is returned after it.
                 If enmMsgBoxresult = System.Windows.Forms.DialogResult.Yes Then
                     ' Gegevens opslaan.
                     cmdOpslaan_Click(Nothing, Nothing)
+                    If PMdtgegevens.GetChanges IsNot Nothing Then Return False
                 ElseIf enmMsgBoxresult = System.Windows.Forms.DialogResult.Cancel Then
                     Return False
                 End If
@@ -544,6 +543,7 @@ ExitFunction:
         Try
             ' Checkt op wijzigingen/toevoegingen m.b.t. voertuiggegevens.
             For Each dr As DataRow In PMdtgegevens.GetChanges.Rows
+                If dr.RowState = DataRowState.Deleted Then Continue For
                 If dr.Item("Voertuigtype") Is DBNull.Value Then
                     sTemp = "- Er is niet overal een voertuigtype ingevuld. Doet u dit alsnog." & Environment.NewLine & sTemp
                 End If

@@ -218,9 +218,8 @@ Partial Public Class ProgressWindow
     Private Sub lvwSelecteerbareWerkcodes_PreviewMouseMove(ByVal sender As Object, ByVal e As System.Windows.Input.MouseEventArgs)
         Dim pubMousePosition As Windows.Point = e.GetPosition(Nothing)
         Dim diff = pub_StartpointdraggedItemTab1 - pubMousePosition
-        ' AndAlso binds tighter than OrElse, so this reads as (pressed AndAlso X beyond threshold)
-        ' OrElse (Y beyond threshold).
-        If e.LeftButton = MouseButtonState.Pressed AndAlso Math.Abs(diff.X) > SystemParameters.MinimumHorizontalDragDistance OrElse Math.Abs(diff.Y) > SystemParameters.MinimumVerticalDragDistance Then
+        ' The system drag distances separate a click from a drag.
+        If e.LeftButton = MouseButtonState.Pressed AndAlso (Math.Abs(diff.X) > SystemParameters.MinimumHorizontalDragDistance OrElse Math.Abs(diff.Y) > SystemParameters.MinimumVerticalDragDistance) Then
             ' Nothing when the pointer is not over a row, which leaves no drag candidate.
             pub_draggedItemTab1 = FindAncestor(Of ListViewItem)(CType(e.OriginalSource, DependencyObject))
         End If
@@ -349,6 +348,7 @@ Partial Public Class ProgressWindow
             ' value inside the SQL literal.
             sSQL = " INSERT INTO tblVoortgangscontrole ( WerkCode ) SELECT tblWerkcodes.Werkcode FROM tblWerkcodes WHERE tblWerkcodes.Werkcode='" & Replace(sWerkcode, "'", "''") & "'"
             _mainDatabase.ExecSQL(sSQL)
+            If _mainDatabase.ErrorCount > 0 Then Throw New Exception(_mainDatabase.GetErrorText(1))
 
             ' Falls back to 12 periods when the system setting cannot be read.
             Dim iStandaardPeriodes As Integer = 12
@@ -361,6 +361,7 @@ Partial Public Class ProgressWindow
                 & "SET Periodes =" & iStandaardPeriodes _
                 & " WHERE Werkcode='" & Replace(sWerkcode, "'", "''") & "'"
             _mainDatabase.ExecSQL(sSQL)
+            If _mainDatabase.ErrorCount > 0 Then Throw New Exception(_mainDatabase.GetErrorText(1))
 
             ' Both lists are rebuilt so the added code moves from the left list to the right one,
             ' and the template view is refreshed with them.
@@ -381,6 +382,7 @@ Partial Public Class ProgressWindow
             End If
 
         Catch ex As Exception
+            PMmisc.msgBoxError("Fout bij het toevoegen van de werkcode." & Environment.NewLine & Environment.NewLine & ".NET foutmelding: " & ex.Message, ex.Message, Me)
 
         End Try
         Me.Cursor = Cursors.Arrow
@@ -489,7 +491,6 @@ Partial Public Class ProgressWindow
     End Sub
 
     Private Sub txtDagenNaOntvangen_LostKeyboardFocus(ByVal sender As Object, ByVal e As System.Windows.Input.KeyboardFocusChangedEventArgs)
-        txtTekstVerzenden.Focus()
     End Sub
 
     Private Sub txtTekstBespreken_GotFocus(ByVal sender As Object, ByVal e As System.Windows.RoutedEventArgs)

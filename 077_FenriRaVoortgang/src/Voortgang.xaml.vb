@@ -51,6 +51,10 @@ Partial Public Class ProgressWindow2
         ' Removal stores an empty string and keeps the progress record itself.
         hshUpdate.Add("Commentaar", "")
         PMdb.UpdateRecords("tblProgress", hshUpdate, hshFields)
+        If PMdb.ErrorCount > 0 Then
+            PMmisc.msgBoxError("Fout bij het verwijderen van de aantekening." & Environment.NewLine & Environment.NewLine & PMdb.GetErrorText(1), PMdb.GetErrorText(1), Me)
+            Exit Sub
+        End If
 
         Me.txtAantekening.Text = ""
         Me.txtAantekening.IsHitTestVisible = False
@@ -95,7 +99,10 @@ Partial Public Class ProgressWindow2
             hshUpdate.Add("Commentaar", Me.txtCommentaar.Text.Trim())
             PMdb.UpdateRecords("tblProgress", hshUpdate, hshFields)
 
-            If PMdb.ErrorCount > 0 Then PMdb.GetErrorText(1)
+            If PMdb.ErrorCount > 0 Then
+                PMmisc.msgBoxError("Fout bij het opslaan van de aantekening." & Environment.NewLine & Environment.NewLine & PMdb.GetErrorText(1), PMdb.GetErrorText(1), Me)
+                Exit Sub
+            End If
 
             If Me.txtCommentaar.Text.Trim() <> "" Then
                 Me.txtAantekening.IsHitTestVisible = True
@@ -387,7 +394,7 @@ Partial Public Class ProgressWindow2
             Dim strHaving As String = ""
             Dim strOrderBy As String = ""
 
-            strSELECT = " SELECT tblProgress.Werkzaamheid + ' - ' + tblWerkcodes.Omschrijving  + ' (' + tblWerkcodegroepen.Naam + ')' AS DisplayText, tblProgress.Werkzaamheid, tblWerkcodes.Omschrijving"
+            strSELECT = " SELECT tblProgress.Werkzaamheid + ' - ' + tblWerkcodes.Omschrijving  + CASE WHEN tblWerkcodegroepen.Naam Is Null THEN '' ELSE ' (' + tblWerkcodegroepen.Naam + ')' END AS DisplayText, tblProgress.Werkzaamheid, tblWerkcodes.Omschrijving"
             ' A performer ID replaces the deadline condition rather than adding to it. With ID 0,
             ' only work codes that have at least one nonzero deadline are listed.
             If iUitvoerderID <> 0 Then
@@ -422,9 +429,9 @@ Partial Public Class ProgressWindow2
 
             If sSelectedValue <> "" Then
                 ctrl.SelectedValue = sSelectedValue
-                If ctrl.SelectedIndex = -1 Then ctrl.SelectedIndex = 1
+                If ctrl.SelectedIndex = -1 Then ctrl.SelectedIndex = 0
             Else
-                ctrl.SelectedIndex = 1
+                ctrl.SelectedIndex = 0
             End If
 
         Catch ex As Exception

@@ -294,12 +294,12 @@ Public Class RelationSelectionWindow
                 ' Escape makes the search text literal, and the capture group makes Split keep
                 ' each match as its own piece. Searching "ab" in "Abcab" gives "", "Ab", "c",
                 ' "ab", "", and "Ab" and "ab" are coloured.
-                regex = New Text.RegularExpressions.Regex("(" & Text.RegularExpressions.Regex.Escape(txtZoekTekst.Text) & ")", Text.RegularExpressions.RegexOptions.IgnoreCase)
+                regex = New Text.RegularExpressions.Regex("(" & Text.RegularExpressions.Regex.Escape(txtZoekTekst.Text.Trim) & ")", Text.RegularExpressions.RegexOptions.IgnoreCase)
                 Dim tb As TextBlock = TryCast(itx, TextBlock)
 
                 ' An empty search rewrites the text as a single plain run, so highlights left from
                 ' an earlier search disappear.
-                If txtZoekTekst.Text.Length = 0 Then
+                If txtZoekTekst.Text.Trim.Length = 0 Then
                     Dim s As String = tb.Text
                     tb.Inlines.Clear()
                     tb.Inlines.Add(s)
@@ -456,14 +456,10 @@ Public Class RelationSelectionWindow
                         iWerkprogrammaID = Nothing
                     End If
                     For Each dataRowWerkcodes As DataRow In dtWerkprogramma.Rows
-                        ' Counted before the existence check, so the total in the final message
-                        ' includes work codes that were skipped because they already existed or
-                        ' whose insert failed.
-                        iTotalWerkzaamheden = iTotalWerkzaamheden + 1
                         sWerkcode = dataRowWerkcodes("Werkcode").ToString
 
                         'Controle
-                        If PMdb.GetValue("Werkcode", "tblProgress", "RelatieID=" & iRelatieID & " AND Jaar=" & iJaarKopie & " AND Werkcode='" & sWerkcode.Replace("'", "''") & "'", "").ToString = "" Then
+                        If PMdb.GetValue("Werkzaamheid", "tblProgress", "RelatieID=" & iRelatieID & " AND Jaar=" & iJaarKopie & " AND Werkzaamheid='" & sWerkcode.Replace("'", "''") & "'", "").ToString = "" Then
 
                             'Plaatsen van werkzaamheid
                             sSQL = " INSERT INTO tblProgress (RelatieID, Jaar, Werkzaamheid) VALUES (" & iRelatieID & ", " & iJaarKopie & ", '" & sWerkcode.Replace("'", "''") & "')"
@@ -472,6 +468,8 @@ Public Class RelationSelectionWindow
                             If PMdb.ErrorCount > 0 Then
                                 msgOpmerkingen = msgOpmerkingen & Environment.NewLine & Environment.NewLine & " - Geen voortgangswerkzaamheden aangemaakt tbv relatie " & dataRow("BedrijfsNaam").ToString & ": " & PMdb.GetErrorText(1)
                             Else
+                                ' Counted only after a successful insert.
+                                iTotalWerkzaamheden = iTotalWerkzaamheden + 1
                                 ' Each responsible is set in its own Try, so a failure here leaves
                                 ' the inserted row and the other update in place.
                                 Try
@@ -496,7 +494,7 @@ Public Class RelationSelectionWindow
             Next
 
         Catch ex As Exception
-
+            msgOpmerkingen = msgOpmerkingen & Environment.NewLine & Environment.NewLine & " - Het aanmaken van voortgangswerkzaamheden is afgebroken: " & ex.Message
         End Try
 
         msgBoxInfo.Close()

@@ -275,12 +275,12 @@ Partial Public Class KiesRelatieWerkcodeWindow
                 ' The capturing group makes Split keep the matches. Searching ab in Abcab gives
                 ' "", "Ab", "c", "ab", "", and the parts that match are coloured dark red.
                 ' Regex.Escape stops regex symbols in the typed text from acting as operators.
-                highlightRegex = New Regex("(" + Regex.Escape(txtZoekTekst.Text) + ")", RegexOptions.IgnoreCase)
+                highlightRegex = New Regex("(" + Regex.Escape(txtZoekTekst.Text.Trim) + ")", RegexOptions.IgnoreCase)
                 Dim g_tbx As TextBlock = TryCast(itx, TextBlock)
 
                 ' With an empty search, each TextBlock is reset to plain text so that earlier red
                 ' runs disappear.
-                If txtZoekTekst.Text.Length = 0 Then
+                If txtZoekTekst.Text.Trim.Length = 0 Then
                     Dim output As String = g_tbx.Text
                     g_tbx.Inlines.Clear()
                     g_tbx.Inlines.Add(output)
@@ -433,7 +433,7 @@ Partial Public Class KiesRelatieWerkcodeWindow
                 strZoekcode = row("Zoekcode").ToString
                 ' A client that already returns a value for this code and year is skipped. It is
                 ' not counted in intProcessed, and its responsibles are left as they are.
-                If PMdb.GetValue("Werkcode", "tblProgress", "RelatieID=" & intRlId & " AND Jaar=" & intYear & " AND Werkcode='" & strWerkcodeSql & "'", "").ToString = "" Then
+                If PMdb.GetValue("Werkzaamheid", "tblProgress", "RelatieID=" & intRlId & " AND Jaar=" & intYear & " AND Werkzaamheid='" & strWerkcodeSql & "'", "").ToString = "" Then
 
                     msgBusy.txtMsg.Text = "Bezig met toevoegen van de werkcode aan de voortgangscontrole van " & strZoekcode & "..."
                     PMmisc.DoEvents()

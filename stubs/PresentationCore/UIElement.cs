@@ -39,6 +39,8 @@ namespace System.Windows
 
     public class RoutedEventArgs : EventArgs
     {
+        /// <summary>The element the event came from: nothing raises events here, so the caller names it.</summary>
+        public object OriginalSource { get; set; }
     }
 
     /// <summary>The elements keep their dependency properties in WindowsBase's store (Mono has WindowsBase); the
@@ -62,6 +64,14 @@ namespace System.Windows
 
         /// <summary>Nothing is drawn, so no mouse reaches an element: handlers are only kept.</summary>
         public event Input.MouseButtonEventHandler MouseLeftButtonDown;
+
+        /// <summary>Nothing is drawn, so nothing is drawn again (the chart toolkit asks when its series change).</summary>
+        public void InvalidateVisual()
+        {
+        }
+
+        /// <summary>Nothing gets focus either: the handlers that the windows attach and detach are only kept.</summary>
+        public event Input.KeyboardFocusChangedEventHandler LostKeyboardFocus;
 
         /// <summary>Nothing is drawn: an element that paints itself (the chart toolkit's) is never asked to.</summary>
         protected virtual void OnRender(Media.DrawingContext drawingContext)
@@ -93,6 +103,8 @@ namespace System.Windows.Input
     }
 
     public delegate void KeyEventHandler(object sender, KeyEventArgs e);
+
+    public delegate void KeyboardFocusChangedEventHandler(object sender, KeyboardFocusChangedEventArgs e);
 
     public class MouseButtonEventArgs : MouseEventArgs
     {

@@ -122,14 +122,15 @@ Partial Public Class TimeRegistrationWindow
                 Dim foundrow As DataRow = _database.GetRecord(sQry)
                 If foundrow IsNot Nothing Then
                     Me.Cursor = Cursors.Arrow
-                    System.Windows.Input.Mouse.OverrideCursor = Me.Cursor
+                    System.Windows.Input.Mouse.OverrideCursor = Nothing
                     ' The window is hidden before the message so the form is not visible behind it
                     ' while it closes.
                     Me.Visibility = Visibility.Hidden
                     PMmisc.msgBoxInfo("De geselecteerde dag is geaccordeerd. U mag geen urenregistraties meer invoeren.", MessageBoxButton.OK, Me)
-                    ' Execution continues after Close, so the day is still selected and the
-                    ' planning row is still prefilled below.
+                    ' The sub ends after Close, so no day is selected and no planning row is
+                    ' prefilled below.
                     Me.Close()
+                    Exit Sub
                 End If
             ElseIf App.RegistratieID <> 0 Then
                 dDagDatum = _database.GetValue("Datum", "tblDagregistraties", "ID=" & App.RegistratieID & "")

@@ -11,6 +11,7 @@ Partial Public Class TimeRegistrationWindow
                                   ByVal iParentRelatieID As Integer, ByVal iParentPersoonID As Integer, _
                                   ByVal iParentEntiteitID As Integer)
 
+        Dim sFouten As String = ""
         For Each drSub As DataRow In PMdtSubs.Rows
             Dim htblParameters As New Hashtable
 
@@ -78,9 +79,7 @@ Partial Public Class TimeRegistrationWindow
                 'HIER DE HASHTABLE TOEVOEGEN AAN DE RECORD-INSERT METHODE IN DE CLASS cDatabaseConnection.vb
                 _database.InsertRecord("tblDagregistraties", htblParameters)
 
-                If _database.ErrorCount > 0 Then
-                    _database.GetErrorText(1)
-                End If
+                If _database.ErrorCount > 0 Then sFouten &= _database.GetErrorText(1) & Environment.NewLine
 
             ElseIf CInt(drSub("DagregistratieID")) <> 0 AndAlso CDec(drSub("Aantal")) <> 0 Then
                 'update dagregistraties
@@ -94,9 +93,7 @@ Partial Public Class TimeRegistrationWindow
 
                 _database.UpdateRecords("tblDagregistraties", htblParameters, htWHEREfilters)
 
-                If _database.ErrorCount > 0 Then
-                    _database.GetErrorText(1)
-                End If
+                If _database.ErrorCount > 0 Then sFouten &= _database.GetErrorText(1) & Environment.NewLine
 
             ElseIf CInt(drSub("DagregistratieID")) <> 0 AndAlso CDec(drSub("Aantal")) = 0 Then
                 'delete dagregistraties
@@ -107,6 +104,8 @@ Partial Public Class TimeRegistrationWindow
             End If
 
         Next 'end for each
+
+        If sFouten <> "" Then PMmisc.msgBoxError("De subregistratie kon niet worden vastgelegd!" & Environment.NewLine & Environment.NewLine & sFouten, sFouten, Me)
 
     End Sub
 
@@ -178,8 +177,8 @@ Partial Public Class TimeRegistrationWindow
 
             dNieuweTijd = dCurrentTijd.AddMinutes(CDbl(iUpDown)) 'dus +/- 1, 6 of 15
 
-            Dim sNieuweTijd As String = dNieuweTijd.ToShortTimeString   '"16:30"
-            Dim sOudeTijd As String = dCurrentTijd.ToShortTimeString.Substring(0, 2)
+            Dim sNieuweTijd As String = dNieuweTijd.ToString("HH:mm", System.Globalization.CultureInfo.InvariantCulture)   '"16:30"
+            Dim sOudeTijd As String = dCurrentTijd.ToString("HH:mm", System.Globalization.CultureInfo.InvariantCulture).Substring(0, 2)
 
             'opschonen van invoer
             Dim sUren As String = ""
@@ -644,7 +643,8 @@ Verdergaan:
                         (_database, "tblDagRegistraties", "dsUren_tblDagRegistraties", "rptDagstaatMedewerker", _
                         "Dagregistraties medewerker", sFilterInfo, "", _
                         PMdturen.DefaultView.ToTable())
-            Catch
+            Catch ex As Exception
+                PMmisc.msgBoxError("Er is een fout opgetreden bij het genereren van het rapport!" & Environment.NewLine & Environment.NewLine & ".NET foutmelding: " & ex.Message, ex.Message, Me)
             End Try
             Cursor = Cursors.Arrow
             Mouse.OverrideCursor = Nothing

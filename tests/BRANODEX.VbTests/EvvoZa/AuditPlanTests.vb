@@ -121,6 +121,106 @@ Namespace EvvoZaTests
         End Sub
 
         <Fact>
+        Public Sub GeexporteerdWordtHersteldNietVerminkt()
+            Dim f As New Global.EvvoZa.ClsFuncties
+            Assert.Equal({"Gegevens geëxporteerd", "Gegevens geëxporteerd", "Gegevens geëxporteerd"},
+                         {"Gegevens gexporteerd", "Gegevens geexporteerd", "Gegevens geëxporteerd"}.Select(Function(t) f.AP_ASCIIconversie(t)).ToArray())
+        End Sub
+
+        <Fact>
+        Public Sub OpgeslagenWekkerdatumBlijftBijHerstellen()
+            Dim v As New Venster("AuditPlanWindow", "CREATE TABLE tblGeleideAccContrRubrieken (IDRubr INT, UitgevoerdDeadline TEXT, GecontroleerdDeadline TEXT)", "INSERT INTO tblGeleideAccContrRubrieken VALUES (9,'2024-05-01','2024-05-02')")
+            v.KenTabel("tblGeleideAccContrRubrieken", "UitgevoerdDeadline:datetime", "GecontroleerdDeadline:datetime", "IDRubr:int")
+            Dim knoppen = {v("_cmdBevestigDeadlineUitgevoerd"), v("_cmdResetDeadlineUitgevoerd"), v("_cmdBevestigDeadlineGecontroleerd"), v("_cmdResetDeadlineGecontroleerd")}
+            Dim dt As New DataTable
+            dt.Columns.Add("IDRubr", GetType(Integer)) : dt.Columns.Add("UitgevoerdDeadline", GetType(Date)) : dt.Columns.Add("GecontroleerdDeadline", GetType(Date))
+            dt.Rows.Add(9, #5/1/2024#, #5/2/2024#) : dt.AcceptChanges()
+            dt.Rows(0)("UitgevoerdDeadline") = #6/1/2024#
+            dt.Rows(0)("GecontroleerdDeadline") = #6/2/2024#
+            v.Roep("OpslaanDeadlines", dt, "tblGeleideAccContrRubrieken", "IDRubr", "UitgevoerdDeadline", knoppen(0), knoppen(1))
+            ' Herstellen geeft de opgeslagen datum terug; de niet opgeslagen wijziging van de controle blijft herstelbaar.
+            v.Roep("ResetDeadlines", dt, "UitgevoerdDeadline", knoppen(0), knoppen(1))
+            v.Roep("ResetDeadlines", dt, "GecontroleerdDeadline", knoppen(2), knoppen(3))
+            Assert.Equal({#6/1/2024#, #5/2/2024#}, {CDate(dt.Rows(0)("UitgevoerdDeadline")), CDate(dt.Rows(0)("GecontroleerdDeadline"))})
+        End Sub
+
+        <Fact>
+        Public Sub MislukteAfrondingToontGeenUitvoerder()
+            Dim v As New Venster("AuditPlanWindow", "CREATE TABLE tblGeleideAccControle (ID INT)", "INSERT INTO tblGeleideAccControle VALUES (40)",
+                "CREATE TABLE tblGeleideAccContrRubrieken (ID INT, IDRubr INT, UitvoerAfgerond INT, ControleAfgerond INT, Afgerond INT, UitgevoerdDoor INT, UitgevoerdOp TEXT)",
+                "INSERT INTO tblGeleideAccContrRubrieken VALUES (40,9,0,0,0,NULL,NULL)",
+                "CREATE TRIGGER vergrendeld BEFORE UPDATE ON tblGeleideAccContrRubrieken BEGIN SELECT RAISE(ABORT, 'instructie is vergrendeld'); END")
+            v.KenTabel("tblGeleideAccContrRubrieken", "UitvoerAfgerond:bit", "UitgevoerdDoor:int", "UitgevoerdOp:datetime", "IDRubr:int")
+            Dim chk = v("_chkUitvoeringAfgerond")
+            chk.IsChecked = True ' zoals na de klik van de gebruiker
+            v.Roep("OpslaanAfronding", 1, 9L, "UitvoerAfgerond", True, "UitgevoerdDoor", "UitgevoerdOp", "Uitgevoerd", v("_txtUitvoeringDoor"), v("_txtUitvoeringsDatum"), #6/1/2024#, chk, Activator.CreateInstance(Type.GetType("System.Windows.Controls.TreeViewItem, PresentationFramework")))
+            Assert.Equal({"9|0|"}, v.Waarden("SELECT IDRubr, UitvoerAfgerond, UitgevoerdDoor FROM tblGeleideAccContrRubrieken"))
+            Assert.False(chk.IsChecked)
+            Assert.True(String.IsNullOrEmpty(v("_txtUitvoeringDoor").Text) And String.IsNullOrEmpty(v("_txtUitvoeringsDatum").Text))
+        End Sub
+
+        <Fact>
+        Public Sub GewijzigdeDocumentopmerkingenWordenAllemaalOpgeslagen()
+            Dim v As New Venster("AuditPlanWindow", "CREATE TABLE tblDocs (Doc_id INT, Opm TEXT)", "INSERT INTO tblDocs VALUES (5,'oud'),(6,'oud'),(7,'oud')")
+            v.KenTabel("tblDocs", "Opm:nvarchar", "Doc_id:int")
+            v("PMFuncties") = New Global.BRANODEX.Functies
+            Dim dt As New DataTable
+            dt.Columns.Add("ID", GetType(Long)) : dt.Columns.Add("Opmerkingen")
+            dt.Rows.Add(5, "oud") : dt.Rows.Add(6, "oud") : dt.Rows.Add(7, "oud") : dt.AcceptChanges()
+            dt.Rows(0)("Opmerkingen") = "" : dt.Rows(1)("Opmerkingen") = "nieuw"
+            v("priv_PMdtDocumenten") = dt
+            v.Roep("lvwDocumentatie_MouseLeave", Nothing, Nothing)
+            Assert.Equal({"5|", "6|nieuw", "7|oud"}, v.Waarden("SELECT Doc_id, Opm FROM tblDocs ORDER BY Doc_id"))
+        End Sub
+
+        <Fact>
+        Public Sub KopierenGaatDoorNaKlantZonderJaar()
+            Dim v As New Venster("ClientWorkProgramsWindow",
+                "CREATE TABLE tblGeleideAccControle (ID INTEGER PRIMARY KEY, RelatieID INT, Jaar INT)", "INSERT INTO tblGeleideAccControle VALUES (40,2,2024)",
+                "CREATE TABLE Klanten (RelatieID INT, Vervallen INT)", "INSERT INTO Klanten VALUES (1,0),(2,0)",
+                "CREATE TABLE tblGeleideAccContrRubrieken (IDRubr INTEGER PRIMARY KEY, ID INT, RubriekID INT, Instructie TEXT, HoofdRubriekId TEXT, SubRubriekId TEXT, SubSubRubriekId TEXT, HoofdRubriekOmschrijving TEXT, SubRubriekOmschrijving TEXT, SubSubRubriekOmschrijving TEXT, RubriekSjabloon TEXT)",
+                "INSERT INTO tblGeleideAccContrRubrieken VALUES (9,40,1,'Kas tellen','R1','L1','I1','Rubriek','Lead','Kas','S')",
+                "CREATE TABLE tblGeleideAccControleVerantwoordelijken (WPID INT, InstructieID INT DEFAULT 0, PersoonID INT, Type TEXT)")
+            v("_secondaryDatabase") = New DataBase(v.Db.ToString())
+            v("_PopupKopierenAlleKlantenWPs") = Activator.CreateInstance(Type.GetType("System.Windows.Controls.Primitives.Popup, PresentationFramework"))
+            Dim klanten As New DataTable
+            For Each kolom As String In {"RelatieID", "BedrijfsNaam", "JaarPlus1", "JaarNu", "JaarMin1", "JaarMin2", "JaarMin3"}
+                klanten.Columns.Add(kolom)
+            Next
+            klanten.Columns.Add("Aangevinkt", GetType(Boolean))
+            klanten.Rows.Add(1, "Zonder jaar", "", "", "", "", "", True) : klanten.Rows.Add(2, "Met jaar", "", "2024", "", "", "", True)
+            v("PMdtMain") = klanten
+            Dim naarJaar = Activator.CreateInstance(Type.GetType("System.Windows.Controls.ComboBoxItem, PresentationFramework"))
+            naarJaar.Content = "2025"
+            v("_cmbKopieerAlleJarenNaar").Items.Add(naarJaar) : v("_cmbKopieerAlleJarenNaar").SelectedIndex = 0
+            v.Roep("cmdBevestigenAlleJarenKopieren_Click", Nothing, Nothing)
+            Assert.Equal({"2|2024", "2|2025"}, v.Waarden("SELECT RelatieID, Jaar FROM tblGeleideAccControle ORDER BY Jaar"))
+            Assert.Equal({"Kas tellen|I1", "Kas tellen|I1"}, v.Waarden("SELECT Instructie, SubSubRubriekId FROM tblGeleideAccContrRubrieken"))
+        End Sub
+
+        <Fact>
+        Public Sub VerantwoordelijkeVanEenInstructieWordtOokProgrammaverantwoordelijke()
+            Dim v As New Venster("ClientWorkProgramsWindow",
+                "CREATE TABLE tblGeleideAccControle (ID INT, Jaar INT, RelatieID INT)", "INSERT INTO tblGeleideAccControle VALUES (10,2024,7)",
+                "CREATE TABLE tblGeleideAccControleVerantwoordelijken (WPID INT, PersoonID INT, Type TEXT, InstructieID INT DEFAULT 0)",
+                "INSERT INTO tblGeleideAccControleVerantwoordelijken VALUES (10,3,'Uitvoerder',7)")
+            v("_PopupWPVerantwoordelijkenToevoegen") = Activator.CreateInstance(Type.GetType("System.Windows.Controls.Primitives.Popup, PresentationFramework"))
+            Dim klanten As New DataTable
+            klanten.Columns.Add("Aangevinkt", GetType(Boolean)) : klanten.Columns.Add("RelatieID") : klanten.Columns.Add("BedrijfsNaam")
+            klanten.Rows.Add(True, 7, "Klant")
+            v("PMdtMain") = klanten
+            For Each keuze As String In {"_cmbJarenWPVerantwoordelijkenVerwijderen|Jaar|2024", "_cmbNieuweWPVerantwoordelijkenToevoegen|PersoonID|3"}
+                Dim deel() As String = keuze.Split("|"c)
+                Dim dt As New DataTable
+                dt.Columns.Add(deel(1)) : dt.Rows.Add(deel(2))
+                v(deel(0)).Items.Add(dt.DefaultView(0)) : v(deel(0)).SelectedIndex = 0
+            Next
+            v("_optUitvoerders").IsChecked = True
+            v.Roep("VerantwoordelijkeAanMultipleKlantenToevoegen")
+            Assert.Equal({"10|3|Uitvoerder|0", "10|3|Uitvoerder|7"}, v.Waarden("SELECT * FROM tblGeleideAccControleVerantwoordelijken ORDER BY InstructieID"))
+        End Sub
+
+        <Fact>
         Public Sub AfwikkellijstAantalEnHeropenen()
             Dim v As New Venster("AnnualSettlementFormsControl")
             Assert.Equal({3, 0, 0}, {v.Roep("WijzigAantal", "+", 2), v.Roep("WijzigAantal", "-", 1), v.Roep("WijzigAantal", "-", 0)}.Cast(Of Integer).ToArray())

@@ -472,6 +472,84 @@ Namespace ObviTraTests
             End Try
         End Sub
 
+        ''' <summary>Contracts, trainings and functions deleted one after another before a single save are all removed.</summary>
+        <Fact>
+        Public Sub PersoneelskaartVerwijdertElkeVerwijderdeRegelBijHetOpslaan()
+            Dim tabellen() As String = {"tblPersoneelEigenContracten", "tblPersoneelEigenOpleidingen", "tblPersoneelEigenFuncties"}
+            Dim d = Db(tabellen.SelectMany(Function(t) {"CREATE TABLE " & t & " (ID INT)", "INSERT INTO " & t & " VALUES (1), (2), (3)"}).ToArray())
+            ' The delete buttons keep the ID of the row they removed last.
+            Dim velden As New List(Of Object) From {"_database", d, "PMmisc", New BRANODEX.Miscelaneous, "pub_sContractID", "2", "pub_sOpleidingsID", "2", "pub_sFunctieID", "2"}
+            For Each veld As String In {"PMdtContractgegevens", "PMdtOpleidinggegevens", "PMdtFunctiegegevens"}
+                Dim dt As New DataTable
+                dt.Columns.Add("ID", GetType(Integer)) : dt.Columns.Add("TempID")
+                dt.Rows.Add(1, "-") : dt.Rows.Add(2, "-") : dt.Rows.Add(3, "-")
+                dt.AcceptChanges()
+                dt.Rows(0).Delete() : dt.Rows(1).Delete()
+                velden.AddRange({veld, dt})
+            Next
+            Dim w As Object = Venster("PersonnelCardWindow", velden.ToArray())
+
+            For Each methode As String In {"OpslaanInDB_ContractGegevens", "OpslaanInDB_Opleidinggegevens", "OpslaanInDB_Functiegegevens"}
+                Roep(w, methode)
+            Next
+
+            Assert.Equal({"3", "3", "3"}, tabellen.SelectMany(Function(t) Waarden(d, "SELECT ID FROM " & t)).ToArray())
+        End Sub
+
+        ''' <summary>A new contract that the database refuses stops the save; saved again once it is right, the contract
+        ''' written before it is not written a second time.</summary>
+        <Fact>
+        Public Sub PersoneelskaartSchrijftEenNieuwContractNaEenMislukteOpslagNietNogmaals()
+            Dim d = Db("CREATE TABLE tblPersoneelEigenContracten (ID INTEGER PRIMARY KEY AUTOINCREMENT, PersoonID INT, Opmerkingen TEXT NOT NULL)")
+            Dossier.DossierVenster.KenTabel(d, "tblPersoneelEigenContracten", "ID:int", "PersoonID:int", "Opmerkingen:varchar")
+            Dim contracten As New DataTable
+            contracten.Columns.Add("ID", GetType(Integer)) : contracten.Columns.Add("TempID") : contracten.Columns.Add("PersoonID", GetType(Integer)) : contracten.Columns.Add("Opmerkingen")
+            contracten.Rows.Add(0, "a", 5, "vast") : contracten.Rows.Add(0, "b", 5, DBNull.Value)
+            Dim w As Object = Venster("PersonnelCardWindow", "_database", d, "PMmisc", New BRANODEX.Miscelaneous, "PMdtContractgegevens", contracten)
+
+            Roep(w, "OpslaanInDB_ContractGegevens")
+            contracten.Select("TempID='b'")(0)("Opmerkingen") = "tijdelijk"
+            Roep(w, "OpslaanInDB_ContractGegevens")
+
+            Assert.Equal({"tijdelijk", "vast"}, Waarden(d, "SELECT Opmerkingen FROM tblPersoneelEigenContracten ORDER BY Opmerkingen"))
+        End Sub
+
+        ''' <summary>A single stale leave year without a row of person 1, and an empty list of active staff, are read once:
+        ''' neither window goes round for ever while it opens.</summary>
+        <Fact>
+        Public Sub VerlofjarenEnActievePersoneelslijstLopenNietEindeloosRond()
+            Dim d = Db("CREATE TABLE tblPersoneelEigenVerlofRegelingen (VerlofID INTEGER PRIMARY KEY AUTOINCREMENT, PersoonID INT, Jaar INT)",
+                       "INSERT INTO tblPersoneelEigenVerlofRegelingen (PersoonID, Jaar) VALUES (4, 2020)",
+                       "CREATE TABLE tblPersoneelEigen (PersoonID INT, PersoneelsId TEXT, NaamPersoneel TEXT, Inlognaam TEXT, DatumUitDienst TEXT, DatumOverlijden TEXT)")
+            Dim actief As Object = Element("PersonnelCardWindow", "_chkActief")
+            actief.IsChecked = True
+            Dim verlofrecht As Object = Venster("VerlofRechtWindow", "PMdb", d, "PMmisc", New BRANODEX.Miscelaneous, "_cmbJaar", Element("VerlofRechtWindow", "_cmbJaar"))
+            Dim kaart As Object = Venster("PersonnelCardWindow", "_database", d, "PMmisc", New BRANODEX.Miscelaneous, "pub_bBeheerder", True, "pub_sToday", "2024-06-01",
+                                          "_chkActief", actief, "_cmbPersoneel", Element("PersonnelCardWindow", "_cmbPersoneel"))
+
+            Assert.True(System.Threading.Tasks.Task.Run(Sub() Roep(verlofrecht, "VulJaarLijst")).Wait(TimeSpan.FromSeconds(30)))
+            Assert.True(System.Threading.Tasks.Task.Run(Sub() Roep(kaart, "VulPersoneelLijst")).Wait(TimeSpan.FromSeconds(30)))
+            Assert.Equal({"2020"}, Waarden(d, "SELECT Jaar FROM tblPersoneelEigenVerlofRegelingen"))
+        End Sub
+
+        ''' <summary>Closing with unsaved edits and answering Yes (the stand-in's answer): when the save refuses them (no lender,
+        ''' no insurer, an empty description) the window stays open.</summary>
+        <Theory>
+        <InlineData("LoanDetailsWindow", "PMdtLeninggegevens", "KredietverstrekkerID")>
+        <InlineData("VerzekeringDetailsForm", "PMdtVerzekeringgegevens", "VerzekeraarID")>
+        <InlineData("ResponsibilitiesWindow", "PMdtVerantwoordelijkheden", "code")>
+        Public Sub NaJaBijHetSluitenBlijftHetVensterOpenAlsHetOpslaanMislukt(naam As String, veld As String, kolom As String)
+            Dim dt As New DataTable
+            dt.Columns.Add("ID", GetType(Integer)) : dt.Columns.Add(kolom) : dt.Columns.Add("omschrijving")
+            dt.Rows.Add(1, DBNull.Value, "Lening")
+            dt.AcceptChanges()
+            dt.Rows(0)("omschrijving") = ""
+            Dim w As Object = Venster(naam, veld, dt, "PMmisc", New BRANODEX.Miscelaneous)
+
+            Assert.False(CBool(Roep(w, "CheckWijzigingenJN")))
+            Assert.NotNull(dt.GetChanges())
+        End Sub
+
     End Class
 
 End Namespace

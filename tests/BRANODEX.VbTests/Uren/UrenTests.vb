@@ -331,6 +331,170 @@ Namespace Uren
             Assert.Equal(2, v.Db.GetCount("tblAfdelingen"))
         End Sub
 
+        <Fact>
+        Public Sub GrafiekVanEenOverzichtVanEenMaandToontDieMaandAlsTotaal()
+            ' One month has no totals row: the month (added, not accepted) is the total of the pie and bar charts.
+            Dim v As New Venster("FenriRaUren.ProductiviteitsOverzichtForm")
+            v.Zet("PMdtProductiviteitsOverzichtTab2", Venster.Tabel("Maand:s JaarMaand:s ContractUrenAantal:m DirecteUrenAantal:m DirecteUrenBedragGrafiek:m IndirecteUrenAantal:m OverUrenAantal:m VerantwoordUrenAantal:m VerantwoordUrenPerc:m VerschilUrenAantal:m",
+                {"maart '24", "202403", 160D, 100D, 10D, 20D, 0D, 120D, 75D, -40D}))
+            v.Zet("optTab1") : v.Zet("optTab2").IsChecked = True
+            For Each veld As String In {"ChartColumnSeries1", "ChartColumnSeries2", "ChartColumnSeries3", "ChartBarSeries1", "ChartBarSeries3", "ChartBarSeries4", "ChartBarSeries5", "txtSelectieInfoTab3", "ellipseBackgroundContractUren"}
+                v.Zet(veld)
+            Next
+            Dim taart As Object = v.Zet("ChartPieSeries1")
+            Venster.ZetApp("IsTarievenZichtbaarAllowed", True)
+
+            v.Roep("VulGrafiekTab3")
+
+            Assert.Equal({"120", "-40"}, CType(taart.ItemsSource, DataView).Cast(Of DataRowView).Select(Function(r) CStr(r("Aantal"))))
+        End Sub
+
+        <Fact>
+        Public Sub ProductieoverzichtVultDeKeuzelijstenOokMetRegelsZonderMedewerkerOfKlantsoort()
+            ' MedewerkerID and IsParticulier come from LEFT JOINs, so a registration can leave them null.
+            Dim v As New Venster("FenriRaUren.ProductionOverviewWindow")
+            Dim data As DataTable = Venster.Tabel("RelatieID:i Zoekcode:s KlantNr:s BedrijfsNaam:s MedewerkerID:i Artikelcode:s ArtikelOmschrijving:s Werkcode:s WerkcodeOmschrijving:s Categorie:s",
+                {5, "JANSEN", "100", "Jansen BV", DBNull.Value, "KM", "Kilometers", DBNull.Value, DBNull.Value, DBNull.Value},
+                {5, "JANSEN", "100", "Jansen BV", DBNull.Value, DBNull.Value, DBNull.Value, "ADM", "Administratie", "Intern"})
+            data.Columns.Add("IsParticulier", GetType(Boolean))
+            v.Zet("_productionData", data)
+            v.Zet("chkKlantNr")
+            Dim lijst = Function(naam As String) v.Zet(naam, FormatterServices.GetUninitializedObject(Type.GetType("BRANODEX.Controls.FilteredComboBox, BRANODEX.Controls")))
+            Dim klanten As Object = lijst("cmbKlantVan"), artikelen As Object = lijst("cmbArtikelcodeVan"), werkcodes As Object = lijst("cmbWerkcodeVan")
+            lijst("cmbKlantTot") : lijst("cmbArtikelcodeTot") : lijst("cmbWerkcodeTot")
+
+            For Each stap As String In {"VulKlantenLijstjes", "VulArtikelcodeLijstjes", "VulWerkcodeLijstjes"}
+                v.Roep(stap)
+            Next
+
+            Dim eerste = Function(combo As Object, kolom As String) If(combo.DataContext Is Nothing, "-", CStr(CType(combo.DataContext, DataTable).Rows(0)(kolom)))
+            Assert.Equal({"5", "KM", "ADM"}, {eerste(klanten, "RelatieID"), eerste(artikelen, "Code"), eerste(werkcodes, "Code")})
+        End Sub
+
+        <Fact>
+        Public Sub DagoverzichtToontPerRegelDeEenheidsprijs()
+            ' Two lines of one registration with the same article at different unit prices.
+            Dim regels As DataTable = Venster.Tabel("ID:i BasisregistratieID:i ArtikelID:i Datum:d Jaar:i Week:i WeekSort:s Jaarcode:i Van:d TM:d ArtikelCode:s WerkcodeID:s Toelichting:s Omschrijving:s Zoekcode:s KlantNr:s BedrijfsNaam:s MedewerkerNaam:s PersoneelsID:s Type:s MainOrSubOrRegular:i Aantal:m Eenheidsprijs:m",
+                {11, 10, 3, New Date(2024, 3, 4), 2024, 10, "202410", 2023, New Date(2024, 3, 4), New Date(2024, 3, 10), "KM", DBNull.Value, DBNull.Value, "Km", "JANSEN", "100", "Jansen BV", "Jan", "JDV", "Artikel", 2, 2D, 10D},
+                {12, 10, 3, New Date(2024, 3, 4), 2024, 10, "202410", 2023, New Date(2024, 3, 4), New Date(2024, 3, 10), "KM", DBNull.Value, DBNull.Value, "Km", "JANSEN", "100", "Jansen BV", "Jan", "JDV", "Artikel", 2, 3D, 12D})
+
+            Dim dag As DataTable = f.dtLINQGetDagoverzicht_Uren_Artikelen_Subwerkcodes_subArtikelen(regels, 2, 0)
+
+            Assert.Equal({"2 10", "3 12"}, dag.Rows.Cast(Of DataRow).Select(Function(r) r("Aantal").ToString & " " & r("Tarief").ToString).OrderBy(Function(t) t))
+        End Sub
+
+        <Fact>
+        Public Sub AccorderingDieNietIsOpgeslagenZetHetVinkjeTerug()
+            ' The approval table is missing, so the write fails; DataBase keeps the error in ErrorCount and throws nothing.
+            Dim v As New Venster("FenriRaUren.DayApprovalWindow")
+            v.AlsInstelling()
+            v.KenKolommen("tblDagaccorderingen", "Datum:datetime", "PersoonID:int", "DatumPersoon:datetime")
+            v.Zet("_database", v.Db) : v.Zet("PMFuncties", New BRANODEX.Functies) : v.Zet("PMmisc", New BRANODEX.Miscelaneous)
+            v.Zet("priv_dBeginDatumWeek", New Date(2024, 3, 4))
+            Dim personen As Object = v.Zet("lvwDagStatussen")
+            personen.Items.Add(Venster.Tabel("PersoonID:i", {7}).DefaultView(0))
+            personen.SelectedIndex = 0
+            Dim vinkje As Object = Control("CheckBox")
+            vinkje.Name = "chkMaAccorderingPersoonJN"
+            vinkje.IsChecked = True
+            Dim klik As Object = Activator.CreateInstance(Type.GetType("System.Windows.RoutedEventArgs, PresentationCore"))
+            klik.OriginalSource = vinkje
+
+            v.Roep("chkAccorderingPersoonJN_Click", vinkje, klik)
+
+            Assert.False(vinkje.IsChecked)
+        End Sub
+
+        <Fact>
+        Public Sub ProductiviteitPerMaandZetDeBegindatumOpDeEersteVanDeMaand()
+            ' On the per-month tab a begin date in March moves to 1 March (a one-digit month).
+            Dim v As New Venster("FenriRaUren.ProductiviteitsOverzichtForm")
+            v.AlsInstelling()
+            v.Zet("PMdb", v.Db) : v.Zet("PMmisc", New BRANODEX.Miscelaneous) : v.Zet("PMFuncties", New BRANODEX.Functies)
+            Dim nieuw = Function(veld As String, soort As String) v.Zet(veld, FormatterServices.GetUninitializedObject(Type.GetType(soort)))
+            Dim van As Object = nieuw("dpDatumVan", "BRANODEX.DatePicker, BRANODEX")
+            van.SelectedDate = New Date(2024, 3, 15)
+            nieuw("dpDatumTot", "BRANODEX.DatePicker, BRANODEX").SelectedDate = New Date(2024, 3, 31)
+            nieuw("cmbAfdeling", "BRANODEX.Controls.FilteredComboBox, BRANODEX.Controls")
+            nieuw("dgProductiviteitPerMaand", "BRANODEX.Controls.DataGrid, BRANODEX.Controls")
+            Dim tabs As Object = v.Zet("tabCtrl")
+            tabs.Items.Add("per medewerker") : tabs.Items.Add("per maand")
+            tabs.SelectedIndex = 1
+            Dim entiteit As Object = v.Zet("cmbEntiteit")
+            entiteit.Items.Add(Venster.Tabel("ID:i", {0}).DefaultView(0))
+            entiteit.SelectedIndex = 0
+            For Each veld As String In {"cmbJaar", "lvwPersoneel", "txtSelectieInfoTab2", "cmdSelectAll", "cmdDeSelectAll"}
+                v.Zet(veld)
+            Next
+            v.Zet("PMdtAfdelingenProductiviteitsoverzichten", Venster.Tabel("AfdelingID:i"))
+
+            v.Roep("VulPersoneelLijst")
+
+            Assert.Equal(New Date(2024, 3, 1), van.SelectedDate)
+        End Sub
+
+        ''' <summary>An agreement line without an employee (any employee) ahead of a line naming the employee: the second line is
+        ''' compared with the registration's own employee, not with the zero the first line left.</summary>
+        <Fact>
+        Public Sub AfspraakcontroleVergelijktElkeAfspraakregelMetDeRegistratieZelf()
+            Dim v As New Venster("FenriRaUren.AppointmentControlWindow",
+                                 "CREATE TABLE tblFactuurafspraken (ID INT, Naam TEXT, IsArtikel INT, RelatieID INT, Jaarcode INT, Startdatum TEXT, Einddatum TEXT, EntiteitID INT)",
+                                 "CREATE TABLE tblFactuurafspraakregels (AfspraakID INT, PersoneelslidID INT, ArtikelID INT, WerkcodeID TEXT)",
+                                 "CREATE TABLE tblPersoneelEigen (PersoonID INT, PersoneelsId TEXT)", "CREATE TABLE tblArtikelen (ID INT, Code TEXT)", "CREATE TABLE tblEntiteiten (ID INT, Entiteit TEXT)",
+                                 "INSERT INTO tblFactuurafspraken VALUES (9, 'Jaarwerk', 0, 5, 2023, '1-1-2024', NULL, 1)",
+                                 "INSERT INTO tblFactuurafspraakregels VALUES (9, NULL, 0, 'ADM'), (9, 7, 0, 'ADM')", "INSERT INTO tblPersoneelEigen VALUES (7, 'JDV')")
+            v.AlsInstelling()
+            v.Zet("PMdb", v.Db)
+            v.Zet("PMFuncties", New BRANODEX.Functies)
+            v.Zet("PMDTfiller", f)
+            Dim rijen As DataTable = Venster.Tabel("RelatieID:i FactuurAfspraakID:i PersoonID:i JaarcodeInReg:i WerkcodeInReg:s ArtikelID:i Datum:d MedewInAfspraak:s JaarcodeInAfspraak:s WerkcodeInAfspraak:s ArtikelcodeInAfspraak:s AantalMatches:i",
+                {5, 9, 7, 2023, "ADM", DBNull.Value, New Date(2024, 3, 4), "", "", "", "", 0})
+
+            Dim passend As DataRow = v.Roep("drUpdateRow", rijen.Rows(0))
+            Assert.Equal({"JDV", "5"}, {passend("MedewInAfspraak"), passend("AantalMatches").ToString})
+        End Sub
+
+        ''' <summary>A week sum that comes back empty (NULL) stops the count; the reader is closed all the same, so the
+        ''' window's next query on the same connection still runs.</summary>
+        <Fact>
+        Public Sub PlanurenTellingGeeftDeVerbindingVrijBijEenLegeDagsom()
+            Dim v As New Venster("FenriRaUren.PlanHoursEditWindow",
+                                 "CREATE TABLE tblUrenPlanningPerDag (IDUrenPerDag INTEGER PRIMARY KEY, PersoonID INT, Jaar INT, Week INT, Plan1 REAL, Plan2 REAL, Plan3 REAL, Plan4 REAL, Plan5 REAL, Plan6 REAL, Plan7 REAL)",
+                                 "CREATE TABLE tblPersoneelEigen (PersoonID INT, PersoneelsID TEXT)", "INSERT INTO tblPersoneelEigen VALUES (7, 'JDV')",
+                                 "INSERT INTO tblUrenPlanningPerDag (PersoonID, Jaar, Week, Plan2) VALUES (7, 2024, 10, 4)")
+            v.Zet("PMdb", v.Db) : v.Zet("iGeselecteerdJaar", 2024) : v.Zet("iGeselecteerdeWeek", 10) : v.Zet("sPersoonID", "JDV") : v.Zet("blNweWeekregel", True)
+
+            v.Roep("CountAllesReedsGeplandDezeWeek")
+            Assert.Equal(1, v.Db.GetCount("tblUrenPlanningPerDag"))
+        End Sub
+
+        ''' <summary>With a short time format without a leading zero (9:30): the begin time follows the latest end time of
+        ''' the day (10:00, not 9:30), and the whole-hour button moves an end time before the rounded begin time up to it.</summary>
+        <Fact>
+        Public Sub TijdknoppenVergelijkenTijdenAlsTijd()
+            Dim vorige As CultureInfo = Thread.CurrentThread.CurrentCulture
+            Dim cultuur As New CultureInfo("nl-NL")
+            cultuur.DateTimeFormat.ShortTimePattern = "H:mm"
+            Thread.CurrentThread.CurrentCulture = cultuur
+            Try
+                Dim v As New Venster("FenriRaUren.TimeRegistrationWindow")
+                Dim van As Object = v.Zet("txtVan"), tot As Object = v.Zet("txtTot")
+                v.Zet("txtUren") : v.Zet("txtUrenAnaloog")
+                v.Zet("PMdturen", Venster.Tabel("WerkcodeID:s Eindtijd:d", {"ADM", New Date(2024, 3, 4, 9, 30, 0)}, {"OVERLEG", New Date(2024, 3, 4, 10, 0, 0)}))
+                v.Zet("priv_dGekozenDatum", New Date(2024, 3, 4))
+                tot.Text = "8:00"
+
+                v.Roep("GetLaatsteEindtijd")
+                Assert.Equal("10:00", van.Text)
+
+                van.Text = "10:30" : tot.Text = "9:00"
+                v.Roep("cmdHeleUur_Click", Nothing, Nothing)
+                Assert.Equal({"10:00", "10:00"}, {van.Text, tot.Text})
+            Finally
+                Thread.CurrentThread.CurrentCulture = vorige
+            End Try
+        End Sub
+
     End Class
 
 End Namespace
