@@ -187,16 +187,7 @@ Partial Class ProgressWindow2
         Catch ex As Exception
             PMmisc.msgBoxError("Er is een fout opgetreden bij het exporteren van gegevens naar MS Excel!" & Environment.NewLine & Environment.NewLine &
                                ".NET foutmelding: " & ex.Message, ex.Message, Me)
-            ' A hidden Excel that the export leaves behind is closed.
-            If xlBook IsNot Nothing Then
-                Try
-                    xlBook.DisplayAlerts = False
-                    xlBook.Quit()
-                Catch
-                End Try
-                System.Runtime.InteropServices.Marshal.ReleaseComObject(xlBook)
-                xlBook = Nothing
-            End If
+            SluitVerborgenExcel(xlBook)
         End Try
 
         ' This sits after the Try because the Catch handles every exception, so the box is closed
@@ -326,16 +317,7 @@ Partial Class ProgressWindow2
         Catch ex As Exception
             PMmisc.msgBoxError("Er is een fout opgetreden bij het exporteren van gegevens naar MS Excel!" & Environment.NewLine & Environment.NewLine &
                                ".NET foutmelding: " & ex.Message, ex.Message, Me)
-            ' A hidden Excel that the export leaves behind is closed.
-            If xlBook IsNot Nothing Then
-                Try
-                    xlBook.DisplayAlerts = False
-                    xlBook.Quit()
-                Catch
-                End Try
-                System.Runtime.InteropServices.Marshal.ReleaseComObject(xlBook)
-                xlBook = Nothing
-            End If
+            SluitVerborgenExcel(xlBook)
         End Try
 
         frmMsgBox.Close()
@@ -344,6 +326,17 @@ Partial Class ProgressWindow2
 
     End Sub
 
+
+    ''' <summary>Closes and releases the hidden Excel that a failed export leaves behind.</summary>
+    Private Shared Sub SluitVerborgenExcel(xlBook As Microsoft.Office.Interop.Excel.Application)
+        If xlBook Is Nothing Then Return
+        Try
+            xlBook.DisplayAlerts = False
+            xlBook.Quit()
+        Catch
+        End Try
+        System.Runtime.InteropServices.Marshal.ReleaseComObject(xlBook)
+    End Sub
 
 #End Region
 
