@@ -29,7 +29,9 @@ Partial Public Class clsOnderhoud
             strSQL = " UPDATE " & sTabelNaam & " SET RubriekSjabloon ='Hersteld' WHERE RubriekSjabloon='' OR RubriekSjabloon Is Null"
             PMdbConnClone1.ExecSQL(strSQL)
 
-            strSQL = " UPDATE " & sTabelNaam & " SET RubriekID ='Algemeen' WHERE RubriekID='' OR RubriekID Is Null"
+            Dim sRubriekKolom As String = If(sTabelNaam = "tblGeleideAccContrRubrieken", "HoofdRubriekId", "RubriekID")
+            Dim sSleutelKolom As String = If(sTabelNaam = "tblGeleideAccContrRubrieken", "IDRubr", "ID")
+            strSQL = " UPDATE " & sTabelNaam & " SET " & sRubriekKolom & " ='Algemeen' WHERE " & sRubriekKolom & "='' OR " & sRubriekKolom & " Is Null"
             PMdbConnClone1.ExecSQL(strSQL)
 
             strSQL = " UPDATE " & sTabelNaam & " SET SubRubriekID ='Algemeen' WHERE SubRubriekID='' OR SubRubriekID Is Null"
@@ -44,11 +46,11 @@ Partial Public Class clsOnderhoud
             PMdbConnClone2.GetData(strSQL, DTProc)
             For Each procRow As DataRow In DTProc.Rows
                 teller += 1
-                ID = procRow("ID")
+                ID = procRow(sSleutelKolom)
                 ' Numbering starts at 1 on every call, e.g. the third empty row gets "Alg.03" and
                 ' the tenth gets "Alg.010".
                 sID = "Alg.0" & teller
-                strSQL = (" UPDATE " & sTabelNaam & " SET SubSubRubriekID ='" & sID & "' WHERE ID=" & ID) & ""
+                strSQL = (" UPDATE " & sTabelNaam & " SET SubSubRubriekID ='" & sID & "' WHERE " & sSleutelKolom & "=" & ID) & ""
                 PMdbConnClone1.ExecSQL(strSQL)
             Next procRow
 
@@ -157,6 +159,7 @@ Partial Public Class clsOnderhoud
         Dim teller As Integer = 0
         Dim strSQL As String = ""
         Dim strError As String = ""
+        Dim frm As frmMsgBox = Nothing
 
         Try
             ' Rows with all three flags already set cannot change and are not read.
@@ -164,7 +167,7 @@ Partial Public Class clsOnderhoud
 
             Dim DTProc As New DataTable
             PMdbConnClone2.GetData(strSQL, DTProc)
-            Dim frm As New frmMsgBox
+            frm = New frmMsgBox
             frm.Show()
             For Each procRow As DataRow In DTProc.Rows
                 teller += 1
@@ -201,19 +204,27 @@ Partial Public Class clsOnderhoud
                     DCUpdateKeyValue.Add("ControleAfgerond", lControleAfgerond Or lControleGedaan)
                     DCUpdateKeyValue.Add("Afgerond", lIsAfgerond Or lAfgewikkeld)
                     PMdbConnClone1.UpdateRecords("tblGeleideAccContrRubrieken", DCUpdateKeyValue, DCSelection)
-                    ' strError is read only in the Catch below, where a non-empty value suppresses
-                    ' the generic error message.
+                    ' strError is reported after the loop, or in the Catch below together with the
+                    ' exception message.
                     If PMdbConnClone1.ErrorCount > 0 Then
-                        strError += PMdbConnClone1.GetErrorText(1)
+                        strError += PMdbConnClone1.GetErrorText(1) & Environment.NewLine
                     End If
                 End If
             Next procRow
 
             frm.Close()
+            If strError <> "" Then
+                PMmisc.msgBoxError("Fout bij het voltooien van verantwoordelijkheden-gegevens in tblGeleideAccContrRubrieken." & Environment.NewLine & Environment.NewLine &
+                                   strError, strError, Nothing)
+            End If
         Catch ex As Exception
+            If frm IsNot Nothing Then frm.Close()
             If strError = "" Then
                 PMmisc.msgBoxError("Fout bij het voltooien van verantwoordelijkheden-gegevens in tblGeleideAccContrRubrieken." & Environment.NewLine & Environment.NewLine &
                                    ".NET foutmelding: " & ex.Message, ex.Message, Nothing)
+            Else
+                PMmisc.msgBoxError("Fout bij het voltooien van verantwoordelijkheden-gegevens in tblGeleideAccContrRubrieken." & Environment.NewLine & Environment.NewLine &
+                                   strError & Environment.NewLine & ".NET foutmelding: " & ex.Message, ex.Message, Nothing)
             End If
         End Try
     End Sub
@@ -221,6 +232,7 @@ Partial Public Class clsOnderhoud
 
 #Region " Auditplanning-gekoppelde instructievoorbereiding "
     Public Sub KoppelAlleAantekeningen(ByVal PMdbConnClone1 As DataBase, ByVal PMdbConnClone2 As DataBase)
+        Dim frm As frmMsgBox = Nothing
         Try
             Dim strMsg As String = ""
             Dim strSQL As String = ""
@@ -235,7 +247,7 @@ Partial Public Class clsOnderhoud
             strSQL = " SELECT * FROM tblGeleideAccContrRubrieken RIGHT JOIN tblGeleideAccControle ON tblGeleideAccContrRubrieken.ID = tblGeleideAccControle.ID"
             Dim TBData As New DataTable
             PMdbConnClone2.GetData(strSQL, TBData)
-            Dim frm As New frmMsgBox
+            frm = New frmMsgBox
             frm.txtProcedureInfo.Text = "De applicatie converteert tabellen en records t.b.v. Audit Plan; dit kan even duren - een ogenblik geduld s.v.p."
             frm.Show()
 
@@ -268,6 +280,7 @@ Partial Public Class clsOnderhoud
             Next dr
             frm.Close()
         Catch ex As Exception
+            If frm IsNot Nothing Then frm.Close()
             PMmisc.msgBoxError("Fout bij het aanpassen van gegevens in tblAandachtspunten." & Environment.NewLine & Environment.NewLine &
                                ".NET foutmelding: " & ex.Message, ex.Message, Nothing)
         End Try
@@ -278,6 +291,7 @@ Partial Public Class clsOnderhoud
     Public Sub Fatsoeneer_tblDocs(ByVal PMdbConnClone1 As DataBase)
         Dim teller As Integer = 0
         Dim strSQL As String = ""
+        Dim frm As frmMsgBox = Nothing
 
         Try
             ' Documents that already have a Registrant are left alone, so repeated runs only touch
@@ -288,7 +302,7 @@ Partial Public Class clsOnderhoud
             Dim lDocID As Long = 0
             Dim dtData As New DataTable
             PMdbConnClone1.GetData(strSQL, dtData)
-            Dim frm As New frmMsgBox
+            frm = New frmMsgBox
             frm.txtProcedureInfo.Text = "De applicatie actualiseert uw documententabel. Een ogenblik geduld s.v.p."
             frm.Show()
             For Each dbrow As DataRow In dtData.Rows
@@ -333,6 +347,7 @@ Partial Public Class clsOnderhoud
             Next dbrow
             frm.Close()
         Catch ex As Exception
+            If frm IsNot Nothing Then frm.Close()
             PMmisc.msgBoxError("Fout bij opschonen tblDocs." & Environment.NewLine & Environment.NewLine &
                                ".NET foutmelding: " & ex.Message, ex.Message, Nothing)
         End Try
