@@ -41,7 +41,7 @@ Public Class ClsTreeviewRubrieken
 
         ' Select rows to add as children.
         expression = ""
-        If sSjabloon <> "" Then expression = "RubriekSjabloon='" + sSjabloon + "'"
+        If sSjabloon <> "" Then expression = "RubriekSjabloon='" + sSjabloon.Replace("'", "''") + "'"
 
         dataRows = ds.Tables("Rubrieken").Select(expression)
 
@@ -93,9 +93,9 @@ Public Class ClsTreeviewRubrieken
         'Select rows to add as children.
         expression = ""
         If sSjabloon <> "" Then
-            expression = "RubriekID='" + ID + "' AND RubriekOmschrijving='" + sOmschrijving + "' AND RubriekSjabloon='" + sSjabloon + "'"
+            expression = "RubriekID='" + ID.Replace("'", "''") + "' AND RubriekOmschrijving='" + sOmschrijving.Replace("'", "''") + "' AND RubriekSjabloon='" + sSjabloon.Replace("'", "''") + "'"
         Else
-            expression = "RubriekID='" + ID + "' AND RubriekOmschrijving='" + sOmschrijving + "'"
+            expression = "RubriekID='" + ID.Replace("'", "''") + "' AND RubriekOmschrijving='" + sOmschrijving.Replace("'", "''") + "'"
         End If
         dataRows = ds.Tables("SubRubrieken").Select(expression)
 
@@ -204,9 +204,9 @@ Public Class ClsTreeviewRubrieken
         'Select rows to add as children.
         expression = ""
         If sSjabloon <> "" Then
-            expression = "SubRubriekID='" + sID + "' AND SubRubriekOmschrijving='" + sOmschrijving + "' AND RubriekSjabloon='" + sSjabloon + "'"
+            expression = "SubRubriekID='" + sID.Replace("'", "''") + "' AND SubRubriekOmschrijving='" + sOmschrijving.Replace("'", "''") + "' AND RubriekSjabloon='" + sSjabloon.Replace("'", "''") + "'"
         Else
-            expression = "SubRubriekID='" + sID + "' AND SubRubriekOmschrijving='" + sOmschrijving + "'"
+            expression = "SubRubriekID='" + sID.Replace("'", "''") + "' AND SubRubriekOmschrijving='" + sOmschrijving.Replace("'", "''") + "'"
         End If
 
         Dim s As String = ""
@@ -335,9 +335,9 @@ Public Class ClsTreeviewRubrieken
         'Select rows to add as children.
         expression = ""
         If sSjabloon <> "" Then
-            expression = "SubSubRubriekID='" + sSubSubRubriekID + "' AND SubRubriekID='" + sSubRubriekID + "' AND RubriekSjabloon='" + sSjabloon + "'"
+            expression = "SubSubRubriekID='" + sSubSubRubriekID.Replace("'", "''") + "' AND SubRubriekID='" + sSubRubriekID.Replace("'", "''") + "' AND RubriekSjabloon='" + sSjabloon.Replace("'", "''") + "'"
         Else
-            expression = "SubSubRubriekID='" + sSubSubRubriekID + "'"
+            expression = "SubSubRubriekID='" + sSubSubRubriekID.Replace("'", "''") + "'"
         End If
         Dim iRet As Integer = 0
         dataRows = ds.Tables("SubSubOmschrijving").Select(expression)
@@ -500,7 +500,7 @@ Public Class ClsTreeviewRubrieken
 
         'Select rows to add as children.
         expression = ""
-        expression = "Zoekcode='" + sZoekcode + "'"
+        expression = "Zoekcode='" + sZoekcode.Replace("'", "''") + "'"
 
         dataRows = ds.Tables("Jaren").Select(expression)
 
@@ -700,9 +700,9 @@ Public Class ClsTreeviewRubrieken
         Dim viewportHeight As Double = tv.ActualHeight
         ' When the ScrollViewer cannot be found in the template, nothing scrolls.
         If Not Me.ScrollViewer(tv) Is Nothing Then
-            Dim verticalPosition As Double = ItemPosition(tv, item).Y
-            ' Centres the item vertically. The item's Y relative to the TreeView minus half the
-            ' TreeView height is the new offset, for example 500 - 300/2 = 350.
+            Dim verticalPosition As Double = ItemPosition(tv, item).Y + Me.ScrollViewer(tv).VerticalOffset
+            ' Centres the item vertically. The current offset plus the item's Y relative to the
+            ' TreeView, minus half the TreeView height, is the new offset.
             Me.ScrollViewer(tv).ScrollToVerticalOffset(verticalPosition - (viewportHeight / 2))
         End If
     End Sub
