@@ -503,13 +503,14 @@ Partial Public Class AnnualSettlementFormsControl
             For Each drRow In PMdtDataGrid.Rows
                 ' Rows that already have NVT set are skipped, so their existing user and time
                 ' stamps stay.
-                If Not drRow.Item("NVT") = True Then
+                If drRow.Item("NVT") Is DBNull.Value OrElse Not CBool(drRow.Item("NVT")) Then
                     drRow.Item("NVT") = True
                     VulLaatsteHandelingDoor(CInt(drRow.Item("WerkzaamheidID")))
                 End If
             Next
             CountNVT()
         Catch ex As Exception
+            PMmisc.msgBoxError("Niet alle regels konden worden geselecteerd." & Environment.NewLine & Environment.NewLine & ".NET melding: " & ex.Message & "")
         End Try
     End Sub
 
@@ -732,7 +733,7 @@ Partial Public Class AnnualSettlementFormsControl
                               INNER JOIN tblGeleideJRData ON tblGeleideJR.ID=tblGeleideJRData.GeleideJRID)
                               INNER JOIN tblGeleideJRFormulierenInhoud On tblGeleideJRFormulierenInhoud.ID=tblGeleideJRData.InhoudID)
                               WHERE tblGeleideJR.Jaar =" & pub_iSelectieJaar & " AND tblGeleideJR.RelatieID =" & pub_iRelatieID & " 
-                              GROUP BY FormulierID, WerkzaamheidID, DossierNr, DatumDeadline, (CASE WHEN JN = Null THEN 'False' ELSE JN END)"
+                              GROUP BY FormulierID, WerkzaamheidID, DossierNr, DatumDeadline, (CASE WHEN JN Is Null THEN 'False' ELSE JN END)"
 
             Dim dtWerkzaamhedenFormulier1 = New DataTable
             PMdb.GetData(sSQL, dtWerkzaamhedenFormulier1)
@@ -1195,7 +1196,7 @@ RestOppeleiding:
     Private Function CheckDeadlineInstructies(ByVal dDate As DateTime) As Boolean
         Dim drWerkzaamheid43 As DataRow = PMdtWerkzaamheid43.Rows(0)
         If drWerkzaamheid43 IsNot Nothing Then
-            If CDate(drWerkzaamheid43("DatumDeadline")) < dDate Then
+            If drWerkzaamheid43("DatumDeadline") IsNot DBNull.Value AndAlso CDate(drWerkzaamheid43("DatumDeadline")) < dDate Then
                 PMmisc.msgBoxInfo("De door u ingevoerde wekkerdatum ligt verder in de tijd dan de algemene deadline voor dit controleformulier! Kies een andere datum s.v.p.")
                 Return False
             End If
