@@ -281,7 +281,7 @@ Partial Public Class AuditPlanWindow
             tabAantekeningen.IsEnabled = False
             tabDocumentatie.IsEnabled = False
             mnuAPselecties.IsEnabled = False
-            cmdRapporten.IsEnabled = False
+            mnuRapporten.IsEnabled = False
             cmdRapporten.IsEnabled = False
             dpOverallWPDeadline.IsHitTestVisible = False
             mnuBeheer.IsEnabled = False
@@ -436,8 +436,6 @@ Partial Public Class AuditPlanWindow
             If Not chkAfwikkelingAfgerond.IsChecked Then
                 dpWPDeadlineAfgewikkeld.IsHitTestVisible = True
             End If
-
-            dpWPDeadlineAfgewikkeld.IsHitTestVisible = True
 
         End If
 
