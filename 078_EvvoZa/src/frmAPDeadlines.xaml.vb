@@ -93,8 +93,8 @@ Partial Public Class DeadlinesWindow
         Do While d IsNot Nothing
             If TypeOf d Is ListViewItem Then
 
-                ' Any error while reading the row or opening the window is swallowed, and the
-                ' double-click then does nothing.
+                ' Any error while reading the row or opening the window is shown to the user in a
+                ' message box.
                 Try
                     'Ophalen relatieID, StartWPEenheid, ZoekCode en BedrijfsNaam van het geselecteerde item in de listview
                     Dim iSelectedRelatieID As Integer = PMmisc.GetValueFromSelectedRow(PMmisc.GetSelectedDataRowFromListView(lvwAPLijstGegroepeerd), "RelatieID")
@@ -132,7 +132,9 @@ Partial Public Class DeadlinesWindow
                     'Roep de procedure aan voor het openen van het WP-formulier
                     SelectWPInfrmAuditPlan(iSelectedRelatieID, sSelectedZoekCode, sSelectedBedrijfsNaam, iSelectedJaar, iSelectedPersoonID, sGebruikerStatus, iInstructieID, iFormulierID)
                 Catch ex As Exception
-                    'Niets aanmaken,
+                    Me.Cursor = System.Windows.Input.Cursors.Arrow
+                    Mouse.OverrideCursor = Nothing
+                    PMmisc.msgBoxError("Het werkprogramma kon niet worden geopend." & Environment.NewLine & Environment.NewLine & ".NET foutmelding: " & ex.Message, ex.Message, Me)
                 End Try
                 Exit Do
             End If
@@ -195,15 +197,15 @@ Partial Public Class DeadlinesWindow
             ' The range starts today and stops before the TM date of this week in DatumTabel13, so
             ' the upper bound is exclusive.
             Dim iWeek As Integer = PMfuncties.GetWeekNumber(PMdb, Date.Today)
-            Dim dtMaandag As Date = Convert.ToDateTime(PMdb.GetValue("TM", "DatumTabel13", "Jaar=" & Date.Now.Year & "AND Week=" & iWeek & ""))
+            Dim dtMaandag As Date = Convert.ToDateTime(PMdb.GetValue("TM", "DatumTabel13", "Jaar=" & PMfuncties.GetJaarNumber(PMdb, Date.Today) & "AND Week=" & iWeek & ""))
             sRowfilter = String.Format("DatumDeadline >= '{0:yyyy-MM-dd}' AND DatumDeadline < '{1:yyyy-MM-dd}'", Date.Today, dtMaandag)
 
         ElseIf sSelection = "Volgende week" Then
-            Dim iWeek As Integer = PMfuncties.GetWeekNumber(PMdb, Date.Today)
-            ' Week + 1 is looked up in the current calendar year; the range starts one day before
+            Dim iWeek As Integer = PMfuncties.GetWeekNumber(PMdb, Date.Today.AddDays(7))
+            ' The week of today + 7 days is looked up in its own week year; the range starts one day before
             ' Van, e.g. Van 8 January gives 7 January.
-            Dim dtMaandag As Date = Convert.ToDateTime(PMdb.GetValue("Van", "DatumTabel13", "Jaar=" & Date.Now.Year & "AND Week=" & iWeek + 1 & ""))
-            Dim dtEindvolgendeweek As Date = Convert.ToDateTime(PMdb.GetValue("TM", "DatumTabel13", "Jaar=" & Date.Now.Year & "AND Week=" & iWeek + 1 & ""))
+            Dim dtMaandag As Date = Convert.ToDateTime(PMdb.GetValue("Van", "DatumTabel13", "Jaar=" & PMfuncties.GetJaarNumber(PMdb, Date.Today.AddDays(7)) & "AND Week=" & iWeek & ""))
+            Dim dtEindvolgendeweek As Date = Convert.ToDateTime(PMdb.GetValue("TM", "DatumTabel13", "Jaar=" & PMfuncties.GetJaarNumber(PMdb, Date.Today.AddDays(7)) & "AND Week=" & iWeek & ""))
             sRowfilter = String.Format("DatumDeadline >= '{0:yyyy-MM-dd}' AND DatumDeadline < '{1:yyyy-MM-dd}'", dtMaandag.AddDays(-1), dtEindvolgendeweek) ' Vandaag = vanaf 0 uur vandaag achterstallig = terug tot en met voor vandaag (=gisteren)
 
         ElseIf sSelection = "Komende dertig dagen" Then
