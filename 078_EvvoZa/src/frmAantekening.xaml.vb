@@ -310,6 +310,9 @@ Public Class AantekeningWindow
 
         Catch ex As Exception
 
+            Me.Cursor = Input.Cursors.Arrow
+            Mouse.OverrideCursor = Nothing
+
             PMmisc.msgBoxError("Fout bij opslag!" & Environment.NewLine & Environment.NewLine & "Uw wijziging(en) worden niet opgeslagen. " & "Probeert u het opnieuw." & Environment.NewLine & Environment.NewLine & ".NET foutmelding: " & ex.Message, ex.Message, Me)
             Return
 
