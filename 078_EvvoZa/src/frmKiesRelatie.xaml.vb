@@ -199,6 +199,22 @@ Public Class KiesRelatieWindow
         Return sWaarde.Replace("'", "''")
     End Function
 
+    ''' <summary>
+    ''' Like SqlTekst, and also puts [ ] * and % between brackets so they match literally inside a
+    ''' DataView LIKE pattern.
+    ''' </summary>
+    Private Shared Function LikeTekst(ByVal sWaarde As String) As String
+        Dim sb As New System.Text.StringBuilder
+        For Each c As Char In SqlTekst(sWaarde)
+            If c = "["c OrElse c = "]"c OrElse c = "*"c OrElse c = "%"c Then
+                sb.Append("[").Append(c).Append("]")
+            Else
+                sb.Append(c)
+            End If
+        Next
+        Return sb.ToString
+    End Function
+
     Private Sub VulDataTableRelaties()
 
         ' Content is an Integer for most items but a String for the current year; ToString makes
@@ -305,29 +321,29 @@ Public Class KiesRelatieWindow
             If optLiRe.IsChecked Then
 
                 ' Begint met matches the start of every column; Bevat below puts % on both sides.
-                sSQL = "(Zoekcode LIKE '" & SqlTekst(txtZoekTekst.Text.Trim) & "%') OR" &
-                       " (BedrijfsNaam LIKE '" & SqlTekst(txtZoekTekst.Text.Trim) & "%') OR" &
-                       " (KlantNr LIKE '" & SqlTekst(txtZoekTekst.Text.Trim) & "%') OR" &
-                       " (Entiteit LIKE '" & SqlTekst(txtZoekTekst.Text.Trim) & "%') OR" &
-                       " (GroepsNaam LIKE '" & SqlTekst(txtZoekTekst.Text.Trim) & "%') OR" &
-                       " (Rechtsvorm LIKE '" & SqlTekst(txtZoekTekst.Text.Trim) & "%') OR" &
-                       " (Branche LIKE '" & SqlTekst(txtZoekTekst.Text.Trim) & "%') OR" &
-                       " (BrancheHoofd LIKE '" & SqlTekst(txtZoekTekst.Text.Trim) & "%') OR" &
-                       " (Inspectie LIKE '" & SqlTekst(txtZoekTekst.Text.Trim) & "%') OR" &
-                       " (KvK LIKE '" & SqlTekst(txtZoekTekst.Text.Trim) & "%')"
+                sSQL = "(Zoekcode LIKE '" & LikeTekst(txtZoekTekst.Text.Trim) & "%') OR" &
+                       " (BedrijfsNaam LIKE '" & LikeTekst(txtZoekTekst.Text.Trim) & "%') OR" &
+                       " (KlantNr LIKE '" & LikeTekst(txtZoekTekst.Text.Trim) & "%') OR" &
+                       " (Entiteit LIKE '" & LikeTekst(txtZoekTekst.Text.Trim) & "%') OR" &
+                       " (GroepsNaam LIKE '" & LikeTekst(txtZoekTekst.Text.Trim) & "%') OR" &
+                       " (Rechtsvorm LIKE '" & LikeTekst(txtZoekTekst.Text.Trim) & "%') OR" &
+                       " (Branche LIKE '" & LikeTekst(txtZoekTekst.Text.Trim) & "%') OR" &
+                       " (BrancheHoofd LIKE '" & LikeTekst(txtZoekTekst.Text.Trim) & "%') OR" &
+                       " (Inspectie LIKE '" & LikeTekst(txtZoekTekst.Text.Trim) & "%') OR" &
+                       " (KvK LIKE '" & LikeTekst(txtZoekTekst.Text.Trim) & "%')"
 
             ElseIf optOveral.IsChecked Then
 
-                sSQL = "(Zoekcode LIKE '%" & SqlTekst(txtZoekTekst.Text.Trim) & "%') OR" &
-                      " (BedrijfsNaam LIKE '%" & SqlTekst(txtZoekTekst.Text.Trim) & "%') OR" &
-                      " (KlantNr LIKE '%" & SqlTekst(txtZoekTekst.Text.Trim) & "%') OR" &
-                      " (Entiteit LIKE '%" & SqlTekst(txtZoekTekst.Text.Trim) & "%') OR" &
-                      " (GroepsNaam LIKE '%" & SqlTekst(txtZoekTekst.Text.Trim) & "%') OR" &
-                      " (Rechtsvorm LIKE '%" & SqlTekst(txtZoekTekst.Text.Trim) & "%') OR" &
-                      " (Branche LIKE '%" & SqlTekst(txtZoekTekst.Text.Trim) & "%') OR" &
-                      " (BrancheHoofd LIKE '%" & SqlTekst(txtZoekTekst.Text.Trim) & "%') OR" &
-                      " (Inspectie LIKE '%" & SqlTekst(txtZoekTekst.Text.Trim) & "%') OR" &
-                      " (KvK LIKE '%" & SqlTekst(txtZoekTekst.Text.Trim) & "%')"
+                sSQL = "(Zoekcode LIKE '%" & LikeTekst(txtZoekTekst.Text.Trim) & "%') OR" &
+                      " (BedrijfsNaam LIKE '%" & LikeTekst(txtZoekTekst.Text.Trim) & "%') OR" &
+                      " (KlantNr LIKE '%" & LikeTekst(txtZoekTekst.Text.Trim) & "%') OR" &
+                      " (Entiteit LIKE '%" & LikeTekst(txtZoekTekst.Text.Trim) & "%') OR" &
+                      " (GroepsNaam LIKE '%" & LikeTekst(txtZoekTekst.Text.Trim) & "%') OR" &
+                      " (Rechtsvorm LIKE '%" & LikeTekst(txtZoekTekst.Text.Trim) & "%') OR" &
+                      " (Branche LIKE '%" & LikeTekst(txtZoekTekst.Text.Trim) & "%') OR" &
+                      " (BrancheHoofd LIKE '%" & LikeTekst(txtZoekTekst.Text.Trim) & "%') OR" &
+                      " (Inspectie LIKE '%" & LikeTekst(txtZoekTekst.Text.Trim) & "%') OR" &
+                      " (KvK LIKE '%" & LikeTekst(txtZoekTekst.Text.Trim) & "%')"
 
             End If
 
@@ -444,29 +460,29 @@ Public Class KiesRelatieWindow
 
             If optLiRe.IsChecked Then
 
-                ssql = "(Zoekcode LIKE '" & SqlTekst(txtZoekTekst.Text.Trim) & "%') OR" &
-                       " (BedrijfsNaam LIKE '" & SqlTekst(txtZoekTekst.Text.Trim) & "%') OR" &
-                       " (KlantNr LIKE '" & SqlTekst(txtZoekTekst.Text.Trim) & "%') OR" &
-                       " (Entiteit LIKE '" & SqlTekst(txtZoekTekst.Text.Trim) & "%') OR" &
-                       " (GroepsNaam LIKE '" & SqlTekst(txtZoekTekst.Text.Trim) & "%') OR" &
-                       " (Rechtsvorm LIKE '" & SqlTekst(txtZoekTekst.Text.Trim) & "%') OR" &
-                       " (Branche LIKE '" & SqlTekst(txtZoekTekst.Text.Trim) & "%') OR" &
-                       " (BrancheHoofd LIKE '" & SqlTekst(txtZoekTekst.Text.Trim) & "%') OR" &
-                       " (Inspectie LIKE '" & SqlTekst(txtZoekTekst.Text.Trim) & "%') OR" &
-                       " (KvK LIKE '" & SqlTekst(txtZoekTekst.Text.Trim) & "%')"
+                ssql = "(Zoekcode LIKE '" & LikeTekst(txtZoekTekst.Text.Trim) & "%') OR" &
+                       " (BedrijfsNaam LIKE '" & LikeTekst(txtZoekTekst.Text.Trim) & "%') OR" &
+                       " (KlantNr LIKE '" & LikeTekst(txtZoekTekst.Text.Trim) & "%') OR" &
+                       " (Entiteit LIKE '" & LikeTekst(txtZoekTekst.Text.Trim) & "%') OR" &
+                       " (GroepsNaam LIKE '" & LikeTekst(txtZoekTekst.Text.Trim) & "%') OR" &
+                       " (Rechtsvorm LIKE '" & LikeTekst(txtZoekTekst.Text.Trim) & "%') OR" &
+                       " (Branche LIKE '" & LikeTekst(txtZoekTekst.Text.Trim) & "%') OR" &
+                       " (BrancheHoofd LIKE '" & LikeTekst(txtZoekTekst.Text.Trim) & "%') OR" &
+                       " (Inspectie LIKE '" & LikeTekst(txtZoekTekst.Text.Trim) & "%') OR" &
+                       " (KvK LIKE '" & LikeTekst(txtZoekTekst.Text.Trim) & "%')"
 
             ElseIf optOveral.IsChecked Then
 
-                ssql = "(Zoekcode LIKE '%" & SqlTekst(txtZoekTekst.Text.Trim) & "%') OR" &
-                       " (BedrijfsNaam LIKE '%" & SqlTekst(txtZoekTekst.Text.Trim) & "%') OR" &
-                       " (KlantNr LIKE '%" & SqlTekst(txtZoekTekst.Text.Trim) & "%') OR" &
-                       " (Entiteit LIKE '%" & SqlTekst(txtZoekTekst.Text.Trim) & "%') OR" &
-                       " (GroepsNaam LIKE '%" & SqlTekst(txtZoekTekst.Text.Trim) & "%') OR" &
-                       " (Rechtsvorm LIKE '%" & SqlTekst(txtZoekTekst.Text.Trim) & "%') OR" &
-                       " (Branche LIKE '%" & SqlTekst(txtZoekTekst.Text.Trim) & "%') OR" &
-                       " (BrancheHoofd LIKE '%" & SqlTekst(txtZoekTekst.Text.Trim) & "%') OR" &
-                       " (Inspectie LIKE '%" & SqlTekst(txtZoekTekst.Text.Trim) & "%') OR" &
-                       " (KvK LIKE '%" & SqlTekst(txtZoekTekst.Text.Trim) & "%')"
+                ssql = "(Zoekcode LIKE '%" & LikeTekst(txtZoekTekst.Text.Trim) & "%') OR" &
+                       " (BedrijfsNaam LIKE '%" & LikeTekst(txtZoekTekst.Text.Trim) & "%') OR" &
+                       " (KlantNr LIKE '%" & LikeTekst(txtZoekTekst.Text.Trim) & "%') OR" &
+                       " (Entiteit LIKE '%" & LikeTekst(txtZoekTekst.Text.Trim) & "%') OR" &
+                       " (GroepsNaam LIKE '%" & LikeTekst(txtZoekTekst.Text.Trim) & "%') OR" &
+                       " (Rechtsvorm LIKE '%" & LikeTekst(txtZoekTekst.Text.Trim) & "%') OR" &
+                       " (Branche LIKE '%" & LikeTekst(txtZoekTekst.Text.Trim) & "%') OR" &
+                       " (BrancheHoofd LIKE '%" & LikeTekst(txtZoekTekst.Text.Trim) & "%') OR" &
+                       " (Inspectie LIKE '%" & LikeTekst(txtZoekTekst.Text.Trim) & "%') OR" &
+                       " (KvK LIKE '%" & LikeTekst(txtZoekTekst.Text.Trim) & "%')"
 
             End If
 
@@ -592,9 +608,6 @@ Public Class KiesRelatieWindow
                 'NB: tblGeleideAccControle = Werkprogramma's
                 For Each dr As DataRow In dtRow
 
-                    ' Counts every ticked client handled, including those whose header insert
-                    ' failed; this number appears in the final message.
-                    iCounter += 1
                     lvKlantid = CLng(dr("RelatieID"))
                     sRelatienaam = dr("Zoekcode").ToString
 
@@ -614,6 +627,9 @@ Public Class KiesRelatieWindow
 
                     Else
 
+                        ' Counts only clients whose header insert succeeded; this number appears in
+                        ' the final message.
+                        iCounter += 1
                         'Vullen met sjabloon
                         WPvullenMetSjabloon(lvKlantid, iKopieerJaar, sKopieerCode)
 
