@@ -533,8 +533,11 @@ Public Class ReportAuditPlanWindow
                     End If
             End Select
         Catch ex As Exception
-            ' The error is not rethrown, so the cursor reset below always runs.
+            ' The error is not rethrown. The cursor is reset before the message; the reset below also runs.
             Dim foutmelding As String = ex.Message
+            Me.Cursor = Cursors.Arrow
+            Mouse.OverrideCursor = Nothing
+            PMmisc.msgBoxError("Er is een fout opgetreden bij het genereren van rapportgegevens!" & Environment.NewLine & Environment.NewLine & ".NET foutmelding: " & foutmelding, foutmelding, Nothing)
         End Try
         Me.Cursor = Cursors.Arrow
         Mouse.OverrideCursor = Nothing
