@@ -349,7 +349,7 @@ Partial Public Class SelectiesWindow
 
         PMdb.ExecSQL("UPDATE systeem SET APDocsVerbergen=" & iHideAPDocs & " WHERE ID=1")
 
-        If PMdb.ErrorCount <> 0 Then
+        If PMdb.ErrorCount = 0 Then
             PMmisc.msgBoxInfo("De wijziging is opgeslagen. Gebruikers zullen het effect merken als ze PM-Record opnieuw opstarten.", MessageBoxButton.OK, Nothing)
         End If
 
@@ -1008,17 +1008,17 @@ Partial Public Class SelectiesWindow
             If chkUitvoerderIkke.IsChecked = True Then
                 priv_iSelectedPersoonIDTab1 = App.PersoonID
                 priv_SelectedPersoonGebruikerStatusTab1 = "UV"
-                sRowFilter &= "Uitvoerders Like '%" & App.PersoneelsID & "%'"
+                sRowFilter &= PersoonFilter("Uitvoerders", App.PersoneelsID)
                 sHuidigeSelectie &= " - Uitvoerder = " & App.PersoneelsID & Environment.NewLine
             ElseIf chkControleurIkke.IsChecked = True Then
                 priv_iSelectedPersoonIDTab1 = App.PersoonID
                 priv_SelectedPersoonGebruikerStatusTab1 = "CT"
-                sRowFilter &= "Controleurs Like '%" & App.PersoneelsID & "%'"
+                sRowFilter &= PersoonFilter("Controleurs", App.PersoneelsID)
                 sHuidigeSelectie &= " - Controleur = " & App.PersoneelsID & Environment.NewLine
             ElseIf chkAfwikkelaarIkke.IsChecked = True Then
                 priv_iSelectedPersoonIDTab1 = App.PersoonID
                 priv_SelectedPersoonGebruikerStatusTab1 = "AW"
-                sRowFilter &= "Afwikkelaars Like '%" & App.PersoneelsID & "%'"
+                sRowFilter &= PersoonFilter("Afwikkelaars", App.PersoneelsID)
                 sHuidigeSelectie &= " - Afwikkelaar = " & App.PersoneelsID & Environment.NewLine
 
             ElseIf chkUitvoerderAnder.IsChecked = True Then
@@ -1033,7 +1033,7 @@ Partial Public Class SelectiesWindow
                 End Try
                 priv_SelectedPersoonGebruikerStatusTab1 = "UV"
                 sPersoneelsID = PMmisc.GetValueFromSelectedRow(PMmisc.GetSelectedDataRowFromCombo(cmbUitvoerder), "PersoneelsId").ToString
-                sRowFilter &= "Uitvoerders Like '%" & sPersoneelsID & "%'"
+                sRowFilter &= PersoonFilter("Uitvoerders", sPersoneelsID)
                 sHuidigeSelectie &= " - Uitvoerder = " & sPersoneelsID & Environment.NewLine
             ElseIf chkControleurAnder.IsChecked = True Then
                 Dim sPersoneelsID As String
@@ -1044,7 +1044,7 @@ Partial Public Class SelectiesWindow
                 End Try
                 priv_SelectedPersoonGebruikerStatusTab1 = "CT"
                 sPersoneelsID = PMmisc.GetValueFromSelectedRow(PMmisc.GetSelectedDataRowFromCombo(cmbControleur), "PersoneelsId").ToString
-                sRowFilter &= "Controleurs Like '%" & sPersoneelsID & "%'"
+                sRowFilter &= PersoonFilter("Controleurs", sPersoneelsID)
                 sHuidigeSelectie &= " - Controleur = " & sPersoneelsID & Environment.NewLine
             ElseIf chkAfwikkelaarAnder.IsChecked = True Then
                 Dim sPersoneelsID As String
@@ -1056,7 +1056,7 @@ Partial Public Class SelectiesWindow
                 priv_SelectedPersoonGebruikerStatusTab1 = "AW"
 
                 sPersoneelsID = PMmisc.GetValueFromSelectedRow(PMmisc.GetSelectedDataRowFromCombo(cmbAfwikkelaar), "PersoneelsId").ToString
-                sRowFilter &= "Afwikkelaars Like '%" & sPersoneelsID & "%'"
+                sRowFilter &= PersoonFilter("Afwikkelaars", sPersoneelsID)
                 sHuidigeSelectie &= " - Afwikkelaar = " & sPersoneelsID & Environment.NewLine
             End If
 
@@ -1099,6 +1099,15 @@ ToonResultaat:
         Mouse.OverrideCursor = Nothing
 
     End Sub
+
+    ''' <summary>
+    ''' Matches a whole "- code" entry in the responsibility text, either followed by a line
+    ''' break or at the end of the text.
+    ''' </summary>
+    Private Function PersoonFilter(sKolom As String, sCode As String) As String
+        Return "(" & sKolom & " Like '%" & Environment.NewLine & "- " & sCode & Environment.NewLine & "%' OR " &
+               sKolom & " Like '%" & Environment.NewLine & "- " & sCode & "')"
+    End Function
 
     Private Sub lvwWPLijst_MouseDoubleClick(sender As Object, e As MouseButtonEventArgs)
 
@@ -1327,9 +1336,9 @@ ToonResultaat:
                     'Maken van eerste treeLaag (klantniveau)
                     Dim tviKlant As New TreeViewItem()
                     tviKlant.Header = rowklant("GroupItem").ToString
-                    ' A client node's Tag is the bare RelatieID; the expand handler reads it back
-                    ' from the parent of a year node.
-                    tviKlant.Tag = rowklant("RelatieID").ToString
+                    ' A client node's Tag is "1 - " followed by the RelatieID; the expand handler reads
+                    ' it back from the parent of a year node.
+                    tviKlant.Tag = "1 - " & rowklant("RelatieID").ToString
                     tviKlant.IsExpanded = False
                     Dim tvStyle As Style = CType(Me.FindResource("PMTreeViewItemRubrieken_KlantenStyle"), Style)
                     tviKlant.Style = tvStyle
@@ -1429,9 +1438,9 @@ ToonResultaat:
                         If PMtvIitm.IsExpanded = False AndAlso PMtvIitm.Items.Count < 2 Then
                             Dim parentPMtvIitm As TreeViewItem = TryCast(PMtvIitm.Parent, TreeViewItem)
                             ' A year node's Header is the year itself. Its parent is the client
-                            ' node, whose Tag holds the bare RelatieID.
+                            ' node, whose Tag holds "1 - " followed by the RelatieID.
                             Dim iSelectedRubrHeader As Integer = CInt(PMtvIitm.Header.ToString)
-                            Dim iSelectedRubrTag As Long = CLng(parentPMtvIitm.Tag.ToString)
+                            Dim iSelectedRubrTag As Long = CLng(parentPMtvIitm.Tag.ToString.Substring(4))
                             Dim strWhere As String = " AND tblGeleideAccControle.RelatieID=" & iSelectedRubrTag & " AND Jaar=" & iSelectedRubrHeader
                             strSelectinstructies = " SELECT tblNAW.Zoekcode, tblGeleideAccControle.Jaar, tblGeleideAccControle.ID AS WPID, RubriekSjabloon, IDRubr, CASE WHEN SubRubriekId Is Null THEN '' ELSE SubRubriekId END AS SubRubriekID, CASE WHEN SubRubriekOmschrijving Is Null THEN '' ELSE (CASE WHEN SubRubriekId Is Null OR SubRubriekId='' THEN SubRubriekOmschrijving ELSE ' (' + SubRubriekOmschrijving + ')' END) END AS SubRubriekOmschrijving, SubSubRubriekId, UitvoerAfgerond, ControleAfgerond, Afgerond" &
                                                     " FROM ((tblGeleideAccControle INNER JOIN tblNAW ON tblGeleideAccControle.RelatieID = tblNAW.RelatieID)" &
