@@ -295,37 +295,33 @@ Partial Public Class RubriekenBeheerWindow
 
                 If strRubriek = "4" Then
 
-                    Try
+                    'Verwijder de werkinstructie uit de tblRubrieken
+                    Dim strSQL As String = " DELETE FROM tblRubrieken WHERE ID=" & lngInstructieID & ""
+                    PMdb.ExecSQL(strSQL)
+                    If PMdb.ErrorCount > 0 Then Throw New Exception(PMdb.GetErrorText(1))
 
-                        'Schrap item uit treeview
-                        Dim tvItemParent As TreeViewItem = TryCast(tvItem.Parent, TreeViewItem)
-                        ' The tree item is removed before the database rows. If a database step
-                        ' throws, the rest of this block is skipped and the exception is
-                        ' swallowed.
-                        tvItemParent.Items.Remove(tvItem)
+                    'Verwijder de werkinstructie uit de tblWerkprogramma
+                    strSQL = " DELETE FROM tblWerkprogramma WHERE Rubriek='" & lngInstructieID.ToString & "'"
+                    PMdb.ExecSQL(strSQL)
+                    If PMdb.ErrorCount > 0 Then Throw New Exception(PMdb.GetErrorText(1))
 
-                        'Verwijder de werkinstructie uit de tblRubrieken
-                        Dim strSQL As String = " DELETE FROM tblRubrieken WHERE ID=" & lngInstructieID & ""
-                        PMdb.ExecSQL(strSQL)
+                    'Schrap item uit treeview
+                    ' The tree item is removed only after the database rows, so a failed delete,
+                    ' reported by the Catch below, leaves it in place.
+                    Dim tvItemParent As TreeViewItem = TryCast(tvItem.Parent, TreeViewItem)
+                    tvItemParent.Items.Remove(tvItem)
 
-                        'Verwijder de werkinstructie uit de tblWerkprogramma
-                        strSQL = " DELETE FROM tblWerkprogramma WHERE Rubriek='" & lngInstructieID.ToString & "'"
-                        PMdb.ExecSQL(strSQL)
-
-                        'Schrap item uit tvInstructies
-                        Dim sRubriekItem As String = tvItem.Header.ToString
-                        Dim tvItem0 As TreeViewItem = PMtvRubrieken.FindTreeViewItem(tvInstructies, sRubriekItem, False)
-                        tvInstructies.Items.RemoveAt(tvInstructies.Items.IndexOf(tvItem0))
-
-                    Catch ex As Exception
-
-                    End Try
+                    'Schrap item uit tvInstructies
+                    Dim sRubriekItem As String = tvItem.Header.ToString
+                    Dim tvItem0 As TreeViewItem = PMtvRubrieken.FindTreeViewItem(tvInstructies, sRubriekItem, False)
+                    If tvItem0 IsNot Nothing Then tvInstructies.Items.RemoveAt(tvInstructies.Items.IndexOf(tvItem0))
 
                 End If
 
                 If strRubriek = "3" Then
 
                     Dim strSjabloonID As String = getSjabloonID(tvItem)
+                    Dim strParentRubriekID As String = TryCast(tvItem.Parent, TreeViewItem).Tag.ToString.Substring(4)
                     '
                     ' NB : NbRecordsAffected werkt helaas niet; niet voor de Odbc-Access-driver, niet voor de OleDB-driver.
                     '       Vandaar, dat de query-constructie rekening houdt met het feit dat ik dan twee verschillende SQL statements moet gebruiken.
@@ -334,18 +330,19 @@ Partial Public Class RubriekenBeheerWindow
                     Dim nvSQL As String = ""
                     ' Rows are read before anything is deleted, because the IDs of the underlying
                     ' instructions can no longer be found once the tblRubrieken rows are gone. The
-                    ' match uses the subrubriek ID, the trimmed description and the schema, so the
-                    ' description parsed from the header must equal the stored value.
-                    nvSQL = " SELECT ID FROM tblRubrieken WHERE SubRubriekID='" & strID.Replace("'", "''") & "' AND SubRubriekOmschrijving='" & strIDOmschr.Trim.Replace("'", "''") & "' AND RubriekSjabloon='" & strSjabloonID.Trim.Replace("'", "''") & "'"
+                    ' match uses the subrubriek ID, the parent RubriekID, the trimmed description
+                    ' and the schema, so the description parsed from the header must equal the
+                    ' stored value.
+                    nvSQL = " SELECT ID FROM tblRubrieken WHERE SubRubriekID='" & strID.Replace("'", "''") & "' AND RubriekID='" & strParentRubriekID.Replace("'", "''") & "' AND SubRubriekOmschrijving='" & strIDOmschr.Trim.Replace("'", "''") & "' AND RubriekSjabloon='" & strSjabloonID.Trim.Replace("'", "''") & "'"
                     VerwijderItemsUit_tvInstructies(nvSQL)
 
                     'dan pas de echte delete uit alle databases
+                    nvSQL = " DELETE FROM tblRubrieken WHERE SubRubriekID='" & strID.Replace("'", "''") & "' AND RubriekID='" & strParentRubriekID.Replace("'", "''") & "' AND SubRubriekOmschrijving='" & strIDOmschr.Trim.Replace("'", "''") & "' AND RubriekSjabloon='" & strSjabloonID.Trim.Replace("'", "''") & "'"
+                    PMdb.ExecSQL(nvSQL)
+                    If PMdb.ErrorCount > 0 Then Throw New Exception(PMdb.GetErrorText(1))
                     'Schrap item uit treeview
                     Dim tvItemParent As TreeViewItem = TryCast(tvItem.Parent, TreeViewItem)
                     tvItemParent.Items.Remove(tvItem)
-
-                    nvSQL = " DELETE FROM tblRubrieken WHERE SubRubriekID='" & strID.Replace("'", "''") & "' AND SubRubriekOmschrijving='" & strIDOmschr.Trim.Replace("'", "''") & "' AND RubriekSjabloon='" & strSjabloonID.Trim.Replace("'", "''") & "'"
-                    PMdb.ExecSQL(nvSQL)
 
                 ElseIf strRubriek = "2" Then
 
@@ -363,12 +360,12 @@ Partial Public Class RubriekenBeheerWindow
                     VerwijderItemsUit_tvInstructies(nvSQL)
 
                     'dan pas de echte delete uit alle databases
+                    nvSQL = " DELETE FROM tblRubrieken WHERE RubriekID='" & strID.Replace("'", "''") & "' AND RubriekOmschrijving='" & strIDOmschr.Trim.Replace("'", "''") & "' AND RubriekSjabloon='" & strSjabloonID.Trim.Replace("'", "''") & "'"
+                    PMdb.ExecSQL(nvSQL)
+                    If PMdb.ErrorCount > 0 Then Throw New Exception(PMdb.GetErrorText(1))
                     'Schrap item uit treeview
                     Dim tvItemParent As TreeViewItem = TryCast(tvItem.Parent, TreeViewItem)
                     tvItemParent.Items.Remove(tvItem)
-
-                    nvSQL = " DELETE FROM tblRubrieken WHERE RubriekID='" & strID.Replace("'", "''") & "' AND RubriekOmschrijving='" & strIDOmschr.Trim.Replace("'", "''") & "' AND RubriekSjabloon='" & strSjabloonID.Trim.Replace("'", "''") & "'"
-                    PMdb.ExecSQL(nvSQL)
 
 
                 ElseIf strRubriek = "1" Then
@@ -382,12 +379,13 @@ Partial Public Class RubriekenBeheerWindow
                     VerwijderItemsUit_tvInstructies(nvSQL)
 
 
+                    nvSQL = " DELETE FROM tblRubrieken WHERE RubriekSjabloon='" & strID.Replace("'", "''") & "'"
+                    PMdb.ExecSQL(nvSQL)
+                    If PMdb.ErrorCount > 0 Then Throw New Exception(PMdb.GetErrorText(1))
+
                     'Deze constructie verwijdert ook tevens de subtreeviews
                     'Schrap item uit treeview
                     tvRubrieken.Items.RemoveAt(tvRubrieken.Items.IndexOf(tvItem))
-
-                    nvSQL = " DELETE FROM tblRubrieken WHERE RubriekSjabloon='" & strID.Replace("'", "''") & "'"
-                    PMdb.ExecSQL(nvSQL)
 
                     'En nu de treeviews en comboboxen aanpassen
                     VulComboRubriekenschemaas()
@@ -398,7 +396,11 @@ Partial Public Class RubriekenBeheerWindow
                 End If
 
             Catch ex As Exception
-
+                Me.Cursor = Cursors.Arrow
+                Mouse.OverrideCursor = Nothing
+                PMmisc.msgBoxError("Fout bij het verwijderen van het niveau." & Environment.NewLine & Environment.NewLine _
+                & "Probeert u het opnieuw. Indien de fout zich blijft voordoen, neemt u dan contact op met de PM Helpdesk." & Environment.NewLine & Environment.NewLine _
+                & ".NET foutmelding: " & ex.Message, ex.Message, Me)
             End Try
 
             Me.Cursor = Cursors.Arrow
@@ -431,6 +433,8 @@ Partial Public Class RubriekenBeheerWindow
             tvItem = CType(tvRubrieken.SelectedItem, TreeViewItem)
             Do_tvNiveauNaarSjabloon(tvItem)
         Catch ex As Exception
+            Me.Cursor = Cursors.Arrow
+            Mouse.OverrideCursor = Nothing
             PMmisc.msgBoxError("Fout bij het overzetten (treeviewitem null error)." & Environment.NewLine & Environment.NewLine _
             & "Probeert u het opnieuw. Indien de fout zich blijft voordoen, neemt u dan contact op met de PM Helpdesk." & Environment.NewLine & Environment.NewLine _
             & ".NET foutmelding: " & ex.Message, ex.Message, Me)
@@ -674,7 +678,7 @@ Partial Public Class RubriekenBeheerWindow
         Try
 
             ' The Tag suffix is converted to Long implicitly, so a Tag without a numeric ID throws
-            ' and the copy is skipped silently.
+            ' and the error goes to the caller's error message.
             Dim lngInstructieID As Long = strTag.Substring(4)
             Me.Cursor = Cursors.Wait
             Mouse.OverrideCursor = Me.Cursor
@@ -697,11 +701,15 @@ Partial Public Class RubriekenBeheerWindow
             ' After the refresh, the copied instruction is selected in tvInstructies by its header
             ' text and scrolled into view.
             Dim tvItem0 As TreeViewItem = PMtvRubrieken.FindTreeViewItem(tvInstructies, strItem, False)
-            tvItem0.IsSelected = True
-            tvItem0.BringIntoView()
+            If tvItem0 IsNot Nothing Then
+                tvItem0.IsSelected = True
+                tvItem0.BringIntoView()
+            End If
 
         Catch ex As Exception
-
+            Me.Cursor = Cursors.Arrow
+            Mouse.OverrideCursor = Nothing
+            Throw
         End Try
 
         Me.Cursor = Cursors.Arrow
