@@ -259,6 +259,26 @@ Namespace EvvoZaTests
             Assert.Equal({"2"}, v.Waarden("SELECT ID FROM tblGeleideJRFormulierenInhoud"))
         End Sub
 
+        <Fact>
+        Public Sub SchemaOnderhoudGeeftAlleenDeLegeInstructieEenCode()
+            Dim v As New Venster("clsOnderhoud",
+                "CREATE TABLE tblGeleideAccContrRubrieken (IDRubr INTEGER PRIMARY KEY, ID INT, RubriekID INT, Instructie TEXT, HoofdRubriekId TEXT, SubRubriekId TEXT, SubSubRubriekId TEXT, HoofdRubriekOmschrijving TEXT, SubRubriekOmschrijving TEXT, RubriekSjabloon TEXT)",
+                "INSERT INTO tblGeleideAccContrRubrieken VALUES (1,40,1,'Kas tellen','R1','L1','I1','Rubriek','Lead','S'),(2,40,2,'Bank','R1','L1',NULL,'Rubriek','Lead','S')")
+            ' The run stores its once-a-day date in the user settings: it gets a settings file of its own.
+            Dim instellingen = GetType(BRANODEX.Configuration.ConfigService).GetField("_userSettings", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+            Dim xml As Type = instellingen.FieldType.Assembly.GetType("BRANODEX.Configuration.XmlConfiguration.XmlConfigurationSettingAccessor")
+            Dim bestand As String = IO.Path.Combine(IO.Path.GetTempPath(), "ap" & Guid.NewGuid.ToString("N") & ".xml")
+            xml.GetMethod("CreateNew").Invoke(Nothing, {bestand})
+            Dim vorige = instellingen.GetValue(BRANODEX.Configuration.ConfigService.Current)
+            instellingen.SetValue(BRANODEX.Configuration.ConfigService.Current, xml.GetMethod("GetInstance").Invoke(Nothing, {bestand}))
+            Try
+                v.Roep("OpschonenRubriekenSchema", v.Db, New DataBase(v.Db.ConnectionString), "tblGeleideAccContrRubrieken")
+            Finally
+                instellingen.SetValue(BRANODEX.Configuration.ConfigService.Current, vorige)
+            End Try
+            Assert.Equal({"1|I1", "2|Alg.01"}, v.Waarden("SELECT IDRubr, SubSubRubriekId FROM tblGeleideAccContrRubrieken ORDER BY IDRubr"))
+        End Sub
+
         ''' <summary>
         ''' Rubric maintenance's view names the maintenance menu item and the display and search option buttons its
         ''' handlers are for, and wires them: its Connect (the markup compiler's) sets each and adds its Click handler.
