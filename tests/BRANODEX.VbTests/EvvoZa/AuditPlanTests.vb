@@ -62,6 +62,29 @@ Namespace EvvoZaTests
         End Sub
 
         <Fact>
+        Public Sub SelectieOpUitvoerderToontAlleenDieUitvoerder()
+            Dim v As New Venster("SelectiesWindow",
+                "CREATE TABLE tblGeleideAccControle (ID INT, Jaar INT, RelatieID INT)", "INSERT INTO tblGeleideAccControle VALUES (1,2024,7),(2,2024,8)",
+                "CREATE TABLE tblNAW (RelatieID INT, Zoekcode TEXT, BedrijfsNaam TEXT)", "INSERT INTO tblNAW VALUES (7,'KL7','Jansen'),(8,'KL8','Bos')",
+                "CREATE TABLE tblGeleideAccContrRubrieken (ID INT, UitvoerAfgerond INT, ControleAfgerond INT, Afgerond INT)", "INSERT INTO tblGeleideAccContrRubrieken VALUES (1,0,0,0),(2,0,0,0)",
+                "CREATE TABLE tblPersoneelEigen (PersoonID INT, PersoneelsId TEXT)", "INSERT INTO tblPersoneelEigen VALUES (3,'JB'),(4,'JBO')",
+                "CREATE TABLE tblGeleideAccControleVerantwoordelijken (WPID INT, PersoonID INT, Type TEXT)", "INSERT INTO tblGeleideAccControleVerantwoordelijken VALUES (1,3,'Uitvoerder'),(2,4,'Uitvoerder')")
+            v("_chkWPalles").IsChecked = True
+            v("_chkUitvoerderIkke").IsChecked = True
+            v.W.Resources("GroupSourceWPlijst") = Activator.CreateInstance(Type.GetType("System.Windows.Data.CollectionViewSource, PresentationFramework"))
+            Dim ik = GetType(Global.EvvoZa.App).GetProperty("PersoneelsID")
+            Dim vorige = ik.GetValue(Nothing)
+            ik.SetValue(Nothing, "JB")
+            Try
+                v.Roep("VulWPLijst_Tab1")
+            Finally
+                ik.SetValue(Nothing, vorige)
+            End Try
+            Dim wps As DataTable = CType(v("PMdtWPs"), DataTable)
+            Assert.Equal({"1"}, wps.DefaultView.Cast(Of DataRowView).Select(Function(r) r("WPID").ToString).ToArray())
+        End Sub
+
+        <Fact>
         Public Sub GeimporteerdeRubriekteksten()
             Dim f As New Global.EvvoZa.ClsFuncties
             Assert.Equal("De cliënt beëindigt 1", f.AP_ASCIIconversie("De client beindigt@1"))
