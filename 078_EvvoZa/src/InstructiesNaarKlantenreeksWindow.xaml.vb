@@ -892,7 +892,7 @@ Verslag:
             Exit Sub
         End If
 
-        Dim sZoekTekst As String = txtZoekTekst.Text.Trim.Replace("'", "''")
+        Dim sZoekTekst As String = Regex.Replace(txtZoekTekst.Text.Trim.Replace("'", "''"), "[\[\]*%]", "[$0]")
 
         If optLiRe.IsChecked Then
             sZoekFilter = "(Zoekcode LIKE '" & sZoekTekst & "%') OR (BedrijfsNaam LIKE '" & sZoekTekst & "%') OR (KlantNr LIKE '" & sZoekTekst & "%') OR (Entiteit LIKE '" & sZoekTekst & "%') OR (GroepsNaam LIKE '" & sZoekTekst & "%') OR (Rechtsvorm LIKE '" & sZoekTekst & "%') OR (Branche LIKE '" & sZoekTekst & "%') OR (BrancheHoofd LIKE '" & sZoekTekst & "%') OR (Inspectie LIKE '" & sZoekTekst & "%') OR (KvK LIKE '" & sZoekTekst & "%')"
@@ -972,7 +972,7 @@ Verslag:
     Private Sub cmdSelectAll_Click(sender As Object, e As RoutedEventArgs)
         Try
             Dim sZoekFilter As String = ""
-            Dim sZoekTekst As String = txtZoekTekst.Text.Trim.Replace("'", "''")
+            Dim sZoekTekst As String = Regex.Replace(txtZoekTekst.Text.Trim.Replace("'", "''"), "[\[\]*%]", "[$0]")
 
             If optLiRe.IsChecked Then
                 sZoekFilter = "(Zoekcode LIKE '" & sZoekTekst & "%') OR (BedrijfsNaam LIKE '" & sZoekTekst & "%') OR (KlantNr LIKE '" & sZoekTekst & "%') OR (Entiteit LIKE '" & sZoekTekst & "%') OR (GroepsNaam LIKE '" & sZoekTekst & "%') OR (Rechtsvorm LIKE '" & sZoekTekst & "%') OR (Branche LIKE '" & sZoekTekst & "%') OR (BrancheHoofd LIKE '" & sZoekTekst & "%') OR (Inspectie LIKE '" & sZoekTekst & "%') OR (KvK LIKE '" & sZoekTekst & "%')"
