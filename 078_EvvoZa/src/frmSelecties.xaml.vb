@@ -1133,7 +1133,9 @@ ToonResultaat:
                         SelectWPInfrmAuditPlan(Relatieid, ZoekCode, BedrijfsNaam, APJaar, 0, 0, priv_iSelectedPersoonIDTab1, priv_SelectedPersoonGebruikerStatusTab1)
 
                     Catch ex As Exception
-                        'stil grace
+                        Me.Cursor = Cursors.Arrow
+                        Mouse.OverrideCursor = Nothing
+                        PMmisc.msgBoxError("Het werkprogramma kon niet worden geopend." & Environment.NewLine & Environment.NewLine & ".NET foutmelding: " & ex.Message, ex.Message, Me)
                     End Try
                     Exit While
                 End If
@@ -1571,6 +1573,9 @@ ToonResultaat:
             End Select
 
         Catch ex As Exception
+            ' Also reached on a double-click with no node selected, so no message is shown.
+            Me.Cursor = Cursors.Arrow
+            Mouse.OverrideCursor = Nothing
         End Try
 
     End Sub
@@ -1934,7 +1939,9 @@ HerstelCursor:
                             SelectWPInfrmAuditPlan(Relatieid, ZoekCode, BedrijfsNaam, APJaar, InstructieID, aantekeningID, priv_iSelectedPersoonIDTab3, priv_SelectedPersoonGebruikerStatusTab3)
 
                         Catch ex As Exception
-                            'stil grace
+                            Me.Cursor = Cursors.Arrow
+                            Mouse.OverrideCursor = Nothing
+                            PMmisc.msgBoxError("Het werkprogramma kon niet worden geopend." & Environment.NewLine & Environment.NewLine & ".NET foutmelding: " & ex.Message, ex.Message, Me)
                         End Try
                         Exit While
                     End If
