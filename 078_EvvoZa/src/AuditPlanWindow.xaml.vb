@@ -541,7 +541,7 @@ REGISTRATIONSCREEN:
             ' The rows of the table made by ToTable are all newly added, so Delete removes them
             ' outright and Rows.Count drops. For example, 5 distinct subrubrics minus the current
             ' one leaves 4 choices, and a work program with only the current subrubric leaves 0.
-            DrVerwijderHuidigeSubrubriek = DtAllRecords.Select("SubRubriekID='" & sLeadsheetCode & "'")
+            DrVerwijderHuidigeSubrubriek = DtAllRecords.Select("SubRubriekID='" & sLeadsheetCode.Replace("'", "''") & "'")
 
             For idr = 0 To DrVerwijderHuidigeSubrubriek.Length - 1
                 DrVerwijderHuidigeSubrubriek(idr).Delete()
