@@ -384,6 +384,7 @@ ExitSub:
 				Dim ouderRubriekSjabloon As String = TryCast(TryCast(objSelectedItem.Parent, System.Windows.Controls.TreeViewItem).Parent, System.Windows.Controls.TreeViewItem).Header.ToString   'Afhankelijk van wel of geen rubriekslabels voorgedefinieerd (items ISC, JUS, etc.)
 				Dim SQL As String = " UPDATE tblRubrieken SET" & " SubRubriekID='" & strNieuwItemID & "', SubRubriekOmschrijving='" & strNieuwItemOmschrijving.Trim & "'" & _
 				" WHERE RubriekSjabloon='" & SqlTekst(ouderRubriekSjabloon) & "'" & _
+				" AND RubriekID='" & SqlTekst(TryCast(objSelectedItem.Parent, System.Windows.Controls.TreeViewItem).Tag.ToString.Substring(4)) & "'" & _
 				" AND SubRubriekID='" & SqlTekst(strHuidigeID) & "' AND SubRubriekOmschrijving='" & SqlTekst(strHuidigeOmschrijving.Trim) & "'"  '"" door "GELIJK AAN"...  OR IS NULL is niet mogelijk. 2 Scripts van maken, apart uitvoeren
 				PMdb.ExecSQL(SQL)
 			ElseIf strNiveauSelectItem = "2" Then  '"Rubriek"
@@ -429,7 +430,7 @@ ExitSub:
 					PMdb.ExecSQL(strSQL)
 					Dim strFind As String = "4 - " & intInstructieID.ToString
 					Dim objTVI As System.Windows.Controls.TreeViewItem = PMtvRubrieken.FindTreeViewItem(tvInstructies, strFind, True) 'Vind het te verwijderen item
-					tvInstructies.Items.RemoveAt(tvInstructies.Items.IndexOf(objTVI))   'En vernietig deze
+					If objTVI IsNot Nothing Then tvInstructies.Items.RemoveAt(tvInstructies.Items.IndexOf(objTVI))   'En vernietig deze
 				End While
 			End If
 			PMdr.Close()
