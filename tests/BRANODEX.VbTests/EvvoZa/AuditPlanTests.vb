@@ -62,6 +62,29 @@ Namespace EvvoZaTests
         End Sub
 
         <Fact>
+        Public Sub SelectieOpUitvoerderToontAlleenDieUitvoerder()
+            Dim v As New Venster("SelectiesWindow",
+                "CREATE TABLE tblGeleideAccControle (ID INT, Jaar INT, RelatieID INT)", "INSERT INTO tblGeleideAccControle VALUES (1,2024,7),(2,2024,8)",
+                "CREATE TABLE tblNAW (RelatieID INT, Zoekcode TEXT, BedrijfsNaam TEXT)", "INSERT INTO tblNAW VALUES (7,'KL7','Jansen'),(8,'KL8','Bos')",
+                "CREATE TABLE tblGeleideAccContrRubrieken (ID INT, UitvoerAfgerond INT, ControleAfgerond INT, Afgerond INT)", "INSERT INTO tblGeleideAccContrRubrieken VALUES (1,0,0,0),(2,0,0,0)",
+                "CREATE TABLE tblPersoneelEigen (PersoonID INT, PersoneelsId TEXT)", "INSERT INTO tblPersoneelEigen VALUES (3,'JB'),(4,'JBO')",
+                "CREATE TABLE tblGeleideAccControleVerantwoordelijken (WPID INT, PersoonID INT, Type TEXT)", "INSERT INTO tblGeleideAccControleVerantwoordelijken VALUES (1,3,'Uitvoerder'),(2,4,'Uitvoerder')")
+            v("_chkWPalles").IsChecked = True
+            v("_chkUitvoerderIkke").IsChecked = True
+            v.W.Resources("GroupSourceWPlijst") = Activator.CreateInstance(Type.GetType("System.Windows.Data.CollectionViewSource, PresentationFramework"))
+            Dim ik = GetType(Global.EvvoZa.App).GetProperty("PersoneelsID")
+            Dim vorige = ik.GetValue(Nothing)
+            ik.SetValue(Nothing, "JB")
+            Try
+                v.Roep("VulWPLijst_Tab1")
+            Finally
+                ik.SetValue(Nothing, vorige)
+            End Try
+            Dim wps As DataTable = CType(v("PMdtWPs"), DataTable)
+            Assert.Equal({"1"}, wps.DefaultView.Cast(Of DataRowView).Select(Function(r) r("WPID").ToString).ToArray())
+        End Sub
+
+        <Fact>
         Public Sub GeimporteerdeRubriekteksten()
             Dim f As New Global.EvvoZa.ClsFuncties
             Assert.Equal("De cliënt beëindigt 1", f.AP_ASCIIconversie("De client beindigt@1"))
@@ -257,6 +280,26 @@ Namespace EvvoZaTests
             Assert.Equal({"1"}, v.Waarden("SELECT ID FROM tblGeleideJR"))
             Assert.Equal({"3|1", "4|"}, v.Waarden("SELECT ID, NVT FROM tblGeleideJRData ORDER BY ID"))
             Assert.Equal({"2"}, v.Waarden("SELECT ID FROM tblGeleideJRFormulierenInhoud"))
+        End Sub
+
+        <Fact>
+        Public Sub SchemaOnderhoudGeeftAlleenDeLegeInstructieEenCode()
+            Dim v As New Venster("clsOnderhoud",
+                "CREATE TABLE tblGeleideAccContrRubrieken (IDRubr INTEGER PRIMARY KEY, ID INT, RubriekID INT, Instructie TEXT, HoofdRubriekId TEXT, SubRubriekId TEXT, SubSubRubriekId TEXT, HoofdRubriekOmschrijving TEXT, SubRubriekOmschrijving TEXT, RubriekSjabloon TEXT)",
+                "INSERT INTO tblGeleideAccContrRubrieken VALUES (1,40,1,'Kas tellen','R1','L1','I1','Rubriek','Lead','S'),(2,40,2,'Bank','R1','L1',NULL,'Rubriek','Lead','S')")
+            ' The run stores its once-a-day date in the user settings: it gets a settings file of its own.
+            Dim instellingen = GetType(BRANODEX.Configuration.ConfigService).GetField("_userSettings", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+            Dim xml As Type = instellingen.FieldType.Assembly.GetType("BRANODEX.Configuration.XmlConfiguration.XmlConfigurationSettingAccessor")
+            Dim bestand As String = IO.Path.Combine(IO.Path.GetTempPath(), "ap" & Guid.NewGuid.ToString("N") & ".xml")
+            xml.GetMethod("CreateNew").Invoke(Nothing, {bestand})
+            Dim vorige = instellingen.GetValue(BRANODEX.Configuration.ConfigService.Current)
+            instellingen.SetValue(BRANODEX.Configuration.ConfigService.Current, xml.GetMethod("GetInstance").Invoke(Nothing, {bestand}))
+            Try
+                v.Roep("OpschonenRubriekenSchema", v.Db, New DataBase(v.Db.ConnectionString), "tblGeleideAccContrRubrieken")
+            Finally
+                instellingen.SetValue(BRANODEX.Configuration.ConfigService.Current, vorige)
+            End Try
+            Assert.Equal({"1|I1", "2|Alg.01"}, v.Waarden("SELECT IDRubr, SubSubRubriekId FROM tblGeleideAccContrRubrieken ORDER BY IDRubr"))
         End Sub
 
         ''' <summary>
