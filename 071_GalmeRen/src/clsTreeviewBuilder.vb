@@ -294,9 +294,10 @@ Public Class clsTreeviewBuilder
         Dim halfTreeviewHeight As Double = tv.ActualHeight
         If ScrollViewer(tv) IsNot Nothing Then
 
-            Dim position As Double = ItemPosition(tv, item).Y
-            ' The item's Y is relative to the TreeView and is placed at mid-height. For example,
-            ' with a height of 400 and Y of 650, the offset becomes 450.
+            Dim position As Double = ItemPosition(tv, item).Y + ScrollViewer(tv).VerticalOffset
+            ' The item's Y is relative to the TreeView, so the current offset is added and the item is
+            ' placed at mid-height. For example, with a height of 400, an offset of 100 and Y of 650,
+            ' the offset becomes 550.
             ScrollViewer(tv).ScrollToVerticalOffset(position - (halfTreeviewHeight / 2))
         End If
     End Sub
