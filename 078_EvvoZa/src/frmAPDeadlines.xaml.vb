@@ -202,10 +202,11 @@ Partial Public Class DeadlinesWindow
 
         ElseIf sSelection = "Volgende week" Then
             Dim iWeek As Integer = PMfuncties.GetWeekNumber(PMdb, Date.Today.AddDays(7))
+            Dim iJaar As Integer = PMfuncties.GetJaarNumber(PMdb, Date.Today.AddDays(7))
             ' The week of today + 7 days is looked up in its own week year; the range starts one day before
             ' Van, e.g. Van 8 January gives 7 January.
-            Dim dtMaandag As Date = Convert.ToDateTime(PMdb.GetValue("Van", "DatumTabel13", "Jaar=" & PMfuncties.GetJaarNumber(PMdb, Date.Today.AddDays(7)) & "AND Week=" & iWeek & ""))
-            Dim dtEindvolgendeweek As Date = Convert.ToDateTime(PMdb.GetValue("TM", "DatumTabel13", "Jaar=" & PMfuncties.GetJaarNumber(PMdb, Date.Today.AddDays(7)) & "AND Week=" & iWeek & ""))
+            Dim dtMaandag As Date = Convert.ToDateTime(PMdb.GetValue("Van", "DatumTabel13", "Jaar=" & iJaar & "AND Week=" & iWeek & ""))
+            Dim dtEindvolgendeweek As Date = Convert.ToDateTime(PMdb.GetValue("TM", "DatumTabel13", "Jaar=" & iJaar & "AND Week=" & iWeek & ""))
             sRowfilter = String.Format("DatumDeadline >= '{0:yyyy-MM-dd}' AND DatumDeadline < '{1:yyyy-MM-dd}'", dtMaandag.AddDays(-1), dtEindvolgendeweek) ' Vandaag = vanaf 0 uur vandaag achterstallig = terug tot en met voor vandaag (=gisteren)
 
         ElseIf sSelection = "Komende dertig dagen" Then
