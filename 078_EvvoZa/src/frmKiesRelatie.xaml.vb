@@ -204,15 +204,7 @@ Public Class KiesRelatieWindow
     ''' DataView LIKE pattern.
     ''' </summary>
     Private Shared Function LikeTekst(ByVal sWaarde As String) As String
-        Dim sb As New System.Text.StringBuilder
-        For Each c As Char In SqlTekst(sWaarde)
-            If c = "["c OrElse c = "]"c OrElse c = "*"c OrElse c = "%"c Then
-                sb.Append("[").Append(c).Append("]")
-            Else
-                sb.Append(c)
-            End If
-        Next
-        Return sb.ToString
+        Return Regex.Replace(SqlTekst(sWaarde), "[\[\]*%]", "[$0]")
     End Function
 
     Private Sub VulDataTableRelaties()
