@@ -219,13 +219,10 @@ Partial Public Class clsOnderhoud
             End If
         Catch ex As Exception
             If frm IsNot Nothing Then frm.Close()
-            If strError = "" Then
-                PMmisc.msgBoxError("Fout bij het voltooien van verantwoordelijkheden-gegevens in tblGeleideAccContrRubrieken." & Environment.NewLine & Environment.NewLine &
-                                   ".NET foutmelding: " & ex.Message, ex.Message, Nothing)
-            Else
-                PMmisc.msgBoxError("Fout bij het voltooien van verantwoordelijkheden-gegevens in tblGeleideAccContrRubrieken." & Environment.NewLine & Environment.NewLine &
-                                   strError & Environment.NewLine & ".NET foutmelding: " & ex.Message, ex.Message, Nothing)
-            End If
+            ' strError is empty or ends with a line break, so it stands on its own lines above the
+            ' exception message.
+            PMmisc.msgBoxError("Fout bij het voltooien van verantwoordelijkheden-gegevens in tblGeleideAccContrRubrieken." & Environment.NewLine & Environment.NewLine &
+                               strError & ".NET foutmelding: " & ex.Message, ex.Message, Nothing)
         End Try
     End Sub
 #End Region
