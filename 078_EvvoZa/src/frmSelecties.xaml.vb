@@ -1133,8 +1133,6 @@ ToonResultaat:
                         SelectWPInfrmAuditPlan(Relatieid, ZoekCode, BedrijfsNaam, APJaar, 0, 0, priv_iSelectedPersoonIDTab1, priv_SelectedPersoonGebruikerStatusTab1)
 
                     Catch ex As Exception
-                        Me.Cursor = Cursors.Arrow
-                        Mouse.OverrideCursor = Nothing
                         PMmisc.msgBoxError("Het werkprogramma kon niet worden geopend." & Environment.NewLine & Environment.NewLine & ".NET foutmelding: " & ex.Message, ex.Message, Me)
                     End Try
                     Exit While
@@ -1573,9 +1571,6 @@ ToonResultaat:
             End Select
 
         Catch ex As Exception
-            ' Also reached on a double-click with no node selected, so no message is shown.
-            Me.Cursor = Cursors.Arrow
-            Mouse.OverrideCursor = Nothing
         End Try
 
     End Sub
@@ -1939,8 +1934,6 @@ HerstelCursor:
                             SelectWPInfrmAuditPlan(Relatieid, ZoekCode, BedrijfsNaam, APJaar, InstructieID, aantekeningID, priv_iSelectedPersoonIDTab3, priv_SelectedPersoonGebruikerStatusTab3)
 
                         Catch ex As Exception
-                            Me.Cursor = Cursors.Arrow
-                            Mouse.OverrideCursor = Nothing
                             PMmisc.msgBoxError("Het werkprogramma kon niet worden geopend." & Environment.NewLine & Environment.NewLine & ".NET foutmelding: " & ex.Message, ex.Message, Me)
                         End Try
                         Exit While
@@ -2017,26 +2010,29 @@ HerstelCursor:
         Me.Cursor = Cursors.Wait
         Mouse.OverrideCursor = Me.Cursor
 
-        Dim frmSelWP As New AuditPlanWindow
-        frmSelWP.parentFormSelecties = Me
-        frmSelWP.pub_iRelatieID = iSelectedRelatieID
-        frmSelWP.pub_iSelectieJaar = iSelectedJaar
-        frmSelWP.pub_iInstructieID = iSelectedInstructieID
-        frmSelWP.pub_iAantekeningsID = iSelectedAantekeningsID
-        frmSelWP.pub_sZoekCode = sSelectedZoekCode
-        ' The client number is looked up by RelatieID because not every caller has it.
-        frmSelWP.pub_sKlantNr = PMdb.GetValue("KlantNr", "Klanten", "RelatieID=" & iSelectedRelatieID).ToString
-        frmSelWP.pub_sBedrijfsNaam = sSelectedBedrijfsNaam
-        frmSelWP.pub_GebruikerStatus = pub_sGebruikerStatus
-        frmSelWP.pub_GebruikerPersoonID = iSelectedPersoonID
-        Me.ShowInTaskbar = True
-        frmSelWP.Show()
-        frmSelWP.BringIntoView()
-        App.app_iNumberOfOpenedWindows += 1 'Counter for number of opened windows/documents, so app can figure out when to shut down
+        Try
+            Dim frmSelWP As New AuditPlanWindow
+            frmSelWP.parentFormSelecties = Me
+            frmSelWP.pub_iRelatieID = iSelectedRelatieID
+            frmSelWP.pub_iSelectieJaar = iSelectedJaar
+            frmSelWP.pub_iInstructieID = iSelectedInstructieID
+            frmSelWP.pub_iAantekeningsID = iSelectedAantekeningsID
+            frmSelWP.pub_sZoekCode = sSelectedZoekCode
+            ' The client number is looked up by RelatieID because not every caller has it.
+            frmSelWP.pub_sKlantNr = PMdb.GetValue("KlantNr", "Klanten", "RelatieID=" & iSelectedRelatieID).ToString
+            frmSelWP.pub_sBedrijfsNaam = sSelectedBedrijfsNaam
+            frmSelWP.pub_GebruikerStatus = pub_sGebruikerStatus
+            frmSelWP.pub_GebruikerPersoonID = iSelectedPersoonID
+            Me.ShowInTaskbar = True
+            frmSelWP.Show()
+            frmSelWP.BringIntoView()
+            App.app_iNumberOfOpenedWindows += 1 'Counter for number of opened windows/documents, so app can figure out when to shut down
 
-        ' cursor op pijl
-        Me.Cursor = Cursors.Arrow
-        Mouse.OverrideCursor = Nothing
+        Finally
+            ' cursor op pijl, ook als het openen mislukt
+            Me.Cursor = Cursors.Arrow
+            Mouse.OverrideCursor = Nothing
+        End Try
 
     End Sub
 
