@@ -610,12 +610,7 @@ Partial Public Class PersoneelsOverzichtenWindow
                              & ".NET foutmelding: " & ex.Message _
                                , ex.Message, Me)
 
-            If MyWord IsNot Nothing Then
-                Try
-                    MyWord.Quit(WdSaveOptions.wdDoNotSaveChanges)
-                Catch
-                End Try
-            End If
+            SluitWord(MyWord)
 
         End Try
 
@@ -843,12 +838,7 @@ Partial Public Class PersoneelsOverzichtenWindow
                              & ".NET foutmelding: " & ex.Message _
                                , ex.Message, Me)
 
-            If MyWord IsNot Nothing Then
-                Try
-                    MyWord.Quit(WdSaveOptions.wdDoNotSaveChanges)
-                Catch
-                End Try
-            End If
+            SluitWord(MyWord)
 
         End Try
 
@@ -1058,12 +1048,7 @@ Partial Public Class PersoneelsOverzichtenWindow
                              & ".NET foutmelding: " & ex.Message _
                                , ex.Message, Me)
 
-            If MyWord IsNot Nothing Then
-                Try
-                    MyWord.Quit(WdSaveOptions.wdDoNotSaveChanges)
-                Catch
-                End Try
-            End If
+            SluitWord(MyWord)
 
         End Try
 
@@ -1275,12 +1260,7 @@ Partial Public Class PersoneelsOverzichtenWindow
                              & ".NET foutmelding: " & ex.Message _
                                , ex.Message, Me)
 
-            If MyWord IsNot Nothing Then
-                Try
-                    MyWord.Quit(WdSaveOptions.wdDoNotSaveChanges)
-                Catch
-                End Try
-            End If
+            SluitWord(MyWord)
 
         End Try
 
@@ -1869,12 +1849,7 @@ Partial Public Class PersoneelsOverzichtenWindow
                              & ".NET foutmelding: " & ex.Message _
                                , ex.Message, Me)
 
-            If MyWord IsNot Nothing Then
-                Try
-                    MyWord.Quit(WdSaveOptions.wdDoNotSaveChanges)
-                Catch
-                End Try
-            End If
+            SluitWord(MyWord)
 
         End Try
 
@@ -1885,6 +1860,15 @@ Partial Public Class PersoneelsOverzichtenWindow
 
     End Sub
     'Einde sub MaakPersoneelsLijstWord()
+
+    ''' <summary>Closes, without saving, the Word that a failed export started.</summary>
+    Private Shared Sub SluitWord(MyWord As Word.Application)
+        If MyWord Is Nothing Then Return
+        Try
+            MyWord.Quit(WdSaveOptions.wdDoNotSaveChanges)
+        Catch
+        End Try
+    End Sub
 
     Private Sub cmbEntiteit_SelectionChanged(sender As Object, e As SelectionChangedEventArgs)
 
