@@ -140,11 +140,11 @@ System.Environment.NewLine +
                 DataTable requiredDLLxml = new DataTable("PM-DLLsToInstall");
                 string reqPath = path + "\\PM-InstallerRequiredDLLs.xml";
 
-                DataTable xml = new DataTable("PM-InstalledDLLs");
-                string filePath = path + "\\PM-InstalledDLLs.xml";
+                DataTable installedDLLxml = new DataTable("PM-InstalledDLLs");
+                string installedDLLPath = path + "\\PM-InstalledDLLs.xml";
 
-                DataTable xml2 = new DataTable("PM-Installer");
-                string filePath2 = path + "\\PM-Installer.xml";
+                DataTable installerXml = new DataTable("PM-Installer");
+                string installerXmlPath = path + "\\PM-Installer.xml";
 
                 //Init RequiredDLL.
                 requiredDLLxml.Clear();
@@ -156,96 +156,96 @@ System.Environment.NewLine +
                 requiredDLLxml.ReadXml(reqPath);
 
                 // Init InstalledDLL's.
-                xml.Clear();
-                if (!xml.HasColumn("grdName"))
+                installedDLLxml.Clear();
+                if (!installedDLLxml.HasColumn("grdName"))
                 {
-                    xml.Columns.Add("grdName", typeof(System.String));
+                    installedDLLxml.Columns.Add("grdName", typeof(System.String));
                 }
-                if (!xml.HasColumn("Version"))
+                if (!installedDLLxml.HasColumn("Version"))
                 {
-                    xml.Columns.Add("Version", typeof(System.Int32));
+                    installedDLLxml.Columns.Add("Version", typeof(System.Int32));
                 }
-                if (!xml.HasColumn("InstallDate"))
+                if (!installedDLLxml.HasColumn("InstallDate"))
                 {
-                    xml.Columns.Add("InstallDate", typeof(System.String));
+                    installedDLLxml.Columns.Add("InstallDate", typeof(System.String));
                 }
                 try
                 {
-                    xml.ReadXml(filePath);
+                    installedDLLxml.ReadXml(installedDLLPath);
                 }
                 catch { }
 
                 // Init Installer info.
-                xml2.Clear();
-                if (!xml2.HasColumn("Install"))
+                installerXml.Clear();
+                if (!installerXml.HasColumn("Install"))
                 {
-                    xml2.Columns.Add("Install", typeof(System.Boolean));
+                    installerXml.Columns.Add("Install", typeof(System.Boolean));
                 }
-                if (!xml2.HasColumn("grdName"))
+                if (!installerXml.HasColumn("grdName"))
                 {
-                    xml2.Columns.Add("grdName", typeof(System.String));
+                    installerXml.Columns.Add("grdName", typeof(System.String));
                 }
-                if (!xml2.HasColumn("Bundle"))
+                if (!installerXml.HasColumn("Bundle"))
                 {
-                    xml2.Columns.Add("Bundle", typeof(System.String));
+                    installerXml.Columns.Add("Bundle", typeof(System.String));
                 }
-                if (!xml2.HasColumn("Source"))
+                if (!installerXml.HasColumn("Source"))
                 {
-                    xml2.Columns.Add("Source", typeof(System.String));
+                    installerXml.Columns.Add("Source", typeof(System.String));
                 }
-                if (!xml2.HasColumn("Target"))
+                if (!installerXml.HasColumn("Target"))
                 {
-                    xml2.Columns.Add("Target", typeof(System.String));
+                    installerXml.Columns.Add("Target", typeof(System.String));
                 }
-                if (!xml2.HasColumn("Directory"))
+                if (!installerXml.HasColumn("Directory"))
                 {
-                    xml2.Columns.Add("Directory", typeof(System.String));
+                    installerXml.Columns.Add("Directory", typeof(System.String));
                 }
-                if (!xml2.HasColumn("Execute"))
+                if (!installerXml.HasColumn("Execute"))
                 {
-                    xml2.Columns.Add("Execute", typeof(System.Boolean));
+                    installerXml.Columns.Add("Execute", typeof(System.Boolean));
                 }
-                if (!xml2.HasColumn("Compressed"))
+                if (!installerXml.HasColumn("Compressed"))
                 {
-                    xml2.Columns.Add("Compressed", typeof(System.Boolean));
+                    installerXml.Columns.Add("Compressed", typeof(System.Boolean));
                 }
-                if (!xml2.HasColumn("Delete"))
+                if (!installerXml.HasColumn("Delete"))
                 {
-                    xml2.Columns.Add("Delete", typeof(System.String));
+                    installerXml.Columns.Add("Delete", typeof(System.String));
                 }
-                if (!xml2.HasColumn("Overwrite"))
+                if (!installerXml.HasColumn("Overwrite"))
                 {
-                    xml2.Columns.Add("Overwrite", typeof(System.Boolean));
+                    installerXml.Columns.Add("Overwrite", typeof(System.Boolean));
                 }
-                if (!xml2.HasColumn("Version"))
+                if (!installerXml.HasColumn("Version"))
                 {
-                    xml2.Columns.Add("Version", typeof(System.Int32));
+                    installerXml.Columns.Add("Version", typeof(System.Int32));
                 }
-                if (!xml2.HasColumn("Current"))
+                if (!installerXml.HasColumn("Current"))
                 {
-                    xml2.Columns.Add("Current", typeof(System.Int32));
+                    installerXml.Columns.Add("Current", typeof(System.Int32));
                 }
-                if (!xml2.HasColumn("OfficeVersion"))
+                if (!installerXml.HasColumn("OfficeVersion"))
                 {
-                    xml2.Columns.Add("OfficeVersion", typeof(System.String));
+                    installerXml.Columns.Add("OfficeVersion", typeof(System.String));
                 }
                 try
                 {
-                    xml2.ReadXml(filePath2);
+                    installerXml.ReadXml(installerXmlPath);
                 }
                 catch { }
 
                 // Create cross-reference-hashes for faster access.
-                Hashtable xmlRefs = new Hashtable();
-                Hashtable xml2Refs = new Hashtable();
+                Hashtable installedDLLRefs = new Hashtable();
+                Hashtable requiredDLLRefs = new Hashtable();
 
-                xmlRefs.Clear();
-                foreach (DataRow r in xml.Rows)
+                installedDLLRefs.Clear();
+                foreach (DataRow r in installedDLLxml.Rows)
                 {
                     try
                     {
                         string nm = r["grdName"].ToString();
-                        xmlRefs.Add(nm, r);
+                        installedDLLRefs.Add(nm, r);
                     }
                     catch
                     {
@@ -253,13 +253,13 @@ System.Environment.NewLine +
                     }
                 }
 
-                xml2Refs.Clear();
+                requiredDLLRefs.Clear();
                 foreach (DataRow r in requiredDLLxml.Rows)
                 {
                     try
                     {
                         string nm = r["DLL_Name"].ToString();
-                        xml2Refs.Add(nm, r);
+                        requiredDLLRefs.Add(nm, r);
                     }
                     catch
                     {
@@ -268,7 +268,7 @@ System.Environment.NewLine +
                 }
 
                 // Nakijken welk bestand al is geinstalleerd en welke nog niet.
-                foreach (DataRow r2 in xml2.Rows)
+                foreach (DataRow r2 in installerXml.Rows)
                 {
                     try
                     {
@@ -278,26 +278,26 @@ System.Environment.NewLine +
                             continue;
                         }
 
-                        // Files zoeken die uberhaupt van belang zijn (staan in xml2 en in reqDLL)
+                        // Files zoeken die uberhaupt van belang zijn (staan in installerXml en in reqDLL)
                         foreach (DataRow r3 in requiredDLLxml.Rows)
                         {
                             if (r2["Target"].ToString() == r3["DLL_Name"].ToString())
                             {
-                                // Files zoeken die al zijn geinstalleerd (staan in xml en xml2)
+                                // Files zoeken die al zijn geinstalleerd (staan in installedDLLxml en installerXml)
                                 string grdnm = r2["grdName"].ToString();
                                 DataRow r = null;
-                                if (!xmlRefs.ContainsKey(grdnm))
+                                if (!installedDLLRefs.ContainsKey(grdnm))
                                 {
                                     // Nieuw aanmaken
-                                    DataRow rr = xml.NewRow();
+                                    DataRow rr = installedDLLxml.NewRow();
                                     rr["grdName"] = r2["grdName"].ToString();
                                     rr["Version"] = -1;
                                     rr["InstallDate"] = DateTime.Now;
-                                    xml.Rows.Add(rr);
+                                    installedDLLxml.Rows.Add(rr);
                                     try
                                     {
                                         grdnm = r2["grdName"].ToString();
-                                        xmlRefs.Add(grdnm, rr);
+                                        installedDLLRefs.Add(grdnm, rr);
                                         continue;
                                     }
                                     catch
@@ -306,7 +306,7 @@ System.Environment.NewLine +
                                     }
                                 }
 
-                                r = (DataRow)xmlRefs[grdnm];
+                                r = (DataRow)installedDLLRefs[grdnm];
                                 r2["Current"] = Convert.ToInt32(r["Version"]);
                             }
                         }
@@ -314,7 +314,7 @@ System.Environment.NewLine +
                     catch { }
                 }
 
-                foreach (DataRow r in xml2.Rows)
+                foreach (DataRow r in installerXml.Rows)
                 {
                     r["Install"] = false;
                     foreach (DataRow r3 in requiredDLLxml.Rows)
@@ -343,9 +343,9 @@ System.Environment.NewLine +
                     }
                 }
 
-                xml2.AcceptChanges();
+                installerXml.AcceptChanges();
 
-                foreach (DataRow r in xml2.Rows)
+                foreach (DataRow r in installerXml.Rows)
                 {
                     // Alle lege records deleten.
                     if (Convert.IsDBNull(r["Install"]))
@@ -361,7 +361,7 @@ System.Environment.NewLine +
                         else
                         {
                             string tm = r["Target"].ToString();
-                            if (!xml2Refs.ContainsKey(tm))
+                            if (!requiredDLLRefs.ContainsKey(tm))
                             {
                                 r.Delete();
                             }
@@ -373,12 +373,12 @@ System.Environment.NewLine +
                     }
                 }
 
-                xml2.AcceptChanges();
+                installerXml.AcceptChanges();
 
                 // Download installatiebestanden naar PC.
                 // Uitpakken en installeren van de benodigde bestanden.
                 string errLog = "";
-                foreach (DataRow r in xml2.Rows)
+                foreach (DataRow r in installerXml.Rows)
                 {
                     wc.DownloadFile(Path.Combine(SettingsInit.GetDownloadsUri.ToString(), "PM-Installer.xml"), Path.Combine(path, "PM-Installer.xml"));
                     string dlUrl = SettingsInit.GetDownloadsUri.ToString();
@@ -431,18 +431,18 @@ System.Environment.NewLine +
                     if (!Convert.ToBoolean(r["Compressed"]))
                     {
                         string grdnm = r["grdName"].ToString();
-                        if (xmlRefs.ContainsKey(grdnm))
+                        if (installedDLLRefs.ContainsKey(grdnm))
                         {
-                            DataRow r2 = (DataRow)xmlRefs[grdnm];
+                            DataRow r2 = (DataRow)installedDLLRefs[grdnm];
                             r2["Version"] = Convert.ToInt32(r["Version"]);
                             r2["InstallDate"] = DateTime.Now;
                         }
                     }
                 }
 
-                xml2.AcceptChanges();
+                installerXml.AcceptChanges();
 
-                foreach (DataRow r in xml2.Rows)
+                foreach (DataRow r in installerXml.Rows)
                 {
 
                     // Alle Compressed bestanden uitpakken.
@@ -539,9 +539,9 @@ System.Environment.NewLine +
                             }
 
                             string grdnm = r["grdName"].ToString();
-                            if (xmlRefs.ContainsKey(grdnm))
+                            if (installedDLLRefs.ContainsKey(grdnm))
                             {
-                                DataRow r2 = (DataRow)xmlRefs[grdnm];
+                                DataRow r2 = (DataRow)installedDLLRefs[grdnm];
                                 r2["Version"] = Convert.ToInt32(r["Version"]);
                                 r2["InstallDate"] = DateTime.Now;
                             }
@@ -568,7 +568,7 @@ System.Environment.NewLine +
                 }
 
                 // Schrijf .xml
-                Schrijf(xml, filePath);
+                Schrijf(installedDLLxml, installedDLLPath);
 
                 // CleanUp na installatie.
                 try
@@ -620,12 +620,12 @@ System.Environment.NewLine +
                 }
 
                 // Installer aanroepen
-                System.Diagnostics.Process proc3 = new Process();
-                proc3.StartInfo.FileName = System.IO.Path.Combine(path, "PM-InstallerR9.exe");
-                proc3.StartInfo.Arguments = "PM-UpdateManagerR9";
+                System.Diagnostics.Process installerProcess = new Process();
+                installerProcess.StartInfo.FileName = System.IO.Path.Combine(path, "PM-InstallerR9.exe");
+                installerProcess.StartInfo.Arguments = "PM-UpdateManagerR9";
                 try
                 {
-                    proc3.Start();
+                    installerProcess.Start();
                 }
                 catch (Exception ex3)
                 {
@@ -651,7 +651,7 @@ System.Environment.NewLine +
                 // Wachten.
                 try
                 {
-                    proc3.WaitForExit();
+                    installerProcess.WaitForExit();
                 }
                 catch
                 {
