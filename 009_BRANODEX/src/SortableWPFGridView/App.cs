@@ -738,7 +738,7 @@ namespace SortableWPFGridView
           try
           {
             if (DoNaturalSort)
-              Sort2(sortBy, sortDirection);
+              SortNaturally(sortBy, sortDirection);
             else
               Sort(sortBy, sortDirection);
           }
@@ -751,7 +751,7 @@ namespace SortableWPFGridView
             try
             {
               if (DoNaturalSort)
-                Sort2(sortBy, sortDirection);
+                SortNaturally(sortBy, sortDirection);
               else
                 Sort(sortBy, sortDirection);
             }
@@ -824,7 +824,7 @@ namespace SortableWPFGridView
       }
     }
 
-    private void Sort2(string sortBy, ListSortDirection direction)
+    private void SortNaturally(string sortBy, ListSortDirection direction)
     {
       // Natural sorting needs the view's source to be a DataView; any other source makes the next
       // step throw the wrapped exception.
