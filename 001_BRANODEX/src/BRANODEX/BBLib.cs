@@ -897,7 +897,7 @@ namespace BRANODEX
             else if (obj is DateTime)
             {
                 var dtm = (DateTime)obj;
-                return ((double)dtm.ToOADate() * 60.0 * 60.0 * 24.0) + (dtm.Hour * 60 * 60) + (dtm.Minute * 60) + (dtm.Second);
+                return (dtm.ToOADate() * 60.0 * 60.0 * 24.0) + (dtm.Hour * 60 * 60) + (dtm.Minute * 60) + (dtm.Second);
             }
             else if (obj is Decimal || obj is Double || obj is Single || obj is Int32 || obj is UInt32 || obj is Int64 || obj is UInt64 || obj is Int16 || obj is UInt16)
             {
