@@ -437,9 +437,9 @@ namespace BRANODEX
 
             public override string ToString()
             {
-                // A DebitCredit value of 0, meaning CREDIT, is shown as "From"; every other value
+                // A DebitCredit of CREDIT is shown as "From"; every other value
                 // is shown as "To". Amount is formatted as currency in the current culture.
-                return String.Format("At {0,-10:dd-MM-yyyy}, {1,-10} {2,15:C2} {3,-4}: {4,13} For: {5}", this.CurrencyDate, this.DebitCredit, this.Amount, (int)this.DebitCredit == 0 ? "From" : "To", this.TransferorAccount, this.DataField);
+                return String.Format("At {0,-10:dd-MM-yyyy}, {1,-10} {2,15:C2} {3,-4}: {4,13} For: {5}", this.CurrencyDate, this.DebitCredit, this.Amount, this.DebitCredit == DebitCreditSign.CREDIT ? "From" : "To", this.TransferorAccount, this.DataField);
             }
         }
     }
