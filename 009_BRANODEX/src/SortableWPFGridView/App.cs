@@ -671,8 +671,8 @@ namespace SortableWPFGridView
         }
         else if (dataView != null)
         {
-          DataView dataTable2 = (dataView.SourceCollection as DataView);
-          DataTable theDataTable = dataTable2.Table;
+          DataView sourceView = (dataView.SourceCollection as DataView);
+          DataTable theDataTable = sourceView.Table;
 
           string sortBy2 = CurrentSortColumn.SortPropertyName.ToString();
           int columnIndex = 0;
@@ -689,10 +689,10 @@ namespace SortableWPFGridView
             DataRowView myrow = (DataRowView)this.Items[0];
             try { this.UpdateLayout(); }
             catch { }
-            var stackPanel = (ListViewItem)(this.ItemContainerGenerator.ContainerFromIndex(0));
-            if (stackPanel != null)
+            var firstItem = (ListViewItem)(this.ItemContainerGenerator.ContainerFromIndex(0));
+            if (firstItem != null)
             {
-              var gridRowPresenter = FindVisualChild<GridViewRowPresenter>(stackPanel, sortBy2);
+              var gridRowPresenter = FindVisualChild<GridViewRowPresenter>(firstItem, sortBy2);
               var v = VisualTreeHelper.GetChild(gridRowPresenter, columnIndex);
               var Z = dTemp.LoadContent();
               if (Z is TextBox)
@@ -829,15 +829,15 @@ namespace SortableWPFGridView
       // Natural sorting needs the view's source to be a DataView; any other source makes the next
       // step throw the wrapped exception.
       if (dataView == null) return;
-      DataView dataTable = null;
+      DataView sourceView = null;
       DataTable theSortDataTable = null;
       try
       {
         lastDirection = direction;
-        dataTable = (dataView.SourceCollection as DataView);
+        sourceView = (dataView.SourceCollection as DataView);
         // Stops the DataView from falling back to primary-key order, so only the sort descriptions
         // apply.
-        dataTable.ApplyDefaultSort = false;
+        sourceView.ApplyDefaultSort = false;
       }
       catch (Exception ex)
       {
@@ -847,7 +847,7 @@ namespace SortableWPFGridView
 
       try
       {
-        theSortDataTable = dataTable.Table;
+        theSortDataTable = sourceView.Table;
         string a = theSortDataTable.TableName;
 
         // The helper column is dropped and recreated on every sort, so no NaturalSort values from
@@ -871,10 +871,10 @@ namespace SortableWPFGridView
       SortDescription sd = new SortDescription("______", direction);
       dataView.SortDescriptions.Add(sd);
 
-      dataTable.AllowEdit = true;
+      sourceView.AllowEdit = true;
       try
       {
-        foreach (DataRow dr in dataTable.Table.Rows)
+        foreach (DataRow dr in sourceView.Table.Rows)
         {
           // Each row's value in the sort property is wrapped. A missing value becomes empty text,
           // which sorts before any non-empty text.
