@@ -115,8 +115,8 @@ namespace BRANODEX
             }
             Hashtable fdfSettings = new Hashtable();
             var klantenFdfSettings = new Hashtable();
-            var hashtable2 = new Hashtable();
-            var dataRow = this.Database.GetRecord("SELECT * FROM bb_settings", hashtable2);
+            var bbSettings = new Hashtable();
+            var dataRow = this.Database.GetRecord("SELECT * FROM bb_settings", bbSettings);
             var ht = this.Database.GetRecord(paramMutatieSql, klantenFdfSettings);
             var fdfRecord = this.Database.GetRecord(fdfSql, fdfSettings);
 
