@@ -1421,63 +1421,63 @@ namespace BRANODEX
                     {
                         if (attributesInLine.ContainsKey(htFDF[Key].ToString()))
                         {
-                            var buffer1 = attributesInLine[htFDF[Key].ToString()].ToString();
+                            var attributeValue = attributesInLine[htFDF[Key].ToString()].ToString();
                             switch (Key)
                             {
                                 case "JournalCodeFormat":
-                                    iWaarden.JCValue = buffer1;
+                                    iWaarden.JCValue = attributeValue;
                                     taggenummerLine = 1;
                                     break;
                                 case "DescriptionFormat":
-                                    iWaarden.DEValue = buffer1;
+                                    iWaarden.DEValue = attributeValue;
                                     taggenummerLine = 2;
                                     break;
                                 case "AmountDebitFormat":
-                                    iWaarden.AMDValue = buffer1;
+                                    iWaarden.AMDValue = attributeValue;
                                     taggenummerLine = 3;
                                     break;
                                 case "AmountCreditFormat":
-                                    iWaarden.AMCValue = buffer1;
+                                    iWaarden.AMCValue = attributeValue;
                                     taggenummerLine = 4;
                                     break;
                                 case "RgsCodeFormat":
-                                    iWaarden.RGSValue = buffer1;
+                                    iWaarden.RGSValue = attributeValue;
                                     taggenummerLine = 5;
                                     break;
                                 case "YearFormat":
-                                    iWaarden.YVALUE = buffer1;
+                                    iWaarden.YVALUE = attributeValue;
                                     taggenummerLine = 6;
                                     break;
                                 case "PeriodFormat":
-                                    iWaarden.PVALUE = buffer1;
+                                    iWaarden.PVALUE = attributeValue;
                                     taggenummerLine = 7;
                                     break;
                                 case "RBEFormat":
-                                    iWaarden.RBEValue = buffer1;
+                                    iWaarden.RBEValue = attributeValue;
                                     taggenummerLine = 8;
                                     break;
                                 case "PriorityFormat":
-                                    iWaarden.PRVALUE = buffer1;
+                                    iWaarden.PRVALUE = attributeValue;
                                     taggenummerLine = 9;
                                     break;
                                 case "RemarkFormat":
-                                    iWaarden.RVALUE = buffer1;
+                                    iWaarden.RVALUE = attributeValue;
                                     taggenummerLine = 10;
                                     break;
                                 case "CodeFormat":
-                                    iWaarden.COVALUE = buffer1;
+                                    iWaarden.COVALUE = attributeValue;
                                     taggenummerLine = 11;
                                     break;
                                 case "VisitedFormat":
-                                    iWaarden.VIVALUE = buffer1;
+                                    iWaarden.VIVALUE = attributeValue;
                                     taggenummerLine = 12;
                                     break;
                                 case "RecatFormat":
-                                    iWaarden.RTVALUE = buffer1;
+                                    iWaarden.RTVALUE = attributeValue;
                                     taggenummerLine = 13;
                                     break;
                             }
-                            if (skip.CanSkipLine(taggenummerLine, buffer1))
+                            if (skip.CanSkipLine(taggenummerLine, attributeValue))
                                 return false;
                         }
                     }
