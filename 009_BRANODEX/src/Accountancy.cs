@@ -401,7 +401,7 @@ namespace BRANODEX
             // selection.
             foreach (DataRow row in this.dtBalance.Select("PLB = 'P'"))
             {
-                resultaat += Convert.ToDouble(this.Null2Double(row["Amount"]));
+                resultaat += this.Null2Double(row["Amount"]);
                 records++;
             }
 
@@ -643,7 +643,7 @@ namespace BRANODEX
                 double grandTotal = 0;
                 foreach (DataRow row in rows)
                 {
-                    grandTotal += Convert.ToDouble(this.Null2Double(row["Amount"]));
+                    grandTotal += this.Null2Double(row["Amount"]);
                 }
 
                 // A leaf with total 0 counts as positive: PositiefIndividueel keeps it,
@@ -671,7 +671,7 @@ namespace BRANODEX
                 // adds nothing and counts no account.
                 foreach (DataRow row in rows)
                 {
-                    double r = Convert.ToDouble(this.Null2Double(row["Amount"]));
+                    double r = this.Null2Double(row["Amount"]);
                     reval += r;
                     this.dtGroup.ImportRow(row);
                     this.AantalRekeningen++;
