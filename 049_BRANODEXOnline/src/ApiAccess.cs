@@ -153,8 +153,8 @@ namespace BRANODEX.Online
             var serviceProvider = GetServiceProvider();
             var httpClientFactory = serviceProvider.GetRequiredService<System.Net.Http.IHttpClientFactory>();
             var authorizationClient = CreateStoredTokenAuthorizationClient();
-            var digiRecordConfigurationProvider = serviceProvider.GetRequiredService<IPortalConfigurationProvider>();
-            return new PortalClientFactory(httpClientFactory, authorizationClient, digiRecordConfigurationProvider);
+            var portalConfigurationProvider = serviceProvider.GetRequiredService<IPortalConfigurationProvider>();
+            return new PortalClientFactory(httpClientFactory, authorizationClient, portalConfigurationProvider);
         }
 
         private static IDigiRecordClientFactory CreateDigiRecordClientFactory()
