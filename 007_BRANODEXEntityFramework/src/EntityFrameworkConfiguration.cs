@@ -18,7 +18,7 @@ namespace BRANODEX.EntityFramework
         /// </summary>
         public EntityFrameworkConfiguration()
         {
-            string executionStrategy = ((IPropertyAccessor)ConfigService.Current.ServerSettings).ValueOf
+            string executionStrategy = ConfigService.Current.ServerSettings.ValueOf
                 ("DataBase.ExecutionStrategy", "DefaultSqlExecutionStrategy");
 
             switch(executionStrategy)
@@ -26,10 +26,10 @@ namespace BRANODEX.EntityFramework
                 // Setting values must match exactly; any other value, including a misspelling,
                 // falls through to the default policy.
                 case "SqlAzureExecutionStrategy":
-                    Int32 maximumRetries = ((IPropertyAccessor)ConfigService.Current.ServerSettings).ValueOf
+                    Int32 maximumRetries = ConfigService.Current.ServerSettings.ValueOf
                         ("DataBase.ExecutionStrategy.SqlAzureExecutionStrategy.MaximumRetries", 3);                    
                     // Maximum delay is read in whole seconds, e.g. 30 becomes a 30-second cap.
-                    Int32 maximumDelay = ((IPropertyAccessor)ConfigService.Current.ServerSettings).ValueOf
+                    Int32 maximumDelay = ConfigService.Current.ServerSettings.ValueOf
                         ("DataBase.ExecutionStrategy.SqlAzureExecutionStrategy.MaximumDelay", 30);
 
                     // The factory lambda runs per operation, so each call gets a fresh strategy
