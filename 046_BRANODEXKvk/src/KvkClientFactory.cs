@@ -55,7 +55,7 @@ namespace BRANODEX.Kvk
       {
         // The environment comes from the server setting "BRANODEX.Kvk.Environment" and defaults to
         // "Production". It is read once per factory, so a changed setting needs a new factory.
-        var configurationProvider = new ConfigurationProvider(((IPropertyAccessor)ConfigService.Current.ServerSettings).ValueOf<string>("BRANODEX.Kvk.Environment", "Production"));
+        var configurationProvider = new ConfigurationProvider(ConfigService.Current.ServerSettings.ValueOf<string>("BRANODEX.Kvk.Environment", "Production"));
 
         _configuration = configurationProvider.GetConfiguration();
       }
