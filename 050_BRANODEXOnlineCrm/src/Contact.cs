@@ -126,8 +126,8 @@ namespace BRANODEX.Online.Crm
         #region Clone
 
         /// <summary>
-        /// Copies every field and deep-copies Person when present; Person must implement
-        /// ICloneable, or the cast throws.
+        /// Copies every field and deep-copies Person when present; the copy of Person must itself
+        /// be an IPerson, or the cast throws.
         /// </summary>
         public object Clone()
         {
@@ -150,7 +150,7 @@ namespace BRANODEX.Online.Crm
 
             if (Person != null)
             {
-                clone.Person = (IPerson)((ICloneable)Person).Clone();
+                clone.Person = (IPerson)Person.Clone();
             }
 
             return clone;
