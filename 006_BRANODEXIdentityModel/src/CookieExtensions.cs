@@ -62,7 +62,7 @@ namespace BRANODEX.IdentityModel
                 throw new ArgumentNullException(nameof(cookie));
             }
 
-            var result = new System.Net.Cookie
+            return new System.Net.Cookie
             {
                 Domain = cookie.Authority,
                 Name = cookie.Name,
@@ -71,8 +71,6 @@ namespace BRANODEX.IdentityModel
                 HttpOnly = cookie.IsHttpOnly,
                 Secure = cookie.IsSecure
             };
-
-            return result;
         }
     }
 }

@@ -37,8 +37,7 @@ namespace BRANODEX.IdentityModel
             // The window must be created on the dispatcher's thread, because WPF objects belong to
             // the thread that created them.
             var webViewWindow = this.Dispatcher.Invoke(() => this.CreateWindow(configuration));
-            var messageInvoker = new WebViewMessageInvoker(webViewWindow, CookieRepository);
-            return messageInvoker;
+            return new WebViewMessageInvoker(webViewWindow, CookieRepository);
         }
 
         private WebViewWindow CreateWindow(IIdentityModelConfiguration configuration)
