@@ -357,9 +357,7 @@ internal static class Mapper
         var addressLine2 = adres.ToAddressLine2();
         output.Append(addressLine2);
 
-        var fullAddress = output.ToString();
-
-        return fullAddress;
+        return output.ToString();
     }
 
     public static Address ToForeignAddress(this Dto.Zoeken.BuitenlandsAdres adres)
