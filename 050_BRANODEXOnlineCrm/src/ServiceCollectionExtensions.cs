@@ -35,13 +35,12 @@ namespace BRANODEX.Online.Crm
             {
                 // Cookies are kept so that the session cookies set during the login redirects are
                 // sent back on later requests.
-                var handler = new HttpClientHandler
+                return new HttpClientHandler
                 {
                     AllowAutoRedirect = false,
                     UseCookies = true,
                     CookieContainer = new CookieContainer()
                 };
-                return handler;
             }).AddHttpMessageHandler(() =>
             {
                 // RedirectHandler sits above the primary handler, so it sees the raw 301 and 302
