@@ -89,8 +89,8 @@ AND bb_accountscheme.LanguageID = 'NL' AND a.LanguageID = bb_accountscheme.Langu
             // A row counts as a child when either of its two parent keys matches, so one row can
             // appear under two parents. Order is by component, then sequence.
             var pmReportSpecificaties = dbContext.PmReportSpecificaties.Local.Where(c => (
-                    ((short?)c.Parent.Item1 == parent.TenBehoeveVanID && (int?)c.Parent.Item2 == parent.SubID) ||
-                    ((short?)c.Parent2.Item1 == parent.TenBehoeveVanID && (int?)c.Parent2.Item2 == parent.SubID)
+                    (c.Parent.Item1 == parent.TenBehoeveVanID && (int?)c.Parent.Item2 == parent.SubID) ||
+                    (c.Parent2.Item1 == parent.TenBehoeveVanID && (int?)c.Parent2.Item2 == parent.SubID)
                 ) &&
                 c.BedrijfstypeIDs.Contains(bedrijfstypeID) &&
                 (!isAvailableInPmReport || bedrijfstypeID == (int)Bedrijfstype.AF || c.IsAvailableInPmReport)
