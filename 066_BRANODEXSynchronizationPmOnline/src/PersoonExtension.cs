@@ -119,8 +119,7 @@ namespace BRANODEX.Synchronization.PmOnline
                 entry.Property(p => p.Overlijdensdatum),
                 entry.Property(p => p.IsVrouw)
             };
-            bool isPersoonModified = propertyEntries.Any(p => p.IsModified);
-            return isPersoonModified;
+            return propertyEntries.Any(p => p.IsModified);
         }
 
         #endregion HasModifiedPropertiesToMerge
