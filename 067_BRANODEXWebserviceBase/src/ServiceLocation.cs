@@ -29,10 +29,10 @@ namespace BRANODEX.Webservice.Base
     public StatisticsServiceLocation() { }
     public StatisticsServiceLocation(OtapEnvironments otapEnvironment)
     {
-      var slo = StatisticsServiceLocation.GetStatisticsServiceLocationByOtapEnvironment(otapEnvironment);
+      var statisticsServiceLocation = StatisticsServiceLocation.GetStatisticsServiceLocationByOtapEnvironment(otapEnvironment);
 
-      this.Name = slo.Name;
-      this.Uri = slo.Uri;
+      this.Name = statisticsServiceLocation.Name;
+      this.Uri = statisticsServiceLocation.Uri;
     }
 
     public static StatisticsServiceLocation GetStatisticsServiceLocationByOtapEnvironment(OtapEnvironments otapEnvironment)
