@@ -84,10 +84,10 @@ namespace BRANODEX.CompositeControls
                     SqlCommand commandOld = new SqlCommand("SELECT count(*) FROM sys.tables WHERE name = 'tblNAW'", databaseConnection);
                     if ((int)commandOld.ExecuteScalar() == 1)
                     {
-                        SqlCommand commandNaw = new SqlCommand("SELECT count(*) FROM sys.tables WHERE name = 'tblInstellingen'", databaseConnection);
+                        SqlCommand commandInstellingen = new SqlCommand("SELECT count(*) FROM sys.tables WHERE name = 'tblInstellingen'", databaseConnection);
                         // If tblNAW exists but tblInstellingen does not, the database is treated
                         // as version 8.
-                        if ((int)commandNaw.ExecuteScalar() == 1)
+                        if ((int)commandInstellingen.ExecuteScalar() == 1)
                         {
                             SqlCommand controle = new SqlCommand("SELECT Waarde FROM tblInstellingen WHERE Naam = 'Databaseversie'", databaseConnection);
                             // If no Databaseversie row exists, ExecuteScalar returns null;
