@@ -382,7 +382,7 @@ ELSE
 
             // Port 0 or 1433 is left out, since 1433 is the SQL Server default, for example
             // ("srv", 1433) gives "srv" and ("srv", 1500) gives "srv, 1500".
-            if (port == null || port == 0 || port == 1433)
+            if (port == null || port == 0 || port == DatabaseExtensions.DefaultServerPort)
             {
                 return server;
             }
@@ -426,7 +426,7 @@ ELSE
             // A very long string of digits passes the check above but can overflow int.Parse and
             // throw.
             port = int.Parse(portRaw);
-            if (port == 0 || port == 1433)
+            if (port == 0 || port == DatabaseExtensions.DefaultServerPort)
                 port = null;
         }
 
