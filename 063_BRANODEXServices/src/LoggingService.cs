@@ -57,7 +57,7 @@ namespace BRANODEX.Services
             LogSource mainLogSource = new LogSource("MainLogSource", SourceLevels.All);
             mainLogSource.Listeners.Add(listener);
 
-            LogSource errorLogSource = new LogSource("Empty");
+            LogSource emptyLogSource = new LogSource("Empty");
             var traceSources = new Dictionary<string, LogSource>();
             traceSources.Add("Error", mainLogSource);
             // Both categories write to the same file.
@@ -71,7 +71,7 @@ namespace BRANODEX.Services
 
             // The "Empty" source has no listeners, so anything routed to it is dropped; only
             // mainLogSource writes to the file.
-            this.logWriter = new LogWriter(filters, traceSources, errorLogSource, errorLogSource, mainLogSource, "Error", true, true);
+            this.logWriter = new LogWriter(filters, traceSources, emptyLogSource, emptyLogSource, mainLogSource, "Error", true, true);
         }
         #endregion
 
