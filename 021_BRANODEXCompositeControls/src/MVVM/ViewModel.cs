@@ -57,8 +57,7 @@ namespace BRANODEX.CompositeControls.MVVM
 
                 foreach (var entry in errors)
                 {
-                    var errempje = entry.ValidationErrors.Select(v => v.ErrorMessage).ToList();
-                    list.AddRange(errempje);
+                    list.AddRange(entry.ValidationErrors.Select(v => v.ErrorMessage).ToList());
                 }
                 return list;
             }
