@@ -70,13 +70,13 @@ namespace BRANODEX.CompositeControls
         private ImageSource GetAssociatedIconByFileExtension(string extension)
         {
             // GetHbitmap creates a GDI bitmap that the caller owns and must delete.
-            var hIcon = Shell32.GetFileIcon(extension).ToBitmap().GetHbitmap();
+            var hBitmap = Shell32.GetFileIcon(extension).ToBitmap().GetHbitmap();
 
-            var bitmapSource = System.Windows.Interop.Imaging.CreateBitmapSourceFromHBitmap(hIcon, IntPtr.Zero, Int32Rect.Empty, BitmapSizeOptions.FromEmptyOptions());
+            var bitmapSource = System.Windows.Interop.Imaging.CreateBitmapSourceFromHBitmap(hBitmap, IntPtr.Zero, Int32Rect.Empty, BitmapSizeOptions.FromEmptyOptions());
 
             // Safe only after the copy; CreateBitmapSourceFromHBitmap copies the pixels, so
             // deleting the GDI bitmap keeps the returned source intact.
-            Gdi32.DeleteObject(hIcon);
+            Gdi32.DeleteObject(hBitmap);
 
             return bitmapSource;
         }
