@@ -81,7 +81,7 @@ namespace BRANODEX.CompositeControls
             catch
             { }
             // Case-insensitive ordering, so "master" and "Model" sort together alphabetically.
-            return databases.OrderBy(f => f.ToString(), new CompareStrings()).ToList();
+            return databases.OrderBy(f => f, new CompareStrings()).ToList();
         }
 
         class CompareStrings : IComparer<string>
