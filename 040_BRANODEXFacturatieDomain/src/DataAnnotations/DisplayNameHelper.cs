@@ -49,7 +49,7 @@ namespace BRANODEX.Facturatie.Domain.DataAnnotations
                 return metaDisplayName;
             }
 
-            return property.Name.ToString();
+            return property.Name;
         }
 
         private static string GetAttributeDisplayName(PropertyInfo property)
