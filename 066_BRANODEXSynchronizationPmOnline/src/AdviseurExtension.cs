@@ -31,7 +31,7 @@ namespace BRANODEX.Synchronization.PmOnline
         if (dbEntityEntry.Property((BRANODEX.Domain.Adviseur p) => p.Relatienummer).IsModified)
         {
           // The relation number is sent as text, and null clears the CRM account number.
-          account.AccountNumber = adviseur.Relatienummer == null ? null : adviseur.Relatienummer.ToString();
+          account.AccountNumber = adviseur.Relatienummer;
         }
       }
     }
@@ -40,7 +40,7 @@ namespace BRANODEX.Synchronization.PmOnline
     {
       if (adviseur.Relatie.IsKlant == false && adviseur.Relatie.IsLeverancier == false)
       {
-        account.AccountNumber = adviseur.Relatienummer == null ? null : adviseur.Relatienummer.ToString();
+        account.AccountNumber = adviseur.Relatienummer;
       }
     }
   }
