@@ -72,7 +72,7 @@ namespace BRANODEX.Connect.EBoekhouden
                 PriorityFormat = "",
                 RemarkFormat = "",
                 PeriodFormat = "",
-                Format = 6,
+                Format = (int)eFDFFormat.TRIALBALANCE_EXTERNAL_DEFAULT,
                 FDFName = PmConnectors.EBoekhouden.DescriptionAttr().splitEnumDescription(DescriptionType.Normal),
                 InLine = false,
                 Version = "",

@@ -139,7 +139,7 @@ namespace BRANODEX.Connect.ExactOnline
 				PriorityFormat = "",
 				RemarkFormat = "",
 				PeriodFormat = "",
-				Format = 6,
+				Format = (int)eFDFFormat.TRIALBALANCE_EXTERNAL_DEFAULT,
 				FDFName = PmConnectHelperService.splitEnumDescription(PmConnectHelperService.DescriptionAttr(PmConnectors.ExactOnline), DescriptionType.FriendlyName),
 				InLine = false,
 				Version = "",

@@ -58,7 +58,7 @@ namespace BRANODEX.Connect.IMuisOnline
                 PriorityFormat = "",
                 RemarkFormat = "",
                 PeriodFormat = "",
-                Format = 6,
+                Format = (int)eFDFFormat.TRIALBALANCE_EXTERNAL_DEFAULT,
                 FDFName = PmConnectHelperService.splitEnumDescription(PmConnectHelperService.DescriptionAttr(PmConnectors.Imuis), DescriptionType.FriendlyName),
                 InLine = false,
                 Version = "",

@@ -395,7 +395,7 @@ where  ParSoort in (10,20) /* Soort 10 = Debiteuren, 20 = Crediteuren */
                 DecimalPoint = ".",
                 DescriptionFormat = "RksNaam",
                 FDFName = PmConnectHelperService.splitEnumDescription(PmConnectHelperService.DescriptionAttr<PmConnectors>(PmConnectors.King), DescriptionType.FdfName),
-                Format = 6,
+                Format = (int)eFDFFormat.XMLNotInLine,
                 GlobalTag = "ArrayOfKingSaldiBalansRegel",
                 HeaderLines = 0,
                 InLine = false,

@@ -283,7 +283,7 @@ namespace BRANODEX.Connect.Multivers
                 PriorityFormat = "",
                 RemarkFormat = "",
                 PeriodFormat = "",
-                Format = 6,
+                Format = (int)eFDFFormat.TRIALBALANCE_EXTERNAL_DEFAULT,
 
                 FDFName = PmConnectHelperService.splitEnumDescription(PmConnectHelperService.DescriptionAttr(PmConnectors.Multivers), DescriptionType.WithSpace),
                 InLine = false,

@@ -82,7 +82,7 @@ namespace BRANODEX.Connect.SnelStartOnline
                 PriorityFormat = "",
                 RemarkFormat = "",
                 PeriodFormat = "",
-                Format = 6,
+                Format = (int)eFDFFormat.TRIALBALANCE_EXTERNAL_DEFAULT,
                 FDFName = PmConnectHelperService.splitEnumDescription(PmConnectHelperService.DescriptionAttr(PmConnectors.SnelstartNederland), DescriptionType.FriendlyName),
                 InLine = false,
                 Version = "",

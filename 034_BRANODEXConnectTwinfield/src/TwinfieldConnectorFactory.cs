@@ -231,7 +231,7 @@ namespace BRANODEX.Connect.Twinfield
                 PriorityFormat = "",
                 RemarkFormat = "",
                 PeriodFormat = "",
-                Format = 6,
+                Format = (int)eFDFFormat.TRIALBALANCE_EXTERNAL_DEFAULT,
                 FDFName = PmConnectHelperService.splitEnumDescription(PmConnectHelperService.DescriptionAttr(PmConnectors.Directe_koppeling_Twinfield_Saldibalans)),
                 InLine = false,
                 Version = "",

@@ -299,7 +299,7 @@ namespace BRANODEX.Connect.Visma
                 PriorityFormat = "",
                 RemarkFormat = "",
                 PeriodFormat = "",
-                Format = 6,
+                Format = (int)eFDFFormat.TRIALBALANCE_EXTERNAL_DEFAULT,
                 FDFName = PmConnectHelperService.splitEnumDescription(PmConnectHelperService.DescriptionAttr(PmConnectors.Visma), DescriptionType.DisplayName),
                 InLine = false,
                 Version = "",

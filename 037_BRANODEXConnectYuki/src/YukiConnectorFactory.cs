@@ -61,7 +61,7 @@ namespace BRANODEX.Connect.Yuki
                 PriorityFormat = "",
                 RemarkFormat = "",
                 PeriodFormat = "",
-                Format = 6,
+                Format = (int)eFDFFormat.TRIALBALANCE_EXTERNAL_DEFAULT,
                 FDFName = PmConnectHelperService.splitEnumDescription(PmConnectHelperService.DescriptionAttr(PmConnectors.Yuki), DescriptionType.FriendlyName),
                 InLine = false,
                 Version = "",

@@ -401,7 +401,7 @@ END
                 DescriptionFormat = "",
                 FDFID = (int)PmConnectors.SNELSTART_BbZip,
                 FDFName = PmConnectHelperService.splitEnumDescription(PmConnectHelperService.DescriptionAttr(PmConnectors.SNELSTART_BbZip), DescriptionType.Description),
-                Format = 6,
+                Format = (int)eFDFFormat.XMLNotInLine,
                 GlobalTag = "",
                 HeaderLines = 0,
                 InLine = false,
