@@ -28,25 +28,25 @@ namespace BRANODEX.Connect.AppLogic
             // throw below. They must agree with the ids the context carries.
             switch (context.FinancialDataFormatId)
             {
-                case -14:
+                case (int)PmConnectors.Multivers:
                     return new MultiversConnectorFactory(context);
-                case -13:
+                case (int)PmConnectors.VismaEAccounting:
                     return new VismaConnectorFactory(context);
-                case -12:
+                case (int)PmConnectors.Asperion:
                     return new AsperionConnectorFactory(context);
-                case -11:
+                case (int)PmConnectors.IMuisOnline:
                     return new IMuisOnlineConnectorFactory(context);
-                case -10:
+                case (int)PmConnectors.Yuki:
                     return new YukiConnectorFactory(context);
-                case -9:
+                case (int)PmConnectors.EBoekhouden:
                     return new EBoekhoudenConnectorFactory(context);
-                case -8:
+                case (int)PmConnectors.SnelStartOnline:
                     return new SnelStartOnlineConnectorFactory(context);
-                case -7:
+                case (int)PmConnectors.Minox:
                     return new MinoxConnectorFactory(context);
-                case -6:
+                case (int)PmConnectors.ExactOnline:
                     return new ExactOnlineConnectorFactory(context);
-                case -4:
+                case (int)PmConnectors.Twinfield:
                     return new TwinfieldConnectorFactory(context);
                 default:
                     {
