@@ -22,16 +22,16 @@ namespace BRANODEX.Connect.Yuki
 
 		private void SelectDateRangeView_DataContextChanged(object sender, DependencyPropertyChangedEventArgs eventArgs)
 		{
-			if (eventArgs.OldValue is SelectDateRangeWindowModel model)
+			if (eventArgs.OldValue is SelectDateRangeWindowModel oldModel)
 			{
-				model.Canceled -= SelectDateRange_Canceled;
-				model.Confirmed -= SelectDateRange_Confirmed;
+				oldModel.Canceled -= SelectDateRange_Canceled;
+				oldModel.Confirmed -= SelectDateRange_Confirmed;
 			}
 
-			if (eventArgs.NewValue is SelectDateRangeWindowModel model2)
+			if (eventArgs.NewValue is SelectDateRangeWindowModel newModel)
 			{
-				model2.Canceled += SelectDateRange_Canceled;
-				model2.Confirmed += SelectDateRange_Confirmed;
+				newModel.Canceled += SelectDateRange_Canceled;
+				newModel.Confirmed += SelectDateRange_Confirmed;
 			}
 		}
 

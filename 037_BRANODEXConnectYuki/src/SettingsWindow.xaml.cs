@@ -22,20 +22,20 @@ namespace BRANODEX.Connect.Yuki
 
 		private void SettingsView_DataContextChanged(object sender, DependencyPropertyChangedEventArgs eventArgs)
 		{
-			if (eventArgs.OldValue is SettingsWindowModel model)
+			if (eventArgs.OldValue is SettingsWindowModel oldModel)
 			{
-				model.SettingAccessor.Saved -= Saved;
-				model.SettingAccessor.Deleting -= Deleting;
-				model.SettingAccessor.Deleted -= Deleted;
-				model.Canceled -= Settings_Canceled;
+				oldModel.SettingAccessor.Saved -= Saved;
+				oldModel.SettingAccessor.Deleting -= Deleting;
+				oldModel.SettingAccessor.Deleted -= Deleted;
+				oldModel.Canceled -= Settings_Canceled;
 			}
 
-			if (eventArgs.NewValue is SettingsWindowModel model2)
+			if (eventArgs.NewValue is SettingsWindowModel newModel)
 			{
-				model2.SettingAccessor.Saved += Saved;
-				model2.SettingAccessor.Deleting += Deleting;
-				model2.SettingAccessor.Deleted += Deleted;
-				model2.Canceled += Settings_Canceled;
+				newModel.SettingAccessor.Saved += Saved;
+				newModel.SettingAccessor.Deleting += Deleting;
+				newModel.SettingAccessor.Deleted += Deleted;
+				newModel.Canceled += Settings_Canceled;
 			}
 		}
 
