@@ -61,8 +61,8 @@ namespace BRANODEX.Connect.Yuki
 					using (var cryptoTransform = tripleDESCryptoServiceProvider.CreateDecryptor())
 					{
 						var inputBuffer = Convert.FromBase64String(value);
-						var bytes2 = cryptoTransform.TransformFinalBlock(inputBuffer, 0, inputBuffer.Length);
-						return Encoding.ASCII.GetString(bytes2);
+						var decryptedBytes = cryptoTransform.TransformFinalBlock(inputBuffer, 0, inputBuffer.Length);
+						return Encoding.ASCII.GetString(decryptedBytes);
 					}
 				}
 			}
