@@ -71,8 +71,7 @@ namespace BRANODEX.Connect.AppLogic
             // The properties are fetched again from the static method rather than read from
             // ConnectorProperties, so this uses the fdfFormat from a new properties object.
             var extension = PmConnectHelperService.DescriptionAttr(GetConnectorProperties(ConnectorType).fdfFormat);
-            var outputPath = $"{dataPath}{Path.DirectorySeparatorChar}{Enum.GetName(typeof(PmConnectors), ConnectorType)}{randomFileName}{extension}";
-            return outputPath;
+            return $"{dataPath}{Path.DirectorySeparatorChar}{Enum.GetName(typeof(PmConnectors), ConnectorType)}{randomFileName}{extension}";
         }
 
         /// <summary>

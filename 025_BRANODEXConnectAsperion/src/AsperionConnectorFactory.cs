@@ -286,7 +286,7 @@ namespace BRANODEX.Connect.Asperion
         {
 	        // Describes the XML layout written by the trial balance mapper. RowTag and GlobalTag
 	        // and the column names must match the serialized element names.
-	        var currentFdf = new CurrentFDF
+	        return new CurrentFDF
 	        {
 		        FDFID = (int)PmConnectors.Asperion,
 		        NumberOfSheets = 1,
@@ -317,13 +317,11 @@ namespace BRANODEX.Connect.Asperion
 		        JournalCodeFormat = "Code",
 		        RgsCodeFormat = "RgsCode"
 	        };
-
-            return currentFdf;
         }
 
         public static PMConnectorProperties GetProperties()
         {
-	        var connectorProperties = new PMConnectorProperties
+	        return new PMConnectorProperties
 	        {
 		        dataSavedToDataFolder = true,
 		        fdfFormat = eFDFFormat.XML,
@@ -331,8 +329,6 @@ namespace BRANODEX.Connect.Asperion
 		        EnableSettingsPerUser = true,
 		        UseConnectorForSaldiBalans = true
 	        };
-
-            return connectorProperties;
         }
 
         private static void ConfigureSecurityProtocol()

@@ -92,8 +92,7 @@ namespace BRANODEX.Connect.King.AppLogic
         {
             CurrentConnAdminParameters.CurrentBoekjaar = boekJaar;
 
-            string result_ = null;
-            return result_;
+            return null;
         }
 
 

@@ -282,7 +282,7 @@ namespace BRANODEX.Connect.Visma
         /// </summary>
         public static CurrentFDF GetFinancialDataFormat()
         {
-            var result = new CurrentFDF
+            return new CurrentFDF
             {
                 FDFID = (int)PmConnectors.Visma,
                 NumberOfSheets = 1,
@@ -313,12 +313,11 @@ namespace BRANODEX.Connect.Visma
                 JournalCodeFormat = @"Code",
                 RgsCodeFormat = @"RgsCode"
             };
-            return result;
         }
 
         public static PMConnectorProperties GetProperties()
         {
-            var result = new PMConnectorProperties
+            return new PMConnectorProperties
             {
                 dataSavedToDataFolder = true,
                 fdfFormat = eFDFFormat.XML,
@@ -326,7 +325,6 @@ namespace BRANODEX.Connect.Visma
                 EnableSettingsPerUser = true,
                 UseConnectorForSaldiBalans = true
             };
-            return result;
         }
         
         private static void ConfigureSecurityProtocol()

@@ -393,7 +393,7 @@ END
             return getFDFSettings();
         }
         public static CurrentFDF getFDFSettings() {
-            CurrentFDF fdfSettings = new CurrentFDF {
+            return new CurrentFDF {
                 AmountCreditFormat = "",
                 AmountDebitFormat = "",
                 CodeFormat = "",
@@ -421,21 +421,19 @@ END
                 VisitedFormat = "",
                 YearFormat = ""
             };
-            return fdfSettings;
         }
         /// <summary>
         /// dataSavedToDataFolder is true, which matches the audit file being written to the data
         /// folder.
         /// </summary>
         public static PMConnectorProperties getConnectorProperties() {
-            PMConnectorProperties myProperties = new PMConnectorProperties {
+            return new PMConnectorProperties {
                 dataSavedToDataFolder = true,
                 fdfFormat = eFDFFormat.Fixed,
                 EnableSettingsPerUser = true,
                 UseFdfSettings = true,
                 UseConnectorForSaldiBalans = false
             };
-            return myProperties;
         }
         #endregion
         /// <summary>
