@@ -90,7 +90,7 @@ END
         }
         #endregion
         public Models.SnelstartConnectResult TestSettings(clsGWayLoginSettings myLoginSettings) {
-            clsGWayLoginSettings loginSettings = (SnelStartGatewayNET.clsGWayLoginSettings)myLoginSettings;
+            clsGWayLoginSettings loginSettings = myLoginSettings;
             Models.SnelstartConnectResult myConnectResult = new Models.SnelstartConnectResult();
             try {
                 var result = SnelStart.Login(loginSettings.prpGWayAdmiUserNameGet, loginSettings.prpGWayAdmiUserPasswordGet, false);
@@ -296,7 +296,7 @@ END
             Models.SnelstartGetAdministrationResponse loginResponse = new Models.SnelstartGetAdministrationResponse();
             try {
                 clsGWayLoginSettings myLoginSettings = SnelStart.prpGWayLoginSettingsGet;
-                loginResponse.GWayLoginSettings = (clsGWayLoginSettings)myLoginSettings;
+                loginResponse.GWayLoginSettings = myLoginSettings;
             } catch (Exception error) {
                 loginResponse.Error = true;
                 loginResponse.ErrorMessage = string.Format("De Snelstart gateway geeft de volgende foutmelding:\r\n======================================================================\r\n{0}", error.Message);
