@@ -115,26 +115,26 @@ namespace BRANODEX.Connect.SnelStart.AppLogic.helpers
                 if (propInfo != null)
                 {
                     var type = Nullable.GetUnderlyingType(propInfo.PropertyType) ?? propInfo.PropertyType;
-                    object defaultValue;
+                    object value;
                     try
                     {
                         // The password is the only field stored encrypted, so only it is decrypted
                         // before conversion.
                         if (propInfo.Name != "prpGWayDbSqlPasswordSet")
                         {
-                            defaultValue = nameValue[1] == null ? null : Convert.ChangeType(nameValue[1], type);
+                            value = nameValue[1] == null ? null : Convert.ChangeType(nameValue[1], type);
                         }
                         else
                         {
-                            defaultValue = nameValue[1] == null ? null : Convert.ChangeType(EncryptionService.DecryptText(nameValue[1]), type);
+                            value = nameValue[1] == null ? null : Convert.ChangeType(EncryptionService.DecryptText(nameValue[1]), type);
                         }
                     }
                     catch (IndexOutOfRangeException)
                     {
-                        defaultValue = null;
+                        value = null;
                     }
                     // Assigning null to a non-nullable value-type property throws.
-                    propInfo.SetValue(lsReturn, defaultValue, null);
+                    propInfo.SetValue(lsReturn, value, null);
                 }
             }
             return lsReturn;
