@@ -70,8 +70,8 @@ namespace BRANODEX.Connect.SnelStartOnline
             {
                 File.WriteAllText($@"{ConfigService.Current.LogPath}\TordeLix - SnelStart - {DateTime.Now:yyyy-MM-dd HHmmss} - GetColumnBalance-Start({startDate:yyyy-MM-dd})-End({endDate:yyyy-MM-dd}).txt", jsonString);
                 var logLocation = ConfigService.Current.LogPath + @"\TordeLix - SnelStart - API Requests.txt";
-                var response = $"{DateTime.Now:yyyy-MM-dd HH:mm:ss} - {requestUri.AbsoluteUri}{Environment.NewLine}";
-                File.AppendAllText(logLocation, response);
+                var logEntry = $"{DateTime.Now:yyyy-MM-dd HH:mm:ss} - {requestUri.AbsoluteUri}{Environment.NewLine}";
+                File.AppendAllText(logLocation, logEntry);
             }
 
             return Deserialize<List<ColumnBalance>>(jsonString);
