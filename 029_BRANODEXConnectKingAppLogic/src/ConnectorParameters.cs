@@ -117,8 +117,7 @@ namespace BRANODEX.Connect.King.AppLogic
         public static ConnectorParameters getCurrentSettings(int klantId, int medewekerId, bool AllUsers, BRANODEX.Connect.PMConnectApplicatieID localAppId)
         {
             ApplicatieParameters currentAppParameters = new ApplicatieParameters();            
-            PMConnectApplicatieID fromAppId = localAppId;
-            ApplicatieParametersService.Get(klantId, medewekerId, fromAppId, out currentAppParameters);
+            ApplicatieParametersService.Get(klantId, medewekerId, localAppId, out currentAppParameters);
 
             // Without stored text, the text of a new instance is used; every field in it is
             // without value, so all settings come back null.
@@ -127,8 +126,7 @@ namespace BRANODEX.Connect.King.AppLogic
                 currentAppParameters.Parameters = (new ConnectorParameters()).ToString();
             }
 
-            var ConnParameters = new ConnectorParameters();
-            return ConnParameters.fromString(currentAppParameters.Parameters);
+            return new ConnectorParameters().fromString(currentAppParameters.Parameters);
         }
     }
 }

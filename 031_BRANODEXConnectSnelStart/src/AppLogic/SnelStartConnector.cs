@@ -295,8 +295,7 @@ END
         public Models.SnelstartGetAdministrationResponse GetSnelstartAdministratie() {
             Models.SnelstartGetAdministrationResponse loginResponse = new Models.SnelstartGetAdministrationResponse();
             try {
-                clsGWayLoginSettings myLoginSettings = SnelStart.prpGWayLoginSettingsGet;
-                loginResponse.GWayLoginSettings = myLoginSettings;
+                loginResponse.GWayLoginSettings = SnelStart.prpGWayLoginSettingsGet;
             } catch (Exception error) {
                 loginResponse.Error = true;
                 loginResponse.ErrorMessage = string.Format("De Snelstart gateway geeft de volgende foutmelding:\r\n======================================================================\r\n{0}", error.Message);
