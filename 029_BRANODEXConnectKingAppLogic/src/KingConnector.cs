@@ -92,8 +92,7 @@ namespace BRANODEX.Connect.King.AppLogic
         {
             CurrentConnAdminParameters.CurrentBoekjaar = boekJaar;
 
-            string result_ = null;
-            return result_;
+            return null;
         }
 
 
@@ -395,7 +394,7 @@ where  ParSoort in (10,20) /* Soort 10 = Debiteuren, 20 = Crediteuren */
                 DecimalPoint = ".",
                 DescriptionFormat = "RksNaam",
                 FDFName = PmConnectHelperService.splitEnumDescription(PmConnectHelperService.DescriptionAttr<PmConnectors>(PmConnectors.King), DescriptionType.FdfName),
-                Format = 6,
+                Format = (int)eFDFFormat.XMLNotInLine,
                 GlobalTag = "ArrayOfKingSaldiBalansRegel",
                 HeaderLines = 0,
                 InLine = false,

@@ -282,7 +282,7 @@ namespace BRANODEX.Connect.Visma
         /// </summary>
         public static CurrentFDF GetFinancialDataFormat()
         {
-            var result = new CurrentFDF
+            return new CurrentFDF
             {
                 FDFID = (int)PmConnectors.Visma,
                 NumberOfSheets = 1,
@@ -299,7 +299,7 @@ namespace BRANODEX.Connect.Visma
                 PriorityFormat = "",
                 RemarkFormat = "",
                 PeriodFormat = "",
-                Format = 6,
+                Format = (int)eFDFFormat.TRIALBALANCE_EXTERNAL_DEFAULT,
                 FDFName = PmConnectHelperService.splitEnumDescription(PmConnectHelperService.DescriptionAttr(PmConnectors.Visma), DescriptionType.DisplayName),
                 InLine = false,
                 Version = "",
@@ -313,12 +313,11 @@ namespace BRANODEX.Connect.Visma
                 JournalCodeFormat = @"Code",
                 RgsCodeFormat = @"RgsCode"
             };
-            return result;
         }
 
         public static PMConnectorProperties GetProperties()
         {
-            var result = new PMConnectorProperties
+            return new PMConnectorProperties
             {
                 dataSavedToDataFolder = true,
                 fdfFormat = eFDFFormat.XML,
@@ -326,7 +325,6 @@ namespace BRANODEX.Connect.Visma
                 EnableSettingsPerUser = true,
                 UseConnectorForSaldiBalans = true
             };
-            return result;
         }
         
         private static void ConfigureSecurityProtocol()

@@ -90,7 +90,7 @@ END
         }
         #endregion
         public Models.SnelstartConnectResult TestSettings(clsGWayLoginSettings myLoginSettings) {
-            clsGWayLoginSettings loginSettings = (SnelStartGatewayNET.clsGWayLoginSettings)myLoginSettings;
+            clsGWayLoginSettings loginSettings = myLoginSettings;
             Models.SnelstartConnectResult myConnectResult = new Models.SnelstartConnectResult();
             try {
                 var result = SnelStart.Login(loginSettings.prpGWayAdmiUserNameGet, loginSettings.prpGWayAdmiUserPasswordGet, false);
@@ -295,8 +295,7 @@ END
         public Models.SnelstartGetAdministrationResponse GetSnelstartAdministratie() {
             Models.SnelstartGetAdministrationResponse loginResponse = new Models.SnelstartGetAdministrationResponse();
             try {
-                clsGWayLoginSettings myLoginSettings = SnelStart.prpGWayLoginSettingsGet;
-                loginResponse.GWayLoginSettings = (clsGWayLoginSettings)myLoginSettings;
+                loginResponse.GWayLoginSettings = SnelStart.prpGWayLoginSettingsGet;
             } catch (Exception error) {
                 loginResponse.Error = true;
                 loginResponse.ErrorMessage = string.Format("De Snelstart gateway geeft de volgende foutmelding:\r\n======================================================================\r\n{0}", error.Message);
@@ -393,7 +392,7 @@ END
             return getFDFSettings();
         }
         public static CurrentFDF getFDFSettings() {
-            CurrentFDF fdfSettings = new CurrentFDF {
+            return new CurrentFDF {
                 AmountCreditFormat = "",
                 AmountDebitFormat = "",
                 CodeFormat = "",
@@ -401,7 +400,7 @@ END
                 DescriptionFormat = "",
                 FDFID = (int)PmConnectors.SNELSTART_BbZip,
                 FDFName = PmConnectHelperService.splitEnumDescription(PmConnectHelperService.DescriptionAttr(PmConnectors.SNELSTART_BbZip), DescriptionType.Description),
-                Format = 6,
+                Format = (int)eFDFFormat.XMLNotInLine,
                 GlobalTag = "",
                 HeaderLines = 0,
                 InLine = false,
@@ -421,21 +420,19 @@ END
                 VisitedFormat = "",
                 YearFormat = ""
             };
-            return fdfSettings;
         }
         /// <summary>
         /// dataSavedToDataFolder is true, which matches the audit file being written to the data
         /// folder.
         /// </summary>
         public static PMConnectorProperties getConnectorProperties() {
-            PMConnectorProperties myProperties = new PMConnectorProperties {
+            return new PMConnectorProperties {
                 dataSavedToDataFolder = true,
                 fdfFormat = eFDFFormat.Fixed,
                 EnableSettingsPerUser = true,
                 UseFdfSettings = true,
                 UseConnectorForSaldiBalans = false
             };
-            return myProperties;
         }
         #endregion
         /// <summary>
