@@ -225,14 +225,14 @@ public class DetachedSignatureChecker
     /// </summary>
     private void getFileNameSignedDocumentXadesV2(AssuranceBijlagen assuranceBijlage)
     {
-        foreach (XmlNode issuerNodeSerialNumber in this.root.SelectNodes("//*[local-name()='DataObjectFormat']"))
+        foreach (XmlNode dataObjectFormat in this.root.SelectNodes("//*[local-name()='DataObjectFormat']"))
         {
             // Every attribute of the node is compared with the stored reference, not only one
             // named attribute, so any attribute equal to the reference selects this file name.
-            foreach (XmlAttribute attribuut in issuerNodeSerialNumber.Attributes)
+            foreach (XmlAttribute attribuut in dataObjectFormat.Attributes)
             {
 
-                var filename = issuerNodeSerialNumber.SelectSingleNode(".//*[local-name()='ObjectIdentifier']/*[local-name()='Identifier']");
+                var filename = dataObjectFormat.SelectSingleNode(".//*[local-name()='ObjectIdentifier']/*[local-name()='Identifier']");
 
                 if (filename != null)
                 {
