@@ -422,12 +422,11 @@ namespace BRANODEX.SbrReportsClient
             {
                 // Any failure returns an empty response instead of throwing. Callers must inspect
                 // the response fields to detect errors.
-                return reportsClient.RegisterClientWithIntermediair(pmAuth, kvkNummer, berichtSoort, PmRecordRelatieId, forceChangeOfRegistration); ;
+                return reportsClient.RegisterClientWithIntermediair(pmAuth, kvkNummer, berichtSoort, PmRecordRelatieId, forceChangeOfRegistration);
             }
             catch
             {
-                var response = new ResponseRegisterClientWithIntermediair();
-                return response;
+                return new ResponseRegisterClientWithIntermediair();
             }
         }
 
