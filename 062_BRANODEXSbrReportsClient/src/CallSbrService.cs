@@ -43,7 +43,7 @@ namespace BRANODEX.SbrReportsClient
             PmSbrReportsServiceLocatie serviceLocatieEnum = serviceLocatie.ToString().ParseEnum<PmSbrReportsServiceLocatie>();
             if (serviceLocatieEnum == PmSbrReportsServiceLocatie.None)
             {
-                throw new AcceptSbrException(string.Format("Er is een niet geldige PmServiceLocatie gekozen. Er is geen webserviceadres beschikbaar!"));
+                throw new AcceptSbrException("Er is een niet geldige PmServiceLocatie gekozen. Er is geen webserviceadres beschikbaar!");
             }
             // The enum's description attribute holds the endpoint URL. This URL decides both the
             // address and the transport security.
