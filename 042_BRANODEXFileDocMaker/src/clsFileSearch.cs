@@ -281,7 +281,7 @@ namespace BRANODEX.File.DocMaker
                                                 // time, not the last write time.
                                                 DateTime aDatum = System.IO.File.GetLastAccessTime(sPath);
                                                 Dr["WijzigingsDatum"] = aDatum;
-                                                Dr["WijzigingsDatumString"] = String.Format("{0:dd-MM-yyyy}", aDatum); ;
+                                                Dr["WijzigingsDatumString"] = String.Format("{0:dd-MM-yyyy}", aDatum);
                                                 aDatum = System.IO.File.GetCreationTime(sPath);
                                                 Dr["AanmaakDatum"] = aDatum;
                                                 Dr["AanmaakDatumString"] = String.Format("{0:dd-MM-yyyy}", aDatum);
