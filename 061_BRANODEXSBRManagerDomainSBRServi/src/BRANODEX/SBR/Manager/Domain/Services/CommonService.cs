@@ -284,8 +284,8 @@ namespace BRANODEX.SBR.Manager.Domain.Services
         {
             int vjaar = Jaar ?? DateTime.Today.Year;
             int tvak = Tijdvak ?? 1;
-            DateTime p1 = new DateTime(vjaar, 1, 1);
-            DateTime p2 = new DateTime(vjaar, 12, 31);
+            DateTime begin = new DateTime(vjaar, 1, 1);
+            DateTime eind = new DateTime(vjaar, 12, 31);
 
             // Only this combination selects a sub-period; with any of these missing or Tijdvak 0
             // the result is the whole calendar year of vjaar, e.g. 1 Jan to 31 Dec.
@@ -297,15 +297,15 @@ namespace BRANODEX.SBR.Manager.Domain.Services
                         // Tijdvak must be 1..12 here, otherwise the DateTime constructor throws;
                         // the end is the last day of that month, e.g. February 2024 ends on the
                         // 29th.
-                        p1 = new DateTime(vjaar, tvak, 1);
-                        p2 = p1.AddMonths(1).AddDays(-1);
+                        begin = new DateTime(vjaar, tvak, 1);
+                        eind = begin.AddMonths(1).AddDays(-1);
                         break;
 
                     case OBAangiftePeriode.Kwartaal:
                         // Tijdvak 1..4 maps to start month 1, 4, 7, 10; e.g. Tijdvak 3 gives 1 Jul
                         // to 30 Sep. A value above 4 throws.
-                        p1 = new DateTime(vjaar, ((tvak * 3) - 2), 1);
-                        p2 = p1.AddMonths(3).AddDays(-1);
+                        begin = new DateTime(vjaar, ((tvak * 3) - 2), 1);
+                        eind = begin.AddMonths(3).AddDays(-1);
                         break;
 
                     case OBAangiftePeriode.Boekjaarkwartaal:
@@ -326,8 +326,8 @@ namespace BRANODEX.SBR.Manager.Domain.Services
                         // Tijdvak 3 adds one month, so for 2024 the quarter runs from 1 Feb 2024
                         // to 30 Apr 2024; each range is three months ending the day before the
                         // next start.
-                        p1 = p1.AddMonths(month);
-                        p2 = p1.AddMonths(3).AddDays(-1);
+                        begin = begin.AddMonths(month);
+                        eind = begin.AddMonths(3).AddDays(-1);
                         break;
 
                     case OBAangiftePeriode.Tweemaandelijks:
@@ -340,13 +340,13 @@ namespace BRANODEX.SBR.Manager.Domain.Services
                             case 3: startMonth = 7; break;
                             case 4: startMonth = 10; break;
                         }
-                        p1 = new DateTime(vjaar, startMonth, 1);
-                        p2 = p1.AddMonths(2).AddDays(-1);
+                        begin = new DateTime(vjaar, startMonth, 1);
+                        eind = begin.AddMonths(2).AddDays(-1);
                         break;
                 }
             }
 
-            return new Tuple<DateTime, DateTime>(p1, p2);
+            return new Tuple<DateTime, DateTime>(begin, eind);
         }
 
 
