@@ -1623,8 +1623,8 @@ namespace BRANODEX.File.DocMaker
                     obj = VisualTreeHelper.GetParent(obj);
                 }
 
-                var dManyscontrol = (DataGridRow)obj;
-                dManyscontrol.IsSelected = true;
+                var dataGridRow = (DataGridRow)obj;
+                dataGridRow.IsSelected = true;
 
                 return (DataRowView)this.dgBatches.SelectedItem;
             }
