@@ -37,10 +37,10 @@ namespace BRANODEX.File.DocMaker
             {
                 DataBase PMdbCloneConn = new DataBase(ConfigService.Current.OdbcConnectionString);
                 string sqlstring2 = " SELECT IS_ROLEMEMBER ('db_owner') AS VALUE";
-                DataRow emptyDataRow = PMdbCloneConn.GetRecord(sqlstring2);
-                if (emptyDataRow != null)
+                DataRow dataRow = PMdbCloneConn.GetRecord(sqlstring2);
+                if (dataRow != null)
                 {
-                    retVal = Convert.ToBoolean(emptyDataRow["VALUE"]);
+                    retVal = Convert.ToBoolean(dataRow["VALUE"]);
                 }
             }
             catch (Exception)
