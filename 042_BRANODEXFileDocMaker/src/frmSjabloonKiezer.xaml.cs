@@ -147,9 +147,9 @@ namespace BRANODEX.File.DocMaker
             // its own default.
             if (doc_sJaarCode != null && doc_sJaarCode != "")
             {
-                ((ComboBox)cmbJaarcode).Text = doc_sJaarCode;
+                cmbJaarcode.Text = doc_sJaarCode;
             }
-            ((DatePicker)dpDocDatum).SelectedDate = DateTime.Now;
+            dpDocDatum.SelectedDate = DateTime.Now;
         }
 
         private void expPost_Expanded(object sender, RoutedEventArgs e)
@@ -674,7 +674,7 @@ namespace BRANODEX.File.DocMaker
                                 ORDER BY Postnummer DESC";
             priv_dtPost = new DataTable();
             PMdb.GetData(strSQL, priv_dtPost);
-            ((FrameworkElement)lvwPost).DataContext = priv_dtPost;
+            lvwPost.DataContext = priv_dtPost;
             // A new list clears any earlier link, so switching between incoming and outgoing drops
             // the chosen number.
             doc_iPostnummer = 0;
@@ -695,7 +695,7 @@ namespace BRANODEX.File.DocMaker
                                 ORDER BY Postnummer DESC";
             priv_dtPost = new DataTable();
             PMdb.GetData(strSQL, priv_dtPost);
-            ((FrameworkElement)lvwPost).DataContext = priv_dtPost;
+            lvwPost.DataContext = priv_dtPost;
             doc_iPostnummer = 0;
         }
 
@@ -716,7 +716,7 @@ namespace BRANODEX.File.DocMaker
             if (dtTemp.Rows.Count != 0)
             {
                 cmbCPs.IsEnabled = true;
-                ((FrameworkElement)cmbCPs).DataContext = dtTemp;
+                cmbCPs.DataContext = dtTemp;
                 cmbCPs.SelectedValuePath = dtTemp.Columns["ID"].ToString();
                 // No contact is preselected, not even the default one. With no contacts the combo
                 // stays disabled.
