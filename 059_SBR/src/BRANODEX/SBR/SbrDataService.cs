@@ -1259,7 +1259,7 @@ namespace BRANODEX.SBR
             bool isCredit = true;
 
             // Subcode.Code has to be numeric; a non-numeric code makes Convert.ToInt32 throw.
-            int leningSubcode1 = Convert.ToInt32(leningSubcode.Code);
+            int leningSubcodeNummer = Convert.ToInt32(leningSubcode.Code);
             int subcodeMindering = 0;
             int subcodeMinderingAantal = 0;
 
@@ -1270,35 +1270,35 @@ namespace BRANODEX.SBR
                 switch (leningOnderdeel)
                 {
                     case LeningOnderdeel.LeningNominaal:
-                        subcodeMindering = leningSubcode1;
+                        subcodeMindering = leningSubcodeNummer;
                         subcodeMinderingAantal = 4;
                         break;
                     case LeningOnderdeel.LeningLopend:
-                        subcodeMindering = leningSubcode1 + 4;
+                        subcodeMindering = leningSubcodeNummer + 4;
                         subcodeMinderingAantal = 1;
                         break;
                     case LeningOnderdeel.VerstrekteLeningNominaal:
-                        subcodeMindering = leningSubcode1;
+                        subcodeMindering = leningSubcodeNummer;
                         subcodeMinderingAantal = 1;
                         break;
                     case LeningOnderdeel.OntvangenAflKleinerDan1Jaar:
-                        subcodeMindering = leningSubcode1 + 1;
+                        subcodeMindering = leningSubcodeNummer + 1;
                         subcodeMinderingAantal = 1;
                         // The repayment parts are debit balances, so their sign is not flipped.
                         isCredit = false;
                         break;
                     case LeningOnderdeel.OntvangenAfl1Tot5Jaar:
-                        subcodeMindering = leningSubcode1 + 2;
+                        subcodeMindering = leningSubcodeNummer + 2;
                         subcodeMinderingAantal = 1;
                         isCredit = false;
                         break;
                     case LeningOnderdeel.OntvangenAflLangerDan5Jaar:
-                        subcodeMindering = leningSubcode1 + 1;
+                        subcodeMindering = leningSubcodeNummer + 1;
                         subcodeMinderingAantal = 2;
                         isCredit = false;
                         break;
                     case LeningOnderdeel.VerstrekteLeningLopend:
-                        subcodeMindering = leningSubcode1;
+                        subcodeMindering = leningSubcodeNummer;
                         subcodeMinderingAantal = 1;
                         isCredit = false;
                         break;
