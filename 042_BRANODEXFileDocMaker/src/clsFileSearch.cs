@@ -180,7 +180,7 @@ namespace BRANODEX.File.DocMaker
                     if (!frm.bInfoBoxProcedureCancel)
                     {
 
-                        frm.txtMsg.Text = "Bezig met zoeken in map " + sPath.ToString() + "...";
+                        frm.txtMsg.Text = "Bezig met zoeken in map " + sPath + "...";
                         PMmisc.DoEvents();
                         // KAN ZOMAAR SNEL RECURSIEF GAAN
                         VulVirtualPMdt_OngeregistreerdeBestanden(sPath);
@@ -198,12 +198,12 @@ namespace BRANODEX.File.DocMaker
                     // holding "temp", not only exact matches.
                     if (!sExt.Contains(".tmp") && !sExt.Contains("temp") && !sExt.Contains(".exe"))
                     {
-                        if (PMmisc.SStripFilePath(sPath.ToString()).Length > 255)
+                        if (PMmisc.SStripFilePath(sPath).Length > 255)
                         {
                             Cursor = Cursors.Arrow;
                             Mouse.OverrideCursor = null;
                             if (PMmisc.msgBoxInfo("Bestand gevonden waarvan pad + bestandsnaam te veel tekens bevatten: " + Environment.NewLine + Environment.NewLine +
-                                    sPath.ToString() + Environment.NewLine + Environment.NewLine + "Dit bestand wordt NIET meegenomen in de procedure en kan NIET worden geregistreerd. " +
+                                    sPath + Environment.NewLine + Environment.NewLine + "Dit bestand wordt NIET meegenomen in de procedure en kan NIET worden geregistreerd. " +
                                     "U wordt geadviseerd paden en bestandsnamen aan te passen." + Environment.NewLine + Environment.NewLine + "Wilt u doorgaan met zoeken naar ongeregistreerde bestanden?",
                                     MessageBoxButton.YesNo, null) == MessageBoxResult.No)
                             {
@@ -213,7 +213,7 @@ namespace BRANODEX.File.DocMaker
                         else
                         {
                             iDocid = 0;
-                            string path = sPath.ToString();
+                            string path = sPath;
                             path = path.ToLower(); // kleine letters, anders geen match met de registratietabel
 
                             try
