@@ -43,7 +43,7 @@ namespace BRANODEX.SbrReportsClient
             PmSbrReportsServiceLocatie serviceLocatieEnum = serviceLocatie.ToString().ParseEnum<PmSbrReportsServiceLocatie>();
             if (serviceLocatieEnum == PmSbrReportsServiceLocatie.None)
             {
-                throw new AcceptSbrException(string.Format("Er is een niet geldige PmServiceLocatie gekozen. Er is geen webserviceadres beschikbaar!"));
+                throw new AcceptSbrException("Er is een niet geldige PmServiceLocatie gekozen. Er is geen webserviceadres beschikbaar!");
             }
             // The enum's description attribute holds the endpoint URL. This URL decides both the
             // address and the transport security.
@@ -422,12 +422,11 @@ namespace BRANODEX.SbrReportsClient
             {
                 // Any failure returns an empty response instead of throwing. Callers must inspect
                 // the response fields to detect errors.
-                return reportsClient.RegisterClientWithIntermediair(pmAuth, kvkNummer, berichtSoort, PmRecordRelatieId, forceChangeOfRegistration); ;
+                return reportsClient.RegisterClientWithIntermediair(pmAuth, kvkNummer, berichtSoort, PmRecordRelatieId, forceChangeOfRegistration);
             }
             catch
             {
-                var response = new ResponseRegisterClientWithIntermediair();
-                return response;
+                return new ResponseRegisterClientWithIntermediair();
             }
         }
 
