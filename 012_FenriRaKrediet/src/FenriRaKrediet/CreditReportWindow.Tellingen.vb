@@ -183,7 +183,7 @@ Partial Public Class CreditReportWindow
 
         ' TOTALISEREN
         For iTeller = 0 To iAantalInkomen
-            Dim sInkomen As String = CType(aBreedInkomen(iTeller).ToString, String)
+            Dim sInkomen As String = aBreedInkomen(iTeller).ToString
             If sInkomen = "" Then
                 'nothing to do
             Else
@@ -193,7 +193,7 @@ Partial Public Class CreditReportWindow
 
         ' The sum is returned as text in the current culture. Callers feed it back through
         ' HaalWaarde, so the formatting and the parsing must use the same culture.
-        Return CType(dSom.ToString, String)
+        Return dSom.ToString
     End Function
 
 
@@ -219,7 +219,7 @@ Partial Public Class CreditReportWindow
         Dim dSom As Double = HaalWaarde(aBreedInkomen(0).ToString)
 
         For iTeller = 1 To iAantalInkomen
-            Dim sInkomen As String = CType(aBreedInkomen(iTeller).ToString, String)
+            Dim sInkomen As String = aBreedInkomen(iTeller).ToString
             If sInkomen = "" Then
                 'nothing to do
             Else
@@ -227,7 +227,7 @@ Partial Public Class CreditReportWindow
             End If
         Next
 
-        Return CType(dSom.ToString, String)
+        Return dSom.ToString
     End Function
 
 
