@@ -400,7 +400,7 @@ notfound:
                 If Me.txtLegalReserves.Text <> "" Then sToelichtingEquity = sToelichtingEquity & " " & sHulp
                 sHulp = dR("Statutaire reserves_Tekst").ToString.Trim
                 If Me.txtStatutoryReserves.Text <> "" Then sToelichtingEquity = sToelichtingEquity & " " & sHulp
-                Dim dg As String = CStr(Me.txtRetainedEarnings.Text)
+                Dim dg As String = Me.txtRetainedEarnings.Text
                 ' An empty or non-numeric retained earnings value adds no reserve text. A negative
                 ' value selects the negative text; for example, -1500 picks "Algemene reserve
                 ' Negatief_Tekst", while 0 or 1500 pick the normal one.
