@@ -391,9 +391,7 @@ Partial Public Class CreditReportWindow
         Me.pmWindowHeader.SubTitle = pub_sBedrijfsNaam & " - " & KlantNr
 
         '2015-11-13 hier wordt soms foutief een rapportage actief
-        Dim iRapportID As Integer = pub_iRelatiePickerRapportID
-
-        iActieveRapportage = CInt(iRapportID)
+        iActieveRapportage = pub_iRelatiePickerRapportID
 
         ' Zero means the picker gave no report. Fall back to the report stored for this message
         ' type, relation and year. If the lookup fails, the value stays 0 and the new-report flow
