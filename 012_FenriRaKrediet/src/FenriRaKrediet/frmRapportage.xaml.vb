@@ -427,8 +427,7 @@ Partial Public Class CreditReportWindow4
     Private Function ZetChr34(sTekst As String) As String
 
         If sTekst Is Nothing Then sTekst = ""
-        Dim s As String = Chr(34) & sTekst.Replace(Chr(34), "\" & Chr(34)) & Chr(34)
-        Return s
+        Return Chr(34) & sTekst.Replace(Chr(34), "\" & Chr(34)) & Chr(34)
 
     End Function
     ''' <summary>
@@ -468,9 +467,7 @@ Partial Public Class CreditReportWindow4
         ' The delivery date is always today, in the same format as the period dates.
         Dim sDatumAanlevering As String = "AanleverDatum=" & Format(Today, sXbrlDatum) & "|"
 
-        Dim sKlantData As String = sXbrlKvkBedrijf & sXbrlSbiBedrijf & sBedrijfsNaam & sAdres & sHuisnummer & sToevoeging & sPostcode & sPlaats & sLand & sRapJaar & sStartDatum & sEindDatum & sDatumAanlevering
-
-        Return sKlantData
+        Return sXbrlKvkBedrijf & sXbrlSbiBedrijf & sBedrijfsNaam & sAdres & sHuisnummer & sToevoeging & sPostcode & sPlaats & sLand & sRapJaar & sStartDatum & sEindDatum & sDatumAanlevering
 
     End Function
 
