@@ -270,8 +270,7 @@ EndSub:
     End Sub
 
     Private Function ZetChr34(ByVal sTekst As String) As String
-        Dim sResultaatTekst As String = clsFuncties.ArgumentMetAanhalingstekens(sTekst)
-        Return sResultaatTekst
+        Return clsFuncties.ArgumentMetAanhalingstekens(sTekst)
     End Function
 
     ''' <summary>
