@@ -466,8 +466,7 @@ Partial Public Class BalanceSheetNotesWindow2
         End If
 
         ' Let op: procedure gebruikt deze txt standaard als omschrijving.
-        Dim sResult As String = aRows(0)("Subcodes").ToString
-        Return sResult
+        Return aRows(0)("Subcodes").ToString
 
     End Function
 
