@@ -290,8 +290,7 @@ Partial Public Class IcpDeclarationWindow
     Private Function WrapInQuotes(ByVal sTekst As String) As String
         ' Quotes inside sTekst are not escaped, so a value containing one would end the argument
         ' early. Callers must strip them first, as XbrlKlantDataGenerate does.
-        Dim sTekstMetChr34 As String = Chr(34) & sTekst & Chr(34)
-        Return sTekstMetChr34
+        Return Chr(34) & sTekst & Chr(34)
     End Function
 
     Private Function XbrlKlantDataGenerate() As String
