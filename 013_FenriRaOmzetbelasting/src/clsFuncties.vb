@@ -26,18 +26,18 @@ Public Class clsFuncties
             ' Monthly: tijdvak is the month number (1-12). A value outside that range makes New
             ' Date throw. The end date counts back from 1 January of the next year, e.g. tijdvak 3
             ' gives AddMonths(-9) = 1 April, minus one day = 31 March.
-            Case 0 : dBegindatum = New Date(iJaar, iTijdvak, 1)
+            Case PMspecials.Aangifteperiode.Maand : dBegindatum = New Date(iJaar, iTijdvak, 1)
                 dEinddatum = New Date(iJaar + 1, 1, 1)
                 dEinddatum = dEinddatum.AddMonths(iTijdvak - 12)
                 dEinddatum = dEinddatum.AddDays(-1)
             ' Quarterly: tijdvak 2 starts in month 4 and ends on 30 June.
-            Case 1 : dBegindatum = New Date(iJaar, iTijdvak * 3 - 2, 1)
+            Case PMspecials.Aangifteperiode.Kwartaal : dBegindatum = New Date(iJaar, iTijdvak * 3 - 2, 1)
                 dEinddatum = dBegindatum 'Berekening op basis van Begindatum
                 dEinddatum = dEinddatum.AddMonths(3)
                 dEinddatum = dEinddatum.AddDays(-1)
-            Case 2 : dBegindatum = New Date(iJaar, 1, 1)
+            Case PMspecials.Aangifteperiode.Jaar : dBegindatum = New Date(iJaar, 1, 1)
                 dEinddatum = New Date(iJaar, 12, 31)
-            Case 3 : dBegindatum = New Date(iJaar, 1, 1)
+            Case PMspecials.Aangifteperiode.Boekjaarkwartaal : dBegindatum = New Date(iJaar, 1, 1)
                 ' Period type 3 runs three months from a start shifted from January of iJaar.
                 ' Tijdvak 1 starts in November of the previous year and ends on the last day of
                 ' January. Tijdvak 2 starts in December of the previous year, and tijdvak 3 to 8
@@ -54,7 +54,7 @@ Public Class clsFuncties
                 dEinddatum = dBegindatum 'Berekening op basis van Begindatum
                 dEinddatum = dEinddatum.AddMonths(3)
                 dEinddatum = dEinddatum.AddDays(-1)
-            Case 4 : dBegindatum = New Date(iJaar, 1, 1)
+            Case PMspecials.Aangifteperiode.TweeMaands : dBegindatum = New Date(iJaar, 1, 1)
                 If iTijdvak = 1 Then 'Vrijstelling Kleine Ondernemersregeling
                 ElseIf iTijdvak = 2 Then
                     dBegindatum = dBegindatum.AddMonths(3)
