@@ -74,13 +74,13 @@ Partial Public Class RelationPickerWindow
             If Me.pubiAangifteperiode = -1 Then
                 Me.optAangifteperiodeAlle.IsChecked = True
             Else
-                If Me.pubiAangifteperiode = 0 Then
+                If Me.pubiAangifteperiode = PMspecials.Aangifteperiode.Maand Then
                     Me.optAangifteperiodeMaand.IsChecked = True
-                ElseIf Me.pubiAangifteperiode = 1 Then
+                ElseIf Me.pubiAangifteperiode = PMspecials.Aangifteperiode.Kwartaal Then
                     Me.optAangifteperiodeKwartaal.IsChecked = True
-                ElseIf Me.pubiAangifteperiode = 2 Then
+                ElseIf Me.pubiAangifteperiode = PMspecials.Aangifteperiode.Jaar Then
                     Me.optAangifteperiodeJaar.IsChecked = True
-                ElseIf Me.pubiAangifteperiode = 3 Then
+                ElseIf Me.pubiAangifteperiode = PMspecials.Aangifteperiode.Boekjaarkwartaal Then
                     Me.optAangifteperiodeBoekjaarkwartaal.IsChecked = True
                 End If
 
