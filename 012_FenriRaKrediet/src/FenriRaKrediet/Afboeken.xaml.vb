@@ -419,11 +419,9 @@ Partial Public Class CreditReportWindow4
 	Private Sub ZichtbaarheidJaarrekeningType()
 		Dim sElementID As String
 		Dim sElementJaarrekeningType As String = ""
-		Dim sJaarrekeningCode As String = ""
-		sJaarrekeningCode = sActieveJaarrekeningType
 		' Only consolidated and partially consolidated statements use the "C" elements and enable
 		' the consolidation buttons.
-		Select Case sJaarrekeningCode
+		Select Case sActieveJaarrekeningType
 			Case "Geconsolideerd", "Partieel geconsolideerd"
 				sElementJaarrekeningType = "C"
 				cmdAlgemeenSpecificatieConsolidatieVolledig.IsEnabled = True
@@ -519,10 +517,9 @@ Partial Public Class CreditReportWindow4
 		Next
 
 		sElementRechtsvorm = ""
-		Dim sJaarrekeningCode As String = sActieveJaarrekeningType
 		' For "Vennootschappelijk" the "C" elements are rejected too. Other report types skip this
 		' check.
-		If sJaarrekeningCode = "Vennootschappelijk" Then
+		If sActieveJaarrekeningType = "Vennootschappelijk" Then
 			sElementRechtsvorm = "C"
 		End If
 		If sElementRechtsvorm <> "" Then
@@ -554,8 +551,7 @@ Partial Public Class CreditReportWindow4
 			Case Else
 		End Select
 
-		Dim sJaarrekeningCode As String = sActieveJaarrekeningType
-		Select Case sJaarrekeningCode
+		Select Case sActieveJaarrekeningType
 			Case "Vennootschappelijk"
 				If sID = "ConsolidationFullyIncludedSpecification" Or sID = "ConsolidationPartiallyIncludedSpecification" Or
 					sID = "NonConsolidationSubsidiaryWithoutCorporateRightsSpecification" Or
