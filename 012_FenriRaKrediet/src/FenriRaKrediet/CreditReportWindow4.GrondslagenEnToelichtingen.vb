@@ -207,8 +207,7 @@ Partial Public Class CreditReportWindow4
     ''' fields untouched.
     ''' </summary>
     Private Sub ZetTotalenToelichtingBalans()
-        Dim sID As String = sToelichtingBalansMeervoudigID
-        Select Case sID
+        Select Case sToelichtingBalansMeervoudigID
             Case "RentContractsSpecification"
                 Dim sBedrag = ""
                 ' With no rows, the field is set to empty rather than "0".
