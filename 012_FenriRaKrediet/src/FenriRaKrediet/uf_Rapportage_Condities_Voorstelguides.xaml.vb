@@ -302,8 +302,7 @@ Partial Public Class CreditReportWindow2
                 ' A missing balance becomes "0", so every amount column holds a numeric string
                 ' before the costs are combined below.
                 If sSaldo = "" Then sSaldo = "0"
-                Dim sTurnoverOperation As String = sSaldo
-                drToe("TurnoverOperation") = sTurnoverOperation
+                drToe("TurnoverOperation") = sSaldo
 
 
                 sSaldo = HaalSaldoUitTordeLixElement("CostsRawMaterialsConsumables")
