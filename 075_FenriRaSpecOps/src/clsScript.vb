@@ -57,8 +57,7 @@ Public Class clsScript
 
         Dim i2 As Integer = 0
         i2 = sTxt.IndexOf("#1")
-        Dim sRes As String = sTxt.Substring(i2).TrimEnd
-        Return sRes
+        Return sTxt.Substring(i2).TrimEnd
 
     End Function
 
