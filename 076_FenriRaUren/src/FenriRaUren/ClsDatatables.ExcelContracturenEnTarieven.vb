@@ -35,8 +35,7 @@ Partial Public Class ClsDatatables
                           Order By Jaar Descending, Week Descending, PersoneelsID
                           Select Jaar, Week, Werkcode, Omschrijving, NaamPersoneel, PersoneelsID, UrenIndirect
 
-        Dim DistinctDataTable = LINQToDataTable(SourceQuery)
-        Return DistinctDataTable
+        Return LINQToDataTable(SourceQuery)
     End Function
 
     Public Shared Function LINQToDataTable(Of T)(ByVal linqList As IEnumerable(Of T)) As DataTable

@@ -202,8 +202,7 @@ Class ProductiviteitsOverzichtForm : Inherits System.Windows.Window
         Dim sCurrentDate As String = PMFuncties.sGetQueryDatumString(dCurrentDate)
 
         ' Returns Van of the DatumTabel13 row whose Van..TM range contains the date.
-        Dim dDateFirstDayOfWeek As DateTime = CDate(PMdb.GetValue("Van", "DatumTabel13", "Van<=" + "'" + sCurrentDate + "'" + " AND TM>=" + "'" + sCurrentDate + "'"))
-        Return dDateFirstDayOfWeek
+        Return CDate(PMdb.GetValue("Van", "DatumTabel13", "Van<=" + "'" + sCurrentDate + "'" + " AND TM>=" + "'" + sCurrentDate + "'"))
 
     End Function
 
