@@ -104,8 +104,7 @@ Public Class ClsFotoos
         Dim dlg As New OpenFileDialog
         dlg.Filter = "JPEG Files|*.jpg"
         dlg.ShowDialog()
-        Dim FullPath As String = dlg.FileName
-        Return FullPath
+        Return dlg.FileName
     End Function
     ''' <summary>
     ''' Returns False only when reading the configuration throws, after the error has been shown.
