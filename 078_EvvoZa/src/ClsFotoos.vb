@@ -89,8 +89,7 @@ Public Class ClsFotoos
         Dim ofdPhoto As New Microsoft.Win32.OpenFileDialog
         ofdPhoto.Filter = "JPEG Files|*.jpg"
         ofdPhoto.ShowDialog()
-        Dim strFileName As String = ofdPhoto.FileName
-        Return strFileName
+        Return ofdPhoto.FileName
     End Function
 
     ''' <summary>
