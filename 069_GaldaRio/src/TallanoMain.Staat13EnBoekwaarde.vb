@@ -21,16 +21,16 @@ Partial Module TallanoMain
 
         Dim drNieuw As DataRow
         Dim drTallano As DataRow
-        Dim sGroepcode As String
+        Dim sTallanoID As String
         Dim oCmdStr As String
 
-        Dim ds14 = New DataSet
+        Dim dsAfschrijving = New DataSet
         oCmdStr = "SELECT * From Afschrijving WHERE BoekJaar = " & nJaar
         DA1 = New OleDb.OleDbDataAdapter(oCmdStr, Conn1)
-        DA1.Fill(ds14, "Afschrijving")
-        Dim nRows As Integer = ds14.Tables("Afschrijving").Rows.Count
+        DA1.Fill(dsAfschrijving, "Afschrijving")
+        Dim nRows As Integer = dsAfschrijving.Tables("Afschrijving").Rows.Count
         For Each drTallano In ds10.Tables("Tallano").Rows
-            sGroepcode = drTallano.Item("TallanoID")
+            sTallanoID = drTallano.Item("TallanoID")
             drNieuw = ds10.Tables("Staat13").NewRow
             drNieuw.Item("TallanoID") = drTallano("TallanoID")
             drNieuw.Item("Code") = drTallano("Code")
@@ -69,7 +69,7 @@ Partial Module TallanoMain
             Dim depTable As afschrijfRegel()
             ' The cache key holds the TallanoID and the Mutatie flag, so each flag keeps its own
             ' cached table for this asset.
-            Dim sCacheKey As String = sGroepcode & "|" & Mutatie.ToString
+            Dim sCacheKey As String = sTallanoID & "|" & Mutatie.ToString
             If Not DepreciationTables.ContainsKey(sCacheKey) Then
                 depTable = DepreciationTable(drTallano, dtMutatie, True)
                 DepreciationTables.Add(sCacheKey, depTable)
