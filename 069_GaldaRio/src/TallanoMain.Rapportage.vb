@@ -231,11 +231,10 @@ Partial Module TallanoMain
 
                 'Bepaal nu de boekwaarden 
                 Dim Weergave() As afschrijfRegel
-                Dim rowTallano As DataRow = atvRow
 
                 ' The depreciation table is looked up by TallanoID as a string key, and a Hashtable
                 ' returns Nothing for a missing key. The amounts passed in start at 0.
-                Weergave = SetView(DepreciationTables(TallanoID.ToString), Boekjaar, AstaatMethode, AstaatPeriode, Fisc, BoekwaardeBegin, BoekwaardeEind, AanschafBoekJaar, AfschrijfBoekJaar, BoekwaardeVerkocht, BoekWaardeAfvoer, BoekWinst, rowTallano.Item("DatumAanschaf"), AstaatRestwaarde, AfvoerDatum)
+                Weergave = SetView(DepreciationTables(TallanoID.ToString), Boekjaar, AstaatMethode, AstaatPeriode, Fisc, BoekwaardeBegin, BoekwaardeEind, AanschafBoekJaar, AfschrijfBoekJaar, BoekwaardeVerkocht, BoekWaardeAfvoer, BoekWinst, atvRow.Item("DatumAanschaf"), AstaatRestwaarde, AfvoerDatum)
 
                 ' A NaN would otherwise end up in the report amounts.
                 If Double.IsNaN(AfschrijfBoekJaar) Then AfschrijfBoekJaar = 0

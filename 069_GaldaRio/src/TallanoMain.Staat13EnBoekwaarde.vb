@@ -77,12 +77,11 @@ Partial Module TallanoMain
             Dim table As afschrijfRegel() = CType(DepreciationTables(sCacheKey), afschrijfRegel())
             Dim av As afschrijfRegel() = SetView(table, nJaar, 1, pPeriode, Fiscaal, dVal1, dVal2, dVal3, dVal4, dzero,
                 dVal5, dVal6, drTallano.Item("DatumAanschaf"), dVal7, depr)
-            Dim t = av
             drNieuw.Item("Totaal") = 0
             For Periode = 1 To pPeriode
                 ' SetView's result is indexed by period number, so it must have at least pPeriode
                 ' + 1 entries.
-                If Fiscaal Then drNieuw(Periode) = t(Periode).BedragFisc Else drNieuw(Periode) = t(Periode).BedragBE
+                If Fiscaal Then drNieuw(Periode) = av(Periode).BedragFisc Else drNieuw(Periode) = av(Periode).BedragBE
                 drNieuw.Item("Totaal") += drNieuw(Periode)
             Next
             ds10.Tables("Staat13").Rows.Add(drNieuw)
