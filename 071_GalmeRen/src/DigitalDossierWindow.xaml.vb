@@ -1256,7 +1256,7 @@ Partial Public Class DigitalDossierWindow
         If Not Directory.Exists(Dest) Then Directory.CreateDirectory(Dest)
         Dim sEnt As String
         For Each sEnt In Directory.GetFileSystemEntries(Src)
-            frm.txtMsg.Text = "Bezig met kopiëren van " & sEnt.ToString & "..."
+            frm.txtMsg.Text = "Bezig met kopiëren van " & sEnt & "..."
             PMmisc.DoEvents()
             If IO.Directory.Exists(sEnt) Then
                 CopyDirectory(sEnt, Dest & Path.GetFileName(sEnt))

@@ -238,7 +238,7 @@ Partial Public Class frmRelatieDossier
                 Else
                     ' priv_frm must already exist before this method runs. DoEvents lets the
                     ' dialog redraw during the walk.
-                    priv_frm.txtMsg.Text = "Bezig met controleren van bestand: " & sWorking.ToString & "..."
+                    priv_frm.txtMsg.Text = "Bezig met controleren van bestand: " & sWorking & "..."
                     PMmisc.DoEvents()
                     sRoot = Path.GetDirectoryName(sWorking)                 'bv: E:\InstallatiesSTORM
 
@@ -253,7 +253,7 @@ Partial Public Class frmRelatieDossier
                         sFileNaamNieuw = ClsDocmanagement.Dossier_ASCIIconversie(sFileNameZonderExtensie)
 
                         'Windows: hernoemen van bestand
-                        Dim sSourceFile As String = sWorking.ToString
+                        Dim sSourceFile As String = sWorking
                         Dim sDestFile As String = sRoot & "\" & sFileNaamNieuw & sExtension
 
                         ' A refused rename is logged and the walk continues with the next file.
