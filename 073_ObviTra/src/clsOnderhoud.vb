@@ -1662,12 +1662,12 @@ Public Class clsOnderhoud
 
                         ' A folder that already has the right name is left alone, so the method
                         ' can be run again without effect.
-                        If Src.ToString <> IO.Path.Combine(sFileRoot, iPersoonID.ToString & " - " & sPersoneelsID) Then
+                        If Src <> IO.Path.Combine(sFileRoot, iPersoonID.ToString & " - " & sPersoneelsID) Then
                             Try
                                 ' Directory.Move throws when the target name already exists. The
                                 ' inner Catch then skips this folder, and its stored paths stay
                                 ' unchanged.
-                                IO.Directory.Move(Src.ToString, IO.Path.Combine(sFileRoot, iPersoonID.ToString & " - " & sPersoneelsID))
+                                IO.Directory.Move(Src, IO.Path.Combine(sFileRoot, iPersoonID.ToString & " - " & sPersoneelsID))
 
                                 If IO.Directory.Exists(IO.Path.Combine(sFileRoot, iPersoonID.ToString & " - " & sPersoneelsID)) Then
                                     Try
@@ -1874,7 +1874,7 @@ Public Class clsOnderhoud
                     If ClsDocmanagement.Dossier_ASCIIfout(sNewFilename) Then
                         sCleanFilename = ClsDocmanagement.Dossier_ASCIIconversie(sNewFilename)
 
-                        Dim sourceFile As String = Dir.ToString
+                        Dim sourceFile As String = Dir
                         Dim destFile As String = sFileRoot & "\" & sCleanFilename & sExtension
 
                         'file ombouwen naar juiste naam
