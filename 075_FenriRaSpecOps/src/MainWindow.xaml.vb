@@ -1308,8 +1308,8 @@ Public Class SpecOpsWindow
                         Dim sWaarde As String = ""
 
                         If Not Me.Name.ToString = "" Then
-                            lstTMP.Omschrijving = sOmschrijving.ToString
-                            sWaarde = sSoftwareVersie.ToString
+                            lstTMP.Omschrijving = sOmschrijving
+                            sWaarde = sSoftwareVersie
                             If InstalledPrograms(i).IsUpdate = True Then
                                 sWaarde = sWaarde & " (= update)"
                             End If
