@@ -181,7 +181,7 @@ Partial Public Class frmRelatieDossier
         For Each Bestand As String In Bestanden
             If IO.Directory.Exists(Bestand) Then
                 ' Directory
-                Me.priv_frm.txtMsg.Text = "Bezig met doorzoeken van map: " & Bestand.ToString & "..."
+                Me.priv_frm.txtMsg.Text = "Bezig met doorzoeken van map: " & Bestand & "..."
                 ' Lets the progress window repaint with the current folder while the search runs
                 ' on the UI thread.
                 Me.PMmisc.DoEvents()
