@@ -952,9 +952,9 @@ Public Class SpecOpsWindow
                 Dim str As New System.Text.StringBuilder()
                 For Each logicalDriveName As String In System.Environment.GetLogicalDrives
                     If str.ToString = "" Then
-                        str.Append(logicalDriveName.ToString)
+                        str.Append(logicalDriveName)
                     Else
-                        str.Append(" - " & logicalDriveName.ToString)
+                        str.Append(" - " & logicalDriveName)
                     End If
                 Next
                 lstTMP.Tekst = str.ToString
