@@ -58,7 +58,7 @@ Partial Public Class TimeRegistrationWindow
          PMdtArtikelenOfWerkcodes = New DataTable
 
          'werkcodes of artikelen ophalen naargelang iRegistratietype
-         If priv_RegistratieTypeValue = 0 Then               'werkcodes ophalen
+         If priv_RegistratieTypeValue = RegistratieType.RegistratieType_Undefined Then               'werkcodes ophalen
 
             PMdtArtikelenOfWerkcodes = PMDTfiller.dtGetWerkcodesOfArtikelen(_database, sQueryDatum, priv_RegistratieTypeValue, False)
 

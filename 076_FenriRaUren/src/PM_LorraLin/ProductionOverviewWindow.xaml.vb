@@ -24,7 +24,7 @@ Partial Public Class ProductionOverviewWindow
       End If
     End If
 
-    iKlantenType = 0
+    iKlantenType = KlantenType.Beide
     ' Both checked maps to 0 (Beide), only organisations to 1, only private customers to 2. The
     ' both-unchecked case also maps to Beide.
     If (Me.chkKlantenOrganisaties.IsChecked = True AndAlso Me.chkKLantenParticulieren.IsChecked = True) OrElse (Me.chkKlantenOrganisaties.IsChecked = False AndAlso Me.chkKLantenParticulieren.IsChecked = False) Then
