@@ -171,14 +171,12 @@ Partial Public Class DocumentRegistrationOverview
     Private Sub btnVorige_Click(sender As Object, e As RoutedEventArgs)
         ' SelectedDate.Value needs a date. These buttons are only enabled in specific-date mode,
         ' which sets today's date.
-        Dim TijdelijkeDatum As Date = Me.dpDatum.SelectedDate.Value.AddDays(-1)
-        Me.dpDatum.SelectedDate = TijdelijkeDatum
+        Me.dpDatum.SelectedDate = Me.dpDatum.SelectedDate.Value.AddDays(-1)
         VulComboBoxenTab1()
     End Sub
 
     Private Sub btnVolgende_Click(sender As Object, e As RoutedEventArgs)
-        Dim TijdelijkeDatum As Date = Me.dpDatum.SelectedDate.Value.AddDays(1)
-        Me.dpDatum.SelectedDate = TijdelijkeDatum
+        Me.dpDatum.SelectedDate = Me.dpDatum.SelectedDate.Value.AddDays(1)
         VulComboBoxenTab1()
     End Sub
 
