@@ -210,8 +210,7 @@ Public Class SpecOpsWindow
                 ElseIf i = 2 Then
                     lstTMP.Omschrijving = "PM program path"
                     If sLogon = "Admin" Then
-                        Dim SomeString As String = BRANODEX.Configuration.ConfigService.Current.ProgPath
-                        lstTMP.Tekst = SomeString
+                        lstTMP.Tekst = BRANODEX.Configuration.ConfigService.Current.ProgPath
                     Else
                         lstTMP.Tekst = "Verborgen"
                     End If
@@ -219,8 +218,7 @@ Public Class SpecOpsWindow
                 ElseIf i = 3 Then
                     lstTMP.Omschrijving = "PM User Settings"
                     If sLogon = "Admin" Then
-                        Dim SomeString As String = BRANODEX.Configuration.ConfigService.Current.UserPath
-                        lstTMP.Tekst = SomeString
+                        lstTMP.Tekst = BRANODEX.Configuration.ConfigService.Current.UserPath
                     Else
                         lstTMP.Tekst = "Verborgen"
                     End If
@@ -228,8 +226,7 @@ Public Class SpecOpsWindow
                 ElseIf i = 4 Then
                     lstTMP.Omschrijving = "PM Machine Settings"
                     If sLogon = "Admin" Then
-                        Dim SomeString As String = BRANODEX.Configuration.ConfigService.Current.MachinePath
-                        lstTMP.Tekst = SomeString
+                        lstTMP.Tekst = BRANODEX.Configuration.ConfigService.Current.MachinePath
                     Else
                         lstTMP.Tekst = "Verborgen"
                     End If
@@ -237,8 +234,7 @@ Public Class SpecOpsWindow
                 ElseIf i = 5 Then
                     lstTMP.Omschrijving = "PM Server Settings"
                     If sLogon = "Admin" Then
-                        Dim SomeString As String = BRANODEX.Configuration.ConfigService.Current.ServerPath
-                        lstTMP.Tekst = SomeString
+                        lstTMP.Tekst = BRANODEX.Configuration.ConfigService.Current.ServerPath
                     Else
                         lstTMP.Tekst = "Verborgen"
                     End If
@@ -265,8 +261,7 @@ Public Class SpecOpsWindow
                         While rsTMP.Read
                             sTekst = "Aantal actieve gebruikers in PM Software"
                             lstTMP.Omschrijving = sTekst
-                            Dim SomeString As String = rsTMP("iGebruikers").ToString
-                            lstTMP.Tekst = String.Format("{0:#,###,##0}", Convert.ToDouble(SomeString))
+                            lstTMP.Tekst = String.Format("{0:#,###,##0}", Convert.ToDouble(rsTMP("iGebruikers").ToString))
                         End While
                         rsTMP.Close()
                     Catch ex As Exception
@@ -276,8 +271,7 @@ Public Class SpecOpsWindow
                         While rsTMP.Read
                             sTekst = "Aantal actieve gebruikers in PM-Record"
                             lstTMP.Omschrijving = sTekst
-                            Dim SomeString As String = rsTMP("iGebruikers").ToString
-                            lstTMP.Tekst = String.Format("{0:#,###,##0}", Convert.ToDouble(SomeString))
+                            lstTMP.Tekst = String.Format("{0:#,###,##0}", Convert.ToDouble(rsTMP("iGebruikers").ToString))
                         End While
                         rsTMP.Close()
                     End Try
@@ -290,8 +284,7 @@ Public Class SpecOpsWindow
                         While rsTMP.Read
                             sTekst = "Aantal aangemelde gebruikers in PM-Record"
                             lstTMP.Omschrijving = sTekst
-                            Dim SomeString As String = rsTMP("iGebruikers").ToString
-                            lstTMP.Tekst = String.Format("{0:#,###,##0}", Convert.ToDouble(SomeString))
+                            lstTMP.Tekst = String.Format("{0:#,###,##0}", Convert.ToDouble(rsTMP("iGebruikers").ToString))
                         End While
                         rsTMP.Close()
                     Catch ex As Exception
