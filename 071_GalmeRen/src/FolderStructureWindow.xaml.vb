@@ -31,10 +31,10 @@ Partial Public Class FolderStructureWindow
             tvi_1_gekozen_level = CType(tvSchemaVoorbeeld.SelectedItem, TreeViewItem)
             'check for laagste level
             If tvi_1_gekozen_level Is Nothing Then Exit Sub
-            Dim tmp As String = tvi_1_gekozen_level.Tag.ToString
+            Dim sTag As String = tvi_1_gekozen_level.Tag.ToString
             ' The first character of the Tag is the level number; the menu rules compare it with
             ' the Tag of each right-clicked folder.
-            sLaagsteLevel = tmp.Substring(0, 1)
+            sLaagsteLevel = sTag.Substring(0, 1)
         Catch ex As Exception
             Exit Sub
         End Try
@@ -226,7 +226,7 @@ Partial Public Class FolderStructureWindow
         mnuItemVerwijderenUitGekozenStructuur.IsEnabled = True
         Dim waardeTmp As String = ""
         Try
-            Dim tmp As String = tvi_gekozen_level.Tag.ToString.Substring(0, 1)
+            Dim sAangeklikteLevel As String = tvi_gekozen_level.Tag.ToString.Substring(0, 1)
             ' Only the "Jaar (year)" header, longer than four characters, counts as the year
             ' folder for changing the year.
             If tvi_gekozen_level.Header.ToString.Length > 4 Then
@@ -241,21 +241,21 @@ Partial Public Class FolderStructureWindow
             If optStructuurDelete.IsChecked = False Then ' Structuur aanvullen
                 ' A Tag starting with "X" suppresses the menu. CInt("X") below then throws, and
                 ' the Catch disables every item.
-                If tmp = "X" Then e.Handled = True
+                If sAangeklikteLevel = "X" Then e.Handled = True
                 'If level hoger is dan laagste level laatste map -> niet toevoegen
-                If CInt(sLaagsteLevel) > CInt(tmp) Then ' Hierdoor is alles vanaf hoofdmap toe te voegen.
+                If CInt(sLaagsteLevel) > CInt(sAangeklikteLevel) Then ' Hierdoor is alles vanaf hoofdmap toe te voegen.
                     mnuItemToevoegenAanGekozenStructuur.IsEnabled = False
                     mnuItemWijzigenVanGekozenStructuur.IsEnabled = False
                     mnuItemVerwijderenUitGekozenStructuur.IsEnabled = False
                 End If
                 ' The chosen level itself may get new subfolders but cannot be renamed or removed.
-                If CInt(sLaagsteLevel) = CInt(tmp) Then  'Aangeklikte level is hetzelfde als het niveau van de laagste map-'t feitelijke niveau
+                If CInt(sLaagsteLevel) = CInt(sAangeklikteLevel) Then  'Aangeklikte level is hetzelfde als het niveau van de laagste map-'t feitelijke niveau
                     'Wel toestaan toevoegen van nieuwe map-verder naar beneden
                     mnuItemWijzigenVanGekozenStructuur.IsEnabled = False
                     mnuItemVerwijderenUitGekozenStructuur.IsEnabled = False
                 End If
                 ' Level 5 is Submap4, the deepest column, so nothing can be added below it.
-                If tmp = "5" Then
+                If sAangeklikteLevel = "5" Then
                     mnuItemToevoegenAanGekozenStructuur.IsEnabled = False
                 End If
             Else
@@ -285,7 +285,7 @@ Partial Public Class FolderStructureWindow
         Try
             Dim parentTvI As TreeViewItem
             Dim nweJaar As String
-            Dim tmp As DataRow
+            Dim dr As DataRow
             'first select the jaar folder.  
             parentTvI = CType(tvGekozenStructuur.SelectedItem, TreeViewItem)
             nweJaar = PMmisc.GetValueFromSelectedRow(PMmisc.GetSelectedDataRowFromCombo(cmbJaarTab3), "Jaar").ToString
@@ -297,8 +297,8 @@ Partial Public Class FolderStructureWindow
             parentTvI.Header = "Jaar" & " (" & nweJaar & ")"
 
             'Now adjust the levels
-            For Each tmp In virtualFILEdt.Rows
-                tmp("Jaar") = nweJaar
+            For Each dr In virtualFILEdt.Rows
+                dr("Jaar") = nweJaar
             Next
 
             virtualFILEdt.AcceptChanges()
