@@ -123,7 +123,7 @@ Partial Public Class PersonnelCardWindow
         If pub_sWerkcodeFV = "" Then tekst = tekst & Environment.NewLine & "- feestdagen"
 
         If tekst <> "" Then
-            Dim tmp As String = "De Personeelsmodule heeft geconstateerd, dat niet alle verlof-werkcodes " _
+            Dim sMelding As String = "De Personeelsmodule heeft geconstateerd, dat niet alle verlof-werkcodes " _
                     & "zijn gedefinieerd." & Environment.NewLine _
                     & "Hierdoor kan het verlofoverzicht in de personeelskaarten inaccuraat zijn. " _
                     & "Het betreft hier de werkcode(s) t.b.v.:" & Environment.NewLine _
@@ -134,7 +134,7 @@ Partial Public Class PersonnelCardWindow
                     & "vervolgens in dit venster via het menu: 'Beheer - Wijzigen werkcodes verlof'." _
                     & Environment.NewLine & Environment.NewLine _
                     & "Het tabblad 'Verlof' kan niet getoond worden voordat alle gegevens correct zijn ingevoerd."
-            PMmisc.msgBoxInfo(tmp, MessageBoxButton.OK, Me)
+            PMmisc.msgBoxInfo(sMelding, MessageBoxButton.OK, Me)
             ' Disabling the tab and leaving here keeps the merge and the menu queries from running
             ' with an empty work code. An empty code would otherwise compare against Werkcode=''.
             tabVerlof.IsEnabled = False
