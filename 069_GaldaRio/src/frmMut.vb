@@ -351,8 +351,8 @@ Public Class frmMut
 
         End Get
         Set(ByVal Value As Integer)
-            Dim B As Boolean
-            Dim E As Boolean
+            Dim bHeeftVorige As Boolean
+            Dim bHeeftVolgende As Boolean
 
             inMutIndex = True
 
@@ -367,22 +367,22 @@ Public Class frmMut
                 dgvMutaties.Rows(Value).Selected = True
             End If
 
-            B = False
+            bHeeftVorige = False
 
             If Value > 0 Then
-                B = True
+                bHeeftVorige = True
             End If
 
-            E = False
+            bHeeftVolgende = False
 
             If Value < (MutCount - 1) Then
-                E = True
+                bHeeftVolgende = True
             End If
 
-            btnFirst.Visible = B
-            btnPrev.Visible = B
-            btnNext.Visible = E
-            btnLast.Visible = E
+            btnFirst.Visible = bHeeftVorige
+            btnPrev.Visible = bHeeftVorige
+            btnNext.Visible = bHeeftVolgende
+            btnLast.Visible = bHeeftVolgende
 
             If MutBC.Position <> Value Then
                 If Value > -1 Then
