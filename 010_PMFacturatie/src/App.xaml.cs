@@ -573,8 +573,7 @@ namespace PM_Facturatie.Windows
             {
                 // Both FontFamily and FontColor must be set when this is read. Size is narrowed
                 // from double to float for the report font.
-                var reportFont = new BRANODEX.Facturatie.Domain.ReportFont(FontSettings.FontFamily.Source, (float)FontSettings.FontSize, FontSettings.IsBold, FontSettings.IsItalic, FontSettings.FontColor.Name);
-                return reportFont;
+                return new BRANODEX.Facturatie.Domain.ReportFont(FontSettings.FontFamily.Source, (float)FontSettings.FontSize, FontSettings.IsBold, FontSettings.IsItalic, FontSettings.FontColor.Name);
             }
         }
         #endregion

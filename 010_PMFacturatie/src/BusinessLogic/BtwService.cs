@@ -217,8 +217,7 @@ namespace PM_Facturatie.BusinessLogic
 
 			// Union removes duplicates by BtwCodePlusPercentage equality and keeps the "Hoog"
 			// entries before the "Laag" entries.
-			var selectionList = btwCodesHoog.Union(btwCodesLaag).ToList();
-			return selectionList;
+			return btwCodesHoog.Union(btwCodesLaag).ToList();
 		}
 
 		private BtwCodePlusPercentage CreateVerlegdBtwCodePlusPercentage(Factuur factuur)

@@ -344,8 +344,7 @@ namespace PM_Facturatie.BusinessLogic
 
         private PaymentTermsType[] CreatePaymentTerms()
         {
-            PaymentTermsType[] paymentTermsTypes = null;
-            return paymentTermsTypes;
+            return null;
         }
 
         private PartyTaxSchemeType CreatePartyTaxScheme(string btwNummer, Land land)
