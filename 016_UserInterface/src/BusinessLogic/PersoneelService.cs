@@ -122,8 +122,7 @@ namespace BusinessLogic
         /// </summary>
         public List<Personeelslid> GetActieveGebruikers(int currentGebruikerID)
         {
-            var actieveGebruikers = this.dbContext.Personeel.Where(p => p.DatumAangemeld.HasValue && p.ID != currentGebruikerID).ToList();
-            return actieveGebruikers;
+            return this.dbContext.Personeel.Where(p => p.DatumAangemeld.HasValue && p.ID != currentGebruikerID).ToList();
         }
 
         public List<PersoneelDagVerlof> GetVerlofplanning(DateTime startdatum, DateTime einddatum)
