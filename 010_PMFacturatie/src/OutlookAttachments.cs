@@ -90,9 +90,9 @@ namespace PM_Facturatie
 
             // Converted before Attachments.Add, so an unmapped type throws before anything is
             // added to the item.
-            var attachmentType2 = GetAttachmentType(attachmentType);
+            var olAttachmentType = GetAttachmentType(attachmentType);
 
-            var attachment = Attachments.Add(filePath, attachmentType2, position, displayName);
+            var attachment = Attachments.Add(filePath, olAttachmentType, position, displayName);
 
             return new OutlookAttachment(Application, attachment);
         }
