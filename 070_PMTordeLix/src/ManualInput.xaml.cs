@@ -1064,8 +1064,8 @@ private void ExecuteOk(object sender, ExecutedRoutedEventArgs e)
         if (UpdateText)
         {
             sSQL.AppendFormat("Update bb_accountscheme set Description = '{0}' where JournalCode = '{1}' AND CompanyID = {2} AND LanguageID = '{3}'",
-        JournalDescription.Text.ToString().Replace("'", "''"),
-        JournalCode.Text.ToString().Replace("'", "''"),
+        JournalDescription.Text.Replace("'", "''"),
+        JournalCode.Text.Replace("'", "''"),
         sCompany,
         SqlText(sLanguage)
         );
@@ -1074,7 +1074,7 @@ private void ExecuteOk(object sender, ExecutedRoutedEventArgs e)
         {
             // The new account is inserted once for each language in bb_languages. The matching row
             // is added to dt with Amount 0 so it appears in the list at once.
-            sSQL.Append("INSERT INTO bb_accountscheme (JournalCode, Description, ReportingCode, CompanyID, LanguageID, InsertLanguageID) SELECT '" + JournalCode.Text.ToString().Replace("'", "''") + "', '" + JournalDescription.Text.ToString().Replace("'", "''") + "', null, '" + sCompany + "', LanguageID, '" + SqlText(sLanguage) + "'  FROM bb_languages");
+            sSQL.Append("INSERT INTO bb_accountscheme (JournalCode, Description, ReportingCode, CompanyID, LanguageID, InsertLanguageID) SELECT '" + JournalCode.Text.Replace("'", "''") + "', '" + JournalDescription.Text.Replace("'", "''") + "', null, '" + sCompany + "', LanguageID, '" + SqlText(sLanguage) + "'  FROM bb_languages");
             newRow["JournalCode"] = JournalCode.Text;
             newRow["Description"] = JournalDescription.Text;
             newRow["Amount"] = 0;
@@ -1100,7 +1100,7 @@ private void ExecuteOk(object sender, ExecutedRoutedEventArgs e)
             if (Convert.ToInt32(subCodeLijst.SelectedValue) == 0)
             {
                 sSQL.AppendFormat("delete from bb_bridge where JournalCode = '{0}' and Companyid = {1}",
-                JournalCode.Text.ToString().Replace("'", ""),
+                JournalCode.Text.Replace("'", ""),
                 sCompany
                 );
                 newRow["BridgeCode"] = System.DBNull.Value;
@@ -1109,7 +1109,7 @@ private void ExecuteOk(object sender, ExecutedRoutedEventArgs e)
             else
             {
                 sSQL.AppendFormat("update bb_bridge set BridgeCode = '{1}' where JournalCode = '{0}' and Companyid = {2}",
-                JournalCode.Text.ToString().Replace("'", ""),
+                JournalCode.Text.Replace("'", ""),
                 subCodeLijst.SelectedValue.ToString().Replace("'", ""),
                 sCompany
                 );
@@ -1120,7 +1120,7 @@ private void ExecuteOk(object sender, ExecutedRoutedEventArgs e)
         else
         {
             sSQL.AppendFormat("insert into bb_bridge (JournalCode, BridgeCode, Companyid ) VALUES( '{0}', '{1}', {2})",
-            JournalCode.Text.ToString().Replace("'", ""),
+            JournalCode.Text.Replace("'", ""),
             subCodeLijst.SelectedValue.ToString().Replace("'", ""),
             sCompany
             );
