@@ -291,7 +291,7 @@ namespace PM_Facturatie.BusinessLogic
 
         private void ShowProgressWindow(string windowTitle, bool isCancelEnabled, int count)
         {
-            progressWindow = new ProgressWindow(windowTitle, "Abonnement", count) { Owner = (System.Windows.Window)WindowService.Current.MainWindow, IsCancelEnabled = isCancelEnabled };
+            progressWindow = new ProgressWindow(windowTitle, "Abonnement", count) { Owner = WindowService.Current.MainWindow, IsCancelEnabled = isCancelEnabled };
             progressWindow.Canceled += OnProgressWindowCanceled;
             progressWindow.ShowDialog();
             progressWindow.Canceled -= OnProgressWindowCanceled;

@@ -152,8 +152,8 @@ namespace PM_Facturatie.BusinessLogic
 
             // Combineer bovenstaande zodat we deze velden per afspraak kunnen tonen
             var query2 = from afspraak in queryAfspraken
-                from dagregistratie in queryDagregistraties.Where(d => d.AfspraakID == (int?) afspraak.ID).DefaultIfEmpty()
-                from factuur in queryFacturen.Where(f => f.AfspraakID == (int?) afspraak.ID).DefaultIfEmpty()
+                from dagregistratie in queryDagregistraties.Where(d => d.AfspraakID == afspraak.ID).DefaultIfEmpty()
+                from factuur in queryFacturen.Where(f => f.AfspraakID == afspraak.ID).DefaultIfEmpty()
                 select new FactuurafspraakView
                 {
                     // Afspraak, Relatie, Klant and Entiteit are projected together so Entity

@@ -242,7 +242,7 @@ namespace PM_Facturatie.BusinessLogic
 		{
 			_progressWindow = new ProgressWindow(windowTitle, "Factuur", count)
 			{
-				Owner = (System.Windows.Window) WindowService.Current.MainWindow,
+				Owner = WindowService.Current.MainWindow,
 				IsCancelEnabled = isCancelEnabled
 			};
 

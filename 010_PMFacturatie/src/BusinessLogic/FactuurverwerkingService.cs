@@ -844,7 +844,7 @@ namespace PM_Facturatie.BusinessLogic
         {
             _progressWindow = new ProgressWindow(windowTitle, "Factuur", count)
             {
-                Owner = (Window)WindowService.Current.MainWindow,
+                Owner = WindowService.Current.MainWindow,
                 IsCancelEnabled = isCancelEnabled
             };
 

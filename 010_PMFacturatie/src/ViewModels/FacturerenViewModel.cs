@@ -890,7 +890,7 @@ namespace PM_Facturatie.ViewModels
         {
             progressWindow = new ProgressWindow("Facturen aanmaken", "Factuur", count)
             {
-                Owner = (System.Windows.Window)WindowService.Current.MainWindow
+                Owner = WindowService.Current.MainWindow
             };
 
             progressWindow.Canceled += OnProgressWindowCanceled;

@@ -257,7 +257,7 @@ namespace PM_Facturatie.ViewModels
         {
             _progressWindow = new ProgressWindow("Zoeken naar onderhanden werk")
             {
-                Owner = (System.Windows.Window)WindowService.Current.MainWindow,
+                Owner = WindowService.Current.MainWindow,
                 IsCancelEnabled = false
             };
 
