@@ -913,7 +913,7 @@ WHERE a.ID > b.ID";
         {
             this.progressWindow = new ProgressWindow("Grondslagen converteren", count, "Grondslagenset")
             {
-                Owner = (System.Windows.Window)WindowService.Current.MainWindow
+                Owner = WindowService.Current.MainWindow
             };
 
             this.progressWindow.IsCancelEnabled = true;

@@ -84,7 +84,7 @@ namespace BusinessLogic
         {
             progressWindow = new UserInterface.Windows.ProgressWindow("Uw database wordt bijgewerkt. Dit kan even duren ...", count, "Database bijwerken");
             // Owned by the login window, so it stays tied to that window while the update runs.
-            progressWindow.Owner = (Window)WindowService.Current.LoginWindow;
+            progressWindow.Owner = WindowService.Current.LoginWindow;
             // Cancel is disabled, so the user cannot stop the update halfway through.
             progressWindow.IsCancelEnabled = false;
             progressWindow.txtCounter.Visibility = Visibility.Hidden;

@@ -284,7 +284,7 @@ namespace UserInterface.ViewModels
             DocumentSelectionViewModel viewModel = sender as DocumentSelectionViewModel;
             if (viewModel != null)
             {
-                BRANODEX.File.DocumentTreeViewItemModel selectedModel = ((TreeViewModel)viewModel.DossierTree).SelectedItem as BRANODEX.File.DocumentTreeViewItemModel;
+                BRANODEX.File.DocumentTreeViewItemModel selectedModel = viewModel.DossierTree.SelectedItem as BRANODEX.File.DocumentTreeViewItemModel;
                 if (selectedModel != null)
                 {
                     // The path is lowercased before matching, so the Pad and Naam comparison below

@@ -76,7 +76,7 @@ namespace UserInterface.Online.Crm
         {
             // The object cast forces a reference comparison, bypassing any equality operator the
             // IAccount implementation might overload.
-            return (object)SelectedAccount != null;
+            return SelectedAccount != null;
         }
 
         protected override void Cancel()
