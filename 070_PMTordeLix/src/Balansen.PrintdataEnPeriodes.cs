@@ -520,7 +520,7 @@ ORDER BY dbo.bb_balance.JournalCode,
                 minjaar = Convert.ToInt32(dtJaren.Rows[0]["Jaar"]);
                 
                 bJaarAlbestaat = true;
-                ((System.Windows.Controls.Primitives.Selector)cmbJaar).SelectedValue = maxjaar;
+                cmbJaar.SelectedValue = maxjaar;
             }
             else
             {

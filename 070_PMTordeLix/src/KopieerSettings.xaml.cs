@@ -513,12 +513,12 @@ namespace PM_TordeLix
             SetToGroepLevelCommand = new RelayCommand(param => SetToGroepLevel(), param => CanSetToGroepLevel());
             SetToSubGroepLevelCommand = new RelayCommand(param => SetToSubGroepLevel(), param => CanSetToSubGroepLevel());
 
-            string KlantNr = ((object)DB.GetValue("KlantNr", "Klanten", string.Format("RelatieID = {0}", iRelatieID), "")).ToString();
+            string KlantNr = DB.GetValue("KlantNr", "Klanten", string.Format("RelatieID = {0}", iRelatieID), "").ToString();
 
 
             // Shown as the company name, " - " and the customer number, both looked up by the
             // relation ID.
-            BedrijfsNaam = ((object)DB.GetValue("BedrijfsNaam", "tblNaw", string.Format("RelatieID = {0}", iRelatieID), "")).ToString() + " - " + KlantNr;
+            BedrijfsNaam = DB.GetValue("BedrijfsNaam", "tblNaw", string.Format("RelatieID = {0}", iRelatieID), "").ToString() + " - " + KlantNr;
             FillData();
         }
 

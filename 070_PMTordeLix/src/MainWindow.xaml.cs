@@ -356,7 +356,7 @@ namespace PM_TordeLix
                                            "-u", globalGebruiker.ToString()
                                           };
 
-            BRANODEX.ViewJournaalPost frmViewJournaalPost = new BRANODEX.ViewJournaalPost((string)header.SubTitle, lblJaarPeriode.Content.ToString(), code, description, dtTmpBalance, sArgs);
+            BRANODEX.ViewJournaalPost frmViewJournaalPost = new BRANODEX.ViewJournaalPost(header.SubTitle, lblJaarPeriode.Content.ToString(), code, description, dtTmpBalance, sArgs);
 
             frmViewJournaalPost.periodeGeblokkeerd = bPeriodeGeblokkeerdReal;
             frmViewJournaalPost.Owner = this;

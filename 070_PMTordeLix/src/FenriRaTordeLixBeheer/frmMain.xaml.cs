@@ -638,7 +638,7 @@ namespace FenriRaTordeLixBeheer
             {
                 if (fRow.FDFID == WorkingRow.FDFID)
                 {
-                    ((System.Windows.Controls.ListView)lvwFDF).SelectedItem = fRow;
+                    lvwFDF.SelectedItem = fRow;
                 }
             }
             this.lvwFDF.IsEnabled = true;
