@@ -217,7 +217,7 @@ Public Class clsCheckConfig
 
     Public ReadOnly Property b_Is_This_A_TerminalServer_SessionJN() As Boolean
         Get
-            Dim strReturn As Boolean = False
+            Dim bReturn As Boolean = False
             Try
                 Dim objPropValue As Object
                 For Each sysInfoProperty As PropertyInfo In GetType(System.Windows.Forms.SystemInformation).GetProperties
@@ -227,7 +227,7 @@ Public Class clsCheckConfig
                         objPropValue = sysInfoProperty.GetValue(Me, Nothing)
                         If Not objPropValue Is Nothing Then
                             If sysInfoProperty.Name = "TerminalServerSession" Then
-                                strReturn = CBool(objPropValue)
+                                bReturn = CBool(objPropValue)
                                 Exit For
                             End If
                         End If
@@ -236,7 +236,7 @@ Public Class clsCheckConfig
             Catch ex As Exception
             End Try
 
-            Return strReturn
+            Return bReturn
         End Get
     End Property
     Public ReadOnly Property SSystemInfo As String
