@@ -232,8 +232,7 @@ namespace Microsoft.Office.Interop.Outlook
         public dynamic CreateItemFromTemplate(string TemplatePath, object InFolder = null)
         {
             if (!System.IO.File.Exists(TemplatePath)) throw new COMException("Cannot open file: " + TemplatePath);
-            var mail = StoredMail.Read(Guid.NewGuid().ToString("N"), TemplatePath).In(Session);
-            return mail;
+            return StoredMail.Read(Guid.NewGuid().ToString("N"), TemplatePath).In(Session);
         }
 
         public void Quit() { }
