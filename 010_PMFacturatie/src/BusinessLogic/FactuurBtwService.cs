@@ -42,13 +42,13 @@ namespace PM_Facturatie.BusinessLogic
             // loop below only has to add or update.
             VerwijderOverigeBtwRegels(factuur, bedragenPerBtwPercentage.Keys);
 
-            foreach (var btwPercentageBedrag in bedragenPerBtwPercentage)
+            foreach (var bedragPerBtwPercentage in bedragenPerBtwPercentage)
             {
-                var btwPercentage = btwPercentageBedrag.Key;
-                var btwPercentageBedrag1 = btwPercentageBedrag.Value;
+                var btwPercentage = bedragPerBtwPercentage.Key;
+                var btwPercentageBedrag = bedragPerBtwPercentage.Value;
                 var opslagBedrag = BerekenOpslagBedrag(factuur, btwPercentage);
                 var kortingBedrag = BerekenKortingBedrag(factuur, btwPercentage);
-                var bedrag = BerekenBedrag(btwPercentageBedrag1, opslagBedrag, kortingBedrag);
+                var bedrag = BerekenBedrag(btwPercentageBedrag, opslagBedrag, kortingBedrag);
 
                 // SingleOrDefault throws if two VAT lines share a percentage; the code keeps at
                 // most one per percentage.
