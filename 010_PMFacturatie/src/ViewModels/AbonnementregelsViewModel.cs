@@ -354,16 +354,16 @@ namespace PM_Facturatie.ViewModels
 					// The start date dialog opens with the last chosen date, so repeated additions
 					// keep the same start unless the user changes it. If the dialog is cancelled,
 					// the previous date is used.
-					var dialogViewModel2 = new AbonnementregelCreateViewModel(regelStartdatum.Value);
+					var regelCreateViewModel = new AbonnementregelCreateViewModel(regelStartdatum.Value);
 
-					dialogViewModel2.DialogConfirmed += (s, ev) =>
+					regelCreateViewModel.DialogConfirmed += (s, ev) =>
 					{
-						dialogViewModel2 = s as AbonnementregelCreateViewModel;
+						regelCreateViewModel = s as AbonnementregelCreateViewModel;
 
-						this.regelStartdatum = dialogViewModel2.Startdatum;
+						this.regelStartdatum = regelCreateViewModel.Startdatum;
 					};
 
-					WindowService.Current.ShowDialog(dialogViewModel2);
+					WindowService.Current.ShowDialog(regelCreateViewModel);
 
 					var bundel = dialogViewModel.SelectionType == WerkcodeSelectionType.Bundel
 						? DbContext.Abonnementbundels.SingleOrDefault(b => b.ID == dialogViewModel.Bundel.ID)

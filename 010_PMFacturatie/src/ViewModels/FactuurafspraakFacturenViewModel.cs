@@ -337,19 +337,19 @@ namespace PM_Facturatie.ViewModels
                     // The settings dialog reports only through DialogConfirmed, so this flag tells
                     // confirm apart from close.
                     var isDialogConfirmed = false;
-                    var viewModel2 = new AfspraakfactuurinstellingenViewModel(Factuurafspraak, basisfactuur.ID);
-                    viewModel2.DialogConfirmed += (sender1, eventArgs1) =>
+                    var instellingenViewModel = new AfspraakfactuurinstellingenViewModel(Factuurafspraak, basisfactuur.ID);
+                    instellingenViewModel.DialogConfirmed += (sender1, eventArgs1) =>
                     {
                         isDialogConfirmed = true;
                     };
-                    WindowService.Current.ShowDialog(viewModel2);
+                    WindowService.Current.ShowDialog(instellingenViewModel);
 
                     if (!isDialogConfirmed)
                     {
                         return;
                     }
 
-                    CreateFacturen(basisfactuur, viewModel2.Factuursjabloon.ID, viewModel2.IsIncasso, model.Factuurperiodes.ToList(), model.PeriodeAantalEenheden, model.PeriodeEenheid);
+                    CreateFacturen(basisfactuur, instellingenViewModel.Factuursjabloon.ID, instellingenViewModel.IsIncasso, model.Factuurperiodes.ToList(), model.PeriodeAantalEenheden, model.PeriodeEenheid);
                 }
             };
             WindowService.Current.ShowDialog(viewModel);
