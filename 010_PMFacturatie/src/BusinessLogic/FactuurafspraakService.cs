@@ -151,7 +151,7 @@ namespace PM_Facturatie.BusinessLogic
                 });
 
             // Combineer bovenstaande zodat we deze velden per afspraak kunnen tonen
-            var query2 = from afspraak in queryAfspraken
+            var queryAfspraakViews = from afspraak in queryAfspraken
                 from dagregistratie in queryDagregistraties.Where(d => d.AfspraakID == afspraak.ID).DefaultIfEmpty()
                 from factuur in queryFacturen.Where(f => f.AfspraakID == afspraak.ID).DefaultIfEmpty()
                 select new FactuurafspraakView
@@ -178,7 +178,7 @@ namespace PM_Facturatie.BusinessLogic
             // Each agreement yields exactly one row, because both subqueries are grouped by
             // AfspraakID and so match at most one group; without the grouping the left joins would
             // multiply rows.
-            var afspraakViews = query2.ToList();
+            var afspraakViews = queryAfspraakViews.ToList();
 
             foreach (var afspraakView in afspraakViews)
             {

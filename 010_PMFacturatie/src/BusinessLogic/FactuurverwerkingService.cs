@@ -613,8 +613,8 @@ namespace PM_Facturatie.BusinessLogic
             factuurService.LoadRegels();
 
             // maak crediteringsfactuur
-            var factuurService2 = new FactuurService(_dbContext);
-            var crediteringsfactuur = factuurService2.CreateCreditfactuur(factuur);
+            var creditfactuurService = new FactuurService(_dbContext);
+            var crediteringsfactuur = creditfactuurService.CreateCreditfactuur(factuur);
             if (crediteringsfactuur == null)
             {
                 return;
