@@ -613,8 +613,8 @@ namespace PM_Facturatie.BusinessLogic
             factuurService.LoadRegels();
 
             // maak crediteringsfactuur
-            var factuurService2 = new FactuurService(_dbContext);
-            var crediteringsfactuur = factuurService2.CreateCreditfactuur(factuur);
+            var creditfactuurService = new FactuurService(_dbContext);
+            var crediteringsfactuur = creditfactuurService.CreateCreditfactuur(factuur);
             if (crediteringsfactuur == null)
             {
                 return;
@@ -844,7 +844,7 @@ namespace PM_Facturatie.BusinessLogic
         {
             _progressWindow = new ProgressWindow(windowTitle, "Factuur", count)
             {
-                Owner = (Window)WindowService.Current.MainWindow,
+                Owner = WindowService.Current.MainWindow,
                 IsCancelEnabled = isCancelEnabled
             };
 
