@@ -19,7 +19,7 @@ namespace BRANODEX.UpdateManager
                 ConfigService.Current.RaiseException = false;
                 if (ConfigService.Current.ServerSettings != null)
                 {
-                    envString = ((IPropertyAccessor)ConfigService.Current.ServerSettings).ValueOf<string>("BRANODEX.DownloadsService.Environment", "production");
+                    envString = ConfigService.Current.ServerSettings.ValueOf<string>("BRANODEX.DownloadsService.Environment", "production");
                 }
 
                 // Lowercased so "Production" matches the lowercase enum names; a failed parse

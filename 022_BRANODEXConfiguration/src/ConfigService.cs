@@ -745,7 +745,7 @@ namespace BRANODEX.Configuration
                         RegistryKeySettingAccessor.GetLocalMachineInstance("SOFTWARE\\WelraLor\\BRANODEX-Report") ??
                         RegistryKeySettingAccessor.GetLocalMachineReadOnlyInstance("SOFTWARE\\WelraLor\\BRANODEX-Report");
 
-                    if (reportSettings == null || ((IPropertyAccessor)reportSettings).ValueOf<string>("RegKeyLevel", null) == "HKEY_CURRENT_USER")
+                    if (reportSettings == null || reportSettings.ValueOf<string>("RegKeyLevel", null) == "HKEY_CURRENT_USER")
                     {
                         reportSettings =
                             RegistryKeySettingAccessor.GetCurrentUserInstance("SOFTWARE\\WelraLor\\BRANODEX-Report") ??
@@ -803,7 +803,7 @@ namespace BRANODEX.Configuration
                 // The write is silently skipped when the report key is absent or opened read-only.
                 if (ReportSettings?.IsReadOnly == false)
                 {
-                    ((IPropertyAccessor)ReportSettings).SetValueOf<string>("Locatie", value);
+                    ReportSettings.SetValueOf<string>("Locatie", value);
                 }
             }
         }
@@ -1266,7 +1266,7 @@ namespace BRANODEX.Configuration
                 // lookup in ValueOf.
                 default: configFile = UserSettings; break;
             }
-            ((IPropertyAccessor)configFile).SetValueOf<T>(key, value);
+            configFile.SetValueOf<T>(key, value);
         }
 
         /// <summary>
@@ -1305,7 +1305,7 @@ namespace BRANODEX.Configuration
                         else { return defaultValue; }
                         break;
                 }
-                return ((IPropertyAccessor)configFile).ValueOf<T>(key, defaultValue);
+                return configFile.ValueOf<T>(key, defaultValue);
             }
             catch (Exception) when (!RaiseException)
             {

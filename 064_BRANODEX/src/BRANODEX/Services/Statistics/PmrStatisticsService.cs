@@ -116,7 +116,7 @@ namespace BRANODEX.Services.Statistics
         {
             StatisticsServiceLocatie retValue = StatisticsServiceLocatie.none;
             OtapEnvironments OTAP;
-            if (!Enum.TryParse<OtapEnvironments>(((IPropertyAccessor)ConfigService.Current.MachineSettings).ValueOf<string>("BRANODEX.Statistiek.Environment", "Production").ToLower(), out OTAP))
+            if (!Enum.TryParse<OtapEnvironments>(ConfigService.Current.MachineSettings.ValueOf<string>("BRANODEX.Statistiek.Environment", "Production").ToLower(), out OTAP))
             {
                 OTAP = BRANODEX.Webservice.Base.OtapEnvironments.production;
             }
