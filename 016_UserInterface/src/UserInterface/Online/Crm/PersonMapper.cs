@@ -82,9 +82,7 @@ namespace UserInterface.Online.Crm
             // only for records that are already mapped.
             Guid crmPersonId = persoon.GetCrmPersonId();
 
-            // The manager is cast to IPersonProvider; a manager that does not implement it makes
-            // this cast throw InvalidCastException.
-            IPerson currentPerson = ((IPersonProvider)personManager).GetPerson(crmPersonId);
+            IPerson currentPerson = personManager.GetPerson(crmPersonId);
             // A mapped id whose person is not found in the CRM is treated as an error rather than
             // creating a new person.
             if (currentPerson == null)
