@@ -89,8 +89,8 @@ AND bb_accountscheme.LanguageID = 'NL' AND a.LanguageID = bb_accountscheme.Langu
             // A row counts as a child when either of its two parent keys matches, so one row can
             // appear under two parents. Order is by component, then sequence.
             var pmReportSpecificaties = dbContext.PmReportSpecificaties.Local.Where(c => (
-                    (c.Parent.Item1 == parent.TenBehoeveVanID && (int?)c.Parent.Item2 == parent.SubID) ||
-                    (c.Parent2.Item1 == parent.TenBehoeveVanID && (int?)c.Parent2.Item2 == parent.SubID)
+                    (c.Parent.Item1 == parent.TenBehoeveVanID && c.Parent.Item2 == parent.SubID) ||
+                    (c.Parent2.Item1 == parent.TenBehoeveVanID && c.Parent2.Item2 == parent.SubID)
                 ) &&
                 c.BedrijfstypeIDs.Contains(bedrijfstypeID) &&
                 (!isAvailableInPmReport || bedrijfstypeID == (int)Bedrijfstype.AF || c.IsAvailableInPmReport)
@@ -111,8 +111,8 @@ AND bb_accountscheme.LanguageID = 'NL' AND a.LanguageID = bb_accountscheme.Langu
                 if (!p.IsMetaDataLoaded)
                 {
                     p.HasPmReportSpecificatiesOriginally = dbContext.PmReportSpecificaties.Local.Any(h =>
-                       (((int?)h.Parent.Item1 == p.TenBehoeveVanID) && ((int?)h.Parent.Item2 == p.SubID)) ||
-                       (((int?)h.Parent2.Item1 == p.TenBehoeveVanID) && ((int?)h.Parent2.Item2 == p.SubID)));
+                       ((h.Parent.Item1 == p.TenBehoeveVanID) && (h.Parent.Item2 == p.SubID)) ||
+                       ((h.Parent2.Item1 == p.TenBehoeveVanID) && (h.Parent2.Item2 == p.SubID)));
 
                     p.PmReportSpecificatieSubcode = dbContext.PmReportSpecificatieSubcodes.Local.FirstOrDefault(s => (int?)s.TenBehoeveVanID == p.TenBehoeveVanID && s.SubID == p.SubID);
 
@@ -203,7 +203,7 @@ AND bb_accountscheme.LanguageID = 'NL' AND a.LanguageID = bb_accountscheme.Langu
                     var subID = (p.SubID >= 24 && p.SubID <= 34) ? p.SubID - 24 : p.SubID - 39;
                     var isKostprijs = (p.SubID >= 24 && p.SubID <= 34) ? false : true;
 
-                    var omzetgroep = dbContext.Omzetgroepen.Local.FirstOrDefault(o => o.RelatieID == p.RelatieID && (short?)o.OmzetgroepSubcodeGroepID == subID && o.IsKostprijs == isKostprijs);
+                    var omzetgroep = dbContext.Omzetgroepen.Local.FirstOrDefault(o => o.RelatieID == p.RelatieID && o.OmzetgroepSubcodeGroepID == subID && o.IsKostprijs == isKostprijs);
                     if (omzetgroep != null && !string.IsNullOrEmpty(omzetgroep.Naam))
                     {
                         return omzetgroep.Naam;
