@@ -25,7 +25,7 @@ namespace BRANODEX.SBRManager.Services
             var diag = new MeldingAflevering();
             // With an owner the dialog stays above the active window; if that is not a Window the
             // cast yields null and no owner is set.
-            diag.Owner = App.GetActiveWindow() as Window;
+            diag.Owner = App.GetActiveWindow();
 
             // An enum value without a case still opens the dialog, with whatever text and image
             // the dialog's XAML sets.
