@@ -104,14 +104,14 @@ Partial Public Class AnnualReportWindow
                 MaakXmlRowIndividueelElement(doc, loanDataGroupVorigePeriode, "StartDateForFinancialPeriod", PMfuncties.HaalDatumString(virtualPMdtAlgemeen, "StartDateForFinancialPeriod", sXbrlDatum, True))
                 MaakXmlRowIndividueelElement(doc, loanDataGroupVorigePeriode, "EndDateForFinancialPeriod", PMfuncties.HaalDatumString(virtualPMdtAlgemeen, "EndDateForFinancialPeriod", sXbrlDatum, True))
                 MaakXmlRowIndividueelElement(doc, loanDataGroupVorigePeriode, "BalanceSheetBeforeAfterAppropriationResults", cmbBalanceSheetBeforeAfterAppropriationResults.Text)
-                MaakXmlRowIndividueelElement(doc, loanDataGroupVorigePeriode, "Namebusiness", CType(txtNamebusiness, TextBox).Text)
+                MaakXmlRowIndividueelElement(doc, loanDataGroupVorigePeriode, "Namebusiness", txtNamebusiness.Text)
                 ' A Nullable Date without a value gives "", so an unset picker writes nothing. A
                 ' set date is reformatted with sXbrlDatum by the date check.
                 MaakXmlRowIndividueelElement(doc, loanDataGroupVorigePeriode, "DocumentCreationDate", CType(txtDocumentCreationDate, DatePicker).SelectedDate.ToString)
-                MaakXmlRowIndividueelElement(doc, loanDataGroupVorigePeriode, "StatutoryNameEntity", CType(txtStatutoryNameEntity, TextBox).Text)
-                MaakXmlRowIndividueelElement(doc, loanDataGroupVorigePeriode, "AccountNumberBank", CType(txtAccountNumberBank, TextBox).Text)
-                MaakXmlRowIndividueelElement(doc, loanDataGroupVorigePeriode, "PostalCodeNL_Stat", CType(txtPostalCodeNL_Stat, TextBox).Text)
-                MaakXmlRowIndividueelElement(doc, loanDataGroupVorigePeriode, "SBICode", CType(txtSBICode, TextBox).Text)
+                MaakXmlRowIndividueelElement(doc, loanDataGroupVorigePeriode, "StatutoryNameEntity", txtStatutoryNameEntity.Text)
+                MaakXmlRowIndividueelElement(doc, loanDataGroupVorigePeriode, "AccountNumberBank", txtAccountNumberBank.Text)
+                MaakXmlRowIndividueelElement(doc, loanDataGroupVorigePeriode, "PostalCodeNL_Stat", txtPostalCodeNL_Stat.Text)
+                MaakXmlRowIndividueelElement(doc, loanDataGroupVorigePeriode, "SBICode", txtSBICode.Text)
                 '---
                 MaakXmlMeervoudig(doc, loanDataGroupVorigePeriode, virtualPMdtToelichtingWenvMeervoudig, sToelichtingWenv, "ID='OperationSpecification'")
                 Dim sZeerOptioneleIdFilter As String = ""
@@ -432,7 +432,7 @@ Partial Public Class AnnualReportWindow
         '---
         Dim element As XmlElement = doc.CreateElement("common:Name", sCommonURL)
         header.AppendChild(element)
-        element.InnerText = CType(txtNamebusiness, TextBox).Text  'My Business
+        element.InnerText = txtNamebusiness.Text  'My Business
         '---
         element = doc.CreateElement("common:Description", sCommonURL)
         header.AppendChild(element)
@@ -538,7 +538,7 @@ Partial Public Class AnnualReportWindow
 
     ' Event Handlers
     Private Sub cmdBalansVerwerkenResultaat_Click(ByVal sender As Object, ByVal e As System.Windows.RoutedEventArgs)
-        Dim s2Resultaat As String = CType(txtResultForTheYear, TextBox).Text
+        Dim s2Resultaat As String = txtResultForTheYear.Text
         ' Clearing the result box below is what keeps the result from being added twice. A second
         ' click finds the box empty and stops here.
         If s2Resultaat = "" Then Exit Sub
@@ -548,9 +548,9 @@ Partial Public Class AnnualReportWindow
         If sActieveRechtsvorm <> "Besloten vennootschap" And sActieveRechtsvorm <> "Naamloze vennootschap" Then
             ' Legal forms other than BV and NV book the result on equity of natural persons, and
             ' BV and NV book it on other reserves. The match is on the exact text.
-            txtBox = CType(txtEquityBusinessNaturalPersons, TextBox)
+            txtBox = txtEquityBusinessNaturalPersons
         Else
-            txtBox = CType(txtOtherReserves, TextBox)
+            txtBox = txtOtherReserves
         End If
         Try
             ' CType to Double follows the current culture. An empty or non-numeric value in either
@@ -581,7 +581,7 @@ Partial Public Class AnnualReportWindow
             End If
         Catch ex As Exception
         End Try
-        CType(cmdBalansVerwerkenResultaat, Button).Visibility = showbutton
+        cmdBalansVerwerkenResultaat.Visibility = showbutton
     End Sub
     Private Sub dpDateOfAdoptionForValueOfImmovablePropertyActRegisterBoundGood_SelectedDateChanged(ByVal sender As Object, ByVal e As System.Windows.Controls.SelectionChangedEventArgs)
         PMfuncties.ZetDatumUitDatePickerInDataTable(sender, currentListView)

@@ -136,13 +136,13 @@ Partial Public Class BalanceSheetNotesWindow4
                 Dim bPartnerIsGevonden As Boolean = False
                 ' The trimmed value is written back into the row so that stored data and the
                 ' comparisons below agree.
-                rowBalans("bank_IdentificationNumberPartner") = DirectCast(rowBalans("bank_IdentificationNumberPartner").ToString.Trim, String)
+                rowBalans("bank_IdentificationNumberPartner") = rowBalans("bank_IdentificationNumberPartner").ToString.Trim
                 sPartnerBalans = rowBalans("bank_IdentificationNumberPartner").ToString
-                rowBalans("EquityBusinessNaturalPerson") = DirectCast(rowBalans("EquityBusinessNaturalPerson").ToString.Trim, String)
+                rowBalans("EquityBusinessNaturalPerson") = rowBalans("EquityBusinessNaturalPerson").ToString.Trim
                 Dim sNaamPartnerBalans As String = rowBalans("EquityBusinessNaturalPerson").ToString
                 Dim rows() As DataRow = virtualPMdtOverigeToelichtingenMeervoudig.Select("ID='" & currentID & "'")
                 For Each row As DataRow In rows
-                    row("IdentificationNumberPartner") = DirectCast(row("IdentificationNumberPartner").ToString.Trim, String)
+                    row("IdentificationNumberPartner") = row("IdentificationNumberPartner").ToString.Trim
                     sPartner = row("IdentificationNumberPartner").ToString
                     If sPartner = sPartnerBalans Then
                         bPartnerIsGevonden = True
@@ -158,13 +158,13 @@ Partial Public Class BalanceSheetNotesWindow4
             Dim rowsPartners() As DataRow = virtualPMdtOverigeToelichtingenMeervoudig.Select("ID='" & currentID & "'")
             For Each row As DataRow In rowsPartners
                 Dim bPartnerIsGevonden As Boolean = False
-                row("IdentificationNumberPartner") = DirectCast(row("IdentificationNumberPartner").ToString.Trim, String)
+                row("IdentificationNumberPartner") = row("IdentificationNumberPartner").ToString.Trim
                 sPartner = row("IdentificationNumberPartner").ToString
                 ' This re-queries on every partner so that rows deleted in the first pass are no
                 ' longer seen.
                 rowsBalans = virtualPMdtToelichtingBalansMeervoudig.Select("ID='" & sKey & "'")
                 For Each rowBalans As DataRow In rowsBalans
-                    rowBalans("bank_IdentificationNumberPartner") = DirectCast(rowBalans("bank_IdentificationNumberPartner").ToString.Trim, String)
+                    rowBalans("bank_IdentificationNumberPartner") = rowBalans("bank_IdentificationNumberPartner").ToString.Trim
                     sPartnerBalans = rowBalans("bank_IdentificationNumberPartner").ToString
                     If sPartnerBalans = sPartner Then
                         bPartnerIsGevonden = True

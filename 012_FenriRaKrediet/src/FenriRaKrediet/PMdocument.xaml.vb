@@ -263,7 +263,7 @@ Partial Public Class BalanceSheetNotesWindow2
                 End If
             Else
                 'Toepassen datatype-check
-                If CType(CheckWaardeObvDataType(sNieuweWaarde, sDataType, True), Boolean) = False Then
+                If CheckWaardeObvDataType(sNieuweWaarde, sDataType, True) = False Then
                     'Popup open houden zolang de melding getoond wordt
                     If pPopup IsNot Nothing Then pPopup.StaysOpen = True
 

@@ -253,8 +253,8 @@ Partial Public Class AnnualReportWindow
             'image weergegeven. Text alleen is dus niet mogelijk
             Dim myImg As ImageSource = New BitmapImage(New Uri(sImageSource, UriKind.Absolute))
             Dim imgMnu As Image = CType(mnuVerwijderen.Icon, Image)
-            DirectCast(imgMnu, Image).Source = myImg
-            DirectCast(imgMnu, Image).Opacity = dOpacity
+            imgMnu.Source = myImg
+            imgMnu.Opacity = dOpacity
         Catch imgEx As Exception
 
         End Try
