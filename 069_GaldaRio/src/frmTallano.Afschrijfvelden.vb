@@ -383,7 +383,7 @@ Partial Public Class frmTallano
                 Return
             End If
             ' Grid rows without an actID have no record to load.
-            If CBool(IsDBNull(dgvTallano.Rows(e.RowIndex).Cells("actID").Value)) Then
+            If IsDBNull(dgvTallano.Rows(e.RowIndex).Cells("actID").Value) Then
                 Return
             End If
 
