@@ -126,7 +126,7 @@ Partial Public Class frmRelatieDossier
 
     Private Sub CopyFile_Click(sender As Object, e As RoutedEventArgs)
 
-        CType(priv_PMTVDossier, TreeViewData).CopyToClipBoard()
+        priv_PMTVDossier.CopyToClipBoard()
 
         ' Header holds the name shown in the tree and Tag holds its path. priv_sOldPathName is
         ' only set here, so it is only reliable in the copy branch of PasteFile_Click.
