@@ -368,7 +368,7 @@ Partial Public Class ChecklistWindow
         sHulpTxt = "Formeel Saldo " & pub_iJaar.ToString & ": " & String.Format("{0:#0.00}", Convert.ToDouble(sngSaldoffc))
         lblSaldoHuidigJaar.Text = sHulpTxt
 
-        FunctiesLocal.SetColorOfText(CType(lblSaldoHuidigJaar, TextBlock), sngSaldoffc)
+        FunctiesLocal.SetColorOfText(lblSaldoHuidigJaar, sngSaldoffc)
 
         'Saldo huidige jaar (recht - jaar, vanaf 1 januari)
         If pub_iJaar < DateTime.Now.Year Then
@@ -387,7 +387,7 @@ Partial Public Class ChecklistWindow
             pub_iVirtueelSaldoJaar = sngSaldoVrtl
             lblVirtueelSaldoHuidigJaar.Text = sHulpTxt
 
-            FunctiesLocal.SetColorOfText(CType(lblVirtueelSaldoHuidigJaar, TextBlock), sngSaldoVrtl)
+            FunctiesLocal.SetColorOfText(lblVirtueelSaldoHuidigJaar, sngSaldoVrtl)
         End If
 
         ' If AantalUren cannot be read as a number, both labels show an error text and the
@@ -400,15 +400,15 @@ Partial Public Class ChecklistWindow
             pub_iAanvraagUrenJaar = UrenAanvraag
 
             lblSaldoVirtueelJaar.Text = "Virtueel saldo na huidige aanvraag: " & String.Format("{0:#0.00}", Convert.ToDouble(pub_iVirtueelSaldoJaar - UrenAanvraag))
-            FunctiesLocal.SetColorOfText(CType(lblSaldoVirtueelJaar, TextBlock), pub_iVirtueelSaldoJaar - UrenAanvraag)
+            FunctiesLocal.SetColorOfText(lblSaldoVirtueelJaar, pub_iVirtueelSaldoJaar - UrenAanvraag)
 
         Catch ex As Exception
             pub_iAanvraagUrenJaar = 0
             lblUrenInAanvraagJaar.Text = "Foute invoer!"
-            FunctiesLocal.SetColorOfText(CType(lblUrenInAanvraagJaar, TextBlock), -1)
+            FunctiesLocal.SetColorOfText(lblUrenInAanvraagJaar, -1)
 
             lblSaldoVirtueelJaar.Text = "Foute invoer!"
-            FunctiesLocal.SetColorOfText(CType(lblSaldoVirtueelJaar, TextBlock), -1)
+            FunctiesLocal.SetColorOfText(lblSaldoVirtueelJaar, -1)
         End Try
 
     End Sub

@@ -266,7 +266,7 @@ Partial Public Class PersonnelCardWindow
     Private Sub tvNweLocatie_PreviewMouseLeftButtonDown(sender As Object, e As MouseButtonEventArgs)
         If tvNweLocatie.Items.Count <> 0 Then
             Try
-                Dim oTVItem As TreeViewItem = PMTVSysteem.GetTreeViewItem(CType(tvNweLocatie, TreeView), e.GetPosition(CType(tvNweLocatie, TreeView)))
+                Dim oTVItem As TreeViewItem = PMTVSysteem.GetTreeViewItem(tvNweLocatie, e.GetPosition(tvNweLocatie))
 
                 If oTVItem Is Nothing Then
                     Return

@@ -87,7 +87,7 @@ Partial Public Class CompanyCarWindow
                 pub_iAfschrijvingPerMaand = Math.Round(Convert.ToDouble(dEigendomsBedrag) / dLooptijdinMaanden, 2)
             Catch ex As Exception
             End Try
-            txtAfschrijvingMnd.Text = "€ " & CDec(pub_iAfschrijvingPerMaand).ToString("#,##0.00")
+            txtAfschrijvingMnd.Text = "€ " & pub_iAfschrijvingPerMaand.ToString("#,##0.00")
 
             Dim iIDLeningEigen As Integer
             Dim iIDVerzekering As Integer
