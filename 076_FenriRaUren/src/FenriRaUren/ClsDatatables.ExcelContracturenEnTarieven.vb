@@ -49,7 +49,7 @@ Partial Public Class ClsDatatables
             If pArray Is Nothing Then
                 ' Columns come from the first item's properties, so every item must share its
                 ' type. An empty sequence gives a table without columns.
-                pArray = CType(item.GetType.GetProperties(), PropertyInfo())
+                pArray = item.GetType.GetProperties()
                 For Each info As PropertyInfo In pArray
                     Dim tp As Type = info.PropertyType
                     ' DataColumn does not accept Nullable(Of T), so the underlying type is used

@@ -342,7 +342,7 @@ Partial Public Class DayApprovalWindow
             Dim tsSelectieperiode As TimeSpan = dEindDatum.Subtract(dBeginDatum)
             ' The period is inclusive, so 1 March to 7 March gives 6 + 1 = 7 rows. An end date one
             ' day before the start gives -1 + 1 = 0 rows.
-            Dim iSelectieperiodeDagenAantal As Integer = CInt(tsSelectieperiode.Days) + 1
+            Dim iSelectieperiodeDagenAantal As Integer = tsSelectieperiode.Days + 1
             For iDatum As Integer = 1 To iSelectieperiodeDagenAantal
                 Dim drDagenTab2row As DataRow = PMdtDagenTab2.NewRow()
                 Dim iWkNr As Integer = Nothing 'Weeknummer

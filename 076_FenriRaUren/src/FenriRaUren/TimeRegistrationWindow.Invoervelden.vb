@@ -932,32 +932,32 @@ Partial Public Class TimeRegistrationWindow
         If chkUrenOpnemenInTabVolgordeJN.IsChecked = True Then
             'Uren-textbox opnemen in tabvolgorde
 
-            With DirectCast(Me.txtUren, TextBox)
+            With Me.txtUren
                 .IsTabStop = True
             End With
 
             'Van- en TotUren niet opnemen in tabvolg
-            With DirectCast(Me.txtVan, TextBox)
+            With Me.txtVan
                 .IsTabStop = False
             End With
 
-            With DirectCast(Me.txtTot, TextBox)
+            With Me.txtTot
                 .IsTabStop = False
             End With
 
         Else
             'Uren-textbox niet opnemen in tabvolg
             '***************************************
-            With DirectCast(Me.txtUren, TextBox)
+            With Me.txtUren
                 .IsTabStop = False
             End With
 
             'Van- en Toturen WEL opnemen in tabvolg!
-            With DirectCast(Me.txtVan, TextBox)
+            With Me.txtVan
                 .IsTabStop = True
             End With
 
-            With DirectCast(Me.txtTot, TextBox)
+            With Me.txtTot
                 .IsTabStop = True
             End With
 
