@@ -524,7 +524,7 @@ Partial Public Class ProgressWindow2
                 ' reached. An element with no children ends the branch.
                 Dim _index As Integer = 0, _lastIndex As Integer = VisualTreeHelper.GetChildrenCount(TryCast(itx, DependencyObject)) - 1
                 Do Until _index > _lastIndex
-                    HighlightText(CType(VisualTreeHelper.GetChild(TryCast(itx, DependencyObject), _index), DependencyObject))   'Roep dit toe aan totdat TypeOf itx Is TextBlock: verplicht.
+                    HighlightText(VisualTreeHelper.GetChild(TryCast(itx, DependencyObject), _index))   'Roep dit toe aan totdat TypeOf itx Is TextBlock: verplicht.
                     _index += 1
                 Loop
             End If
