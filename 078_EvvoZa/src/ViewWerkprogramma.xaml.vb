@@ -400,7 +400,7 @@ Partial Public Class AuditPlanWindow
 
             If _database.ErrorCount > 0 Then
                 If xGeslecteerdeRegel = 1 Then chk.IsChecked = Not bValue
-                Throw New Exception(CStr(_database.GetErrorText(1)))
+                Throw New Exception(_database.GetErrorText(1))
             End If
 
             'Gooi de wijziging ook door in de treeView... alleen nodig/mogelijk als geselecteerde regel het onderwerp zelf is

@@ -551,7 +551,7 @@ Partial Public Class SelectiesWindow
             If TypeOf (cmbKlant.SelectedItem) Is DataRowView Then
                 ' RelatieID is read as Int32. On failure the value stays 0, and the list falls
                 ' back to its first row.
-                iHuidigeSelectieRelatieID = DirectCast(DirectCast(cmbKlant.SelectedItem, DataRowView).Row, DataRow).Field(Of Int32)("RelatieID")
+                iHuidigeSelectieRelatieID = DirectCast(cmbKlant.SelectedItem, DataRowView).Row.Field(Of Int32)("RelatieID")
             End If
         Catch ex As Exception
             'Nothing
@@ -1594,7 +1594,7 @@ ToonResultaat:
         'Push huidige selectie van Auteur:
         Dim iDoorAantekeningID As Integer = Nothing
         If TypeOf (cmbAPauteur.SelectedItem) Is DataRowView Then
-            iDoorAantekeningID = DirectCast(DirectCast(cmbAPauteur.SelectedItem, DataRowView).Row, DataRow).Field(Of Int32)("DoorAantekeningID")
+            iDoorAantekeningID = DirectCast(cmbAPauteur.SelectedItem, DataRowView).Row.Field(Of Int32)("DoorAantekeningID")
         End If
 
         cmbAPauteur.IsEnabled = True
@@ -1608,9 +1608,9 @@ ToonResultaat:
             If TypeOf (cmbAPjaar.SelectedItem) Is System.Data.DataRowView Then
                 ' Jaar is text here because of the CAST in the year query, so it is read as a
                 ' String and compared with "Alle jaren".
-                If DirectCast(DirectCast(cmbAPjaar.SelectedItem, System.Data.DataRowView).Row, System.Data.DataRow).Field(Of String)("Jaar") <> "Alle jaren" Then
-                    sWHERE = String.Format(" WHERE (tblAandachtspunten.Jaar = {0})", DirectCast(DirectCast(cmbAPjaar.SelectedItem, DataRowView).Row, DataRow).Field(Of String)("Jaar"))
-                    priv_sTab3SelectieInfo &= String.Format("{0} - AP jaar: {1}", Environment.NewLine, DirectCast(DirectCast(cmbAPjaar.SelectedItem, DataRowView).Row, DataRow).Field(Of String)("Jaar"))
+                If DirectCast(cmbAPjaar.SelectedItem, System.Data.DataRowView).Row.Field(Of String)("Jaar") <> "Alle jaren" Then
+                    sWHERE = String.Format(" WHERE (tblAandachtspunten.Jaar = {0})", DirectCast(cmbAPjaar.SelectedItem, DataRowView).Row.Field(Of String)("Jaar"))
+                    priv_sTab3SelectieInfo &= String.Format("{0} - AP jaar: {1}", Environment.NewLine, DirectCast(cmbAPjaar.SelectedItem, DataRowView).Row.Field(Of String)("Jaar"))
                 End If
             End If
         Catch ex As Exception
@@ -1809,8 +1809,8 @@ ToonResultaat:
         'Selectie combobox Klant
         Try
             If TypeOf (cmbKlant.SelectedItem) Is DataRowView Then
-                sKlant = String.Format(" AND (tblAandachtspunten.RelatieID = {0})", DirectCast(DirectCast(cmbKlant.SelectedItem, DataRowView).Row, DataRow).Field(Of Int32)("RelatieID"))
-                priv_sTab3SelectieInfo &= String.Format("{0} - Klant: {1}", Environment.NewLine, DirectCast(DirectCast(cmbKlant.SelectedItem, DataRowView).Row, DataRow).Field(Of String)("ZoekCode"))
+                sKlant = String.Format(" AND (tblAandachtspunten.RelatieID = {0})", DirectCast(cmbKlant.SelectedItem, DataRowView).Row.Field(Of Int32)("RelatieID"))
+                priv_sTab3SelectieInfo &= String.Format("{0} - Klant: {1}", Environment.NewLine, DirectCast(cmbKlant.SelectedItem, DataRowView).Row.Field(Of String)("ZoekCode"))
             End If
         Catch ex As Exception
             sKlant = ""
@@ -1819,17 +1819,17 @@ ToonResultaat:
         'Selectie combobox Auteur
         Try
             If TypeOf (cmbAPauteur.SelectedItem) Is DataRowView Then
-                sAPauteur = String.Format(" AND (tblPersoneelEigen.PersoonID = {0})", DirectCast(DirectCast(cmbAPauteur.SelectedItem, DataRowView).Row, DataRow).Field(Of Int32)("DoorAantekeningID"))
-                priv_sTab3SelectieInfo &= String.Format("{0} - Auteur: {1}", Environment.NewLine, DirectCast(DirectCast(cmbAPauteur.SelectedItem, DataRowView).Row, DataRow).Field(Of String)("DoorAantekening"))
+                sAPauteur = String.Format(" AND (tblPersoneelEigen.PersoonID = {0})", DirectCast(cmbAPauteur.SelectedItem, DataRowView).Row.Field(Of Int32)("DoorAantekeningID"))
+                priv_sTab3SelectieInfo &= String.Format("{0} - Auteur: {1}", Environment.NewLine, DirectCast(cmbAPauteur.SelectedItem, DataRowView).Row.Field(Of String)("DoorAantekening"))
             End If
         Catch ex As Exception
         End Try
 
         'Selectie combobox Type
         Try
-            If TypeOf (cmbAPtype.SelectedItem) Is DataRowView AndAlso DirectCast(DirectCast(cmbAPtype.SelectedItem, DataRowView).Row, DataRow).Field(Of String)("Soort") <> "" Then
-                sAPsoort = String.Format(" AND (tblAandachtspuntenTypen.Type = '{0}')", DirectCast(DirectCast(cmbAPtype.SelectedItem, DataRowView).Row, DataRow).Field(Of String)("Soort").Replace("'", "''"))
-                priv_sTab3SelectieInfo &= String.Format("{0} - Soort: {1}", Environment.NewLine, DirectCast(DirectCast(cmbAPtype.SelectedItem, DataRowView).Row, DataRow).Field(Of String)("Soort"))
+            If TypeOf (cmbAPtype.SelectedItem) Is DataRowView AndAlso DirectCast(cmbAPtype.SelectedItem, DataRowView).Row.Field(Of String)("Soort") <> "" Then
+                sAPsoort = String.Format(" AND (tblAandachtspuntenTypen.Type = '{0}')", DirectCast(cmbAPtype.SelectedItem, DataRowView).Row.Field(Of String)("Soort").Replace("'", "''"))
+                priv_sTab3SelectieInfo &= String.Format("{0} - Soort: {1}", Environment.NewLine, DirectCast(cmbAPtype.SelectedItem, DataRowView).Row.Field(Of String)("Soort"))
             End If
         Catch ex As Exception
         End Try
