@@ -228,10 +228,10 @@ namespace UserInterface.Online.Crm
                 }
 
                 // The account is created first so its new Id exists before SetMapping hands it to
-                // addresses and contacts.
+                // addresses and contacts; the mapping is then saved, as on the linking paths.
                 await CreateAccountAsync(cancellationToken);
-                _dbContext.Save();
                 SetMapping();
+                _dbContext.Save();
 
                 foreach (var child in Children)
                 {
