@@ -109,9 +109,9 @@ namespace UserInterface.ViewModels
 			helpFile = "pm-record/beheer.html";
 			WindowTitle = "Klant";
 			WindowSubTitle = "Verantwoordelijken";
-			// Edit rights come from the scan-settings authorisation object, not a client-specific
-			// one.
-			IsReadOnly = !AuthorizationService.Current.HeeftMutatierechten(AutorisatieObjectID.ScaninstellingenOpgeven);
+			// Edit rights come from the client-responsibles authorisation object, the one that
+			// opens this screen.
+			IsReadOnly = !AuthorizationService.Current.HeeftMutatierechten(AutorisatieObjectID.KlantVerantwoordelijken);
 			isEntityValidationEnabled = false;
 		}
 
