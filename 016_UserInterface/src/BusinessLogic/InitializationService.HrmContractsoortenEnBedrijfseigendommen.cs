@@ -11,9 +11,7 @@ namespace BusinessLogic
         /// <summary>
         /// Makes sure the contract-type table and its link from tblPersoneelEigenContracten exist.
         /// Each statement checks before it changes anything, so the method can run at every start.
-        /// When the table is first created, it also fills in the default contract types. The last
-        /// statement inserts into tblPersoneelEigenBedrijfseigendommen, so that table must already
-        /// exist when that statement runs.
+        /// When the table is first created, it also fills in the default contract types.
         /// </summary>
         private void UpdateDatabaseHRMcontractsoorten(DataBase database)
         {
@@ -82,8 +80,6 @@ namespace BusinessLogic
                 IF NOT EXISTS (SELECT * FROM tblPersoneelEigenContractsoorten WHERE Soort = 'Voorovereenkomst') INSERT tblPersoneelEigenContractsoorten(Soort) Values ('Voorovereenkomst')
 
                 UPDATE tblPersoneelEigenContracten SET ContractsoortID=(SELECT ID FROM tblPersoneelEigenContractsoorten WHERE Soort=tblPersoneelEigenContracten.ContractSoort)
-
-                INSERT tblPersoneelEigenBedrijfseigendommen(BedrijfseigendomSoortID, Aanschafdatum, ActiefJN) Values (1, GETDATE(),0)
 
             END");
         }
