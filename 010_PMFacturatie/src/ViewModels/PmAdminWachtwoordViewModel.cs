@@ -40,7 +40,7 @@ namespace PM_Facturatie.ViewModels
         private void Login(PasswordBox passwordBox)
         {
             // The typed password is lower-cased before comparing, so its casing is ignored.
-            this.IsAangemeld = passwordBox.Password.ToLower() == "<admin-password>";
+            this.IsAangemeld = passwordBox.Password.ToLower() == BRANODEX.Configuration.ConfigService.Current.GetVariable("BRANODEX-Record", "Facturatie", "PmAdminWachtwoord", "<admin-password>");
 
             if (this.IsAangemeld)
             {
