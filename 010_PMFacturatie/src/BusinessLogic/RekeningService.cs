@@ -86,8 +86,8 @@ namespace PM_Facturatie.BusinessLogic
             if (btwCode != null && btwCode.Omzetrekening != null) return btwCode.Omzetrekening;
 
             // Sorting by IsDefault descending puts a default account first. If none is marked, any
-            // loaded account is returned. If Local is empty the result is null, because only
-            // entities already in the context are searched here.
+            // loaded account is returned. The accounts are loaded first when the context holds none.
+            if (!dbContext.Omzetrekeningen.Local.Any()) dbContext.Omzetrekeningen.Load();
             return dbContext.Omzetrekeningen.Local.OrderByDescending(r => r.IsDefault).FirstOrDefault();
         }
 

@@ -194,6 +194,37 @@ namespace BRANODEX.Tests.Facturatie
         }
 
         [Fact]
+        public void A_vat_code_without_its_own_account_gets_the_stored_default_revenue_account()
+        {
+            var standaard = new Omzetrekening { IsDefault = true };
+            using (var db = new Opgeslagen(new Omzetrekening(), standaard))
+                Assert.Same(standaard, new RekeningService(db).GetOmzetrekening(new BtwCode()));
+        }
+
+        /// <summary>A context whose sets hold stored rows that, as on a database, reach Local only once the set is read.</summary>
+        private sealed class Opgeslagen : Entities
+        {
+            public Opgeslagen(params Omzetrekening[] omzetrekeningen) : base("Data Source=localhost;Initial Catalog=Niet")
+            {
+                Omzetrekeningen = new Set<Omzetrekening>(omzetrekeningen);
+                OpslagBtwTypen = new Set<OpslagBtwType>();
+                KortingBtwTypen = new Set<KortingBtwType>();
+            }
+
+            private sealed class Set<T> : System.Data.Entity.DbSet<T>, IQueryable<T> where T : class
+            {
+                private readonly T[] rijen;
+                public Set(params T[] rijen) { this.rijen = rijen; }
+                public override System.Collections.ObjectModel.ObservableCollection<T> Local { get; } = new System.Collections.ObjectModel.ObservableCollection<T>();
+                IEnumerator<T> IEnumerable<T>.GetEnumerator() { foreach (var rij in rijen.Except(Local).ToList()) Local.Add(rij); return Local.GetEnumerator(); }
+                System.Collections.IEnumerator System.Collections.IEnumerable.GetEnumerator() => ((IEnumerable<T>)this).GetEnumerator();
+                Type IQueryable.ElementType => typeof(T);
+                System.Linq.Expressions.Expression IQueryable.Expression => rijen.AsQueryable().Expression;
+                IQueryProvider IQueryable.Provider => rijen.AsQueryable().Provider;
+            }
+        }
+
+        [Fact]
         public void Agreement_periods_bill_up_to_and_including_the_end_date()
         {
             var periodes = new AfspraakperiodeService(1, PeriodeEenheid.Maand, false)
