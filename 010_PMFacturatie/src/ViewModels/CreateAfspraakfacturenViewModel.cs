@@ -410,7 +410,7 @@ public class CreateAfspraakfacturenViewModel : DialogViewModel, IDataErrorInfo
 	{
 		// Order matters here. Each assignment raises the handler, so Startdatum is set before the
 		// periods are built. IsLaatstePeriodeAanpassenEnabled reads LaatstAangemaakteFactuur,
-		// which is loaded only on the next line. Setting that invoice then recomputes Startdatum,
+		// which is loaded on the line before it. Setting that invoice then recomputes Startdatum,
 		// and StartFactuurdatum depends on that invoice.
 		this.Startdatum = BerekenStartdatum();
 
@@ -418,8 +418,8 @@ public class CreateAfspraakfacturenViewModel : DialogViewModel, IDataErrorInfo
 		this.PeriodeAantalEenheden = Afspraak.PeriodeAantalEenheden;
 		this.PeriodeEenheid = Afspraak.PeriodeEenheid;
 
-		this.IsLaatstePeriodeAanpassenEnabled = BerekenLaatstePeriodeAanpassenEnabled();
 		LoadLaatstePeriodiekeFactuur();
+		this.IsLaatstePeriodeAanpassenEnabled = BerekenLaatstePeriodeAanpassenEnabled();
 
 		this.StartFactuurdatum = BerekenStartFactuurdatum();
 

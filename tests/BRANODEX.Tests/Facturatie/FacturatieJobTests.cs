@@ -225,6 +225,23 @@ namespace BRANODEX.Tests.Facturatie
         }
 
         [Fact]
+        public void The_last_period_of_an_agreement_can_be_adjusted_while_its_shortened_invoice_is_a_concept()
+        {
+            using (var sandbox = new ConfigSandbox())
+            {
+                sandbox.Server(("DataBase.Server", "localhost"), ("DataBase.Naam", "Niet"));
+                var afspraak = new Factuurafspraak { Afspraaktype = Afspraaktype.Factuurafspraak, Startdatum = new DateTime(2024, 1, 1), Einddatum = new DateTime(2024, 12, 31), PeriodeAantalEenheden = 3, PeriodeEenheid = PeriodeEenheid.Maand };
+                afspraak.Facturen.Add(new Factuur { AfspraakID = 1, Status = Factuurstatus.Concept, Datum = new DateTime(2024, 1, 1), AfspraakStartdatum = new DateTime(2024, 1, 1), AfspraakEinddatum = new DateTime(2024, 2, 15) });
+                using (var dialog = new CreateAfspraakfacturenViewModel(afspraak))
+                {
+                    dialog.Activate();
+
+                    Assert.True(dialog.IsLaatstePeriodeAanpassenEnabled);
+                }
+            }
+        }
+
+        [Fact]
         public void Agreement_periods_bill_up_to_and_including_the_end_date()
         {
             var periodes = new AfspraakperiodeService(1, PeriodeEenheid.Maand, false)
