@@ -723,7 +723,7 @@ namespace PM_Facturatie.ViewModels
                               FROM [tblWerkcodes]
                               LEFT JOIN tblWerkcodeBtwTypen ON tblWerkcodes.Werkcode = tblWerkcodeBtwTypen.WerkcodeID
                               Left JOIN tblBTWCodes ON tblWerkcodeBtwTypen.BtwCodeID = tblBTWCodes.BTW_id
-                              Left JOIN tblBTWTypen ON tblWerkcodeBtwTypen.BtwCodeID = tblBTWTypen.ID
+                              Left JOIN tblBTWTypen ON tblWerkcodeBtwTypen.BtwTypeID = tblBTWTypen.ID
                               LEFT JOIN tblWerkcodegroepen ON tblWerkcodes.WerkcodegroepID = tblWerkcodegroepen.ID
                               WHERE tblWerkcodes.Direct <>0 AND ActiefJN <>0
                               UNION
@@ -736,7 +736,7 @@ namespace PM_Facturatie.ViewModels
                               FROM [tblArtikelen]
                               LEFT JOIN tblArtikelBtwTypen ON tblArtikelen.ID = tblArtikelBtwTypen.ArtikelID
                               Left JOIN tblBTWCodes ON tblArtikelBtwTypen.BtwCodeID = tblBTWCodes.BTW_id
-                              Left JOIN tblBTWTypen ON tblArtikelBtwTypen.BtwCodeID = tblBTWTypen.ID
+                              Left JOIN tblBTWTypen ON tblArtikelBtwTypen.BtwTypeID = tblBTWTypen.ID
                               LEFT JOIN tblWerkcodegroepen ON tblArtikelen.WerkcodegroepID = tblWerkcodegroepen.ID
                               WHERE IsActief<>0
                               ORDER BY Code";

@@ -242,6 +242,48 @@ namespace BRANODEX.Tests.Facturatie
         }
 
         [Fact]
+        public void Vat_overview_of_work_codes_and_articles_shows_the_vat_type_of_each_line()
+        {
+            const string excel = @"SOFTWARE\Microsoft\Windows\CurrentVersion\App Paths\excel.exe";
+            using (new ConfigSandbox())
+            {
+                var db = BRANODEX.Tests.Core.OdbcTestDatabase.Create(
+                    "CREATE TABLE tblWerkcodes (Werkcode VARCHAR(10), Omschrijving VARCHAR(40), WerkcodegroepID INTEGER, Direct INTEGER, ActiefJN INTEGER)",
+                    "CREATE TABLE tblArtikelen (ID INTEGER, Code VARCHAR(10), Omschrijving VARCHAR(40), WerkcodegroepID INTEGER, IsActief INTEGER)",
+                    "CREATE TABLE tblWerkcodeBtwTypen (WerkcodeID VARCHAR(10), BtwTypeID INTEGER, BtwCodeID INTEGER)",
+                    "CREATE TABLE tblArtikelBtwTypen (ArtikelID INTEGER, BtwTypeID INTEGER, BtwCodeID INTEGER)",
+                    "CREATE TABLE tblBTWCodes (BTW_id INTEGER, Code VARCHAR(10), Omzet_Gb VARCHAR(10))",
+                    "CREATE TABLE tblBTWTypen (ID INTEGER, BtwType VARCHAR(20))",
+                    "CREATE TABLE tblWerkcodegroepen (ID INTEGER, Naam VARCHAR(20))",
+                    "INSERT INTO tblWerkcodes VALUES ('ADV', 'Advies', NULL, 1, 1)", "INSERT INTO tblArtikelen VALUES (5, 'BOEK', 'Boek', NULL, 1)",
+                    "INSERT INTO tblWerkcodeBtwTypen VALUES ('ADV', 1, 2)", "INSERT INTO tblArtikelBtwTypen VALUES (5, 1, 2)",
+                    "INSERT INTO tblBTWCodes VALUES (2, 'H', '8000')", "INSERT INTO tblBTWTypen VALUES (1, 'Binnenland'), (2, 'Buitenland')");
+                typeof(BRANODEX.Configuration.ConfigService).GetField("_odbcConnectionString", System.Reflection.BindingFlags.NonPublic | System.Reflection.BindingFlags.Instance)
+                    .SetValue(BRANODEX.Configuration.ConfigService.Current, "Driver=SQLite3;Database=" + db.Database);
+                // Excel is a program that opens nothing; the export stays in the temp folder.
+                using (var key = Microsoft.Win32.Registry.LocalMachine.CreateSubKey(excel))
+                    key.SetValue("", "/bin/true");
+                var eerder = Directory.GetFiles(Path.GetTempPath(), "Export_*.csv");
+                try
+                {
+                    typeof(HomeViewModel).GetMethod("Overzicht_XL_WerkcodesArtikelenBTW", System.Reflection.BindingFlags.NonPublic | System.Reflection.BindingFlags.Instance)
+                        .Invoke(System.Runtime.Serialization.FormatterServices.GetUninitializedObject(typeof(HomeViewModel)), null);
+
+                    var export = Directory.GetFiles(Path.GetTempPath(), "Export_*.csv").Except(eerder).Single();
+                    var regels = File.ReadAllLines(export).Skip(2).ToList();
+                    File.Delete(export);
+                    Assert.Equal(2, regels.Count);
+                    Assert.All(regels, regel => Assert.Contains("\"Binnenland\"", regel));
+                }
+                finally
+                {
+                    Microsoft.Win32.Registry.LocalMachine.DeleteSubKeyTree(excel, false);
+                    File.Delete(db.Database);
+                }
+            }
+        }
+
+        [Fact]
         public void Agreement_periods_bill_up_to_and_including_the_end_date()
         {
             var periodes = new AfspraakperiodeService(1, PeriodeEenheid.Maand, false)
