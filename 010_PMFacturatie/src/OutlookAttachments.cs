@@ -123,12 +123,10 @@ namespace PM_Facturatie
                 // accessor.
                 attachment.ContentId = contentId;
             }
-            else
-            {
-                // Dit speciale position-nummer is nodig om een attachment als **inline** toe te voegen... Deze toevoeging is **VERPLICHT** om een
-                // attachment te kunnen refereren vanuit een e-mail body!
-                attachment.Position = 1;
-            }
+
+            // Dit speciale position-nummer is nodig om een attachment als **inline** toe te voegen... Deze toevoeging is **VERPLICHT** om een
+            // attachment te kunnen refereren vanuit een e-mail body!
+            attachment.Position = 1;
 
             return attachment;
         }
@@ -151,8 +149,8 @@ namespace PM_Facturatie
 
             var attachmentType = attachment.GetAttachmentType();
 
-            // Type, position, display name and content id are carried over. An empty content id
-            // takes the Position = 1 branch of the overload above.
+            // Type, position, display name and content id are carried over. The overload above
+            // then sets Position = 1.
             return Add(filePath, attachmentType, attachment.Position, attachment.DisplayName, attachment.ContentId);
         }
 

@@ -140,6 +140,23 @@ namespace BRANODEX.Tests.Facturatie
         }
 
         [Fact]
+        public void An_attachment_with_a_content_id_gets_the_inline_position()
+        {
+            var bestand = Path.GetTempFileName();
+            try
+            {
+                using (var outlook = new OutlookApplication())
+                using (var bijlagen = new OutlookAttachments(outlook, new Outlook.Attachments()))
+                using (var bijlage = bijlagen.Add(bestand, OutlookAttachmentType.ByValue, 3, "logo.png", "logo"))
+                    Assert.Equal(("logo", 1), (bijlage.ContentId, bijlage.Position));
+            }
+            finally
+            {
+                File.Delete(bestand);
+            }
+        }
+
+        [Fact]
         public void Invoice_template_layout_reads_back_from_its_xml()
         {
             string xml;
