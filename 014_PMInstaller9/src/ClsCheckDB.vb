@@ -23,6 +23,7 @@ Public Class ClsCheckDB
                 Dim st As String = CType(PMReccordSubKey.GetValue("RegKeyLevel", ""), String)
                 If String.IsNullOrEmpty(st) Then
                     PMReccordSubKey.SetValue("RegKeyLevel", "HKEY_LOCAL_MACHINE")
+                    st = "HKEY_LOCAL_MACHINE"
                 Else
                     'HKLM/HKcU is kennelijk al bekend
                 End If
@@ -79,6 +80,7 @@ Public Class ClsCheckDB
                 Dim st As String = CType(PMReccordSubKey.GetValue("RegKeyLevel", ""), String)
                 If String.IsNullOrEmpty(st) Then
                     PMReccordSubKey.SetValue("RegKeyLevel", "HKEY_LOCAL_MACHINE")
+                    st = "HKEY_LOCAL_MACHINE"
                 Else
                     'HKLM/HKcU is kennelijk al bekend
                 End If

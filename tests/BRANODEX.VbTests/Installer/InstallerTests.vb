@@ -124,6 +124,22 @@ Namespace Installer
         End Sub
 
         <Fact>
+        Public Sub FirstRunReadsTheRecordSettingsFromTheMachineKey()
+            Assert.Equal({"Driver={SQL Server};Server=SRV;Trusted_Connection=Yes;Database=PM;", "PM"}, CType(InEigenDomein(AddressOf LeesDatabaseZonderNiveau), String()))
+        End Sub
+
+        Private Shared Sub LeesDatabaseZonderNiveau()
+            Dim record As RegistryKey = Registry.LocalMachine.CreateSubKey("Software\\WelraLor\PM-Record\Data") ' no RegKeyLevel yet, as on a first run
+            For Each waarde In {("Server", "SRV"), ("Database", "PM"), ("Trusted", "YES")}
+                record.SetValue(waarde.Item1, waarde.Item2)
+            Next
+            Dim db As New ClsCheckDB
+            Dim verbinding As String = db.SGetODBCConnectionString
+            record.DeleteValue("RegKeyLevel")
+            AppDomain.CurrentDomain.SetData("uitkomst", {verbinding, db.SCheck_PM_DB})
+        End Sub
+
+        <Fact>
         Public Sub WebView2SetupIsDownloadedUnpackedStartedAndCleanedUp()
             Using server As New LocalServer()
                 Dim map As String = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), Guid.NewGuid.ToString("N"))).FullName
