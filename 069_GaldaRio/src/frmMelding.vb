@@ -34,8 +34,8 @@ Public Class frmMelding
 
 
     Private Sub frmMelding_Activated(sender As Object, e As EventArgs) Handles Me.Activated
-        ' The red check makes the flash run once: after the first pass SetBorderColor leaves the
-        ' top border non-red, so later activations skip it.
+        ' The red check limits the flash to red borders (errors and warnings). The flash ends on
+        ' red, so it runs again on each later activation.
         If Me.borderTop.BackColor = Color.Red Then
 
             Dim array() As Color = {Color.Blue,
@@ -65,8 +65,6 @@ Public Class frmMelding
     ''' Procedure for developer
     ''' </summary>
     Public Sub SetBorderColor(ByVal kleur As Color)
-        kleur = Color.FromArgb(1, 107, 203)
-
         borderBottom.BackColor = kleur
         borderLeft.BackColor = kleur
         borderMiddleBottom.BackColor = kleur

@@ -109,6 +109,15 @@ Namespace GaldaRioTests
             Assert.False(CBool(toets.Invoke(f, {"1000", "geen"})))
             Assert.True(CBool(toets.Invoke(f, {"1000", "999"})))
         End Sub
+
+        <Fact>
+        Public Sub MeldingKrijgtDeGevraagdeRandkleur()
+            ZorgVoorScherm()
+            Using f As New frmMelding
+                f.SetBorderColor(Drawing.Color.Green)
+                Assert.Equal({Drawing.Color.Green, Drawing.Color.Green}, {f.borderTop.BackColor, f.borderBottom.BackColor})
+            End Using
+        End Sub
     End Class
 
 End Namespace
