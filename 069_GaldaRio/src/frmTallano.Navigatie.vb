@@ -384,6 +384,7 @@ Partial Public Class frmTallano
                 bind = New Binding("Selectedindex", pTallano, "methode")
                 AddHandler bind.Parse, AddressOf StringToSelectedIndex
                 AddHandler bind.Format, AddressOf SelectedIndexToString
+                cboMethode.DataBindings.Add(bind)
             End If
 
             txtOpmerking.DataBindings.Add("Text", pTallano, "Opmerking")

@@ -118,6 +118,38 @@ Namespace GaldaRioTests
                 Assert.Equal({Drawing.Color.Green, Drawing.Color.Green}, {f.borderTop.BackColor, f.borderBottom.BackColor})
             End Using
         End Sub
+
+        <Fact>
+        Public Sub MethodeZonderWaardeWordtViaDeTerugvalBindingGetoondEnBewaard()
+            ZorgVoorScherm()
+            ' Built with loadingTallano set, so that its sort buttons leave the user settings alone.
+            Dim f = CType(Runtime.Serialization.FormatterServices.GetUninitializedObject(GetType(frmTallano)), frmTallano)
+            GetType(frmTallano).GetField("loadingTallano", BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(f, True)
+            GetType(frmTallano).GetConstructor(Type.EmptyTypes).Invoke(f, Nothing)
+            Dim t As New DataTable("Tallano")
+            For Each c In ("TallanoID Code Omschrijving GroepCode SubGroepCode Selectie Percentage Periodes Aanschafwaarde InitAfschrijving Restwaarde " &
+                           "Herinvestering Opmerking DatumAanschaf Datumingebruik Einddatum EinddatumFiscaal InvestBedrag InvestPercent JaarInvestaftrek " &
+                           "Verzekermij VerzekerdBedrag PolisNr Geldigtot BWinvoer BWdatum BWJaarAf Afvoerdatum AfvoerReden VerkoopBedrag BoekWinst " &
+                           "RestwaardeFiscaal WOZ PercentageFiscaal PeriodesFiscaal GebouwID BoekWinstFiscaal").Split(" "c)
+                t.Columns.Add(c)
+            Next
+            t.Columns.Add("methode", GetType(Integer)) ' empty: the direct binding of the method fails on it
+            For Each c In {"Investaftrek", "Verzekering", "Akkoord", "EigenGebruik"}
+                t.Columns.Add(c, GetType(Boolean)).DefaultValue = False
+            Next
+            t.Rows.Add()
+            Dim h As IntPtr = f.cboMethode.Handle ' a created control, as on the shown form, writes its value back
+            GetType(frmTallano).GetField("mTallano", BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(f, t)
+            GetType(frmTallano).GetMethod("UpdateBind", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f, Nothing)
+
+            Assert.Equal(-1, f.cboMethode.SelectedIndex)
+            f.cboMethode.SelectedIndex = 4
+            For Each b As System.Windows.Forms.Binding In f.cboMethode.DataBindings
+                b.WriteValue() ' as on leaving the box
+            Next
+            Assert.Equal(4, CInt(t.Rows(0)("methode")))
+            f.Dispose()
+        End Sub
     End Class
 
 End Namespace
