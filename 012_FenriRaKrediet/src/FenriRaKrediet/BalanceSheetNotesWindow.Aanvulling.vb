@@ -1268,9 +1268,8 @@ Partial Public Class BalanceSheetNotesWindow
             End With
             Try
 
-                ' jaar is fixed here, so the first taxonomy branch and the plain "bw2-i_" prefix
-                ' are the ones used. The taxonomy and the prefix must change together.
-                Dim jaar As Integer = 2013
+                ' The report's year chooses the taxonomy and the prefix, which must change together.
+                Dim jaar As Integer = iRapportageJaar
 
                 Dim UrlTaxonomy As String
                 If jaar = 2013 Then

@@ -42,7 +42,7 @@ Partial Class CreditReportWindow
         PMmisc.DoEvents()
 
         Try
-            Dim iJaartal = 2013
+            Dim iJaartal = iRapportageJaar
 
             Dim sXsdLocation As String
             Select Case iJaartal

@@ -445,7 +445,7 @@ VolgendeWaarde:
         Try
             Dim sTaxonomie As String
 
-            Dim eRapportageJaar As Integer = 2013
+            Dim eRapportageJaar As Integer = iRapportageJaar
 
             If eRapportageJaar = 2013 Then
                 sTaxonomie = "http://www.nltaxonomie.nl/8.0/report/kvk/entrypoints/algemeen/kvk-rpt-grote-rechtspersoon-2013.xsd"
