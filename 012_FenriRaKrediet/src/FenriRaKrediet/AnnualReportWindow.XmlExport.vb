@@ -279,9 +279,9 @@ Partial Public Class AnnualReportWindow
                     sWaarde = sWaarde.Replace(Chr(146), "'"c)
                     'Als het waarde een datum bevat, dan verplicht, en alleen, de volgende xbrl datumformaat opnemen...
                     Dim dt2 As Date
-                    ' Text of a column without a number type that the current culture parses as a
-                    ' date is rewritten with sXbrlDatum.
-                    If sDecimals = "" AndAlso Date.TryParse(sWaarde, dt2) = True Then
+                    ' Text of a column without a number type that holds a "-" or "/" and that the
+                    ' current culture parses as a date is rewritten with sXbrlDatum.
+                    If sDecimals = "" AndAlso (sWaarde.IndexOf("-") <> -1 Or sWaarde.IndexOf("/") <> -1) AndAlso Date.TryParse(sWaarde, dt2) = True Then
                         sWaarde = Format(dt2, sXbrlDatum)
                     End If
                     '---

@@ -268,9 +268,9 @@ Partial Public Class BalanceSheetNotesWindow4
                     sVeldWaarde = sVeldWaarde.Replace(Chr(146), "'"c)
 
                     Dim dDate As DateTime
-                    ' A value of a column without a number type that parses as a date under the
-                    ' current culture is rewritten with sXbrlDatum.
-                    If sDecimals = "" AndAlso DateTime.TryParse(sVeldWaarde, dDate) Then
+                    ' A value of a column without a number type that holds a "-" or "/" and parses as
+                    ' a date under the current culture is rewritten with sXbrlDatum.
+                    If sDecimals = "" AndAlso (sVeldWaarde.IndexOf("-") <> -1 Or sVeldWaarde.IndexOf("/") <> -1) AndAlso DateTime.TryParse(sVeldWaarde, dDate) Then
                         sVeldWaarde = Format(dDate, sXbrlDatum)
                     End If
 

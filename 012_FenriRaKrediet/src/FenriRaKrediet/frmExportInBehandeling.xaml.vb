@@ -340,10 +340,10 @@ Partial Public Class CreditReportWindow4
 
                     Dim dtDateAccountValue As Date
 
-                    ' Any non-numeric value that parses as a date under the current culture is
-                    ' rewritten in sXbrlDatum. Numeric columns are left as they are, but other text
-                    ' that happens to look like a date is reformatted too.
-                    If sAantalDecimaal = "" AndAlso Date.TryParse(sElementText, dtDateAccountValue) Then
+                    ' Any non-numeric value that holds a "-" or "/" and parses as a date under the
+                    ' current culture is rewritten in sXbrlDatum. Numeric columns are left as they
+                    ' are, but other text that happens to look like a date is reformatted too.
+                    If sAantalDecimaal = "" AndAlso (sElementText.IndexOf("-") <> -1 Or sElementText.IndexOf("/") <> -1) AndAlso Date.TryParse(sElementText, dtDateAccountValue) Then
                         sElementText = Format(dtDateAccountValue, sXbrlDatum)
                     End If
 

@@ -45,6 +45,18 @@ Namespace Krediet.Jaar2010
             End Using
         End Sub
 
+        ''' <summary>An average number of employees such as 3,12, in a column without a number default, stays a number: it is not read as 3 December.</summary>
+        <Fact>
+        Public Sub AantalWerknemersWordtGeenDatum()
+            Using v As New JaarVenster("AnnualReportWindow", 2010)
+                v.Zet("sActieveRechtsvorm", "Besloten vennootschap")
+                v.Rij("OverigeToelichtingen")("AverageNumberEmployees") = "3,12"
+                Dim doc As New XmlDocument, groep = doc.CreateElement("groep")
+                v.Roep("MaakXmlEnkelvoudig", doc, groep, v.Ds.Tables("virtualPMdtOverigeToelichtingen"), "")
+                Assert.Contains("<dbsx:AccountValue>3,12</dbsx:AccountValue>", groep.OuterXml)
+            End Using
+        End Sub
+
         ''' <summary>
         ''' The checks of the general data of 2010: an SBI code of 5 or 6 characters, and an adoption date by the general
         ''' meeting after the end of the period.
