@@ -45,14 +45,15 @@ Partial Public Class BalanceSheetNotesWindow3
                     If sDefaultValue = "0,00" And IsNumeric(sValue) Then
                         Dim dnewvalue As Double = 0.00
                         Dim cinfo As Globalization.CultureInfo = Globalization.CultureInfo.GetCultureInfo("nl-NL")
-                        ' Dots are turned into commas before parsing with nl-NL, so "12.5" is read
-                        ' as 12,5 and stored as "12,50". If the parse fails, dnewvalue stays 0 and
-                        ' the value becomes "0,00", which equals the default and is skipped below.
-                        Double.TryParse(Replace(sValue, ".", ","), Globalization.NumberStyles.Any, cinfo, dnewvalue)
-                        'deze replace is ingebouwd voor de buitenlandse stelsels
+                        ' Without a comma, dots are turned into commas before parsing with nl-NL, so
+                        ' "12.5" is read as 12,5 and stored as "12,50"; with a comma, dots are
+                        ' thousands separators. If the parse fails, the value is kept.
+                        If Double.TryParse(If(sValue.Contains(","), sValue, Replace(sValue, ".", ",")), Globalization.NumberStyles.Any, cinfo, dnewvalue) Then
+                            'deze replace is ingebouwd voor de buitenlandse stelsels
 
-                        sValue = Replace(Format(dnewvalue, "0.00"), ".", ",") 'zie verwijzing naar postitie 3 in functie "clsTdHlprJaarrek.GetDefaultValue"
-                        dRow(iKolOrd) = sValue ' omdat hier default value met nullen gezet is waar data in ontbreekt
+                            sValue = Replace(Format(dnewvalue, "0.00"), ".", ",") 'zie verwijzing naar postitie 3 in functie "clsTdHlprJaarrek.GetDefaultValue"
+                            dRow(iKolOrd) = sValue ' omdat hier default value met nullen gezet is waar data in ontbreekt
+                        End If
                     End If
 
                     ' A value equal to the column default, such as "0,00", counts as empty and is
@@ -129,11 +130,12 @@ Partial Public Class BalanceSheetNotesWindow3
             If sDefaultValue = "0,00" And IsNumeric(sValue) Then
                 Dim dnewvalue As Double = 0.00
                 Dim cinfo As Globalization.CultureInfo = Globalization.CultureInfo.GetCultureInfo("nl-NL")
-                Double.TryParse(Replace(sValue, ".", ","), Globalization.NumberStyles.Any, cinfo, dnewvalue)
-                'deze replace is ingebouwd voor de buitenlandse stelsels
+                If Double.TryParse(If(sValue.Contains(","), sValue, Replace(sValue, ".", ",")), Globalization.NumberStyles.Any, cinfo, dnewvalue) Then
+                    'deze replace is ingebouwd voor de buitenlandse stelsels
 
-                sValue = Replace(Format(dnewvalue, "0.00"), ".", ",") 'zie verwijzing naar postitie 3 in functie "clsTdHlprJaarrek.GetDefaultValue"
-                dRow(sKolom) = sValue ' omdat hier default value met nullen gezet is waar data in ontbreekt
+                    sValue = Replace(Format(dnewvalue, "0.00"), ".", ",") 'zie verwijzing naar postitie 3 in functie "clsTdHlprJaarrek.GetDefaultValue"
+                    dRow(sKolom) = sValue ' omdat hier default value met nullen gezet is waar data in ontbreekt
+                End If
             End If
 
             If sValue <> sDefaultValue Then
