@@ -25,9 +25,9 @@ namespace BRANODEX
         /// </summary>
         /// <param name="dep"></param>
         /// <returns></returns>
-        public static GenericBehaviors GetBehaviors(DependencyObject dep)
+        public static GenericBehaviorCollection GetBehaviors(DependencyObject dep)
         {
-            return (GenericBehaviors)dep.GetValue(BehaviorsProperty);
+            return (GenericBehaviorCollection)dep.GetValue(BehaviorsProperty);
         }
 
         /// <summary>
@@ -35,7 +35,7 @@ namespace BRANODEX
         /// </summary>
         /// <param name="dep"></param>
         /// <param name="value"></param>
-        public static void SetBehaviors(DependencyObject dep, GenericBehaviors value)
+        public static void SetBehaviors(DependencyObject dep, GenericBehaviorCollection value)
         {
             dep.SetValue(BehaviorsProperty, value);
         }
