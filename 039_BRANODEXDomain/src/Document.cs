@@ -112,8 +112,8 @@ namespace BRANODEX.Domain
         public bool? IsPostInBestand { get; set; }
 
         /// <summary>
-        /// The first true flag wins, in the order Brief, Fax, E-mail, Bestand. Each flag reached
-        /// must have a value, since reading Value on a null flag throws InvalidOperationException.
+        /// The first true flag wins, in the order Brief, Fax, E-mail, Bestand. A null flag counts
+        /// as not set.
         /// </summary>
         public string PostInSoort
         {
@@ -124,22 +124,22 @@ namespace BRANODEX.Domain
                     return null;
                 }
 
-                if (IsPostInBrief.Value)
+                if (IsPostInBrief == true)
                 {
                     return "Brief";
                 }
 
-                if (IsPostInFax.Value)
+                if (IsPostInFax == true)
                 {
                     return "Fax";
                 }
 
-                if (IsPostInEmail.Value)
+                if (IsPostInEmail == true)
                 {
                     return "E-mail";
                 }
 
-                if (IsPostInBestand.Value)
+                if (IsPostInBestand == true)
                 {
                     return "Bestand";
                 }

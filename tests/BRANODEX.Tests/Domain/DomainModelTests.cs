@@ -60,6 +60,14 @@ namespace BRANODEX.Tests.Domain
         }
 
         [Fact]
+        public void IncomingPostTypeSkipsFlagsThatAreNotSet()
+        {
+            var document = new Document { PoststukInID = 3, IsPostInEmail = true };
+
+            Assert.Equal("E-mail", document.PostInSoort);
+        }
+
+        [Fact]
         public void TextShareholderNeedsAName()
         {
             var aandeelhouder = new RelatieAandeelhouder { Naam = null };
