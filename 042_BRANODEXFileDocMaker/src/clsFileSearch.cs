@@ -153,9 +153,9 @@ namespace BRANODEX.File.DocMaker
             return true;
         }
         /// <summary>
-        /// Recursive depth-first walk; returns false if the folder cannot be listed or the user
-        /// declines to continue after an over-long path. A nested call's result is ignored, so only
-        /// a refusal at this level ends this level.
+        /// Recursive depth-first walk; returns false if the user declines to continue after an
+        /// over-long path, and a nested call's refusal ends every level. A folder that cannot be
+        /// listed is skipped.
         /// </summary>
         bool VulVirtualPMdt_OngeregistreerdeBestanden(string Src)
         {
@@ -168,7 +168,7 @@ namespace BRANODEX.File.DocMaker
             }
             catch
             {
-                return false;
+                return true;
             }
 
             foreach (string sPath in sListFilesDirectories)
@@ -183,7 +183,10 @@ namespace BRANODEX.File.DocMaker
                         frm.txtMsg.Text = "Bezig met zoeken in map " + sPath + "...";
                         PMmisc.DoEvents();
                         // KAN ZOMAAR SNEL RECURSIEF GAAN
-                        VulVirtualPMdt_OngeregistreerdeBestanden(sPath);
+                        if (!VulVirtualPMdt_OngeregistreerdeBestanden(sPath))
+                        {
+                            return false;
+                        }
                     }
                     else
                     {
