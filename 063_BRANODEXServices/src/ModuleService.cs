@@ -140,8 +140,8 @@ namespace BRANODEX.Services
             moduleCommands[ModuleCommandID.FlameMailModule] = new ExeModuleCommand(modules[ModuleID.FlameMailModule], AutorisatieObjectID.Flame_Mail, gebruiker, userMessageFunction, true, "frmMyMail");
             moduleCommands[ModuleCommandID.FlameScan] = new ExeModuleCommand(modules[ModuleID.FlameScan], AutorisatieObjectID.Flame_Scan, gebruiker, userMessageFunction, true, false);
             moduleCommands[ModuleCommandID.DallaLiaMijnVoortgang] = new ExeModuleCommand(modules[ModuleID.DallaLia], AutorisatieObjectID.Flame_VoortgangsControles, gebruiker, userMessageFunction, true, "frmMijnVoortgang");
-            moduleCommands[ModuleCommandID.DallaLiaVoortgangsCheck] = new ExeModuleCommand(modules[ModuleID.DallaLia], AutorisatieObjectID.Flame_VoortgangsControles, gebruiker, userMessageFunction, true, "frmMijnVoortgang");
-            moduleCommands[ModuleCommandID.DallaLiaManagerCheck] = new ExeModuleCommand(modules[ModuleID.DallaLia], AutorisatieObjectID.Flame_VoortgangsControles, gebruiker, userMessageFunction, true, "frmMijnVoortgang");
+            moduleCommands[ModuleCommandID.DallaLiaVoortgangsCheck] = new ExeModuleCommand(modules[ModuleID.DallaLia], AutorisatieObjectID.Flame_VoortgangsControles, gebruiker, userMessageFunction, true, "frmOverzichten");
+            moduleCommands[ModuleCommandID.DallaLiaManagerCheck] = new ExeModuleCommand(modules[ModuleID.DallaLia], AutorisatieObjectID.Flame_VoortgangsControles, gebruiker, userMessageFunction, true, "frmMain");
             // Built through a helper because the target module depends on the billing database
             // version.
             moduleCommands[ModuleCommandID.FlameDagRegistratie] = CreateMijnDagregistratiesModuleCommand(userMessageFunction);
