@@ -170,6 +170,25 @@ namespace BRANODEX.Tests.Facturatie
             Assert.Equal(definition.ToXml(), ReportDefinition.ReadFromXml(definition.ToXml()).ToXml());
         }
 
+        [Fact]
+        public void Replacing_the_header_keeps_an_image_the_footer_still_shows_and_drops_one_only_the_header_showed()
+        {
+            var logo = new EmbeddedImage { Name = "logo" };
+            var stempel = new EmbeddedImage { Name = "stempel" };
+            var report = new FactuurReportBase();
+            report.EmbeddedImages.Add(logo);
+            report.EmbeddedImages.Add(stempel);
+            report.ReportHeader.Elements.Add(new ReportImage { EmbeddedImageName = "logo", EmbeddedImage = logo });
+            report.ReportHeader.Elements.Add(new ReportImage { EmbeddedImageName = "stempel", EmbeddedImage = stempel });
+            report.ReportFooter.Elements.Add(new ReportImage { EmbeddedImageName = "logo", EmbeddedImage = logo });
+
+            typeof(FactuurDesignerViewModel).GetMethod("RemoveHeaderFooterElements", System.Reflection.BindingFlags.NonPublic | System.Reflection.BindingFlags.Static)
+                .Invoke(null, new object[] { report, report.ReportHeader });
+
+            Assert.Empty(report.ReportHeader.Elements);
+            Assert.Equal(new[] { logo }, report.EmbeddedImages);
+        }
+
         [Theory]
         [InlineData(AfrondingsMethodes.heleEuros, 12.50, 13)]
         [InlineData(AfrondingsMethodes.heleEurosNaarBoven, 12.01, 13)]
