@@ -192,21 +192,21 @@ Partial Public Class ClsDatatables
 
                 For Each row As DataRow In dtSumContractUren.Rows
                     ' ZONDER einddatum of einddatum laat in de week: add alle uren
-                    If row("EindDatum") Is DBNull.Value OrElse CDate(row("EindDatum")) > dDatum.AddDays(6) Then
+                    If row("EindDatum") Is DBNull.Value OrElse CDate(row("EindDatum")) >= dDatum.AddDays(6) Then
                         dTotaalUren += CDec(row("Ma")) + CDec(row("Di")) + CDec(row("Wo")) + CDec(row("Do")) + CDec(row("Vr")) +
                                        CDec(row("Za")) + CDec(row("Zo"))
-                    ElseIf CDate(row("EindDatum")) = dDatum.AddDays(6) Then
+                    ElseIf CDate(row("EindDatum")) = dDatum.AddDays(5) Then
                         dTotaalUren += CDec(row("Ma")) + CDec(row("Di")) + CDec(row("Wo")) + CDec(row("Do")) + CDec(row("Vr")) +
                                        CDec(row("Za"))
-                    ElseIf CDate(row("EindDatum")) = dDatum.AddDays(5) Then
-                        dTotaalUren += CDec(row("Ma")) + CDec(row("Di")) + CDec(row("Wo")) + CDec(row("Do")) + CDec(row("Vr"))
                     ElseIf CDate(row("EindDatum")) = dDatum.AddDays(4) Then
-                        dTotaalUren += CDec(row("Ma")) + CDec(row("Di")) + CDec(row("Wo")) + CDec(row("Do"))
+                        dTotaalUren += CDec(row("Ma")) + CDec(row("Di")) + CDec(row("Wo")) + CDec(row("Do")) + CDec(row("Vr"))
                     ElseIf CDate(row("EindDatum")) = dDatum.AddDays(3) Then
-                        dTotaalUren += CDec(row("Ma")) + CDec(row("Di")) + CDec(row("Wo"))
+                        dTotaalUren += CDec(row("Ma")) + CDec(row("Di")) + CDec(row("Wo")) + CDec(row("Do"))
                     ElseIf CDate(row("EindDatum")) = dDatum.AddDays(2) Then
-                        dTotaalUren += CDec(row("Ma")) + CDec(row("Di"))
+                        dTotaalUren += CDec(row("Ma")) + CDec(row("Di")) + CDec(row("Wo"))
                     ElseIf CDate(row("EindDatum")) = dDatum.AddDays(1) Then
+                        dTotaalUren += CDec(row("Ma")) + CDec(row("Di"))
+                    ElseIf CDate(row("EindDatum")) = dDatum Then
                         dTotaalUren += CDec(row("Ma"))
                     End If
 

@@ -143,6 +143,19 @@ Namespace Uren
             Assert.Equal({"OVERLEG", "4"}, {indirect("Werkcode"), indirect("UrenIndirect").ToString})
         End Sub
 
+        ''' <summary>A whole week counted from a Monday: a function that ends on that Sunday or that Monday still counts its
+        ''' last day, as the end date counts on a single day (BETWEEN). The query takes dates month first (7-1-2024 is 1 July).</summary>
+        <Fact>
+        Public Sub ContracturenVanEenHeleWeekTellenDeEinddatumMee()
+            Dim dagen As String = String.Join(", ", {"Ma", "Di", "Wo", "Do", "Vr", "Za", "Zo"}.Select(Function(d) d & "Oneven REAL"))
+            Dim v As New Venster("FenriRaUren.ClsDatatables", "CREATE TABLE DatumTabel13 (Jaar INT, Week INT, Van TEXT, TM TEXT)", "INSERT INTO DatumTabel13 VALUES (2024, 27, '0', 'A')",
+                                 "CREATE TABLE tblPersoneelEigenFuncties (PersoonID INT, BeginDatum TEXT, EindDatum TEXT, " & dagen & ")",
+                                 "INSERT INTO tblPersoneelEigenFuncties VALUES (7, '1-1-2024', '7-7-2024', 8, 8, 8, 8, 8, 1, 2), (8, '1-1-2024', '9-9-2024', 8, 8, 8, 8, 8, 1, 2)")
+            v.AlsInstelling()
+            Assert.Equal(43D, f.GetSUMContractUrenPersoneelOverPeriode(v.Db, New Date(2024, 7, 1), 7, "", 7))
+            Assert.Equal(8D, f.GetSUMContractUrenPersoneelOverPeriode(v.Db, New Date(2024, 9, 9), 7, "", 8))
+        End Sub
+
         <Theory>
         <InlineData("FenriRaUren.rptUrenOptieK1", "dsUren_tblUrenOverzicht", "Jaar|Week|Zoekcode|Werkcode|ContractUren|Tarief")>
         <InlineData("FenriRaUren.rptUrenPlanningVsUren", "dsUrenPlanning_tblVergelijkingPlanVsGerealiseerd", "Jaar|Week|PersoneelsID|UrenMa|PlanUrenMa")>
