@@ -528,7 +528,7 @@ Public Class clsWidthConverter
             Dim parsedPercentage As Double = Double.Parse(percentage.Substring(0, percentage.Length - 1))
 
             ' If parsed successfully, return the percentage of the viewable listView.
-            Return listView.ActualWidth * parsedPercentage
+            Return listView.ActualWidth * parsedPercentage / 100
         Else
             Dim otherColumnsWidth As Double = 0.0
 
