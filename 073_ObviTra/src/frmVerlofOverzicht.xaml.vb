@@ -614,10 +614,8 @@ Partial Public Class LeaveOverviewWindow
                 strWeekColumn = sDagColumn & "Week"
                 Dim dDatum As Date = Nothing
                 Try
-                    ' A day-first string is tried first, and the month-first form is used if the
-                    ' current culture rejects it. Day 5 of March 2024 gives "5-03-2024", then
-                    ' "03-5-2024".
-                    dDatum = icntDag.ToString & sMM & "-" & sYY
+                    ' The date is built from its numbers, so no culture can swap day and month.
+                    dDatum = New Date(CInt(sYY), CInt(sMM.Substring(1, 2)), icntDag)
                 Catch ex As Exception
                     dDatum = sMM.Substring(1, 2) & "-" & icntDag.ToString & "-" & sYY
                 End Try

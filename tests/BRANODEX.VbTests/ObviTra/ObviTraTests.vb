@@ -550,6 +550,35 @@ Namespace ObviTraTests
             Assert.NotNull(dt.GetChanges())
         End Sub
 
+        ''' <summary>The month report of the leave overview under a month-first culture: the first seven days of March 2024
+        ''' get the weekday letters of March (Friday 1 March to Thursday 7 March), not those of the 3rd of January to July.</summary>
+        <Fact>
+        Public Sub VerlofoverzichtGeeftDeWeekdagenVanDeGekozenMaandOokBijDeMaandVoorop()
+            Dim cultuur As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+            Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("en-US")
+            Try
+                Dim jaren As New DataTable
+                jaren.Columns.Add("Jaar") : jaren.Rows.Add("2024")
+                Dim jaar As Object = Element("LeaveOverviewWindow", "_cmbJaar"), alles As Object = Element("LeaveOverviewWindow", "_optAlles"), maart As Object = Element("LeaveOverviewWindow", "_optMrt")
+                jaar.Items.Add(jaren.DefaultView(0)) : jaar.SelectedIndex = 0
+                alles.IsChecked = True : alles.Content = "Alles" : maart.IsChecked = True
+                Dim w As Object = Venster("LeaveOverviewWindow", "PMdb", Db("CREATE TABLE DatumTabel13 (Jaar INT, Week INT, Van TEXT, TM TEXT)"), "PMmisc", New BRANODEX.Miscelaneous,
+                                          "PMFuncties", New BRANODEX.Functies, "FunctiesLocal", New clsFuncties, "virtualPMdtJaar", New DataTable, "virtualPMdtMaandRapport", New DataTable,
+                                          "_wfReportViewer", New ReportViewer, "_cmbJaar", jaar, "_optAlles", alles, "_optJan", Element("LeaveOverviewWindow", "_optJan"),
+                                          "_optFeb", Element("LeaveOverviewWindow", "_optFeb"), "_optMrt", maart)
+                Roep(w, "CreateVirtualDTJaar") : Roep(w, "CreateVirtualDTMaandRapport")
+                Dim dagen As DataTable = w.GetType().GetField("virtualPMdtJaar", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(w)
+                dagen.Rows.Add(dagen.Columns.Cast(Of DataColumn).Select(Function(c) If(c.ColumnName.EndsWith("GJN"), "False", "0")).ToArray())
+
+                Roep(w, "VulMaandRapport")
+
+                Dim rapport As DataTable = w.GetType().GetField("virtualPMdtMaandRapport", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(w)
+                Assert.Equal("VZZMDWD", String.Concat(Enumerable.Range(1, 7).Select(Function(d) rapport.Rows(0)("Dag0" & d & "Dag"))))
+            Finally
+                Threading.Thread.CurrentThread.CurrentCulture = cultuur
+            End Try
+        End Sub
+
     End Class
 
 End Namespace
