@@ -197,8 +197,8 @@ Partial Public Class frmRelatieDossier
                     Exit Sub
                 Else
                     ' The new relation is written into both fields before the folder check.
-                    ' Declining or failing creation resets them to the relation the application
-                    ' was opened with (the App values), not to the relation shown just before.
+                    ' Declining, failing creation or a failed lookup resets them to the relation
+                    ' shown just before, whose dossier stays loaded.
                     Dim iVorigeRelatieID As Integer = pub_iRelatieID
                     Dim sVorigeZoekCode As String = priv_sZoekCode
                     pub_iRelatieID = _frmRelatieSelecteren.CurrentRelatie.ID
@@ -216,13 +216,13 @@ Partial Public Class frmRelatieDossier
                                               "U kunt het dossier nu genereren, maar zorg er dan wel voor, dat u zeker weet dat het juiste dossierschema is gekoppeld! Zoniet, controleer of bewerk dan eerst de gegevens onder 'Beheer - Digitaal dossier'." & _
                                               System.Environment.NewLine & System.Environment.NewLine & _
                                               "Wilt u het dossier nú laten genereren?", MessageBoxButton.YesNo, Me) = Windows.Forms.DialogResult.No) Then
-                                priv_sZoekCode = App.pub_sZoekCode
-                                pub_iRelatieID = App.pub_iRelatieID
+                                priv_sZoekCode = sVorigeZoekCode
+                                pub_iRelatieID = iVorigeRelatieID
                                 Exit Sub
                             Else
                                 If Not priv_PMdigDos.MaakDossier(PMdb, priv_sDigDos, priv_sZoekCode, iDossierSchemaID, -1) Then
-                                    priv_sZoekCode = App.pub_sZoekCode
-                                    pub_iRelatieID = App.pub_iRelatieID
+                                    priv_sZoekCode = sVorigeZoekCode
+                                    pub_iRelatieID = iVorigeRelatieID
                                     Exit Sub
                                 End If
                             End If
