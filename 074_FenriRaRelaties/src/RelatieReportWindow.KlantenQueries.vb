@@ -284,7 +284,8 @@ Partial Public Class RelatieReportWindow
         ' and Stat column groups in the SELECT. A second address of the same type for one relation
         ' duplicates rows.
         strSQLSELECTrelatie &= " LEFT JOIN tblEntiteiten ON tblNAW.Entiteit = tblEntiteiten.ID 
-                        LEFT JOIN tblRelatieContactpersonen ON tblNAW.RelatieID = tblRelatieContactpersonen.RelatieID AND NOT EXISTS (SELECT * FROM tblPersonen AS tblPersonenOverleden WHERE tblPersonenOverleden.ID = tblRelatieContactpersonen.PersoonID AND tblPersonenOverleden.Overlijdensdatum Is Not Null) 
+                        LEFT JOIN tblRelatieContactpersonen ON tblNAW.RelatieID = tblRelatieContactpersonen.RelatieID" &
+                        If(chkKlanten.IsChecked = True OrElse chkAdviseurs.IsChecked = True OrElse chkLeveranciers.IsChecked = True OrElse chkOverige.IsChecked = True, " AND NOT EXISTS (SELECT * FROM tblPersonen AS tblPersonenOverleden WHERE tblPersonenOverleden.ID = tblRelatieContactpersonen.PersoonID AND tblPersonenOverleden.Overlijdensdatum Is Not Null)", "") & " 
                         LEFT JOIN tblPersonen ON tblRelatieContactpersonen.PersoonID = tblPersonen.ID
 			            LEFT JOIN tblAanhef ON tblAanhef.ID = tblPersonen.AanhefID
 			            LEFT JOIN tblAdressen ON tblAdressen.ID = tblPersonen.AdresID
