@@ -72,9 +72,9 @@ Partial Public Class ProgressWindow2
                                , ex.Message, Me)
         End Try
 
-        ' Any exception in this block lands in the empty Catch at the end. The rows not yet
-        ' processed are dropped, and the sort, DataContext, count text and Excel button are left
-        ' as they were.
+        ' Any exception in this block lands in the Catch at the end, which shows it. The rows not
+        ' yet processed are dropped, and the sort, DataContext, count text and Excel button are
+        ' left as they were.
         Try
 
 
@@ -240,6 +240,7 @@ Partial Public Class ProgressWindow2
 
 
         Catch ex As Exception
+            PMmisc.msgBoxError("Er is een fout opgetreden bij het vullen van de lijst 'Achterstallig'!" & Environment.NewLine & Environment.NewLine & ".NET foutmelding: " & ex.Message, ex.Message, Me)
         End Try
 
     End Sub
