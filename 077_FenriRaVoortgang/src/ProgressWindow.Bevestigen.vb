@@ -105,9 +105,10 @@ Partial Public Class ProgressWindow
                 cmbJaren.Text = iNieuwVoortgangsJaar.ToString
             End If
         Catch ex As Exception
+            PMmisc.msgBoxError("Fout bij het kopiëren van het voortgangsjaar." & Environment.NewLine & Environment.NewLine & ".NET foutmelding: " & ex.Message, ex.Message, Me)
         End Try
 
-        ' Runs after success and after any swallowed error alike.
+        ' Runs after success and after a reported error alike.
         _mainDatabase.CloseConnection()
         Me.Cursor = Cursors.Arrow
         Mouse.OverrideCursor = Nothing
@@ -306,6 +307,7 @@ Partial Public Class ProgressWindow
             PMmisc.msgBoxInfo("Er is bij " & gelukt & " klant(en) een voortgangsjaar gekopieerd. Bij " & overgeslagen & " is dit niet gebeurd, omdat het doeljaar ofwel reeds bestaat, of omdat de klant de status 'vervallen' heeft, óf omdat er geen voortgangsjaar kon worden gevonden om te kopiëren.", MessageBoxButton.OK, Me)
 
         Catch ex As Exception
+            PMmisc.msgBoxError("Fout bij het kopiëren van de voortgangsjaren." & Environment.NewLine & Environment.NewLine & ".NET foutmelding: " & ex.Message, ex.Message, Me)
         End Try
 
         Me.Cursor = Cursors.Arrow

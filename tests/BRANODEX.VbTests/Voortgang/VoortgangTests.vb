@@ -31,6 +31,8 @@ Namespace Voortgang
                                  "INSERT INTO tblProgress VALUES (1, 2024, 'BTW', 7, NULL), (1, 2024, 'Jaarrekening O''B', 7, 8), (1, 2023, 'Oud', NULL, NULL), (2, 2024, 'IB', NULL, 8), (3, 2025, 'IB', NULL, NULL), (4, 2024, 'IB', NULL, NULL)",
                                  "CREATE TABLE Klanten (RelatieID INT, Vervallen INT)", "INSERT INTO Klanten VALUES (1, 0), (2, 1), (3, 0), (4, 0)")
             v.Zet("_mainDatabase", v.Db)
+            ' The client list reloaded after the copy is not built here; the error that gives is shown with the message helper.
+            v.Zet("PMmisc", New BRANODEX.Miscelaneous)
             Dim klanten As New DataTable
             For Each k As String In "Aangevinkt RelatieID JaarPlus1 JaarNu JaarMin1 JaarMin2 JaarMin3".Split(" "c)
                 klanten.Columns.Add(k)
