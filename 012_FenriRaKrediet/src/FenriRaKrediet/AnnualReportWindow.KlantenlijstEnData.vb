@@ -199,6 +199,7 @@ Partial Public Class AnnualReportWindow
                 End Try
 
             Catch ex As Exception
+                Mouse.OverrideCursor = Nothing
                 OpschonenDataSet()
                 iActieveRapportage = 0
                 tbCtrl.Visibility = System.Windows.Visibility.Hidden

@@ -153,6 +153,28 @@ Namespace Krediet.Jaar2010
         End Sub
 
         ''' <summary>
+        ''' A report chosen in the client list whose stored data cannot be read back leaves no report open and does not
+        ''' leave the wait cursor on.
+        ''' </summary>
+        <Fact>
+        Public Sub OnleesbareRapportageUitDeLijst()
+            Using v As New JaarVenster("AnnualReportWindow", 2010)
+                v.Db("CREATE TABLE tblXbrlRapportage (RapportID INT, Data TEXT, VorigePeriodeOpnemen BIT, Gecontroleerd BIT, Verzonden BIT)",
+                     "INSERT INTO tblXbrlRapportage VALUES (7, '<onleesbaar', 1, 0, 0)")
+                Dim lijst As New DataTable
+                lijst.Columns.Add("RapportID", GetType(Integer)) : lijst.Columns.Add("RelatieID", GetType(Integer)) : lijst.Columns.Add("Verzonden", GetType(Boolean))
+                lijst.Rows.Add(7, 1, False)
+                Dim klanten = v.Lees("lvwKlanten") : klanten.Items.Add(lijst.DefaultView(0)) : klanten.SelectedIndex = 0
+                ' The WPF stand-in of the cursor (stubs/PresentationCore), which the tests do not compile against.
+                Dim cursor = Type.GetType("System.Windows.Input.Mouse, PresentationCore", True).GetProperty("OverrideCursor")
+                cursor.SetValue(Nothing, Nothing)
+                v.Roep("lvwKlanten_SelectionChanged", Nothing, Nothing)
+                Assert.Equal(0, CInt(v.Lees("iActieveRapportage")))
+                Assert.Null(cursor.GetValue(Nothing))
+            End Using
+        End Sub
+
+        ''' <summary>
         ''' The value checks: a percentage written with a decimal point is read as its decimal value (0.50 passes a maximum of
         ''' 1), and the eleven-test refuses a signed number of the right length instead of failing on its sign.
         ''' </summary>
