@@ -406,6 +406,7 @@ Partial Public Class frmTallano
             ' that fails, the switch is abandoned and the id box is restored.
             If currentRecordIndex > -1 Then
                 If dgvTallano.Rows(e.RowIndex).Cells("actID").Value.ToString = pTallano.Rows(currentRecordIndex)("TallanoId").ToString Then
+                    AddHandler dgvTallano.RowEnter, AddressOf Me.dgvTallano_RowEnter
                     Return
                 End If
                 Dim toStr As String = txtTallanoID.Text
@@ -414,6 +415,7 @@ Partial Public Class frmTallano
                 If Not CalcChk(True) Then
                     dgvTallano.Rows(e.RowIndex).Selected = True
                     txtTallanoID.Text = toStr
+                    AddHandler dgvTallano.RowEnter, AddressOf Me.dgvTallano_RowEnter
                     Return
                 End If
                 pTallano.AcceptChanges()

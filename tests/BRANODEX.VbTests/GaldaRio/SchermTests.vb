@@ -150,6 +150,30 @@ Namespace GaldaRioTests
             Assert.Equal(4, CInt(t.Rows(0)("methode")))
             f.Dispose()
         End Sub
+
+        <Fact>
+        Public Sub RijVanHetOpenActiefOpnieuwKiezenLaatDeRijwisselingAan()
+            ZorgVoorScherm()
+            Dim f = CType(Runtime.Serialization.FormatterServices.GetUninitializedObject(GetType(frmTallano)), frmTallano)
+            Dim veld = Function(naam As String) GetType(frmTallano).GetField(naam, BindingFlags.NonPublic Or BindingFlags.Instance)
+            veld("loadingTallano").SetValue(f, True)
+            GetType(frmTallano).GetConstructor(Type.EmptyTypes).Invoke(f, Nothing)
+            Dim t As New DataTable("Tallano")
+            t.Columns.Add("TallanoId", GetType(Integer))
+            t.Rows.Add(1)
+            veld("mTallano").SetValue(f, t)
+            f.dgvTallano.Columns.Add("actID", "ID")
+            f.dgvTallano.Rows.Add(New Object() {1})
+            ' The open asset's row, now at another grid position (as after sorting).
+            veld("currentRecordIndex").SetValue(f, 0)
+            veld("currentGridRecord").SetValue(f, 5)
+            GetType(frmTallano).GetMethod("dgvTallano_RowEnter", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f, {f.dgvTallano, New System.Windows.Forms.DataGridViewCellEventArgs(0, 0)})
+
+            ' Mono's grid keeps its RowEnter handlers under this key.
+            Dim handlers = CType(GetType(System.ComponentModel.Component).GetProperty("Events", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f.dgvTallano), System.ComponentModel.EventHandlerList)
+            Assert.NotNull(handlers(GetType(System.Windows.Forms.DataGridView).GetField("RowEnterEvent", BindingFlags.NonPublic Or BindingFlags.Static).GetValue(Nothing)))
+            f.Dispose()
+        End Sub
     End Class
 
 End Namespace
