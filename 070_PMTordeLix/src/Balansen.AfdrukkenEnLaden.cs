@@ -179,11 +179,6 @@ namespace PM_TordeLix
 
                 if (bMetCorrecties)
                 {
-                    // With corrections, a row is also dropped when its own balance is zero, even
-                    // if a correction amount on it is not zero.
-                    if (MC.Null2Double(dr["Saldo"], 0.0) == 0.0)
-                        continue;
-
                     _drCorrectie.Bedrag = MC.Null2Double(dr["AmountVal"], 0.0);
                     _drCorrectie.Saldo = MC.Null2Double(dr["Saldo"], 0.0);
                     _drCorrectie.JournaalBedrag = MC.Null2Double(dr["Journaal"], 0.0);
