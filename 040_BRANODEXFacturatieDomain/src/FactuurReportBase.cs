@@ -1,4 +1,5 @@
 using System;
+using System.Collections.Generic;
 using System.Collections.ObjectModel;
 using System.ComponentModel;
 using System.Linq;
@@ -115,13 +116,21 @@ namespace BRANODEX.Facturatie.Domain
         public void OnDeserialized(ReportDefinition reportDefinition)
         {
             ReportDefinition = reportDefinition;
-            var bands = new[] { ReportHeader?.Elements, ReportFooter?.Elements, Elements };
-            foreach (var element in bands.Where(b => b != null).SelectMany(b => b))
+            foreach (var element in GetAllElements())
             {
                 if (element is ReportImage image)
                     image.EmbeddedImage = EmbeddedImages.FirstOrDefault(i => i.Name == image.EmbeddedImageName);
                 element.OnDeserialized(this);
             }
+        }
+
+        /// <summary>
+        /// The elements of the header, the footer and the body, in that order.
+        /// </summary>
+        public IEnumerable<ReportElement> GetAllElements()
+        {
+            var bands = new[] { ReportHeader?.Elements, ReportFooter?.Elements, Elements };
+            return bands.Where(b => b != null).SelectMany(b => b);
         }
 
         protected void RaisePropertyChanged(string propertyName)

@@ -185,9 +185,7 @@ namespace PM_Facturatie.ViewModels
                     // so images used only by the old layout don't stay behind. An image that another
                     // element of the report (body, other band) still shows is kept.
                     if (report.EmbeddedImages.Contains(reportImage.EmbeddedImage) &&
-                        !new[] { report.ReportHeader?.Elements, report.ReportFooter?.Elements, report.Elements }
-                            .Where(b => b != null).SelectMany(b => b).OfType<ReportImage>()
-                            .Any(i => i.EmbeddedImage == reportImage.EmbeddedImage))
+                        !report.GetAllElements().OfType<ReportImage>().Any(i => i.EmbeddedImage == reportImage.EmbeddedImage))
                     {
                         report.EmbeddedImages.Remove(reportImage.EmbeddedImage);
                     }
