@@ -174,17 +174,16 @@ Partial Public Class ClsDatatables
             sSQLafdeling = sSQLafdeling.Replace("tblDagregistraties", "tblPersoneelEigenFuncties")
 
             ' Als de hele week binnen de geselecteerde periode valt, selecteer een hele week (alle dagen)
-            ' maar houd wel rekening met de persoon zijn eigen einddatum per dag.
+            ' maar houd wel rekening met de persoon zijn eigen begin- en einddatum per dag.
             Dim dtSumContractUren As New DataTable
             ' Whole-week branch: only on a Monday whose Sunday still falls on or before the period
             ' end. Other days, including a trailing partial week, go one at a time.
             If sSQLdag = "Ma" AndAlso dDatum.AddDays(6) <= dEindDatum Then
                 sSQL = " SELECT Ma" & sSQLSuffix & " AS Ma, Di" & sSQLSuffix & " AS Di, " &
                        " Wo" & sSQLSuffix & " AS Wo, Do" & sSQLSuffix & " AS Do," &
-                       " Vr" & sSQLSuffix & " AS Vr, Za" & sSQLSuffix & " As Za, Zo" & sSQLSuffix & " AS Zo, EindDatum" &
+                       " Vr" & sSQLSuffix & " AS Vr, Za" & sSQLSuffix & " As Za, Zo" & sSQLSuffix & " AS Zo, EindDatum, BeginDatum" &
                        " FROM tblPersoneelEigenFuncties" &
-                       " WHERE (('" & sQueryDatum & "' BETWEEN BeginDatum AND EindDatum)" &
-                       " OR (BeginDatum<='" & sQueryDatum & "' AND EindDatum Is Null))" &
+                       " WHERE BeginDatum<='" & PMFuncties.sGetQueryDatumString(dDatum.AddDays(6)) & "' AND (EindDatum>='" & sQueryDatum & "' OR EindDatum Is Null)" &
                        sSQLafdeling &
                        " AND tblPersoneelEigenFuncties.PersoonID=" & iPersoonID & ""
 
@@ -209,6 +208,10 @@ Partial Public Class ClsDatatables
                     ElseIf CDate(row("EindDatum")) = dDatum Then
                         dTotaalUren += CDec(row("Ma"))
                     End If
+                    ' A function that begins later in the week does not count the days before its begin date.
+                    For iDag As Integer = 0 To (CDate(row("BeginDatum")) - dDatum).Days - 1
+                        dTotaalUren -= CDec(row(iDag))
+                    Next
 
                 Next
                 ' Together with the loop's own increment this jumps to the next Monday, so the

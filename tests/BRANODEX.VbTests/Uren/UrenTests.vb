@@ -156,6 +156,19 @@ Namespace Uren
             Assert.Equal(8D, f.GetSUMContractUrenPersoneelOverPeriode(v.Db, New Date(2024, 9, 9), 7, "", 8))
         End Sub
 
+        ''' <summary>A function that begins on the Thursday of a whole week counts its Thursday to Sunday, as the same days
+        ''' counted one at a time do (2-4-2024 is a Tuesday, 1-4-2024 the Monday).</summary>
+        <Fact>
+        Public Sub ContracturenVanEenHeleWeekTellenEenFunctieDieInDeWeekBegint()
+            Dim dagen As String = String.Join(", ", {"Ma", "Di", "Wo", "Do", "Vr", "Za", "Zo"}.Select(Function(d) d & "Oneven REAL"))
+            Dim v As New Venster("FenriRaUren.ClsDatatables", "CREATE TABLE DatumTabel13 (Jaar INT, Week INT, Van TEXT, TM TEXT)", "INSERT INTO DatumTabel13 VALUES (2024, 27, '0', 'A')",
+                                 "CREATE TABLE tblPersoneelEigenFuncties (PersoonID INT, BeginDatum TEXT, EindDatum TEXT, " & dagen & ")",
+                                 "INSERT INTO tblPersoneelEigenFuncties VALUES (9, '4-4-2024', NULL, 8, 8, 8, 8, 8, 1, 2)")
+            v.AlsInstelling()
+            Assert.Equal(19D, f.GetSUMContractUrenPersoneelOverPeriode(v.Db, New Date(2024, 4, 2), 6, "", 9))
+            Assert.Equal(19D, f.GetSUMContractUrenPersoneelOverPeriode(v.Db, New Date(2024, 4, 1), 7, "", 9))
+        End Sub
+
         <Theory>
         <InlineData("FenriRaUren.rptUrenOptieK1", "dsUren_tblUrenOverzicht", "Jaar|Week|Zoekcode|Werkcode|ContractUren|Tarief")>
         <InlineData("FenriRaUren.rptUrenPlanningVsUren", "dsUrenPlanning_tblVergelijkingPlanVsGerealiseerd", "Jaar|Week|PersoneelsID|UrenMa|PlanUrenMa")>
