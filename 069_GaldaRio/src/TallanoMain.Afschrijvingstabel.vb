@@ -376,8 +376,8 @@ Partial Module TallanoMain
                             Else
                                 ' A one-off negative amount is written off extra in this period.
                                 ' Example: −300 adds 300 to this period and lowers the residual by
-                                ' 300. The next period gets back the amount this period had
-                                ' before.
+                                ' 300. The next period, if the table has one, gets back the
+                                ' amount this period had before.
                                 If drMutatie("Eenmalig") = True Then
                                     Dim teRAfschrijven As Double = Math.Round(drMutatie("Bedrag") * -1, 2)
                                     If teRAfschrijven < 0 Then teRAfschrijven = 0
@@ -389,12 +389,14 @@ Partial Module TallanoMain
                                     AT(rule).CumBedragBE = AT(rule - 1).CumBedragBE + AT(rule).BedragBE
                                     AT(rule).Restwaarde += drMutatie("Bedrag")
 
-                                    rule += 1
-                                    AT(rule).BedragBE = bedrag
-                                    AT(rule).BoekwaardeStartBE = AT(rule - 1).BoekwaardeEindBE
-                                    AT(rule).BoekwaardeEindBE = AT(rule).BoekwaardeStartBE - AT(rule).BedragBE
-                                    AT(rule).CumBedragBE = AT(rule - 1).CumBedragBE + AT(rule).BedragBE
-                                    AT(rule).Restwaarde = AT(rule - 1).Restwaarde
+                                    If rule < AT.Length - 1 Then
+                                        rule += 1
+                                        AT(rule).BedragBE = bedrag
+                                        AT(rule).BoekwaardeStartBE = AT(rule - 1).BoekwaardeEindBE
+                                        AT(rule).BoekwaardeEindBE = AT(rule).BoekwaardeStartBE - AT(rule).BedragBE
+                                        AT(rule).CumBedragBE = AT(rule - 1).CumBedragBE + AT(rule).BedragBE
+                                        AT(rule).Restwaarde = AT(rule - 1).Restwaarde
+                                    End If
                                 Else
                                     ' A lasting change only moves the residual value, never below
                                     ' 0. The following loop recomputes the later periods from it.
@@ -515,12 +517,14 @@ Partial Module TallanoMain
                                     AT(rule).CumBedragFisc = AT(rule - 1).CumBedragFisc + AT(rule).BedragFisc
                                     AT(rule).RestwaardeFisc += drMutatie("Bedrag")
 
-                                    rule += 1
-                                    AT(rule).BedragFisc = bedrag
-                                    AT(rule).BoekwaardeStartFisc = AT(rule - 1).BoekwaardeEindFisc
-                                    AT(rule).BoekwaardeEindFisc = AT(rule).BoekwaardeStartFisc - AT(rule).BedragFisc
-                                    AT(rule).CumBedragFisc = AT(rule - 1).CumBedragFisc + AT(rule).BedragFisc
-                                    AT(rule).RestwaardeFisc = AT(rule - 1).RestwaardeFisc
+                                    If rule < AT.Length - 1 Then
+                                        rule += 1
+                                        AT(rule).BedragFisc = bedrag
+                                        AT(rule).BoekwaardeStartFisc = AT(rule - 1).BoekwaardeEindFisc
+                                        AT(rule).BoekwaardeEindFisc = AT(rule).BoekwaardeStartFisc - AT(rule).BedragFisc
+                                        AT(rule).CumBedragFisc = AT(rule - 1).CumBedragFisc + AT(rule).BedragFisc
+                                        AT(rule).RestwaardeFisc = AT(rule - 1).RestwaardeFisc
+                                    End If
                                 Else
                                     AT(rule).RestwaardeFisc += Math.Round(drMutatie("Bedrag"), 2)
                                     If AT(rule).RestwaardeFisc < 0 Then AT(rule).RestwaardeFisc = 0

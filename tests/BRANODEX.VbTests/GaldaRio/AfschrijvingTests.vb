@@ -98,6 +98,30 @@ Namespace GaldaRioTests
         End Sub
 
         <Fact>
+        Public Sub EenmaligeRestwaardemutatieInDeLaatstePeriodeSchrijftDaarAf()
+            Dim mut As New DataTable("Mutatie")
+            For Each c In {"Bedrag", "EerstePeriodeBedrag", "StandaardPeriodeBedrag", "EerstePeriodeBedragFiscaal", "StandaardPeriodeBedragFiscaal"}
+                mut.Columns.Add(c, GetType(Double))
+            Next
+            For Each c In {"RestwaardeAanpassing", "WOZAanpassing", "Eenmalig", "BedrijfsEconomisch", "Fiscaal"}
+                mut.Columns.Add(c, GetType(Boolean))
+            Next
+            mut.Columns.Add("EersteTallanoPeriode", GetType(Integer))
+            mut.Columns.Add("MutDat", GetType(Date))
+            mut.Columns.Add("Soort", GetType(String))
+            mut.Rows.Add(-300.0, 0.0, 0.0, 0.0, 0.0, True, False, True, True, True, 23, #11/15/2021#, "Restwaarde")
+            ' A half first period and a residual value of 1000: the last row, 23, still depreciates 250.
+            Dim r = NieuwActief()
+            r("Periodes") = 22 : r("PeriodesFiscaal") = 22
+            r("Restwaarde") = 1000.0 : r("RestwaardeFiscaal") = 1000.0
+            r("EerstePeriodeBedrag") = 250.0 : r("EerstePeriodeBedragFiscaal") = 250.0
+            Dim t = TallanoMain.DepreciationTable(r, mut, False)
+            Assert.Equal(24, t.Length)
+            Assert.Equal({550.0, 550.0}, {t(23).BedragBE, t(23).BedragFisc})
+            Assert.Equal({700.0, 700.0}, {t(23).BoekwaardeEindBE, t(23).BoekwaardeEindFisc})
+        End Sub
+
+        <Fact>
         Public Sub JaaroverzichtPeriodegrenzenEnAanvulling()
             Dim r = NieuwActief()
             r("Periodes") = 18 : r("PeriodesFiscaal") = 18 ' the schedule ends in July 2021
