@@ -109,17 +109,19 @@ Partial Module TallanoMain
 			' made.
 			Dim dataPad As String = ConfigService.Current.GetVariable(Of String)(DataPadSetter, "--")
 			If dataPad = "--" Then
-				Dim regDir As RegistryKey = Registry.LocalMachine.CreateSubKey("SOFTWARE\\WelraLor")
+				' The old values are only read, so the keys are opened read-only: a user without write
+				' rights to the machine hive can read them too. A missing key gives empty values.
+				Dim regDir As RegistryKey = Registry.LocalMachine.OpenSubKey("SOFTWARE\\WelraLor")
 				Dim regAdmin As RegistryKey
 				Try
-					regAdmin = regDir.CreateSubKey("GaldaRio")
+					regAdmin = regDir?.OpenSubKey("GaldaRio")
 				Catch ex As Exception
-					Throw ex.InnerException
+					Throw
 				End Try
 
-				dataPad = CStr(regAdmin.GetValue("DataPad", ""))
-				Dim org As String = CStr(regDir.GetValue("Organisatie", ""))
-				Dim sort As String = CStr(regDir.GetValue("Sortering", ""))
+				dataPad = CStr(If(regAdmin?.GetValue("DataPad"), ""))
+				Dim org As String = CStr(If(regDir?.GetValue("Organisatie"), ""))
+				Dim sort As String = CStr(If(regDir?.GetValue("Sortering"), ""))
 
 				' Stored even when empty, so the next start no longer gets "--" and skips this
 				' step.
