@@ -356,9 +356,9 @@ Partial Public Class IcpDeclarationWindow
         criteria.Add("ID", iID)
 
         ' The column name is the control name without its first three characters, so txtOpmerking
-        ' is stored as Opmerking. pub_Opmerking becomes the baseline for the next change check.
+        ' is stored as Opmerking. After a successful update pub_Opmerking becomes the baseline for
+        ' the next change check.
         Dim sOpmerking As String = HaalEnZetWaardeInHashTable(parameters, txtOpmerking, True)
-        pub_Opmerking = sOpmerking
 
         ' Data van de opgaaf
         parameters.Add("Data", sDataXML)
@@ -377,6 +377,7 @@ Partial Public Class IcpDeclarationWindow
         Else
             ' De wijzigingen accepteren:
             PMdsXbrl.AcceptChanges()
+            pub_Opmerking = sOpmerking
         End If
 
     End Sub

@@ -206,6 +206,8 @@ Partial Public Class VatReturnWindow
                                Environment.NewLine & Environment.NewLine & _
                                "De gegevens zijn niet opgeslagen", Me)
         ElseIf PMdb.ErrorCount > 0 Then
+            ' As after an exception, a baseline that never matches keeps the unsaved edits reported.
+            pub_Betaaldatum = "-"
             PMmisc.Information("Er is iets fout gegaan bij het opslaan van de gegevens:" & _
                                Environment.NewLine & Environment.NewLine & _
                                PMdb.GetErrorMessages(False) & _
@@ -254,8 +256,8 @@ Partial Public Class VatReturnWindow
 #Region "Check"
 
     ''' <summary>
-    ''' Returns False only when the user picks Cancel; the caller should then stay on the current
-    ''' return. Every other path allows it to continue.
+    ''' Returns False when the user picks Cancel or the save after Yes fails; the caller should then
+    ''' stay on the current return. Every other path allows it to continue.
     ''' </summary>
     Private Function CheckOpslaan() As Boolean
         Dim bReturn As Boolean
@@ -279,7 +281,8 @@ Partial Public Class VatReturnWindow
                     bReturn = True
                 ElseIf msgResult = MessageBoxResult.Yes Then
                     OpslaanAangifte()
-                    bReturn = True
+                    ' A failed save leaves the "-" baseline and keeps the caller on this return.
+                    bReturn = (pub_Betaaldatum <> "-")
                 ElseIf msgResult = MessageBoxResult.Cancel Then
                     bReturn = False
                 Else

@@ -127,6 +127,20 @@ Namespace Omzetbelasting
             Assert.True(CBool(v.Roep("CheckZijnErWijzigingen")))
         End Sub
 
+        <Fact>
+        Public Sub AangifteDieNietIsOpgeslagenWordtNietVerlaten()
+            Dim v = Aangifte(2024)
+            ' A database without tblOmzetbelasting: saving fails.
+            v.Db()
+            v.Zet("iActieveAangifte", 7) : v.Zet("bVerzonden", True)
+            v("txtOpmerking") = "Gecontroleerd"
+
+            ' The question whether to save is answered with Yes.
+            Assert.False(CBool(v.Roep("CheckOpslaan")))
+            ' The edits stay unsaved, so leaving later asks again.
+            Assert.True(CBool(v.Roep("CheckZijnErWijzigingen")))
+        End Sub
+
     End Class
 
 End Namespace

@@ -175,6 +175,19 @@ Namespace Omzetbelasting
         End Sub
 
         <Fact>
+        Public Sub OpmerkingDieNietIsOpgeslagenBlijftEenWijziging()
+            Dim v = Opgaaf(2024)
+            ' A database without tblICP: saving fails.
+            v.Db()
+            v.Zet("iActieveOpgaaf", 5)
+            v("txtOpmerking") = "Gecontroleerd"
+
+            ' The question whether to save is answered with Yes; the remark stays unsaved, so leaving later asks again.
+            Assert.False(v.Roep("CheckOpslaan"))
+            Assert.True(v.Roep("CheckZijnErWijzigingen"))
+        End Sub
+
+        <Fact>
         Public Sub OpgavenVanHetJaarMetHunTijdvak()
             Dim v = Opgaaf(2024)
             v.Zet("sWaardenKwartaal", "Eerste kwartaal;Tweede kwartaal;Derde kwartaal;Vierde kwartaal") : v.Zet("sWaarden2Maands", "Januari/Februari;April/Mei;Juli/Augustus;Oktober/November")
