@@ -526,7 +526,9 @@ Partial Public Class PersonnelCardWindow
 
         Select Case sLand
             Case "BE"
-                If sSofiNr.Length <> 11 Then Return False
+                ' Eleven digits and nothing else: CDbl below would also read a letter as a number,
+                ' as the exponent in 1234567E1.
+                If Not sSofiNr Like "###########" Then Return False
                 ' Belgian check: the first nine digits mod 97, subtracted from 97, must equal the
                 ' last two digits. For 123456789, 123456789 mod 97 = 39 and 97 - 39 = 58, so
                 ' 12345678958 passes. A remainder of 0 gives 97 as check value.

@@ -97,6 +97,8 @@ Namespace ObviTraTests
             Dim w As Object = Venster("PersonnelCardWindow")
             Assert.False(CBool(Roep(w, "CheckSofinummer", "5", "")))
             Assert.False(CBool(Roep(w, "CheckSofinummer", "BE1234567A958", "")))
+            ' 1234567E1 reads as 12345670 (an exponent), whose check value is 05: a letter still makes it no number.
+            Assert.False(CBool(Roep(w, "CheckSofinummer", "BE1234567E105", "")))
             Dim contracten As New DataTable
             contracten.Columns.Add("BeginDatum", GetType(Date)) : contracten.Columns.Add("EindDatum", GetType(Date))
             contracten.Rows.Add(#1/1/2023#, DBNull.Value)
