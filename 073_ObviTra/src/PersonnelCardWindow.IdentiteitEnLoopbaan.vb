@@ -308,18 +308,21 @@ Partial Public Class PersonnelCardWindow
 				Dim sDiplomaPDFFile As String
 				sDiplomaPDFFile = FunctiesLocal.SavePDFfile(_database, "PadPDF", "ID", "tblPersoneelEigenOpleidingen", CInt(sOpleidingsID), CInt(txtPersoonID.Text), sPersoneelsID)
 				If sDiplomaPDFFile <> "" Then
+					Dim bZonderWijziging As Boolean = (oSelectedDataRow.RowState = DataRowState.Unchanged)
 					oSelectedDataRow("PadPDF") = sDiplomaPDFFile
 					oSelectedDataRow("PDFJN") = "True"
+					If bZonderWijziging Then oSelectedDataRow.AcceptChanges()
 				End If
 			Next
-			' All pending course changes in the table are committed here, not only the PDF
-			' columns.
-			PMdtOpleidinggegevens.AcceptChanges()
-
-			cmdOpslaan.IsEnabled = False
-			cmdOpslaanEnSluiten.IsEnabled = False
-			cmdHerstellen.IsEnabled = False
-			cmdAnnuleren.IsEnabled = False
+			' As for contracts: the PDF columns are committed only on rows that had no other
+			' pending change, so course changes whose save above was refused stay pending. The
+			' buttons are disabled only when no pending change remains in the table.
+			If PMdtOpleidinggegevens.GetChanges() Is Nothing Then
+				cmdOpslaan.IsEnabled = False
+				cmdOpslaanEnSluiten.IsEnabled = False
+				cmdHerstellen.IsEnabled = False
+				cmdAnnuleren.IsEnabled = False
+			End If
 
 		Catch ex As Exception
 		End Try
