@@ -280,9 +280,7 @@ namespace BRANODEX.File.DocMaker
                                                 Dr["virtualID"] = iVirtualIDOngeregistreerdeBestanden;
                                                 Dr["DocumentPad"] = sMap;
                                                 Dr["DocumentNaam"] = sBestandsnaam;
-                                                // WijzigingsDatum is filled from the last access
-                                                // time, not the last write time.
-                                                DateTime aDatum = System.IO.File.GetLastAccessTime(sPath);
+                                                DateTime aDatum = System.IO.File.GetLastWriteTime(sPath);
                                                 Dr["WijzigingsDatum"] = aDatum;
                                                 Dr["WijzigingsDatumString"] = String.Format("{0:dd-MM-yyyy}", aDatum);
                                                 aDatum = System.IO.File.GetCreationTime(sPath);

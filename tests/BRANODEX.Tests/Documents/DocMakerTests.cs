@@ -89,6 +89,36 @@ namespace BRANODEX.Tests.Documents
         }
 
         [Fact]
+        public void AnUnregisteredFileInAClientsFolderIsListedWithTheDateItWasLastChanged()
+        {
+            using (var sandbox = new ConfigSandbox())
+            {
+                var dossier = Path.Combine(sandbox.Root, "Dossiers");
+                sandbox.Server(("DigitaalDossier", dossier));
+                var map = Path.Combine(dossier, "ABC");
+                Directory.CreateDirectory(map);
+                var brief = Path.Combine(map, "Brief.pdf");
+                System.IO.File.WriteAllText(brief, "brief");
+                System.IO.File.SetLastWriteTime(brief, new DateTime(2020, 1, 15, 10, 0, 0));
+                System.IO.File.SetLastAccessTime(brief, new DateTime(2024, 6, 1, 10, 0, 0));
+                // The search takes the client's search code from the folder up to a backslash; a path here has none,
+                // so the client's whole folder is its search code.
+                var db = OdbcTestDatabase.Create(
+                    "CREATE TABLE tblNAW (RelatieID INTEGER, Zoekcode VARCHAR(255))",
+                    "CREATE TABLE tblDocs (Doc_id INTEGER, Rel_id INTEGER, Naam VARCHAR(255), Pad VARCHAR(255))",
+                    "CREATE TABLE tblDocMakerBatchDocs (Bestandsnaam VARCHAR(255), Bestandspad VARCHAR(255))",
+                    "INSERT INTO tblNAW VALUES (10, '" + map + "')");
+                typeof(ConfigService).GetField("_odbcConnectionString", System.Reflection.BindingFlags.NonPublic | System.Reflection.BindingFlags.Instance)
+                    .SetValue(ConfigService.Current, db.ConnectionString);
+
+                var gevonden = new ClsFileSearch().Dt_OngeregistreerdeBestanden(map, map).Rows.Cast<System.Data.DataRow>().Single();
+
+                Assert.Equal(("10", "Brief.pdf"), ((string)gevonden["RelatieID"], (string)gevonden["DocumentNaam"]));
+                Assert.Equal((new DateTime(2020, 1, 15), "15-01-2020"), (((DateTime)gevonden["WijzigingsDatum"]).Date, (string)gevonden["WijzigingsDatumString"]));
+            }
+        }
+
+        [Fact]
         public void ThePdfGoesIntoAMailFromTheOutlookTemplateSentFromTheSendersAccount()
         {
             using (var sandbox = new ConfigSandbox())
