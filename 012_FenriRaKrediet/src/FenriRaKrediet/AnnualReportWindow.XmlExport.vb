@@ -554,17 +554,19 @@ Partial Public Class AnnualReportWindow
         End If
         Try
             ' CType to Double follows the current culture. An empty or non-numeric value in either
-            ' box throws, and the catch then puts the result text into the equity box unchanged:
-            ' equity "" with result "2500" gives "2500". In the normal case "10000" and "2500"
-            ' give "12500".
+            ' box throws, and the catch then puts the result text into an equity box that holds no
+            ' number: equity "" with result "2500" gives "2500"; a numeric equity box and the result
+            ' box are left as they are. In the normal case "10000" and "2500" give "12500".
             Dim d2EigenVermogen As Double = CType(txtBox.Text, Double)
             Dim d2Resultaat As Double = CType(s2Resultaat, Double)
             txtBox.Text = (d2EigenVermogen + d2Resultaat).ToString
             txtResultForTheYear.Text = ""
         Catch ex As Exception
-            txtBox.Text = s2Resultaat
-            '---
-            txtResultForTheYear.Text = ""
+            If Not IsNumeric(txtBox.Text) Then
+                txtBox.Text = s2Resultaat
+                '---
+                txtResultForTheYear.Text = ""
+            End If
         End Try
     End Sub
     ''' <summary>

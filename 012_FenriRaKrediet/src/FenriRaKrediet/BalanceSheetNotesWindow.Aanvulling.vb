@@ -1525,16 +1525,19 @@ Partial Public Class BalanceSheetNotesWindow
         Try
             ' Adds the result to the current equity field, e.g. 1000 plus 250 gives 1250. If the
             ' equity field is empty or not a number, CDbl throws and the Catch replaces the field
-            ' with the result alone.
+            ' with the result alone; a result that is not a number leaves a numeric equity field
+            ' and the result field as they are.
             Dim dTotaalResultaat As Double = CDbl(txtBox.Text)
             Dim dResult As Double = CDbl(sResult)
             txtBox.Text = (dTotaalResultaat + dResult).ToString
-            ' Clearing the result field in both paths means a second click leaves at the empty
+            ' Clearing the result field once it is posted means a second click leaves at the empty
             ' check above instead of adding the result twice.
             txtResultForTheYear.Text = ""
         Catch ex As Exception
-            txtBox.Text = sResult
-            txtResultForTheYear.Text = ""
+            If Not IsNumeric(txtBox.Text) Then
+                txtBox.Text = sResult
+                txtResultForTheYear.Text = ""
+            End If
         End Try
 
     End Sub

@@ -479,9 +479,11 @@ Partial Public Class BalanceSheetNotesWindow4
                 txtResultForTheYear.Text = ""
             Catch ex As Exception
                 ' If either value does not convert, for example because the equity box is empty,
-                ' the result replaces the equity value.
-                txtbox.Text = sResult
-                txtResultForTheYear.Text = ""
+                ' the result replaces an equity value that is not a number; a valid one is kept.
+                If Not IsNumeric(txtbox.Text) Then
+                    txtbox.Text = sResult
+                    txtResultForTheYear.Text = ""
+                End If
             End Try
         End If
     End Sub
