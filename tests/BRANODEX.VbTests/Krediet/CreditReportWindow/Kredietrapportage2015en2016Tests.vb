@@ -157,20 +157,12 @@ Namespace Krediet.Vensters2015en2016
             End Try
         End Sub
 
-        ''' <summary>In the 2015 window too, a result that is no number leaves the retained earnings with their amount.</summary>
-        <Fact>
-        Public Sub ResultaatDatGeenGetalIsLaatEigenVermogenStaan2015()
-            Dim v = New Jaarvenster("BalanceSheetNotesWindow2", 2015)
-            v.Zet("sActieveRechtsvorm", "Besloten vennootschap")
-            v("txtRetainedEarnings") = "1000" : v("txtResultForTheYear") = "n.v.t."
-            v.Roep("cmdBalansVerwerkenResultaat_Click", Nothing, Nothing)
-            Assert.Equal("1000", v("txtRetainedEarnings"))
-        End Sub
-
         ''' <summary>A result that is no number is not booked onto the retained earnings, which keep their amount.</summary>
-        <Fact>
-        Public Sub ResultaatDatGeenGetalIsLaatEigenVermogenStaan2016()
-            Dim v = New Jaarvenster("CreditReportWindow", 2016)
+        <Theory>
+        <InlineData("BalanceSheetNotesWindow2", 2015)>
+        <InlineData("CreditReportWindow", 2016)>
+        Public Sub ResultaatDatGeenGetalIsLaatEigenVermogenStaan(naam As String, jaar As Integer)
+            Dim v = New Jaarvenster(naam, jaar)
             v.Zet("sActieveRechtsvorm", "Besloten vennootschap")
             v("txtRetainedEarnings") = "1000" : v("txtResultForTheYear") = "n.v.t."
             v.Roep("cmdBalansVerwerkenResultaat_Click", Nothing, Nothing)
