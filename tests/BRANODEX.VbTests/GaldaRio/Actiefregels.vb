@@ -49,6 +49,23 @@ Namespace GaldaRioTests
             t.Rows.Add(r)
             Return r
         End Function
+
+        ''' <summary>
+        ''' An empty mutation table with the columns that the depreciation engine reads.
+        ''' </summary>
+        Function NieuweMutaties() As DataTable
+            Dim mut As New DataTable("Mutatie")
+            For Each c In {"Bedrag", "EerstePeriodeBedrag", "StandaardPeriodeBedrag", "EerstePeriodeBedragFiscaal", "StandaardPeriodeBedragFiscaal"}
+                mut.Columns.Add(c, GetType(Double))
+            Next
+            For Each c In {"RestwaardeAanpassing", "WOZAanpassing", "Eenmalig", "BedrijfsEconomisch", "Fiscaal"}
+                mut.Columns.Add(c, GetType(Boolean))
+            Next
+            mut.Columns.Add("EersteTallanoPeriode", GetType(Integer))
+            mut.Columns.Add("MutDat", GetType(Date))
+            mut.Columns.Add("Soort", GetType(String))
+            Return mut
+        End Function
     End Module
 
 End Namespace

@@ -58,16 +58,7 @@ Namespace GaldaRioTests
 
         <Fact>
         Public Sub InvesteringsmutatieVerhoogtAfschrijvingVanafMutatieperiode()
-            Dim mut As New DataTable("Mutatie")
-            For Each c In {"Bedrag", "EerstePeriodeBedrag", "StandaardPeriodeBedrag", "EerstePeriodeBedragFiscaal", "StandaardPeriodeBedragFiscaal"}
-                mut.Columns.Add(c, GetType(Double))
-            Next
-            For Each c In {"RestwaardeAanpassing", "WOZAanpassing", "Eenmalig", "BedrijfsEconomisch", "Fiscaal"}
-                mut.Columns.Add(c, GetType(Boolean))
-            Next
-            mut.Columns.Add("EersteTallanoPeriode", GetType(Integer))
-            mut.Columns.Add("MutDat", GetType(Date))
-            mut.Columns.Add("Soort", GetType(String))
+            Dim mut = NieuweMutaties()
             mut.Rows.Add(1200.0, 100.0, 100.0, 0.0, 0.0, False, False, False, True, False, 13, #1/1/2021#, "Investering")
             Dim t = TallanoMain.DepreciationTable(NieuwActief(), mut, False)
             Assert.Equal({1200.0, 600.0, 6600.0}, {t(13).BedragAanschafBE, t(13).BedragBE, t(13).BoekwaardeEindBE})
@@ -79,16 +70,7 @@ Namespace GaldaRioTests
 
         <Fact>
         Public Sub EenmaligeRestwaardemutatieGeldtInBeideBoekenInDezelfdePeriode()
-            Dim mut As New DataTable("Mutatie")
-            For Each c In {"Bedrag", "EerstePeriodeBedrag", "StandaardPeriodeBedrag", "EerstePeriodeBedragFiscaal", "StandaardPeriodeBedragFiscaal"}
-                mut.Columns.Add(c, GetType(Double))
-            Next
-            For Each c In {"RestwaardeAanpassing", "WOZAanpassing", "Eenmalig", "BedrijfsEconomisch", "Fiscaal"}
-                mut.Columns.Add(c, GetType(Boolean))
-            Next
-            mut.Columns.Add("EersteTallanoPeriode", GetType(Integer))
-            mut.Columns.Add("MutDat", GetType(Date))
-            mut.Columns.Add("Soort", GetType(String))
+            Dim mut = NieuweMutaties()
             mut.Rows.Add(-300.0, 0.0, 0.0, 0.0, 0.0, True, False, True, True, True, 13, #1/1/2021#, "Restwaarde")
             Dim t = TallanoMain.DepreciationTable(NieuwActief(), mut, False)
             Assert.Equal({800.0, 800.0}, {t(13).BedragBE, t(13).BedragFisc})
@@ -99,16 +81,7 @@ Namespace GaldaRioTests
 
         <Fact>
         Public Sub EenmaligeRestwaardemutatieInDeLaatstePeriodeSchrijftDaarAf()
-            Dim mut As New DataTable("Mutatie")
-            For Each c In {"Bedrag", "EerstePeriodeBedrag", "StandaardPeriodeBedrag", "EerstePeriodeBedragFiscaal", "StandaardPeriodeBedragFiscaal"}
-                mut.Columns.Add(c, GetType(Double))
-            Next
-            For Each c In {"RestwaardeAanpassing", "WOZAanpassing", "Eenmalig", "BedrijfsEconomisch", "Fiscaal"}
-                mut.Columns.Add(c, GetType(Boolean))
-            Next
-            mut.Columns.Add("EersteTallanoPeriode", GetType(Integer))
-            mut.Columns.Add("MutDat", GetType(Date))
-            mut.Columns.Add("Soort", GetType(String))
+            Dim mut = NieuweMutaties()
             mut.Rows.Add(-300.0, 0.0, 0.0, 0.0, 0.0, True, False, True, True, True, 23, #11/15/2021#, "Restwaarde")
             ' A half first period and a residual value of 1000: the last row, 23, still depreciates 250.
             Dim r = NieuwActief()
